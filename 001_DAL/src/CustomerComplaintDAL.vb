@@ -1,0 +1,9 @@
+Imports System.Data.SqlClient
+Imports Model
+Imports Utility
+
+
+Public Class CustomerComplaintDAL
+
+    
+End Class

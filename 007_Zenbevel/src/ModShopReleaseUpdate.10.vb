@@ -1,0 +1,36 @@
+Imports DAL.DBTypeEnum
+Imports DAL.Base.DBFieldTypeEnum
+Imports Model
+Imports Model.Action
+Imports DAL
+Imports Model.Base
+Partial Module ModShopReleaseUpdate
+
+    ''' <summary>
+    ''' Returns False when the Release file is missing, since nothing sets the result.
+    ''' </summary>
+    Private Function funCopydLL(ByVal strFileName As String) As Boolean
+        Try
+            Dim dir As String
+            ' Ensure one trailing backslash before joining paths.
+            If Right(Application.StartupPath, 1) = "\" Then
+                dir = Application.StartupPath
+            Else
+                dir = Application.StartupPath & "\"
+            End If
+            Dim filePatchFrom, FilePatchTo As String
+            filePatchFrom = dir & "Release\" & strFileName
+            FilePatchTo = dir & strFileName
+            If System.IO.File.Exists(filePatchFrom) Then
+                If System.IO.File.Exists(FilePatchTo) Then
+                    System.IO.File.Delete(FilePatchTo)
+                End If
+                System.IO.File.Copy(filePatchFrom, FilePatchTo, True)
+                funCopydLL = True
+            End If
+        Catch ex As Exception
+            ' A failed copy after the delete leaves no old file.
+            funCopydLL = False
+        End Try
+    End Function
+End Module

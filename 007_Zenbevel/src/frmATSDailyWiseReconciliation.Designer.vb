@@ -1,0 +1,450 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmATSDailyWiseReconciliation
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim GridEXLayout1 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmATSDailyWiseReconciliation))
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.btnExit = New System.Windows.Forms.Button
+        Me.btnFirst = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.btnPrevious = New System.Windows.Forms.Button
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.btnNext = New System.Windows.Forms.Button
+        Me.btnUpdate = New System.Windows.Forms.Button
+        Me.btnLast = New System.Windows.Forms.Button
+        Me.btnSave = New System.Windows.Forms.Button
+        Me.btnNew = New System.Windows.Forms.Button
+        Me.TabCategoryWiseSalesReport = New System.Windows.Forms.TabControl
+        Me.TabPgCriteria = New System.Windows.Forms.TabPage
+        Me.btnGenerateReport = New System.Windows.Forms.Button
+        Me.grpShopInfo = New System.Windows.Forms.GroupBox
+        Me.lstShopInfo = New Zenbevel.uiListControl
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.dtpFromDate = New System.Windows.Forms.DateTimePicker
+        Me.ctrlProductSelection = New Zenbevel.uiCtrlReportCriteria
+        Me.TabPgResult = New System.Windows.Forms.TabPage
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.chkCostPrice = New System.Windows.Forms.CheckBox
+        Me.chkRetailPrice = New System.Windows.Forms.CheckBox
+        Me.grdAllRecords = New Janus.Windows.GridEX.GridEX
+        Me.UiCtrlGridBar1 = New Zenbevel.uiCtrlGridBar
+        Me.UiCtrlReportTemplate1 = New Zenbevel.uiCtrlReportTemplate
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Panel1.SuspendLayout()
+        Me.TabCategoryWiseSalesReport.SuspendLayout()
+        Me.TabPgCriteria.SuspendLayout()
+        Me.grpShopInfo.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.TabPgResult.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnFirst)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Controls.Add(Me.btnPrevious)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnNext)
+        Me.Panel1.Controls.Add(Me.btnUpdate)
+        Me.Panel1.Controls.Add(Me.btnLast)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnNew)
+        Me.Panel1.Location = New System.Drawing.Point(0, 556)
+        Me.Panel1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1030, 50)
+        Me.Panel1.TabIndex = 11
+        '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(965, 0)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(48, 48)
+        Me.btnExit.TabIndex = 9
+        Me.btnExit.Tag = "HideText"
+        Me.btnExit.Text = " "
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnFirst
+        '
+        Me.btnFirst.Location = New System.Drawing.Point(12, 0)
+        Me.btnFirst.Name = "btnFirst"
+        Me.btnFirst.Size = New System.Drawing.Size(48, 48)
+        Me.btnFirst.TabIndex = 0
+        Me.btnFirst.Tag = "HideText"
+        Me.btnFirst.Text = " "
+        Me.btnFirst.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(565, 0)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(48, 48)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Tag = "HideText"
+        Me.btnCancel.Text = " "
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnPrevious
+        '
+        Me.btnPrevious.Location = New System.Drawing.Point(66, 0)
+        Me.btnPrevious.Name = "btnPrevious"
+        Me.btnPrevious.Size = New System.Drawing.Size(48, 48)
+        Me.btnPrevious.TabIndex = 1
+        Me.btnPrevious.Tag = "HideText"
+        Me.btnPrevious.Text = " "
+        Me.btnPrevious.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Location = New System.Drawing.Point(511, 0)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(48, 48)
+        Me.btnDelete.TabIndex = 7
+        Me.btnDelete.Tag = "HideText"
+        Me.btnDelete.Text = " "
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnNext
+        '
+        Me.btnNext.Location = New System.Drawing.Point(120, 0)
+        Me.btnNext.Name = "btnNext"
+        Me.btnNext.Size = New System.Drawing.Size(48, 48)
+        Me.btnNext.TabIndex = 2
+        Me.btnNext.Tag = "HideText"
+        Me.btnNext.Text = " "
+        Me.btnNext.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(457, 0)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(48, 48)
+        Me.btnUpdate.TabIndex = 6
+        Me.btnUpdate.Tag = "HideText"
+        Me.btnUpdate.Text = " "
+        Me.btnUpdate.UseVisualStyleBackColor = True
+        '
+        'btnLast
+        '
+        Me.btnLast.Location = New System.Drawing.Point(174, 0)
+        Me.btnLast.Name = "btnLast"
+        Me.btnLast.Size = New System.Drawing.Size(48, 48)
+        Me.btnLast.TabIndex = 3
+        Me.btnLast.Tag = "HideText"
+        Me.btnLast.Text = " "
+        Me.btnLast.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(403, 0)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(48, 48)
+        Me.btnSave.TabIndex = 5
+        Me.btnSave.Tag = "HideText"
+        Me.btnSave.Text = " "
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(349, 0)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(48, 48)
+        Me.btnNew.TabIndex = 4
+        Me.btnNew.Tag = "HideText"
+        Me.btnNew.Text = " "
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'TabCategoryWiseSalesReport
+        '
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgCriteria)
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgResult)
+        Me.TabCategoryWiseSalesReport.Location = New System.Drawing.Point(0, 33)
+        Me.TabCategoryWiseSalesReport.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabCategoryWiseSalesReport.Name = "TabCategoryWiseSalesReport"
+        Me.TabCategoryWiseSalesReport.Padding = New System.Drawing.Point(0, 0)
+        Me.TabCategoryWiseSalesReport.SelectedIndex = 0
+        Me.TabCategoryWiseSalesReport.Size = New System.Drawing.Size(1028, 520)
+        Me.TabCategoryWiseSalesReport.TabIndex = 10
+        '
+        'TabPgCriteria
+        '
+        Me.TabPgCriteria.Controls.Add(Me.btnGenerateReport)
+        Me.TabPgCriteria.Controls.Add(Me.grpShopInfo)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox1)
+        Me.TabPgCriteria.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgCriteria.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabPgCriteria.Name = "TabPgCriteria"
+        Me.TabPgCriteria.Size = New System.Drawing.Size(1020, 494)
+        Me.TabPgCriteria.TabIndex = 0
+        Me.TabPgCriteria.Text = "Criteria"
+        Me.TabPgCriteria.UseVisualStyleBackColor = True
+        '
+        'btnGenerateReport
+        '
+        Me.btnGenerateReport.Location = New System.Drawing.Point(776, 450)
+        Me.btnGenerateReport.Name = "btnGenerateReport"
+        Me.btnGenerateReport.Size = New System.Drawing.Size(233, 39)
+        Me.btnGenerateReport.TabIndex = 5
+        Me.btnGenerateReport.Text = "Generate Report >>>>>>"
+        Me.btnGenerateReport.UseVisualStyleBackColor = True
+        '
+        'grpShopInfo
+        '
+        Me.grpShopInfo.BackColor = System.Drawing.SystemColors.Control
+        Me.grpShopInfo.Controls.Add(Me.lstShopInfo)
+        Me.grpShopInfo.Location = New System.Drawing.Point(776, 3)
+        Me.grpShopInfo.Name = "grpShopInfo"
+        Me.grpShopInfo.Size = New System.Drawing.Size(237, 437)
+        Me.grpShopInfo.TabIndex = 1
+        Me.grpShopInfo.TabStop = False
+        '
+        'lstShopInfo
+        '
+        Me.lstShopInfo.AddWhichConfiguration = CType(9999, Utility.EnumProjectForms)
+        Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
+        Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
+        Me.lstShopInfo.disableWhenChecked = False
+        Me.lstShopInfo.HeadingLabelName = Nothing
+        Me.lstShopInfo.HeadingText = "Shop Info"
+        Me.lstShopInfo.Location = New System.Drawing.Point(2, 19)
+        Me.lstShopInfo.Name = "lstShopInfo"
+        Me.lstShopInfo.ShopOwnerID = Nothing
+        Me.lstShopInfo.ShowAddNewButton = False
+        Me.lstShopInfo.ShowInverse = True
+        Me.lstShopInfo.ShowMagnifierButton = True
+        Me.lstShopInfo.ShowNoCheck = False
+        Me.lstShopInfo.ShowResetAllButton = True
+        Me.lstShopInfo.ShowSelectall = True
+        Me.lstShopInfo.Size = New System.Drawing.Size(225, 412)
+        Me.lstShopInfo.TabIndex = 0
+        Me.lstShopInfo.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.dtpFromDate)
+        Me.GroupBox1.Controls.Add(Me.ctrlProductSelection)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox1.Location = New System.Drawing.Point(5, 3)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(767, 437)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        '
+        'dtpFromDate
+        '
+        Me.dtpFromDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpFromDate.Location = New System.Drawing.Point(470, 22)
+        Me.dtpFromDate.Name = "dtpFromDate"
+        Me.dtpFromDate.Size = New System.Drawing.Size(96, 20)
+        Me.dtpFromDate.TabIndex = 0
+        '
+        'ctrlProductSelection
+        '
+        Me.ctrlProductSelection.BackColor = System.Drawing.Color.Transparent
+        Me.ctrlProductSelection.Location = New System.Drawing.Point(6, 19)
+        Me.ctrlProductSelection.Name = "ctrlProductSelection"
+        Me.ctrlProductSelection.Size = New System.Drawing.Size(752, 412)
+        Me.ctrlProductSelection.TabIndex = 0
+        Me.ctrlProductSelection.WhereString = " AND tblDefProductPrice.end_date Is Null" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        '
+        'TabPgResult
+        '
+        Me.TabPgResult.Controls.Add(Me.GroupBox2)
+        Me.TabPgResult.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgResult.Name = "TabPgResult"
+        Me.TabPgResult.Size = New System.Drawing.Size(1020, 494)
+        Me.TabPgResult.TabIndex = 1
+        Me.TabPgResult.Text = "Result"
+        Me.TabPgResult.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.GroupBox3)
+        Me.GroupBox2.Controls.Add(Me.grdAllRecords)
+        Me.GroupBox2.Controls.Add(Me.UiCtrlGridBar1)
+        Me.GroupBox2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox2.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(1011, 529)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.chkCostPrice)
+        Me.GroupBox3.Controls.Add(Me.chkRetailPrice)
+        Me.GroupBox3.Location = New System.Drawing.Point(768, 12)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(237, 35)
+        Me.GroupBox3.TabIndex = 4
+        Me.GroupBox3.TabStop = False
+        Me.GroupBox3.Text = "Show Price"
+        '
+        'chkCostPrice
+        '
+        Me.chkCostPrice.Location = New System.Drawing.Point(15, 13)
+        Me.chkCostPrice.Name = "chkCostPrice"
+        Me.chkCostPrice.Size = New System.Drawing.Size(103, 18)
+        Me.chkCostPrice.TabIndex = 3
+        Me.chkCostPrice.Text = "Cost"
+        Me.chkCostPrice.UseVisualStyleBackColor = True
+        '
+        'chkRetailPrice
+        '
+        Me.chkRetailPrice.Location = New System.Drawing.Point(128, 13)
+        Me.chkRetailPrice.Name = "chkRetailPrice"
+        Me.chkRetailPrice.Size = New System.Drawing.Size(103, 18)
+        Me.chkRetailPrice.TabIndex = 2
+        Me.chkRetailPrice.Text = "Retail"
+        Me.chkRetailPrice.UseVisualStyleBackColor = True
+        '
+        'grdAllRecords
+        '
+        Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.[True]
+        GridEXLayout1.LayoutString = resources.GetString("GridEXLayout1.LayoutString")
+        Me.grdAllRecords.DesignTimeLayout = GridEXLayout1
+        Me.grdAllRecords.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        Me.grdAllRecords.EmptyRows = True
+        Me.grdAllRecords.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.grdAllRecords.GroupByBoxVisible = False
+        Me.grdAllRecords.HideSelection = Janus.Windows.GridEX.HideSelection.HighlightInactive
+        Me.grdAllRecords.Location = New System.Drawing.Point(6, 53)
+        Me.grdAllRecords.Name = "grdAllRecords"
+        Me.grdAllRecords.RowHeaders = Janus.Windows.GridEX.InheritableBoolean.[False]
+        Me.grdAllRecords.Size = New System.Drawing.Size(999, 435)
+        Me.grdAllRecords.TabIndex = 3
+        Me.grdAllRecords.TabKeyBehavior = Janus.Windows.GridEX.TabKeyBehavior.ControlNavigation
+        Me.grdAllRecords.TotalRow = Janus.Windows.GridEX.InheritableBoolean.[False]
+        '
+        'UiCtrlGridBar1
+        '
+        Me.UiCtrlGridBar1.Location = New System.Drawing.Point(6, 19)
+        Me.UiCtrlGridBar1.MyGrid = Me.grdAllRecords
+        Me.UiCtrlGridBar1.Name = "UiCtrlGridBar1"
+        Me.UiCtrlGridBar1.Size = New System.Drawing.Size(756, 28)
+        Me.UiCtrlGridBar1.TabIndex = 1
+        Me.UiCtrlGridBar1.TabStop = False
+        '
+        'UiCtrlReportTemplate1
+        '
+        Me.UiCtrlReportTemplate1.AdvanceComments = ""
+        Me.UiCtrlReportTemplate1.AdvanceQuery = ""
+        Me.UiCtrlReportTemplate1.CategoryIDs = ""
+        Me.UiCtrlReportTemplate1.Control = Nothing
+        Me.UiCtrlReportTemplate1.EndDateTimePicker = Nothing
+        Me.UiCtrlReportTemplate1.Form = Nothing
+        Me.UiCtrlReportTemplate1.FromDate = Nothing
+        Me.UiCtrlReportTemplate1.GroupIDs = ""
+        Me.UiCtrlReportTemplate1.HashTable = Nothing
+        Me.UiCtrlReportTemplate1.IsBasicReport = False
+        Me.UiCtrlReportTemplate1.LineItemIDs = ""
+        Me.UiCtrlReportTemplate1.Location = New System.Drawing.Point(782, 34)
+        Me.UiCtrlReportTemplate1.Name = "UiCtrlReportTemplate1"
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute1 = ""
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute2 = ""
+        Me.UiCtrlReportTemplate1.ReportHeader = ""
+        Me.UiCtrlReportTemplate1.ReportReference = ""
+        Me.UiCtrlReportTemplate1.SalePersonIDs = ""
+        Me.UiCtrlReportTemplate1.SalePersonList = Nothing
+        Me.UiCtrlReportTemplate1.ShopIDs = ""
+        Me.UiCtrlReportTemplate1.ShopList = Nothing
+        Me.UiCtrlReportTemplate1.Size = New System.Drawing.Size(236, 22)
+        Me.UiCtrlReportTemplate1.StartDateTimePicker = Nothing
+        Me.UiCtrlReportTemplate1.TabIndex = 1
+        Me.UiCtrlReportTemplate1.TemplateID = CType(0, Long)
+        Me.UiCtrlReportTemplate1.TemplateName = ""
+        Me.UiCtrlReportTemplate1.ToDate = Nothing
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.ForeColor = System.Drawing.SystemColors.Desktop
+        Me.Label3.Location = New System.Drawing.Point(0, 6)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(347, 24)
+        Me.Label3.TabIndex = 12
+        Me.Label3.Text = "E-02  Daily reconciliation report new"
+        '
+        'frmATSDailyWiseReconciliation
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(1030, 746)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.TabCategoryWiseSalesReport)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmATSDailyWiseReconciliation"
+        Me.Text = "E-02  Daily reconciliation report new"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.Panel1.ResumeLayout(False)
+        Me.TabCategoryWiseSalesReport.ResumeLayout(False)
+        Me.TabPgCriteria.ResumeLayout(False)
+        Me.grpShopInfo.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.TabPgResult.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents TabCategoryWiseSalesReport As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
+    Friend WithEvents grpShopInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents lstShopInfo As Zenbevel.uiListControl
+    Friend WithEvents dtpFromDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ctrlProductSelection As Zenbevel.uiCtrlReportCriteria
+    Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents chkRetailPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents UiCtrlGridBar1 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkCostPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents UiCtrlReportTemplate1 As uiCtrlReportTemplate
+End Class

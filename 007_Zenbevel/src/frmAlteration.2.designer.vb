@@ -1,0 +1,64 @@
+Partial Class frmAlteration
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents TabOrderSearch As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgNewOrderAlteration As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpMultipleMemberSearch As System.Windows.Forms.GroupBox
+    Friend WithEvents grpClosing As System.Windows.Forms.GroupBox
+    Friend WithEvents btnTimeBarred As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents txtTimeBarredComments As System.Windows.Forms.TextBox
+    Friend WithEvents txtClosingComments As System.Windows.Forms.TextBox
+    Friend WithEvents dtpTimeBarred As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpClosingDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents grpClosingPaymentMode As System.Windows.Forms.GroupBox
+    Friend WithEvents optClosingCreditCard As System.Windows.Forms.RadioButton
+    Friend WithEvents optClosingCash As System.Windows.Forms.RadioButton
+    Friend WithEvents lblClosingCreditCard As System.Windows.Forms.Label
+    Friend WithEvents lblClosingCash As System.Windows.Forms.Label
+    Friend WithEvents ddlClosingPayMode As System.Windows.Forms.ComboBox
+    Friend WithEvents btnBalanceUpdate As System.Windows.Forms.Button
+    Friend WithEvents txtNewReceipt As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtClosingBalance As System.Windows.Forms.TextBox
+    Friend WithEvents lblBalance As System.Windows.Forms.Label
+    Friend WithEvents txtClosingAdvance As System.Windows.Forms.TextBox
+    Friend WithEvents txtClosingTotal As System.Windows.Forms.TextBox
+    Friend WithEvents lblClosingTotal As System.Windows.Forms.Label
+    Friend WithEvents lblClosingAdvance As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpPaymentMode As System.Windows.Forms.GroupBox
+    Friend WithEvents optCreditCard As System.Windows.Forms.RadioButton
+    Friend WithEvents optCash As System.Windows.Forms.RadioButton
+    Friend WithEvents lblCreditCard As System.Windows.Forms.Label
+    Friend WithEvents lblCredit As System.Windows.Forms.Label
+    Friend WithEvents cboCreditCard As System.Windows.Forms.ComboBox
+    Friend WithEvents txtAdvance As System.Windows.Forms.TextBox
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents lblAdvance As System.Windows.Forms.Label
+    Friend WithEvents txtTotal As System.Windows.Forms.TextBox
+    Friend WithEvents grdDtlInput As System.Windows.Forms.GroupBox
+    Friend WithEvents grdDetailEntry As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtRefNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblDeliveryDate As System.Windows.Forms.Label
+    Friend WithEvents lblRefNo As System.Windows.Forms.Label
+    Friend WithEvents dtpDeliveryDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblOrderDate As System.Windows.Forms.Label
+    Friend WithEvents dtpTryDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblAddress As System.Windows.Forms.Label
+    Friend WithEvents lblTryDate As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,66 @@
+Partial Class frmCustomerClaims
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabCustomerClaims As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageNewCustomerClaims As System.Windows.Forms.TabPage
+    Friend WithEvents uictrlButtonPanels As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents grdResult As System.Windows.Forms.GroupBox
+    Friend WithEvents Ui_grdNewERF As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar2 As Global.Zenbevel.uiCtrlGridBar
+    Friend WithEvents Ui_txtNewErfIssueDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblCCFNo As System.Windows.Forms.Label
+    Friend WithEvents Ui_txtNewErfNo As System.Windows.Forms.TextBox
+    Friend WithEvents Ui_txtNewErfInvoiceNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Ui_txtNewErfMemberName As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Ui_txtNewErfMemberPhone As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Ui_txtErfComments As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TabPageCCFSearch As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Ui_txtERFNoSearchTo As System.Windows.Forms.TextBox
+    Friend WithEvents Ui_txtERFNoSarchFrom As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Ui_txtFromDateSearch As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Ui_txtToDateSearch As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Ui_txtMemberNoSearch As Global.Zenbevel.uiCtrlCustomerCode
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Ui_chkAllSearch As System.Windows.Forms.CheckBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Ui_optPendingCCF As System.Windows.Forms.RadioButton
+    Friend WithEvents Ui_optSelectedCCF As System.Windows.Forms.RadioButton
+    Friend WithEvents Ui_lstSelectedCCF As Global.Zenbevel.uiListControl
+    Friend WithEvents Ui_cmdDetailSearch As System.Windows.Forms.Button
+    Friend WithEvents Ui_cmdReset As System.Windows.Forms.Button
+    Friend WithEvents grpShopInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents ui_lstShops As Global.Zenbevel.uiListControl
+    Friend WithEvents TabSearchResults As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Ui_grdErfProducts As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar3 As uiCtrlGridBar
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Ui_grdERF As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar1 As uiCtrlGridBar
+    Friend WithEvents TabCCFProcessing As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmCustomerInfo
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,503 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCutSizeReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim GridEXLayout2 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCutSizeReport))
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TabCategoryWiseSalesReport = New System.Windows.Forms.TabControl
+        Me.TabPgCriteria = New System.Windows.Forms.TabPage
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.chkProductGroup = New System.Windows.Forms.CheckBox
+        Me.lstShopInfo = New Utility.uiListControl
+        Me.btnGenerateReport = New System.Windows.Forms.Button
+        Me.GroupBox12 = New System.Windows.Forms.GroupBox
+        Me.txtToSize = New System.Windows.Forms.TextBox
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.txtFromSize = New System.Windows.Forms.TextBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.ctrlProductSelection = New Utility.uiCtrlReportCriteria
+        Me.TabPgResult = New System.Windows.Forms.TabPage
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.btnShowHide = New System.Windows.Forms.Button
+        Me.chkProductDetail = New System.Windows.Forms.CheckBox
+        Me.grdAllRecords = New Janus.Windows.GridEX.GridEX
+        Me.UiCtrlGridBar1 = New Utility.uiCtrlGridBar
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.btnExit = New System.Windows.Forms.Button
+        Me.btnFirst = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.btnPrevious = New System.Windows.Forms.Button
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.btnNext = New System.Windows.Forms.Button
+        Me.btnUpdate = New System.Windows.Forms.Button
+        Me.btnLast = New System.Windows.Forms.Button
+        Me.btnSave = New System.Windows.Forms.Button
+        Me.btnNew = New System.Windows.Forms.Button
+        Me.UiCtrlReportTemplate1 = New Utility.uiCtrlReportTemplate
+        Me.TabCategoryWiseSalesReport.SuspendLayout()
+        Me.TabPgCriteria.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBox12.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.TabPgResult.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.SystemColors.Desktop
+        Me.Label2.Location = New System.Drawing.Point(0, 9)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(204, 24)
+        Me.Label2.TabIndex = 0
+        Me.Label2.Text = "D-27 Cut Size Report"
+        '
+        'TabCategoryWiseSalesReport
+        '
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgCriteria)
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgResult)
+        Me.TabCategoryWiseSalesReport.Location = New System.Drawing.Point(0, 38)
+        Me.TabCategoryWiseSalesReport.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabCategoryWiseSalesReport.Name = "TabCategoryWiseSalesReport"
+        Me.TabCategoryWiseSalesReport.Padding = New System.Drawing.Point(0, 0)
+        Me.TabCategoryWiseSalesReport.SelectedIndex = 0
+        Me.TabCategoryWiseSalesReport.Size = New System.Drawing.Size(1028, 520)
+        Me.TabCategoryWiseSalesReport.TabIndex = 1
+        '
+        'TabPgCriteria
+        '
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox3)
+        Me.TabPgCriteria.Controls.Add(Me.btnGenerateReport)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox12)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox1)
+        Me.TabPgCriteria.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgCriteria.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabPgCriteria.Name = "TabPgCriteria"
+        Me.TabPgCriteria.Size = New System.Drawing.Size(1020, 494)
+        Me.TabPgCriteria.TabIndex = 0
+        Me.TabPgCriteria.Text = "Criteria"
+        Me.TabPgCriteria.UseVisualStyleBackColor = True
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox3.Controls.Add(Me.chkProductGroup)
+        Me.GroupBox3.Controls.Add(Me.lstShopInfo)
+        Me.GroupBox3.Location = New System.Drawing.Point(785, 3)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(227, 436)
+        Me.GroupBox3.TabIndex = 1
+        Me.GroupBox3.TabStop = False
+        '
+        'chkProductGroup
+        '
+        Me.chkProductGroup.AutoSize = True
+        Me.chkProductGroup.Location = New System.Drawing.Point(6, 418)
+        Me.chkProductGroup.Name = "chkProductGroup"
+        Me.chkProductGroup.Size = New System.Drawing.Size(111, 17)
+        Me.chkProductGroup.TabIndex = 17
+        Me.chkProductGroup.Text = "Attribute Grouping"
+        Me.chkProductGroup.UseVisualStyleBackColor = True
+        '
+        'lstShopInfo
+        '
+        Me.lstShopInfo.AddWhichConfiguration = CType(9999, Utility.Utility.EnumProjectForms)
+        Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
+        Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
+        Me.lstShopInfo.disableWhenChecked = False
+        Me.lstShopInfo.HeadingLabelName = Nothing
+        Me.lstShopInfo.HeadingText = "Shop Info"
+        Me.lstShopInfo.Location = New System.Drawing.Point(6, 10)
+        Me.lstShopInfo.Name = "lstShopInfo"
+        Me.lstShopInfo.ShopOwnerID = Nothing
+        Me.lstShopInfo.ShowAddNewButton = False
+        Me.lstShopInfo.ShowInverse = False
+        Me.lstShopInfo.ShowMagnifierButton = True
+        Me.lstShopInfo.ShowNoCheck = False
+        Me.lstShopInfo.ShowResetAllButton = True
+        Me.lstShopInfo.ShowSelectall = False
+        Me.lstShopInfo.Size = New System.Drawing.Size(214, 402)
+        Me.lstShopInfo.TabIndex = 1
+        Me.lstShopInfo.WhichHelp = Utility.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        '
+        'btnGenerateReport
+        '
+        Me.btnGenerateReport.Location = New System.Drawing.Point(785, 447)
+        Me.btnGenerateReport.Name = "btnGenerateReport"
+        Me.btnGenerateReport.Size = New System.Drawing.Size(222, 39)
+        Me.btnGenerateReport.TabIndex = 3
+        Me.btnGenerateReport.Text = "Generate Report >>>>>>"
+        Me.btnGenerateReport.UseVisualStyleBackColor = True
+        '
+        'GroupBox12
+        '
+        Me.GroupBox12.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox12.Controls.Add(Me.txtToSize)
+        Me.GroupBox12.Controls.Add(Me.Label3)
+        Me.GroupBox12.Controls.Add(Me.txtFromSize)
+        Me.GroupBox12.Controls.Add(Me.Label1)
+        Me.GroupBox12.Location = New System.Drawing.Point(5, 445)
+        Me.GroupBox12.Name = "GroupBox12"
+        Me.GroupBox12.Size = New System.Drawing.Size(442, 41)
+        Me.GroupBox12.TabIndex = 2
+        Me.GroupBox12.TabStop = False
+        Me.GroupBox12.Text = "Data Filtering"
+        '
+        'txtToSize
+        '
+        Me.txtToSize.Location = New System.Drawing.Point(322, 16)
+        Me.txtToSize.Name = "txtToSize"
+        Me.txtToSize.Size = New System.Drawing.Size(100, 20)
+        Me.txtToSize.TabIndex = 3
+        Me.txtToSize.Tag = "IsRequired"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(225, 19)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(91, 13)
+        Me.Label3.TabIndex = 2
+        Me.Label3.Text = "Avaiable Sizes <="
+        '
+        'txtFromSize
+        '
+        Me.txtFromSize.Location = New System.Drawing.Point(113, 16)
+        Me.txtFromSize.Name = "txtFromSize"
+        Me.txtFromSize.Size = New System.Drawing.Size(100, 20)
+        Me.txtFromSize.TabIndex = 1
+        Me.txtFromSize.Tag = "IsRequired"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(16, 19)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(91, 13)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Avaiable Sizes >="
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.ctrlProductSelection)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox1.Location = New System.Drawing.Point(5, 3)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(772, 436)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        '
+        'ctrlProductSelection
+        '
+        Me.ctrlProductSelection.BackColor = System.Drawing.Color.Transparent
+        Me.ctrlProductSelection.Location = New System.Drawing.Point(6, 19)
+        Me.ctrlProductSelection.Name = "ctrlProductSelection"
+        Me.ctrlProductSelection.Size = New System.Drawing.Size(768, 411)
+        Me.ctrlProductSelection.TabIndex = 0
+        Me.ctrlProductSelection.WhereString = " AND tblDefProductPrice.end_date Is Null" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        '
+        'TabPgResult
+        '
+        Me.TabPgResult.Controls.Add(Me.GroupBox2)
+        Me.TabPgResult.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgResult.Name = "TabPgResult"
+        Me.TabPgResult.Size = New System.Drawing.Size(1020, 494)
+        Me.TabPgResult.TabIndex = 1
+        Me.TabPgResult.Text = "Result"
+        Me.TabPgResult.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.btnShowHide)
+        Me.GroupBox2.Controls.Add(Me.chkProductDetail)
+        Me.GroupBox2.Controls.Add(Me.grdAllRecords)
+        Me.GroupBox2.Controls.Add(Me.UiCtrlGridBar1)
+        Me.GroupBox2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox2.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(1011, 482)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        '
+        'btnShowHide
+        '
+        Me.btnShowHide.Location = New System.Drawing.Point(6, 13)
+        Me.btnShowHide.Name = "btnShowHide"
+        Me.btnShowHide.Size = New System.Drawing.Size(75, 23)
+        Me.btnShowHide.TabIndex = 5
+        Me.btnShowHide.Text = "Hide 0"
+        Me.btnShowHide.UseVisualStyleBackColor = True
+        '
+        'chkProductDetail
+        '
+        Me.chkProductDetail.Checked = True
+        Me.chkProductDetail.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkProductDetail.Location = New System.Drawing.Point(835, 21)
+        Me.chkProductDetail.Name = "chkProductDetail"
+        Me.chkProductDetail.Size = New System.Drawing.Size(170, 17)
+        Me.chkProductDetail.TabIndex = 4
+        Me.chkProductDetail.Text = "Product Detail"
+        Me.chkProductDetail.UseVisualStyleBackColor = True
+        '
+        'grdAllRecords
+        '
+        Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.[False]
+        GridEXLayout2.LayoutString = resources.GetString("GridEXLayout2.LayoutString")
+        Me.grdAllRecords.DesignTimeLayout = GridEXLayout2
+        Me.grdAllRecords.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        Me.grdAllRecords.EmptyRows = True
+        Me.grdAllRecords.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.grdAllRecords.GroupByBoxVisible = False
+        Me.grdAllRecords.HideSelection = Janus.Windows.GridEX.HideSelection.Highlight
+        Me.grdAllRecords.Location = New System.Drawing.Point(6, 42)
+        Me.grdAllRecords.Name = "grdAllRecords"
+        Me.grdAllRecords.RowHeaders = Janus.Windows.GridEX.InheritableBoolean.[True]
+        Me.grdAllRecords.Size = New System.Drawing.Size(999, 434)
+        Me.grdAllRecords.TabIndex = 3
+        Me.grdAllRecords.TabKeyBehavior = Janus.Windows.GridEX.TabKeyBehavior.MoveBetweenCells
+        Me.grdAllRecords.TotalRow = Janus.Windows.GridEX.InheritableBoolean.[True]
+        '
+        'UiCtrlGridBar1
+        '
+        Me.UiCtrlGridBar1.Location = New System.Drawing.Point(92, 10)
+        Me.UiCtrlGridBar1.MyGrid = Me.grdAllRecords
+        Me.UiCtrlGridBar1.Name = "UiCtrlGridBar1"
+        Me.UiCtrlGridBar1.Size = New System.Drawing.Size(737, 28)
+        Me.UiCtrlGridBar1.TabIndex = 1
+        Me.UiCtrlGridBar1.TabStop = False
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnFirst)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Controls.Add(Me.btnPrevious)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnNext)
+        Me.Panel1.Controls.Add(Me.btnUpdate)
+        Me.Panel1.Controls.Add(Me.btnLast)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnNew)
+        Me.Panel1.Location = New System.Drawing.Point(0, 556)
+        Me.Panel1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1030, 50)
+        Me.Panel1.TabIndex = 20
+        '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(965, 0)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(48, 48)
+        Me.btnExit.TabIndex = 9
+        Me.btnExit.Tag = "HideText"
+        Me.btnExit.Text = " "
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnFirst
+        '
+        Me.btnFirst.Location = New System.Drawing.Point(12, 0)
+        Me.btnFirst.Name = "btnFirst"
+        Me.btnFirst.Size = New System.Drawing.Size(48, 48)
+        Me.btnFirst.TabIndex = 0
+        Me.btnFirst.Tag = "HideText"
+        Me.btnFirst.Text = " "
+        Me.btnFirst.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(565, 0)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(48, 48)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Tag = "HideText"
+        Me.btnCancel.Text = " "
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnPrevious
+        '
+        Me.btnPrevious.Location = New System.Drawing.Point(66, 0)
+        Me.btnPrevious.Name = "btnPrevious"
+        Me.btnPrevious.Size = New System.Drawing.Size(48, 48)
+        Me.btnPrevious.TabIndex = 1
+        Me.btnPrevious.Tag = "HideText"
+        Me.btnPrevious.Text = " "
+        Me.btnPrevious.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Location = New System.Drawing.Point(511, 0)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(48, 48)
+        Me.btnDelete.TabIndex = 7
+        Me.btnDelete.Tag = "HideText"
+        Me.btnDelete.Text = " "
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnNext
+        '
+        Me.btnNext.Location = New System.Drawing.Point(120, 0)
+        Me.btnNext.Name = "btnNext"
+        Me.btnNext.Size = New System.Drawing.Size(48, 48)
+        Me.btnNext.TabIndex = 2
+        Me.btnNext.Tag = "HideText"
+        Me.btnNext.Text = " "
+        Me.btnNext.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(457, 0)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(48, 48)
+        Me.btnUpdate.TabIndex = 6
+        Me.btnUpdate.Tag = "HideText"
+        Me.btnUpdate.Text = " "
+        Me.btnUpdate.UseVisualStyleBackColor = True
+        '
+        'btnLast
+        '
+        Me.btnLast.Location = New System.Drawing.Point(174, 0)
+        Me.btnLast.Name = "btnLast"
+        Me.btnLast.Size = New System.Drawing.Size(48, 48)
+        Me.btnLast.TabIndex = 3
+        Me.btnLast.Tag = "HideText"
+        Me.btnLast.Text = " "
+        Me.btnLast.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(403, 0)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(48, 48)
+        Me.btnSave.TabIndex = 5
+        Me.btnSave.Tag = "HideText"
+        Me.btnSave.Text = " "
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(349, 0)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(48, 48)
+        Me.btnNew.TabIndex = 4
+        Me.btnNew.Tag = "HideText"
+        Me.btnNew.Text = " "
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'UiCtrlReportTemplate1
+        '
+        Me.UiCtrlReportTemplate1.AdvanceComments = ""
+        Me.UiCtrlReportTemplate1.AdvanceQuery = ""
+        Me.UiCtrlReportTemplate1.CategoryIDs = ""
+        Me.UiCtrlReportTemplate1.Control = Me.ctrlProductSelection
+        Me.UiCtrlReportTemplate1.EndDateTimePicker = Nothing
+        Me.UiCtrlReportTemplate1.Form = Me
+        Me.UiCtrlReportTemplate1.FromDate = Nothing
+        Me.UiCtrlReportTemplate1.GroupIDs = ""
+        Me.UiCtrlReportTemplate1.HashTable = Nothing
+        Me.UiCtrlReportTemplate1.IsBasicReport = False
+        Me.UiCtrlReportTemplate1.LineItemIDs = ""
+        Me.UiCtrlReportTemplate1.Location = New System.Drawing.Point(795, 39)
+        Me.UiCtrlReportTemplate1.Name = "UiCtrlReportTemplate1"
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute1 = ""
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute2 = ""
+        Me.UiCtrlReportTemplate1.ReportHeader = ""
+        Me.UiCtrlReportTemplate1.ReportReference = ""
+        Me.UiCtrlReportTemplate1.SalePersonIDs = ""
+        Me.UiCtrlReportTemplate1.SalePersonList = Nothing
+        Me.UiCtrlReportTemplate1.ShopIDs = ""
+        Me.UiCtrlReportTemplate1.ShopList = Me.lstShopInfo
+        Me.UiCtrlReportTemplate1.Size = New System.Drawing.Size(226, 22)
+        Me.UiCtrlReportTemplate1.StartDateTimePicker = Nothing
+        Me.UiCtrlReportTemplate1.TabIndex = 0
+        Me.UiCtrlReportTemplate1.TemplateID = 0
+        Me.UiCtrlReportTemplate1.TemplateName = ""
+        Me.UiCtrlReportTemplate1.ToDate = Nothing
+        '
+        'frmCutSizeReport
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(1028, 742)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.TabCategoryWiseSalesReport)
+        Me.Controls.Add(Me.Label2)
+        Me.KeyPreview = True
+        Me.Name = "frmCutSizeReport"
+        Me.Text = "D-27 Cut Size Report"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.TabCategoryWiseSalesReport.ResumeLayout(False)
+        Me.TabPgCriteria.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox3.PerformLayout()
+        Me.GroupBox12.ResumeLayout(False)
+        Me.GroupBox12.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.TabPgResult.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TabCategoryWiseSalesReport As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lstShopInfo As Utility.uiListControl
+    Friend WithEvents ctrlProductSelection As Utility.uiCtrlReportCriteria
+    Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkProductDetail As System.Windows.Forms.CheckBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar1 As Utility.uiCtrlGridBar
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtToSize As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtFromSize As System.Windows.Forms.TextBox
+    Friend WithEvents UiCtrlReportTemplate1 As Utility.uiCtrlReportTemplate
+    Friend WithEvents btnShowHide As System.Windows.Forms.Button
+    Friend WithEvents chkProductGroup As System.Windows.Forms.CheckBox
+End Class

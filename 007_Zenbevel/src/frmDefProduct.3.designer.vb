@@ -1,0 +1,54 @@
+Partial Class frmDefProduct
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblPOConversionFactor As System.Windows.Forms.Label
+    Friend WithEvents lblPOConversionUnit As System.Windows.Forms.Label
+    Friend WithEvents ddlPurConUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPurConFactor As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSalesTax As System.Windows.Forms.TextBox
+    Friend WithEvents lblSaleTaxRate As System.Windows.Forms.Label
+    Friend WithEvents optSTatPurchasePrice As System.Windows.Forms.RadioButton
+    Friend WithEvents optSTatRetailPrice As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtPrice As System.Windows.Forms.TextBox
+    Friend WithEvents lblPrice As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtVAT As System.Windows.Forms.TextBox
+    Friend WithEvents lblVAT As System.Windows.Forms.Label
+    Friend WithEvents optVATValue As System.Windows.Forms.RadioButton
+    Friend WithEvents optVATPercentage As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtAvgCost As System.Windows.Forms.TextBox
+    Friend WithEvents lblAverageCost As System.Windows.Forms.Label
+    Friend WithEvents optPercentageCost As System.Windows.Forms.RadioButton
+    Friend WithEvents optFixedCost As System.Windows.Forms.RadioButton
+    Friend WithEvents txtQty As System.Windows.Forms.TextBox
+    Friend WithEvents lblOpeningQty As System.Windows.Forms.Label
+    Friend WithEvents lblPriceDate As System.Windows.Forms.Label
+    Friend WithEvents lblTechnicalDetail As System.Windows.Forms.Label
+    Friend WithEvents lblProductCreationDate As System.Windows.Forms.Label
+    Friend WithEvents dtCreationDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblLineItem As System.Windows.Forms.Label
+    Friend WithEvents ddlLineItem As System.Windows.Forms.ComboBox
+    Friend WithEvents chkNoBarcodePrint As System.Windows.Forms.CheckBox
+    Friend WithEvents chkUserPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSetDefaultSizeColor As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSetDefault As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlProductCode1 As Zenbevel.uiCtrlProductCode
+    Friend WithEvents lblColorList As System.Windows.Forms.Label
+    Friend WithEvents lblSizeList As System.Windows.Forms.Label
+    Friend WithEvents btntAllCombinations As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmDefProduct
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnInvertCombinations As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlGridBar2 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblNewPriceDate As System.Windows.Forms.Label
+    Friend WithEvents txtProductPrice As System.Windows.Forms.TextBox
+    Friend WithEvents lblNewPrice As System.Windows.Forms.Label
+    Friend WithEvents dtPriceStartDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnViewPriceList As System.Windows.Forms.Button
+    Friend WithEvents chkShowHistory As System.Windows.Forms.CheckBox
+    Friend WithEvents btnGenerateBarcode As System.Windows.Forms.Button
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpBarcodePrintOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents chkBarcodePrintPreview As System.Windows.Forms.CheckBox
+    Friend WithEvents txtNoOfCopies As System.Windows.Forms.TextBox
+    Friend WithEvents lblBarcodeNoOfCopies As System.Windows.Forms.Label
+    Friend WithEvents grdSizes As Janus.Windows.GridEX.GridEX
+    Friend WithEvents btnAllSizes As System.Windows.Forms.Button
+    Friend WithEvents btnInvertSizes As System.Windows.Forms.Button
+    Friend WithEvents grdCombinations As Janus.Windows.GridEX.GridEX
+    Friend WithEvents btnAllProductSizes As System.Windows.Forms.Button
+    Friend WithEvents btnInvertProductSizes As System.Windows.Forms.Button
+    Friend WithEvents lblProductCombinbations As System.Windows.Forms.Label
+    Friend WithEvents btnAllProductCombinatons As System.Windows.Forms.Button
+    Friend WithEvents btnInvertProductCombinations As System.Windows.Forms.Button
+    Friend WithEvents grdProductCombinations As Janus.Windows.GridEX.GridEX
+    Friend WithEvents lblProductSizes As System.Windows.Forms.Label
+    Friend WithEvents grdProductSizes As Janus.Windows.GridEX.GridEX
+    Friend WithEvents lblBarcodeSizes As System.Windows.Forms.Label
+    Friend WithEvents grdBarcodeSizes As Janus.Windows.GridEX.GridEX
+    Friend WithEvents lblBarcodeCombinitions As System.Windows.Forms.Label
+    Friend WithEvents grdBarcodeCombinitions As Janus.Windows.GridEX.GridEX
+    Friend WithEvents pbProductImage As System.Windows.Forms.PictureBox
+    Friend WithEvents btnProductPicture As System.Windows.Forms.Button
+    Friend WithEvents browseImage As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents pnlProductCodeOnly As System.Windows.Forms.Panel
+    Friend WithEvents pnlPriceSizeColor As System.Windows.Forms.Panel
+    Friend WithEvents pnlBarcodeSizeColor As System.Windows.Forms.Panel
+    Friend WithEvents pbBarcodeImage As System.Windows.Forms.PictureBox
+    Friend WithEvents btnAddProdVar2 As System.Windows.Forms.Button
+    Friend WithEvents btnAddProdVar1 As System.Windows.Forms.Button
+    Friend WithEvents btnAddProdGroup As System.Windows.Forms.Button
+    Friend WithEvents btnAddSubCategory As System.Windows.Forms.Button
+    Friend WithEvents btnAddCategory As System.Windows.Forms.Button
+    Friend WithEvents btnAddProdVar3 As System.Windows.Forms.Button
+    Friend WithEvents btnAddProdVar5 As System.Windows.Forms.Button
+    Friend WithEvents btnAddProdVar4 As System.Windows.Forms.Button
+    Friend WithEvents btnAddCalSeason As System.Windows.Forms.Button
+    Friend WithEvents TabPgAssembly As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAddAssemblyInGrid As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmGRN
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlMain As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents TabpgRecords As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents optCredit As System.Windows.Forms.RadioButton
+    Friend WithEvents optCash As System.Windows.Forms.RadioButton
+    Friend WithEvents txtInvNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpInvTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpInvFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblSupplierRecords As System.Windows.Forms.Label
+    Friend WithEvents chkLastClosing As System.Windows.Forms.CheckBox
+    Friend WithEvents cboSupplierRecords As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkShowAll As System.Windows.Forms.CheckBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar2 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents TabPgPurchaseOrder As System.Windows.Forms.TabPage
+    Friend WithEvents btnReportNew As System.Windows.Forms.Button
+    Friend WithEvents btnReport As System.Windows.Forms.Button
+    Friend WithEvents chkPrintPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPreview As System.Windows.Forms.CheckBox
+    Friend WithEvents btnGenerateBarcode As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdDtlRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar1 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents btnRates As System.Windows.Forms.Button
+    Friend WithEvents gboxProduct As System.Windows.Forms.GroupBox
+    Friend WithEvents UiCtrlSessions1 As Zenbevel.uiCtrlSessions
+    Friend WithEvents btnAddProduct As System.Windows.Forms.Button
+    Friend WithEvents cboPO As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents uiCtrlProductCode As Zenbevel.uiCtrlProductCode
+    Friend WithEvents chkKeepFocus As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHoldProduct As System.Windows.Forms.CheckBox
+    Friend WithEvents lblPO As System.Windows.Forms.Label
+    Friend WithEvents lblProduct As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkProductDetail As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDiscount As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmGRNMatrix
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblSupplier As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents txtTotalAmount As System.Windows.Forms.TextBox
+    Friend WithEvents txtSalesTax As System.Windows.Forms.TextBox
+    Friend WithEvents txtFreightExpense As System.Windows.Forms.TextBox
+    Friend WithEvents txtBillNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtSalesTaxPercent As System.Windows.Forms.TextBox
+    Friend WithEvents txtLoadingExpense As System.Windows.Forms.TextBox
+    Friend WithEvents txtAdjustmentAmount As System.Windows.Forms.TextBox
+    Friend WithEvents txtInvoiceAmount As System.Windows.Forms.TextBox
+    Friend WithEvents txtComments As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents lblAddress As System.Windows.Forms.Label
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents txtOtherExpense As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar2 As Utility.uiCtrlGridBar
+    Friend WithEvents chkLastClosing As System.Windows.Forms.CheckBox
+    Friend WithEvents cboSupplierRecords As System.Windows.Forms.ComboBox
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblSupplierRecords As System.Windows.Forms.Label
+    Friend WithEvents txtInvoiceNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtBatchNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblIssueDate As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabpgRecords As System.Windows.Forms.TabPage
+    Friend WithEvents lblRefNo As System.Windows.Forms.Label
+    Friend WithEvents btnReport As System.Windows.Forms.Button
+    Friend WithEvents chkPrintPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPreview As System.Windows.Forms.CheckBox
+    Friend WithEvents rdoCredit As System.Windows.Forms.RadioButton
+    Friend WithEvents TabPgPurchaseOrder As System.Windows.Forms.TabPage
+    Friend WithEvents btnReportNew As System.Windows.Forms.Button
+    Friend WithEvents btnGenerateBarcode As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdDtlRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar1 As Utility.uiCtrlGridBar
+    Friend WithEvents btnRates As System.Windows.Forms.Button
+    Friend WithEvents gboxProduct As System.Windows.Forms.GroupBox
+    Friend WithEvents uiCtrlProductCode As Zenbevel.uiCtrlProductCode
+End Class

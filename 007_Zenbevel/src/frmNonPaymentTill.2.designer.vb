@@ -1,0 +1,52 @@
+Partial Class frmNonPaymentTill
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnReturn As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdSaleReturn As Janus.Windows.GridEX.GridEX
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents chkShowPicture As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHold As System.Windows.Forms.CheckBox
+    Friend WithEvents txtProductCode As Zenbevel.uiCtrlProductCode
+    Friend WithEvents grpProductSKU As System.Windows.Forms.GroupBox
+    Friend WithEvents txtProductQty As System.Windows.Forms.TextBox
+    Friend WithEvents lblNetTotal As System.Windows.Forms.Label
+    Friend WithEvents txtNetTotal As System.Windows.Forms.TextBox
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents dtpSearchTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpSearchFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSearchInvoiceNo As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtEmployeeCode As Zenbevel.uiCtrlEmployeeCode
+    Friend WithEvents txtEmployeeName As System.Windows.Forms.TextBox
+    Friend WithEvents grpSalePerson As System.Windows.Forms.GroupBox
+    Friend WithEvents grpInvoiceNo As System.Windows.Forms.GroupBox
+    Friend WithEvents txtPOSInvoiceNo As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents TabPgSearch As System.Windows.Forms.TabPage
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents chkCPDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPgSaleAndReturn As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnHelpForKeys As System.Windows.Forms.Button
+    Friend WithEvents picTitle As System.Windows.Forms.PictureBox
+    Friend WithEvents grpDateTime As System.Windows.Forms.GroupBox
+    Friend WithEvents dtSaleTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtSaleDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+End Class

@@ -1,0 +1,63 @@
+Partial Class frmPOMatrix
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabPOMatrix As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabpgResult As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents lstLineItems As System.Windows.Forms.ListBox
+    Friend WithEvents UiCtrlGridBarResults As Zenbevel.uiCtrlGridBar
+    Friend WithEvents lstShops As Zenbevel.uiListControl
+    Friend WithEvents lstCodes As Zenbevel.uiListControl
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbVendors As System.Windows.Forms.ComboBox
+    Friend WithEvents txtAddress As System.Windows.Forms.TextBox
+    Friend WithEvents btnMoveNext As System.Windows.Forms.Button
+    Friend WithEvents TabPgTransactions As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpIssueDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpDeliveryDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtRefNo As System.Windows.Forms.TextBox
+    Friend WithEvents grpAddProduct As System.Windows.Forms.GroupBox
+    Friend WithEvents txtProduct As Zenbevel.uiCtrlProductCode
+    Friend WithEvents chkShowProductDetail As System.Windows.Forms.CheckBox
+    Friend WithEvents txtPoNo As System.Windows.Forms.TextBox
+    Friend WithEvents grpPONo As System.Windows.Forms.GroupBox
+    Friend WithEvents grpPrintOption As System.Windows.Forms.GroupBox
+    Friend WithEvents chkShowProductPrice As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowProductPicture As System.Windows.Forms.CheckBox
+    Friend WithEvents grdResults As Janus.Windows.GridEX.GridEX
+    Friend WithEvents grpAllDates As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpFirst As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents dtpEnd As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox16 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbSupplier As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents chkViewAll As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAll As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBarAll As Zenbevel.uiCtrlGridBar
+
+End Class

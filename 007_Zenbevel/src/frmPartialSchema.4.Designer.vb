@@ -1,0 +1,4 @@
+Partial Class frmPartialSchema
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,556 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPeriodicSalesReportWithTax
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblTitle = New System.Windows.Forms.Label
+        Me.TabShopSalesTaxReport = New System.Windows.Forms.TabControl
+        Me.TabPgCriteria = New System.Windows.Forms.TabPage
+        Me.btnGenerateReport = New System.Windows.Forms.Button
+        Me.grpboxViewTaxOptions = New System.Windows.Forms.GroupBox
+        Me.optSalesDetail = New System.Windows.Forms.RadioButton
+        Me.optSalesSummary = New System.Windows.Forms.RadioButton
+        Me.grpShopInfo = New System.Windows.Forms.GroupBox
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.dtpToDate = New System.Windows.Forms.DateTimePicker
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.dtpFromDate = New System.Windows.Forms.DateTimePicker
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.TabPgResult = New System.Windows.Forms.TabPage
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.grdAllRecords = New Janus.Windows.GridEX.GridEX
+        Me.GroupBox8 = New System.Windows.Forms.GroupBox
+        Me.chkDiscount = New System.Windows.Forms.CheckBox
+        Me.chkAdjDiscount = New System.Windows.Forms.CheckBox
+        Me.chkMktDiscount = New System.Windows.Forms.CheckBox
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.btnExit = New System.Windows.Forms.Button
+        Me.btnFirst = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.btnPrevious = New System.Windows.Forms.Button
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.btnNext = New System.Windows.Forms.Button
+        Me.btnUpdate = New System.Windows.Forms.Button
+        Me.btnLast = New System.Windows.Forms.Button
+        Me.btnSave = New System.Windows.Forms.Button
+        Me.btnNew = New System.Windows.Forms.Button
+        Me.UiCtrlReportTemplate1 = New Zenbevel.uiCtrlReportTemplate
+        Me.UiCtrlReportCriteria1 = New Zenbevel.uiCtrlReportCriteria
+        Me.lstShopInfo = New Zenbevel.uiListControl
+        Me.UiCtrlGridBar1 = New Zenbevel.uiCtrlGridBar
+        Me.TabShopSalesTaxReport.SuspendLayout()
+        Me.TabPgCriteria.SuspendLayout()
+        Me.grpboxViewTaxOptions.SuspendLayout()
+        Me.grpShopInfo.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.TabPgResult.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox8.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'lblTitle
+        '
+        Me.lblTitle.AutoSize = True
+        Me.lblTitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTitle.ForeColor = System.Drawing.SystemColors.Desktop
+        Me.lblTitle.Location = New System.Drawing.Point(3, 2)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(420, 24)
+        Me.lblTitle.TabIndex = 11
+        Me.lblTitle.Text = "C-33 Periodic Sales Report (With Sales Tax)"
+        '
+        'TabShopSalesTaxReport
+        '
+        Me.TabShopSalesTaxReport.Controls.Add(Me.TabPgCriteria)
+        Me.TabShopSalesTaxReport.Controls.Add(Me.TabPgResult)
+        Me.TabShopSalesTaxReport.Location = New System.Drawing.Point(0, 25)
+        Me.TabShopSalesTaxReport.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabShopSalesTaxReport.Name = "TabShopSalesTaxReport"
+        Me.TabShopSalesTaxReport.Padding = New System.Drawing.Point(0, 0)
+        Me.TabShopSalesTaxReport.SelectedIndex = 0
+        Me.TabShopSalesTaxReport.Size = New System.Drawing.Size(1028, 525)
+        Me.TabShopSalesTaxReport.TabIndex = 12
+        '
+        'TabPgCriteria
+        '
+        Me.TabPgCriteria.Controls.Add(Me.btnGenerateReport)
+        Me.TabPgCriteria.Controls.Add(Me.grpboxViewTaxOptions)
+        Me.TabPgCriteria.Controls.Add(Me.grpShopInfo)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox3)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox1)
+        Me.TabPgCriteria.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgCriteria.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabPgCriteria.Name = "TabPgCriteria"
+        Me.TabPgCriteria.Size = New System.Drawing.Size(1020, 499)
+        Me.TabPgCriteria.TabIndex = 0
+        Me.TabPgCriteria.Text = "Criteria"
+        Me.TabPgCriteria.UseVisualStyleBackColor = True
+        '
+        'btnGenerateReport
+        '
+        Me.btnGenerateReport.Location = New System.Drawing.Point(776, 460)
+        Me.btnGenerateReport.Name = "btnGenerateReport"
+        Me.btnGenerateReport.Size = New System.Drawing.Size(233, 37)
+        Me.btnGenerateReport.TabIndex = 5
+        Me.btnGenerateReport.Text = "Generate Report >>>>>>"
+        Me.btnGenerateReport.UseVisualStyleBackColor = True
+        '
+        'grpboxViewTaxOptions
+        '
+        Me.grpboxViewTaxOptions.BackColor = System.Drawing.SystemColors.Control
+        Me.grpboxViewTaxOptions.Controls.Add(Me.optSalesDetail)
+        Me.grpboxViewTaxOptions.Controls.Add(Me.optSalesSummary)
+        Me.grpboxViewTaxOptions.Location = New System.Drawing.Point(3, 458)
+        Me.grpboxViewTaxOptions.Name = "grpboxViewTaxOptions"
+        Me.grpboxViewTaxOptions.Size = New System.Drawing.Size(769, 38)
+        Me.grpboxViewTaxOptions.TabIndex = 4
+        Me.grpboxViewTaxOptions.TabStop = False
+        Me.grpboxViewTaxOptions.Text = "View Option"
+        Me.grpboxViewTaxOptions.Visible = False
+        '
+        'optSalesDetail
+        '
+        Me.optSalesDetail.Location = New System.Drawing.Point(485, 11)
+        Me.optSalesDetail.Name = "optSalesDetail"
+        Me.optSalesDetail.Size = New System.Drawing.Size(128, 24)
+        Me.optSalesDetail.TabIndex = 1
+        Me.optSalesDetail.Text = "Sales Detail"
+        Me.optSalesDetail.UseVisualStyleBackColor = True
+        '
+        'optSalesSummary
+        '
+        Me.optSalesSummary.Checked = True
+        Me.optSalesSummary.Location = New System.Drawing.Point(306, 15)
+        Me.optSalesSummary.Name = "optSalesSummary"
+        Me.optSalesSummary.Size = New System.Drawing.Size(136, 18)
+        Me.optSalesSummary.TabIndex = 0
+        Me.optSalesSummary.TabStop = True
+        Me.optSalesSummary.Text = "Sales Summary"
+        Me.optSalesSummary.UseVisualStyleBackColor = True
+        '
+        'grpShopInfo
+        '
+        Me.grpShopInfo.BackColor = System.Drawing.SystemColors.Control
+        Me.grpShopInfo.Controls.Add(Me.lstShopInfo)
+        Me.grpShopInfo.Location = New System.Drawing.Point(776, 6)
+        Me.grpShopInfo.Name = "grpShopInfo"
+        Me.grpShopInfo.Size = New System.Drawing.Size(237, 448)
+        Me.grpShopInfo.TabIndex = 1
+        Me.grpShopInfo.TabStop = False
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox3.Controls.Add(Me.GroupBox4)
+        Me.GroupBox3.Location = New System.Drawing.Point(5, 6)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(767, 65)
+        Me.GroupBox3.TabIndex = 0
+        Me.GroupBox3.TabStop = False
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox4.Controls.Add(Me.dtpToDate)
+        Me.GroupBox4.Controls.Add(Me.Label1)
+        Me.GroupBox4.Controls.Add(Me.dtpFromDate)
+        Me.GroupBox4.Location = New System.Drawing.Point(6, 13)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(248, 46)
+        Me.GroupBox4.TabIndex = 0
+        Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Text = "Date Range"
+        '
+        'dtpToDate
+        '
+        Me.dtpToDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpToDate.Location = New System.Drawing.Point(124, 17)
+        Me.dtpToDate.Name = "dtpToDate"
+        Me.dtpToDate.Size = New System.Drawing.Size(118, 20)
+        Me.dtpToDate.TabIndex = 2
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(105, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(13, 13)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "_"
+        '
+        'dtpFromDate
+        '
+        Me.dtpFromDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpFromDate.Location = New System.Drawing.Point(6, 17)
+        Me.dtpFromDate.Name = "dtpFromDate"
+        Me.dtpFromDate.Size = New System.Drawing.Size(96, 20)
+        Me.dtpFromDate.TabIndex = 0
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.UiCtrlReportCriteria1)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox1.Location = New System.Drawing.Point(5, 77)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(767, 377)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        '
+        'TabPgResult
+        '
+        Me.TabPgResult.Controls.Add(Me.GroupBox2)
+        Me.TabPgResult.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgResult.Name = "TabPgResult"
+        Me.TabPgResult.Size = New System.Drawing.Size(1020, 499)
+        Me.TabPgResult.TabIndex = 1
+        Me.TabPgResult.Text = "Result"
+        Me.TabPgResult.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.grdAllRecords)
+        Me.GroupBox2.Controls.Add(Me.GroupBox8)
+        Me.GroupBox2.Controls.Add(Me.UiCtrlGridBar1)
+        Me.GroupBox2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox2.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(1011, 529)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        '
+        'grdAllRecords
+        '
+        Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.[False]
+        Me.grdAllRecords.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        Me.grdAllRecords.EmptyRows = True
+        Me.grdAllRecords.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.grdAllRecords.GroupByBoxVisible = False
+        Me.grdAllRecords.GroupTotals = Janus.Windows.GridEX.GroupTotals.Always
+        Me.grdAllRecords.HideSelection = Janus.Windows.GridEX.HideSelection.Highlight
+        Me.grdAllRecords.Location = New System.Drawing.Point(6, 53)
+        Me.grdAllRecords.Name = "grdAllRecords"
+        Me.grdAllRecords.RowHeaders = Janus.Windows.GridEX.InheritableBoolean.[True]
+        Me.grdAllRecords.Size = New System.Drawing.Size(999, 443)
+        Me.grdAllRecords.TabIndex = 3
+        Me.grdAllRecords.TabKeyBehavior = Janus.Windows.GridEX.TabKeyBehavior.ControlNavigation
+        Me.grdAllRecords.TotalRow = Janus.Windows.GridEX.InheritableBoolean.[True]
+        '
+        'GroupBox8
+        '
+        Me.GroupBox8.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox8.Controls.Add(Me.chkDiscount)
+        Me.GroupBox8.Controls.Add(Me.chkAdjDiscount)
+        Me.GroupBox8.Controls.Add(Me.chkMktDiscount)
+        Me.GroupBox8.Location = New System.Drawing.Point(6, 13)
+        Me.GroupBox8.Name = "GroupBox8"
+        Me.GroupBox8.Size = New System.Drawing.Size(379, 34)
+        Me.GroupBox8.TabIndex = 0
+        Me.GroupBox8.TabStop = False
+        Me.GroupBox8.Text = "Options To View"
+        '
+        'chkDiscount
+        '
+        Me.chkDiscount.Location = New System.Drawing.Point(256, 13)
+        Me.chkDiscount.Name = "chkDiscount"
+        Me.chkDiscount.Size = New System.Drawing.Size(111, 18)
+        Me.chkDiscount.TabIndex = 2
+        Me.chkDiscount.Text = "Product Discount"
+        Me.chkDiscount.UseVisualStyleBackColor = True
+        '
+        'chkAdjDiscount
+        '
+        Me.chkAdjDiscount.Location = New System.Drawing.Point(130, 13)
+        Me.chkAdjDiscount.Name = "chkAdjDiscount"
+        Me.chkAdjDiscount.Size = New System.Drawing.Size(127, 18)
+        Me.chkAdjDiscount.TabIndex = 1
+        Me.chkAdjDiscount.Text = "Adjustment Discount"
+        Me.chkAdjDiscount.UseVisualStyleBackColor = True
+        '
+        'chkMktDiscount
+        '
+        Me.chkMktDiscount.Location = New System.Drawing.Point(9, 14)
+        Me.chkMktDiscount.Name = "chkMktDiscount"
+        Me.chkMktDiscount.Size = New System.Drawing.Size(115, 17)
+        Me.chkMktDiscount.TabIndex = 0
+        Me.chkMktDiscount.Text = "Market Discount"
+        Me.chkMktDiscount.UseVisualStyleBackColor = True
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnFirst)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Controls.Add(Me.btnPrevious)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnNext)
+        Me.Panel1.Controls.Add(Me.btnUpdate)
+        Me.Panel1.Controls.Add(Me.btnLast)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnNew)
+        Me.Panel1.Location = New System.Drawing.Point(0, 556)
+        Me.Panel1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1030, 50)
+        Me.Panel1.TabIndex = 13
+        '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(965, 0)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(48, 48)
+        Me.btnExit.TabIndex = 9
+        Me.btnExit.Tag = "HideText"
+        Me.btnExit.Text = " "
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnFirst
+        '
+        Me.btnFirst.Location = New System.Drawing.Point(12, 0)
+        Me.btnFirst.Name = "btnFirst"
+        Me.btnFirst.Size = New System.Drawing.Size(48, 48)
+        Me.btnFirst.TabIndex = 0
+        Me.btnFirst.Tag = "HideText"
+        Me.btnFirst.Text = " "
+        Me.btnFirst.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(565, 0)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(48, 48)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Tag = "HideText"
+        Me.btnCancel.Text = " "
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnPrevious
+        '
+        Me.btnPrevious.Location = New System.Drawing.Point(66, 0)
+        Me.btnPrevious.Name = "btnPrevious"
+        Me.btnPrevious.Size = New System.Drawing.Size(48, 48)
+        Me.btnPrevious.TabIndex = 1
+        Me.btnPrevious.Tag = "HideText"
+        Me.btnPrevious.Text = " "
+        Me.btnPrevious.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Location = New System.Drawing.Point(511, 0)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(48, 48)
+        Me.btnDelete.TabIndex = 7
+        Me.btnDelete.Tag = "HideText"
+        Me.btnDelete.Text = " "
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnNext
+        '
+        Me.btnNext.Location = New System.Drawing.Point(120, 0)
+        Me.btnNext.Name = "btnNext"
+        Me.btnNext.Size = New System.Drawing.Size(48, 48)
+        Me.btnNext.TabIndex = 2
+        Me.btnNext.Tag = "HideText"
+        Me.btnNext.Text = " "
+        Me.btnNext.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(457, 0)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(48, 48)
+        Me.btnUpdate.TabIndex = 6
+        Me.btnUpdate.Tag = "HideText"
+        Me.btnUpdate.Text = " "
+        Me.btnUpdate.UseVisualStyleBackColor = True
+        '
+        'btnLast
+        '
+        Me.btnLast.Location = New System.Drawing.Point(174, 0)
+        Me.btnLast.Name = "btnLast"
+        Me.btnLast.Size = New System.Drawing.Size(48, 48)
+        Me.btnLast.TabIndex = 3
+        Me.btnLast.Tag = "HideText"
+        Me.btnLast.Text = " "
+        Me.btnLast.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(403, 0)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(48, 48)
+        Me.btnSave.TabIndex = 5
+        Me.btnSave.Tag = "HideText"
+        Me.btnSave.Text = " "
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(349, 0)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(48, 48)
+        Me.btnNew.TabIndex = 4
+        Me.btnNew.Tag = "HideText"
+        Me.btnNew.Text = " "
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'UiCtrlReportTemplate1
+        '
+        Me.UiCtrlReportTemplate1.AdvanceComments = ""
+        Me.UiCtrlReportTemplate1.AdvanceQuery = ""
+        Me.UiCtrlReportTemplate1.CategoryIDs = ""
+        Me.UiCtrlReportTemplate1.Control = Me.UiCtrlReportCriteria1
+        Me.UiCtrlReportTemplate1.EndDateTimePicker = Me.dtpToDate
+        Me.UiCtrlReportTemplate1.Form = Me
+        Me.UiCtrlReportTemplate1.FromDate = Nothing
+        Me.UiCtrlReportTemplate1.GroupIDs = ""
+        Me.UiCtrlReportTemplate1.HashTable = Nothing
+        Me.UiCtrlReportTemplate1.IsBasicReport = False
+        Me.UiCtrlReportTemplate1.LineItemIDs = ""
+        Me.UiCtrlReportTemplate1.Location = New System.Drawing.Point(786, 26)
+        Me.UiCtrlReportTemplate1.Name = "UiCtrlReportTemplate1"
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute1 = ""
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute2 = ""
+        Me.UiCtrlReportTemplate1.ReportHeader = ""
+        Me.UiCtrlReportTemplate1.ReportReference = ""
+        Me.UiCtrlReportTemplate1.SalePersonIDs = ""
+        Me.UiCtrlReportTemplate1.SalePersonList = Nothing
+        Me.UiCtrlReportTemplate1.ShopIDs = ""
+        Me.UiCtrlReportTemplate1.ShopList = Me.lstShopInfo
+        Me.UiCtrlReportTemplate1.Size = New System.Drawing.Size(235, 21)
+        Me.UiCtrlReportTemplate1.StartDateTimePicker = Me.dtpFromDate
+        Me.UiCtrlReportTemplate1.TabIndex = 13
+        Me.UiCtrlReportTemplate1.TemplateID = 0
+        Me.UiCtrlReportTemplate1.TemplateName = ""
+        Me.UiCtrlReportTemplate1.ToDate = Nothing
+        '
+        'UiCtrlReportCriteria1
+        '
+        Me.UiCtrlReportCriteria1.BackColor = System.Drawing.Color.Transparent
+        Me.UiCtrlReportCriteria1.Location = New System.Drawing.Point(3, 19)
+        Me.UiCtrlReportCriteria1.Name = "UiCtrlReportCriteria1"
+        Me.UiCtrlReportCriteria1.Size = New System.Drawing.Size(756, 352)
+        Me.UiCtrlReportCriteria1.TabIndex = 0
+        Me.UiCtrlReportCriteria1.WhereString = ""
+        '
+        'lstShopInfo
+        '
+        Me.lstShopInfo.AddWhichConfiguration = Utility.Utility.EnumProjectForms._ALL
+        Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
+        Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
+        Me.lstShopInfo.disableWhenChecked = False
+        Me.lstShopInfo.HeadingLabelName = Nothing
+        Me.lstShopInfo.HeadingText = "Shop Info"
+        Me.lstShopInfo.Location = New System.Drawing.Point(6, 8)
+        Me.lstShopInfo.Name = "lstShopInfo"
+        Me.lstShopInfo.ShopOwnerID = Nothing
+        Me.lstShopInfo.ShowAddNewButton = False
+        Me.lstShopInfo.ShowInverse = True
+        Me.lstShopInfo.ShowMagnifierButton = False
+        Me.lstShopInfo.ShowNoCheck = False
+        Me.lstShopInfo.ShowResetAllButton = False
+        Me.lstShopInfo.ShowSelectall = True
+        Me.lstShopInfo.Size = New System.Drawing.Size(225, 434)
+        Me.lstShopInfo.TabIndex = 0
+        Me.lstShopInfo.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ProductSearchHelp
+        '
+        'UiCtrlGridBar1
+        '
+        Me.UiCtrlGridBar1.Location = New System.Drawing.Point(391, 19)
+        Me.UiCtrlGridBar1.MyGrid = Me.grdAllRecords
+        Me.UiCtrlGridBar1.Name = "UiCtrlGridBar1"
+        Me.UiCtrlGridBar1.Size = New System.Drawing.Size(480, 28)
+        Me.UiCtrlGridBar1.TabIndex = 1
+        Me.UiCtrlGridBar1.TabStop = False
+        '
+        'frmPeriodicSalesReportWithTax
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1028, 744)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.TabShopSalesTaxReport)
+        Me.Controls.Add(Me.lblTitle)
+        Me.KeyPreview = True
+        Me.Name = "frmPeriodicSalesReportWithTax"
+        Me.Text = "C-33 Periodic Sales Report (With Sales Tax)"
+        Me.TabShopSalesTaxReport.ResumeLayout(False)
+        Me.TabPgCriteria.ResumeLayout(False)
+        Me.grpboxViewTaxOptions.ResumeLayout(False)
+        Me.grpShopInfo.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.TabPgResult.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox8.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents TabShopSalesTaxReport As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
+    Friend WithEvents grpboxViewTaxOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents optSalesDetail As System.Windows.Forms.RadioButton
+    Friend WithEvents optSalesSummary As System.Windows.Forms.RadioButton
+    Friend WithEvents grpShopInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents lstShopInfo As Zenbevel.uiListControl
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpFromDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAdjDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMktDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents UiCtrlGridBar1 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlReportTemplate1 As Zenbevel.uiCtrlReportTemplate
+    Friend WithEvents UiCtrlReportCriteria1 As Zenbevel.uiCtrlReportCriteria
+
+End Class

@@ -1,0 +1,61 @@
+Partial Class frmPhysicalAudit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabPhysicalAudit As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgPhysicalAudit As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar1 As uiCtrlGridBar
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblProductCode As System.Windows.Forms.Label
+    Friend WithEvents btnCopyQuantity As System.Windows.Forms.Button
+    Friend WithEvents btnFillAllProducts As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlProductCode1 As uiCtrlProductCode
+    Friend WithEvents grpBoxLineItems As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAllLineItems As System.Windows.Forms.Button
+    Friend WithEvents btnInvertLineItems As System.Windows.Forms.Button
+    Friend WithEvents grdLineItems As Janus.Windows.GridEX.GridEX
+    Friend WithEvents lblPhysicalAuditDate As System.Windows.Forms.Label
+    Friend WithEvents dtPhysicalAuditDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents grpBoxMiscOperations As System.Windows.Forms.GroupBox
+    Friend WithEvents btnInvDifference As System.Windows.Forms.Button
+    Friend WithEvents btnDaySummary As System.Windows.Forms.Button
+    Friend WithEvents btnShopReindex As System.Windows.Forms.Button
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents btnImplementAudit As System.Windows.Forms.Button
+    Friend WithEvents chkProductDetail As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents TabPgPhyInvDiff As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdInvDifference As Janus.Windows.GridEX.GridEX
+    Friend WithEvents UiCtrlGridBar2 As uiCtrlGridBar
+    Friend WithEvents lblNotInShops As System.Windows.Forms.Label
+    Friend WithEvents lstViewNotInPhy As System.Windows.Forms.ListView
+    Friend WithEvents lblNotInPhyInv As System.Windows.Forms.Label
+    Friend WithEvents lstViewNotInShops As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents grpBoxReIndex As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPassword As System.Windows.Forms.Label
+    Friend WithEvents btnCancelReIndex As System.Windows.Forms.Button
+    Friend WithEvents btnReIndex As System.Windows.Forms.Button
+    Friend WithEvents txtPassword As System.Windows.Forms.TextBox
+    Friend WithEvents lblShopReIndex As System.Windows.Forms.Label
+    Friend WithEvents UiCtrlSessions1 As uiCtrlSessions
+    Friend WithEvents cboOptions As System.Windows.Forms.ComboBox
+    Friend WithEvents TabPageDaySummary As System.Windows.Forms.TabPage
+    Friend WithEvents grpBoxShopInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents lstBoxShops As System.Windows.Forms.ListBox
+    Friend WithEvents dtToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblSeparator As System.Windows.Forms.Label
+
+End Class

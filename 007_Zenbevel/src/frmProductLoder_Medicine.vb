@@ -1,0 +1,6 @@
+''' <summary>
+''' Controls and layout are declared in this form's designer partial.
+''' </summary>
+Public Class frmProductLoder_Medicine
+
+End Class

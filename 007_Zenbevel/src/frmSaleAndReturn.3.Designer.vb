@@ -1,0 +1,56 @@
+Partial Class frmSaleAndReturn
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnIHFirst As System.Windows.Forms.Button
+    Friend WithEvents optCreditCard As System.Windows.Forms.RadioButton
+    Friend WithEvents optCashCredit As System.Windows.Forms.RadioButton
+    Friend WithEvents optCredit As System.Windows.Forms.RadioButton
+    Friend WithEvents optCash As System.Windows.Forms.RadioButton
+    Friend WithEvents ddlCreditCard As System.Windows.Forms.ComboBox
+    Friend WithEvents chkMarketDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents grpInvoice As System.Windows.Forms.GroupBox
+    Friend WithEvents txtBalance As System.Windows.Forms.TextBox
+    Friend WithEvents txtCash As System.Windows.Forms.TextBox
+    Friend WithEvents lblBalance As System.Windows.Forms.Label
+    Friend WithEvents lblCash As System.Windows.Forms.Label
+    Friend WithEvents grpComments As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSearchInvoice As System.Windows.Forms.Button
+    Friend WithEvents txtNoofCopies As System.Windows.Forms.TextBox
+    Friend WithEvents lblCopies As System.Windows.Forms.Label
+    Friend WithEvents chkPrintInvoice As System.Windows.Forms.CheckBox
+    Friend WithEvents dtSaleDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtCustomer As uiCtrlCustomerCode
+    Friend WithEvents lblCustomerDiscount As System.Windows.Forms.Label
+    Friend WithEvents txtVAT As System.Windows.Forms.TextBox
+    Friend WithEvents lblVAT As System.Windows.Forms.Label
+    Friend WithEvents dtSaleTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents mscCustomerDisplay As System.IO.Ports.SerialPort
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents txtEmployeeCode As uiCtrlEmployeeCode
+    Friend WithEvents chkHold As System.Windows.Forms.CheckBox
+    Friend WithEvents txtCurrentReceivale As System.Windows.Forms.TextBox
+    Friend WithEvents txtCreditLimit As System.Windows.Forms.TextBox
+    Friend WithEvents lblCurrentReceivable As System.Windows.Forms.Label
+    Friend WithEvents lblCreditLimit As System.Windows.Forms.Label
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents grpSTRLoader As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSTRNo As uiCtrlSTRCode
+    Friend WithEvents picTitle As System.Windows.Forms.PictureBox
+    Friend WithEvents TabPgSearch As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpSearchFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSearchInvoiceNo As System.Windows.Forms.TextBox
+    Friend WithEvents dtpSearchTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents chkShowPicture As System.Windows.Forms.CheckBox
+    Friend WithEvents btnReturn As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlScreenLock1 As uiCtrlScreenLock
+    Friend WithEvents chkCPDiscount As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,338 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class rptDateWiseSupplierPaymentReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnNext = New System.Windows.Forms.Button
+        Me.btnPrevious = New System.Windows.Forms.Button
+        Me.TabPgCriteria = New System.Windows.Forms.TabPage
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.dtpToDate = New System.Windows.Forms.DateTimePicker
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.dtpFromDate = New System.Windows.Forms.DateTimePicker
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.TabCategoryWiseSalesReport = New System.Windows.Forms.TabControl
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.btnGenerateReport = New System.Windows.Forms.Button
+        Me.btnExit = New System.Windows.Forms.Button
+        Me.btnFirst = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.btnUpdate = New System.Windows.Forms.Button
+        Me.btnLast = New System.Windows.Forms.Button
+        Me.btnSave = New System.Windows.Forms.Button
+        Me.btnNew = New System.Windows.Forms.Button
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.UiCtrlReportTemplate1 = New uiCtrlReportTemplate
+        Me.TabPgCriteria.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.TabCategoryWiseSalesReport.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnNext
+        '
+        Me.btnNext.Location = New System.Drawing.Point(118, 2)
+        Me.btnNext.Name = "btnNext"
+        Me.btnNext.Size = New System.Drawing.Size(48, 48)
+        Me.btnNext.TabIndex = 9
+        Me.btnNext.Tag = "HideText"
+        Me.btnNext.Text = " "
+        Me.btnNext.UseVisualStyleBackColor = True
+        '
+        'btnPrevious
+        '
+        Me.btnPrevious.Location = New System.Drawing.Point(64, 2)
+        Me.btnPrevious.Name = "btnPrevious"
+        Me.btnPrevious.Size = New System.Drawing.Size(48, 48)
+        Me.btnPrevious.TabIndex = 8
+        Me.btnPrevious.Tag = "HideText"
+        Me.btnPrevious.Text = " "
+        Me.btnPrevious.UseVisualStyleBackColor = True
+        '
+        'TabPgCriteria
+        '
+        Me.TabPgCriteria.BackColor = System.Drawing.SystemColors.Control
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox1)
+        Me.TabPgCriteria.Location = New System.Drawing.Point(4, 23)
+        Me.TabPgCriteria.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabPgCriteria.Name = "TabPgCriteria"
+        Me.TabPgCriteria.Size = New System.Drawing.Size(1020, 481)
+        Me.TabPgCriteria.TabIndex = 0
+        Me.TabPgCriteria.Text = "Criteria"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.GroupBox4)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox1.Location = New System.Drawing.Point(5, -3)
+        Me.GroupBox1.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Padding = New System.Windows.Forms.Padding(4, 3, 4, 3)
+        Me.GroupBox1.Size = New System.Drawing.Size(1002, 78)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox4.Controls.Add(Me.dtpToDate)
+        Me.GroupBox4.Controls.Add(Me.Label1)
+        Me.GroupBox4.Controls.Add(Me.dtpFromDate)
+        Me.GroupBox4.Location = New System.Drawing.Point(14, 15)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(278, 43)
+        Me.GroupBox4.TabIndex = 7
+        Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Text = "Date Range"
+        '
+        'dtpToDate
+        '
+        Me.dtpToDate.CustomFormat = "dd/MMM/yyyy"
+        Me.dtpToDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpToDate.Location = New System.Drawing.Point(150, 11)
+        Me.dtpToDate.Name = "dtpToDate"
+        Me.dtpToDate.Size = New System.Drawing.Size(110, 22)
+        Me.dtpToDate.TabIndex = 2
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(120, 10)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(15, 14)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "_"
+        '
+        'dtpFromDate
+        '
+        Me.dtpFromDate.CustomFormat = "dd/MMM/yyyy"
+        Me.dtpFromDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpFromDate.Location = New System.Drawing.Point(4, 11)
+        Me.dtpFromDate.Name = "dtpFromDate"
+        Me.dtpFromDate.Size = New System.Drawing.Size(110, 22)
+        Me.dtpFromDate.TabIndex = 0
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Location = New System.Drawing.Point(509, 2)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(48, 48)
+        Me.btnDelete.TabIndex = 14
+        Me.btnDelete.Tag = "HideText"
+        Me.btnDelete.Text = " "
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'TabCategoryWiseSalesReport
+        '
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgCriteria)
+        Me.TabCategoryWiseSalesReport.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TabCategoryWiseSalesReport.Location = New System.Drawing.Point(10, 40)
+        Me.TabCategoryWiseSalesReport.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabCategoryWiseSalesReport.Name = "TabCategoryWiseSalesReport"
+        Me.TabCategoryWiseSalesReport.Padding = New System.Drawing.Point(0, 0)
+        Me.TabCategoryWiseSalesReport.SelectedIndex = 0
+        Me.TabCategoryWiseSalesReport.Size = New System.Drawing.Size(1028, 508)
+        Me.TabCategoryWiseSalesReport.TabIndex = 25
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnGenerateReport)
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnFirst)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Controls.Add(Me.btnPrevious)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnNext)
+        Me.Panel1.Controls.Add(Me.btnUpdate)
+        Me.Panel1.Controls.Add(Me.btnLast)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnNew)
+        Me.Panel1.Location = New System.Drawing.Point(1, 549)
+        Me.Panel1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1022, 55)
+        Me.Panel1.TabIndex = 27
+        '
+        'btnGenerateReport
+        '
+        Me.btnGenerateReport.Location = New System.Drawing.Point(768, 4)
+        Me.btnGenerateReport.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
+        Me.btnGenerateReport.Name = "btnGenerateReport"
+        Me.btnGenerateReport.Size = New System.Drawing.Size(188, 42)
+        Me.btnGenerateReport.TabIndex = 5
+        Me.btnGenerateReport.Text = "Generate Report >>>>>>"
+        Me.btnGenerateReport.UseVisualStyleBackColor = True
+        '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(963, 1)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(48, 48)
+        Me.btnExit.TabIndex = 16
+        Me.btnExit.Tag = "HideText"
+        Me.btnExit.Text = " "
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnFirst
+        '
+        Me.btnFirst.Location = New System.Drawing.Point(10, 2)
+        Me.btnFirst.Name = "btnFirst"
+        Me.btnFirst.Size = New System.Drawing.Size(48, 48)
+        Me.btnFirst.TabIndex = 7
+        Me.btnFirst.Tag = "HideText"
+        Me.btnFirst.Text = " "
+        Me.btnFirst.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(563, 2)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(48, 48)
+        Me.btnCancel.TabIndex = 15
+        Me.btnCancel.Tag = "HideText"
+        Me.btnCancel.Text = " "
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(455, 2)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(48, 48)
+        Me.btnUpdate.TabIndex = 13
+        Me.btnUpdate.Tag = "HideText"
+        Me.btnUpdate.Text = " "
+        Me.btnUpdate.UseVisualStyleBackColor = True
+        '
+        'btnLast
+        '
+        Me.btnLast.Location = New System.Drawing.Point(172, 2)
+        Me.btnLast.Name = "btnLast"
+        Me.btnLast.Size = New System.Drawing.Size(48, 48)
+        Me.btnLast.TabIndex = 10
+        Me.btnLast.Tag = "HideText"
+        Me.btnLast.Text = " "
+        Me.btnLast.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(401, 2)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(48, 48)
+        Me.btnSave.TabIndex = 12
+        Me.btnSave.Tag = "HideText"
+        Me.btnSave.Text = " "
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(347, 2)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(48, 48)
+        Me.btnNew.TabIndex = 11
+        Me.btnNew.Tag = "HideText"
+        Me.btnNew.Text = " "
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.SystemColors.Desktop
+        Me.Label2.Location = New System.Drawing.Point(10, 12)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(400, 24)
+        Me.Label2.TabIndex = 26
+        Me.Label2.Text = "K-04 Date Wise Supplier Payments Report"
+        '
+        'UiCtrlReportTemplate1
+        '
+        Me.UiCtrlReportTemplate1.AdvanceComments = ""
+        Me.UiCtrlReportTemplate1.AdvanceQuery = ""
+        Me.UiCtrlReportTemplate1.CategoryIDs = ""
+        Me.UiCtrlReportTemplate1.Control = Nothing
+        Me.UiCtrlReportTemplate1.EndDateTimePicker = Me.dtpToDate
+        Me.UiCtrlReportTemplate1.Form = Me
+        Me.UiCtrlReportTemplate1.FromDate = Nothing
+        Me.UiCtrlReportTemplate1.GroupIDs = ""
+        Me.UiCtrlReportTemplate1.HashTable = Nothing
+        Me.UiCtrlReportTemplate1.IsBasicReport = False
+        Me.UiCtrlReportTemplate1.LineItemIDs = ""
+        Me.UiCtrlReportTemplate1.Location = New System.Drawing.Point(746, 38)
+        Me.UiCtrlReportTemplate1.Name = "UiCtrlReportTemplate1"
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute1 = ""
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute2 = ""
+        Me.UiCtrlReportTemplate1.ReportHeader = ""
+        Me.UiCtrlReportTemplate1.ReportReference = ""
+        Me.UiCtrlReportTemplate1.SalePersonIDs = ""
+        Me.UiCtrlReportTemplate1.SalePersonList = Nothing
+        Me.UiCtrlReportTemplate1.ShopIDs = ""
+        Me.UiCtrlReportTemplate1.ShopList = Nothing
+        Me.UiCtrlReportTemplate1.Size = New System.Drawing.Size(270, 22)
+        Me.UiCtrlReportTemplate1.StartDateTimePicker = Me.dtpFromDate
+        Me.UiCtrlReportTemplate1.TabIndex = 24
+        Me.UiCtrlReportTemplate1.TemplateID = 0
+        Me.UiCtrlReportTemplate1.TemplateName = ""
+        Me.UiCtrlReportTemplate1.ToDate = Nothing
+        '
+        'rptDateWiseSupplierPaymentReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1028, 744)
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
+        Me.Controls.Add(Me.TabCategoryWiseSalesReport)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Label2)
+        Me.Name = "rptDateWiseSupplierPaymentReport"
+        Me.ShowInTaskbar = False
+        Me.Text = "K-04 Date Wise Supplier Payments Report"
+        Me.TabPgCriteria.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.TabCategoryWiseSalesReport.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpFromDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlReportTemplate1 As uiCtrlReportTemplate
+    Friend WithEvents TabCategoryWiseSalesReport As System.Windows.Forms.TabControl
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,474 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class rptDayWiseSaleReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnExit = New System.Windows.Forms.Button()
+        Me.grdAllRecords = New Janus.Windows.GridEX.GridEX()
+        Me.btnFirst = New System.Windows.Forms.Button()
+        Me.TabPgResult = New System.Windows.Forms.TabPage()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.UiCtrlGridBar1 = New Zenbevel.uiCtrlGridBar()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.btnPrevious = New System.Windows.Forms.Button()
+        Me.btnDelete = New System.Windows.Forms.Button()
+        Me.btnNext = New System.Windows.Forms.Button()
+        Me.btnUpdate = New System.Windows.Forms.Button()
+        Me.btnLast = New System.Windows.Forms.Button()
+        Me.btnSave = New System.Windows.Forms.Button()
+        Me.btnNew = New System.Windows.Forms.Button()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+        Me.lstShopInfo = New Zenbevel.uiListControl()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.chkAdjDisc = New System.Windows.Forms.CheckBox()
+        Me.chkMktDisc = New System.Windows.Forms.CheckBox()
+        Me.chkPrdDisc = New System.Windows.Forms.CheckBox()
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox()
+        Me.dtpToDate = New System.Windows.Forms.DateTimePicker()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.dtpFromDate = New System.Windows.Forms.DateTimePicker()
+        Me.TabPgCriteria = New System.Windows.Forms.TabPage()
+        Me.btnGenerateReport = New System.Windows.Forms.Button()
+        Me.TabDayWiseSalesReport = New System.Windows.Forms.TabControl()
+        Me.UiCtrlReportTemplate1 = New Zenbevel.uiCtrlReportTemplate()
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPgResult.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.TabPgCriteria.SuspendLayout()
+        Me.TabDayWiseSalesReport.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(965, 0)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(48, 48)
+        Me.btnExit.TabIndex = 16
+        Me.btnExit.Tag = "HideText"
+        Me.btnExit.Text = " "
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'grdAllRecords
+        '
+        Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.[False]
+        Me.grdAllRecords.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        Me.grdAllRecords.EmptyRows = True
+        Me.grdAllRecords.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.grdAllRecords.GroupByBoxVisible = False
+        Me.grdAllRecords.HideSelection = Janus.Windows.GridEX.HideSelection.Highlight
+        Me.grdAllRecords.Location = New System.Drawing.Point(6, 53)
+        Me.grdAllRecords.Name = "grdAllRecords"
+        Me.grdAllRecords.RowHeaders = Janus.Windows.GridEX.InheritableBoolean.[True]
+        Me.grdAllRecords.Size = New System.Drawing.Size(999, 440)
+        Me.grdAllRecords.TabIndex = 8
+        Me.grdAllRecords.TabKeyBehavior = Janus.Windows.GridEX.TabKeyBehavior.ControlNavigation
+        Me.grdAllRecords.TotalRow = Janus.Windows.GridEX.InheritableBoolean.[True]
+        '
+        'btnFirst
+        '
+        Me.btnFirst.Location = New System.Drawing.Point(12, 0)
+        Me.btnFirst.Name = "btnFirst"
+        Me.btnFirst.Size = New System.Drawing.Size(48, 48)
+        Me.btnFirst.TabIndex = 7
+        Me.btnFirst.Tag = "HideText"
+        Me.btnFirst.Text = " "
+        Me.btnFirst.UseVisualStyleBackColor = True
+        '
+        'TabPgResult
+        '
+        Me.TabPgResult.Controls.Add(Me.GroupBox2)
+        Me.TabPgResult.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgResult.Name = "TabPgResult"
+        Me.TabPgResult.Size = New System.Drawing.Size(1020, 499)
+        Me.TabPgResult.TabIndex = 1
+        Me.TabPgResult.Text = "Result"
+        Me.TabPgResult.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.grdAllRecords)
+        Me.GroupBox2.Controls.Add(Me.UiCtrlGridBar1)
+        Me.GroupBox2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox2.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(1011, 529)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        '
+        'UiCtrlGridBar1
+        '
+        Me.UiCtrlGridBar1.Location = New System.Drawing.Point(5, 19)
+        Me.UiCtrlGridBar1.MyGrid = Me.grdAllRecords
+        Me.UiCtrlGridBar1.Name = "UiCtrlGridBar1"
+        Me.UiCtrlGridBar1.Size = New System.Drawing.Size(1005, 28)
+        Me.UiCtrlGridBar1.TabIndex = 7
+        Me.UiCtrlGridBar1.TabStop = False
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(565, 0)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(48, 48)
+        Me.btnCancel.TabIndex = 15
+        Me.btnCancel.Tag = "HideText"
+        Me.btnCancel.Text = " "
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.SystemColors.Desktop
+        Me.Label2.Location = New System.Drawing.Point(-2, 9)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(259, 24)
+        Me.Label2.TabIndex = 11
+        Me.Label2.Text = "C-31 Day Wise Sales Reprt"
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnFirst)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Controls.Add(Me.btnPrevious)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnNext)
+        Me.Panel1.Controls.Add(Me.btnUpdate)
+        Me.Panel1.Controls.Add(Me.btnLast)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnNew)
+        Me.Panel1.Location = New System.Drawing.Point(0, 556)
+        Me.Panel1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1030, 50)
+        Me.Panel1.TabIndex = 10
+        '
+        'btnPrevious
+        '
+        Me.btnPrevious.Location = New System.Drawing.Point(66, 0)
+        Me.btnPrevious.Name = "btnPrevious"
+        Me.btnPrevious.Size = New System.Drawing.Size(48, 48)
+        Me.btnPrevious.TabIndex = 8
+        Me.btnPrevious.Tag = "HideText"
+        Me.btnPrevious.Text = " "
+        Me.btnPrevious.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Location = New System.Drawing.Point(511, 0)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(48, 48)
+        Me.btnDelete.TabIndex = 14
+        Me.btnDelete.Tag = "HideText"
+        Me.btnDelete.Text = " "
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnNext
+        '
+        Me.btnNext.Location = New System.Drawing.Point(120, 0)
+        Me.btnNext.Name = "btnNext"
+        Me.btnNext.Size = New System.Drawing.Size(48, 48)
+        Me.btnNext.TabIndex = 9
+        Me.btnNext.Tag = "HideText"
+        Me.btnNext.Text = " "
+        Me.btnNext.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(457, 0)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(48, 48)
+        Me.btnUpdate.TabIndex = 13
+        Me.btnUpdate.Tag = "HideText"
+        Me.btnUpdate.Text = " "
+        Me.btnUpdate.UseVisualStyleBackColor = True
+        '
+        'btnLast
+        '
+        Me.btnLast.Location = New System.Drawing.Point(174, 0)
+        Me.btnLast.Name = "btnLast"
+        Me.btnLast.Size = New System.Drawing.Size(48, 48)
+        Me.btnLast.TabIndex = 10
+        Me.btnLast.Tag = "HideText"
+        Me.btnLast.Text = " "
+        Me.btnLast.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(403, 0)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(48, 48)
+        Me.btnSave.TabIndex = 12
+        Me.btnSave.Tag = "HideText"
+        Me.btnSave.Text = " "
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(349, 0)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(48, 48)
+        Me.btnNew.TabIndex = 11
+        Me.btnNew.Tag = "HideText"
+        Me.btnNew.Text = " "
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox3.Controls.Add(Me.lstShopInfo)
+        Me.GroupBox3.Controls.Add(Me.GroupBox1)
+        Me.GroupBox3.Controls.Add(Me.GroupBox4)
+        Me.GroupBox3.Location = New System.Drawing.Point(5, 6)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(1008, 443)
+        Me.GroupBox3.TabIndex = 0
+        Me.GroupBox3.TabStop = False
+        '
+        'lstShopInfo
+        '
+        Me.lstShopInfo.AddWhichConfiguration = Utility.EnumProjectForms.All
+        Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
+        Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
+        Me.lstShopInfo.disableWhenChecked = False
+        Me.lstShopInfo.HeadingLabelName = Nothing
+        Me.lstShopInfo.HeadingText = "Shop Info"
+        Me.lstShopInfo.Location = New System.Drawing.Point(39, 9)
+        Me.lstShopInfo.Name = "lstShopInfo"
+        Me.lstShopInfo.ShopOwnerID = Nothing
+        Me.lstShopInfo.ShowAddNewButton = False
+        Me.lstShopInfo.ShowInverse = True
+        Me.lstShopInfo.ShowMagnifierButton = True
+        Me.lstShopInfo.ShowNoCheck = False
+        Me.lstShopInfo.ShowResetAllButton = True
+        Me.lstShopInfo.ShowSelectall = True
+        Me.lstShopInfo.Size = New System.Drawing.Size(295, 321)
+        Me.lstShopInfo.TabIndex = 0
+        Me.lstShopInfo.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.chkAdjDisc)
+        Me.GroupBox1.Controls.Add(Me.chkMktDisc)
+        Me.GroupBox1.Controls.Add(Me.chkPrdDisc)
+        Me.GroupBox1.Location = New System.Drawing.Point(394, 150)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(200, 146)
+        Me.GroupBox1.TabIndex = 400
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Options to view"
+        '
+        'chkAdjDisc
+        '
+        Me.chkAdjDisc.AutoSize = True
+        Me.chkAdjDisc.Location = New System.Drawing.Point(28, 105)
+        Me.chkAdjDisc.Name = "chkAdjDisc"
+        Me.chkAdjDisc.Size = New System.Drawing.Size(123, 17)
+        Me.chkAdjDisc.TabIndex = 5
+        Me.chkAdjDisc.Text = "Adjustment Discount"
+        Me.chkAdjDisc.UseVisualStyleBackColor = True
+        '
+        'chkMktDisc
+        '
+        Me.chkMktDisc.AutoSize = True
+        Me.chkMktDisc.Location = New System.Drawing.Point(28, 64)
+        Me.chkMktDisc.Name = "chkMktDisc"
+        Me.chkMktDisc.Size = New System.Drawing.Size(106, 17)
+        Me.chkMktDisc.TabIndex = 4
+        Me.chkMktDisc.Text = "Invoice Discount"
+        Me.chkMktDisc.UseVisualStyleBackColor = True
+        '
+        'chkPrdDisc
+        '
+        Me.chkPrdDisc.AutoSize = True
+        Me.chkPrdDisc.Location = New System.Drawing.Point(28, 29)
+        Me.chkPrdDisc.Name = "chkPrdDisc"
+        Me.chkPrdDisc.Size = New System.Drawing.Size(108, 17)
+        Me.chkPrdDisc.TabIndex = 3
+        Me.chkPrdDisc.Text = "Product Discount"
+        Me.chkPrdDisc.UseVisualStyleBackColor = True
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox4.Controls.Add(Me.dtpToDate)
+        Me.GroupBox4.Controls.Add(Me.Label1)
+        Me.GroupBox4.Controls.Add(Me.dtpFromDate)
+        Me.GroupBox4.Location = New System.Drawing.Point(394, 19)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(248, 43)
+        Me.GroupBox4.TabIndex = 0
+        Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Text = "Date Range"
+        '
+        'dtpToDate
+        '
+        Me.dtpToDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpToDate.Location = New System.Drawing.Point(124, 17)
+        Me.dtpToDate.Name = "dtpToDate"
+        Me.dtpToDate.Size = New System.Drawing.Size(118, 20)
+        Me.dtpToDate.TabIndex = 2
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(105, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(13, 13)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "_"
+        '
+        'dtpFromDate
+        '
+        Me.dtpFromDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpFromDate.Location = New System.Drawing.Point(6, 17)
+        Me.dtpFromDate.Name = "dtpFromDate"
+        Me.dtpFromDate.Size = New System.Drawing.Size(96, 20)
+        Me.dtpFromDate.TabIndex = 1
+        '
+        'TabPgCriteria
+        '
+        Me.TabPgCriteria.Controls.Add(Me.btnGenerateReport)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox3)
+        Me.TabPgCriteria.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgCriteria.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabPgCriteria.Name = "TabPgCriteria"
+        Me.TabPgCriteria.Size = New System.Drawing.Size(1020, 499)
+        Me.TabPgCriteria.TabIndex = 0
+        Me.TabPgCriteria.Text = "Criteria"
+        Me.TabPgCriteria.UseVisualStyleBackColor = True
+        '
+        'btnGenerateReport
+        '
+        Me.btnGenerateReport.Location = New System.Drawing.Point(778, 457)
+        Me.btnGenerateReport.Name = "btnGenerateReport"
+        Me.btnGenerateReport.Size = New System.Drawing.Size(233, 39)
+        Me.btnGenerateReport.TabIndex = 6
+        Me.btnGenerateReport.Text = "Generate Report >>>>>>"
+        Me.btnGenerateReport.UseVisualStyleBackColor = True
+        '
+        'TabDayWiseSalesReport
+        '
+        Me.TabDayWiseSalesReport.Controls.Add(Me.TabPgCriteria)
+        Me.TabDayWiseSalesReport.Controls.Add(Me.TabPgResult)
+        Me.TabDayWiseSalesReport.Location = New System.Drawing.Point(2, 33)
+        Me.TabDayWiseSalesReport.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabDayWiseSalesReport.Name = "TabDayWiseSalesReport"
+        Me.TabDayWiseSalesReport.Padding = New System.Drawing.Point(0, 0)
+        Me.TabDayWiseSalesReport.SelectedIndex = 0
+        Me.TabDayWiseSalesReport.Size = New System.Drawing.Size(1028, 525)
+        Me.TabDayWiseSalesReport.TabIndex = 9
+        '
+        'UiCtrlReportTemplate1
+        '
+        Me.UiCtrlReportTemplate1.AdvanceComments = ""
+        Me.UiCtrlReportTemplate1.AdvanceQuery = ""
+        Me.UiCtrlReportTemplate1.CategoryIDs = ""
+        Me.UiCtrlReportTemplate1.Control = Nothing
+        Me.UiCtrlReportTemplate1.EndDateTimePicker = Me.dtpToDate
+        Me.UiCtrlReportTemplate1.Form = Me
+        Me.UiCtrlReportTemplate1.FromDate = Nothing
+        Me.UiCtrlReportTemplate1.GroupIDs = ""
+        Me.UiCtrlReportTemplate1.HashTable = Nothing
+        Me.UiCtrlReportTemplate1.IsBasicReport = False
+        Me.UiCtrlReportTemplate1.LineItemIDs = ""
+        Me.UiCtrlReportTemplate1.Location = New System.Drawing.Point(790, 35)
+        Me.UiCtrlReportTemplate1.Name = "UiCtrlReportTemplate1"
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute1 = ""
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute2 = ""
+        Me.UiCtrlReportTemplate1.ReportHeader = ""
+        Me.UiCtrlReportTemplate1.ReportReference = ""
+        Me.UiCtrlReportTemplate1.SalePersonIDs = ""
+        Me.UiCtrlReportTemplate1.SalePersonList = Nothing
+        Me.UiCtrlReportTemplate1.ShopIDs = ""
+        Me.UiCtrlReportTemplate1.ShopList = Me.lstShopInfo
+        Me.UiCtrlReportTemplate1.Size = New System.Drawing.Size(232, 21)
+        Me.UiCtrlReportTemplate1.StartDateTimePicker = Me.dtpFromDate
+        Me.UiCtrlReportTemplate1.TabIndex = 13
+        Me.UiCtrlReportTemplate1.TemplateID = 0
+        Me.UiCtrlReportTemplate1.TemplateName = ""
+        Me.UiCtrlReportTemplate1.ToDate = Nothing
+        '
+        'rptDayWiseSaleReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1030, 746)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.TabDayWiseSalesReport)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.Name = "rptDayWiseSaleReport"
+        Me.Text = "C-31 Day Wise Sales Report"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPgResult.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.TabPgCriteria.ResumeLayout(False)
+        Me.TabDayWiseSalesReport.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents UiCtrlGridBar1 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpFromDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
+    Friend WithEvents TabDayWiseSalesReport As System.Windows.Forms.TabControl
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAdjDisc As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMktDisc As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrdDisc As System.Windows.Forms.CheckBox
+    Friend WithEvents lstShopInfo As Zenbevel.uiListControl
+    Friend WithEvents UiCtrlReportTemplate1 As Zenbevel.uiCtrlReportTemplate
+End Class

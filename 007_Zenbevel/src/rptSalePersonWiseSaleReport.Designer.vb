@@ -1,0 +1,741 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class rptSalePersonWiseSaleReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim GridEXLayout2 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(rptSalePersonWiseSaleReport))
+        Me.TabCategoryWiseSalesReport = New System.Windows.Forms.TabControl
+        Me.TabPgCriteria = New System.Windows.Forms.TabPage
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox
+        Me.lstSalePersonInfo = New Zenbevel.uiListControl
+        Me.btnGenerateReport = New System.Windows.Forms.Button
+        Me.GroupBox13 = New System.Windows.Forms.GroupBox
+        Me.optSummaryReport = New System.Windows.Forms.RadioButton
+        Me.optDetailReport = New System.Windows.Forms.RadioButton
+        Me.GroupBox12 = New System.Windows.Forms.GroupBox
+        Me.optSalesReturn = New System.Windows.Forms.RadioButton
+        Me.optReturn = New System.Windows.Forms.RadioButton
+        Me.optSales = New System.Windows.Forms.RadioButton
+        Me.grpShopInfo = New System.Windows.Forms.GroupBox
+        Me.lstShopInfo = New Zenbevel.uiListControl
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.GroupBox7 = New System.Windows.Forms.GroupBox
+        Me.chkRountDiscount = New System.Windows.Forms.CheckBox
+        Me.GroupBox9 = New System.Windows.Forms.GroupBox
+        Me.txtCustomerCode = New Zenbevel.uiCtrlCustomerCode
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.dtpToDate = New System.Windows.Forms.DateTimePicker
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.dtpFromDate = New System.Windows.Forms.DateTimePicker
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.ctrlProductSelection = New Zenbevel.uiCtrlReportCriteria
+        Me.TabPgResult = New System.Windows.Forms.TabPage
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.grdAllRecords = New Janus.Windows.GridEX.GridEX
+        Me.GroupBox8 = New System.Windows.Forms.GroupBox
+        Me.chkCustomerDiscount = New System.Windows.Forms.CheckBox
+        Me.chkDiscount = New System.Windows.Forms.CheckBox
+        Me.chkAdjDiscount = New System.Windows.Forms.CheckBox
+        Me.chkMktDiscount = New System.Windows.Forms.CheckBox
+        Me.chkProductDetail = New System.Windows.Forms.CheckBox
+        Me.UiCtrlGridBar1 = New Zenbevel.uiCtrlGridBar
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.btnExit = New System.Windows.Forms.Button
+        Me.btnFirst = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.btnPrevious = New System.Windows.Forms.Button
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.btnNext = New System.Windows.Forms.Button
+        Me.btnUpdate = New System.Windows.Forms.Button
+        Me.btnLast = New System.Windows.Forms.Button
+        Me.btnSave = New System.Windows.Forms.Button
+        Me.btnNew = New System.Windows.Forms.Button
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.UiCtrlReportTemplate1 = New Zenbevel.uiCtrlReportTemplate
+        Me.TabCategoryWiseSalesReport.SuspendLayout()
+        Me.TabPgCriteria.SuspendLayout()
+        Me.GroupBox5.SuspendLayout()
+        Me.GroupBox13.SuspendLayout()
+        Me.GroupBox12.SuspendLayout()
+        Me.grpShopInfo.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBox7.SuspendLayout()
+        Me.GroupBox9.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.TabPgResult.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox8.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TabCategoryWiseSalesReport
+        '
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgCriteria)
+        Me.TabCategoryWiseSalesReport.Controls.Add(Me.TabPgResult)
+        Me.TabCategoryWiseSalesReport.Location = New System.Drawing.Point(0, 29)
+        Me.TabCategoryWiseSalesReport.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabCategoryWiseSalesReport.Name = "TabCategoryWiseSalesReport"
+        Me.TabCategoryWiseSalesReport.Padding = New System.Drawing.Point(0, 0)
+        Me.TabCategoryWiseSalesReport.SelectedIndex = 0
+        Me.TabCategoryWiseSalesReport.Size = New System.Drawing.Size(1028, 529)
+        Me.TabCategoryWiseSalesReport.TabIndex = 1
+        '
+        'TabPgCriteria
+        '
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox5)
+        Me.TabPgCriteria.Controls.Add(Me.btnGenerateReport)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox13)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox12)
+        Me.TabPgCriteria.Controls.Add(Me.grpShopInfo)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox3)
+        Me.TabPgCriteria.Controls.Add(Me.GroupBox1)
+        Me.TabPgCriteria.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgCriteria.Margin = New System.Windows.Forms.Padding(0)
+        Me.TabPgCriteria.Name = "TabPgCriteria"
+        Me.TabPgCriteria.Size = New System.Drawing.Size(1020, 503)
+        Me.TabPgCriteria.TabIndex = 0
+        Me.TabPgCriteria.Text = "Criteria"
+        Me.TabPgCriteria.UseVisualStyleBackColor = True
+        '
+        'GroupBox5
+        '
+        Me.GroupBox5.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox5.Controls.Add(Me.lstSalePersonInfo)
+        Me.GroupBox5.Location = New System.Drawing.Point(777, 228)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(237, 227)
+        Me.GroupBox5.TabIndex = 2
+        Me.GroupBox5.TabStop = False
+        '
+        'lstSalePersonInfo
+        '
+        Me.lstSalePersonInfo.AddWhichConfiguration = CType(9999, Utility.Utility.EnumProjectForms)
+        Me.lstSalePersonInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
+        Me.lstSalePersonInfo.BackColor = System.Drawing.Color.Transparent
+        Me.lstSalePersonInfo.disableWhenChecked = False
+        Me.lstSalePersonInfo.HeadingLabelName = Nothing
+        Me.lstSalePersonInfo.HeadingText = "Sales Person Info"
+        Me.lstSalePersonInfo.Location = New System.Drawing.Point(5, 9)
+        Me.lstSalePersonInfo.Name = "lstSalePersonInfo"
+        Me.lstSalePersonInfo.ShopOwnerID = Nothing
+        Me.lstSalePersonInfo.ShowAddNewButton = False
+        Me.lstSalePersonInfo.ShowInverse = True
+        Me.lstSalePersonInfo.ShowMagnifierButton = False
+        Me.lstSalePersonInfo.ShowNoCheck = False
+        Me.lstSalePersonInfo.ShowResetAllButton = False
+        Me.lstSalePersonInfo.ShowSelectall = True
+        Me.lstSalePersonInfo.Size = New System.Drawing.Size(225, 212)
+        Me.lstSalePersonInfo.TabIndex = 1
+        Me.lstSalePersonInfo.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ProductSearchHelp
+        '
+        'btnGenerateReport
+        '
+        Me.btnGenerateReport.Location = New System.Drawing.Point(776, 461)
+        Me.btnGenerateReport.Name = "btnGenerateReport"
+        Me.btnGenerateReport.Size = New System.Drawing.Size(233, 39)
+        Me.btnGenerateReport.TabIndex = 5
+        Me.btnGenerateReport.Text = "Generate Report >>>>>>"
+        Me.btnGenerateReport.UseVisualStyleBackColor = True
+        '
+        'GroupBox13
+        '
+        Me.GroupBox13.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox13.Controls.Add(Me.optSummaryReport)
+        Me.GroupBox13.Controls.Add(Me.optDetailReport)
+        Me.GroupBox13.Location = New System.Drawing.Point(413, 462)
+        Me.GroupBox13.Name = "GroupBox13"
+        Me.GroupBox13.Size = New System.Drawing.Size(357, 38)
+        Me.GroupBox13.TabIndex = 4
+        Me.GroupBox13.TabStop = False
+        Me.GroupBox13.Text = "View Option"
+        '
+        'optSummaryReport
+        '
+        Me.optSummaryReport.Location = New System.Drawing.Point(205, 11)
+        Me.optSummaryReport.Name = "optSummaryReport"
+        Me.optSummaryReport.Size = New System.Drawing.Size(128, 24)
+        Me.optSummaryReport.TabIndex = 1
+        Me.optSummaryReport.Text = "Summary Report"
+        Me.optSummaryReport.UseVisualStyleBackColor = True
+        '
+        'optDetailReport
+        '
+        Me.optDetailReport.Checked = True
+        Me.optDetailReport.Location = New System.Drawing.Point(26, 15)
+        Me.optDetailReport.Name = "optDetailReport"
+        Me.optDetailReport.Size = New System.Drawing.Size(136, 18)
+        Me.optDetailReport.TabIndex = 0
+        Me.optDetailReport.TabStop = True
+        Me.optDetailReport.Text = "Detail Report"
+        Me.optDetailReport.UseVisualStyleBackColor = True
+        '
+        'GroupBox12
+        '
+        Me.GroupBox12.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox12.Controls.Add(Me.optSalesReturn)
+        Me.GroupBox12.Controls.Add(Me.optReturn)
+        Me.GroupBox12.Controls.Add(Me.optSales)
+        Me.GroupBox12.Location = New System.Drawing.Point(5, 462)
+        Me.GroupBox12.Name = "GroupBox12"
+        Me.GroupBox12.Size = New System.Drawing.Size(404, 38)
+        Me.GroupBox12.TabIndex = 3
+        Me.GroupBox12.TabStop = False
+        '
+        'optSalesReturn
+        '
+        Me.optSalesReturn.Checked = True
+        Me.optSalesReturn.Location = New System.Drawing.Point(6, 11)
+        Me.optSalesReturn.Name = "optSalesReturn"
+        Me.optSalesReturn.Size = New System.Drawing.Size(118, 24)
+        Me.optSalesReturn.TabIndex = 0
+        Me.optSalesReturn.TabStop = True
+        Me.optSalesReturn.Text = "Sales &&  Return"
+        Me.optSalesReturn.UseVisualStyleBackColor = True
+        '
+        'optReturn
+        '
+        Me.optReturn.Location = New System.Drawing.Point(281, 11)
+        Me.optReturn.Name = "optReturn"
+        Me.optReturn.Size = New System.Drawing.Size(112, 24)
+        Me.optReturn.TabIndex = 2
+        Me.optReturn.Text = "Returns Only"
+        Me.optReturn.UseVisualStyleBackColor = True
+        '
+        'optSales
+        '
+        Me.optSales.Location = New System.Drawing.Point(147, 11)
+        Me.optSales.Name = "optSales"
+        Me.optSales.Size = New System.Drawing.Size(112, 24)
+        Me.optSales.TabIndex = 1
+        Me.optSales.Text = "Sales Only"
+        Me.optSales.UseVisualStyleBackColor = True
+        '
+        'grpShopInfo
+        '
+        Me.grpShopInfo.BackColor = System.Drawing.SystemColors.Control
+        Me.grpShopInfo.Controls.Add(Me.lstShopInfo)
+        Me.grpShopInfo.Location = New System.Drawing.Point(776, 6)
+        Me.grpShopInfo.Name = "grpShopInfo"
+        Me.grpShopInfo.Size = New System.Drawing.Size(237, 216)
+        Me.grpShopInfo.TabIndex = 1
+        Me.grpShopInfo.TabStop = False
+        '
+        'lstShopInfo
+        '
+        Me.lstShopInfo.AddWhichConfiguration = CType(9999, Utility.Utility.EnumProjectForms)
+        Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
+        Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
+        Me.lstShopInfo.disableWhenChecked = False
+        Me.lstShopInfo.HeadingLabelName = Nothing
+        Me.lstShopInfo.HeadingText = "Shop Info"
+        Me.lstShopInfo.Location = New System.Drawing.Point(6, 8)
+        Me.lstShopInfo.Name = "lstShopInfo"
+        Me.lstShopInfo.ShopOwnerID = Nothing
+        Me.lstShopInfo.ShowAddNewButton = False
+        Me.lstShopInfo.ShowInverse = True
+        Me.lstShopInfo.ShowMagnifierButton = True
+        Me.lstShopInfo.ShowNoCheck = False
+        Me.lstShopInfo.ShowResetAllButton = True
+        Me.lstShopInfo.ShowSelectall = True
+        Me.lstShopInfo.Size = New System.Drawing.Size(225, 201)
+        Me.lstShopInfo.TabIndex = 0
+        Me.lstShopInfo.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox3.Controls.Add(Me.GroupBox7)
+        Me.GroupBox3.Controls.Add(Me.GroupBox9)
+        Me.GroupBox3.Controls.Add(Me.GroupBox4)
+        Me.GroupBox3.Location = New System.Drawing.Point(5, 6)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(765, 64)
+        Me.GroupBox3.TabIndex = 0
+        Me.GroupBox3.TabStop = False
+        '
+        'GroupBox7
+        '
+        Me.GroupBox7.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox7.Controls.Add(Me.chkRountDiscount)
+        Me.GroupBox7.Location = New System.Drawing.Point(528, 13)
+        Me.GroupBox7.Name = "GroupBox7"
+        Me.GroupBox7.Size = New System.Drawing.Size(92, 39)
+        Me.GroupBox7.TabIndex = 5
+        Me.GroupBox7.TabStop = False
+        '
+        'chkRountDiscount
+        '
+        Me.chkRountDiscount.Location = New System.Drawing.Point(5, 16)
+        Me.chkRountDiscount.Name = "chkRountDiscount"
+        Me.chkRountDiscount.Size = New System.Drawing.Size(81, 17)
+        Me.chkRountDiscount.TabIndex = 0
+        Me.chkRountDiscount.Text = "Rnd Dis"
+        Me.chkRountDiscount.UseVisualStyleBackColor = True
+        '
+        'GroupBox9
+        '
+        Me.GroupBox9.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox9.Controls.Add(Me.txtCustomerCode)
+        Me.GroupBox9.Location = New System.Drawing.Point(263, 9)
+        Me.GroupBox9.Name = "GroupBox9"
+        Me.GroupBox9.Size = New System.Drawing.Size(259, 43)
+        Me.GroupBox9.TabIndex = 2
+        Me.GroupBox9.TabStop = False
+        Me.GroupBox9.Text = "Customer No"
+        '
+        'txtCustomerCode
+        '
+        Me.txtCustomerCode.CustomerCreditLimit = 0
+        Me.txtCustomerCode.CustomerID = 0
+        Me.txtCustomerCode.CustomerName = Nothing
+        Me.txtCustomerCode.CustomerTypeID = 0
+        Me.txtCustomerCode.DiscountPercentage = 0
+        Me.txtCustomerCode.FilterByShopID = 0
+        Me.txtCustomerCode.HaveEndDate = False
+        Me.txtCustomerCode.isCreditAllow = False
+        Me.txtCustomerCode.IsShopUser = False
+        Me.txtCustomerCode.Location = New System.Drawing.Point(7, 17)
+        Me.txtCustomerCode.MobilePhone = Nothing
+        Me.txtCustomerCode.Name = "txtCustomerCode"
+        Me.txtCustomerCode.SelectedCustomerShopID = 0
+        Me.txtCustomerCode.ShowAddCustomer = False
+        Me.txtCustomerCode.ShowOnlyCreditCustomers = False
+        Me.txtCustomerCode.Size = New System.Drawing.Size(246, 20)
+        Me.txtCustomerCode.TabIndex = 0
+        Me.txtCustomerCode.Tag = Nothing
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox4.Controls.Add(Me.dtpToDate)
+        Me.GroupBox4.Controls.Add(Me.Label1)
+        Me.GroupBox4.Controls.Add(Me.dtpFromDate)
+        Me.GroupBox4.Location = New System.Drawing.Point(9, 9)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(248, 43)
+        Me.GroupBox4.TabIndex = 0
+        Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Text = "Date Range"
+        '
+        'dtpToDate
+        '
+        Me.dtpToDate.CustomFormat = "dd/MMM/yyyy"
+        Me.dtpToDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpToDate.Location = New System.Drawing.Point(124, 17)
+        Me.dtpToDate.Name = "dtpToDate"
+        Me.dtpToDate.Size = New System.Drawing.Size(118, 20)
+        Me.dtpToDate.TabIndex = 2
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(105, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(13, 13)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "_"
+        '
+        'dtpFromDate
+        '
+        Me.dtpFromDate.CustomFormat = "dd/MMM/yyyy"
+        Me.dtpFromDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpFromDate.Location = New System.Drawing.Point(6, 17)
+        Me.dtpFromDate.Name = "dtpFromDate"
+        Me.dtpFromDate.Size = New System.Drawing.Size(96, 20)
+        Me.dtpFromDate.TabIndex = 0
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.ctrlProductSelection)
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox1.Location = New System.Drawing.Point(5, 76)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(767, 380)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        '
+        'ctrlProductSelection
+        '
+        Me.ctrlProductSelection.BackColor = System.Drawing.Color.Transparent
+        Me.ctrlProductSelection.Location = New System.Drawing.Point(6, 19)
+        Me.ctrlProductSelection.Name = "ctrlProductSelection"
+        Me.ctrlProductSelection.Size = New System.Drawing.Size(752, 355)
+        Me.ctrlProductSelection.TabIndex = 0
+        Me.ctrlProductSelection.WhereString = " AND tblDefProductPrice.end_date Is Null" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        '
+        'TabPgResult
+        '
+        Me.TabPgResult.Controls.Add(Me.GroupBox2)
+        Me.TabPgResult.Location = New System.Drawing.Point(4, 22)
+        Me.TabPgResult.Name = "TabPgResult"
+        Me.TabPgResult.Size = New System.Drawing.Size(1020, 503)
+        Me.TabPgResult.TabIndex = 1
+        Me.TabPgResult.Text = "Result"
+        Me.TabPgResult.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.grdAllRecords)
+        Me.GroupBox2.Controls.Add(Me.GroupBox8)
+        Me.GroupBox2.Controls.Add(Me.chkProductDetail)
+        Me.GroupBox2.Controls.Add(Me.UiCtrlGridBar1)
+        Me.GroupBox2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.GroupBox2.Location = New System.Drawing.Point(3, 3)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(1011, 529)
+        Me.GroupBox2.TabIndex = 0
+        Me.GroupBox2.TabStop = False
+        '
+        'grdAllRecords
+        '
+        Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.[False]
+        GridEXLayout2.LayoutString = resources.GetString("GridEXLayout2.LayoutString")
+        Me.grdAllRecords.DesignTimeLayout = GridEXLayout2
+        Me.grdAllRecords.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        Me.grdAllRecords.EmptyRows = True
+        Me.grdAllRecords.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.grdAllRecords.GroupByBoxVisible = False
+        Me.grdAllRecords.HideSelection = Janus.Windows.GridEX.HideSelection.Highlight
+        Me.grdAllRecords.Location = New System.Drawing.Point(6, 53)
+        Me.grdAllRecords.Name = "grdAllRecords"
+        Me.grdAllRecords.RowHeaders = Janus.Windows.GridEX.InheritableBoolean.[True]
+        Me.grdAllRecords.Size = New System.Drawing.Size(999, 447)
+        Me.grdAllRecords.TabIndex = 3
+        Me.grdAllRecords.TabKeyBehavior = Janus.Windows.GridEX.TabKeyBehavior.ControlNavigation
+        Me.grdAllRecords.TotalRow = Janus.Windows.GridEX.InheritableBoolean.[True]
+        '
+        'GroupBox8
+        '
+        Me.GroupBox8.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupBox8.Controls.Add(Me.chkCustomerDiscount)
+        Me.GroupBox8.Controls.Add(Me.chkDiscount)
+        Me.GroupBox8.Controls.Add(Me.chkAdjDiscount)
+        Me.GroupBox8.Controls.Add(Me.chkMktDiscount)
+        Me.GroupBox8.Location = New System.Drawing.Point(6, 13)
+        Me.GroupBox8.Name = "GroupBox8"
+        Me.GroupBox8.Size = New System.Drawing.Size(379, 34)
+        Me.GroupBox8.TabIndex = 0
+        Me.GroupBox8.TabStop = False
+        Me.GroupBox8.Text = "Options To View"
+        '
+        'chkCustomerDiscount
+        '
+        Me.chkCustomerDiscount.Location = New System.Drawing.Point(286, 15)
+        Me.chkCustomerDiscount.Name = "chkCustomerDiscount"
+        Me.chkCustomerDiscount.Size = New System.Drawing.Size(87, 18)
+        Me.chkCustomerDiscount.TabIndex = 3
+        Me.chkCustomerDiscount.Text = "Cust Dis"
+        Me.chkCustomerDiscount.UseVisualStyleBackColor = True
+        '
+        'chkDiscount
+        '
+        Me.chkDiscount.Location = New System.Drawing.Point(210, 15)
+        Me.chkDiscount.Name = "chkDiscount"
+        Me.chkDiscount.Size = New System.Drawing.Size(67, 18)
+        Me.chkDiscount.TabIndex = 2
+        Me.chkDiscount.Text = "Dis"
+        Me.chkDiscount.UseVisualStyleBackColor = True
+        '
+        'chkAdjDiscount
+        '
+        Me.chkAdjDiscount.Location = New System.Drawing.Point(114, 15)
+        Me.chkAdjDiscount.Name = "chkAdjDiscount"
+        Me.chkAdjDiscount.Size = New System.Drawing.Size(86, 18)
+        Me.chkAdjDiscount.TabIndex = 1
+        Me.chkAdjDiscount.Text = "Adj Dis"
+        Me.chkAdjDiscount.UseVisualStyleBackColor = True
+        '
+        'chkMktDiscount
+        '
+        Me.chkMktDiscount.Location = New System.Drawing.Point(6, 15)
+        Me.chkMktDiscount.Name = "chkMktDiscount"
+        Me.chkMktDiscount.Size = New System.Drawing.Size(101, 17)
+        Me.chkMktDiscount.TabIndex = 0
+        Me.chkMktDiscount.Text = "Mkt Dis"
+        Me.chkMktDiscount.UseVisualStyleBackColor = True
+        '
+        'chkProductDetail
+        '
+        Me.chkProductDetail.Location = New System.Drawing.Point(877, 28)
+        Me.chkProductDetail.Name = "chkProductDetail"
+        Me.chkProductDetail.Size = New System.Drawing.Size(119, 18)
+        Me.chkProductDetail.TabIndex = 2
+        Me.chkProductDetail.Text = "Product Detail"
+        Me.chkProductDetail.UseVisualStyleBackColor = True
+        '
+        'UiCtrlGridBar1
+        '
+        Me.UiCtrlGridBar1.Location = New System.Drawing.Point(391, 19)
+        Me.UiCtrlGridBar1.MyGrid = Me.grdAllRecords
+        Me.UiCtrlGridBar1.Name = "UiCtrlGridBar1"
+        Me.UiCtrlGridBar1.Size = New System.Drawing.Size(480, 28)
+        Me.UiCtrlGridBar1.TabIndex = 1
+        Me.UiCtrlGridBar1.TabStop = False
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnFirst)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Controls.Add(Me.btnPrevious)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnNext)
+        Me.Panel1.Controls.Add(Me.btnUpdate)
+        Me.Panel1.Controls.Add(Me.btnLast)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.btnNew)
+        Me.Panel1.Location = New System.Drawing.Point(0, 556)
+        Me.Panel1.Margin = New System.Windows.Forms.Padding(0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(1030, 50)
+        Me.Panel1.TabIndex = 7
+        '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(965, 0)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(48, 48)
+        Me.btnExit.TabIndex = 9
+        Me.btnExit.Tag = "HideText"
+        Me.btnExit.Text = " "
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnFirst
+        '
+        Me.btnFirst.Location = New System.Drawing.Point(12, 0)
+        Me.btnFirst.Name = "btnFirst"
+        Me.btnFirst.Size = New System.Drawing.Size(48, 48)
+        Me.btnFirst.TabIndex = 0
+        Me.btnFirst.Tag = "HideText"
+        Me.btnFirst.Text = " "
+        Me.btnFirst.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(565, 0)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(48, 48)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Tag = "HideText"
+        Me.btnCancel.Text = " "
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnPrevious
+        '
+        Me.btnPrevious.Location = New System.Drawing.Point(66, 0)
+        Me.btnPrevious.Name = "btnPrevious"
+        Me.btnPrevious.Size = New System.Drawing.Size(48, 48)
+        Me.btnPrevious.TabIndex = 1
+        Me.btnPrevious.Tag = "HideText"
+        Me.btnPrevious.Text = " "
+        Me.btnPrevious.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Location = New System.Drawing.Point(511, 0)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(48, 48)
+        Me.btnDelete.TabIndex = 7
+        Me.btnDelete.Tag = "HideText"
+        Me.btnDelete.Text = " "
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnNext
+        '
+        Me.btnNext.Location = New System.Drawing.Point(120, 0)
+        Me.btnNext.Name = "btnNext"
+        Me.btnNext.Size = New System.Drawing.Size(48, 48)
+        Me.btnNext.TabIndex = 2
+        Me.btnNext.Tag = "HideText"
+        Me.btnNext.Text = " "
+        Me.btnNext.UseVisualStyleBackColor = True
+        '
+        'btnUpdate
+        '
+        Me.btnUpdate.Location = New System.Drawing.Point(457, 0)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(48, 48)
+        Me.btnUpdate.TabIndex = 6
+        Me.btnUpdate.Tag = "HideText"
+        Me.btnUpdate.Text = " "
+        Me.btnUpdate.UseVisualStyleBackColor = True
+        '
+        'btnLast
+        '
+        Me.btnLast.Location = New System.Drawing.Point(174, 0)
+        Me.btnLast.Name = "btnLast"
+        Me.btnLast.Size = New System.Drawing.Size(48, 48)
+        Me.btnLast.TabIndex = 3
+        Me.btnLast.Tag = "HideText"
+        Me.btnLast.Text = " "
+        Me.btnLast.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(403, 0)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(48, 48)
+        Me.btnSave.TabIndex = 5
+        Me.btnSave.Tag = "HideText"
+        Me.btnSave.Text = " "
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(349, 0)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(48, 48)
+        Me.btnNew.TabIndex = 4
+        Me.btnNew.Tag = "HideText"
+        Me.btnNew.Text = " "
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.SystemColors.Desktop
+        Me.Label2.Location = New System.Drawing.Point(4, 5)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(359, 24)
+        Me.Label2.TabIndex = 9
+        Me.Label2.Text = "C-12 Sales Person Wise Sales Report"
+        '
+        'UiCtrlReportTemplate1
+        '
+        Me.UiCtrlReportTemplate1.AdvanceComments = ""
+        Me.UiCtrlReportTemplate1.AdvanceQuery = ""
+        Me.UiCtrlReportTemplate1.CategoryIDs = ""
+        Me.UiCtrlReportTemplate1.Control = Me.ctrlProductSelection
+        Me.UiCtrlReportTemplate1.EndDateTimePicker = Me.dtpToDate
+        Me.UiCtrlReportTemplate1.Form = Me
+        Me.UiCtrlReportTemplate1.FromDate = Nothing
+        Me.UiCtrlReportTemplate1.GroupIDs = ""
+        Me.UiCtrlReportTemplate1.HashTable = Nothing
+        Me.UiCtrlReportTemplate1.IsBasicReport = False
+        Me.UiCtrlReportTemplate1.LineItemIDs = ""
+        Me.UiCtrlReportTemplate1.Location = New System.Drawing.Point(786, 30)
+        Me.UiCtrlReportTemplate1.Name = "UiCtrlReportTemplate1"
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute1 = ""
+        Me.UiCtrlReportTemplate1.ProductBaseAttribute2 = ""
+        Me.UiCtrlReportTemplate1.ReportHeader = ""
+        Me.UiCtrlReportTemplate1.ReportReference = ""
+        Me.UiCtrlReportTemplate1.SalePersonIDs = ""
+        Me.UiCtrlReportTemplate1.SalePersonList = Me.lstSalePersonInfo
+        Me.UiCtrlReportTemplate1.ShopIDs = ""
+        Me.UiCtrlReportTemplate1.ShopList = Me.lstShopInfo
+        Me.UiCtrlReportTemplate1.Size = New System.Drawing.Size(235, 22)
+        Me.UiCtrlReportTemplate1.StartDateTimePicker = Me.dtpFromDate
+        Me.UiCtrlReportTemplate1.TabIndex = 2
+        Me.UiCtrlReportTemplate1.TemplateID = 0
+        Me.UiCtrlReportTemplate1.TemplateName = ""
+        Me.UiCtrlReportTemplate1.ToDate = Nothing
+        '
+        'rptSalePersonWiseSaleReport
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(1030, 746)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.TabCategoryWiseSalesReport)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "rptSalePersonWiseSaleReport"
+        Me.Text = "C-12 Sale Person Wise Sale Report"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.TabCategoryWiseSalesReport.ResumeLayout(False)
+        Me.TabPgCriteria.ResumeLayout(False)
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox13.ResumeLayout(False)
+        Me.GroupBox12.ResumeLayout(False)
+        Me.grpShopInfo.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox7.ResumeLayout(False)
+        Me.GroupBox9.ResumeLayout(False)
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.TabPgResult.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        CType(Me.grdAllRecords, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox8.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TabCategoryWiseSalesReport As System.Windows.Forms.TabControl
+    Friend WithEvents TabPgCriteria As System.Windows.Forms.TabPage
+    Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSummaryReport As System.Windows.Forms.RadioButton
+    Friend WithEvents optDetailReport As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSalesReturn As System.Windows.Forms.RadioButton
+    Friend WithEvents optReturn As System.Windows.Forms.RadioButton
+    Friend WithEvents optSales As System.Windows.Forms.RadioButton
+    Friend WithEvents grpShopInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents lstShopInfo As Zenbevel.uiListControl
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkRountDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtCustomerCode As Zenbevel.uiCtrlCustomerCode
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpFromDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ctrlProductSelection As Zenbevel.uiCtrlReportCriteria
+    Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkCustomerDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAdjDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMktDiscount As System.Windows.Forms.CheckBox
+    Friend WithEvents chkProductDetail As System.Windows.Forms.CheckBox
+    Friend WithEvents UiCtrlGridBar1 As Zenbevel.uiCtrlGridBar
+    Friend WithEvents lstSalePersonInfo As Zenbevel.uiListControl
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFirst As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnLast As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents UiCtrlReportTemplate1 As Zenbevel.uiCtrlReportTemplate
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+End Class
