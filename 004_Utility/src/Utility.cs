@@ -11,6 +11,7 @@ using System.Net.Mail;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
 namespace Utility {
+	[StandardModule]
 	public partial class Utility {
 		public static string gstrSystemLanguage;
 		public static string gstrInputLanguage;
@@ -811,7 +812,7 @@ namespace Utility {
 					}
 					// Append encrypted chunk to result string
 					if (Strings.Len(strChunk) > 0) {
-						strCurrent = strCurrent + PerformClipperEncryption(strChunk);
+						strCurrent = strCurrent + PerformClipperEncryptionChunk(strChunk, ref astrEncryptionKey);
 					}
 
 				}
