@@ -1,0 +1,2428 @@
+-- Zenbevel database: tables, views, functions and procedures that the program's SQL names.
+-- T-SQL in GO batches, as run on SQL Server (here through the SQL Server stand-in in stubs/SqlServer:
+--   dotnet <SqlServer.dll> --script db/schema.sql --database Zenbevel).
+-- Column types follow how the code writes and reads each column (model property types, SqlDbTypes,
+-- reader conversions); keys the code reads back with IDENT_CURRENT/@@IDENTITY are IDENTITY columns.
+-- The start-up rows are in db/seed.sql.
+
+
+CREATE TABLE [dbo].[cboBudgetPeriod] (
+    [budget_period_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [read_only] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboDeliveryMedia] (
+    [Delivery_Media_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboDiscountTypes] (
+    [discount_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboProductAcquireType] (
+    [Product_Acquire_Type_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboProductGender] (
+    [Product_Gender_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboProductLifeType] (
+    [Product_Life_Type_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboProductManufacturedBy] (
+    [Product_Manufactured_By_Id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboProductPurchaseType] (
+    [Product_Purchase_Type_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboSTRStatus] (
+    [STRStatus_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[cboTableCollection] (
+    [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [cboID] int NULL,
+    [cboTableName] nvarchar(100) NULL,
+    [sortorder] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL,
+    [ENGL_US] nvarchar(250) NULL,
+    [URDU_PK] nvarchar(250) NULL,
+    [ARABIC_UAE] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountShopBAB] (
+    [account_shop_BAB_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [account_id] int NULL,
+    [Accumulative_balance] decimal(18,2) NULL,
+    [budget] decimal(18,2) NULL,
+    [Comments] nvarchar(max) NULL,
+    [Account_Balance] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountTransactions] (
+    [account_record_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [account_id] int NULL,
+    [amount] decimal(18,2) NULL,
+    [transaction_date] datetime NULL,
+    [transaction_time] datetime NULL,
+    [pos_code] nvarchar(100) NULL,
+    [credit_for] nvarchar(100) NULL,
+    [Comments] nvarchar(max) NULL,
+    [isCreditSales] bit NULL,
+    [sale_id] int NULL,
+    [Entity_id] int NULL,
+    [cc_commission] decimal(18,2) NULL,
+    [Transaction_Entity] nvarchar(250) NULL,
+    [customer_order_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblActivityLog] (
+    [log_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NOT NULL,
+    [form_caption] varchar(80) NULL,
+    [form_action] varchar(80) NULL,
+    [user_id] int NULL,
+    [action_date] datetime NULL,
+    [log_ref] varchar(80) NULL,
+    [ref_type] varchar(80) NULL,
+    [log_group] varchar(80) NULL,
+    [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
+)
+GO
+
+CREATE TABLE [dbo].[tblAdvanceOrder] (
+    [order_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [order_status] int NULL,
+    [member_id] int NULL,
+    [order_date] datetime NULL,
+    [order_ref_no] nvarchar(100) NULL,
+    [order_no] nvarchar(100) NULL,
+    [due_date] datetime NULL,
+    [order_Comment] nvarchar(max) NULL,
+    [transaction_time] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAdvanceOrderDetail] (
+    [order_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [order_id] int NULL,
+    [shop_id] int NULL,
+    [qty] decimal(18,2) NULL,
+    [unit_price] decimal(18,2) NULL,
+    [product_Item_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAlertMessages] (
+    [Message_Log_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Message_To] nvarchar(max) NULL,
+    [Message_Title] nvarchar(250) NULL,
+    [Message_Body] nvarchar(max) NULL,
+    [Message_Type] nvarchar(250) NULL,
+    [Attachment_Path] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAlertsMaster] (
+    [Alert_Id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Daily] bit NULL,
+    [Weekly] bit NULL,
+    [Monthly] bit NULL,
+    [Alert_Name] nvarchar(250) NULL,
+    [user_list] nvarchar(max) NULL,
+    [report_template_list] nvarchar(max) NULL,
+    [alert_type] nvarchar(50) NULL,
+    [creation_date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBarcodePrinterTemplate] (
+    [bpID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [bpDesc] nvarchar(250) NULL,
+    [bpColumn] int NULL,
+    [bpMaxLength] int NULL,
+    [bpPrinter] nvarchar(250) NULL,
+    [bpPrinterPort] nvarchar(250) NULL,
+    [bpLabelWidth] int NULL,
+    [bpLabelHeight] int NULL,
+    [bpBarType] int NULL,
+    [bpXDistance] int NULL,
+    [bpBarX] int NULL,
+    [bpBarY] int NULL,
+    [bpBarHeight] int NULL,
+    [bpBarReadable] nvarchar(10) NULL,
+    [bpBarRotation] int NULL,
+    [bpBarNarrow] int NULL,
+    [bpBarWide] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBarcodePrinterTemplateDetail] (
+    [bpDetailID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [bpLabelField] nvarchar(250) NULL,
+    [bpID] int NULL,
+    [bpPrintOnLabel] bit NULL,
+    [bpXPosition] int NULL,
+    [bpYPosition] int NULL,
+    [bpFont] nvarchar(250) NULL,
+    [bpFontWidth] int NULL,
+    [bpFontHeight] int NULL,
+    [bpRotation] int NULL,
+    [bpFieldWidth] int NULL,
+    [bpFieldHeight] int NULL,
+    [bpFieldLength] int NULL,
+    [bpPrefix] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBatchIntro] (
+    [Batch_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Batch_No] nvarchar(100) NULL,
+    [Shop_Description] nvarchar(max) NULL,
+    [Weight] decimal(18,2) NULL,
+    [Quantity] decimal(18,2) NULL,
+    [Batch_Date] datetime NULL,
+    [GRN_No] nvarchar(100) NULL,
+    [Remarks] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBulkImportData] (
+    [Table_name] nvarchar(250) NULL,
+    [TblPk_ID] int NULL,
+    [Import_date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCampaignMembers] (
+    [member_type_id] int NULL,
+    [member_id] int NULL,
+    [Date] datetime NULL,
+    [shop_id] int NULL,
+    [Creation_date] datetime NULL,
+    [Modification_date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCardDispatchCategory] (
+    [id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Name] nvarchar(250) NULL,
+    [Remarks] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblComputerList] (
+    [computer_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [computer_name] nvarchar(100) NULL,
+    [POS_Code] nvarchar(50) NULL,
+    [ISHeadOfficeComputer] bit NULL,
+    [computer_Type] nvarchar(50) NULL,
+    [InvoiceType] nvarchar(50) NULL,
+    [InvoicePrinterName] nvarchar(250) NULL,
+    [TopMargin] decimal(18,2) NULL,
+    [BottomMargin] decimal(18,2) NULL,
+    [LeftMargin] decimal(18,2) NULL,
+    [RightMargin] decimal(18,2) NULL,
+    [InvoiceHeight] int NULL,
+    [InvoiceWidth] int NULL,
+    [NP_Till] bit NULL,
+    [PortInfo] nvarchar(max) NULL,
+    [License] nvarchar(250) NULL,
+    [ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblConflictPrevention] (
+    [product_price_id] int NULL,
+    [product_item_id] int NULL,
+    [product_size_id] int NULL,
+    [Product_combinition_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomToolbar] (
+    [Pk_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [group_id] int NULL,
+    [button_index] int NULL,
+    [Link_screen_name] nvarchar(250) NULL,
+    [Caption] nvarchar(250) NULL,
+    [ToolTip] nvarchar(250) NULL,
+    [Status] int NULL,
+    [ButtonImage] image NULL,
+    [Width] int NULL,
+    [Height] int NULL,
+    [sort_order] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDashBoardConfiguration] (
+    [Dash_Board_Key] nvarchar(250) NULL,
+    [Dash_Board_Value] nvarchar(250) NULL,
+    [Sort_Order] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[TblDATALOG] (
+    [time_stamp] datetime NULL,
+    [sql_type] nvarchar(10) NULL,
+    [table_name] nvarchar(50) NULL,
+    [sql_statement] nvarchar(max) NULL,
+    [user_id] int NULL,
+    [Shop_ids] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefAccountHeads] (
+    [account_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [account_type] nvarchar(50) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [ReadOnly] nvarchar(50) NULL,
+    [entity_id] int NULL,
+    [credit_for] nvarchar(250) NULL,
+    [shop_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefAgeGroups] (
+    [age_group_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [line_item_id] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [comments] nvarchar(max) NULL,
+    [sort_order] int NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefCalendarSeasons] (
+    [calendar_season_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [start_season] nvarchar(250) NULL,
+    [end_season] nvarchar(250) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefCategory] (
+    [category_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [line_item_id] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefCities] (
+    [city_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [sort_order] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL,
+    [City_Preference] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefCityAreas] (
+    [City_Area_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [city_id] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefCombinitions] (
+    [combinition_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_code] nvarchar(100) NULL,
+    [field_name] nvarchar(250) NULL,
+    [sort_order] int NULL,
+    [line_item_id] int NULL,
+    [readonly] nvarchar(50) NULL,
+    [comments] nvarchar(max) NULL,
+    [code] nvarchar(100) NULL,
+    [name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefCreditCards] (
+    [credit_card_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefDefects] (
+    [defect_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [line_item_id] int NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefDiscountProducts] (
+    [discount_product_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Product_Item_ID] int NULL,
+    [discount_id] int NULL,
+    [discount] decimal(18,2) NULL,
+    [discount_type] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefDiscounts] (
+    [discount_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [discount_end_date] datetime NULL,
+    [discount_start_date] datetime NULL,
+    [discount_type] nvarchar(50) NULL,
+    [discount] decimal(18,2) NULL,
+    [which_products] nvarchar(max) NULL,
+    [which_shops] nvarchar(max) NULL,
+    [discount_name] nvarchar(250) NULL,
+    [charged_to] int NULL,
+    [discount_duration] int NULL,
+    [mkt_applicable_for] nvarchar(50) NULL,
+    [discount_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [discount_category] nvarchar(50) NULL,
+    [discount_start_time] datetime NULL,
+    [discount_end_time] datetime NULL,
+    [Is_All_Time] bit NULL,
+    [Is_All_Days] bit NULL,
+    [Days_of_Weeks] nvarchar(max) NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefDiscountShops] (
+    [discount_shop_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [discount_id] int NULL,
+    [shop_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefEmployeeType] (
+    [employee_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefGroupPolicy] (
+    [Group_policyID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [member_type_id] int NULL,
+    [Switch_after_points] decimal(18,2) NULL,
+    [Policy_Name] nvarchar(250) NULL,
+    [Cash_Discount] decimal(18,2) NULL,
+    [Points] decimal(18,2) NULL,
+    [SwitchTo] nvarchar(250) NULL,
+    [One_point_equal] decimal(18,2) NULL,
+    [Min_pointOf_Redemption] decimal(18,2) NULL,
+    [Nearto_Expire] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefLineItems] (
+    [line_item_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [product_code] nvarchar(50) NULL,
+    [sort_order] int NULL,
+    [field_name] nvarchar(250) NULL,
+    [IsAssortmentEnabled] bit NULL,
+    [comments] nvarchar(max) NULL,
+    [gl_acc_LineItem] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [readonly] nvarchar(50) NULL,
+    [line_item_idWhere] nvarchar(250) NULL,
+    [integrated_with_gl] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefLocations] (
+    [location_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [parent_location_id] int NULL,
+    [shop_id] int NULL,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefMemberCardRenewal] (
+    [shop_id] int NULL,
+    [Prev_card_status_id] int NULL,
+    [PrevCard_id] int NULL,
+    [Renewal_Date] datetime NULL,
+    [Remarks] nvarchar(max) NULL,
+    [Creation_date] datetime NULL,
+    [Modification_date] datetime NULL,
+    [member_id] int NULL,
+    [Customer_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefMembershipGroups] (
+    [group_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL,
+    [group_discount] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefMemberTypes] (
+    [member_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [percentage_code] nvarchar(50) NULL,
+    [discount_percentage] decimal(18,2) NULL,
+    [field_name] nvarchar(250) NULL,
+    [comments] nvarchar(max) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [default_type] bit NULL,
+    [EarningPointsPercentage] decimal(18,2) NULL,
+    [readonly] nvarchar(50) NULL,
+    [IsActive] bit NULL,
+    [TypeCategoryID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefPackagingCodes] (
+    [Packaging_Code_Id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [line_item_id] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProdInvTemplateDetails] (
+    [template_name] nvarchar(250) NULL,
+    [shop_id] int NULL,
+    [min_level] decimal(18,2) NULL,
+    [opt_level] decimal(18,2) NULL,
+    [max_level] decimal(18,2) NULL,
+    [reorder_level] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductAssembly] (
+    [Product_Assembly_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Product_Item_ID_Assembly] int NULL,
+    [Product_Item_ID_Part] int NULL,
+    [Quantity] decimal(18,2) NULL,
+    [Start_Date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductCombinitions] (
+    [product_combinition_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [product_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductGroups] (
+    [product_group_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [line_item_id] int NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductInvLevelNBlock] (
+    [product_inventory_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [Product_Item_ID] int NULL,
+    [min_level] decimal(18,2) NULL,
+    [max_level] decimal(18,2) NULL,
+    [opt_level] decimal(18,2) NULL,
+    [Reorder_Point] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductPrice] (
+    [product_price_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [product_item_id] int NULL,
+    [product_price] decimal(18,2) NULL,
+    [end_date] datetime NULL,
+    [start_date] datetime NULL,
+    [readonly] nvarchar(50) NULL,
+    [Product_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductPriceCustomerBased] (
+    [customer_product_price_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Price] decimal(18,2) NULL,
+    [customer_id] int NULL,
+    [Item_id] int NULL,
+    [Last_updated] datetime NULL,
+    [shop_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductPriceShopBased] (
+    [Shop_product_price_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Shop_id] int NULL,
+    [Price] decimal(18,2) NULL,
+    [Item_Id] int NULL,
+    [Last_updated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProducts] (
+    [product_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Product_number] nvarchar(100) NULL,
+    [item_name] nvarchar(250) NULL,
+    [line_item_id] int NULL,
+    [status] int NULL,
+    [sort_order] int NULL,
+    [Product_code] nvarchar(100) NULL,
+    [category_id] int NULL,
+    [Product_group_id] int NULL,
+    [subcategory_id] int NULL,
+    [Cost_Type] int NULL,
+    [supplier_id] int NULL,
+    [Gender] int NULL,
+    [product_life_type] int NULL,
+    [Pur_Con_factor] decimal(18,2) NULL,
+    [calendar_season_id] int NULL,
+    [Packaging_code_id] int NULL,
+    [Purchase_type] int NULL,
+    [Technical_details] nvarchar(max) NULL,
+    [Value_addition_by_ID] int NULL,
+    [Age_groups_id] int NULL,
+    [vat] decimal(18,2) NULL,
+    [Barcode_Print] bit NULL,
+    [IsUserDefine] bit NULL,
+    [Basic_designed] int NULL,
+    [Average_cost] decimal(18,2) NULL,
+    [Manufacture_type] int NULL,
+    [Creation_Date] datetime NULL,
+    [Pur_Con_Unit] int NULL,
+    [Other_Code] nvarchar(100) NULL,
+    [Acquire_type] int NULL,
+    [Product_Pic] image NULL,
+    [Sale_Tax] decimal(18,2) NULL,
+    [vat_type] nvarchar(50) NULL,
+    [number_of_pieces] int NULL,
+    [Tax_At_Retail_Price] bit NULL,
+    [Product_Thumbnail] image NULL,
+    [IsDefault] bit NULL,
+    [mem_discount_criteria] nvarchar(50) NULL,
+    [custom_discount] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductsDefaultValues] (
+    [Product_Default_Value_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [line_item_id] int NULL,
+    [category_id] int NULL,
+    [Gender] int NULL,
+    [Average_cost] decimal(18,2) NULL,
+    [product_life_type] int NULL,
+    [calendar_season_id] int NULL,
+    [Technical_details] nvarchar(max) NULL,
+    [supplier_id] int NULL,
+    [Basic_designed] int NULL,
+    [Value_addition_by_ID] int NULL,
+    [Product_group_id] int NULL,
+    [Acquire_type] int NULL,
+    [Manufacture_type] int NULL,
+    [Purchase_type] int NULL,
+    [Packaging_code_id] int NULL,
+    [Age_groups_id] int NULL,
+    [status] int NULL,
+    [Creation_Date] datetime NULL,
+    [subcategory_id] int NULL,
+    [Barcode_Print] bit NULL,
+    [Cost_type] int NULL,
+    [sort_order] int NULL,
+    [custom_discount] decimal(18,2) NULL,
+    [number_of_pieces] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefProductValueAdditionBy] (
+    [Value_Addition_By_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_code] nvarchar(100) NULL,
+    [field_name] nvarchar(250) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefScreenCustomization] (
+    [ControlName] nvarchar(250) NULL,
+    [FormID] int NULL,
+    [Hidden] bit NULL,
+    [SortOrder] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefSeasons] (
+    [season_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [top_season] nvarchar(250) NULL,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopCommissionSharing] (
+    [shop_commision_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [discount_id] int NULL,
+    [discount_percentage] decimal(18,2) NULL,
+    [start_date] datetime NULL,
+    [End_Date] datetime NULL,
+    [comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopCreditCards] (
+    [shop_credit_card_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [credit_card_id] int NULL,
+    [shop_id] int NULL,
+    [credit_card_commission] decimal(18,2) NULL,
+    [comments] nvarchar(max) NULL,
+    [sort_order] int NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopEmployees] (
+    [shop_employee_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_Code] nvarchar(100) NULL,
+    [shop_id] int NULL,
+    [employee_type_id] int NULL,
+    [readonly] nvarchar(50) NULL,
+    [salary] decimal(18,2) NULL,
+    [end_date] datetime NULL,
+    [IsSalesperson] bit NULL,
+    [start_date] datetime NULL,
+    [sort_order] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopExpenseSharing] (
+    [account_id] int NULL,
+    [shop_id] int NULL,
+    [sharing_percentage] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopGroups] (
+    [shop_group_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [readonly] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopOpenBalance] (
+    [shop_open_balance_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [transaction_time] datetime NULL,
+    [closing_balance] decimal(18,2) NULL,
+    [dated] datetime NULL,
+    [Cash_difference] decimal(18,2) NULL,
+    [Frenchise_Closing_PayableTo_HO] decimal(18,2) NULL,
+    [Daily_Transaction_Closed] bit NULL,
+    [sdr_ref_id] int NULL,
+    [opening_balance] decimal(18,2) NULL,
+    [Comments] nvarchar(max) NULL,
+    [Physical_Cash] decimal(18,2) NULL,
+    [Cash_Submitted] decimal(18,2) NULL,
+    [System_Cash] decimal(18,2) NULL,
+    [voucher_list_new] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopPriorityTemplate] (
+    [shop_priority_template_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [template_name] nvarchar(250) NULL,
+    [shop_id] int NULL,
+    [shop_priority] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShops] (
+    [shop_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_code] nvarchar(50) NULL,
+    [shop_name] nvarchar(250) NULL,
+    [shop_group_id] int NULL,
+    [sort_order] int NULL,
+    [ShopMembershipCode] nvarchar(100) NULL,
+    [STN_no] nvarchar(100) NULL,
+    [NTN_no] nvarchar(100) NULL,
+    [address] nvarchar(max) NULL,
+    [phone1] nvarchar(100) NULL,
+    [ownership] int NULL,
+    [print_NTN] bit NULL,
+    [IsReplecatedShop] bit NOT NULL DEFAULT (0),
+    [Print_STN] bit NULL,
+    [STPercentage] decimal(18,2) NULL,
+    [ITPercentage] decimal(18,2) NULL,
+    [city_id] int NULL,
+    [shop_type] int NULL,
+    [gl_acc_cash_in_hand] int NULL,
+    [shop_priority] int NULL,
+    [shop_email] nvarchar(250) NULL,
+    [phone2] nvarchar(100) NULL,
+    [comments] nvarchar(max) NULL,
+    [STApplicable] bit NULL,
+    [gl_acc_sale] int NULL,
+    [gl_acc_cr_card_rec] int NULL,
+    [last_membership_no] int NULL,
+    [opening_date] datetime NULL,
+    [gl_acc_expense] int NULL,
+    [gl_acc_COGS] int NULL,
+    [membership_from] int NULL,
+    [membership_to] int NULL,
+    [new_item_in_str_dispatch] bit NULL,
+    [closing_Date] datetime NULL,
+    [member_fee_exemption] bit NULL,
+    [fee_exempt_sdate] datetime NULL,
+    [fee_exempt_edate] datetime NULL,
+    [last_Invoice] int NULL,
+    [physical_audit_implement] bit NULL,
+    [isWholeSales] bit NULL,
+    [IsMembershipSecurity] bit NULL,
+    [isInvoiceHolding] bit NULL,
+    [gl_acc_phy_audit_expense] int NULL,
+    [gl_shop_code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefShopSeasons] (
+    [shop_season_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [season_id] int NULL,
+    [shop_id] int NULL,
+    [sort_order] int NULL,
+    [readonly] nvarchar(50) NULL,
+    [comments] nvarchar(max) NULL,
+    [start_date_day] int NULL,
+    [start_date_month] int NULL,
+    [end_date_day] int NULL,
+    [end_date_month] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefSizes] (
+    [size_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_code] nvarchar(100) NULL,
+    [field_name] nvarchar(250) NULL,
+    [sort_order] int NULL,
+    [line_item_id] int NULL,
+    [readonly] nvarchar(50) NULL,
+    [comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefSTRTemplate] (
+    [str_template_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [line_item_id] int NULL,
+    [comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefSTRTemplateDetails] (
+    [shop_id] int NULL,
+    [size_id] int NULL,
+    [str_template_id] int NULL,
+    [quantity] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefSuppliers] (
+    [supplier_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [field_code] nvarchar(100) NULL,
+    [mobile] nvarchar(100) NULL,
+    [address] nvarchar(max) NULL,
+    [Contact_Person] nvarchar(250) NULL,
+    [Supplier_NTN] nvarchar(100) NULL,
+    [phone1] nvarchar(100) NULL,
+    [EMail] nvarchar(250) NULL,
+    [gl_acc_supplier] int NULL,
+    [sort_order] int NULL,
+    [comments] nvarchar(max) NULL,
+    [phone2] nvarchar(100) NULL,
+    [fax] nvarchar(100) NULL,
+    [READONLY] nvarchar(50) NULL,
+    [supplier_City] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefTemplate] (
+    [Template_Id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_code] nvarchar(100) NULL,
+    [line_item_id] int NULL,
+    [field_name] nvarchar(250) NULL,
+    [sort_order] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefTouchGroupProduct] (
+    [Touch_Group_ID] int NULL,
+    [TouchProduct_Name] nvarchar(250) NULL,
+    [Touch_Product_order] int NULL,
+    [TouchProduct_Item_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefTouchGroups] (
+    [Touch_Group_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Touch_Group_Name] nvarchar(250) NULL,
+    [Touch_Group_Order] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDefWastages] (
+    [wastage_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [field_name] nvarchar(250) NULL,
+    [Field_Code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDispatchManagment] (
+    [Dispatch_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Batch_id] int NULL,
+    [Gate_pass_no] nvarchar(100) NULL,
+    [Quantity] decimal(18,2) NULL,
+    [Date] datetime NULL,
+    [Trans_Type_id] int NULL,
+    [Remarks] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDispatchOrder] (
+    [dispatch_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [dispatch_date] datetime NULL,
+    [order_id] int NULL,
+    [dispatch_ref_no] nvarchar(100) NULL,
+    [dispatch_status] int NULL,
+    [dispatch_no] nvarchar(100) NULL,
+    [member_id] int NULL,
+    [dispatch_Comment] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDispatchOrderDetail] (
+    [dispatch_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [dispatch_id] int NULL,
+    [qty] decimal(18,2) NULL,
+    [unit_price] decimal(18,2) NULL,
+    [product_Item_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEmployeeAttendance] (
+    [Employee_Attendance_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Employee_ID] int NULL,
+    [Shop_ID] int NULL,
+    [Attendance_Date] datetime NULL,
+    [Time_OUT] datetime NULL,
+    [Time_IN] datetime NULL,
+    [Status] int NULL,
+    [Comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblExchangeRequestItems] (
+    [erf_item_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [erf_id] int NULL,
+    [product_item_id] int NULL,
+    [disp_to_ho_date] datetime NULL,
+    [recv_at_ho_date] datetime NULL,
+    [decision_at_ho_date] datetime NULL,
+    [send_to_shop_date] datetime NULL,
+    [verify_at_ho_date] datetime NULL,
+    [recv_at_shop_from_ho_date] datetime NULL,
+    [close_at_shop_date] datetime NULL,
+    [time_barred_date] datetime NULL,
+    [Customer_comm] nvarchar(250) NULL,
+    [Member_Percentage] decimal(18,2) NULL,
+    [Pay_AT_shop_date] datetime NULL,
+    [pay_at_shop_comm] nvarchar(250) NULL,
+    [ho_decision] nvarchar(250) NULL,
+    [decision_at_ho_comm] nvarchar(250) NULL,
+    [Close_at_shop_comm] nvarchar(250) NULL,
+    [time_barred_comm] nvarchar(250) NULL,
+    [verify_at_ho_comm] nvarchar(250) NULL,
+    [Current_Price] decimal(18,2) NULL,
+    [Discount] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblExchangeRequests] (
+    [erf_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [issue_date] datetime NULL,
+    [member_id] int NULL,
+    [erf_no] nvarchar(100) NULL,
+    [Comments] nvarchar(max) NULL,
+    [Sale_ID] int NULL,
+    [Machine] nvarchar(50) NULL,
+    [Hand] nvarchar(50) NULL,
+    [Dry_Clean] nvarchar(50) NULL,
+    [Bleached] nvarchar(50) NULL,
+    [Rubbed] nvarchar(50) NULL,
+    [Tumbler] nvarchar(50) NULL,
+    [Sun] nvarchar(50) NULL,
+    [Shade] nvarchar(50) NULL,
+    [Dryer] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlCOAMainSubSub] (
+    [main_sub_sub_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [sub_sub_code] nvarchar(100) NULL,
+    [main_sub_id] int NULL,
+    [sub_sub_title] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlCOAMainSubSubDetail] (
+    [coa_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [detail_code] nvarchar(100) NULL,
+    [detail_title] nvarchar(250) NULL,
+    [main_sub_sub_id] int NULL,
+    [end_date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlConfiguration] (
+    [config_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [config_name] nvarchar(250) NULL,
+    [config_value] nvarchar(max) NULL,
+    [config_no] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlDefFinancialYear] (
+    [financial_year_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [start_date] datetime NULL,
+    [end_date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlDefFinancialYearstatus] (
+    [status] nvarchar(250) NULL,
+    [financial_year_id] int NULL,
+    [location_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlDefLocation] (
+    [location_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [location_code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlDefVoucherType] (
+    [voucher_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [voucher_type] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlVoucher] (
+    [voucher_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [finiancial_year_id] int NULL,
+    [location_id] int NULL,
+    [voucher_no] nvarchar(100) NULL,
+    [voucher_date] datetime NULL,
+    [shop_id] int NULL,
+    [voucher_code] nvarchar(100) NULL,
+    [voucher_type_id] int NULL,
+    [voucher_month] int NULL,
+    [paid_to] nvarchar(250) NULL,
+    [coa_detail_id] int NULL,
+    [due_date] datetime NULL,
+    [shop_code] nvarchar(100) NULL,
+    [cheque_no] nvarchar(100) NULL,
+    [cheque_date] datetime NULL,
+    [post] nvarchar(250) NULL,
+    [other_voucher] nvarchar(250) NULL,
+    [Source] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGlVoucherDetail] (
+    [voucher_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [voucher_id] int NULL,
+    [coa_detail_id] int NULL,
+    [location_id] int NULL,
+    [comments] nvarchar(max) NULL,
+    [debit_amount] decimal(18,2) NULL,
+    [credit_amount] decimal(18,2) NULL,
+    [shop_id] int NULL,
+    [cost_center_id] int NULL,
+    [sp_refrence] nvarchar(100) NULL,
+    [direction] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGRNPosting] (
+    [GRN_CostPosting_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Posting_Date] datetime NULL,
+    [Posting_Timestamp] datetime NULL,
+    [UserName] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblLanguageBasedControls] (
+    [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FormID] int NULL,
+    [ControlType] nvarchar(50) NULL,
+    [Urdu_PK] nvarchar(max) NULL,
+    [Arabic_UAE] nvarchar(max) NULL,
+    [ControlName] nvarchar(250) NULL,
+    [ENGL_US] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblMemberCardStatus] (
+    [ID] int NULL,
+    [Description] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblMemberClosing] (
+    [member_closing_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [member_id] int NULL,
+    [closing_date] datetime NULL,
+    [closing_balance] decimal(18,2) NULL,
+    [shop_id] int NULL,
+    [transcation_time] datetime NULL,
+    [comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblMemberInfo] (
+    [member_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [member_no] nvarchar(50) NULL,
+    [shop_id] int NULL,
+    [member_name] nvarchar(250) NULL,
+    [card_duplicate_no] nvarchar(100) NULL,
+    [member_type_id] int NULL,
+    [Member_Security_Code] nvarchar(100) NULL,
+    [end_date] datetime NULL,
+    [expiry_date] datetime NULL,
+    [phone_Res] nvarchar(100) NULL,
+    [status] nvarchar(50) NULL,
+    [gl_acc_member] int NULL,
+    [City_Area_ID] int NULL,
+    [phone_Mobile] nvarchar(100) NULL,
+    [credit_limit] decimal(18,2) NULL,
+    [allow_credit] bit NULL,
+    [start_date] datetime NULL,
+    [group_id] int NULL,
+    [mailing_status] int NULL,
+    [phone_Off] nvarchar(100) NULL,
+    [block_address] nvarchar(max) NULL,
+    [country] nvarchar(250) NULL,
+    [email] nvarchar(250) NULL,
+    [nic_no] nvarchar(100) NULL,
+    [member_ref_no] nvarchar(100) NULL,
+    [fee_exemption] bit NULL,
+    [spouse_name] nvarchar(250) NULL,
+    [City_ID] int NULL,
+    [gender] int NULL,
+    [spouse_occupation] nvarchar(250) NULL,
+    [house_address] nvarchar(max) NULL,
+    [member_dob] datetime NULL,
+    [member_anni] datetime NULL,
+    [member_occupation] nvarchar(250) NULL,
+    [street_address] nvarchar(max) NULL,
+    [cust_Address] nvarchar(max) NULL,
+    [comments] nvarchar(max) NULL,
+    [family_code] nvarchar(100) NULL,
+    [alternate_card_no] nvarchar(100) NULL,
+    [member_redemption_shop_id] int NULL,
+    [Record] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblMemberPointsEarnings] (
+    [points_earning_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [member_id] int NULL,
+    [shop_id] int NULL,
+    [sale_id] int NULL,
+    [earned_points] decimal(18,2) NULL,
+    [earning_date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblMemberReceipts] (
+    [pk_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [transaction_type] nvarchar(250) NULL,
+    [shop_id] int NULL,
+    [member_id] int NULL,
+    [member_receipt_id] int NULL,
+    [amount] decimal(18,2) NULL,
+    [receipt_no] nvarchar(100) NULL,
+    [payment_type_id] int NULL,
+    [transaction_time] datetime NULL,
+    [transaction_date] datetime NULL,
+    [MemberShop_ID] int NULL,
+    [comments] nvarchar(max) NULL,
+    [bank_name] nvarchar(250) NULL,
+    [cheque_no] nvarchar(100) NULL,
+    [pos_code] nvarchar(100) NULL,
+    [CreditCard_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblMushroomCommon] (
+    [mushroom_common_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [membership_fee] decimal(18,2) NULL,
+    [renewal_fee] decimal(18,2) NULL,
+    [membership_card_expiry] nvarchar(250) NULL,
+    [Membership_Signature] image NULL,
+    [expiry_service] nvarchar(250) NULL,
+    [psr_expiry] nvarchar(250) NULL,
+    [shop_priority_date] datetime NULL,
+    [shop_priority_validity] nvarchar(250) NULL,
+    [membership_duration] int NULL,
+    [LM] int NULL,
+    [TM] int NULL,
+    [label_type] int NULL,
+    [production_product_detail] nvarchar(250) NULL,
+    [STR_product_name_report] nvarchar(250) NULL,
+    [replication_status] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPaymentType] (
+    [payment_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [payment_type] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPhysicalInventoryChecks] (
+    [pcheck_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [check_date] datetime NULL,
+    [status] nvarchar(50) NULL,
+    [user_id] int NULL,
+    [Opperation] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPhysicalInventoryItems] (
+    [pcheck_items_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [Physical_Quantity] decimal(18,2) NULL,
+    [Product_Item_ID] int NULL,
+    [System_Quantity] decimal(18,2) NULL,
+    [pcheck_id] int NULL,
+    [cost_price] decimal(18,2) NULL,
+    [Product_price] decimal(18,2) NULL,
+    [comments] nvarchar(max) NULL,
+    [charged_to] nvarchar(250) NULL,
+    [Display_Item] bit NULL,
+    [Other_Discount_id] int NULL,
+    [Other_Discount_amount] decimal(18,2) NULL,
+    [mem_Discount_amount] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPosCashFlowReport] (
+    [POS_Cash_Flow_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Shop_ID] int NULL,
+    [SDR_ID] int NULL,
+    [SDR_Date] datetime NULL,
+    [POS_name] nvarchar(250) NULL,
+    [Updated_On] datetime NULL,
+    [Pos_Msg] nvarchar(max) NULL,
+    [Physical_Cash_5000] decimal(18,2) NULL,
+    [Physical_Cash_1000] decimal(18,2) NULL,
+    [Physical_Cash_500] decimal(18,2) NULL,
+    [Physical_Cash_100] decimal(18,2) NULL,
+    [Physical_Cash_50] decimal(18,2) NULL,
+    [Physical_Cash_10] decimal(18,2) NULL,
+    [Physical_Cash_Other] decimal(18,2) NULL,
+    [shift_name] nvarchar(250) NULL,
+    [Physical_Cash_5] decimal(18,2) NULL,
+    [Submitted_Cash] decimal(18,2) NULL,
+    [User_Name] nvarchar(250) NULL,
+    [Physical_Cash_20] decimal(18,2) NULL,
+    [Transaction_Time] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPosOpeningBalance] (
+    [Pos_open_balance_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Dated] datetime NULL,
+    [Pos_name] nvarchar(250) NULL,
+    [shop_id] int NULL,
+    [closing_balance] decimal(18,2) NULL,
+    [Pos_Ref_no] nvarchar(100) NULL,
+    [Physical_Cash] decimal(18,2) NULL,
+    [Cash_Difference] decimal(18,2) NULL,
+    [Opening_Balance] decimal(18,2) NULL,
+    [System_cash] decimal(18,2) NULL,
+    [comments] nvarchar(max) NULL,
+    [transaction_time] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProductionInventory] (
+    [production_inventory_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [Product_Item_ID] int NULL,
+    [transfer_quantity] decimal(18,2) NULL,
+    [transaction_date] datetime NULL,
+    [batch_type] nvarchar(50) NULL,
+    [Batch_No] nvarchar(100) NULL,
+    [Product_Unit_Price] decimal(18,2) NULL,
+    [Product_Discount_amount] decimal(18,2) NULL,
+    [Purchase_qty] decimal(18,2) NULL,
+    [Sale_Tax_Amount] decimal(18,2) NULL,
+    [Gross_Unit_Price] decimal(18,2) NULL,
+    [price] decimal(18,2) NULL,
+    [WeightedAvgCost] decimal(18,2) NULL,
+    [comments] nvarchar(max) NULL,
+    [expiry_date] datetime NULL,
+    [Purchase_factor] decimal(18,2) NULL,
+    [pro_Weight] decimal(18,2) NULL,
+    [Product_Sampling] decimal(18,2) NULL,
+    [Product_scheme] decimal(18,2) NULL,
+    [product_ref_no] nvarchar(100) NULL,
+    [Product_distcount] decimal(18,2) NULL,
+    [product_batch_no] nvarchar(100) NULL,
+    [Purchase_Unit] nvarchar(250) NULL,
+    [Tax_At_Retail_Price] bit NULL,
+    [Sale_Tax] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProductItem] (
+    [Product_Item_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Product_ID] int NULL,
+    [Size_ID] int NULL,
+    [Combinition_ID] int NULL,
+    [Avg_Cost_Price] decimal(18,2) NULL,
+    [CustomerSKUCode] nvarchar(100) NULL,
+    [Product_Combinition_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProductsBlocked] (
+    [Shop_ID] int NULL,
+    [Product_Item_ID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPurchaseOrderDetail] (
+    [po_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [po_id] int NULL,
+    [product_item_id] int NULL,
+    [Product_Unit_Price] decimal(18,2) NULL,
+    [shop_id] int NULL,
+    [po_qty] decimal(18,2) NULL,
+    [SaleTax] decimal(18,2) NULL,
+    [Net_Unit_Rate] decimal(18,2) NULL,
+    [UserType] nvarchar(50) NULL,
+    [Comments] nvarchar(max) NULL,
+    [Purchase_Unit] nvarchar(250) NULL,
+    [Purchase_factor] decimal(18,2) NULL,
+    [Product_Retail_Price] decimal(18,2) NULL,
+    [Supplier_Article_code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPurchaseOrders] (
+    [po_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [supplier_id] int NULL,
+    [status] int NULL,
+    [po_date] datetime NULL,
+    [po_ref_no] nvarchar(100) NULL,
+    [po_no] nvarchar(100) NULL,
+    [po_inv_level] decimal(18,2) NULL,
+    [UserType] nvarchar(50) NULL,
+    [Delivery_Date] datetime NULL,
+    [po_type] nvarchar(50) NULL,
+    [comments] nvarchar(max) NULL,
+    [Destination_address] nvarchar(max) NULL,
+    [Payment_Terms] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblRCMSConfiguration] (
+    [config_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [config_name] nvarchar(100) NULL,
+    [config_value] nvarchar(max) NULL,
+    [config_no] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblReportTemplateDetail] (
+    [TEMPLATE_MAIN_ID] int NULL,
+    [KEY_NAME] nvarchar(250) NULL,
+    [KEY_VALUES] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblReportTemplateMain] (
+    [TEMPLATE_MAIN_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [REPORT_REFERENCE] nvarchar(100) NULL,
+    [TEMPLATE_NAME] nvarchar(250) NULL,
+    [DEFAULT_FLAG] bit NULL,
+    [DATE_TYPE_RANGE_FLAG_FROM] int NULL,
+    [RELATIVE_DAYS_FROM] int NULL,
+    [FROM_DATE] datetime NULL,
+    [DATE_TYPE_RANGE_FLAG_TO] int NULL,
+    [RELATIVE_DAYS_TO] int NULL,
+    [TO_DATE] datetime NULL,
+    [REPORT_TITLE_NAME] nvarchar(250) NULL,
+    [BASIC_ADVANCE_QUERY_TYPE_FLAG] nvarchar(max) NULL,
+    [ADVANCE_QUERY] nvarchar(max) NULL,
+    [ADVANCE_COMMENTS] nvarchar(max) NULL,
+    [LINE_ITEM] nvarchar(250) NULL,
+    [CATEGORY] nvarchar(250) NULL,
+    [GROUPS] nvarchar(250) NULL,
+    [SHOPS] nvarchar(max) NULL,
+    [SALESPERSON] nvarchar(250) NULL,
+    [PRODUCT_BASE_ATTRIBUTE_1] nvarchar(250) NULL,
+    [PRODUCT_BASE_ATTRIBUTE_2] nvarchar(250) NULL,
+    [From_Product_code] nvarchar(100) NULL,
+    [To_Product_Code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblRptControlDrugs] (
+    [Date] datetime NULL,
+    [Invoice No] char(10) NULL,
+    [Qty] decimal(10,0) NULL,
+    [Comments] char(250) NULL,
+    [Invoice Type] char(15) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSales] (
+    [invoice_no] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [sale_date] datetime NULL,
+    [sale_id] int NULL,
+    [credit_card_id] int NULL,
+    [isMixSale] bit NULL,
+    [member_id] int NULL,
+    [isCreditSale] bit NULL,
+    [pos_code] nvarchar(100) NULL,
+    [NT_amount] decimal(18,2) NULL,
+    [adjustment_amount] decimal(18,2) NULL,
+    [memberShopID] int NULL,
+    [Mark_Discount] decimal(18,2) NULL,
+    [adjustment_comments] nvarchar(max) NULL,
+    [employee_id] int NULL,
+    [vat] decimal(18,2) NULL,
+    [cust_cash] decimal(18,2) NULL,
+    [cust_bal] decimal(18,2) NULL,
+    [Card_amt] decimal(18,2) NULL,
+    [GT_amount] decimal(18,2) NULL,
+    [Cash_amt] decimal(18,2) NULL,
+    [cust_name] nvarchar(250) NULL,
+    [invoice_Type] nvarchar(50) NULL,
+    [User_id] int NULL,
+    [sale_ref_no] nvarchar(100) NULL,
+    [external_ref_type] nvarchar(100) NULL,
+    [external_ref_id] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesHolding] (
+    [sale_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [credit_card_id] int NULL,
+    [Cust_name] nvarchar(250) NULL,
+    [sale_date] datetime NULL,
+    [GT_amount] decimal(18,2) NULL,
+    [adjustment_amount] decimal(18,2) NULL,
+    [NT_amount] decimal(18,2) NULL,
+    [isCreditSale] bit NULL,
+    [vat] decimal(18,2) NULL,
+    [memberShopID] int NULL,
+    [member_id] int NULL,
+    [employee_id] int NULL,
+    [invoice_no] int NULL,
+    [Mark_Discount] decimal(18,2) NULL,
+    [adjustment_comments] nvarchar(max) NULL,
+    [invoice_Type] nvarchar(50) NULL,
+    [User_id] int NULL,
+    [pos_Code] nvarchar(100) NULL,
+    [sale_ref_no] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesLineItems] (
+    [sale_line_item_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [qty] decimal(18,2) NULL,
+    [shop_id] int NULL,
+    [Product_Item_ID] int NULL,
+    [sale_id] int NULL,
+    [product_discount_amount] decimal(18,2) NULL,
+    [mem_discount_amount] decimal(18,2) NULL,
+    [Unit_price] decimal(18,2) NULL,
+    [product_mkt_Discount] decimal(18,2) NULL,
+    [product_adj_Discount] decimal(18,2) NULL,
+    [is_return_item] bit NULL,
+    [avg_Cost] decimal(18,2) NULL,
+    [pro_weight] decimal(18,2) NULL,
+    [pro_vat] decimal(18,2) NULL,
+    [discount_id] int NULL,
+    [Taged_Price] decimal(18,2) NULL,
+    [product_batch_no] nvarchar(100) NULL,
+    [CustomerDiscount] decimal(18,2) NULL,
+    [MarketingDiscount] decimal(18,2) NULL,
+    [Adjustment] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesLineItemsHolding] (
+    [pro_weight] decimal(18,2) NULL,
+    [sale_id] int NULL,
+    [qty] decimal(18,2) NULL,
+    [Unit_price] decimal(18,2) NULL,
+    [product_discount_amount] decimal(18,2) NULL,
+    [shop_id] int NULL,
+    [pro_vat] decimal(18,2) NULL,
+    [Product_Item_ID] int NULL,
+    [product_batch_no] nvarchar(100) NULL,
+    [avg_cost] decimal(18,2) NULL,
+    [mem_discount_amount] decimal(18,2) NULL,
+    [CustomerDiscount] decimal(18,2) NULL,
+    [discount_ID] int NULL,
+    [is_return_item] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesLineItemsNPTill] (
+    [sale_line_item_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [qty] decimal(18,2) NULL,
+    [sale_id] int NULL,
+    [shop_id] int NULL,
+    [pro_weight] decimal(18,2) NULL,
+    [product_discount_amount] decimal(18,2) NULL,
+    [product_adj_Discount] decimal(18,2) NULL,
+    [mem_discount_amount] decimal(18,2) NULL,
+    [Unit_price] decimal(18,2) NULL,
+    [Product_Item_ID] int NULL,
+    [pro_vat] decimal(18,2) NULL,
+    [CustomerDiscount] decimal(18,2) NULL,
+    [MarketingDiscount] decimal(18,2) NULL,
+    [Adjustment] decimal(18,2) NULL,
+    [product_batch_no] nvarchar(100) NULL,
+    [avg_cost] decimal(18,2) NULL,
+    [product_mkt_Discount] decimal(18,2) NULL,
+    [discount_id] int NULL,
+    [is_return_item] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesNPTill] (
+    [invoice_no] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [sale_id] int NULL,
+    [shop_id] int NULL,
+    [credit_card_id] int NULL,
+    [isCreditSale] bit NULL,
+    [sale_date] datetime NULL,
+    [cust_cash] decimal(18,2) NULL,
+    [cust_bal] decimal(18,2) NULL,
+    [GT_amount] decimal(18,2) NULL,
+    [NT_amount] decimal(18,2) NULL,
+    [adjustment_amount] decimal(18,2) NULL,
+    [vat] decimal(18,2) NULL,
+    [adjustment_comments] nvarchar(max) NULL,
+    [Mark_Discount] decimal(18,2) NULL,
+    [isMixSale] bit NULL,
+    [Cash_amt] decimal(18,2) NULL,
+    [Card_amt] decimal(18,2) NULL,
+    [member_id] int NULL,
+    [employee_id] int NULL,
+    [pos_code] nvarchar(100) NULL,
+    [invoice_Type] nvarchar(50) NULL,
+    [memberShopID] int NULL,
+    [IsScanned] bit NULL,
+    [Cust_name] nvarchar(250) NULL,
+    [User_id] int NULL,
+    [sale_ref_no] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesReport] (
+    [shopname] nvarchar(250) NULL,
+    [Sales] decimal(18,2) NULL,
+    [StartDate] datetime NULL,
+    [EndDate] datetime NULL,
+    [Month] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesTransferHistory] (
+    [transferDate] datetime NULL,
+    [ShopId] int NULL,
+    [SalesId] int NULL,
+    [SourceDB] nvarchar(250) NULL,
+    [DestinationDB] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSecurityControlRight] (
+    [RightsID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [GroupID] int NULL,
+    [ControlID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSecurityForm] (
+    [FORM_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FORM_LABEL] nvarchar(250) NULL,
+    [Form_Name_New] nvarchar(250) NULL,
+    [FORM_CATEGORY] nvarchar(100) NULL,
+    [IsInUse] bit NULL,
+    [SortOrder] int NULL,
+    [FORM_NAME] nvarchar(250) NULL,
+    [EmailAlertsON] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSecurityFormControl] (
+    [ControlID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [FormID] int NULL,
+    [ControlCaption] nvarchar(250) NULL,
+    [ControlName] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSecurityGroup] (
+    [GROUP_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [GROUP_TYPE] int NULL,
+    [IsSelectedShop] bit NULL,
+    [group_name] nvarchar(250) NULL,
+    [SHOP_ID] int NULL,
+    [GROUP_COMMENTS] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSecurityGroupShops] (
+    [Region_Group_Id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Group_Id] int NULL,
+    [Shop_Id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[TblSecurityUser] (
+    [User_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [User_name] nvarchar(250) NULL,
+    [group_id] int NULL,
+    [user_log_id] nvarchar(100) NULL,
+    [Shop_id] int NULL,
+    [USER_EMAIL] nvarchar(250) NULL,
+    [USER_COMMENTS] nvarchar(max) NULL,
+    [end_date] datetime NULL,
+    [isCostUser] bit NULL,
+    [SystemLanguage] nvarchar(50) NULL,
+    [IsRightToLeft] bit NULL,
+    [ApplyAdjustment] bit NULL,
+    [ApplyOpenAdjustment] bit NULL,
+    [User_log_Password] nvarchar(500) NULL,
+    [IsWebUser] bit NULL,
+    [RestrictPOSCustomerEntry] bit NULL,
+    [RestrictPOSProductEntry] bit NULL,
+    [AllowPOSDiscountEditing] bit NULL,
+    [AllowPOSPriceEditing] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopConfiguration] (
+    [Config_Name] nvarchar(100) NULL,
+    [Config_Value] nvarchar(max) NULL,
+    [shop_id] int NULL,
+    [config_no] int NULL,
+    [Products] nvarchar(250) NULL,
+    [Are] nvarchar(250) NULL,
+    [config_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopDailyReport] (
+    [SDR_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Shop_ID] int NULL,
+    [SDR_Date] datetime NULL,
+    [Physical_Cash_5] decimal(18,2) NULL,
+    [Updated_On] datetime NULL,
+    [Franchise_Msg] nvarchar(max) NULL,
+    [shift_name] nvarchar(250) NULL,
+    [Franchise_Paid_To_HO] decimal(18,2) NULL,
+    [Transaction_Time] datetime NULL,
+    [Physical_Cash_5000] decimal(18,2) NULL,
+    [Physical_Cash_1000] decimal(18,2) NULL,
+    [Physical_Cash_500] decimal(18,2) NULL,
+    [Physical_Cash_100] decimal(18,2) NULL,
+    [Physical_Cash_50] decimal(18,2) NULL,
+    [Physical_Cash_10] decimal(18,2) NULL,
+    [Physical_Cash_Other] decimal(18,2) NULL,
+    [Checked] bit NULL,
+    [Checked_Date] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopMessages] (
+    [Message_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [message_date] datetime NULL,
+    [message_status] int NULL,
+    [message_from] nvarchar(250) NULL,
+    [message_content] nvarchar(max) NULL,
+    [message_to] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopOrderAlteration] (
+    [order_altration_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [Credit_Card_id_forAdvance] int NULL,
+    [Credit_Card_id_forBalance] int NULL,
+    [advance_received] decimal(18,2) NULL,
+    [order_date] datetime NULL,
+    [order_no] nvarchar(100) NULL,
+    [delivery_date] datetime NULL,
+    [customer_name] nvarchar(250) NULL,
+    [customer_address] nvarchar(max) NULL,
+    [customer_contact_no] nvarchar(100) NULL,
+    [total_amount] decimal(18,2) NULL,
+    [ref_type] nvarchar(50) NULL,
+    [comments] nvarchar(max) NULL,
+    [ref_no] nvarchar(100) NULL,
+    [status] nvarchar(250) NULL,
+    [balance_amount] decimal(18,2) NULL,
+    [PaymentMode_forBalance] nvarchar(50) NULL,
+    [employee_id] int NULL,
+    [PaymentMode_forAdvance] nvarchar(50) NULL,
+    [Try_date] datetime NULL,
+    [disp_to_ho_date] datetime NULL,
+    [recv_at_ho_date] datetime NULL,
+    [send_to_shop_date] datetime NULL,
+    [recv_at_shop_from_ho_date] datetime NULL,
+    [clear_at_shop_date] datetime NULL,
+    [clear_at_shop_comments] nvarchar(max) NULL,
+    [time_barred_date] datetime NULL,
+    [time_barred_comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopOrderDetail] (
+    [order_altration_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [order_altration_id] int NULL,
+    [item_name] nvarchar(250) NULL,
+    [qty] decimal(18,2) NULL,
+    [unit_price] decimal(18,2) NULL,
+    [garment] nvarchar(250) NULL,
+    [fabric] nvarchar(250) NULL,
+    [occasion] nvarchar(250) NULL,
+    [embroidery] nvarchar(250) NULL,
+    [instructions] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopProductInventory] (
+    [shop_inventory_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [Product_Item_ID] int NULL,
+    [quantity] decimal(18,2) NULL,
+    [closing_inv] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopProductopeningInventory] (
+    [product_item_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopStockAudit] (
+    [shop_stock_audit_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [shop_stock_audit_date] datetime NULL,
+    [comments] nvarchar(max) NULL,
+    [shop_stock_audit_no] nvarchar(100) NULL,
+    [pos_code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopStockAuditDetail] (
+    [shop_stock_audit_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_stock_audit_id] int NULL,
+    [shop_id] int NULL,
+    [total_qty] decimal(18,2) NULL,
+    [unit_price] decimal(18,2) NULL,
+    [system_qty] decimal(18,2) NULL,
+    [inv1] decimal(18,2) NULL,
+    [inv2] decimal(18,2) NULL,
+    [inv3] decimal(18,2) NULL,
+    [inv4] decimal(18,2) NULL,
+    [product_item_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopWastage] (
+    [product_item_id] int NULL,
+    [shop_id] int NULL,
+    [wastage_id] int NULL,
+    [qty] decimal(18,2) NULL,
+    [quantity] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShopWastageDetails] (
+    [Wastage_Detail_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Dated] datetime NULL,
+    [Shop_ID] int NOT NULL,
+    [wastage_id] int NOT NULL,
+    [Qty] decimal(12,2) NULL,
+    [Product_Item_ID] int NOT NULL,
+    [Comments] varchar(100) NULL,
+    [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
+)
+GO
+
+CREATE TABLE [dbo].[tblSQLLog] (
+    [pk_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [time_stamp] datetime NULL,
+    [SQL_Statement] varchar(6000) NULL,
+    [Table_Name] varchar(50) NULL,
+    [sql_type] varchar(10) NULL,
+    [Shop_id] int NULL,
+    [User_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSSB_ErrorLog] (
+    [ErrMsg] nvarchar(max) NULL,
+    [TimeStamp] datetime NULL,
+    [MessageBody] nvarchar(max) NULL,
+    [ConversationHandler] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblStrChain] (
+    [str_chain_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [str_id] int NULL,
+    [next_str_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblStrItemAdjustment] (
+    [str_item_adj_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [str_Shop_Adj] decimal(18,2) NULL,
+    [str_item_id] int NULL,
+    [Dispatch_Shop_ID] int NULL,
+    [Receive_Shop_ID] int NULL,
+    [str_loss] decimal(18,2) NULL,
+    [str_swapped] decimal(18,2) NULL,
+    [str_access] decimal(18,2) NULL,
+    [str_new] decimal(18,2) NULL,
+    [str_total] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblStrItems] (
+    [str_item_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Product_Item_ID] int NULL,
+    [str_id] int NULL,
+    [dispatch_quantity] decimal(18,2) NULL,
+    [receive_quantity] decimal(18,2) NULL,
+    [Receive_Shop_ID] int NULL,
+    [Dispatch_Shop_ID] int NULL,
+    [str_quantity] decimal(18,2) NULL,
+    [product_price] decimal(18,2) NULL,
+    [net_dispatch_qty] decimal(18,2) NULL,
+    [carton_no] nvarchar(50) NULL,
+    [cost_price] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblStrMaster] (
+    [str_master_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [str_date] datetime NULL,
+    [str_name] nvarchar(250) NULL,
+    [src_dest_shop_id] int NULL,
+    [transfer_mode] nvarchar(250) NULL,
+    [Include_Ordered_Qty] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblStrMasterProductData] (
+    [str_productdata_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [str_master_id] int NULL,
+    [product_item_id] int NULL,
+    [source_product_balance] decimal(10,0) NULL,
+    [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
+)
+GO
+
+CREATE TABLE [dbo].[tblStrMasterProductShopData] (
+    [str_productshop_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [shop_balance] decimal(10,0) NULL,
+    [order_quantity] decimal(10,0) NULL,
+    [str_productdata_id] int NULL,
+    [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
+)
+GO
+
+CREATE TABLE [dbo].[tblStrMasterShopData] (
+    [str_shopdata_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [str_master_id] int NULL,
+    [shop_id] int NULL,
+    [delivery_media] varchar(50) NULL,
+    [comments] varchar(250) NULL,
+    [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
+)
+GO
+
+CREATE TABLE [dbo].[tblStrs] (
+    [str_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [dispatch_shop_id] int NULL,
+    [dispatch_status] nvarchar(50) NULL,
+    [receive_shop_id] int NULL,
+    [dispatch_date] datetime NULL,
+    [receive_status] nvarchar(50) NULL,
+    [receive_date] datetime NULL,
+    [str_number] nvarchar(50) NULL,
+    [str_master_id] int NULL,
+    [str_status] nvarchar(50) NULL,
+    [issue_date] datetime NULL,
+    [Ref_No] nvarchar(100) NULL,
+    [delivery_media] nvarchar(50) NULL,
+    [Dispatch_Delivery_Media] nvarchar(50) NULL,
+    [comments] nvarchar(max) NULL,
+    [issue_user_id] int NULL,
+    [str_mode] nvarchar(50) NULL,
+    [dispatch_user_id] int NULL,
+    [receive_user_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSuppConsignmentAccount] (
+    [transaction_id] int NULL,
+    [transaction_type] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSupplierAccounts] (
+    [supp_account_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [transaction_type] nvarchar(50) NULL,
+    [transaction_id] int NULL,
+    [tranaction_date] datetime NULL,
+    [supplier_id] int NULL,
+    [amount] decimal(18,2) NULL,
+    [shop_id] int NULL,
+    [cheque_bounce_status] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSupplierClosingBalance] (
+    [closing_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [supplier_id] int NULL,
+    [closing_date] datetime NULL,
+    [closing_balance] decimal(18,2) NULL,
+    [user_id] int NULL,
+    [comments] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSupplierInvoice] (
+    [invoice_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [invoice_date] datetime NULL,
+    [supplier_id] int NULL,
+    [shop_id] int NULL,
+    [invoice_no] nvarchar(100) NULL,
+    [batch_no] nvarchar(100) NULL,
+    [invoice_amount] decimal(18,2) NULL,
+    [adjustment_amount] decimal(18,2) NULL,
+    [payment_mode] nvarchar(50) NULL,
+    [po_id] int NULL,
+    [sales_tax] decimal(18,2) NULL,
+    [bill_date] datetime NULL,
+    [due_date] datetime NULL,
+    [bill_no] nvarchar(100) NULL,
+    [GRN_Comment] nvarchar(max) NULL,
+    [LoadingExp] decimal(18,2) NULL,
+    [FreightExp] decimal(18,2) NULL,
+    [OtherExp] decimal(18,2) NULL,
+    [transaction_time] datetime NULL,
+    [IsAssembly] bit NULL,
+    [voucher_id1] int NULL,
+    [voucher_id2] int NULL,
+    [location_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSupplierPayments] (
+    [supplier_payment_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [supplier_id] int NULL,
+    [shop_id] int NULL,
+    [payment_type_id] int NULL,
+    [comments] nvarchar(max) NULL,
+    [invoice_id] int NULL,
+    [bank_name] nvarchar(250) NULL,
+    [cheque_no] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSupplierProductPrices] (
+    [supplier_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSupplierReceipt] (
+    [supplier_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSuppPaymentType] (
+    [payment_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [payment_type] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSuppPurchaseReturn] (
+    [return_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [supplier_id] int NULL,
+    [return_batchno] nvarchar(100) NULL,
+    [return_date] datetime NULL,
+    [return_no] nvarchar(100) NULL,
+    [invoice_id] int NULL,
+    [comments] nvarchar(max) NULL,
+    [IsAssembly] bit NULL,
+    [voucher_id] int NULL,
+    [location_id] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempInvoice] (
+    [Invoice_Number] nvarchar(100) NULL,
+    [Invoice_date] datetime NULL,
+    [Party_Code] nvarchar(100) NULL,
+    [Party_Name] nvarchar(250) NULL,
+    [Party_address] nvarchar(max) NULL,
+    [Other_Code] nvarchar(100) NULL,
+    [Article] nvarchar(250) NULL,
+    [Color_Name] nvarchar(250) NULL,
+    [s1_Name] nvarchar(250) NULL,
+    [S1] decimal(18,2) NULL,
+    [S2_Name] nvarchar(250) NULL,
+    [S2] decimal(18,2) NULL,
+    [S3_Name] nvarchar(250) NULL,
+    [S3] decimal(18,2) NULL,
+    [S4_Name] nvarchar(250) NULL,
+    [S4] decimal(18,2) NULL,
+    [S5_Name] nvarchar(250) NULL,
+    [S5] decimal(18,2) NULL,
+    [S6_Name] nvarchar(250) NULL,
+    [S6] decimal(18,2) NULL,
+    [S7_Name] nvarchar(250) NULL,
+    [S7] decimal(18,2) NULL,
+    [S8_Name] nvarchar(250) NULL,
+    [S8] decimal(18,2) NULL,
+    [S9_Name] nvarchar(250) NULL,
+    [S9] decimal(18,2) NULL,
+    [QtyTotal] decimal(18,2) NULL,
+    [Rate] decimal(18,2) NULL,
+    [Price] decimal(18,2) NULL,
+    [Discount_Amount] decimal(18,2) NULL,
+    [Discount] decimal(18,2) NULL,
+    [Prod_Discount_Amount] decimal(18,2) NULL,
+    [Mrk_Discount_Amount] decimal(18,2) NULL,
+    [Adj_Discount_Amount] decimal(18,2) NULL,
+    [Company] nvarchar(250) NULL,
+    [Company_address] nvarchar(max) NULL,
+    [Invoice_caption] nvarchar(250) NULL,
+    [Commnet] nvarchar(max) NULL,
+    [VAT] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTemplateProductBarcode] (
+    [template_product_barcode_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [is_active] bit NULL,
+    [rpt_file_name] nvarchar(250) NULL,
+    [image_name] nvarchar(max) NULL,
+    [barcode_name] nvarchar(100) NULL,
+    [with_size_color] bit NULL,
+    [left_margin] decimal(18,2) NULL,
+    [top_margin] decimal(18,2) NULL,
+    [no_of_rows] int NULL,
+    [max_product_code] int NULL,
+    [default_left_margin] decimal(18,2) NULL,
+    [default_right_margin] decimal(18,2) NULL,
+    [no_of_columns] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempPO] (
+    [Po_Number] nvarchar(100) NULL,
+    [PO_date] datetime NULL,
+    [Delivery_date] datetime NULL,
+    [Destination_address] nvarchar(max) NULL,
+    [Supplier_Code] nvarchar(100) NULL,
+    [Supplier_Name] nvarchar(250) NULL,
+    [Supplier_NTN] nvarchar(100) NULL,
+    [Contact_Person] nvarchar(250) NULL,
+    [Supplier_address] nvarchar(max) NULL,
+    [Contact_No] nvarchar(100) NULL,
+    [Design] nvarchar(250) NULL,
+    [Article_Code] nvarchar(100) NULL,
+    [Color_Name] nvarchar(250) NULL,
+    [Article_FP] decimal(18,2) NULL,
+    [Article_BP] decimal(18,2) NULL,
+    [s1_Name] nvarchar(250) NULL,
+    [S1] decimal(18,2) NULL,
+    [S2_Name] nvarchar(250) NULL,
+    [S2] decimal(18,2) NULL,
+    [S3_Name] nvarchar(250) NULL,
+    [S3] decimal(18,2) NULL,
+    [S4_Name] nvarchar(250) NULL,
+    [S4] decimal(18,2) NULL,
+    [S5_Name] nvarchar(250) NULL,
+    [S5] decimal(18,2) NULL,
+    [S6_Name] nvarchar(250) NULL,
+    [S6] decimal(18,2) NULL,
+    [S7_Name] nvarchar(250) NULL,
+    [S7] decimal(18,2) NULL,
+    [S8_Name] nvarchar(250) NULL,
+    [S8] decimal(18,2) NULL,
+    [S9_Name] nvarchar(250) NULL,
+    [S9] decimal(18,2) NULL,
+    [S10_Name] nvarchar(250) NULL,
+    [S10] decimal(18,2) NULL,
+    [S11_Name] nvarchar(250) NULL,
+    [S11] decimal(18,2) NULL,
+    [S12_Name] nvarchar(250) NULL,
+    [S12] decimal(18,2) NULL,
+    [S13_Name] nvarchar(250) NULL,
+    [S13] decimal(18,2) NULL,
+    [S14_Name] nvarchar(250) NULL,
+    [S14] decimal(18,2) NULL,
+    [S15_Name] nvarchar(250) NULL,
+    [S15] decimal(18,2) NULL,
+    [QtyTotal] decimal(18,2) NULL,
+    [Payment_Terms] nvarchar(250) NULL,
+    [Supplier_Article] nvarchar(250) NULL,
+    [Product_Retail_Price] decimal(18,2) NULL,
+    [IsShowPrice] bit NULL,
+    [po_ref_no] nvarchar(100) NULL,
+    [Pos_Code] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempPOPic] (
+    [Product_Code] nvarchar(100) NULL,
+    [Pos_Code] nvarchar(100) NULL,
+    [Product_Pic] image NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempPurchase] (
+    [grn_Number] nvarchar(100) NULL,
+    [PO_date] datetime NULL,
+    [grn_date] datetime NULL,
+    [Supplier_Code] nvarchar(100) NULL,
+    [Supplier_Name] nvarchar(250) NULL,
+    [Supplier_NTN] nvarchar(100) NULL,
+    [Contact_Person] nvarchar(250) NULL,
+    [Supplier_address] nvarchar(max) NULL,
+    [Contact_No] nvarchar(100) NULL,
+    [Article_Code] nvarchar(100) NULL,
+    [Color_Name] nvarchar(250) NULL,
+    [Article_BP] decimal(18,2) NULL,
+    [s1_Name] nvarchar(250) NULL,
+    [S1] decimal(18,2) NULL,
+    [S2_Name] nvarchar(250) NULL,
+    [S2] decimal(18,2) NULL,
+    [S3_Name] nvarchar(250) NULL,
+    [S3] decimal(18,2) NULL,
+    [S4_Name] nvarchar(250) NULL,
+    [S4] decimal(18,2) NULL,
+    [S5_Name] nvarchar(250) NULL,
+    [S5] decimal(18,2) NULL,
+    [S6_Name] nvarchar(250) NULL,
+    [S6] decimal(18,2) NULL,
+    [S7_Name] nvarchar(250) NULL,
+    [S7] decimal(18,2) NULL,
+    [S8_Name] nvarchar(250) NULL,
+    [S8] decimal(18,2) NULL,
+    [S9_Name] nvarchar(250) NULL,
+    [S9] decimal(18,2) NULL,
+    [S10_Name] nvarchar(250) NULL,
+    [S10] decimal(18,2) NULL,
+    [S11_Name] nvarchar(250) NULL,
+    [S11] decimal(18,2) NULL,
+    [S12_Name] nvarchar(250) NULL,
+    [S12] decimal(18,2) NULL,
+    [S13_Name] nvarchar(250) NULL,
+    [S13] decimal(18,2) NULL,
+    [S14_Name] nvarchar(250) NULL,
+    [S14] decimal(18,2) NULL,
+    [S15_Name] nvarchar(250) NULL,
+    [S15] decimal(18,2) NULL,
+    [QtyTotal] decimal(18,2) NULL,
+    [Supplier_Article] nvarchar(250) NULL,
+    [Product_Retail_Price] decimal(18,2) NULL,
+    [IsShowPrice] bit NULL,
+    [po_ref_no] nvarchar(100) NULL,
+    [Pos_code] nvarchar(100) NULL,
+    [Po_No] nvarchar(100) NULL,
+    [GRN_Comment] nvarchar(max) NULL,
+    [GRN_Batch] nvarchar(100) NULL,
+    [Product_Discount] decimal(18,2) NULL,
+    [Product_Sales_Tax] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempReturnMatrix] (
+    [grn_Number] nvarchar(100) NULL,
+    [PO_date] datetime NULL,
+    [grn_date] datetime NULL,
+    [Supplier_Code] nvarchar(100) NULL,
+    [Supplier_Name] nvarchar(250) NULL,
+    [Supplier_NTN] nvarchar(100) NULL,
+    [Contact_Person] nvarchar(250) NULL,
+    [Supplier_address] nvarchar(max) NULL,
+    [Contact_No] nvarchar(100) NULL,
+    [Article_Code] nvarchar(100) NULL,
+    [Color_Name] nvarchar(250) NULL,
+    [Article_BP] decimal(18,2) NULL,
+    [s1_Name] nvarchar(250) NULL,
+    [S1] decimal(18,2) NULL,
+    [S2_Name] nvarchar(250) NULL,
+    [S2] decimal(18,2) NULL,
+    [S3_Name] nvarchar(250) NULL,
+    [S3] decimal(18,2) NULL,
+    [S4_Name] nvarchar(250) NULL,
+    [S4] decimal(18,2) NULL,
+    [S5_Name] nvarchar(250) NULL,
+    [S5] decimal(18,2) NULL,
+    [S6_Name] nvarchar(250) NULL,
+    [S6] decimal(18,2) NULL,
+    [S7_Name] nvarchar(250) NULL,
+    [S7] decimal(18,2) NULL,
+    [S8_Name] nvarchar(250) NULL,
+    [S8] decimal(18,2) NULL,
+    [S9_Name] nvarchar(250) NULL,
+    [S9] decimal(18,2) NULL,
+    [S10_Name] nvarchar(250) NULL,
+    [S10] decimal(18,2) NULL,
+    [S11_Name] nvarchar(250) NULL,
+    [S11] decimal(18,2) NULL,
+    [S12_Name] nvarchar(250) NULL,
+    [S12] decimal(18,2) NULL,
+    [S13_Name] nvarchar(250) NULL,
+    [S13] decimal(18,2) NULL,
+    [S14_Name] nvarchar(250) NULL,
+    [S14] decimal(18,2) NULL,
+    [S15_Name] nvarchar(250) NULL,
+    [S15] decimal(18,2) NULL,
+    [QtyTotal] decimal(18,2) NULL,
+    [Supplier_Article] nvarchar(250) NULL,
+    [Product_Retail_Price] decimal(18,2) NULL,
+    [IsShowPrice] bit NULL,
+    [po_ref_no] nvarchar(100) NULL,
+    [Pos_code] nvarchar(100) NULL,
+    [Po_No] nvarchar(100) NULL,
+    [GRN_Comment] nvarchar(max) NULL,
+    [GRN_Batch] nvarchar(100) NULL,
+    [Product_Discount] decimal(18,2) NULL,
+    [Product_Sales_Tax] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempSalesTrendAnalysis] (
+    [mYear] int NULL,
+    [mMonth] nvarchar(250) NULL,
+    [Rev] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempSelection] (
+    [SelectedNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempSTRInvoice] (
+    [str_Number] nvarchar(100) NULL,
+    [Article] nvarchar(250) NULL,
+    [Color_Name] nvarchar(250) NULL,
+    [s1_Name] nvarchar(250) NULL,
+    [S1] decimal(18,2) NULL,
+    [S2_Name] nvarchar(250) NULL,
+    [S2] decimal(18,2) NULL,
+    [S3_Name] nvarchar(250) NULL,
+    [S3] decimal(18,2) NULL,
+    [S4_Name] nvarchar(250) NULL,
+    [S4] decimal(18,2) NULL,
+    [S5_Name] nvarchar(250) NULL,
+    [S5] decimal(18,2) NULL,
+    [S6_Name] nvarchar(250) NULL,
+    [S6] decimal(18,2) NULL,
+    [S7_Name] nvarchar(250) NULL,
+    [S7] decimal(18,2) NULL,
+    [S8_Name] nvarchar(250) NULL,
+    [S8] decimal(18,2) NULL,
+    [S9_Name] nvarchar(250) NULL,
+    [S9] decimal(18,2) NULL,
+    [S10_Name] nvarchar(250) NULL,
+    [S10] decimal(18,2) NULL,
+    [S11_Name] nvarchar(250) NULL,
+    [S11] decimal(18,2) NULL,
+    [S12_Name] nvarchar(250) NULL,
+    [S12] decimal(18,2) NULL,
+    [S13_Name] nvarchar(250) NULL,
+    [S13] decimal(18,2) NULL,
+    [S14_Name] nvarchar(250) NULL,
+    [S14] decimal(18,2) NULL,
+    [S15_Name] nvarchar(250) NULL,
+    [S15] decimal(18,2) NULL,
+    [S16_Name] nvarchar(250) NULL,
+    [S16] decimal(18,2) NULL,
+    [QtyTotal] decimal(18,2) NULL,
+    [Price] decimal(18,2) NULL,
+    [Discount] decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tbltmpPosReport] (
+    [ShopID] int NULL,
+    [POS_name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTransType] (
+    [Trans_type_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Trans_name] nvarchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorAccountLedgerwithDebitCredit] (
+    [Balance] float NULL,
+    [Vendor_id] int NULL,
+    [Vendor_no] nvarchar(50) NULL,
+    [Vendor_name] nvarchar(50) NULL,
+    [voucher_date] datetime NULL,
+    [voucher_type] nvarchar(20) NULL,
+    [Reference] nvarchar(50) NULL,
+    [Payment_mode] nvarchar(20) NULL,
+    [comment] nvarchar(250) NULL,
+    [debit_amount] float NULL,
+    [credit_amount] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWarehouseTransfer] (
+    [warehouse_transfer_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [warehouse_transfer_date] datetime NULL,
+    [comments] nvarchar(max) NULL,
+    [warehouse_transfer_no] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWarehouseTransferDetail] (
+    [warehouse_transfer_detail_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [shop_id] int NULL,
+    [product_item_id] int NULL,
+    [warehouse_transfer_id] int NULL,
+    [transfer_Qty] decimal(18,2) NULL,
+    [unit_price] decimal(18,2) NULL,
+    [warehouse_inventory] decimal(18,2) NULL,
+    [shop_inventory] decimal(18,2) NULL
+)
+GO
