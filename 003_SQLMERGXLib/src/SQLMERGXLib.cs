@@ -578,7 +578,7 @@ namespace SQLMERGXLib {
     [ComSourceInterfaces("SQLMERGXLib._SQLMergeEvents\0\0")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport()]
-    public class SQLMergeClass : ISQLMerge, SQLMerge, _SQLMergeEvents_Event {
+    public partial class SQLMergeClass : ISQLMerge, SQLMerge, _SQLMergeEvents_Event {
 
         [DispId(35)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
