@@ -2426,3 +2426,480 @@ CREATE TABLE [dbo].[tblWarehouseTransferDetail] (
     [shop_inventory] decimal(18,2) NULL
 )
 GO
+
+-- ===================================================================== views
+-- The daily closing and POS cash flow screens drop these views and create them again for the
+-- shift they report (DROP VIEW without a check), so each exists from the start with the columns
+-- the screens give it, empty until the first rebuild.
+
+CREATE VIEW vwExpense AS
+SELECT tblDefAccountHeads.field_name, ABS(SUM(tblAccountTransactions.amount)) AS TotAmount
+FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id
+WHERE 1 = 0
+GROUP BY tblDefAccountHeads.field_name
+GO
+
+CREATE VIEW vwPosCash AS
+SELECT tblPosCashFlowReport.shift_name, A.Dated AS Closing_Time, A.Opening_Balance, A.System_cash, A.Physical_Cash,
+       A.Cash_Difference, A.closing_balance, CONVERT(decimal(18, 2), 0) AS CurrentAmount
+FROM tblPosOpeningBalance A INNER JOIN tblPosCashFlowReport ON A.Pos_Ref_no = CONVERT(nvarchar(100), tblPosCashFlowReport.SDR_ID)
+WHERE 1 = 0
+GO
+
+CREATE VIEW vwPosCashFlowMaster AS
+SELECT '[ ' + tblDefShops.shop_code + ' ]  ' + tblDefShops.shop_name AS Shop, CONVERT(varchar, tblShopDailyReport.Updated_On, 100) AS SDR_Date,
+       0 AS Pos_Msg, tblShopDailyReport.Physical_Cash_5000, tblShopDailyReport.Physical_Cash_1000, tblShopDailyReport.Physical_Cash_500,
+       tblShopDailyReport.Physical_Cash_100, tblShopDailyReport.Physical_Cash_50, tblShopDailyReport.Physical_Cash_10,
+       tblShopDailyReport.Physical_Cash_5, tblShopDailyReport.Physical_Cash_Other, tblShopDailyReport.Checked, tblShopDailyReport.Checked_Date,
+       CONVERT(nvarchar(250), '') AS UserName, CONVERT(varchar(50), '0') AS Submitted_Cash, tblShopDailyReport.shift_name,
+       CONVERT(decimal(18, 2), 0) AS Opening_Balance, CONVERT(decimal(18, 2), 0) AS Physical_Cash, CONVERT(decimal(18, 2), 0) AS Cash_Difference,
+       CONVERT(decimal(18, 2), 0) AS closing_balance, CONVERT(decimal(18, 2), 0) AS CashSales, CONVERT(decimal(18, 2), 0) AS CashMembeFee,
+       CONVERT(decimal(18, 2), 0) AS CreditSales, CONVERT(decimal(18, 2), 0) AS CMembeFee, CONVERT(decimal(18, 2), 0) AS CcCommission,
+       CONVERT(decimal(18, 2), 0) AS CcOpeningBalance, CONVERT(decimal(18, 2), 0) AS CcClosingBalance, CONVERT(decimal(18, 2), 0) AS CcCheckRecDep,
+       CONVERT(decimal(18, 2), 0) AS FromHo, CONVERT(decimal(18, 2), 0) AS FromBank, CONVERT(decimal(18, 2), 0) AS FromOther,
+       CONVERT(decimal(18, 2), 0) AS ToHo, CONVERT(decimal(18, 2), 0) AS ToBank, CONVERT(decimal(18, 2), 0) AS ToOther,
+       CONVERT(decimal(18, 2), 0) AS NetVender, CONVERT(decimal(18, 2), 0) AS NetCustomer, CONVERT(decimal(18, 2), 0) AS NetExpense
+FROM tblShopDailyReport INNER JOIN tblDefShops ON tblShopDailyReport.Shop_ID = tblDefShops.shop_id
+WHERE 1 = 0
+GO
+
+CREATE VIEW vwShiftInv AS
+SELECT CONVERT(nvarchar(250), '') AS ShiftName, CONVERT(nvarchar(250), '') AS ShiftUser, CONVERT(varchar(30), '') AS ShiftDate,
+       tblDefProducts.Product_number AS ProductCode, tblDefProducts.item_name AS ProductName, SUM(ISNULL(tblSalesLineItems.qty, 0)) AS Qty,
+       tblSalesLineItems.Unit_price
+FROM tblSalesLineItems INNER JOIN tblProductItem ON tblProductItem.Product_Item_ID = tblSalesLineItems.Product_Item_ID
+     INNER JOIN tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID
+WHERE 1 = 0
+GROUP BY tblDefProducts.Product_number, tblDefProducts.item_name, tblSalesLineItems.Unit_price
+GO
+
+-- SKUs whose product name is used by more than one product (the duplicate products screen).
+CREATE VIEW vw_tmpDuplicates AS
+SELECT tblProductItem.Product_Item_ID AS product_item_id, tblDefProducts.item_name, tblDefProducts.Product_number,
+       tblProductItem.Product_ID, tblProductItem.Size_ID, tblProductItem.Combinition_ID
+FROM tblProductItem INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id
+WHERE tblDefProducts.item_name IN (SELECT item_name FROM tblDefProducts GROUP BY item_name HAVING COUNT(*) > 1)
+GO
+
+-- ===================================================================== functions
+
+-- Form id by the form's name, as the language scripts and security read it.
+CREATE FUNCTION dbo.GetFormID (@FormName nvarchar(250))
+RETURNS int
+AS
+BEGIN
+    DECLARE @FormID int
+    SELECT @FormID = MIN(FORM_ID) FROM tblSecurityForm WHERE Form_Name_New = @FormName OR FORM_NAME = @FormName
+    RETURN ISNULL(@FormID, 9999)
+END
+GO
+
+-- Same lookup for the language translator's scripts; NULL when the form is unknown (the callers
+-- ISNULL it to 9999, the id for all forms).
+CREATE FUNCTION dbo.GetFormID_LangScript (@FormName nvarchar(250))
+RETURNS int
+AS
+BEGIN
+    DECLARE @FormID int
+    SELECT @FormID = MIN(FORM_ID) FROM tblSecurityForm WHERE Form_Name_New = @FormName OR FORM_NAME = @FormName
+    RETURN @FormID
+END
+GO
+
+-- Name of a GL account (chart of accounts detail) from its id as stored in a configuration value.
+CREATE FUNCTION dbo.GetGLAccountName (@AccountID nvarchar(100))
+RETURNS nvarchar(300)
+AS
+BEGIN
+    DECLARE @Name nvarchar(300)
+    SELECT @Name = '(' + ISNULL(detail_code, '') + ') ' + ISNULL(detail_title, '')
+    FROM tblGlCOAMainSubSubDetail
+    WHERE CONVERT(nvarchar(100), coa_detail_id) = LTRIM(RTRIM(@AccountID))
+    RETURN ISNULL(@Name, '')
+END
+GO
+
+-- Stock movements of one shop up to a moment, by SKU: receipts (GRN and production lines with a
+-- positive quantity, STRs received) minus issues (purchase returns and other negative production
+-- lines, STRs dispatched, sales net of returns, audit shortfalls), as the movement reports count them.
+CREATE FUNCTION dbo.StockMovements (@ToDate datetime, @ShopId int)
+RETURNS TABLE
+AS
+RETURN (
+    SELECT Product_Item_ID, transfer_quantity AS Qty
+    FROM tblProductionInventory
+    WHERE shop_id = @ShopId AND transaction_date <= @ToDate
+    UNION ALL
+    SELECT tblStrItems.Product_Item_ID, ISNULL(tblStrItems.receive_quantity, 0)
+    FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id
+    WHERE tblStrs.receive_shop_id = @ShopId AND tblStrs.receive_status = 'Received' AND tblStrs.receive_date <= @ToDate
+    UNION ALL
+    SELECT tblStrItems.Product_Item_ID, -ISNULL(tblStrItems.Net_Dispatch_qty, 0)
+    FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id
+    WHERE tblStrs.dispatch_shop_id = @ShopId
+      AND tblStrs.dispatch_status IN ('Dispatched', 'Inventory Update', 'Inventory Adjusted')
+      AND tblStrs.dispatch_date <= @ToDate
+    UNION ALL
+    SELECT tblSalesLineItems.Product_Item_ID, -ISNULL(tblSalesLineItems.qty, 0)
+    FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id
+    WHERE tblSales.shop_id = @ShopId AND tblSales.sale_date <= @ToDate
+    UNION ALL
+    SELECT tblPhysicalInventoryItems.Product_Item_ID,
+           ISNULL(tblPhysicalInventoryItems.Physical_Quantity, 0) - ISNULL(tblPhysicalInventoryItems.System_Quantity, 0)
+    FROM tblPhysicalInventoryItems INNER JOIN tblPhysicalInventoryChecks
+         ON tblPhysicalInventoryItems.pcheck_id = tblPhysicalInventoryChecks.pcheck_id
+        AND tblPhysicalInventoryItems.shop_id = tblPhysicalInventoryChecks.shop_id
+    WHERE tblPhysicalInventoryChecks.shop_id = @ShopId AND tblPhysicalInventoryChecks.status = 'Close'
+      AND tblPhysicalInventoryChecks.check_date <= @ToDate
+)
+GO
+
+-- Closing stock of one shop at a moment, one row per SKU that moved.
+CREATE FUNCTION dbo.Stock (@ToDate datetime, @ShopId int)
+RETURNS TABLE
+AS
+RETURN (
+    SELECT Product_Item_ID, SUM(Qty) AS closingstock
+    FROM dbo.StockMovements(@ToDate, @ShopId)
+    GROUP BY Product_Item_ID
+)
+GO
+
+-- ===================================================================== procedures
+-- Criteria that callers pass as SQL text (@StrCriteria, a WHERE fragment naming tblProductItem,
+-- tblDefProducts, tblDefProductPrice ...) are applied with EXEC of the built statement, as the
+-- callers expect; 'Nothing' or an empty text means no criteria.
+
+-- Closing stock of a shop at a moment with the SKU's code, name, size, colour, price and cost.
+CREATE PROCEDURE dbo.sp_stock
+    @todate datetime,
+    @ShopId int,
+    @StrCriteria nvarchar(4000) = ''
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @sql nvarchar(max)
+    SET @sql = N'SELECT tblProductItem.Product_Item_ID, '
+        + N'tblDefProducts.Product_number + ''-'' + tblDefSizes.field_code + ''-'' + tblDefCombinitions.field_code AS ProductCode, '
+        + N'tblDefProducts.Product_number, tblDefProducts.item_name, tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_name AS ColorName, '
+        + N'ISNULL(Stock.closingstock, 0) AS closingstock, ISNULL(tblDefProductPrice.product_price, 0) AS price, '
+        + N'ISNULL(Stock.closingstock, 0) * ISNULL(tblDefProductPrice.product_price, 0) AS Amount, '
+        + N'ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostRate, ISNULL(Stock.closingstock, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostValue '
+        + N'FROM tblProductItem INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
+        + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
+        + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
+        + N'LEFT OUTER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id '
+        + N'LEFT OUTER JOIN dbo.Stock(''' + CONVERT(nvarchar(30), @todate, 121) + N''', ' + CONVERT(nvarchar(20), @ShopId) + N') AS Stock '
+        + N'ON tblProductItem.Product_Item_ID = Stock.Product_Item_ID '
+    IF ISNULL(LTRIM(RTRIM(@StrCriteria)), '') NOT IN ('', 'Nothing')
+        SET @sql = @sql + N'WHERE ' + @StrCriteria + N' '
+    SET @sql = @sql + N'ORDER BY tblDefProducts.Product_number, tblDefSizes.sort_order, tblDefCombinitions.sort_order'
+    EXEC (@sql)
+END
+GO
+
+CREATE PROCEDURE dbo.sp_stock_new
+    @todate datetime,
+    @ShopId int,
+    @StrCriteria nvarchar(4000) = ''
+AS
+BEGIN
+    EXEC dbo.sp_stock @todate, @ShopId, @StrCriteria
+END
+GO
+
+CREATE PROCEDURE dbo.sp_stock_for_PhysicalAudit
+    @todate datetime,
+    @ShopId int,
+    @StrCriteria nvarchar(4000) = ''
+AS
+BEGIN
+    EXEC dbo.sp_stock @todate, @ShopId, @StrCriteria
+END
+GO
+
+-- Closing quantity by SKU and shop at the end of a day for a list of shops ('1,2,3').
+CREATE PROCEDURE dbo.SP_Get_ItemClosingBalance_MultipleShops
+    @ToDate datetime,
+    @ShopIDs varchar(4000),
+    @ShopCount int,
+    @ItemType varchar(50) = 'All'
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @EndOfDay datetime
+    SET @EndOfDay = DATEADD(ss, -1, DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @ToDate, 120), 120)))
+    SELECT Stock.Product_Item_ID, tblDefShops.shop_id AS ShopID, SUM(Stock.closingstock) AS ClosingQty
+    FROM tblDefShops CROSS APPLY dbo.Stock(@EndOfDay, tblDefShops.shop_id) AS Stock
+    WHERE ',' + REPLACE(@ShopIDs, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblDefShops.shop_id) + ',%'
+    GROUP BY Stock.Product_Item_ID, tblDefShops.shop_id
+END
+GO
+
+-- Closing quantity by SKU for a list of shops, with the SKU's product and prices.
+CREATE PROCEDURE dbo.SP_Get_Item_MultipleShops
+    @ToDate datetime,
+    @ShopIDs varchar(4000),
+    @ShopCount int,
+    @ItemType varchar(50) = 'All'
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @EndOfDay datetime
+    SET @EndOfDay = DATEADD(ss, -1, DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @ToDate, 120), 120)))
+    SELECT Stock.Product_Item_ID, tblProductItem.Product_ID, SUM(Stock.closingstock) AS ClosingQty,
+           MAX(ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS CostPrice
+    FROM tblDefShops CROSS APPLY dbo.Stock(@EndOfDay, tblDefShops.shop_id) AS Stock
+         INNER JOIN tblProductItem ON Stock.Product_Item_ID = tblProductItem.Product_Item_ID
+    WHERE ',' + REPLACE(@ShopIDs, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblDefShops.shop_id) + ',%'
+    GROUP BY Stock.Product_Item_ID, tblProductItem.Product_ID
+END
+GO
+
+-- Stock value by product at a day's end for the GMROI report.
+CREATE PROCEDURE dbo.SPStockForGMROI
+    @ToDate datetime,
+    @ShopIDs varchar(4000),
+    @ShopCount int,
+    @GroupBy varchar(50) = 'Product'
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @EndOfDay datetime
+    SET @EndOfDay = DATEADD(ss, -1, DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @ToDate, 120), 120)))
+    SELECT tblProductItem.Product_ID, SUM(Stock.closingstock) AS ClosingQty,
+           SUM(Stock.closingstock * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS ClosingValue,
+           SUM(Stock.closingstock * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS AvgInvTemp
+    FROM tblDefShops CROSS APPLY dbo.Stock(@EndOfDay, tblDefShops.shop_id) AS Stock
+         INNER JOIN tblProductItem ON Stock.Product_Item_ID = tblProductItem.Product_Item_ID
+    WHERE ',' + REPLACE(@ShopIDs, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblDefShops.shop_id) + ',%'
+    GROUP BY tblProductItem.Product_ID
+END
+GO
+
+-- Purchase orders still in transit: ordered quantity against what the GRNs of the order received.
+CREATE PROCEDURE dbo.Sp_PoIntransit
+    @SummaryOption varchar(50),
+    @ShopId int,
+    @StrCriteria nvarchar(4000) = 'Nothing'
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @sql nvarchar(max)
+    SET @sql = N'SELECT tblPurchaseOrders.po_id AS [PO ID], tblPurchaseOrders.po_no AS [PO No], tblPurchaseOrders.po_date AS [PO Date], '
+        + N'tblDefSuppliers.field_name AS Supplier, tblProductItem.Product_Item_ID, '
+        + N'tblDefProducts.Product_number + ''-'' + tblDefSizes.field_code + ''-'' + tblDefCombinitions.field_code AS ProductCode, '
+        + N'tblDefProducts.item_name AS [Product Name], tblDefSizes.field_name AS Size, tblDefCombinitions.field_name AS Colour, '
+        + N'SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) AS [PO Qty], ISNULL(MAX(Recv.ReceivedQty), 0) AS [Received Qty], '
+        + N'SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) - ISNULL(MAX(Recv.ReceivedQty), 0) AS [In Transit Qty], '
+        + N'(SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) - ISNULL(MAX(Recv.ReceivedQty), 0)) * MAX(ISNULL(tblPurchaseOrderDetail.Product_Unit_Price, 0)) AS [In Transit Value] '
+        + N'FROM tblPurchaseOrders INNER JOIN tblPurchaseOrderDetail ON tblPurchaseOrders.po_id = tblPurchaseOrderDetail.po_id '
+        + N'INNER JOIN tblDefSuppliers ON tblPurchaseOrders.supplier_id = tblDefSuppliers.supplier_id '
+        + N'INNER JOIN tblProductItem ON tblPurchaseOrderDetail.product_item_id = tblProductItem.Product_Item_ID '
+        + N'INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
+        + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
+        + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
+        + N'LEFT OUTER JOIN (SELECT tblSupplierInvoice.po_id, tblProductionInventory.Product_Item_ID, SUM(tblProductionInventory.transfer_quantity) AS ReceivedQty '
+        + N'FROM tblSupplierInvoice INNER JOIN tblProductionInventory ON tblSupplierInvoice.batch_no = tblProductionInventory.Batch_No '
+        + N'AND tblSupplierInvoice.shop_id = tblProductionInventory.shop_id WHERE tblProductionInventory.batch_type = ''Purchase'' '
+        + N'GROUP BY tblSupplierInvoice.po_id, tblProductionInventory.Product_Item_ID) Recv '
+        + N'ON Recv.po_id = tblPurchaseOrders.po_id AND Recv.Product_Item_ID = tblPurchaseOrderDetail.product_item_id '
+        + N'WHERE tblPurchaseOrders.shop_id = ' + CONVERT(nvarchar(20), @ShopId) + N' '
+    IF ISNULL(LTRIM(RTRIM(@StrCriteria)), '') NOT IN ('', 'Nothing')
+        SET @sql = @sql + N'AND ' + @StrCriteria + N' '
+    SET @sql = @sql + N'GROUP BY tblPurchaseOrders.po_id, tblPurchaseOrders.po_no, tblPurchaseOrders.po_date, tblDefSuppliers.field_name, '
+        + N'tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefSizes.field_code, tblDefCombinitions.field_code, '
+        + N'tblDefProducts.item_name, tblDefSizes.field_name, tblDefCombinitions.field_name '
+        + N'HAVING SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) - ISNULL(MAX(Recv.ReceivedQty), 0) > 0 '
+        + N'ORDER BY tblPurchaseOrders.po_date, tblPurchaseOrders.po_no'
+    EXEC (@sql)
+END
+GO
+
+-- A shop's day: stock at the start of the day after @todate's day, the day's receipts, dispatches,
+-- sales and returns, and the closing stock, one row for the shop.
+CREATE PROCEDURE dbo.SP_DailyReconciliation
+    @todate datetime,
+    @ShopId int,
+    @StrCriteria nvarchar(4000) = ''
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @DayStart datetime, @DayEnd datetime
+    SET @DayStart = DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @todate, 120), 120))
+    SET @DayEnd = DATEADD(ss, -1, DATEADD(dd, 1, @DayStart))
+    SELECT tblDefShops.shop_id AS [Shop ID], '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name AS Shop, @DayStart AS [Date],
+        ISNULL((SELECT SUM(closingstock) FROM dbo.Stock(DATEADD(ss, -1, @DayStart), @ShopId)), 0) AS [Opening Stock],
+        ISNULL((SELECT SUM(transfer_quantity) FROM tblProductionInventory WHERE shop_id = @ShopId AND transaction_date BETWEEN @DayStart AND @DayEnd), 0) AS [Purchases],
+        ISNULL((SELECT SUM(tblStrItems.receive_quantity) FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id
+                WHERE tblStrs.receive_shop_id = @ShopId AND tblStrs.receive_status = 'Received' AND tblStrs.receive_date BETWEEN @DayStart AND @DayEnd), 0) AS [Received],
+        ISNULL((SELECT SUM(tblStrItems.Net_Dispatch_qty) FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id
+                WHERE tblStrs.dispatch_shop_id = @ShopId AND tblStrs.dispatch_status IN ('Dispatched', 'Inventory Update', 'Inventory Adjusted')
+                  AND tblStrs.dispatch_date BETWEEN @DayStart AND @DayEnd), 0) AS [Dispatched],
+        ISNULL((SELECT SUM(tblSalesLineItems.qty) FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id
+                AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE tblSales.shop_id = @ShopId AND tblSalesLineItems.qty > 0
+                AND tblSales.sale_date BETWEEN @DayStart AND @DayEnd), 0) AS [Sales],
+        ISNULL((SELECT -SUM(tblSalesLineItems.qty) FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id
+                AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE tblSales.shop_id = @ShopId AND tblSalesLineItems.qty < 0
+                AND tblSales.sale_date BETWEEN @DayStart AND @DayEnd), 0) AS [Returns],
+        ISNULL((SELECT SUM(closingstock) FROM dbo.Stock(@DayEnd, @ShopId)), 0) AS [Closing Stock],
+        ISNULL((SELECT SUM(quantity) FROM tblShopProductInventory WHERE shop_id = @ShopId), 0) AS [Current Stock]
+    FROM tblDefShops
+    WHERE tblDefShops.shop_id = @ShopId
+END
+GO
+
+-- Items whose batches expire on or before a date, with the stock of those batches.
+CREATE PROCEDURE dbo.spGetUpperExpiryItem
+    @ExpiryDate datetime,
+    @ShopIDs varchar(4000),
+    @ItemCriteria nvarchar(4000) = ''
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @sql nvarchar(max)
+    SET @sql = N'SELECT tblProductionInventory.shop_id AS [Shop ID], tblProductItem.Product_Item_ID, '
+        + N'tblDefProducts.Product_number + ''-'' + tblDefSizes.field_code + ''-'' + tblDefCombinitions.field_code AS ProductCode, '
+        + N'tblDefProducts.item_name, tblProductionInventory.product_batch_no AS BatchNo, MIN(tblProductionInventory.expiry_date) AS ExpiryDate, '
+        + N'SUM(tblProductionInventory.transfer_quantity) AS Qty '
+        + N'FROM tblProductionInventory INNER JOIN tblProductItem ON tblProductionInventory.Product_Item_ID = tblProductItem.Product_Item_ID '
+        + N'INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
+        + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
+        + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
+        + N'LEFT OUTER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id AND tblDefProductPrice.end_date IS NULL '
+        + N'WHERE tblProductionInventory.expiry_date <= ''' + CONVERT(nvarchar(30), @ExpiryDate, 121) + N''' '
+        + N'AND '','' + ''' + REPLACE(REPLACE(@ShopIDs, ' ', ''), '''', '') + N''' + '','' LIKE ''%,'' + CONVERT(varchar(20), tblProductionInventory.shop_id) + '',%'' '
+        + ISNULL(@ItemCriteria, N'') + N' '
+        + N'GROUP BY tblProductionInventory.shop_id, tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefSizes.field_code, '
+        + N'tblDefCombinitions.field_code, tblDefProducts.item_name, tblProductionInventory.product_batch_no '
+        + N'HAVING SUM(tblProductionInventory.transfer_quantity) > 0'
+    EXEC (@sql)
+END
+GO
+
+-- Transactions dated after the server's today (sales, GRNs, STRs), for the check before closing.
+CREATE PROCEDURE dbo.spFutureDateTransactions
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @Today datetime
+    SET @Today = DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), GETDATE(), 120), 120))
+    SELECT 'Sale' AS [Transaction], shop_id AS [Shop ID], CONVERT(varchar(50), sale_id) AS [Reference], sale_date AS [Date] FROM tblSales WHERE sale_date >= @Today
+    UNION ALL
+    SELECT 'Purchase', shop_id, invoice_no, invoice_date FROM tblSupplierInvoice WHERE invoice_date >= @Today
+    UNION ALL
+    SELECT 'STR Dispatch', dispatch_shop_id, str_number, dispatch_date FROM tblStrs WHERE dispatch_date >= @Today
+    UNION ALL
+    SELECT 'STR Receive', receive_shop_id, str_number, receive_date FROM tblStrs WHERE receive_date >= @Today
+END
+GO
+
+-- Invoice lines of POS sales (@Flag 1: the sales in @SalesIds of the shops in @ShopIds, comma lists)
+-- with the invoice settings the invoice report prints.
+CREATE PROCEDURE dbo.spSalesInvoiceNew
+    @Flag int,
+    @SalesIds nvarchar(1000),
+    @ShopIds nvarchar(1000)
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT tblSales.sale_id, tblSales.GT_amount, tblSales.Mark_Discount, tblSales.NT_amount, tblSales.adjustment_amount, tblSales.sale_date,
+        tblDefProducts.item_name, tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS Product_code,
+        tblSalesLineItems.qty, tblSalesLineItems.product_discount_amount, tblSalesLineItems.mem_discount_amount, tblSales.pos_code,
+        tblDefShops.address AS Address, tblDefShops.phone1, tblMemberInfo.member_no, tblMemberInfo.member_name,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Caption') AS Invoice_Caption,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Company_Name') AS Invoice_Company_Name,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Product_Name') AS Invoice_Product_Name,
+        CONVERT(varchar(20), tblSales.sale_id) AS Print_Inv_No,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Footer_1') AS Footer_1,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Footer_2') AS Footer_2,
+        CASE WHEN tblSales.isCreditSale = 1 THEN 'Credit' WHEN tblSales.isMixSale = 1 THEN 'Mixed' WHEN tblSales.credit_card_id IS NOT NULL THEN 'Credit Card' ELSE 'Cash' END AS MOP,
+        tblDefShops.STN_no, tblDefShops.NTN_no, tblDefShops.Print_STN, tblDefShops.print_NTN, tblDefShopEmployees.field_name AS SalePerson,
+        tblSales.cust_cash, tblSales.cust_bal, tblSales.adjustment_comments AS Comments, tblSales.cust_name AS Cust_name,
+        tblDefProducts.Technical_details AS Technicaldetails, CONVERT(nvarchar(250), '') AS Designer,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'ShowInvoiceHeader') AS Print_Invoice_Header,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'ShowProductCode_OnInvoice') AS Print_Product_Code,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Rounding_Factor') AS Round_Factor,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'isEnableDecimalPoint') AS Enable_Decimal,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'ShowLogoOnInvoice') AS ShowInvoiceLogo,
+        tblSalesLineItems.pro_vat, tblSalesLineItems.Unit_price AS Unit_Price, CONVERT(decimal(18, 2), 0) AS Amount_rounding,
+        tblSalesLineItems.product_batch_no AS Batch_No
+    FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id
+        INNER JOIN tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID
+        INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id
+        INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id
+        INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id
+        INNER JOIN tblDefShops ON tblSales.shop_id = tblDefShops.shop_id
+        LEFT OUTER JOIN tblMemberInfo ON tblSales.member_id = tblMemberInfo.member_id
+        LEFT OUTER JOIN tblDefShopEmployees ON tblSales.employee_id = tblDefShopEmployees.shop_employee_id
+    WHERE ',' + REPLACE(@SalesIds, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblSales.sale_id) + ',%'
+      AND ',' + REPLACE(@ShopIds, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblSales.shop_id) + ',%'
+    ORDER BY tblSales.sale_id, tblSalesLineItems.sale_line_item_id
+END
+GO
+
+-- The same invoice lines for bills of the non-payment till.
+CREATE PROCEDURE dbo.spBillInvoiceNew
+    @Flag int,
+    @SalesIds nvarchar(1000),
+    @ShopIds nvarchar(1000)
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT tblSalesNPTill.sale_id, tblSalesNPTill.GT_amount, tblSalesNPTill.Mark_Discount, tblSalesNPTill.NT_amount, tblSalesNPTill.adjustment_amount,
+        tblSalesNPTill.sale_date, tblDefProducts.item_name,
+        tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS Product_code,
+        tblSalesLineItemsNPTill.qty, tblSalesLineItemsNPTill.product_discount_amount, tblSalesLineItemsNPTill.mem_discount_amount, tblSalesNPTill.pos_code,
+        tblDefShops.address AS Address, tblDefShops.phone1, tblMemberInfo.member_no, tblMemberInfo.member_name,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Caption') AS Invoice_Caption,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Company_Name') AS Invoice_Company_Name,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Product_Name') AS Invoice_Product_Name,
+        CONVERT(varchar(20), tblSalesNPTill.sale_id) AS Print_Inv_No,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Footer_1') AS Footer_1,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Footer_2') AS Footer_2,
+        CASE WHEN tblSalesNPTill.isCreditSale = 1 THEN 'Credit' WHEN tblSalesNPTill.isMixSale = 1 THEN 'Mixed' WHEN tblSalesNPTill.credit_card_id IS NOT NULL THEN 'Credit Card' ELSE 'Cash' END AS MOP,
+        tblDefShops.STN_no, tblDefShops.NTN_no, tblDefShops.Print_STN, tblDefShops.print_NTN, tblDefShopEmployees.field_name AS SalePerson,
+        tblSalesNPTill.cust_cash, tblSalesNPTill.cust_bal, tblSalesNPTill.adjustment_comments AS Comments, tblSalesNPTill.Cust_name,
+        tblDefProducts.Technical_details AS Technicaldetails, CONVERT(nvarchar(250), '') AS Designer,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'ShowInvoiceHeader') AS Print_Invoice_Header,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'ShowProductCode_OnInvoice') AS Print_Product_Code,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Rounding_Factor') AS Round_Factor,
+        (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'isEnableDecimalPoint') AS Enable_Decimal,
+        tblSalesLineItemsNPTill.Unit_price AS Unit_Price, tblSalesLineItemsNPTill.pro_vat, CONVERT(decimal(18, 2), 0) AS Amount_rounding,
+        tblSalesLineItemsNPTill.product_batch_no AS Batch_No
+    FROM tblSalesNPTill INNER JOIN tblSalesLineItemsNPTill ON tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id
+            AND tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id
+        INNER JOIN tblProductItem ON tblSalesLineItemsNPTill.Product_Item_ID = tblProductItem.Product_Item_ID
+        INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id
+        INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id
+        INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id
+        INNER JOIN tblDefShops ON tblSalesNPTill.shop_id = tblDefShops.shop_id
+        LEFT OUTER JOIN tblMemberInfo ON tblSalesNPTill.member_id = tblMemberInfo.member_id
+        LEFT OUTER JOIN tblDefShopEmployees ON tblSalesNPTill.employee_id = tblDefShopEmployees.shop_employee_id
+    WHERE ',' + REPLACE(@SalesIds, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblSalesNPTill.sale_id) + ',%'
+      AND ',' + REPLACE(@ShopIds, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblSalesNPTill.shop_id) + ',%'
+    ORDER BY tblSalesNPTill.sale_id, tblSalesLineItemsNPTill.sale_line_item_id
+END
+GO
+
+-- Members' mailing labels (@Flag 1: members of the cities in @CityIds, else of the shops in @ShopIds),
+-- members whose mail is not blocked.
+CREATE PROCEDURE dbo.spMembershipMailingLabel
+    @Flag int,
+    @CityIds nvarchar(1000),
+    @ShopIds nvarchar(1000)
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT tblMemberInfo.member_id, tblMemberInfo.member_no, tblMemberInfo.member_name, tblMemberInfo.house_address, tblMemberInfo.street_address,
+        tblMemberInfo.block_address, tblMemberInfo.cust_Address, tblDefCityAreas.field_name AS Area, tblDefCities.field_name AS City,
+        tblMemberInfo.country, tblMemberInfo.phone_Mobile, tblDefShops.shop_name
+    FROM tblMemberInfo LEFT OUTER JOIN tblDefCities ON tblMemberInfo.City_ID = tblDefCities.city_id
+        LEFT OUTER JOIN tblDefCityAreas ON tblMemberInfo.City_Area_ID = tblDefCityAreas.City_Area_ID
+        LEFT OUTER JOIN tblDefShops ON tblMemberInfo.shop_id = tblDefShops.shop_id
+    WHERE ISNULL(tblMemberInfo.mailing_status, 1) <> 0
+      AND ((@Flag = 1 AND ',' + REPLACE(ISNULL(@CityIds, ''), ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblMemberInfo.City_ID) + ',%')
+        OR (@Flag <> 1 AND ',' + REPLACE(ISNULL(@ShopIds, ''), ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblMemberInfo.shop_id) + ',%'))
+    ORDER BY tblMemberInfo.member_name
+END
+GO
