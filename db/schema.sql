@@ -1332,7 +1332,9 @@ CREATE TABLE [dbo].[tblPosCashFlowReport] (
     [Submitted_Cash] decimal(18,2) NULL,
     [User_Name] nvarchar(250) NULL,
     [Physical_Cash_20] decimal(18,2) NULL,
-    [Transaction_Time] datetime NULL
+    [Transaction_Time] datetime NULL,
+    [Checked] bit NULL,
+    [Checked_Date] datetime NULL
 )
 GO
 
@@ -2381,7 +2383,39 @@ GO
 
 CREATE TABLE [dbo].[tbltmpPosReport] (
     [ShopID] int NULL,
-    [POS_name] nvarchar(250) NULL
+    [Shop] nvarchar(300) NULL,
+    [SDR_Date] nvarchar(30) NULL,
+    [Pos_Msg] nvarchar(max) NULL,
+    [Physical_Cash_5000] decimal(18,2) NULL,
+    [Physical_Cash_1000] decimal(18,2) NULL,
+    [Physical_Cash_500] decimal(18,2) NULL,
+    [Physical_Cash_100] decimal(18,2) NULL,
+    [Physical_Cash_50] decimal(18,2) NULL,
+    [Physical_Cash_10] decimal(18,2) NULL,
+    [Physical_Cash_5] decimal(18,2) NULL,
+    [Physical_Cash_Other] decimal(18,2) NULL,
+    [Checked] bit NULL,
+    [Checked_Date] nvarchar(30) NULL,
+    [POS_name] nvarchar(100) NULL,
+    [User_Name] nvarchar(250) NULL,
+    [Submitted_Cash] decimal(18,2) NULL,
+    [shift_name] nvarchar(250) NULL,
+    [Opening_Balance] decimal(18,2) NULL,
+    [Physical_Cash] decimal(18,2) NULL,
+    [Cash_Difference] decimal(18,2) NULL,
+    [closing_balance] decimal(18,2) NULL,
+    [CashSales] nvarchar(50) NULL,
+    [CashReturn] nvarchar(50) NULL,
+    [CashProdDist] nvarchar(50) NULL,
+    [MarketDist] nvarchar(50) NULL,
+    [CreditSales] nvarchar(50) NULL,
+    [CreditReturn] nvarchar(50) NULL,
+    [CProdDist] nvarchar(50) NULL,
+    [CMarketDist] nvarchar(50) NULL,
+    [Exp] decimal(18,2) NULL,
+    [Vendor] decimal(18,2) NULL,
+    [CustomerCash] decimal(18,2) NULL,
+    [CustomerCredit] decimal(18,2) NULL
 )
 GO
 
