@@ -2937,3 +2937,33 @@ BEGIN
     ORDER BY tblMemberInfo.member_name
 END
 GO
+
+-- Shop side of the queued synchronisation with head office (the data sync screen). Messages go
+-- through no broker here: sending reports how many data log rows of the shop wait to be sent (at
+-- most @MaxRecord), receiving reports that nothing arrived; both answer with a non-NULL first cell so
+-- the screen goes on with its next step.
+CREATE PROCEDURE dbo.SP_SendQueue_FromShop
+    @ShopId int,
+    @ShopName nvarchar(250),
+    @Publisher nvarchar(250),
+    @MaxRecord int
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @Waiting int
+    SELECT @Waiting = COUNT(*) FROM TblDATALOG
+    WHERE ',' + ISNULL(Shop_ids, '') + ',' LIKE '%,' + CONVERT(varchar(20), @ShopId) + ',%'
+    IF @Waiting > @MaxRecord SET @Waiting = @MaxRecord
+    SELECT @Waiting AS [Queued Records]
+END
+GO
+
+CREATE PROCEDURE dbo.sp_ReceiveQueue_AtShop
+    @Publisher nvarchar(250),
+    @IsHOConnected varchar(10)
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT 0 AS [Received Records]
+END
+GO
