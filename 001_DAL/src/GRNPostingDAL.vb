@@ -192,7 +192,7 @@ Public Class GRNPostingDAL
 
                 ' The span runs from the first to the last invoice date in dt. This relies on
                 ' Get_GRN ordering by invoice_date.
-                For Day_Loop = 0 To DateDiff(DateInterval.Day, Format(dt.Rows(0)("invoice date"), "yyyy-MM-dd"), Format(dt.Rows(dt.Rows.Count - 1)("invoice date"), "yyyy-MM-dd"))
+                For Day_Loop = 0 To DateDiff(DateInterval.Day, CDate(Format(dt.Rows(0)("invoice date"), "yyyy-MM-dd")), CDate(Format(dt.Rows(dt.Rows.Count - 1)("invoice date"), "yyyy-MM-dd")))
                     ' On the first pass mintIndex is 0, so the first invoice date itself is
                     ' processed. After that it is 1, so each pass moves forward one day until the
                     ' last invoice date.

@@ -247,7 +247,7 @@ Partial Public Class ProductDAL
     End Function
 
     Public Function DeletePrice(ByVal objProductPrice As ProductPrice) As Boolean
-        Dim conn As New SqlConnection(Utility.SQLHelper.CON_STR)
+        Dim conn As New SqlConnection(SQLHelper.CON_STR)
         conn.Open()
         Dim trn As SqlTransaction = conn.BeginTransaction
         Try
@@ -308,7 +308,7 @@ Partial Public Class ProductDAL
             objProductPrice.ActivityLog.SQLType = "UPDATE"
             objProductPrice.ActivityLog.TableName = "tblDefProductPrice"
             objProductPrice.ActivityLog.SQL = sql
-            Utility.UtilityDAL.BuildSQLLog(objProductPrice.ActivityLog, trn)
+            UtilityDAL.BuildSQLLog(objProductPrice.ActivityLog, trn)
             trn.Commit()
             Return True
         Catch ex As Exception

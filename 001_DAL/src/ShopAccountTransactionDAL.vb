@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports Utility.Utility.EnumHashTableKeyConstants
 Imports Model
 ''' <summary>
 ''' Data access for shop cash account entries. Add, Update and Deleted each run their change and

@@ -21,7 +21,7 @@ Public Class BlockProducts
     ''' <summary>
     ''' The only accessor for _BlockProducts. It defaults to False.
     ''' </summary>
-    Public Property d() As Boolean
+    Public Property BlockProducts() As Boolean
         Get
             Return _BlockProducts
         End Get

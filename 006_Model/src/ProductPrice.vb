@@ -41,7 +41,7 @@ Public Class ProductPrice
         End Set
     End Property
 
-    Public Property Price() As Double
+    Public Property ProductPrice() As Double
         Get
             Return _productPrice
         End Get
