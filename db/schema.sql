@@ -1344,7 +1344,7 @@ CREATE TABLE [dbo].[tblPosOpeningBalance] (
     [Pos_name] nvarchar(250) NULL,
     [shop_id] int NULL,
     [closing_balance] decimal(18,2) NULL,
-    [Pos_Ref_no] nvarchar(100) NULL,
+    [Pos_Ref_no] int NULL,
     [Physical_Cash] decimal(18,2) NULL,
     [Cash_Difference] decimal(18,2) NULL,
     [Opening_Balance] decimal(18,2) NULL,
@@ -1760,9 +1760,9 @@ CREATE TABLE [dbo].[tblShopMessages] (
     [Message_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [message_date] datetime NULL,
     [message_status] int NULL,
-    [message_from] nvarchar(250) NULL,
+    [message_from] int NULL,
     [message_content] nvarchar(max) NULL,
-    [message_to] nvarchar(250) NULL
+    [message_to] int NULL
 )
 GO
 
@@ -2476,7 +2476,7 @@ GO
 CREATE VIEW vwPosCash AS
 SELECT tblPosCashFlowReport.shift_name, A.Dated AS Closing_Time, A.Opening_Balance, A.System_cash, A.Physical_Cash,
        A.Cash_Difference, A.closing_balance, CONVERT(decimal(18, 2), 0) AS CurrentAmount
-FROM tblPosOpeningBalance A INNER JOIN tblPosCashFlowReport ON A.Pos_Ref_no = CONVERT(nvarchar(100), tblPosCashFlowReport.SDR_ID)
+FROM tblPosOpeningBalance A INNER JOIN tblPosCashFlowReport ON A.Pos_Ref_no = tblPosCashFlowReport.SDR_ID
 WHERE 1 = 0
 GO
 
