@@ -126,13 +126,13 @@ GO
 CREATE TABLE [dbo].[tblActivityLog] (
     [log_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [shop_id] int NOT NULL,
-    [form_caption] varchar(80) NULL,
-    [form_action] varchar(80) NULL,
+    [form_caption] varchar(250) NULL,
+    [form_action] varchar(250) NULL,
     [user_id] int NULL,
     [action_date] datetime NULL,
-    [log_ref] varchar(80) NULL,
-    [ref_type] varchar(80) NULL,
-    [log_group] varchar(80) NULL,
+    [log_ref] varchar(250) NULL,
+    [ref_type] varchar(250) NULL,
+    [log_group] varchar(250) NULL,
     [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
 )
 GO
@@ -1869,7 +1869,7 @@ CREATE TABLE [dbo].[tblShopWastageDetails] (
     [wastage_id] int NOT NULL,
     [Qty] decimal(12,2) NULL,
     [Product_Item_ID] int NOT NULL,
-    [Comments] varchar(100) NULL,
+    [Comments] varchar(250) NULL,
     [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
 )
 GO
@@ -1877,9 +1877,9 @@ GO
 CREATE TABLE [dbo].[tblSQLLog] (
     [pk_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [time_stamp] datetime NULL,
-    [SQL_Statement] varchar(6000) NULL,
-    [Table_Name] varchar(50) NULL,
-    [sql_type] varchar(10) NULL,
+    [SQL_Statement] varchar(max) NULL,
+    [Table_Name] varchar(100) NULL,
+    [sql_type] varchar(50) NULL,
     [Shop_id] int NULL,
     [User_id] int NULL
 )
