@@ -839,7 +839,7 @@ CREATE TABLE [dbo].[tblDefShops] (
     [phone1] nvarchar(100) NULL,
     [ownership] int NULL,
     [print_NTN] bit NULL,
-    [IsReplecatedShop] bit NOT NULL DEFAULT (0),
+    [IsReplecatedShop] bit NULL DEFAULT (0),
     [Print_STN] bit NULL,
     [STPercentage] decimal(18,2) NULL,
     [ITPercentage] decimal(18,2) NULL,
