@@ -499,7 +499,6 @@ CREATE TABLE [dbo].[tblDefLineItems] (
     [gl_acc_LineItem] int NULL,
     [field_code] nvarchar(100) NULL,
     [readonly] nvarchar(50) NULL,
-    [line_item_idWhere] nvarchar(250) NULL,
     [integrated_with_gl] bit NULL
 )
 GO
@@ -1223,8 +1222,7 @@ CREATE TABLE [dbo].[tblMemberInfo] (
     [comments] nvarchar(max) NULL,
     [family_code] nvarchar(100) NULL,
     [alternate_card_no] nvarchar(100) NULL,
-    [member_redemption_shop_id] int NULL,
-    [Record] nvarchar(250) NULL
+    [member_redemption_shop_id] int NULL
 )
 GO
 
@@ -1289,8 +1287,7 @@ CREATE TABLE [dbo].[tblPhysicalInventoryChecks] (
     [shop_id] int NULL,
     [check_date] datetime NULL,
     [status] nvarchar(50) NULL,
-    [user_id] int NULL,
-    [Opperation] nvarchar(250) NULL
+    [user_id] int NULL
 )
 GO
 
@@ -1724,13 +1721,11 @@ CREATE TABLE [dbo].[TblSecurityUser] (
 GO
 
 CREATE TABLE [dbo].[tblShopConfiguration] (
+    [config_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [Config_Name] nvarchar(100) NULL,
     [Config_Value] nvarchar(max) NULL,
     [shop_id] int NULL,
-    [config_no] int NULL,
-    [Products] nvarchar(250) NULL,
-    [Are] nvarchar(250) NULL,
-    [config_id] int NULL
+    [config_no] int NULL
 )
 GO
 
@@ -1877,11 +1872,11 @@ GO
 CREATE TABLE [dbo].[tblSQLLog] (
     [pk_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [time_stamp] datetime NULL,
-    [SQL_Statement] varchar(max) NULL,
-    [Table_Name] varchar(100) NULL,
     [sql_type] varchar(50) NULL,
-    [Shop_id] int NULL,
-    [User_id] int NULL
+    [table_name] varchar(100) NULL,
+    [sql_statement] varchar(max) NULL,
+    [shop_id] int NULL,
+    [user_id] int NULL
 )
 GO
 
