@@ -18,7 +18,8 @@ GO
 
 CREATE TABLE [dbo].[cboDeliveryMedia] (
     [Delivery_Media_ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    [field_name] nvarchar(250) NULL
+    [field_name] nvarchar(250) NULL,
+    [sort_order] int NULL
 )
 GO
 
@@ -1099,7 +1100,8 @@ GO
 
 CREATE TABLE [dbo].[tblGlDefLocation] (
     [location_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    [location_code] nvarchar(100) NULL
+    [location_code] nvarchar(100) NULL,
+    [sort_order] int NULL
 )
 GO
 
@@ -1331,7 +1333,8 @@ CREATE TABLE [dbo].[tblPosCashFlowReport] (
     [Physical_Cash_20] decimal(18,2) NULL,
     [Transaction_Time] datetime NULL,
     [Checked] bit NULL,
-    [Checked_Date] datetime NULL
+    [Checked_Date] datetime NULL,
+    [Dated] datetime NULL
 )
 GO
 
@@ -1512,7 +1515,8 @@ CREATE TABLE [dbo].[tblSales] (
     [User_id] int NULL,
     [sale_ref_no] nvarchar(100) NULL,
     [external_ref_type] nvarchar(100) NULL,
-    [external_ref_id] nvarchar(100) NULL
+    [external_ref_id] nvarchar(100) NULL,
+    [member_no] nvarchar(50) NULL
 )
 GO
 
@@ -2456,6 +2460,27 @@ CREATE TABLE [dbo].[tblWarehouseTransferDetail] (
 )
 GO
 
+CREATE TABLE [dbo].[TmpLabels] (
+    [pk_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Company] nvarchar(250) NULL,
+    [prod_code] nvarchar(100) NULL,
+    [prod_name] nvarchar(250) NULL,
+    [prod_size] nvarchar(100) NULL,
+    [prod_color] nvarchar(100) NULL,
+    [prod_price] nvarchar(50) NULL,
+    [prod_atbs1] nvarchar(250) NULL,
+    [prod_atbs2] nvarchar(250) NULL,
+    [prod_atbs3] nvarchar(250) NULL,
+    [prod_atbs4] nvarchar(250) NULL,
+    [prod_atbs5] nvarchar(250) NULL,
+    [prod_atbs6] nvarchar(250) NULL,
+    [discount] nvarchar(50) NULL,
+    [Previos_Price] nvarchar(50) NULL,
+    [batch_no] nvarchar(100) NULL,
+    [supplier_id] int NULL
+)
+GO
+
 -- ===================================================================== views
 -- The daily closing and POS cash flow screens drop these views and create them again for the
 -- shift they report (DROP VIEW without a check), so each exists from the start with the columns
@@ -2508,6 +2533,21 @@ SELECT tblProductItem.Product_Item_ID AS product_item_id, tblDefProducts.item_na
        tblProductItem.Product_ID, tblProductItem.Size_ID, tblProductItem.Combinition_ID
 FROM tblProductItem INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id
 WHERE tblDefProducts.item_name IN (SELECT item_name FROM tblDefProducts GROUP BY item_name HAVING COUNT(*) > 1)
+GO
+
+-- The supplier ledger report alters these two for the supplier and dates it prints; they exist from
+-- the start with the same columns.
+CREATE VIEW dbo.vwvendorLedger AS
+SELECT Vendor_id, Vendor_no, Vendor_name, voucher_date, voucher_type, Reference, Payment_mode, comment, debit_amount, credit_amount, Balance,
+       (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'Invoice_Company_Name') AS COMPANYNAME,
+       (SELECT MAX(config_value) FROM tblRCMSConfiguration WHERE config_name = 'company_address') AS ADDRESS
+FROM dbo.tblVendorAccountLedgerwithDebitCredit
+GO
+
+CREATE VIEW dbo.vwOpeningBalanceVendor AS
+SELECT ISNULL(SUM(tblSupplierInvoice.invoice_amount), 0) * 0 AS Opening, tblDefSuppliers.supplier_id AS Vendor_id
+FROM tblDefSuppliers LEFT OUTER JOIN tblSupplierInvoice ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id AND 1 = 0
+GROUP BY tblDefSuppliers.supplier_id
 GO
 
 -- ===================================================================== functions
