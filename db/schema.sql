@@ -2545,9 +2545,8 @@ FROM dbo.tblVendorAccountLedgerwithDebitCredit
 GO
 
 CREATE VIEW dbo.vwOpeningBalanceVendor AS
-SELECT ISNULL(SUM(tblSupplierInvoice.invoice_amount), 0) * 0 AS Opening, tblDefSuppliers.supplier_id AS Vendor_id
-FROM tblDefSuppliers LEFT OUTER JOIN tblSupplierInvoice ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id AND 1 = 0
-GROUP BY tblDefSuppliers.supplier_id
+SELECT CONVERT(float, 0) AS Opening, tblDefSuppliers.supplier_id AS Vendor_id
+FROM tblDefSuppliers
 GO
 
 -- ===================================================================== functions
