@@ -1,6 +1,5 @@
 #Region "Imports Statements"
 
-Imports System.Collections.Specialized
 Imports System.Configuration
 Imports DAL
 Imports Utility
@@ -312,13 +311,12 @@ Public Class MDIParent1
     End Sub
 
     ''' <summary>
-    ''' A user has a screen when the group's control rights (GetFormSecurityControls) name at least
-    ''' one control of it.
+    ''' The rights check the screens make before opening another screen (frmDefProduct,
+    ''' uiCtrlAddSupplier): CanUserViewThisForm with the screen's Name.
     ''' </summary>
     Private Function HasFormRight(ByVal strFormName As String) As Boolean
         Try
-            Dim objControlList As NameValueCollection = GetFormSecurityControls(strFormName)
-            Return objControlList IsNot Nothing AndAlso objControlList.Count > 0
+            Return CanUserViewThisForm(strFormName, True)
         Catch ex As Exception
             Return False
         End Try
