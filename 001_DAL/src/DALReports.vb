@@ -15,14 +15,14 @@ Public Class DALReports
 #Region " INSERT/UPDATE/DELETE "
 
     'Execute SQL query that does not return any value i.e usually used for running update, delete query
-    Public Function ExecuteQuery(ByVal strSql As String, Optional ByVal strCondition As String = "") As Boolean
+    Public Function ExecuteQuery(ByVal strSql As String, Optional ByVal strCondition As String = "", Optional ByVal commandParameters() As SqlParameter = Nothing) As Boolean
         ' Runs the statement in its own transaction: commit on success, roll back and rethrow on
         ' any error. So True means committed, and failures throw instead of returning False.
         Dim objConn As New SqlConnection(CON_STR)
         objConn.Open()
         Dim trans As SqlTransaction = objConn.BeginTransaction()
         Try
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql, Nothing, 0))
+            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql, commandParameters, 0))
             trans.Commit()
             Return True
         Catch objException As SqlException
