@@ -1,0 +1,52 @@
+''' <summary>
+''' Screen group P2 (products, prices and discounts): the items of mnuInventoryMgmt. Each opens its
+''' screen as a child of the main window through ShowForm. Screens that another screen opens have no
+''' item here.
+''' </summary>
+Partial Public Class MDIParent1
+
+    Private Sub AddMenuP2()
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefProduct", "Product Definition", Function() New frmDefProduct)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefLineItem", "Line Item", Function() New frmDefLineItem)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefSizes", "Sizes", Function() New frmDefSizes)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefCombinitions", "Combinations", Function() New frmDefCombinitions)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefCalendarSeason", "Calendar Season", Function() New frmDefCalendarSeason)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductVariable1", "Product Group", Function() New frmProductVariable1)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefProductVariable2", "Packaging Type", Function() New frmDefProductVariable2)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefProductVariable5", "Product Variable 5", Function() New frmDefProductVariable5)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefTemplate", "Product Template", Function() New frmDefTemplate)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductBarcodes", "Product Barcodes", Function() New frmProductBarcodes)
+        AddFormMenuItem(mnuInventoryMgmt, "frmSearchProduct", "Search Product", Function() New frmSearchProduct)
+        AddFormMenuItem(mnuInventoryMgmt, "frmTouchProduct", "Touch Screen", Function() New frmTouchProduct)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductNo", "Change Product No", Function() New frmChangeProductNo)
+        AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductCostPrice", "Change Product Cost Price", Function() New frmChangeProductCostPrice)
+        AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductCostPrice", "Change Product Cost Price (Product List)", Function() New frmChangeProductCostPrice11)
+        AddFormMenuItem(mnuInventoryMgmt, "frmSetProductStatus", "Set Product Status", Function() New frmSetProductStatus)
+        AddFormMenuItem(mnuInventoryMgmt, "frmSetItemAverageCostPrice", "Set Item Average Cost Price", Function() New frmSetItemAverageCostPrice)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductRetailPriceChange", "Set Product Retail Price", Function() New frmProductRetailPriceChange)
+        AddFormMenuItem(mnuInventoryMgmt, "frmUpdateProductInformation", "Update Product Information", Function() New frmUpdateProductInformation)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductsShifting", "Moving Products b/w lines items", Function() New frmProductsShifting)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductLoader", "Product Loader", Function() New frmProductLoader)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductLoder_Medicine", "Product Loader For Medicine", Function() New frmProductLoder_Medicine)
+        AddFormMenuItem(mnuInventoryMgmt, "frmFileConvertor", "File Convertor", Function() New frmFileConvertor)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDuplicateProducts", "Find Duplicate Products", Function() New frmDuplicateProducts)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmBlockProducts", "Block Products", Function() New frmBlockProducts)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductInventoryLevelAndBlock", "Inventory Level Manual", Function() New frmProductInventoryLevelAndBlock)
+        AddFormMenuItem(mnuInventoryMgmt, "frmInventoryLevelTemplate", "Inventory Level Templates", Function() New frmInventoryLevelTemplate)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmProductAssemblyCreationDismantling", "Product Assembly Creation/Dismantling", Function() New frmProductAssemblyCreationDismantling)
+        AddFormMenuItem(mnuInventoryMgmt, "frmAutoAssemblyCreation", "Auto Assembly Creation", Function() New frmAutoAssemblyCreation)
+        AddMenuSeparator(mnuInventoryMgmt)
+        AddFormMenuItem(mnuInventoryMgmt, "frmUndefinedPrice", "Undefined Price", Function() New frmUndefinedPrice)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefShopPrices", "Defination of Shop based prices", Function() New frmDefShopPrices)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefCustomerPrices", "Customer's Types Based Product Prices", Function() New frmDefCustomerPrices)
+        AddFormMenuItem(mnuInventoryMgmt, "frmCutPieceDiscount", "Cut Piece Discount", Function() New frmCutPieceDiscount)
+        AddFormMenuItem(mnuInventoryMgmt, "frmDiscounts", "Discount", Function() New frmDiscounts)
+    End Sub
+
+End Class
