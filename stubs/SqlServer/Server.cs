@@ -383,18 +383,15 @@ public sealed class Session
         {
             var cc = new List<ResultColumn>
             {
-                new() { Name = "colid", Type = new SqlType("smallint") }, new() { Name = "name", Type = new SqlType("nvarchar", 128) },
-                new() { Name = "tds_collation_28", Type = new SqlType("varbinary", 5) }, new() { Name = "tds_collation_90", Type = new SqlType("varbinary", 5) },
-                new() { Name = "tds_collation_100", Type = new SqlType("varbinary", 5) }, new() { Name = "collation_28", Type = new SqlType("nvarchar", 128) },
-                new() { Name = "collation_90", Type = new SqlType("nvarchar", 128) }, new() { Name = "collation_100", Type = new SqlType("nvarchar", 128) },
+                new() { Name = "colid", Type = SqlType.Int }, new() { Name = "name", Type = new SqlType("nvarchar", 128) },
+                new() { Name = "tds_collation", Type = new SqlType("varbinary", 5) }, new() { Name = "collation", Type = new SqlType("nvarchar", 128) },
             };
             w.ColMetadata(cc);
-            short i = 1;
+            int i = 1;
             foreach (var c in tab.Columns)
             {
                 bool s = c.Type?.IsString ?? true;
-                w.Row(cc, new object[] { i++, c.Name, s ? Wire.Collation : null, s ? Wire.Collation : null, s ? Wire.Collation : null,
-                    s ? "SQL_Latin1_General_CP1_CI_AS" : null, s ? "SQL_Latin1_General_CP1_CI_AS" : null, s ? "SQL_Latin1_General_CP1_CI_AS" : null });
+                w.Row(cc, new object[] { i++, c.Name, s ? Wire.Collation : null, s ? "SQL_Latin1_General_CP1_CI_AS" : null });
             }
             w.Done(0xFF, TdsWriter.DoneMore | TdsWriter.DoneCount, 0xC1, tab.Columns.Count);
             w.U8(0x79); w.I32(0);
