@@ -32,7 +32,10 @@ namespace Utility {
 			Shop_User = 3,
 			Outlet_User = 3,
 			User = 3,
-			VendorUser = 3
+			VendorUser = 3,
+			AdminGroupType,
+			ShopUsersType,
+			NormalGroupType
 		}
 
 		// The same group types as EnumGroupType, under the names some screens use.
