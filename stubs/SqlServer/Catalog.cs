@@ -60,7 +60,7 @@ public sealed class Catalog
             if (loadedVersion == v) return;
             var objs = new Dictionary<string, CatTable>(StringComparer.OrdinalIgnoreCase);
             var spelled = new Dictionary<string, (string name, string type, bool ident)>(StringComparer.OrdinalIgnoreCase);
-            using (var cmd = new NpgsqlCommand("SELECT tbl, col, spelled, sqltype, ident FROM _tsql_columns", pg))
+            using (var cmd = new NpgsqlCommand("SELECT tbl, col, spelled, sqltype, ident FROM _tsql_columns ORDER BY tbl, ord", pg))
             using (var r = cmd.ExecuteReader())
                 while (r.Read()) spelled[r.GetString(0) + "." + r.GetString(1)] = (r.GetString(2), r.GetString(3), r.GetBoolean(4));
             var objSpell = new Dictionary<string, (string spelled, string kind, string def)>(StringComparer.OrdinalIgnoreCase);
@@ -87,7 +87,11 @@ public sealed class Catalog
                 }
             foreach (var kv in objSpell)
                 if (!objs.ContainsKey(kv.Key) && kv.Value.kind != "U" && kv.Value.kind != "V")
-                    objs[kv.Key] = new CatTable { Name = kv.Value.spelled, Kind = kv.Value.kind, Definition = kv.Value.def };
+                {
+                    var ft = objs[kv.Key] = new CatTable { Name = kv.Value.spelled, Kind = kv.Value.kind, Definition = kv.Value.def };
+                    foreach (var sp in spelled.Where(x => x.Key.StartsWith(kv.Key + ".", StringComparison.OrdinalIgnoreCase)))
+                        ft.Columns.Add(new CatColumn { Name = sp.Value.name, Type = Translator.ParseTypeText(sp.Value.type) });
+                }
                 else if (objs.TryGetValue(kv.Key, out var t2)) t2.Definition = kv.Value.def;
             objects = objs;
             loadedVersion = v;
@@ -113,7 +117,8 @@ public sealed class Catalog
 
     /// <summary>Side tables and helper functions, made once in each database.</summary>
     public const string SetupSql = @"
-CREATE TABLE IF NOT EXISTS _tsql_columns (tbl text, col text, spelled text, sqltype text, ident boolean DEFAULT false, PRIMARY KEY (tbl, col));
+CREATE TABLE IF NOT EXISTS _tsql_columns (tbl text, col text, spelled text, sqltype text, ident boolean DEFAULT false, ord int DEFAULT 0, PRIMARY KEY (tbl, col));
+ALTER TABLE _tsql_columns ADD COLUMN IF NOT EXISTS ord int DEFAULT 0;
 CREATE TABLE IF NOT EXISTS _tsql_objects (name text PRIMARY KEY, spelled text, kind text, definition text, created timestamp DEFAULT localtimestamp);
 CREATE OR REPLACE FUNCTION tsql_num(v text) RETURNS numeric LANGUAGE plpgsql IMMUTABLE AS $$
 BEGIN
@@ -228,6 +233,19 @@ BEGIN
     SELECT seqstart INTO v FROM pg_sequence WHERE seqrelid = s::regclass;
   END IF;
   RETURN v;
+END $$;
+CREATE OR REPLACE FUNCTION tsql_sync_identity(t text) RETURNS void LANGUAGE plpgsql AS $$
+DECLARE rel regclass; col text; s text; m bigint; lv bigint; called boolean;
+BEGIN
+  rel := to_regclass(quote_ident(t));
+  IF rel IS NULL THEN RETURN; END IF;
+  SELECT a.attname INTO col FROM pg_attribute a WHERE a.attrelid = rel AND a.attidentity <> '' LIMIT 1;
+  IF col IS NULL THEN RETURN; END IF;
+  s := pg_get_serial_sequence(rel::text, col);
+  EXECUTE format('SELECT max(%I) FROM %s', col, rel) INTO m;
+  IF m IS NULL THEN RETURN; END IF;
+  EXECUTE 'SELECT last_value, is_called FROM ' || s INTO lv, called;
+  IF NOT called OR lv < m THEN PERFORM setval(s, m, true); END IF;
 END $$;
 CREATE OR REPLACE FUNCTION tsql_lastval() RETURNS numeric LANGUAGE plpgsql AS $$
 BEGIN RETURN lastval(); EXCEPTION WHEN others THEN RETURN NULL; END $$;

@@ -368,15 +368,7 @@ public sealed class Engine : ITranslatorHost
     }
     (string key, CatTable t)? pendingTemp;
 
-    void SyncIdentity(string key)
-    {
-        NonQuery($@"DO $$ DECLARE s text; m bigint; BEGIN
-            SELECT pg_get_serial_sequence({Translator.Lit(Translator.Q(key))}, a.attname) INTO s FROM pg_attribute a WHERE a.attrelid = {Translator.Lit(Translator.Q(key))}::regclass AND a.attidentity <> '' LIMIT 1;
-            IF s IS NULL THEN RETURN; END IF;
-            EXECUTE format('SELECT max(%I) FROM %s', (SELECT a.attname FROM pg_attribute a WHERE a.attrelid = {Translator.Lit(Translator.Q(key))}::regclass AND a.attidentity <> '' LIMIT 1), {Translator.Lit(Translator.Q(key))}) INTO m;
-            IF m IS NOT NULL THEN PERFORM setval(s, GREATEST(m, (SELECT CASE WHEN is_called THEN last_value ELSE m END FROM pg_sequences WHERE schemaname || '.' || sequencename = s OR sequencename = s))); END IF;
-            END $$");
-    }
+    void SyncIdentity(string key) => NonQuery($"SELECT tsql_sync_identity({Translator.Lit(key)})");
 
     void Dbcc(DbccStatement d, string text)
     {
@@ -686,10 +678,9 @@ public sealed class Engine : ITranslatorHost
         StoreRoutine(fb, fb.ReturnType switch { ScalarFunctionReturnType => "FN", SelectFunctionReturnType => "IF", _ => "TF" }, text);
         var key = Translator.ObjKey(fb.Name);
         var fx = new FunctionWriter(this, Database, text);
-        foreach (var sql in fx.Write(fb, key))
-        {
-            NonQuery(sql);
-        }
+        var after = new List<string> { $"DELETE FROM _tsql_columns WHERE tbl = {Translator.Lit(key)}" };
+        foreach (var sql in fx.Write(fb, key, after)) NonQuery(sql);
+        foreach (var sql in after) NonQuery(sql);
         Catalog.Invalidate();
     }
 

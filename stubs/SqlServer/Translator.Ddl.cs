@@ -19,9 +19,10 @@ public sealed partial class Translator
             return;
         }
         cmd.After.Add($"DELETE FROM _tsql_columns WHERE tbl = {Lit(key)}");
+        int ord = 0;
         foreach (var c in cols)
             if (!string.IsNullOrEmpty(c.Name))
-                cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(c.Name.ToLowerInvariant())}, {Lit(c.Name)}, {Lit((c.Type ?? SqlType.NVarChar()).ToString())}, {(c.Identity ? "true" : "false")}) ON CONFLICT (tbl, col) DO UPDATE SET spelled = EXCLUDED.spelled, sqltype = EXCLUDED.sqltype, ident = EXCLUDED.ident");
+                cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(c.Name.ToLowerInvariant())}, {Lit(c.Name)}, {Lit((c.Type ?? SqlType.NVarChar()).ToString())}, {(c.Identity ? "true" : "false")}, {++ord}) ON CONFLICT (tbl, col) DO UPDATE SET spelled = EXCLUDED.spelled, sqltype = EXCLUDED.sqltype, ident = EXCLUDED.ident");
         cmd.After.Add($"INSERT INTO _tsql_objects (name, spelled, kind, definition) VALUES ({Lit(key)}, {Lit(spelled ?? key)}, {Lit(kind)}, {(def == null ? "NULL" : Lit(def))}) ON CONFLICT (name) DO UPDATE SET spelled = EXCLUDED.spelled, kind = EXCLUDED.kind, definition = EXCLUDED.definition");
     }
 
@@ -118,7 +119,7 @@ public sealed partial class Translator
                     parts.Add("ALTER COLUMN " + Q(k.Column.Value) + " SET DEFAULT " + DefaultExpr(k.Expression, host.Lookup(key)?.Find(k.Column.Value)?.Type));
                 cmd.Sql = parts.Count == 0 ? "SELECT 1" : "ALTER TABLE " + Q(key) + " " + string.Join(", ", parts);
                 foreach (var c in cols)
-                    cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(c.Name.ToLowerInvariant())}, {Lit(c.Name)}, {Lit(c.Type.ToString())}, {(c.Identity ? "true" : "false")}) ON CONFLICT (tbl, col) DO UPDATE SET spelled = EXCLUDED.spelled, sqltype = EXCLUDED.sqltype");
+                    cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(c.Name.ToLowerInvariant())}, {Lit(c.Name)}, {Lit(c.Type.ToString())}, {(c.Identity ? "true" : "false")}, 999) ON CONFLICT (tbl, col) DO UPDATE SET spelled = EXCLUDED.spelled, sqltype = EXCLUDED.sqltype");
                 return;
             }
             case AlterTableAlterColumnStatement ac:
@@ -136,7 +137,7 @@ public sealed partial class Translator
                     // NOT NULL / NULL given with the type
                 }
                 cmd.Sql = sb.ToString();
-                cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(ac.ColumnIdentifier.Value.ToLowerInvariant())}, {Lit(ac.ColumnIdentifier.Value)}, {Lit(t.ToString())}, false) ON CONFLICT (tbl, col) DO UPDATE SET sqltype = EXCLUDED.sqltype");
+                cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(ac.ColumnIdentifier.Value.ToLowerInvariant())}, {Lit(ac.ColumnIdentifier.Value)}, {Lit(t.ToString())}, false, 999) ON CONFLICT (tbl, col) DO UPDATE SET sqltype = EXCLUDED.sqltype");
                 return;
             }
             case AlterTableDropTableElementStatement ad:

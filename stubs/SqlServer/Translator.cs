@@ -526,6 +526,18 @@ public sealed partial class Translator
                 return "(" + q.Sql + ") AS " + Q(alias) + (d.Columns.Count > 0 ? "(" + string.Join(", ", d.Columns.Select(c => Q(c.Value))) + ")" : "");
             }
             case PivotedTableReference pv: return Pivot(pv, s);
+            case InlineDerivedTable idt:
+            {
+                string alias = idt.Alias?.Value ?? "_v" + s.Sources.Count;
+                var rows = idt.RowValues.Select(r => r.ColumnValues.Select(v => E(v, s)).ToList()).ToList();
+                var names = idt.Columns.Select(c => c.Value).ToList();
+                var cols = new List<CatColumn>();
+                for (int i = 0; i < names.Count; i++)
+                    cols.Add(new CatColumn { Name = names[i], Type = Unify(rows.Select(r => i < r.Count ? r[i].Type : null)) });
+                string vals = string.Join(", ", rows.Select(r => "(" + string.Join(", ", r.Select((x, i) => i < cols.Count && cols[i].Type != null ? Cast(x, cols[i].Type) : x.Sql)) + ")"));
+                s.Sources.Add(new Src { Alias = alias, Cols = cols, PgAlias = Q(alias) });
+                return "(VALUES " + vals + ") AS " + Q(alias) + "(" + string.Join(", ", names.Select(Q)) + ")";
+            }
             case SchemaObjectFunctionTableReference f:
             {
                 string key = ObjKey(f.SchemaObject);
@@ -769,10 +781,13 @@ public sealed partial class Translator
 
     static SqlType StrType(Ex a) => a.Type != null && a.Type.IsString ? a.Type : new SqlType("varchar", 8000);
 
+    public bool PlVars; // variables are PL/pgSQL names (function bodies), not $n parameters
+
     Ex Var(string name)
     {
         var t = host.VarType(name);
         if (t == null) throw new TsqlError(137, $"Must declare the scalar variable \"{name}\".", 15);
+        if (PlVars) return new Ex(Q(name), t);
         string key = name.ToLowerInvariant();
         int i = cmd.Params.IndexOf(key);
         if (i < 0) { cmd.Params.Add(key); i = cmd.Params.Count - 1; }
