@@ -1890,6 +1890,9 @@ namespace Utility {
 		/// </remarks>
 
 		public class SymmetricEncryption {
+			// The key the program encrypts its stored settings with.
+			public const string mconEncryptionKey = "f";
+
 			public static string Encrypt(string strData, string strKey) {
 				try {
 					Encryption.Symmetric objSymmetricEncryption = new Encryption.Symmetric(Encryption.Symmetric.Provider.Rijndael, true);

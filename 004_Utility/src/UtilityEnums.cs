@@ -112,6 +112,13 @@ namespace Utility {
 			Accural = 2
 		}
 
+		// tblShopMessages.message_status: 0 unread, 1 read; All asks for both.
+		public enum EnumShopMessageStatus {
+			UnRead = 0,
+			Read = 1,
+			All = 2
+		}
+
 		// Settings of tblRCMSConfiguration read through HashtableConfigurationFieldsInt.
 		public enum EnumSystemConfigurationFieldsInt {
 			CardFeeLevel
