@@ -1380,7 +1380,8 @@ CREATE TABLE [dbo].[tblProductionInventory] (
     [product_batch_no] nvarchar(100) NULL,
     [Purchase_Unit] nvarchar(250) NULL,
     [Tax_At_Retail_Price] bit NULL,
-    [Sale_Tax] decimal(18,2) NULL
+    [Sale_Tax] decimal(18,2) NULL,
+    [Total_Expanse_PerUnit] decimal(18,2) NULL
 )
 GO
 
