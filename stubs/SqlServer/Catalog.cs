@@ -189,7 +189,7 @@ CREATE OR REPLACE FUNCTION tsql_datediff(part text, a timestamp, b timestamp) RE
     WHEN 'hour' THEN (extract(epoch from date_trunc('hour', b) - date_trunc('hour', a)) / 3600)::int
     WHEN 'minute' THEN (extract(epoch from date_trunc('minute', b) - date_trunc('minute', a)) / 60)::int
     WHEN 'second' THEN (extract(epoch from date_trunc('second', b) - date_trunc('second', a)))::int
-    ELSE (extract(epoch from b - a) * 1000)::int END $$;
+    ELSE least(greatest(extract(epoch from b - a) * 1000, -2147483648), 2147483647)::int END $$;
 CREATE OR REPLACE FUNCTION tsql_dateadd(part text, n numeric, d timestamp) RETURNS timestamp LANGUAGE sql IMMUTABLE AS $$
   SELECT CASE lower(part)
     WHEN 'year' THEN d + make_interval(years => trunc(n)::int)
@@ -207,7 +207,7 @@ CREATE OR REPLACE FUNCTION tsql_datepart(part text, d timestamp) RETURNS integer
     WHEN 'dayofyear' THEN extract(doy from d)::int
     WHEN 'week' THEN ((extract(doy from d)::int + extract(dow from date_trunc('year', d))::int - 1) / 7) + 1
     WHEN 'millisecond' THEN (extract(milliseconds from d)::int % 1000)
-    ELSE extract(epoch from '0001-01-01'::timestamp)::int * 0 + (CASE lower(part) WHEN 'year' THEN extract(year from d) WHEN 'quarter' THEN extract(quarter from d)
+    ELSE (CASE lower(part) WHEN 'year' THEN extract(year from d) WHEN 'quarter' THEN extract(quarter from d)
       WHEN 'month' THEN extract(month from d) WHEN 'day' THEN extract(day from d) WHEN 'hour' THEN extract(hour from d)
       WHEN 'minute' THEN extract(minute from d) WHEN 'second' THEN floor(extract(second from d)) END)::int END $$;
 CREATE OR REPLACE FUNCTION tsql_datename(part text, d timestamp) RETURNS text LANGUAGE sql IMMUTABLE AS $$
@@ -261,17 +261,18 @@ CREATE OR REPLACE FUNCTION tsql_patindex(p text, s text) RETURNS integer LANGUAG
   SELECT coalesce((SELECT min(i) FROM generate_series(1, length(s)) i WHERE substr(s, i) ILIKE substr(p, 2)), 0) $$;
 CREATE OR REPLACE VIEW sysobjects AS
   SELECT coalesce(o.spelled, c.relname::text) AS name, c.oid::int AS id,
-         CASE c.relkind WHEN 'v' THEN 'V ' WHEN 'S' THEN 'SO' ELSE 'U ' END::varchar(2) AS xtype,
-         CASE c.relkind WHEN 'v' THEN 'V ' ELSE 'U ' END::varchar(2) AS type, 1 AS uid, c.oid::int AS parent_obj, localtimestamp AS crdate
+         CASE c.relkind WHEN 'v' THEN 'V' WHEN 'S' THEN 'SO' ELSE 'U' END::varchar(2) AS xtype,
+         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::varchar(2) AS type, 1 AS uid, c.oid::int AS parent_obj, localtimestamp AS crdate
   FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace LEFT JOIN _tsql_objects o ON o.name = c.relname
-  WHERE n.nspname = 'public' AND c.relkind IN ('r','v') AND c.relname NOT LIKE '\_tsql\_%'
+  WHERE (n.nspname = 'public' OR c.relnamespace = pg_my_temp_schema()) AND c.relkind IN ('r','v') AND c.relname NOT LIKE '\_tsql\_%'
   UNION ALL
-  SELECT o.spelled, (hashtext(o.name) & 2147483647)::int, (CASE o.kind WHEN 'P' THEN 'P ' ELSE rpad(o.kind, 2) END)::varchar(2),
-         (CASE o.kind WHEN 'P' THEN 'P ' ELSE rpad(o.kind, 2) END)::varchar(2), 1, 0, o.created
+  SELECT o.spelled, (hashtext(o.name) & 2147483647)::int, o.kind::varchar(2), o.kind::varchar(2), 1, 0, o.created
   FROM _tsql_objects o WHERE o.kind NOT IN ('U', 'V');
 CREATE OR REPLACE VIEW ""sys.objects"" AS
   SELECT name, id AS object_id, xtype AS type, CASE btrim(xtype) WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' WHEN 'P' THEN 'SQL_STORED_PROCEDURE' ELSE 'SQL_SCALAR_FUNCTION' END AS type_desc,
          1 AS schema_id, crdate AS create_date, crdate AS modify_date FROM sysobjects;
+CREATE OR REPLACE VIEW ""sys.views"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date FROM ""sys.objects"" WHERE btrim(type) = 'V';
+CREATE OR REPLACE VIEW ""sys.procedures"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date FROM ""sys.objects"" WHERE btrim(type) = 'P';
 CREATE OR REPLACE VIEW ""sys.tables"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date FROM ""sys.objects"" WHERE btrim(type) = 'U';
 CREATE OR REPLACE VIEW syscolumns AS
   SELECT coalesce(s.spelled, a.attname::text) AS name, c.oid::int AS id, a.attnum::int AS colid, a.attnum::int AS colorder, coalesce(s.sqltype, format_type(a.atttypid, a.atttypmod)) AS typename

@@ -562,9 +562,36 @@ public sealed class Engine : ITranslatorHost
         if (pendingTemp != null) { temps[pendingTemp.Value.key] = pendingTemp.Value.t; pendingTemp = null; }
     }
 
+    void RunQuirky(PgCmd c)
+    {
+        var q = c.Quirky;
+        var ids = new List<string>();
+        using (var cmd = MakeCommand($"SELECT ctid::text FROM {q.Rel}{(q.Where != null ? " WHERE " + q.Where : "")} ORDER BY ctid", c.Params))
+        using (var r = cmd.ExecuteReader())
+            while (r.Read()) ids.Add(r.GetString(0));
+        foreach (var id in ids)
+        {
+            var colVals = new List<(string col, SqlType type, object value)>();
+            foreach (var st in q.Steps)
+            {
+                object v;
+                using (var cmd = MakeCommand($"SELECT {st.sql} FROM {q.Rel} WHERE ctid = '{id}'::tid", c.Params))
+                    v = cmd.ExecuteScalar() ?? DBNull.Value;
+                if (st.var != null) { var fv = FindVar(st.var); if (fv != null) fv.Value = ToVarValue(v, fv.Type); }
+                else colVals.Add((st.col, st.type, v));
+            }
+            if (colVals.Count == 0) continue;
+            using var up = new NpgsqlCommand($"UPDATE {q.Rel} SET {string.Join(", ", colVals.Select((cv, i) => Translator.Q(cv.col) + " = $" + (i + 1)))} WHERE ctid = '{id}'::tid", Pg);
+            foreach (var cv in colVals) up.Parameters.Add(ToPgParam(cv.type ?? SqlType.NVarChar(), cv.type != null ? ToVarValue(cv.value, cv.type) : cv.value));
+            up.ExecuteNonQuery();
+        }
+        globals["@@rowcount"].Value = ids.Count;
+        W.Done(DoneToken, TdsWriter.DoneMore | (NoCount ? 0 : TdsWriter.DoneCount), 0xC5, ids.Count);
+    }
+
     void RunCmdInner(PgCmd c)
     {
-        pendingTempCheck();
+        if (c.Quirky != null) { RunQuirky(c); return; }
         using var cmd = MakeCommand(c.Sql, c.Params);
         using var r = cmd.ExecuteReader();
         if (r.FieldCount == 0)

@@ -36,7 +36,7 @@ public sealed partial class Translator
     {
         var t = c.DataType != null ? TypeOf(c.DataType) : SqlType.NVarChar();
         col = new CatColumn { Name = c.ColumnIdentifier.Value, Type = t, Identity = c.IdentityOptions != null };
-        var sb = new StringBuilder(Q(c.ColumnIdentifier.Value) + " " + t.PgType);
+        var sb = new StringBuilder(Q(c.ColumnIdentifier.Value) + " " + (c.IdentityOptions != null && !t.IsInteger ? "bigint" : t.PgType));
         if (c.ComputedColumnExpression != null)
         {
             var x = E(c.ComputedColumnExpression, new Scope(null));

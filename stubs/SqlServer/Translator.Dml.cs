@@ -148,6 +148,23 @@ public sealed partial class Translator
                     return new Ex($"(SELECT c.oid::int FROM pg_class c WHERE c.relname = {n2} AND (c.relnamespace = 'public'::regnamespace OR c.relnamespace = pg_my_temp_schema()) " +
                                   $"UNION ALL SELECT (hashtext(o.name) & 2147483647)::int FROM _tsql_objects o WHERE o.name = {n2} AND o.kind NOT IN ('U','V') LIMIT 1)", SqlType.Int);
                 }
+                case "objectproperty":
+                {
+                    var id = A(0); var prop = A(1);
+                    string k = (prop.StrLit ?? "").ToLowerInvariant() switch
+                    {
+                        "isusertable" or "istable" => "'U'", "isview" => "'V'", "isprocedure" => "'P'",
+                        "isscalarfunction" => "'FN'", "istablefunction" => "'IF','TF'", "istrigger" => "'TR'", _ => "''"
+                    };
+                    return new Ex($"(SELECT CASE WHEN btrim(o.xtype) IN ({k}) THEN 1 ELSE 0 END FROM sysobjects o WHERE o.id = {id.Sql} LIMIT 1)", SqlType.Int);
+                }
+                case "columnproperty":
+                {
+                    var id = A(0); var col = A(1); var prop = A(2);
+                    if ((prop.StrLit ?? "").Equals("IsIdentity", StringComparison.OrdinalIgnoreCase))
+                        return new Ex($"(SELECT CASE WHEN a.attidentity <> '' THEN 1 ELSE 0 END FROM pg_attribute a WHERE a.attrelid = ({id.Sql})::oid AND a.attname = lower({Str(col)}) LIMIT 1)", SqlType.Int);
+                    return new Ex("NULL::integer", SqlType.Int);
+                }
                 case "object_name": return new Ex($"(SELECT name FROM sysobjects WHERE id = {A(0).Sql} LIMIT 1)", new SqlType("nvarchar", 128));
                 case "db_name": return new Ex(Lit(Database), new SqlType("nvarchar", 128));
                 case "db_id": return new Ex("(SELECT oid::int FROM pg_database WHERE datname = current_database())", new SqlType("smallint"));
@@ -329,6 +346,35 @@ public sealed partial class Translator
         }
         else scope.Sources.Add(new Src { Alias = targetName, Cols = tab?.Columns, PgAlias = Q(targetName) });
         var sets = new List<string>();
+        if (u.SetClauses.OfType<AssignmentSetClause>().Any(a => a.Variable != null))
+        {
+            if (u.FromClause != null) throw new TsqlError(102, "UPDATE with variable assignment and FROM is not handled");
+            var qu = new QuirkyUpdate { Rel = rel };
+            foreach (var a in u.SetClauses.OfType<AssignmentSetClause>())
+            {
+                var e = E(a.NewValue, scope);
+                if (a.Variable != null)
+                {
+                    var vt = host.VarType(a.Variable.Name);
+                    qu.Steps.Add((a.Variable.Name, null, vt != null ? Cast(e, vt) : e.Sql, vt));
+                    if (a.Column != null)
+                    {
+                        var col = setTab?.Find(a.Column.MultiPartIdentifier.Identifiers[^1].Value);
+                        qu.Steps.Add((null, a.Column.MultiPartIdentifier.Identifiers[^1].Value, Var(a.Variable.Name).Sql, col?.Type ?? vt));
+                    }
+                }
+                else
+                {
+                    string cn = a.Column.MultiPartIdentifier.Identifiers[^1].Value;
+                    var col = setTab?.Find(cn);
+                    qu.Steps.Add((null, cn, col?.Type != null ? AssignConv(e, col.Type) : e.Sql, col?.Type));
+                }
+            }
+            if (u.WhereClause != null) qu.Where = B(u.WhereClause.SearchCondition, scope);
+            cmd.Quirky = qu;
+            cmd.Sql = "SELECT 1";
+            return;
+        }
         foreach (var sc in u.SetClauses)
         {
             if (sc is AssignmentSetClause a && a.Column != null)

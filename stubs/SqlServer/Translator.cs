@@ -50,6 +50,15 @@ public sealed class PgCmd
     public string IdentityTable;         // insert that names the identity column: sequence moves past it
     public List<string> After = new();   // follow-up commands (catalog side table rows)
     public List<string> Before = new();  // commands run first (drop before re-create)
+    public QuirkyUpdate Quirky;          // UPDATE ... SET @v = ..., col = @v: run row by row
+
+}
+
+/// <summary>An UPDATE that assigns variables row by row (running totals), in the table's row order.</summary>
+public sealed class QuirkyUpdate
+{
+    public string Rel, Where;
+    public List<(string var, string col, string sql, SqlType type)> Steps = new();
 }
 
 public interface ITranslatorHost
