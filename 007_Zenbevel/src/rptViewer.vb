@@ -10,7 +10,8 @@ Imports Utility.Utility
 ''' file under gstrReportPath), the values of the report's parameters, "PrintRights" and
 ''' "ExportRights", and "DataTable" when the rows come in gReportDataTable. A second Hashtable may
 ''' carry the view options ("Print Option", "Left Margin", "Right Margin", "Top Margin"), and a
-''' ReportViewCriteria entry the record selection. The window takes these entries out of the
+''' ReportViewCriteria entry the record selection and a ReportParameterFields Hashtable further
+''' parameter values. The window takes these entries out of the
 ''' table when it loads, so the next job can add its own under the same keys.
 ''' </summary>
 Public Class rptViewer
@@ -23,6 +24,7 @@ Public Class rptViewer
 
     Private mobjHashTableParamter As Hashtable
     Private mobjReportViewOption As Hashtable
+    Private mobjParameterFields As Hashtable
     Private mstrCriteriaList As String
     Private mobjReportDocument As ReportDocument
 
@@ -76,9 +78,13 @@ Public Class rptViewer
         Dim lstKeys As New List(Of Object)
         Dim objOptionKey As Object = Nothing
         Dim objCriteriaKey As Object = Nothing
+        Dim objFieldsKey As Object = Nothing
 
         For Each objEntry As DictionaryEntry In gObjMyAppHashTable
-            If TypeOf objEntry.Value Is Hashtable AndAlso Not objEntry.Value Is gObjMyAppHashTable Then
+            If TypeOf objEntry.Value Is Hashtable AndAlso objEntry.Key.ToString() = EnumHashTableKeyConstants.ReportParameterFields.ToString() Then
+                mobjParameterFields = CType(objEntry.Value, Hashtable)
+                objFieldsKey = objEntry.Key
+            ElseIf TypeOf objEntry.Value Is Hashtable AndAlso Not objEntry.Value Is gObjMyAppHashTable Then
                 Dim hshEntry As Hashtable = CType(objEntry.Value, Hashtable)
                 If hshEntry.ContainsKey("ReportPath") Then
                     lstRequests.Add(hshEntry)
@@ -98,15 +104,18 @@ Public Class rptViewer
             End If
         Next
 
-        ' Options and criteria belong to a request; without one they stay for whoever left them.
+        ' Options, criteria and parameter fields belong to a request; without one they stay for
+        ' whoever left them.
         If lstRequests.Count > 0 Then
             If objOptionKey IsNot Nothing Then lstKeys.Add(objOptionKey)
+            If objFieldsKey IsNot Nothing Then lstKeys.Add(objFieldsKey)
             If objCriteriaKey IsNot Nothing Then lstKeys.Add(objCriteriaKey)
             For Each objKey As Object In lstKeys
                 gObjMyAppHashTable.Remove(objKey)
             Next
         Else
             mobjReportViewOption = Nothing
+            mobjParameterFields = Nothing
             mstrCriteriaList = Nothing
         End If
         Return lstRequests
@@ -149,6 +158,12 @@ Public Class rptViewer
                 mobjReportDocument.SetParameterValue(strParamName, mobjHashTableParamter.Item(objKey))
             End If
         Next
+
+        If mobjParameterFields IsNot Nothing Then
+            For Each objKey As Object In mobjParameterFields.Keys
+                mobjReportDocument.SetParameterValue(objKey.ToString(), mobjParameterFields.Item(objKey))
+            Next
+        End If
 
         ' Company information for the report header subreport. An empty address setting shows the
         ' address.
