@@ -460,19 +460,29 @@ Public Class MDIParent1
 
     ''' <summary>
     ''' Shows frmScreenLock until a user allowed for this session unlocks it, then applies that
-    ''' user's rights.
+    ''' user's rights. frmScreenLock shows itself from its constructor, and under Mono a form that
+    ''' was shown before does not end ShowDialog when it closes itself; so the window waits for
+    ''' the lock form to close with this window disabled instead.
     ''' </summary>
     Private Sub LockScreen()
         Try
             Dim frmLock As New frmScreenLock
             frmLock.ShowInTaskbar = False
-            frmLock.Visible = False
-            frmLock.ShowDialog()
+            Me.Enabled = False
+            frmLock.Show()
+            frmLock.Activate()
+            Do While Not frmLock.IsDisposed AndAlso frmLock.Visible
+                Application.DoEvents()
+                System.Threading.Thread.Sleep(20)
+            Loop
             frmLock.Dispose()
+            Me.Enabled = True
             ApplyMenuRights()
             SetProductInformation()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
+        Finally
+            Me.Enabled = True
         End Try
     End Sub
 
