@@ -312,11 +312,11 @@ Public Class MDIParent1
 
     ''' <summary>
     ''' The rights check the screens make before opening another screen (frmDefProduct,
-    ''' uiCtrlAddSupplier): CanUserViewThisForm with the screen's Name.
+    ''' uiCtrlAddSupplier): CanUserViewThisForm with the screen's Name, here without its message.
     ''' </summary>
     Private Function HasFormRight(ByVal strFormName As String) As Boolean
         Try
-            Return CanUserViewThisForm(strFormName, True)
+            Return CanUserViewThisForm(strFormName, False)
         Catch ex As Exception
             Return False
         End Try
