@@ -133,16 +133,6 @@ Public Class MDIParent1
         Return objItem
     End Function
 
-    ''' <summary>
-    ''' Adds a submenu for a set of items of one group.
-    ''' </summary>
-    Private Function AddSubMenu(ByVal objMenu As ToolStripMenuItem, ByVal strName As String, ByVal strText As String) As ToolStripMenuItem
-        Dim objItem As New ToolStripMenuItem(strText)
-        objItem.Name = strName
-        objMenu.DropDownItems.Add(objItem)
-        Return objItem
-    End Function
-
     Private Sub AddMenuSeparator(ByVal objMenu As ToolStripMenuItem)
         objMenu.DropDownItems.Add(New ToolStripSeparator)
     End Sub
@@ -377,7 +367,7 @@ Public Class MDIParent1
         Finally
             mblnFillingShops = False
         End Try
-        lblShopCaption.Visible = ddlShop.Visible
+        lblShopCaption.Available = ddlShop.Available
     End Sub
 
     ''' <summary>
@@ -397,7 +387,7 @@ Public Class MDIParent1
     End Sub
 
     Private Sub ddlShop_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ddlShop.VisibleChanged
-        lblShopCaption.Visible = ddlShop.Visible
+        lblShopCaption.Available = ddlShop.Available
     End Sub
 
 #End Region
@@ -476,7 +466,6 @@ Public Class MDIParent1
                 System.Threading.Thread.Sleep(20)
             Loop
             frmLock.Dispose()
-            Me.Enabled = True
             ApplyMenuRights()
             SetProductInformation()
         Catch ex As Exception
