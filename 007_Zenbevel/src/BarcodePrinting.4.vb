@@ -22,7 +22,7 @@ Partial Public Class BarcodePrinting
             ' bpColumn 3, records 1 to 3 go into the first format, 4 to 6 into the second, and so
             ' on.
             loadstring = "SELECT * FROM TmpLabels ORDER BY pk_id"
-            Dim obj As New DAO.DALReports
+            Dim obj As New DAL.DALReports
             dt = obj.GetDataTable(loadstring)
             Dim dv As DataView
             ' With no queued records the builder stays Nothing, and the check after the loop skips
@@ -31,7 +31,7 @@ Partial Public Class BarcodePrinting
                 ' The field settings are read once here. Each label then filters this same table
                 ' per field instead of querying again.
                 loadstring = "SELECT * from tblBarcodePrinterTemplateDetail WHERE bpID=" & dr("bpID")
-                Dim objt As New DAO.DALReports
+                Dim objt As New DAL.DALReports
                 Dim dtDetail As DataTable = objt.GetDataTable(loadstring)
 
                 ' The builder is created only when records exist, and the Nothing test after the

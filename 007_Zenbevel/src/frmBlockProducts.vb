@@ -655,17 +655,17 @@ Public Class frmBlockProducts
             ' Switching to single selection leaves only the looked-up product selected.
             ' Multi-select is restored afterwards so the user can add more entries by hand. The
             ' same pattern follows for size and colour.
-            lstCodes.ListItem.SelectionMode = SelectionMode.One
+            lstCodes.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             lstCodes.ListItem.SelectedValue = sender.ProductID
-            lstCodes.ListItem.SelectionMode = SelectionMode.MultiExtended
+            lstCodes.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
 
-            lstSizes.ListItem.SelectionMode = SelectionMode.One
+            lstSizes.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             lstSizes.ListItem.SelectedValue = sender.SizeID
-            lstSizes.ListItem.SelectionMode = SelectionMode.MultiExtended
+            lstSizes.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
 
-            lstCombinitions.ListItem.SelectionMode = SelectionMode.One
+            lstCombinitions.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             lstCombinitions.ListItem.SelectedValue = sender.CombinitionID
-            lstCombinitions.ListItem.SelectionMode = SelectionMode.MultiExtended
+            lstCombinitions.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

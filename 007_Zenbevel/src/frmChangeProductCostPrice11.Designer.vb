@@ -35,13 +35,13 @@ Partial Class frmChangeProductCostPrice11
         Me.lblValue = New System.Windows.Forms.Label()
         Me.lblAction = New System.Windows.Forms.Label()
         Me.grdAllRecords = New Janus.Windows.GridEX.GridEX()
-        Me.UiCtrlGridBar1 = New Global.uiCtrlGridBar()
+        Me.UiCtrlGridBar1 = New Global.Zenbevel.uiCtrlGridBar()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.lstProducts = New Global.uiListControl()
-        Me.lstLineItems = New Global.uiListControl()
+        Me.lstProducts = New Global.Zenbevel.uiListControl()
+        Me.lstLineItems = New Global.Zenbevel.uiListControl()
         Me.btnGenerateReport = New System.Windows.Forms.Button()
         Me.chkShowProductDetails = New System.Windows.Forms.CheckBox()
-        Me.UiCtrlProductCode1 = New Global.uiCtrlProductCode()
+        Me.UiCtrlProductCode1 = New Global.Zenbevel.uiCtrlProductCode()
         Me.lblSelectProduct = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.btnExit = New System.Windows.Forms.Button()
@@ -467,8 +467,8 @@ Partial Class frmChangeProductCostPrice11
     Friend WithEvents btnLast As System.Windows.Forms.Button
     Friend WithEvents btnSave As System.Windows.Forms.Button
     Friend WithEvents btnNew As System.Windows.Forms.Button
-    Friend WithEvents lstProducts As Global.uiListControl
-    Friend WithEvents lstLineItems As Global.uiListControl
+    Friend WithEvents lstProducts As Global.Zenbevel.uiListControl
+    Friend WithEvents lstLineItems As Global.Zenbevel.uiListControl
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents btnGeneratePrice As System.Windows.Forms.Button
     Friend WithEvents txtValue As System.Windows.Forms.TextBox

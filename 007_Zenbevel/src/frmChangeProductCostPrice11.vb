@@ -170,7 +170,7 @@ Public Class frmChangeProductCostPrice11
             Throw ex
         End Try
     End Sub
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
 
         Return False
     End Function
@@ -205,7 +205,7 @@ Public Class frmChangeProductCostPrice11
     ''' reaches zero or goes below is never saved. Each item carries its own activity log for the
     ''' current shop and user.
     ''' </summary>
-    Public Sub FillModel(Optional ByVal Condition As String = "")
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         Try
             lstProductItems = New List(Of ProductItem)
             For Each Row As GridEXRow In grdAllRecords.GetRows
@@ -253,18 +253,18 @@ Public Class frmChangeProductCostPrice11
             Throw ex
         End Try
     End Sub
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         Return False
     End Function
 
-    Public Sub SetButtonImages()
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
     ''' <summary>
     ''' Checking the box here fires CheckedChanged. That handler returns early because the grid is
     ''' still empty at load.
     ''' </summary>
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             chkShowProductDetails.Checked = GetSystemConfigurationValue("Product_Detail")
 
@@ -296,7 +296,7 @@ Public Class frmChangeProductCostPrice11
             Throw ex
         End Try
     End Sub
-    Public Function Update(Optional ByVal Condition As String = "") As Boolean
+    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
         Try
             If IsValidate(EnumDataMode.Edit) = False Then
                 Exit Function
@@ -568,9 +568,9 @@ Public Class frmChangeProductCostPrice11
 
             ' Selection is switched to single while SelectedValue is assigned, so only the
             ' looked-up product is picked, then multi-select is restored.
-            lstProducts.ListItem.SelectionMode = SelectionMode.One
+            lstProducts.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             lstProducts.ListItem.SelectedValue = UiCtrlProductCode1.ProductID
-            lstProducts.ListItem.SelectionMode = SelectionMode.MultiSimple
+            lstProducts.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

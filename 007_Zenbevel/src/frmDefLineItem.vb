@@ -315,7 +315,7 @@ Public Class frmDefLineItem
                 Dim dtPOS As New DataTable
                 ' Every POS starts unticked. Callers reload this list before ticking a record's
                 ' terminals, so ticks never carry over from the previous row.
-                dtPOS = New DALReports().GetDataTable("Select computer_id,computer_name as [POS Name], Convert(bit, 0) as [Select POS] from dbo.tblComputerList Where computer_type = 'POS' ", Nothing, CommandType.Text)
+                dtPOS = New DAL.DALReports().GetDataTable("Select computer_id,computer_name as [POS Name], Convert(bit, 0) as [Select POS] from dbo.tblComputerList Where computer_type = 'POS' ", Nothing, CommandType.Text)
                 grdPOSbasedlineitems.DataSource = dtPOS
                 grdPOSbasedlineitems.RetrieveStructure()
                 ApplyGridSettings("grdPOSbasedlineitems")
@@ -447,7 +447,7 @@ Public Class frmDefLineItem
 
     End Sub
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             Dim strUseGL As String
             strUseGL = SymmetricEncryption.Decrypt(GetSystemConfigurationValue("integrated_with_gl"), "f")

@@ -66,6 +66,53 @@ Partial Public Class frmDefProduct
         End Try
     End Sub
 
+    ''' <summary>
+    ''' F1 opens the pick list of the combo's attribute, as for ddlProductVariable5, and F2 its
+    ''' quick-add button. The line item's lists are narrowed to the selected line item and sub
+    ''' categories to the selected category.
+    ''' </summary>
+    Private Sub ddlProductGroup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ddlProductGroup.KeyDown, ddlProductVariable1.KeyDown, ddlProductVariable2.KeyDown, ddlProductVariable3.KeyDown, ddlProductVariable4.KeyDown, ddlSubCategory.KeyDown
+        Try
+            Dim ddlCombo As ComboBox = CType(sender, ComboBox)
+            Dim intProdCombo As PC
+            Dim btnAdd As Button
+            If ddlCombo Is ddlProductGroup Then
+                intProdCombo = PC.ProductGroup
+                btnAdd = btnAddProdGroup
+            ElseIf ddlCombo Is ddlProductVariable1 Then
+                intProdCombo = PC.ProductVariable1
+                btnAdd = btnAddProdVar1
+            ElseIf ddlCombo Is ddlProductVariable2 Then
+                intProdCombo = PC.ProductVariable2
+                btnAdd = btnAddProdVar2
+            ElseIf ddlCombo Is ddlProductVariable3 Then
+                intProdCombo = PC.ProductVariable3
+                btnAdd = btnAddProdVar3
+            ElseIf ddlCombo Is ddlProductVariable4 Then
+                intProdCombo = PC.ProductVariable4
+                btnAdd = btnAddProdVar4
+            Else
+                intProdCombo = PC.SubCategory
+                btnAdd = btnAddSubCategory
+            End If
+
+            If e.KeyValue = Keys.F1 Then
+                Dim frmProdCombo As New frmProductCombosHelp
+                frmProdCombo.FilterByID = CInt(ddlLineItem.SelectedValue)
+                frmProdCombo.CategoryID = CInt(ddlCategory.SelectedValue)
+                frmProdCombo.ProdCombo = intProdCombo
+                frmProdCombo.ShowDialog()
+                If Not IsNothing(frmProdCombo.Tag) Then
+                    ddlCombo.SelectedValue = CType(frmProdCombo.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text
+                End If
+            ElseIf e.KeyValue = Keys.F2 Then
+                AddConfigValue(btnAdd, Nothing)
+            End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
     Private Sub txtSalesTax_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAvgCost.LostFocus, txtQty.LostFocus, txtPrice.LostFocus, txtVAT.LostFocus, txtPurConFactor.LostFocus, txtMaximum.LostFocus, txtMinimum.LostFocus, txtOptimal.LostFocus, txtSalesTax.LostFocus
         Try
             Dim txtBox As TextBox = sender
@@ -163,6 +210,15 @@ Partial Public Class frmDefProduct
         End If
     End Sub
 
+    ''' <summary>
+    ''' Amounts and quantities take one decimal point; the label count and the copies are whole
+    ''' numbers.
+    ''' </summary>
+    Private Sub txtPrice_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAvgCost.KeyPress, txtMaximum.KeyPress, txtMinimum.KeyPress, txtNoOfCopies.KeyPress, txtNoOfLabels.KeyPress, txtOptimal.KeyPress, txtPrice.KeyPress, txtProductPrice.KeyPress, txtQty.KeyPress, txtSalesTax.KeyPress, txtVAT.KeyPress
+        Dim txt As TextBox = CType(sender, TextBox)
+        NumericInput(e, txt, Not (txt Is txtNoOfCopies Or txt Is txtNoOfLabels))
+    End Sub
+
     Private Sub grdAssembly_RecordsDeleted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdAssembly.RecordsDeleted
         Try
 
@@ -178,6 +234,110 @@ Partial Public Class frmDefProduct
             ' Unlike the other handlers, this one does not show a message. The error goes back to
             ' the grid's caller.
             Throw ex
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the part chosen in uiCtrlProductCode with the quantity typed to the assembly grid, in
+    ''' the columns ProductDAL.GetAssembly gives (a new assembly starts its own table, dtAssembly).
+    ''' Save sends the added rows through FillModel("ProductAssembly").
+    ''' </summary>
+    Private Sub btnAddAssemblyInGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddAssemblyInGrid.Click
+        Try
+            If uiCtrlProductCode.ProductItemID = 0 Then
+                ShowValidationMessage(GetMessageString("gMsgSelectPrdFirst"))
+                uiCtrlProductCode.txtProductCode.Focus()
+                Exit Sub
+            End If
+            If Val(txtAssemblyQty.Text) <= 0 Then
+                ShowValidationMessage(GetMessageString("gstrMsgWrongInput"))
+                txtAssemblyQty.Focus()
+                Exit Sub
+            End If
+
+            Dim dtParts As DataTable = CType(grdAssembly.DataSource, DataTable)
+            If dtParts Is Nothing Then
+                dtAssembly = New DataTable()
+                dtAssembly.Columns.Add("ProductItemID", GetType(Integer))
+                dtAssembly.Columns.Add("SR No", GetType(Integer))
+                dtAssembly.Columns.Add("Code", GetType(String))
+                dtAssembly.Columns.Add("Name", GetType(String))
+                dtAssembly.Columns.Add("Qty", GetType(Double))
+                dtAssembly.Columns.Add("Retail Price", GetType(Double))
+                dtAssembly.Columns.Add("Cost Price", GetType(Double))
+                dtAssembly.Columns.Add("Net Retail Amount", GetType(Double))
+                dtAssembly.Columns.Add("Net Cost Amount", GetType(Double))
+                dtAssembly.Columns.Add("Delete", GetType(String))
+                dtParts = dtAssembly
+            End If
+
+            Dim dblQty As Double = Math.Round(Val(txtAssemblyQty.Text), gintQtyRound)
+            Dim drPart As DataRow = dtParts.NewRow()
+            drPart("ProductItemID") = uiCtrlProductCode.ProductItemID
+            drPart("SR No") = dtParts.Select("", "", DataViewRowState.CurrentRows).Length + 1
+            drPart("Code") = uiCtrlProductCode.ProductCode
+            drPart("Name") = uiCtrlProductCode.ProductName
+            drPart("Qty") = dblQty
+            drPart("Retail Price") = uiCtrlProductCode.Price
+            drPart("Cost Price") = uiCtrlProductCode.CostPrice
+            drPart("Net Retail Amount") = dblQty * uiCtrlProductCode.Price
+            drPart("Net Cost Amount") = dblQty * uiCtrlProductCode.CostPrice
+            drPart("Delete") = "Delete"
+            dtParts.Rows.Add(drPart)
+
+            If grdAssembly.DataSource Is Nothing Then
+                grdAssembly.DataSource = dtParts
+                grdAssembly.RetrieveStructure()
+                ApplyGridSettings("Assembly")
+            Else
+                grdAssembly.Refetch()
+            End If
+
+            uiCtrlProductCode.Text = ""
+            txtAssemblyQty.Text = ""
+            uiCtrlProductCode.txtProductCode.Focus()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The Delete link of a part row removes it; RecordsDeleted then renumbers the rows.
+    ''' </summary>
+    Private Sub grdAssembly_LinkClicked(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles grdAssembly.LinkClicked
+        Try
+            If grdAssembly.RowCount > 0 AndAlso grdAssembly.GetRow.RowType = Janus.Windows.GridEX.RowType.Record AndAlso e.Column.Index = 9 Then
+                grdAssembly.Delete()
+            End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A part picked in the parts box is added with the quantity typed next, so the focus moves
+    ''' to the quantity.
+    ''' </summary>
+    Private Sub uiCtrlProductCode_GetProduct(ByVal sender As uiCtrlProductCode) Handles uiCtrlProductCode.GetProduct
+        Try
+            If Val(txtAssemblyQty.Text) = 0 Then txtAssemblyQty.Text = "1"
+            txtAssemblyQty.Focus()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Picking the assembled item (one size and colour of the product) loads its parts, through the
+    ''' same path the assembly tab takes for the selected product.
+    ''' </summary>
+    Private Sub txtAssemblyProduct_GetProduct(ByVal sender As uiCtrlProductCode) Handles txtAssemblyProduct.GetProduct
+        Try
+            If TabProduct.SelectedIndex = EnumTabPages.TabPgProductAssembly Then
+                GrdAllRecords_SelectionChanged(GrdAllRecords, New EventArgs)
+            End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 

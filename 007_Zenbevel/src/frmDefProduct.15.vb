@@ -100,6 +100,23 @@ Partial Public Class frmDefProduct
         IsDefault
     End Enum
 
+    ''' <summary>
+    ''' Product list columns read by the cost options: the average cost column holds the fixed
+    ''' cost or the profit margin, and the cost type column says which (1 fixed, 2 percentage).
+    ''' </summary>
+    Private Enum DefProductColumns
+        ProductMargin = EnumGridProduct.AverageCost
+        AverageCostPercentageFlag = EnumGridProduct.CostType
+    End Enum
+
+    ''' <summary>
+    ''' The tabs by index, as ApplySecurity's Condition names them.
+    ''' </summary>
+    Private Enum EnumTabName
+        Product = EnumTabPages.TabPgProduct
+        ProductPrice = EnumTabPages.TabPgProductPrice
+    End Enum
+
     Private Enum GridAssembly
         ProductID
         SRNo

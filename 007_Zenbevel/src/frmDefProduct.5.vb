@@ -295,7 +295,7 @@ Partial Public Class frmDefProduct
     ''' Applies configuration to the form: the vendor-code field, the five attribute labels, and the
     ''' layout for assortment or single-code products.
     ''' </summary>
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         If Utility.GetSystemConfigurationValue("IsEnableOtherProductCode") = True Then
             Me.lblVendorCode.Visible = True
             Me.txtVendorCode.Visible = True
@@ -388,7 +388,7 @@ Partial Public Class frmDefProduct
     ''' <summary>
     ''' Sets the record navigation buttons for the given data mode.
     ''' </summary>
-    Public Sub SetNavigationButtons(ByVal mode As Utility.EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub SetNavigationButtons(ByVal mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
 
         Try
             If mode = EnumDataMode.Blank Then

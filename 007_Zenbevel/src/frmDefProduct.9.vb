@@ -445,7 +445,7 @@ Partial Public Class frmDefProduct
         End Try
     End Function
 
-    Public Sub FillGrids() Implements IGeneral.FillGrids
+    Public Sub FillGrids()
         Try
 
         Catch ex As Exception
@@ -461,6 +461,38 @@ Partial Public Class frmDefProduct
     ''' label, e.g. 3 of 10 sizes gives "[3/10]". An unknown grid name changes nothing, and the
     ''' count starts from zero on every call.
     ''' </summary>
+    ''' <summary>
+    ''' Gives a new product the line item's size and colour lists unticked, in their sort order,
+    ''' and drops the removals listed for the product shown before.
+    ''' </summary>
+    Private Sub ClearGrids()
+        strDeleteSizeIds = ""
+        strDeleteCombinationIds = ""
+        Me.FillCombos("Size")
+        Me.FillCombos("Combination")
+        Me.UpdateTotals(grdSizes.Name)
+        Me.UpdateTotals(grdCombinations.Name)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the active barcode label template (tblTemplateProductBarcode) into objProductBarcode
+    ''' for the labels tab: its row count bounds the label range and its picture is shown. With no
+    ''' active template the tab keeps blank settings.
+    ''' </summary>
+    Private Sub SetBarcodeSettings()
+        Try
+            objProductBarcode = New DAL.ProductDAL().GetProductBarcode()
+            lblTotalRows.Text = "Total Rows: " & objProductBarcode.NoOfRows
+            txtRowFrom.Text = 1
+            txtRowTo.Text = objProductBarcode.NoOfRows
+            If IO.File.Exists(Application.StartupPath & "\Images\" & objProductBarcode.ImageName) Then
+                pbBarcodeImage.ImageLocation = Application.StartupPath & "\Images\" & objProductBarcode.ImageName
+            End If
+        Catch ex As Exception
+            objProductBarcode = New Model.ProductBarcode
+        End Try
+    End Sub
+
     Public Sub UpdateTotals(ByVal strGridName As String)
         Try
             Dim intCount As Integer

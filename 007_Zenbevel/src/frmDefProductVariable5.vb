@@ -33,18 +33,18 @@ Public Class frmDefProductVariable5
 
 #Region " Interface Implements "
 
-    Public Sub SetButtonImages() Implements Model.IGeneral.SetButtonImages
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
 
-    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements Model.IGeneral.FillCombos
+    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
 
     End Sub
 
     ''' <summary>
     ''' Condition is ignored; GetAll always loads the full list.
     ''' </summary>
-    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements Model.IGeneral.GetAllRecords
+    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
         Try
             Dim dtbAllRecords As DataTable
 
@@ -61,7 +61,7 @@ Public Class frmDefProductVariable5
         End Try
     End Sub
 
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements Model.IGeneral.ApplyGridSettings
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         Try
             grdAllRecords.RootTable.Columns(EnumGridProductVariable5.Value_Addition_By_Id).FormatString = ""
             grdAllRecords.RootTable.Columns(EnumGridProductVariable5.Value_Addition_By_Id).Visible = False
@@ -86,11 +86,11 @@ Public Class frmDefProductVariable5
         End Try
     End Sub
 
-    Public Sub SetConfigurationBaseSetting() Implements Model.IGeneral.SetConfigurationBaseSetting
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
     End Sub
 
-    Public Sub SetNavigationButtons(ByVal mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Model.IGeneral.SetNavigationButtons
+    Public Sub SetNavigationButtons(ByVal mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             ' Delete and LostFocus modes change nothing here, so the navigation buttons keep their
             ' previous state.
@@ -111,7 +111,7 @@ Public Class frmDefProductVariable5
         End Try
     End Sub
 
-    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements Model.IGeneral.ReSetControls
+    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
             ' An id of 0 marks the model as a new record in FillModel.
             Me.intPkId = 0
@@ -130,7 +130,7 @@ Public Class frmDefProductVariable5
         End Try
     End Sub
 
-    Public Sub ApplySecurity(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Model.IGeneral.ApplySecurity
+    Public Sub ApplySecurity(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
             ' Delete mode disables every action button, Cancel included; only navigation and the
             ' grid stay usable.
@@ -217,7 +217,7 @@ Public Class frmDefProductVariable5
     ''' With the default Delete mode the field checks are skipped. Delete passes Edit so that
     ''' FillModel gets a numeric sort order.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = EnumDataMode.[New] Or Mode = EnumDataMode.Edit Then
                 If txtName.Text.Trim = String.Empty Then
@@ -260,7 +260,7 @@ Public Class frmDefProductVariable5
         End Try
     End Function
 
-    Public Sub FillModel(Optional ByVal Condition As String = "") Implements Model.IGeneral.FillModel
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         Try
             mobjModel = New Model.ProductVariable5()
             With mobjModel
@@ -283,7 +283,7 @@ Public Class frmDefProductVariable5
         End Try
     End Sub
 
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.Save
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         Dim objDlResult As System.Windows.Forms.DialogResult
         Dim shtCurRowIndex As Short
         Try
@@ -325,7 +325,7 @@ Public Class frmDefProductVariable5
         End Try
     End Function
 
-    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.Update
+    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
         Dim objDlResult As System.Windows.Forms.DialogResult
         Dim shtCurRowIndex As Short
         Try
@@ -361,7 +361,7 @@ Public Class frmDefProductVariable5
 
     End Function
 
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.Delete
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         Dim objDlResult As System.Windows.Forms.DialogResult
         Dim shtCurRowIndex As Integer
 

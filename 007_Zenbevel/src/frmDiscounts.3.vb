@@ -602,13 +602,13 @@ Partial Public Class frmDiscounts
             Throw ex
         End Try
     End Sub
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
 
             ' The configured version is decrypted and compared as a number. In the shop version,
             ' shop-group users are locked to all shops.
             If CDbl(Utility.Utility.DecryptWithALP(Utility.Utility.GetSystemConfigurationValue("Version"))) = EnumProgramVersion.Shop Then
-                If gObjUserInfo.GroupInfo.GroupType = EnumGroup.Shop Then
+                If gObjUserInfo.GroupInfo.GroupType = EnumGroupType.Shop Then
                     optAllShops.Checked = True
                     grpShop.Enabled = False
                 End If

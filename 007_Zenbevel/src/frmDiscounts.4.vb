@@ -454,7 +454,7 @@ Partial Public Class frmDiscounts
             UiCtrlGridBarProduct.txtGridTitle.Visible = False
             UiCtrlGridBarProduct.btnExport.Visible = True
             UiCtrlGridBarProduct.btnPrint.Visible = False
-            UiCtrlGridBarProduct.lblGridTitle.Visible = False
+            UiCtrlGridBarProduct.txtGridTitle.Visible = False
             grpProdCtrlContainer.Visible = False
             ChkDiscCategory.Visible = False 'To hide product category
         Catch ex As Exception

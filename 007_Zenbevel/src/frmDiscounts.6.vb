@@ -39,6 +39,47 @@ Partial Public Class frmDiscounts
         Qty_Disc_Value = 6
     End Enum
 
+    ''' <summary>
+    ''' Index of the first real entry in the lookup combos, after the zero-index placeholder.
+    ''' </summary>
+    Private Enum EnumValue
+        First = 1
+    End Enum
+
+    ''' <summary>
+    ''' The decrypted Version setting of the chain edition, whose shops have their own users.
+    ''' </summary>
+    Private Enum EnumProgramVersion
+        Shop = 3
+    End Enum
+
+    ''' <summary>
+    ''' The master grid's columns under the names the selection handler reads them by, at the
+    ''' positions of EnumGridDiscountMaster (DiscountDAL.GetAll).
+    ''' </summary>
+    Private Enum DiscountEnum
+        ID = EnumGridDiscountMaster.DiscountID
+        Name = EnumGridDiscountMaster.DiscountName
+        Code = EnumGridDiscountMaster.DiscountCode
+        StartDate = EnumGridDiscountMaster.DiscountStartDate
+        EndDate = EnumGridDiscountMaster.DiscountEndDate
+        SortOrder = EnumGridDiscountMaster.SortOrder
+        Comment = EnumGridDiscountMaster.Comments
+        ActionType = EnumGridDiscountMaster.DiscountType
+        ChargedTo = EnumGridDiscountMaster.ChargedTo
+        DiscountPer = EnumGridDiscountMaster.Discount
+        DiscCategory = EnumGridDiscountMaster.DiscountCategory
+        AllProducts = EnumGridDiscountMaster.WhichProducts
+        AllShops = EnumGridDiscountMaster.WhichShops
+        Salelvl = EnumGridDiscountMaster.MktApplicableFor
+        AllTimes = EnumGridDiscountMaster.IsAllTime
+        StTime = EnumGridDiscountMaster.DiscountStartTime
+        EndTime = EnumGridDiscountMaster.DiscountEndtime
+        AllDays = EnumGridDiscountMaster.IsAllDays
+        SelectedDays = EnumGridDiscountMaster.DaysofWeeks
+        MultiTask = EnumGridDiscountMaster.DiscountDuration
+    End Enum
+
     Private Enum EnumGridDiscountMaster
         DiscountID = 0
         DiscountName = 1

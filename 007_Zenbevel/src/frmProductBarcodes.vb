@@ -790,10 +790,10 @@ Public Class frmProductBarcodes
             ' Switching to single selection makes assigning SelectedValue pick exactly the scanned
             ' item. The lists are then switched back to MultiSimple so staff can add further items
             ' by hand.
-            Me.lstLineItems.ListItem.SelectionMode = SelectionMode.One
-            Me.lstProductCode.ListItem.SelectionMode = SelectionMode.One
-            Me.lstSizes.ListItem.SelectionMode = SelectionMode.One
-            Me.lstCombinations.ListItem.SelectionMode = SelectionMode.One
+            Me.lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
+            Me.lstProductCode.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
+            Me.lstSizes.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
+            Me.lstCombinations.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
             Me.lstLineItems.ListItem.SelectedValue = UiCtrlProductCode2.LineItemID
             Me.lstProductCode.ListItem.SelectedValue = Me.UiCtrlProductCode2.ProductID
@@ -801,10 +801,10 @@ Public Class frmProductBarcodes
             Me.lstCombinations.ListItem.SelectedValue = Me.UiCtrlProductCode2.CombinitionID
 
 
-            Me.lstLineItems.ListItem.SelectionMode = SelectionMode.MultiSimple
-            Me.lstProductCode.ListItem.SelectionMode = SelectionMode.MultiSimple
-            Me.lstSizes.ListItem.SelectionMode = SelectionMode.MultiSimple
-            Me.lstCombinations.ListItem.SelectionMode = SelectionMode.MultiSimple
+            Me.lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+            Me.lstProductCode.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+            Me.lstSizes.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+            Me.lstCombinations.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
 
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception

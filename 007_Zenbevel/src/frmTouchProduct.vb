@@ -146,7 +146,7 @@ Public Class frmTouchProduct
 
 
     End Function
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements Model.IGeneral.ApplyGridSettings
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         Try
 
             ' Column 0 is Touch_Group_ID, which is kept for row lookup but hidden.
@@ -155,7 +155,7 @@ Public Class frmTouchProduct
 
 
             grdAllRecords.TotalRowFormatStyle.BackColor = gobjRequiredFieldtBKColor
-            Zenbevel.ModUtlGlobalFunctions.ApplyGridCaptions(Me.Name, "grdAllRecords", grdAllRecords, "")
+            ModUtlGlobalFunctions.ApplyGridCaptions(Me.Name, "grdAllRecords", grdAllRecords, "")
 
         Catch ex As Exception
             Throw ex
@@ -180,7 +180,7 @@ Public Class frmTouchProduct
             GridProductDefinition.RootTable.Columns(5).ButtonStyle = Janus.Windows.GridEX.ButtonStyle.ImageAndButtonIfActive
             GridProductDefinition.RootTable.Columns(5).ButtonDisplayMode = Janus.Windows.GridEX.CellButtonDisplayMode.MouseOver
 
-            Zenbevel.ModUtlGlobalFunctions.ApplyGridCaptions(Me.Name, GridProductDefinition.Name, GridProductDefinition, "")
+            ModUtlGlobalFunctions.ApplyGridCaptions(Me.Name, GridProductDefinition.Name, GridProductDefinition, "")
 
         Catch ex As Exception
             Throw ex
@@ -193,7 +193,7 @@ Public Class frmTouchProduct
     ''' Both tab branches set the same button states. A button backed by a permission is enabled
     ''' only when its name is a key in mobjControlList.
     ''' </summary>
-    Public Sub ApplySecurity(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Model.IGeneral.ApplySecurity
+    Public Sub ApplySecurity(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
 
             If tabTouchGroupDefinition.SelectedIndex = EnumTab.Tab1 Then
@@ -299,7 +299,7 @@ Public Class frmTouchProduct
         End Try
     End Sub
 
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.Delete
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         Try
 
             If tabTouchGroupDefinition.SelectedIndex = EnumTab.Tab1 Then
@@ -354,7 +354,7 @@ Public Class frmTouchProduct
 
     End Function
 
-    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements Model.IGeneral.FillCombos
+    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
 
         Dim drGroups As DataRow
         Dim dtGroups As New DataTable
@@ -372,7 +372,7 @@ Public Class frmTouchProduct
         cboProductGroup.SelectedIndex = 0
     End Sub
 
-    Public Sub FillModel(Optional ByVal Condition As String = "") Implements Model.IGeneral.FillModel
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         Try
 
             mobjModel = New Model.TouchScreen
@@ -395,7 +395,7 @@ Public Class frmTouchProduct
             Throw ex
         End Try
     End Sub
-    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements Model.IGeneral.GetAllRecords
+    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
         Try
             Dim dt As DataTable = (New TouchScreenDAL).GetAll("")
             'Assign DataTable to the DataGrid
@@ -413,7 +413,7 @@ Public Class frmTouchProduct
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If tabTouchGroupDefinition.SelectedIndex = EnumTab.Tab1 Then
                 ' The group name is required only for Save and Update.
@@ -448,7 +448,7 @@ Public Class frmTouchProduct
             Throw ex
         End Try
     End Function
-    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements Model.IGeneral.ReSetControls
+    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
             intPkId = 0
             txtGroupName.Text = String.Empty
@@ -465,7 +465,7 @@ Public Class frmTouchProduct
         End Try
     End Sub
 
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.Save
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         Try
 
             Dim vbResult As DialogResult
@@ -542,15 +542,15 @@ Public Class frmTouchProduct
 
     End Function
 
-    Public Sub SetButtonImages() Implements Model.IGeneral.SetButtonImages
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
 
-    Public Sub SetConfigurationBaseSetting() Implements Model.IGeneral.SetConfigurationBaseSetting
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
     End Sub
 
-    Public Sub SetNavigationButtons(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Model.IGeneral.SetNavigationButtons
+    Public Sub SetNavigationButtons(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             ' Only Save and Update change the navigation buttons; any other mode leaves them as
             ' they are.
@@ -572,7 +572,7 @@ Public Class frmTouchProduct
     End Sub
 
 
-    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements Model.IGeneral.Update
+    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
         Try
 
 
@@ -938,11 +938,7 @@ Public Class frmTouchProduct
 
         End Try
     End Sub
-    ''' <summary>
-    ''' The interface member IGeneral.FillGridModel maps to this empty method, not to the public
-    ''' FillGridModel above.
-    ''' </summary>
-    Public Sub RefrishGridModel() Implements Model.IGeneral.FillGridModel
+    Public Sub RefrishGridModel()
 
     End Sub
 
