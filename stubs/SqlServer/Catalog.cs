@@ -262,18 +262,18 @@ CREATE OR REPLACE FUNCTION tsql_patindex(p text, s text) RETURNS integer LANGUAG
 CREATE OR REPLACE VIEW sysobjects AS
   SELECT coalesce(o.spelled, c.relname::text) AS name, c.oid::int AS id,
          CASE c.relkind WHEN 'v' THEN 'V' WHEN 'S' THEN 'SO' ELSE 'U' END::varchar(2) AS xtype,
-         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::varchar(2) AS type, 1 AS uid, c.oid::int AS parent_obj, localtimestamp AS crdate
+         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::varchar(2) AS type, 1 AS uid, c.oid::int AS parent_obj, localtimestamp AS crdate, 0 AS category
   FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace LEFT JOIN _tsql_objects o ON o.name = c.relname
   WHERE (n.nspname = 'public' OR c.relnamespace = pg_my_temp_schema()) AND c.relkind IN ('r','v') AND c.relname NOT LIKE '\_tsql\_%'
   UNION ALL
-  SELECT o.spelled, (hashtext(o.name) & 2147483647)::int, o.kind::varchar(2), o.kind::varchar(2), 1, 0, o.created
+  SELECT o.spelled, (hashtext(o.name) & 2147483647)::int, o.kind::varchar(2), o.kind::varchar(2), 1, 0, o.created, 0
   FROM _tsql_objects o WHERE o.kind NOT IN ('U', 'V');
 CREATE OR REPLACE VIEW ""sys.objects"" AS
   SELECT name, id AS object_id, xtype AS type, CASE btrim(xtype) WHEN 'U' THEN 'USER_TABLE' WHEN 'V' THEN 'VIEW' WHEN 'P' THEN 'SQL_STORED_PROCEDURE' ELSE 'SQL_SCALAR_FUNCTION' END AS type_desc,
-         1 AS schema_id, crdate AS create_date, crdate AS modify_date FROM sysobjects;
-CREATE OR REPLACE VIEW ""sys.views"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date FROM ""sys.objects"" WHERE btrim(type) = 'V';
-CREATE OR REPLACE VIEW ""sys.procedures"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date FROM ""sys.objects"" WHERE btrim(type) = 'P';
-CREATE OR REPLACE VIEW ""sys.tables"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date FROM ""sys.objects"" WHERE btrim(type) = 'U';
+         1 AS schema_id, crdate AS create_date, crdate AS modify_date, 0 AS is_ms_shipped, 0 AS parent_object_id FROM sysobjects;
+CREATE OR REPLACE VIEW ""sys.views"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date, is_ms_shipped FROM ""sys.objects"" WHERE btrim(type) = 'V';
+CREATE OR REPLACE VIEW ""sys.procedures"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date, is_ms_shipped FROM ""sys.objects"" WHERE btrim(type) = 'P';
+CREATE OR REPLACE VIEW ""sys.tables"" AS SELECT name, object_id, type, 1 AS schema_id, create_date, modify_date, is_ms_shipped FROM ""sys.objects"" WHERE btrim(type) = 'U';
 CREATE OR REPLACE VIEW syscolumns AS
   SELECT coalesce(s.spelled, a.attname::text) AS name, c.oid::int AS id, a.attnum::int AS colid, a.attnum::int AS colorder, coalesce(s.sqltype, format_type(a.atttypid, a.atttypmod)) AS typename
   FROM pg_attribute a JOIN pg_class c ON c.oid = a.attrelid JOIN pg_namespace n ON n.oid = c.relnamespace

@@ -36,7 +36,7 @@ public static class PgConnections
             using (var a = new NpgsqlConnection(admin.ConnectionString))
             {
                 a.Open();
-                using var cmd = new NpgsqlCommand($"CREATE DATABASE \"{db.Replace("\"", "\"\"")}\" ENCODING 'UTF8' TEMPLATE template0", a);
+                using var cmd = new NpgsqlCommand($"CREATE DATABASE \"{db.Replace("\"", "\"\"")}\" ENCODING 'UTF8' LOCALE_PROVIDER icu ICU_LOCALE 'en-US' LOCALE 'C.UTF-8' TEMPLATE template0", a);
                 try { cmd.ExecuteNonQuery(); } catch (PostgresException e2) when (e2.SqlState == "42P04") { }
             }
             var c = new NpgsqlConnection(csb.ConnectionString);

@@ -12,7 +12,13 @@ public sealed partial class Translator
 
     static string DatePart(ScalarExpression e)
     {
-        string p = e is ColumnReferenceExpression c ? c.MultiPartIdentifier.Identifiers[^1].Value : e is StringLiteral sl ? sl.Value : e.ToString();
+        string p = e switch
+        {
+            ColumnReferenceExpression c => c.MultiPartIdentifier.Identifiers[^1].Value,
+            IdentifierLiteral il => il.Value,
+            StringLiteral sl => sl.Value,
+            _ => e.ToString()
+        };
         return p.ToLowerInvariant() switch
         {
             "yy" or "yyyy" or "year" => "year",

@@ -378,8 +378,7 @@ public sealed partial class Translator
         string x;
         // an output column named as written (alias) takes precedence when the sources lack it
         if (o.Expression is ColumnReferenceExpression cr && cr.MultiPartIdentifier?.Identifiers.Count == 1 && outCols != null
-            && outCols.Any(c => string.Equals(c.Name, cr.MultiPartIdentifier.Identifiers[0].Value, StringComparison.OrdinalIgnoreCase))
-            && Resolve(s, null, cr.MultiPartIdentifier.Identifiers[0].Value) == null)
+            && outCols.Count(c => string.Equals(c.Name, cr.MultiPartIdentifier.Identifiers[0].Value, StringComparison.OrdinalIgnoreCase)) == 1)
             x = Q(cr.MultiPartIdentifier.Identifiers[0].Value);
         else x = E(o.Expression, s).Sql;
         return x + (o.SortOrder == SortOrder.Descending ? " DESC" : " ASC") + (o.SortOrder == SortOrder.Descending ? " NULLS LAST" : " NULLS FIRST");
@@ -468,7 +467,7 @@ public sealed partial class Translator
             var top = E(qs.TopRowFilter.Expression, s);
             if (qs.TopRowFilter.Percent)
             {
-                if (!(top.Sql == "100")) throw new TsqlError(102, "TOP PERCENT not handled");
+                if (top.Sql.Trim('(', ')', ' ') != "100") throw new TsqlError(102, "TOP PERCENT not handled");
             }
             else sb.Append(" LIMIT " + top.Sql);
         }
@@ -680,6 +679,7 @@ public sealed partial class Translator
                 return new Ex(Lit(sl.Value), t) { StrLit = sl.Value };
             }
             case NullLiteral: return new Ex("NULL") { IsNull = true };
+            case IdentifierLiteral il: return new Ex(Q(il.Value)) { Name = il.Value };
             case BinaryLiteral bl:
             {
                 var hex = bl.Value.StartsWith("0x", StringComparison.OrdinalIgnoreCase) ? bl.Value[2..] : bl.Value;
@@ -926,9 +926,9 @@ public sealed partial class Translator
                     BooleanComparisonType.LessThanOrEqualTo => "<=", BooleanComparisonType.NotLessThan => ">=", BooleanComparisonType.NotGreaterThan => "<=",
                     _ => "="
                 };
-                // SQL Server compares strings without regard to case and trailing blanks
-                if (a.Type != null && d.Type != null && a.Type.IsString && d.Type.IsString && a.StrLit == null && d.StrLit == null)
-                    return l + " " + op + " " + r;
+                // SQL Server's collation compares strings without regard to case
+                if (op is "=" or "<>" && IsStr(a) && IsStr(d) && !(a.StrLit != null && d.StrLit != null))
+                    return CiSide(a, l) + " " + op + " " + CiSide(d, r);
                 return l + " " + op + " " + r;
             }
             case BooleanBinaryExpression bb:
@@ -964,6 +964,8 @@ public sealed partial class Translator
                 var vals = ip.Values.Select(v => E(v, s)).ToList();
                 var conv = vals.Select(v => Compare(a, v)).ToList();
                 string left = conv.Count > 0 ? conv[0].Item1 : a.Sql;
+                if (IsStr(a) && a.StrLit == null && vals.All(IsStr))
+                    return CiSide(a, left) + (ip.NotDefined ? " NOT IN (" : " IN (") + string.Join(", ", vals.Select((v, i) => CiSide(v, conv[i].Item2))) + ")";
                 return left + (ip.NotDefined ? " NOT IN (" : " IN (") + string.Join(", ", conv.Select(c => c.Item2)) + ")";
             }
             case ExistsPredicate ex: return "EXISTS (" + Query(ex.Subquery.QueryExpression, s, true).Sql + ")";
@@ -989,6 +991,9 @@ public sealed partial class Translator
         }
         throw new TsqlError(102, "Condition form not handled: " + b.GetType().Name);
     }
+
+    static bool IsStr(Ex e) => e.StrLit != null || (e.Type != null && e.Type.IsString);
+    static string CiSide(Ex e, string sql) => e.StrLit != null ? Lit(e.StrLit.ToLowerInvariant()) : "lower(" + sql + ")";
 
     /// <summary>SQL Server LIKE brackets ([abc], [0-9]) become a PostgreSQL LIKE where they are plain.</summary>
     static string LikePattern(string p)
