@@ -314,6 +314,37 @@ public sealed class Engine : ITranslatorHost
             case SaveTransactionStatement sv2:
                 if (TranCount > 0) { savepoints.Add(sv2.Name.Value.ToLowerInvariant()); NonQuery("SAVEPOINT " + Translator.Q("u_" + sv2.Name.Value)); }
                 return;
+            case DeclareCursorStatement dc:
+                cursors[dc.Name.Value] = new Cursor { Query = dc.CursorDefinition.Select, Text = text };
+                return;
+            case OpenCursorStatement oc:
+            {
+                var cur = GetCursor(oc.Cursor);
+                var tr = new Translator(this) { Database = Database, Text = cur.Text };
+                var pc = tr.Statement(cur.Query);
+                cur.Rows = Query(pc, out _);
+                cur.Pos = 0;
+                return;
+            }
+            case FetchCursorStatement fc:
+            {
+                var cur = GetCursor(fc.Cursor);
+                if (cur.Rows == null) throw new TsqlError(16917, "Cursor is not open.");
+                var kind = fc.FetchType?.Orientation ?? FetchOrientation.Next;
+                int idx = kind switch { FetchOrientation.First => 0, FetchOrientation.Last => cur.Rows.Count - 1, FetchOrientation.Prior => cur.Pos - 2, _ => cur.Pos };
+                if (idx < 0 || idx >= cur.Rows.Count) { globals["@@fetch_status"].Value = -1; cur.Pos = Math.Clamp(idx, -1, cur.Rows.Count) + 1; return; }
+                var row = cur.Rows[idx];
+                cur.Pos = idx + 1;
+                for (int i = 0; i < fc.IntoVariables.Count && i < row.Length; i++)
+                {
+                    var v = FindVar(fc.IntoVariables[i].Name) ?? throw new TsqlError(137, $"Must declare the scalar variable \"{fc.IntoVariables[i].Name}\".", 15);
+                    v.Value = ToVarValue(row[i], v.Type);
+                }
+                globals["@@fetch_status"].Value = 0;
+                return;
+            }
+            case CloseCursorStatement cc: GetCursor(cc.Cursor).Rows = null; return;
+            case DeallocateCursorStatement dc2: cursors.Remove(dc2.Cursor.Name.Value); return;
             case ExecuteStatement ex:
                 ExecProc(ex.ExecuteSpecification, text);
                 return;
@@ -357,6 +388,18 @@ public sealed class Engine : ITranslatorHost
     }
 
     readonly HashSet<string> savepoints = new();
+
+    sealed class Cursor { public SelectStatement Query; public string Text; public List<object[]> Rows; public int Pos; }
+    readonly Dictionary<string, Cursor> cursors = new(StringComparer.OrdinalIgnoreCase);
+    Cursor GetCursor(CursorId id) => cursors.TryGetValue(id.Name.Value, out var c) ? c : throw new TsqlError(16916, $"A cursor with the name '{id.Name.Value}' does not exist.");
+
+    /// <summary>The client's pooled connection is reused: temp tables, cursors and options go.</summary>
+    public void ResetSession()
+    {
+        try { if (TranCount > 0) { TranCount = 0; NonQuery("ROLLBACK"); } } catch { }
+        NonQuery("DISCARD TEMP");
+        temps.Clear(); cursors.Clear(); NoCount = false; ClearVariables();
+    }
 
     PgCmd Translate(TSqlStatement st, string text)
     {

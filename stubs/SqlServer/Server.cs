@@ -72,6 +72,7 @@ public sealed class Session
             {
                 int type = io.ReadMessage(out var data);
                 if (type < 0) break;
+                if (io.ResetRequested && engine != null) { try { engine.ResetSession(); resetAck = true; } catch (Exception e) { Log("reset: " + e.Message); } }
                 try { Handle(type, data); }
                 catch (EndOfStreamException) { break; }
                 catch (IOException) { break; }
@@ -84,6 +85,16 @@ public sealed class Session
             try { pg?.Dispose(); } catch { }
             try { client.Close(); } catch { }
         }
+    }
+
+    bool resetAck;
+
+    TdsWriter NewWriter()
+    {
+        var w = new TdsWriter();
+        if (resetAck) { w.EnvChangeBytes(18, null, null); resetAck = false; }
+        engine.W = w;
+        return w;
     }
 
     void Handle(int type, byte[] data)
@@ -198,8 +209,7 @@ public sealed class Session
         SkipHeaders(r);
         string sql = Encoding.Unicode.GetString(d, r.P, d.Length - r.P);
         Log("batch: " + sql.Replace("\r", " ").Replace("\n", " "));
-        var w = new TdsWriter();
-        engine.W = w;
+        var w = NewWriter();
         bool ok;
         if (TryBulkPrep(sql, w)) ok = true;
         else ok = engine.RunBatch(sql);
@@ -261,8 +271,7 @@ public sealed class Session
     {
         var r = new TdsReader(d);
         SkipHeaders(r);
-        var w = new TdsWriter();
-        engine.W = w;
+        var w = NewWriter();
         while (!r.Eof)
         {
             string proc; int procId = 0;

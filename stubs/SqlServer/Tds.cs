@@ -144,16 +144,20 @@ public sealed class TdsStream
     }
 
     /// <summary>Reads one whole message; returns its type, or -1 at end of stream.</summary>
+    public bool ResetRequested; // the first packet of the last message asked for a session reset
+
     public int ReadMessage(out byte[] data)
     {
         var ms = new MemoryStream();
         int type = -1;
+        bool first = true;
         var hdr = new byte[8];
         while (true)
         {
             try { ReadExact(hdr, 0, 8); }
             catch (Exception) { data = null; return -1; }
             type = hdr[0];
+            if (first) { ResetRequested = (hdr[1] & 0x08) != 0; first = false; }
             int len = (hdr[2] << 8) | hdr[3];
             var body = new byte[len - 8];
             ReadExact(body, 0, body.Length);
