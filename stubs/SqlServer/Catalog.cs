@@ -81,7 +81,7 @@ public sealed class Catalog
                         objs[tn] = t = new CatTable { Name = objSpell.TryGetValue(tn, out var os) ? os.spelled : tn, Kind = r.GetString(3) == "v" ? "V" : "U" };
                     }
                     var col = new CatColumn { Identity = r.GetBoolean(4) };
-                    if (spelled.TryGetValue(tn + "." + cn, out var sp)) { col.Name = sp.name; col.Type = Translator.ParseTypeText(sp.type); col.Identity |= sp.ident; }
+                    if (spelled.TryGetValue(tn + "." + cn, out var sp)) { col.Name = sp.name; col.Type = sp.type == "" ? TypeOfPg(pgt) : Translator.ParseTypeText(sp.type); col.Identity |= sp.ident; }
                     else { col.Name = cn; col.Type = TypeOfPg(pgt); }
                     t.Columns.Add(col);
                 }

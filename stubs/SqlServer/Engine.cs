@@ -44,7 +44,10 @@ public sealed class Engine : ITranslatorHost
     {
         using var c = new NpgsqlCommand("SELECT count(*) FROM pg_proc WHERE proname = 'tsql_patindex'", pg);
         bool has = Convert.ToInt64(c.ExecuteScalar()) > 0;
+        string tz = TimeZoneInfo.Local.Id;
+        if (!tz.Contains('/') && tz != "UTC") tz = "UTC";
         using (var s = new NpgsqlCommand("SET DateStyle = 'ISO, MDY'", pg)) s.ExecuteNonQuery();
+        using (var s = new NpgsqlCommand($"SET TimeZone = '{tz.Replace("'", "")}'", pg)) s.ExecuteNonQuery();
         if (has && Catalog.Version >= 0 && setupDone.Contains(pg.Database)) return;
         lock (setupDone)
         {

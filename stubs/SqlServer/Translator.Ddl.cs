@@ -22,7 +22,7 @@ public sealed partial class Translator
         int ord = 0;
         foreach (var c in cols)
             if (!string.IsNullOrEmpty(c.Name))
-                cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(c.Name.ToLowerInvariant())}, {Lit(c.Name)}, {Lit((c.Type ?? SqlType.NVarChar()).ToString())}, {(c.Identity ? "true" : "false")}, {++ord}) ON CONFLICT (tbl, col) DO UPDATE SET spelled = EXCLUDED.spelled, sqltype = EXCLUDED.sqltype, ident = EXCLUDED.ident");
+                cmd.After.Add($"INSERT INTO _tsql_columns VALUES ({Lit(key)}, {Lit(c.Name.ToLowerInvariant())}, {Lit(c.Name)}, {Lit(c.Type?.ToString() ?? "")}, {(c.Identity ? "true" : "false")}, {++ord}) ON CONFLICT (tbl, col) DO UPDATE SET spelled = EXCLUDED.spelled, sqltype = EXCLUDED.sqltype, ident = EXCLUDED.ident");
         cmd.After.Add($"INSERT INTO _tsql_objects (name, spelled, kind, definition) VALUES ({Lit(key)}, {Lit(spelled ?? key)}, {Lit(kind)}, {(def == null ? "NULL" : Lit(def))}) ON CONFLICT (name) DO UPDATE SET spelled = EXCLUDED.spelled, kind = EXCLUDED.kind, definition = EXCLUDED.definition");
     }
 

@@ -89,7 +89,7 @@ public sealed partial class Translator
                     if (a.Type == null && b.StrLit != null) return new Ex($"COALESCE(tsql_text({a.Sql}), {b.Sql})", b.Type);
                     return new Ex($"COALESCE({a.Sql}, {Coerce(b, t)})", t) { Name = null };
                 }
-                case "getdate": case "sysdatetime": case "current_timestamp": return new Ex("localtimestamp(3)", SqlType.DateTime);
+                case "getdate": case "sysdatetime": case "current_timestamp": return new Ex("statement_timestamp()::timestamp(3)", SqlType.DateTime);
                 case "getutcdate": case "sysutcdatetime": return new Ex("(now() at time zone 'utc')::timestamp(3)", SqlType.DateTime);
                 case "dateadd":
                 {

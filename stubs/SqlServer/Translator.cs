@@ -778,7 +778,7 @@ public sealed partial class Translator
             case ParameterlessCall pc:
                 return pc.ParameterlessCallType switch
                 {
-                    ParameterlessCallType.CurrentTimestamp => new Ex("localtimestamp(3)", SqlType.DateTime),
+                    ParameterlessCallType.CurrentTimestamp => new Ex("statement_timestamp()::timestamp(3)", SqlType.DateTime),
                     ParameterlessCallType.CurrentUser or ParameterlessCallType.SessionUser or ParameterlessCallType.SystemUser or ParameterlessCallType.User
                         => new Ex("'dbo'::text", new SqlType("nvarchar", 128)),
                     _ => throw new TsqlError(102, "Function not handled: " + pc.ParameterlessCallType)
