@@ -37,4 +37,39 @@ Friend Module P2Data
         Return objLineItem
     End Function
 
+    ''' <summary>
+    ''' A product of a line item without sizes and colours, at its READONLY size and colour, with a
+    ''' price: what frmDefProduct's FillModel("Product") hands to ProductDAL.Add.
+    ''' </summary>
+    Friend Function NewProduct(ByVal objLineItem As LineItem, ByVal dblPrice As Double, Optional ByVal strNumber As String = "") As Product
+        Dim objProduct As New Product
+        With objProduct
+            .LineItemID = objLineItem.LineItemID
+            .ProductNumber = If(strNumber = "", Unique("P"), strNumber)
+            .ProductCode = .ProductNumber
+            .ItemName = Unique("Product ")
+            .TechnicalDetails = ""
+            .OtherCode = ""
+            .VATType = "Percentage"
+            .BasicDesigned = 1
+            .CostType = 1
+            .Status = 1
+            .AverageCost = dblPrice / 2
+            .Price = dblPrice
+            .CreationDate = Date.Today
+            .OpeningDate = Date.Today
+            .Sizes = New List(Of Size)
+            .Combinations = New List(Of Combinations)
+            Dim objSize As New Size
+            objSize.SizeID = CInt(New SizeDAL().GetAll().Select("[Line Item ID] = " & objLineItem.LineItemID)(0)("Size ID"))
+            .Sizes.Add(objSize)
+            Dim objColour As New Combinations
+            objColour.CombinationID = CInt(New CombinationDAL().GetAll().Select("[Line Item ID] = " & objLineItem.LineItemID)(0)("Combinition ID"))
+            .Combinations.Add(objColour)
+        End With
+        Logged(objProduct, objProduct.ActivityLog)
+        Assert.True(New ProductDAL().Add(objProduct))
+        Return objProduct
+    End Function
+
 End Module

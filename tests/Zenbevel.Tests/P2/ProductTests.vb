@@ -1,0 +1,73 @@
+Imports DAL
+Imports Model
+
+' Product definition (frmDefProduct): saving a product, the line item's default values that its
+' Set Default / Reset Default buttons keep, the code templates its F2 key numbers from, and the
+' product list its product help shows.
+Public Class ProductTests
+
+    <Fact>
+    Public Sub ProductIsSavedWithItsItemAndPrice()
+        Dim objLineItem As LineItem = NewLineItem()
+        Dim objProduct As Product = NewProduct(objLineItem, 250)
+        Assert.Single(New ProductDAL().GetAll(CStr(objLineItem.LineItemID)).Select("product_id = " & objProduct.ProductID))
+        Dim dtPrices As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, False)
+        Assert.Equal(1, dtPrices.Rows.Count)
+        Assert.Equal(250.0, CDbl(dtPrices.Rows(0)("Product Price")))
+    End Sub
+
+    <Fact>
+    Public Sub DefaultValuesAreKeptOncePerLineItemAndReset()
+        Dim objLineItem As LineItem = NewLineItem()
+        Dim objProduct As Product = NewProduct(objLineItem, 100)
+        objProduct.CategoryID = 5
+        Assert.True(New ProductDAL().SaveProductDefaultValues(objProduct))
+        objProduct.CategoryID = 7
+        Assert.True(New ProductDAL().SaveProductDefaultValues(objProduct))
+
+        Dim dtDefaults As DataTable = New ProductDAL().GetProductDefaultValues(objLineItem.LineItemID)
+        Assert.Equal(1, dtDefaults.Rows.Count)
+        Assert.Equal(7, CInt(dtDefaults.Rows(0)("Category ID")))
+
+        Assert.True(New ProductDAL().DeleteDefaultValues(objLineItem.LineItemID))
+        Assert.Equal(0, New ProductDAL().GetProductDefaultValues(objLineItem.LineItemID).Rows.Count)
+        Assert.False(New ProductDAL().DeleteDefaultValues(objLineItem.LineItemID))
+    End Sub
+
+    <Fact>
+    Public Sub TemplateNumbersFollowTheProductsAlreadyDefined()
+        Dim objLineItem As LineItem = NewLineItem()
+        Dim objRandom As New Random()
+        Dim strCode As String = "Q" & ChrW(65 + objRandom.Next(26)) & ChrW(65 + objRandom.Next(26))
+        Dim objTemplate As New Template
+        With objTemplate
+            .Line_item_Id = objLineItem.LineItemID
+            .Field_Name = Unique("Template ")
+            .Field_Code = strCode
+        End With
+        Assert.True(New TemplateDAL().Add(Logged(objTemplate, objTemplate.ActivityLog)))
+        Assert.Equal(1, New ProductDAL().GetProductCodeTemplateCount(objLineItem.LineItemID))
+        Assert.Equal(strCode, New ProductDAL().GetProductCodeTemplateCode(objLineItem.LineItemID))
+
+        ' variable_length_code is on with a length of 6: the template code, zeros, the number.
+        Assert.Equal(strCode & "001", New ProductDAL().GetNextProductNo(strCode))
+        NewProduct(objLineItem, 10, strCode & "001")
+        Assert.Equal(strCode & "002", New ProductDAL().GetNextProductNo(strCode))
+    End Sub
+
+    <Fact>
+    Public Sub ProductHelpListHasTheColumnsTheProductBoxReads()
+        LoadConfiguration()
+        Dim objProduct As Product = NewProduct(NewLineItem(), 40)
+        Dim dtList As DataTable = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Date.Today, 0, "1")
+        ' uiCtrlProductCode reads the chosen row by position: 0 line item, 1 item, 2 product,
+        ' 6 code, 7 name, 13 price.
+        Dim drRows() As DataRow = dtList.Select("[Product ID] = " & objProduct.ProductID)
+        Assert.Single(drRows)
+        Assert.Equal(objProduct.LineItemID, CInt(drRows(0)(Utility.Utility.EnumProductHelp.LineItemID)))
+        Assert.Equal(objProduct.ProductNumber, drRows(0)(Utility.Utility.EnumProductHelp.ProductCode).ToString())
+        Assert.Equal(objProduct.ItemName, drRows(0)(Utility.Utility.EnumProductHelp.ProductName).ToString())
+        Assert.Equal(40.0, CDbl(drRows(0)(Utility.Utility.EnumProductHelp.Price)))
+    End Sub
+
+End Class
