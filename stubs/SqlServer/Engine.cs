@@ -132,8 +132,10 @@ public sealed class Engine : ITranslatorHost
             return true;
         }
         catch (ControlFlow) { return true; }
-        catch (Exception ex) when (ex is TsqlError or PostgresException or NpgsqlException or FormatException or InvalidCastException or OverflowException or NotSupportedException)
+        catch (Exception ex) when (ex is not IOException)
         {
+            if (!(ex is TsqlError or PostgresException or NpgsqlException or FormatException or InvalidCastException or OverflowException or NotSupportedException))
+                Log?.Invoke("internal error: " + ex);
             ReportError(ex, lineBase);
             return false;
         }

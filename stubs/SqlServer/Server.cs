@@ -336,8 +336,9 @@ public sealed class Session
                     if (ps[i].Output) outputs.Add((i, ps[i], outs.TryGetValue(ps[i].Name, out var v) ? v : DBNull.Value));
             }
         }
-        catch (Exception e) when (e is TsqlError or PostgresException or NpgsqlException or FormatException or InvalidCastException or OverflowException)
+        catch (Exception e) when (e is not IOException)
         {
+            if (!(e is TsqlError or PostgresException or NpgsqlException or FormatException or InvalidCastException or OverflowException)) Log("internal error: " + e);
             engine.ReportError(e);
             ok = false;
         }
@@ -452,7 +453,7 @@ public sealed class Session
             }
             w.Done(0xFD, TdsWriter.DoneCount, 0xC3, count);
         }
-        catch (Exception e) when (e is TsqlError or PostgresException or FormatException or InvalidCastException)
+        catch (Exception e) when (e is not IOException)
         {
             engine.ReportError(e);
             w.Done(0xFD, TdsWriter.DoneError, 0, 0);
