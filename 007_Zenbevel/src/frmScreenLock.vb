@@ -1,4 +1,4 @@
-Imports Model
+﻿Imports Model
 Imports DAL
 Imports Utility.Enumerations
 Imports Utility.Utility
@@ -136,6 +136,7 @@ Public Class frmScreenLock
                     ' This is cleared before Close so FormClosing lets the form and its layer
                     ' close.
                     IsManualClose = False
+                    Me.DialogResult = DialogResult.OK
                     Me.Close()
                 Else
                     IsManualClose = True
