@@ -750,4 +750,8 @@ Public Class CommonDAL
 
         End Try
     End Function
+    ''' <summary>The database server's date and time (as CBOCollectionDAL gives it).</summary>
+    Public Shared Function GetServerDateTime() As Date
+        Return CBOCollectionDAL.GetServerDateTime()
+    End Function
 End Class

@@ -9,19 +9,16 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Module SQLHelper
 
-    Public CON_STR As String = ReadConnectionString()
-
-    Private Function ReadConnectionString() As String
-        Dim objSetting As ConnectionStringSettings = ConfigurationManager.ConnectionStrings("CON_STR")
-        If objSetting IsNot Nothing AndAlso objSetting.ConnectionString IsNot Nothing Then
-            Return objSetting.ConnectionString
-        End If
-        Dim strValue As String = ConfigurationManager.AppSettings("CON_STR")
-        If strValue Is Nothing Then
-            Return String.Empty
-        End If
-        Return strValue
-    End Function
+    ' Kept in the Utility part (ModUtlVariables.gstrConnectionString, read from the config file)
+    ' so the Utility functions that load their lists use the same, decrypted, string.
+    Public Property CON_STR As String
+        Get
+            Return Global.Utility.ModUtlVariables.gstrConnectionString
+        End Get
+        Set(ByVal value As String)
+            Global.Utility.ModUtlVariables.gstrConnectionString = value
+        End Set
+    End Property
 
     Public Function CreateParameter(ByVal ParameterName As String, ByVal DbType As SqlDbType, ByVal Value As Object) As SqlParameter
         Dim objParameter As New SqlParameter(ParameterName, DbType)

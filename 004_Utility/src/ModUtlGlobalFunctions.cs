@@ -5,8 +5,9 @@ using System.Data.SqlClient;
 using System.Configuration;
 using System.Drawing;
 using System.IO;
-using System.Reflection;
 using System.Windows.Forms;
+using Janus.Windows.GridEX;
+using Janus.Windows.GridEX.EditControls;
 using Microsoft.VisualBasic.CompilerServices;
 namespace Utility {
 	// The screens' common functions: messages, the wait indicator, language texts, rights.
@@ -40,12 +41,9 @@ namespace Utility {
 				dt = Utility.gObjMyAppHashTable[Utility.EnumHashTableKeyConstants.GetLanguageBasedControlList.ToString()] as DataTable;
 			}
 			if (dt != null) {
-				DataView dv = Utility.GetFilterDataFromDataTable(dt, "ControlType = 'UIMessage' AND ControlName = '" + (strKey ?? "").Replace("'", "''") + "'");
+				DataView dv = Utility.GetFilterDataFromDataTable(dt, "[Control Type] = 'UIMessage' AND [Control Name] = '" + (strKey ?? "").Replace("'", "''") + "'");
 				if (dv.Count > 0) {
-					string strColumn = LanguageColumn(dt);
-					string strText = dv[0][strColumn] == DBNull.Value ? "" : dv[0][strColumn].ToString();
-					if (strText == "" && strColumn != "ENGL_US" && dt.Columns.Contains("ENGL_US"))
-						strText = dv[0]["ENGL_US"] == DBNull.Value ? "" : dv[0]["ENGL_US"].ToString();
+					string strText = LanguageText(dv[0]);
 					if (strText != "") return strText;
 				}
 			}
@@ -63,26 +61,95 @@ namespace Utility {
 			return "ENGL_US";
 		}
 
-		// Loads the language texts of the screens and messages (tblLanguageBasedControls) into the
-		// program's hash table.
+		// The keys under which the screens read the language texts back (each screen filters them
+		// by [Form Name], [Control Type] and [Control Name] and reads the column of the active
+		// language): one table under all of them.
+		private static readonly Utility.EnumHashTableKeyConstants[] LanguageListKeys = {
+			Utility.EnumHashTableKeyConstants.GetLanguageBasedControlList,
+			Utility.EnumHashTableKeyConstants.DataDictionary,
+			Utility.EnumHashTableKeyConstants.gHashDataDictionary,
+			Utility.EnumHashTableKeyConstants.AppControl,
+			Utility.EnumHashTableKeyConstants.DLLFORMLANGUAGE,
+			Utility.EnumHashTableKeyConstants.MessagesMaster,
+			Utility.EnumHashTableKeyConstants.MainLanguage,
+			Utility.EnumHashTableKeyConstants.DictionaryControls,
+			Utility.EnumHashTableKeyConstants.MyAppTable_ControlDescription,
+			Utility.EnumHashTableKeyConstants.ControlLanguageText,
+			Utility.EnumHashTableKeyConstants.LanguageTranslations,
+			Utility.EnumHashTableKeyConstants.dtDictionary,
+			Utility.EnumHashTableKeyConstants.eDataDictionaryConstant,
+			Utility.EnumHashTableKeyConstants.DataDictionaryFilteredTable,
+			Utility.EnumHashTableKeyConstants.DictionaryHashTable,
+			Utility.EnumHashTableKeyConstants.FormControlCaption,
+			Utility.EnumHashTableKeyConstants.ControlList,
+			Utility.EnumHashTableKeyConstants.FrameControlList
+		};
+
+		// Loads the language texts of the screens and messages (tblLanguageBasedControls, with the
+		// screen's name from tblSecurityForm) into the program's hash table.
 		public static void AddLanguageBasedControlList() {
 			DataTable dt = new DataTable(Utility.EnumHashTableKeyConstants.GetLanguageBasedControlList.ToString());
-			using (SqlDataAdapter da = new SqlDataAdapter("SELECT FormID, ControlType, ControlName, ENGL_US, Urdu_PK, Arabic_UAE FROM tblLanguageBasedControls", ConnectionString())) {
+			const string strSQL = "SELECT l.FormID AS [Form ID], f.Form_Name_New AS [Form Name], l.ControlType AS [Control Type], " +
+				"l.ControlName AS [Control Name], l.ENGL_US AS ENGL_US, l.Urdu_PK AS URDU_PK, l.Arabic_UAE AS ARABIC_UAE " +
+				"FROM tblLanguageBasedControls l LEFT OUTER JOIN tblSecurityForm f ON l.FormID = f.FORM_ID";
+			using (SqlDataAdapter da = new SqlDataAdapter(strSQL, ModUtlVariables.gstrConnectionString)) {
 				da.Fill(dt);
 			}
-			Utility.gObjMyAppHashTable[Utility.EnumHashTableKeyConstants.GetLanguageBasedControlList.ToString()] = dt;
+			foreach (Utility.EnumHashTableKeyConstants key in LanguageListKeys)
+				Utility.gObjMyAppHashTable[key.ToString()] = dt;
 		}
 
-		// The program's connection string: the DAL's SQLHelper.CON_STR (which the login screen
-		// may have decrypted), else the config file's CON_STR.
-		private static string ConnectionString() {
-			Type t = Type.GetType("DAL.SQLHelper, DAL");
-			if (t != null) {
-				FieldInfo f = t.GetField("CON_STR", BindingFlags.Public | BindingFlags.Static);
-				if (f != null && f.GetValue(null) != null) return (string)f.GetValue(null);
+		// The text of a language row in the active language, else in English; "" when both are empty.
+		private static string LanguageText(DataRowView drv) {
+			string strColumn = LanguageColumn(drv.Row.Table);
+			string strText = drv[strColumn] == DBNull.Value ? "" : drv[strColumn].ToString();
+			if (strText == "" && strColumn != "ENGL_US" && drv.Row.Table.Columns.Contains("ENGL_US"))
+				strText = drv["ENGL_US"] == DBNull.Value ? "" : drv["ENGL_US"].ToString();
+			return strText;
+		}
+
+		// The language rows of the screen strFormName whose control name starts with strPrefix,
+		// and meet strCondition (a further row filter) when given.
+		private static DataView LanguageRows(string strFormName, string strPrefix, string strCondition) {
+			DataTable dt = Utility.gObjMyAppHashTable[Utility.EnumHashTableKeyConstants.GetLanguageBasedControlList.ToString()] as DataTable;
+			if (dt == null) return null;
+			string strFilter = "[Form Name] = '" + (strFormName ?? "").Replace("'", "''") + "' AND [Control Name] LIKE '" +
+				(strPrefix ?? "").Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") + "*'";
+			if (!string.IsNullOrEmpty(strCondition)) strFilter += " AND (" + strCondition + ")";
+			return Utility.GetFilterDataFromDataTable(dt, strFilter);
+		}
+
+		// The column key a language row names after its control's name (grdX.Key, grdX_Key or grdXKey).
+		private static string ColumnKey(string strControlName, string strPrefix) {
+			string strKey = strControlName.Substring(strPrefix.Length);
+			if (strKey.StartsWith(".") || strKey.StartsWith("_")) strKey = strKey.Substring(1);
+			return strKey;
+		}
+
+		// Gives the columns of the grid strGridName of the screen strFormName their captions in the
+		// active language, from the language rows named after the grid and the column key. Columns
+		// without a row, or with an empty text, keep their captions.
+		public static void ApplyGridCaptions(string strFormName, string strGridName, GridEX objGrid, string strCondition = "") {
+			if (objGrid == null || objGrid.RootTable == null) return;
+			ApplyColumnCaptions(strFormName, strGridName, objGrid.RootTable.Columns, strCondition);
+		}
+
+		// The same for the drop-down list of a multi-column combo box.
+		public static void ApplyMultiComboCaptions(string strFormName, string strComboName, MultiColumnCombo objCombo, string strCondition = "") {
+			if (objCombo == null || objCombo.DropDownList == null) return;
+			ApplyColumnCaptions(strFormName, strComboName, objCombo.DropDownList.Columns, strCondition);
+		}
+
+		private static void ApplyColumnCaptions(string strFormName, string strControlName, GridEXColumnCollection colColumns, string strCondition) {
+			if (colColumns.Count == 0) return;
+			DataView dv = LanguageRows(strFormName, strControlName, strCondition);
+			if (dv == null) return;
+			foreach (DataRowView drv in dv) {
+				string strKey = ColumnKey(drv["Control Name"].ToString(), strControlName ?? "");
+				if (strKey == "" || !colColumns.Contains(strKey)) continue;
+				string strText = LanguageText(drv);
+				if (strText != "") colColumns[strKey].Caption = strText;
 			}
-			ConnectionStringSettings cs = ConfigurationManager.ConnectionStrings["CON_STR"];
-			return cs == null ? ConfigurationManager.AppSettings["CON_STR"] : cs.ConnectionString;
 		}
 
 		// The wait indicator shown while a screen works: a small window with the text and a

@@ -1,3 +1,4 @@
+using System.Configuration;
 using System.Drawing;
 using System.Windows.Forms;
 using Microsoft.VisualBasic.CompilerServices;
@@ -5,6 +6,17 @@ namespace Utility {
 	// The program's global variables, as the screens read them (ModUtlVariables.X or unqualified).
 	[StandardModule]
 	public sealed class ModUtlVariables {
+		// The program's connection string, read from the config file (connection string CON_STR,
+		// else the appSetting CON_STR). DAL's SQLHelper.CON_STR reads and writes this one, so the
+		// form the login screen decrypts serves every part.
+		public static string gstrConnectionString = ReadConnectionString();
+
+		private static string ReadConnectionString() {
+			ConnectionStringSettings cs = ConfigurationManager.ConnectionStrings["CON_STR"];
+			if (cs != null && cs.ConnectionString != null) return cs.ConnectionString;
+			return ConfigurationManager.AppSettings["CON_STR"] ?? string.Empty;
+		}
+
 		// The signed-in user (Model.SecurityUser, set by the login screen). Held as Object because
 		// the Utility part sits below the Model part; the screens reach its members late-bound.
 		public static object gObjUserInfo;

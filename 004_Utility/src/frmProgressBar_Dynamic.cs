@@ -8,6 +8,9 @@ namespace Utility {
 		public ProgressBar PB;
 		public Label lblStatus;
 
+		// The bar's position.
+		public int Value { get { return PB.Value; } set { PB.Value = value; } }
+
 		public frmProgressBar_Dynamic(int TotalRows, string txt) {
 			InitializeComponent();
 			PB.Minimum = 0;
