@@ -41,7 +41,22 @@ public sealed class Catalog
         }
     }
 
-    public static void Invalidate() => Interlocked.Increment(ref Version);
+    /// <summary>The catalog changed: this process reloads, and other processes see the new generation.</summary>
+    public static void Invalidate(NpgsqlConnection pg)
+    {
+        Interlocked.Increment(ref Version);
+        try { using var c = new NpgsqlCommand("SELECT nextval('_tsql_gen')", pg); c.ExecuteScalar(); } catch (PostgresException) { }
+    }
+
+    string generation;
+    /// <summary>Reloads when another process (a script run, a re-made database) changed the catalog.</summary>
+    public void Check(NpgsqlConnection pg)
+    {
+        string g;
+        using (var c = new NpgsqlCommand("SELECT (SELECT oid FROM pg_database WHERE datname = current_database())::text || ':' || last_value::text FROM _tsql_gen", pg))
+            g = c.ExecuteScalar() as string;
+        if (g != generation) { lock (this) { generation = g; loadedVersion = -1; } }
+    }
 
     public CatTable Get(NpgsqlConnection pg, string name)
     {
@@ -119,6 +134,7 @@ public sealed class Catalog
     public const string SetupSql = @"
 CREATE TABLE IF NOT EXISTS _tsql_columns (tbl text, col text, spelled text, sqltype text, ident boolean DEFAULT false, ord int DEFAULT 0, PRIMARY KEY (tbl, col));
 ALTER TABLE _tsql_columns ADD COLUMN IF NOT EXISTS ord int DEFAULT 0;
+CREATE SEQUENCE IF NOT EXISTS _tsql_gen;
 CREATE TABLE IF NOT EXISTS _tsql_objects (name text PRIMARY KEY, spelled text, kind text, definition text, created timestamp DEFAULT localtimestamp);
 CREATE OR REPLACE FUNCTION tsql_num(v text) RETURNS numeric LANGUAGE plpgsql IMMUTABLE AS $$
 BEGIN

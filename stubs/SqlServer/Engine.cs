@@ -126,6 +126,7 @@ public sealed class Engine : ITranslatorHost
         var script = (TSqlScript)frag;
         try
         {
+            if (procDepth == 0) cat.Check(Pg);
             foreach (var b in script.Batches)
                 foreach (var st in b.Statements)
                     Exec(st, sql);
@@ -158,8 +159,8 @@ public sealed class Engine : ITranslatorHost
                 msg = p.MessageText;
                 (number, msg) = p.SqlState switch
                 {
-                    "23505" => (2627, $"Violation of PRIMARY KEY or UNIQUE KEY constraint '{p.ConstraintName}'. Cannot insert duplicate key in object 'dbo.{p.TableName}'. {p.Detail}"),
-                    "23503" => (547, $"The statement conflicted with the REFERENCE constraint \"{p.ConstraintName}\". The conflict occurred in table \"dbo.{p.TableName}\". {p.Detail}"),
+                    "23505" => (2627, $"Violation of {(p.ConstraintName?.EndsWith("_pkey") == true ? "PRIMARY KEY" : "UNIQUE KEY")} constraint '{p.ConstraintName}'. Cannot insert duplicate key in object 'dbo.{p.TableName}'.{DupValue(p.Detail)}"),
+                    "23503" => (547, $"The statement conflicted with the FOREIGN KEY constraint \"{p.ConstraintName}\". The conflict occurred in database \"{Database}\", table \"dbo.{p.TableName}\"."),
                     "23502" => (515, $"Cannot insert the value NULL into column '{p.ColumnName}', table '{p.TableName}'; column does not allow nulls. INSERT fails."),
                     "22001" => (8152, "String or binary data would be truncated."),
                     "22P02" or "22018" => (245, msg),
@@ -187,6 +188,12 @@ public sealed class Engine : ITranslatorHost
     }
 
     string lastSql;
+
+    static string DupValue(string detail)
+    {
+        var m = System.Text.RegularExpressions.Regex.Match(detail ?? "", @"=\((.*)\) already exists");
+        return m.Success ? $" The duplicate key value is ({m.Groups[1].Value})." : "";
+    }
 
     // ---------------- statements ----------------
 
@@ -604,9 +611,9 @@ public sealed class Engine : ITranslatorHost
             if (sp) { try { NonQuery("ROLLBACK TO SAVEPOINT _stmt"); } catch { } }
             throw;
         }
-        if (c.IsDdl) Catalog.Invalidate();
+        if (c.IsDdl) Catalog.Invalidate(Pg);
         foreach (var a in c.After) NonQuery(a);
-        if (c.After.Count > 0) Catalog.Invalidate();
+        if (c.After.Count > 0) Catalog.Invalidate(Pg);
         if (pendingTemp != null) { temps[pendingTemp.Value.key] = pendingTemp.Value.t; pendingTemp = null; }
     }
 
@@ -738,14 +745,14 @@ public sealed class Engine : ITranslatorHost
         string spelled = name?.BaseIdentifier.Value ?? key;
         NonQuery($"INSERT INTO _tsql_objects (name, spelled, kind, definition) VALUES ({Translator.Lit(key)}, {Translator.Lit(spelled)}, {Translator.Lit(kind)}, {Translator.Lit(def)}) " +
                  "ON CONFLICT (name) DO UPDATE SET spelled = EXCLUDED.spelled, kind = EXCLUDED.kind, definition = EXCLUDED.definition");
-        Catalog.Invalidate();
+        Catalog.Invalidate(Pg);
         W.Done(DoneToken, TdsWriter.DoneMore, 0, 0);
     }
 
     void DropRoutine(string key, bool ifExists)
     {
         NonQuery($"DELETE FROM _tsql_objects WHERE name = {Translator.Lit(key)}");
-        Catalog.Invalidate();
+        Catalog.Invalidate(Pg);
     }
 
     void CreateFunction(FunctionStatementBody fb, string text)
@@ -756,7 +763,7 @@ public sealed class Engine : ITranslatorHost
         var after = new List<string> { $"DELETE FROM _tsql_columns WHERE tbl = {Translator.Lit(key)}" };
         foreach (var sql in fx.Write(fb, key, after)) NonQuery(sql);
         foreach (var sql in after) NonQuery(sql);
-        Catalog.Invalidate();
+        Catalog.Invalidate(Pg);
     }
 
     /// <summary>EXEC of a stored procedure (from a batch or an RPC). Output parameters are written back.</summary>
@@ -808,6 +815,7 @@ public sealed class Engine : ITranslatorHost
     public int CallProc(string name, List<(string name, object value, SqlType type, bool output)> args, out Dictionary<string, object> outputs)
     {
         outputs = new(StringComparer.OrdinalIgnoreCase);
+        if (procDepth == 0) cat.Check(Pg);
         string key = Translator.ObjNameKey(name);
         var sys = SystemProc(key, args);
         if (sys != null) return sys.Value;
@@ -887,7 +895,7 @@ public sealed class Engine : ITranslatorHost
                     NonQuery($"UPDATE _tsql_columns SET tbl = {Translator.Lit(nn.ToLowerInvariant())} WHERE tbl = {Translator.Lit(tbl)}");
                     NonQuery($"UPDATE _tsql_objects SET name = {Translator.Lit(nn.ToLowerInvariant())}, spelled = {Translator.Lit(nn)} WHERE name = {Translator.Lit(tbl)}");
                 }
-                Catalog.Invalidate();
+                Catalog.Invalidate(Pg);
                 return 0;
             }
             case "sp_helptext":

@@ -23,7 +23,7 @@ public static class PgConnections
     public static NpgsqlConnection Open(Settings s, string database, bool create)
     {
         string db = database.ToLowerInvariant();
-        var csb = new NpgsqlConnectionStringBuilder(s.Pg) { Database = db, Pooling = true, MaxPoolSize = 200, NoResetOnClose = false, Timeout = 30, CommandTimeout = 0 };
+        var csb = new NpgsqlConnectionStringBuilder(s.Pg) { Database = db, Pooling = true, MaxPoolSize = 200, NoResetOnClose = false, Timeout = 30, CommandTimeout = 0, IncludeErrorDetail = true };
         try
         {
             var c = new NpgsqlConnection(csb.ConnectionString);
@@ -211,8 +211,8 @@ public sealed class Session
         Log("batch: " + sql.Replace("\r", " ").Replace("\n", " "));
         var w = NewWriter();
         bool ok;
-        if (TryBulkPrep(sql, w)) ok = true;
-        else ok = engine.RunBatch(sql);
+        try { ok = TryBulkPrep(sql, w) || engine.RunBatch(sql); }
+        catch (Exception e) when (e is not IOException) { engine.ReportError(e); ok = false; }
         w.Done(0xFD, ok ? 0 : TdsWriter.DoneError, 0, 0);
         io.WriteMessage(0x04, w.ToArray());
     }
