@@ -296,6 +296,11 @@ CREATE OR REPLACE VIEW syscolumns AS
   LEFT JOIN _tsql_columns s ON s.tbl = c.relname AND s.col = a.attname
   WHERE n.nspname = 'public' AND a.attnum > 0 AND NOT a.attisdropped AND c.relkind IN ('r','v');
 CREATE OR REPLACE VIEW ""sys.columns"" AS SELECT name, id AS object_id, colid AS column_id FROM syscolumns;
+CREATE OR REPLACE VIEW sysconstraints AS
+  SELECT k.oid::int AS constid, k.conrelid::int AS id, coalesce(k.conkey[1], 0)::int AS colid, 0 AS status
+  FROM pg_constraint k WHERE k.connamespace = 'public'::regnamespace;
+CREATE OR REPLACE VIEW sysservers AS
+  SELECT 0 AS srvid, 'ZENBEVEL'::text AS srvname, 'SQL Server'::text AS srvproduct, 'SQLOLEDB'::text AS providername, 'ZENBEVEL'::text AS datasource;
 CREATE OR REPLACE VIEW sysdatabases AS SELECT datname::text AS name, oid::int AS dbid, localtimestamp AS crdate FROM pg_database WHERE NOT datistemplate;
 CREATE OR REPLACE VIEW ""sys.databases"" AS SELECT name, dbid AS database_id, crdate AS create_date FROM sysdatabases;
 CREATE OR REPLACE VIEW ""information_schema.tables"" AS

@@ -152,6 +152,7 @@ public sealed partial class Translator
                     var x = A(0);
                     string n2 = x.StrLit != null ? Lit(ObjNameKey(x.StrLit)) : $"lower(regexp_replace({x.Sql}, '^.*\\.|\\[|\\]', '', 'g'))";
                     return new Ex($"(SELECT c.oid::int FROM pg_class c WHERE c.relname = {n2} AND (c.relnamespace = 'public'::regnamespace OR c.relnamespace = pg_my_temp_schema()) " +
+                                  $"UNION ALL SELECT k.oid::int FROM pg_constraint k WHERE k.conname = {n2} AND k.connamespace = 'public'::regnamespace " +
                                   $"UNION ALL SELECT (hashtext(o.name) & 2147483647)::int FROM _tsql_objects o WHERE o.name = {n2} AND o.kind NOT IN ('U','V') LIMIT 1)", SqlType.Int);
                 }
                 case "objectproperty":
