@@ -94,7 +94,10 @@ Public Module ModUtlGlobalFunctions
 
 #Region "Lists In The Application Hash Table"
 
-    ''' <summary>Keeps dtList in the application hash table under each of the keys.</summary>
+    ''' <summary>
+    ''' Keeps dtList in the application hash table under each of the keys (the list's own key and
+    ''' the other names under which screens read the same list back).
+    ''' </summary>
     Private Sub SetList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
         For Each Key As EnumHashTableKeyConstants In Keys
             gObjMyAppHashTable(Key.ToString) = dtList
@@ -136,7 +139,7 @@ Public Module ModUtlGlobalFunctions
 
     ''' <summary>The shops the signed-in user may work for.</summary>
     Public Sub AddUserShopListToHashTable()
-        SetList(New SecurityUserDAL().GetUserShops(gObjUserInfo), EnumHashTableKeyConstants.GetUserShopList, EnumHashTableKeyConstants.SecurityUserShops)
+        SetList(New SecurityUserDAL().GetUserShops(gObjUserInfo), EnumHashTableKeyConstants.GetUserShopList, EnumHashTableKeyConstants.SecurityUserShops, EnumHashTableKeyConstants.Shops, EnumHashTableKeyConstants.Shop)
     End Sub
 
     Public Sub AddShopListToHashTable()
@@ -144,7 +147,7 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddShopEmployeeListToHashTable()
-        SetList(New ShopEmployeeDAL().GetAll(), EnumHashTableKeyConstants.GetShopEmployeeList)
+        SetList(New ShopEmployeeDAL().GetAll(), EnumHashTableKeyConstants.GetShopEmployeeList, EnumHashTableKeyConstants.ShopEmployee)
     End Sub
 
     Public Sub AddEmployeeTypeListToHashTable()
@@ -152,7 +155,7 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddLineItemListToHashTable()
-        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.tblProductTemplate)
+        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate)
     End Sub
 
     Public Sub AddCategoryListToHashTable()
