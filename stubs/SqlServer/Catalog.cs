@@ -147,6 +147,8 @@ BEGIN
 EXCEPTION WHEN others THEN
   RAISE EXCEPTION 'Conversion failed when converting the varchar value ''%'' to data type int.', v USING ERRCODE = '22018';
 END $$;
+CREATE OR REPLACE FUNCTION tsql_num_try(v text) RETURNS numeric LANGUAGE plpgsql IMMUTABLE AS $$
+BEGIN RETURN tsql_num(v); EXCEPTION WHEN others THEN RETURN NULL; END $$;
 CREATE OR REPLACE FUNCTION tsql_num(v numeric) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT v $$;
 CREATE OR REPLACE FUNCTION tsql_bit(v text) RETURNS smallint LANGUAGE sql IMMUTABLE AS $$
   SELECT CASE WHEN v IS NULL THEN NULL WHEN lower(btrim(v)) IN ('true','yes') THEN 1 WHEN lower(btrim(v)) IN ('false','no','') THEN 0

@@ -216,17 +216,19 @@ public sealed partial class Translator
     List<SqlType> FunctionParamTypes(CatTable fn)
     {
         if (fn?.Definition == null) return null;
-        if (paramCache.TryGetValue(fn.Definition, out var l)) return l;
+        lock (paramLock) if (paramCache.TryGetValue(fn.Definition, out var l0)) return l0;
+        List<SqlType> l;
         var parser = new TSql160Parser(true);
         var frag = parser.Parse(new StringReader(fn.Definition), out var errs);
         l = null;
         foreach (var b in (frag as TSqlScript)?.Batches ?? new List<TSqlBatch>())
             foreach (var st in b.Statements)
                 if (st is FunctionStatementBody fb) l = fb.Parameters.Select(p => TypeOf(p.DataType)).ToList();
-        paramCache[fn.Definition] = l;
+        lock (paramLock) paramCache[fn.Definition] = l;
         return l;
     }
     static readonly Dictionary<string, List<SqlType>> paramCache = new();
+    static readonly object paramLock = new();
 
     // ---------------- INSERT / UPDATE / DELETE ----------------
 

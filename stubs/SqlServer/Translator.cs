@@ -218,8 +218,9 @@ public sealed partial class Translator
     {
         if (a.Type != null && b.Type != null)
         {
-            if (a.Type.IsString && !b.Type.IsString) return (Coerce(a, b.Type), b.Sql);
-            if (b.Type.IsString && !a.Type.IsString) return (a.Sql, Coerce(b, a.Type));
+            // a string column read as a number for the comparison: rows that don't read as one don't match
+            if (a.Type.IsString && !b.Type.IsString) return (Coerce(a, b.Type).Replace("tsql_num(", "tsql_num_try("), b.Sql);
+            if (b.Type.IsString && !a.Type.IsString) return (a.Sql, Coerce(b, a.Type).Replace("tsql_num(", "tsql_num_try("));
             if (a.Type.IsDate && b.Type.IsNumeric) return (a.Sql, Coerce(b, a.Type));
             if (b.Type.IsDate && a.Type.IsNumeric) return (Coerce(a, b.Type), b.Sql);
         }
