@@ -138,7 +138,7 @@ Public Class frmCustomizeformControls
             Throw ex
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Show, Optional ByVal Condition As String = "") As Boolean Implements Utility.Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.Utility.IGeneral.IsValidate
         Try
             Return True
         Catch ex As Exception

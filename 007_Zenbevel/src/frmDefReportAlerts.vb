@@ -2,7 +2,7 @@ Imports System.Collections.Specialized
 Imports Utility.Utility
 
 Public Class frmDefReportAlerts
-    Implements IGeneral
+    Implements ICommon
 
     Private mobjControlList As NameValueCollection
     Private mobjModel As Model.ReportAlerts

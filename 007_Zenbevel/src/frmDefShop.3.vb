@@ -16,7 +16,7 @@ Partial Public Class frmDefShop
     ''' early Exit Function returns False after a message is shown, and a tab index not handled
     ''' below also returns False.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.ModeEdit, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         IsValidate = False
         Try

@@ -184,7 +184,7 @@ Public Class frmEmail
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.W, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Condition = "Mobile" Then
                 ' StrMobile and StrEMails start as Nothing, so BuildMobile or BuildEmail must run

@@ -219,7 +219,7 @@ Public Class frmLanguageTranslater
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = 2, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             FillModel()
             Return True

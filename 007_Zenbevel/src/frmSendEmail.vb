@@ -81,7 +81,7 @@ Public Class frmSendEmail
     ''' Checks run in this order and stop at the first failure. If a check throws, the Catch falls
     ''' through and the function returns False.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             If txtMessageBody.Text.Trim.Length <= 0 Then
                 Call ShowValidationMessage(GetMessageString("gMsgMessageDescValidation"))

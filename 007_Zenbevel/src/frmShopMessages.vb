@@ -98,7 +98,7 @@ Public Class frmShopMessages : Implements IGeneral
         'This function is used to fill the model
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Browse, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' A message of only spaces counts as empty.
         If txtMessage.Text.Trim = "" Then
             ShowValidationMessage(GetMessageString("gMsgMessageValidation"))

@@ -27,12 +27,12 @@ Partial Class frmShopSelectionHelp
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.chkReplicatedShop = New System.Windows.Forms.CheckBox
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.lstOwnerShop = New LSSelectionLibrary.uiListControl
-        Me.lstType = New LSSelectionLibrary.uiListControl
-        Me.lstGroup = New LSSelectionLibrary.uiListControl
-        Me.lstCity = New LSSelectionLibrary.uiListControl
+        Me.lstOwnerShop = New Zenbevel.uiListControl
+        Me.lstType = New Zenbevel.uiListControl
+        Me.lstGroup = New Zenbevel.uiListControl
+        Me.lstCity = New Zenbevel.uiListControl
         Me.TabPgResult = New System.Windows.Forms.TabPage
-        Me.grdResultBar = New LSSelectionLibrary.uiCtrlGridBar
+        Me.grdResultBar = New Zenbevel.uiCtrlGridBar
         Me.grdResult = New Janus.Windows.GridEX.GridEX
         Me.Panel7 = New System.Windows.Forms.Panel
         Me.btnExecute = New System.Windows.Forms.Button
@@ -118,7 +118,7 @@ Partial Class frmShopSelectionHelp
         Me.lstOwnerShop.ShowSelectall = True
         Me.lstOwnerShop.Size = New System.Drawing.Size(150, 245)
         Me.lstOwnerShop.TabIndex = 3
-        Me.lstOwnerShop.WhichHelp = LSSelectionLibrary.uiListControl.enumWhichHelpForm._ProductSearchHelp
+        Me.lstOwnerShop.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ProductSearchHelp
         '
         'lstType
         '
@@ -139,7 +139,7 @@ Partial Class frmShopSelectionHelp
         Me.lstType.ShowSelectall = True
         Me.lstType.Size = New System.Drawing.Size(150, 245)
         Me.lstType.TabIndex = 2
-        Me.lstType.WhichHelp = LSSelectionLibrary.uiListControl.enumWhichHelpForm._ProductSearchHelp
+        Me.lstType.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ProductSearchHelp
         '
         'lstGroup
         '
@@ -160,7 +160,7 @@ Partial Class frmShopSelectionHelp
         Me.lstGroup.ShowSelectall = True
         Me.lstGroup.Size = New System.Drawing.Size(150, 245)
         Me.lstGroup.TabIndex = 1
-        Me.lstGroup.WhichHelp = LSSelectionLibrary.uiListControl.enumWhichHelpForm._ProductSearchHelp
+        Me.lstGroup.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ProductSearchHelp
         '
         'lstCity
         '
@@ -181,7 +181,7 @@ Partial Class frmShopSelectionHelp
         Me.lstCity.ShowSelectall = True
         Me.lstCity.Size = New System.Drawing.Size(150, 245)
         Me.lstCity.TabIndex = 0
-        Me.lstCity.WhichHelp = LSSelectionLibrary.uiListControl.enumWhichHelpForm._ProductSearchHelp
+        Me.lstCity.WhichHelp = Zenbevel.uiListControl.enumWhichHelpForm._ProductSearchHelp
         '
         'TabPgResult
         '
@@ -272,15 +272,15 @@ Partial Class frmShopSelectionHelp
     Friend WithEvents TabPgSelection As System.Windows.Forms.TabPage
     Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents lstCity As LSSelectionLibrary.uiListControl
-    Friend WithEvents lstOwnerShop As LSSelectionLibrary.uiListControl
-    Friend WithEvents lstType As LSSelectionLibrary.uiListControl
-    Friend WithEvents lstGroup As LSSelectionLibrary.uiListControl
+    Friend WithEvents lstCity As Zenbevel.uiListControl
+    Friend WithEvents lstOwnerShop As Zenbevel.uiListControl
+    Friend WithEvents lstType As Zenbevel.uiListControl
+    Friend WithEvents lstGroup As Zenbevel.uiListControl
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents chkReplicatedShop As System.Windows.Forms.CheckBox
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
     Friend WithEvents btnExecute As System.Windows.Forms.Button
     Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents grdResult As Janus.Windows.GridEX.GridEX
-    Friend WithEvents grdResultBar As LSSelectionLibrary.uiCtrlGridBar
+    Friend WithEvents grdResultBar As Zenbevel.uiCtrlGridBar
 End Class

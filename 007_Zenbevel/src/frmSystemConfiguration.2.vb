@@ -446,7 +446,7 @@ Partial Public Class frmSystemConfiguration
     ''' The checks run in order, and the first one that fails shows its message, focuses its control
     ''' and returns False. If every check passes, the function returns True.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         Try
 
