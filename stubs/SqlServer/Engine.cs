@@ -378,7 +378,15 @@ public sealed class Engine : ITranslatorHost
             case DbccStatement dbcc:
                 Dbcc(dbcc, text);
                 return;
-            case CreateDatabaseStatement:
+            case CreateDatabaseStatement cdb:
+            {
+                string db = cdb.DatabaseName.Value.ToLowerInvariant().Replace("\"", "");
+                using (var chk = new NpgsqlCommand("SELECT count(*) FROM pg_database WHERE datname = $1", Pg) { Parameters = { new NpgsqlParameter { Value = db } } })
+                    if (Convert.ToInt64(chk.ExecuteScalar()) > 0) throw new TsqlError(1801, $"Database '{cdb.DatabaseName.Value}' already exists. Choose a different database name.");
+                NonQuery($"CREATE DATABASE \"{db}\" ENCODING 'UTF8' LOCALE_PROVIDER icu ICU_LOCALE 'en-US' LOCALE 'C.UTF-8' TEMPLATE template0");
+                W.Done(DoneToken, TdsWriter.DoneMore, 0, 0);
+                return;
+            }
             case AlterDatabaseStatement:
             case BackupStatement:
             case RestoreStatement:
@@ -419,6 +427,7 @@ public sealed class Engine : ITranslatorHost
         var c = tr.Statement(st);
         if (tr.NewTempTable != null) pendingTemp = (Translator.ObjKey0(tr.NewTempTable.Name), tr.NewTempTable);
         if (tr.DroppedTemp != null) temps.Remove(tr.DroppedTemp);
+        if ((tr.NewTempTable != null || tr.DroppedTemp != null) && c.After.Count == 0) c.IsDdl = false; // the session's own tables: no catalog change
         return c;
     }
     (string key, CatTable t)? pendingTemp;
