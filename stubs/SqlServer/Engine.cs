@@ -620,6 +620,7 @@ public sealed class Engine : ITranslatorHost
             if (sp) { try { NonQuery("ROLLBACK TO SAVEPOINT _stmt"); } catch { } }
             throw;
         }
+        globals["@@error"].Value = 0;
         if (c.IsDdl) Catalog.Invalidate(Pg);
         foreach (var a in c.After) NonQuery(a);
         if (c.After.Count > 0) Catalog.Invalidate(Pg);
@@ -702,8 +703,11 @@ public sealed class Engine : ITranslatorHost
             return;
         }
         if (c.IdentityTable != null) SyncIdentity(c.IdentityTable);
-        W.ColMetadata(cols);
-        foreach (var row in rows) W.Row(cols, row);
+        // the whole result is made first, so that a value that can't be sent leaves no half result behind
+        var rw = new TdsWriter();
+        rw.ColMetadata(cols);
+        foreach (var row in rows) rw.Row(cols, row);
+        W.Bytes(rw.ToArray());
         W.Done(DoneToken, TdsWriter.DoneMore | (NoCount ? 0 : TdsWriter.DoneCount), c.CurCmd, rows.Count);
     }
 
@@ -826,6 +830,33 @@ public sealed class Engine : ITranslatorHost
         outputs = new(StringComparer.OrdinalIgnoreCase);
         if (procDepth == 0) cat.Check(Pg);
         string key = Translator.ObjNameKey(name);
+        if (key == "sp_executesql")
+        {
+            // EXEC sp_executesql @sql, N'@a int, ...', @a = 1, ...
+            string sql = Conv.ToStr(args[0].value);
+            var decl = args.Count > 1 ? Conv.ToStr(args[1].value ?? "") : "";
+            var frame0 = new Dictionary<string, Variable>(StringComparer.OrdinalIgnoreCase);
+            var declared = Session.ParseParamDecl(decl);
+            foreach (var kv in declared) frame0[kv.Key] = new Variable { Type = kv.Value };
+            int pi = 0; var names = declared.Keys.ToList();
+            for (int i = 2; i < args.Count; i++)
+            {
+                string pn = args[i].name ?? (pi < names.Count ? names[pi] : null); pi++;
+                if (pn != null && frame0.TryGetValue(pn, out var v)) v.Value = ToVarValue(args[i].value ?? DBNull.Value, v.Type);
+            }
+            frames.Add(frame0);
+            procDepth++;
+            try
+            {
+                var frag = Parse(sql, out var errors);
+                if (errors.Count > 0) throw new TsqlError(102, $"Incorrect syntax near '{Near(sql, errors[0])}'.", 15);
+                foreach (var b in ((TSqlScript)frag).Batches) foreach (var st in b.Statements) Exec(st, sql);
+            }
+            catch (ControlFlow cf) when (cf.Kind == "return") { }
+            finally { procDepth--; frames.RemoveAt(frames.Count - 1); }
+            foreach (var a in args.Skip(2).Where(a => a.output && a.name != null)) outputs[a.name] = frame0.TryGetValue(a.name, out var ov) ? ov.Value : DBNull.Value;
+            return 0;
+        }
         var sys = SystemProc(key, args);
         if (sys != null) return sys.Value;
         var obj = Lookup(key);

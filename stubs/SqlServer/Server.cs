@@ -353,7 +353,7 @@ public sealed class Session
         w.Done(0xFE, ok ? 0 : TdsWriter.DoneError, 0, 0);
     }
 
-    static Dictionary<string, SqlType> ParseParamDecl(string decl)
+    public static Dictionary<string, SqlType> ParseParamDecl(string decl)
     {
         var res = new Dictionary<string, SqlType>(StringComparer.OrdinalIgnoreCase);
         if (string.IsNullOrWhiteSpace(decl)) return res;
