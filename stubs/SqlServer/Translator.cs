@@ -169,6 +169,7 @@ public sealed partial class Translator
             if (from.IsString) return e.Sql;
             if (from.IsDate) return $"tsql_datestr({e.Sql}, {(style < 0 ? 0 : style)})";
             if (from.Name == "uniqueidentifier") return $"upper(({e.Sql})::text)";
+            if (from.Name is "money" or "smallmoney") return $"round({e.Sql}, 2)::text";
             return $"({e.Sql})::text";
         }
         if (from.IsString)
@@ -941,6 +942,8 @@ public sealed partial class Translator
             {
                 var a = E(lk.FirstExpression, s); var p = E(lk.SecondExpression, s);
                 string l = a.Type != null && !a.Type.IsString ? Coerce(a, SqlType.NVarChar()) : (a.Type == null ? $"tsql_text({a.Sql})" : a.Sql);
+                if (p.StrLit != null && lk.EscapeExpression == null && System.Text.RegularExpressions.Regex.IsMatch(p.StrLit, @"\[[^\]]{2,}\]"))
+                    return l + (lk.NotDefined ? " !~* " : " ~* ") + Lit(LikeRegex(p.StrLit));
                 string pat = p.StrLit != null ? Lit(LikePattern(p.StrLit)) : p.Sql;
                 string esc = lk.EscapeExpression != null ? " ESCAPE " + E(lk.EscapeExpression, s).Sql : "";
                 return l + (lk.NotDefined ? " NOT ILIKE " : " ILIKE ") + pat + esc;
@@ -995,6 +998,28 @@ public sealed partial class Translator
 
     static bool IsStr(Ex e) => e.StrLit != null || (e.Type != null && e.Type.IsString);
     static string CiSide(Ex e, string sql) => e.StrLit != null ? Lit(e.StrLit.ToLowerInvariant()) : "lower(" + sql + ")";
+
+    /// <summary>A LIKE pattern with character classes ([a-z], [^0-9]) as an anchored regular expression.</summary>
+    static string LikeRegex(string p)
+    {
+        var sb = new StringBuilder("^");
+        for (int i = 0; i < p.Length; i++)
+        {
+            char ch = p[i];
+            if (ch == '%') sb.Append(".*");
+            else if (ch == '_') sb.Append('.');
+            else if (ch == '[')
+            {
+                int j = p.IndexOf(']', i + 1);
+                if (j < 0) { sb.Append("\\["); continue; }
+                sb.Append('[').Append(p.Substring(i + 1, j - i - 1).Replace("\\", "\\\\")).Append(']');
+                i = j;
+            }
+            else if ("\\.^$|?*+(){}".IndexOf(ch) >= 0) sb.Append('\\').Append(ch);
+            else sb.Append(ch);
+        }
+        return sb.Append('$').ToString();
+    }
 
     /// <summary>SQL Server LIKE brackets ([abc], [0-9]) become a PostgreSQL LIKE where they are plain.</summary>
     static string LikePattern(string p)
