@@ -36,7 +36,8 @@ namespace Janus.Windows.GridEX
         List<object> order = new List<object>();   // records in display order
         bool orderDirty;
         object pendingNew;             // item being added through the new-record row
-        object curItem;                // current record (null on the new-record row or when empty)
+        object curItem;                // key (KeyOf) of the current record; null on the new-record row or when empty
+        Dictionary<object, int> posIndex = new Dictionary<object, int>(RefEq.Instance);   // key -> position in order
         bool onNewRow;
         int suppress;                  // >0 while the grid rebuilds: DataGridView events are ignored
         internal int InGridEvent;      // >0 while a DataGridView event runs
@@ -64,7 +65,7 @@ namespace Janus.Windows.GridEX
 
         InheritableBoolean allowEdit, allowAddNew, allowDelete, rowHeaders, columnHeaders, totalRow;
         SelectionMode selectionMode;
-        TabKeyBehavior tabKeyBehavior;
+        TabKeyBehavior? tabKeyBehavior;    // unset: Tab moves from cell to cell
         EnterKeyBehavior? enterKeyBehavior;
         ScrollBars scrollBars;
         EditMode editMode;
@@ -77,7 +78,7 @@ namespace Janus.Windows.GridEX
         public InheritableBoolean ColumnHeaders { get => columnHeaders; set { columnHeaders = value; ApplyGridSettings(); } }
         public InheritableBoolean TotalRow { get => totalRow; set { totalRow = value; ApplyGridSettings(); } }
         public SelectionMode SelectionMode { get => selectionMode; set { selectionMode = value; ApplyGridSettings(); } }
-        public TabKeyBehavior TabKeyBehavior { get => tabKeyBehavior; set { tabKeyBehavior = value; ApplyGridSettings(); } }
+        public TabKeyBehavior TabKeyBehavior { get => tabKeyBehavior ?? TabKeyBehavior.NextCell; set { tabKeyBehavior = value; ApplyGridSettings(); } }
         public EnterKeyBehavior EnterKeyBehavior { get => enterKeyBehavior ?? EnterKeyBehavior.None; set => enterKeyBehavior = value; }
         internal EnterKeyBehavior? EnterKeyBehaviorSet => enterKeyBehavior;
         public new ScrollBars ScrollBars { get => scrollBars; set { scrollBars = value; ApplyGridSettings(); } }
@@ -299,12 +300,12 @@ namespace Janus.Windows.GridEX
                     if (bindingList != null) bindingList.ListChanged += OnListChanged;
                 }
             }
-            if (list != null && NeedsStructure()) SetRoot(BuildFromData(), true);
             object before = curItem;
             curItem = null; onNewRow = false;
             orderDirty = true;
+            if (list != null && NeedsStructure()) SetRoot(BuildFromData(), true);
             EnsureOrder();
-            curItem = order.Count > 0 ? order[0] : null;
+            curItem = order.Count > 0 ? KeyOf(order[0]) : null;
             InvalidateTotals();
             SyncGrid();
             if (curItem != before || before != null) RaiseSelectionChanged();
@@ -329,7 +330,7 @@ namespace Janus.Windows.GridEX
             {
                 object it = list[e.NewIndex];
                 if (states.TryGetValue(it, out var st)) st.ResetLook();
-                int p = order.IndexOf(it);
+                int p = IndexOfItem(it);
                 InvalidateTotals();
                 if (p >= 0 && p < Grid.RowCount && suppress == 0) Grid.InvalidateRow(p);
                 if (root != null && (root.Groups.Count > 0 || root.SortKeys.Count > 0 || root.Filter != null)) { orderDirty = true; SyncGrid(); }
@@ -412,7 +413,9 @@ namespace Janus.Windows.GridEX
                 }
             }
             order = items;
-            if (curItem != null && !order.Contains(curItem))
+            posIndex = new Dictionary<object, int>(RefEq.Instance);
+            for (int i = 0; i < order.Count; i++) posIndex[KeyOf(order[i])] = i;
+            if (curItem != null && !posIndex.ContainsKey(curItem))
             {
                 curItem = null;
             }
@@ -425,10 +428,27 @@ namespace Janus.Windows.GridEX
             SortKeysChanged?.Invoke(this, EventArgs.Empty);
         }
 
+        /// <summary>What identifies a list item across list resets: its DataRow for a DataRowView.</summary>
+        internal static object KeyOf(object item) => item is DataRowView drv ? drv.Row : item;
+
+        /// <summary>Position of an item (or item key) in the display order, or -1.</summary>
+        internal int IndexOfItem(object itemOrKey)
+        {
+            if (itemOrKey == null) return -1;
+            EnsureOrder();
+            return posIndex.TryGetValue(KeyOf(itemOrKey), out int p) ? p : -1;
+        }
+
+        object CurrentItem
+        {
+            get { int p = IndexOfItem(curItem); return p >= 0 ? order[p] : null; }
+        }
+
         internal int PositionOf(object item, int fallback)
         {
             EnsureOrder();
-            int p = order.IndexOf(item);
+            if (fallback >= 0 && fallback < order.Count && ReferenceEquals(KeyOf(order[fallback]), KeyOf(item))) return fallback;
+            int p = IndexOfItem(item);
             return p >= 0 ? p : fallback;
         }
 
@@ -479,10 +499,10 @@ namespace Janus.Windows.GridEX
         void PlaceCurrentCell()
         {
             if (Grid.ColumnCount == 0 || Grid.RowCount == 0) return;
-            int r = onNewRow && IsAllowAddNew ? order.Count : (curItem != null ? order.IndexOf(curItem) : -1);
+            int r = onNewRow && IsAllowAddNew ? order.Count : IndexOfItem(curItem);
             if (r < 0)
             {
-                if (order.Count > 0) { curItem = order[0]; r = 0; }
+                if (order.Count > 0) { curItem = KeyOf(order[0]); r = 0; }
                 else if (IsAllowAddNew) { r = 0; onNewRow = true; }
                 else return;
             }
@@ -491,6 +511,7 @@ namespace Janus.Windows.GridEX
             if (c < 0) return;
             if (Grid.CurrentCellAddress.Y == r && Grid.CurrentCellAddress.X == c) return;
             Grid.CurrentCell = Grid.Rows[r].Cells[c];
+
             if (!Grid.MultiSelect || Grid.SelectedRows.Count <= 1)
             {
                 Grid.ClearSelection();
@@ -498,10 +519,22 @@ namespace Janus.Windows.GridEX
             }
         }
 
+        /// <summary>The leftmost visible column (by display order), or -1.</summary>
         int FirstVisibleColumn()
         {
-            var col = Grid.Columns.GetFirstColumn(DataGridViewElementStates.Visible);
-            return col?.Index ?? -1;
+            DataGridViewColumn best = null;
+            foreach (DataGridViewColumn gc in Grid.Columns)
+                if (gc.Visible && (best == null || gc.DisplayIndex < best.DisplayIndex)) best = gc;
+            return best?.Index ?? -1;
+        }
+
+        /// <summary>The next visible column to the right (by display order), or null.</summary>
+        DataGridViewColumn NextVisibleColumn(DataGridViewColumn from)
+        {
+            DataGridViewColumn best = null;
+            foreach (DataGridViewColumn gc in Grid.Columns)
+                if (gc.Visible && gc.DisplayIndex > from.DisplayIndex && (best == null || gc.DisplayIndex < best.DisplayIndex)) best = gc;
+            return best;
         }
 
         internal void OnStructureChanged()
@@ -514,11 +547,45 @@ namespace Janus.Windows.GridEX
 
         internal void OnColumnChanged(GridEXColumn col, bool kindChanged)
         {
-            if (kindChanged) { BuildGridColumns(); Grid.Invalidate(); InvalidateTotals(); return; }
             var gc = GridColumnOf(col);
-            if (gc == null) { BuildGridColumns(); return; }
+            if (gc == null) { OnStructureChanged(); return; }
+            if (kindChanged)
+            {
+                Kind k = KindOf(col);
+                if (KindOfGridColumn(gc) != k || k == Kind.Combo)
+                {
+                    // replace this one column; the rows stay
+                    suppress++;
+                    try
+                    {
+                        Grid.CancelEditQuiet();
+                        int at = gc.Index, display = gc.DisplayIndex;
+                        var ng = MakeGridColumn(col);
+                        ng.Tag = col;
+                        if (Grid.CurrentCellAddress.X == at) Grid.CurrentCell = null;
+                        Grid.Columns.RemoveAt(at);
+                        Grid.Columns.Insert(at, ng);
+                        gc = ng;
+                    }
+                    catch (InvalidOperationException) { }
+                    finally { suppress--; }
+                    ApplyColumns();
+                    SyncGrid();
+                }
+                else gc.ValueType = k == Kind.Check ? typeof(bool) : ValueTypeOf(col);
+                InvalidateTotals();
+            }
             ApplyColumn(col, gc);
+            Grid.InvalidateColumn(gc.Index);
             totalBar.Invalidate();
+        }
+
+        static Kind KindOfGridColumn(DataGridViewColumn gc)
+        {
+            if (gc is DataGridViewCheckBoxColumn) return Kind.Check;
+            if (gc is DataGridViewButtonColumn) return Kind.Button;
+            if (gc is DataGridViewComboBoxColumn) return Kind.Combo;
+            return Kind.Text;
         }
 
         DataGridViewColumn GridColumnOf(GridEXColumn col)
@@ -567,6 +634,7 @@ namespace Janus.Windows.GridEX
                 ApplyColumns();
             }
             finally { suppress--; }
+            SyncGrid();
         }
 
         DataGridViewColumn MakeGridColumn(GridEXColumn c)
@@ -813,7 +881,8 @@ namespace Janus.Windows.GridEX
             var sel = SelectorColumn();
             if (sel != null && HasProp(sel)) { PropOf(sel).SetValue(item, value); return; }
             StateOf(item, true).Checked = value;
-            int p = order.IndexOf(item);
+            if (raisingLoad) return;
+            int p = IndexOfItem(item);
             if (p >= 0 && p < Grid.RowCount && suppress == 0) Grid.InvalidateRow(p);
         }
 
@@ -865,9 +934,9 @@ namespace Janus.Windows.GridEX
         {
             EnsureOrder();
             if (onNewRow && IsAllowAddNew) return MakeRow(-1);
-            if (curItem == null && order.Count > 0) curItem = order[0];
+            if (curItem == null && order.Count > 0) curItem = KeyOf(order[0]);
             if (curItem == null) return null;
-            return MakeRow(order.IndexOf(curItem));
+            return MakeRow(IndexOfItem(curItem));
         }
 
         /// <summary>The row at a position (-1 = the new-record row).</summary>
@@ -958,7 +1027,7 @@ namespace Janus.Windows.GridEX
                 EnsureOrder();
                 if (onNewRow) return -1;
                 if (curItem == null) return order.Count > 0 ? 0 : -1;
-                return order.IndexOf(curItem);
+                return IndexOfItem(curItem);
             }
             set => MoveTo(value);
         }
@@ -1011,7 +1080,7 @@ namespace Janus.Windows.GridEX
             else if (position >= 0 && position < order.Count)
             {
                 onNewRow = false;
-                curItem = order[position];
+                curItem = KeyOf(order[position]);
             }
             else return;
             RunOutsideGridEvent(() => { suppress++; try { PlaceCurrentCell(); } catch (InvalidOperationException) { } finally { suppress--; } });
@@ -1064,7 +1133,7 @@ namespace Janus.Windows.GridEX
                 finally { InGridEvent--; }
             }
             if (onNewRow && pendingNew != null) return CommitPendingNew();
-            if (curItem is DataRowView drv && drv.IsEdit) drv.EndEdit();
+            if (CurrentItem is DataRowView drv && drv.IsEdit) drv.EndEdit();
             return true;
         }
 
@@ -1092,6 +1161,7 @@ namespace Janus.Windows.GridEX
             if (e.Cancel) return false;
             object added = pendingNew;
             pendingNew = null;
+            rowModified = false;
             if (added is IEditableObject eo) eo.EndEdit();
             if (bindingList is ICancelAddNew can && list != null)
             {
@@ -1100,7 +1170,7 @@ namespace Janus.Windows.GridEX
             }
             orderDirty = true;
             EnsureOrder();
-            if (order.Contains(added)) { curItem = added; onNewRow = false; }
+            if (IndexOfItem(added) >= 0) { curItem = KeyOf(added); onNewRow = false; }
             InvalidateTotals();
             RecordAdded?.Invoke(this, EventArgs.Empty);
             SyncGrid();
@@ -1135,7 +1205,7 @@ namespace Janus.Windows.GridEX
             if (items.Count == 0)
             {
                 if (onNewRow) { CancelPendingNew(); return; }
-                if (curItem != null) items.Add(curItem);
+                if (CurrentItem != null) items.Add(CurrentItem);
             }
             if (items.Count > 0) DeleteItems(items, true);
         }
@@ -1149,7 +1219,7 @@ namespace Janus.Windows.GridEX
                 if (e.Cancel) return;
             }
             EnsureOrder();
-            int p = curItem != null ? order.IndexOf(curItem) : -1;
+            int p = IndexOfItem(curItem);
             Grid.CancelEditQuiet();
             foreach (object it in items)
             {
@@ -1159,8 +1229,8 @@ namespace Janus.Windows.GridEX
             }
             orderDirty = true;
             EnsureOrder();
-            if (curItem == null || !order.Contains(curItem))
-                curItem = order.Count == 0 ? null : order[Math.Max(0, Math.Min(p, order.Count - 1))];
+            if (IndexOfItem(curItem) < 0)
+                curItem = order.Count == 0 ? null : KeyOf(order[Math.Max(0, Math.Min(p, order.Count - 1))]);
             InvalidateTotals();
             SyncGrid();
             if (raise) RecordsDeleted?.Invoke(this, EventArgs.Empty);
@@ -1245,12 +1315,14 @@ namespace Janus.Windows.GridEX
 
         void RaiseLoadingRows()
         {
-            if (LoadingRow == null || raisingLoad) return;
+            if (LoadingRow == null || raisingLoad || root == null) return;
+            bool any = false;
             for (int p = 0; p < order.Count; p++)
             {
                 var st = StateOf(order[p], true);
-                if (!st.Loaded) EnsureLoaded(new GridEXRow(this, root, order[p], p, RowType.Record));
+                if (!st.Loaded) { EnsureLoaded(new GridEXRow(this, root, order[p], p, RowType.Record)); any = true; }
             }
+            if (any && suppress == 0) Grid.Invalidate();
         }
 
         internal void EnsureLoaded(GridEXRow row)
@@ -1281,8 +1353,8 @@ namespace Janus.Windows.GridEX
 
         internal void InvalidateRow(GridEXRow row)
         {
-            if (suppress > 0) return;
-            int p = row.RowType == RowType.NewRecord ? order.Count : order.IndexOf(row.Item);
+            if (suppress > 0 || raisingLoad) return;
+            int p = row.RowType == RowType.NewRecord ? order.Count : PositionOf(row.Item, row.PositionHint);
             if (p >= 0 && p < Grid.RowCount) Grid.InvalidateRow(p);
         }
 
@@ -1430,32 +1502,39 @@ namespace Janus.Windows.GridEX
 
         internal void OnCurrentCellChanged()
         {
+            int r = Grid.CurrentCellAddress.Y;
+            int prev = lastGridRow;
+            lastGridRow = r;
             if (suppress > 0) return;
             EnsureOrder();
-            int r = Grid.CurrentCellAddress.Y;
+            if (prev >= 0 && prev != r && !LeftRow(onNewRow)) return;
             if (r < 0) return;
             object before = curItem; bool beforeNew = onNewRow;
-            if (r < order.Count) { curItem = order[r]; onNewRow = false; }
+            if (r < order.Count) { curItem = KeyOf(order[r]); onNewRow = false; }
             else onNewRow = true;
             if (before != curItem || beforeNew != onNewRow) RaiseSelectionChanged();
         }
 
-        internal void OnRowValidating(DataGridViewCellCancelEventArgs e)
+        /// <summary>The user left a row: a record typed into the new-record row is added (when
+        /// AddingRecord cancels, the grid goes back to the new-record row); a changed record raises
+        /// RecordUpdated. Returns false when the grid went back.</summary>
+        bool LeftRow(bool wasNewRow)
         {
-            if (suppress > 0) return;
-            EnsureOrder();
-            if (e.RowIndex >= order.Count && pendingNew != null)
+            if (wasNewRow && pendingNew != null)
             {
-                if (!CommitPendingNew()) e.Cancel = true;
-                return;
+                if (!CommitPendingNew()) { RunOutsideGridEvent(() => MoveTo(-1)); return false; }
+                return true;
             }
             if (rowModified)
             {
                 rowModified = false;
-                if (e.RowIndex < order.Count && order[e.RowIndex] is DataRowView drv && drv.IsEdit) drv.EndEdit();
+                if (CurrentItem is DataRowView drv && drv.IsEdit) drv.EndEdit();
                 RecordUpdated?.Invoke(this, EventArgs.Empty);
             }
+            return true;
         }
+
+        int lastGridRow = -1;
 
         internal void OnCancelRowEdit()
         {
@@ -1498,7 +1577,7 @@ namespace Janus.Windows.GridEX
             var c = ColumnOf(e.ColumnIndex);
             if (c == null || e.RowIndex < 0) return;
             EnsureOrder();
-            if (e.RowIndex < order.Count && order[e.RowIndex] != curItem) { curItem = order[e.RowIndex]; onNewRow = false; }
+            if (e.RowIndex < order.Count) { curItem = KeyOf(order[e.RowIndex]); onNewRow = false; }
             if (c.IsButton) ColumnButtonClick?.Invoke(this, new ColumnActionEventArgs(c));
             else if (c.IsLink) LinkClicked?.Invoke(this, new ColumnActionEventArgs(c));
         }
@@ -1574,7 +1653,7 @@ namespace Janus.Windows.GridEX
         {
             int r = Grid.CurrentCellAddress.Y, x = Grid.CurrentCellAddress.X;
             if (r < 0 || x < 0) return;
-            var next = Grid.Columns.GetNextColumn(Grid.Columns[x], DataGridViewElementStates.Visible, DataGridViewElementStates.None);
+            var next = NextVisibleColumn(Grid.Columns[x]);
             if (next != null) { Grid.CurrentCell = Grid.Rows[r].Cells[next.Index]; return; }
             if (r + 1 < Grid.RowCount)
             {
@@ -1705,7 +1784,6 @@ namespace Janus.Windows.GridEX
         protected override void OnCellFormatting(DataGridViewCellFormattingEventArgs e) { owner.OnCellFormatting(e); base.OnCellFormatting(e); }
         protected override void OnCellParsing(DataGridViewCellParsingEventArgs e) { owner.OnCellParsing(e); base.OnCellParsing(e); }
         protected override void OnCurrentCellChanged(EventArgs e) { base.OnCurrentCellChanged(e); Guard(owner.OnCurrentCellChanged); }
-        protected override void OnRowValidating(DataGridViewCellCancelEventArgs e) { Guard(() => owner.OnRowValidating(e)); base.OnRowValidating(e); }
         protected override void OnCancelRowEdit(QuestionEventArgs e) { Guard(owner.OnCancelRowEdit); base.OnCancelRowEdit(e); }
         protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e) { Guard(() => owner.OnCellBeginEdit(e)); base.OnCellBeginEdit(e); }
         protected override void OnCellEndEdit(DataGridViewCellEventArgs e) { base.OnCellEndEdit(e); Guard(() => owner.OnCellEndEdit(e)); }

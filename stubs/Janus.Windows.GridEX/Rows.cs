@@ -52,6 +52,7 @@ namespace Janus.Windows.GridEX
 
         /// <summary>Position of the row in the grid (the NewRecord row is -1).</summary>
         public int Position => rowType == RowType.Record ? Grid.PositionOf(Item, position) : -1;
+        internal int PositionHint => position;
         public int RowIndex => Position;
 
         public GridEXCellCollection Cells => cells ?? (cells = new GridEXCellCollection(this));
