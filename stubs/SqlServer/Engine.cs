@@ -119,6 +119,7 @@ public sealed class Engine : ITranslatorHost
         if (errors.Count > 0)
         {
             var e = errors[0];
+            Log?.Invoke($"error 102: line {e.Line + lineBase}: Incorrect syntax near '{Near(sql, e)}'. ({e.Message})");
             W.Message(true, 102, 1, 15, $"Incorrect syntax near '{Near(sql, e)}'. ({e.Message})", "", e.Line + lineBase);
             W.Done(DoneToken, TdsWriter.DoneError | TdsWriter.DoneMore, 0, 0);
             return false;
