@@ -222,7 +222,7 @@ Public Class frmAutoAssemblyCreation
     Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
 
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.AddNew, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             Dim ID As Integer
             Try

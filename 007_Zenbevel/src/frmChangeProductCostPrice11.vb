@@ -234,7 +234,7 @@ Public Class frmChangeProductCostPrice11
     ''' <summary>
     ''' The list to update is built here as a side effect. An empty list still returns True.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         FillModel()
 
 

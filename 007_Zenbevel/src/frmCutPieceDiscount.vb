@@ -167,7 +167,7 @@ Public Class frmCutPieceDiscount
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.AddNew, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' An empty grid is refused, so neither update nor delete can send an empty band list.
             If (Me.grdAllRecords.RecordCount = 0) Then

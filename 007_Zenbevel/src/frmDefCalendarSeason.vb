@@ -180,11 +180,11 @@ Public Class frmDefCalendarSeason
     End Sub
 
     ''' <summary>
-    ''' Field checks run only for ClearMode and Edit. The default Populate mode skips them but still
+    ''' Field checks run only for ClearMode and Edit. The default View mode skips them but still
     ''' fills the model and calls the DAL. Only the first failing field is reported, in the order
     ''' name, code, sort order.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.Populate, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             If Mode = EnumDataMode.ClearMode Or Mode = EnumDataMode.Edit Then
                 If txtName.Text.Trim() = String.Empty Then

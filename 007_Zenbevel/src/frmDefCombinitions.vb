@@ -214,7 +214,7 @@ Public Class frmDefCombinitions
             Throw (ex)
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Disabled, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If (Mode = Utility.EnumDataMode.[New] Or Mode = Utility.EnumDataMode.Edit) Then
                 If txtName.Text.Trim = String.Empty Then

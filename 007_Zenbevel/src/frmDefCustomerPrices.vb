@@ -152,7 +152,7 @@ Public Class frmDefCustomerPrices
 #End Region
 
 #Region "   IsValidate"
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = Utility.EnumDataMode.New1, Optional ByVal condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = Utility.EnumDataMode.View, Optional ByVal condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' The at-least-one-row rule applies only in NewRec mode, which is the mode Save always
             ' passes.

@@ -323,7 +323,7 @@ Public Class frmDefLineItem
         End If
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = EnumDataMode.[New] Or Mode = EnumDataMode.Edit Then
                 If Me.txtName.Text.Trim = String.Empty Then

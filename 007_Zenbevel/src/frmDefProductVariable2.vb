@@ -262,7 +262,7 @@ Public Class frmDefProductVariable2
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             If Mode = EnumDataMode.Save Or Mode = EnumDataMode.Update Then

@@ -214,10 +214,10 @@ Public Class frmDefProductVariable5
     End Sub
 
     ''' <summary>
-    ''' With the default Delete mode the field checks are skipped. Delete passes Edit so that
+    ''' With the default View mode the field checks are skipped. Delete passes Edit so that
     ''' FillModel gets a numeric sort order.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = EnumDataMode.[New] Or Mode = EnumDataMode.Edit Then
                 If txtName.Text.Trim = String.Empty Then

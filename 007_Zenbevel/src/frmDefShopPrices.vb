@@ -144,7 +144,7 @@ Public Class frmDefShopPrices
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Update, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = Utility.EnumDataMode.New Then
                 ' Only New mode checks for rows. Save always passes New, so an empty grid cannot

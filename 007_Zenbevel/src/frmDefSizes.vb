@@ -214,7 +214,7 @@ Public Class frmDefSizes
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Disabled, Optional ByVal Condition As String = "") As Boolean Implements Utility.Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.Utility.IGeneral.IsValidate
         Try
             '----------------------------
             '++NOTE:what is meant by'++

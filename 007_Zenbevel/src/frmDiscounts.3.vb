@@ -137,7 +137,7 @@ Partial Public Class frmDiscounts
     ''' Checks if the user has entered the Valid values for The Create New Discount Form
     ''' </summary>
     ''' <returns>A Boolean Values indicating the Validation Status</returns>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         IsValidate = False
         Try

@@ -86,7 +86,7 @@ Public Class frmFileConvertor
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.Default, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
     End Function
 

@@ -212,9 +212,9 @@ Public Class frmInventoryLevelTemplate
         End Try
     End Sub
     ''' <summary>
-    ''' With the default Delete mode the name, duplicate and total checks are skipped.
+    ''' With the default View mode the name, duplicate and total checks are skipped.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             If Mode = Utility.Utility.EnumDataMode.[New] Or Mode = Utility.Utility.EnumDataMode.Update Then

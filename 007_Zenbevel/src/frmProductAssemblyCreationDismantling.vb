@@ -235,7 +235,7 @@ Public Class frmProductAssemblyCreationDismantling
     ''' 
     ''' Validate
     ''' 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.AddNewRecord, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             '' Verify that the Supplier that supplies the Assembly Products is set in the configuration
             Dim AssemblySupplierID As Integer

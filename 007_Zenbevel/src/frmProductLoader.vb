@@ -341,7 +341,7 @@ Partial Public Class frmProductLoader
 
 #Region "Validations..."
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         ' The form must be an MDI child of MDIParent1. This runs before the Try, so a failure here
         ' skips the Finally reset.

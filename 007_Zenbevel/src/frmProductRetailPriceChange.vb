@@ -244,7 +244,7 @@ Public Class frmProductRetailPriceChange
     ''' </summary>
     ''' <returns>True if sucessful false otherwise</returns>
     ''' <param name="Mode">Mode identifies the state like [New], [Save], [Delete] & [Update]</param>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Update, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim intCount As Integer = 0
 
         Try

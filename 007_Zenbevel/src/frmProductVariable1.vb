@@ -261,7 +261,7 @@ Public Class frmProductVariable1
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.NA, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = EnumDataMode.Add Or Mode = EnumDataMode.Edit Then
                 If txtName.Text.Trim = String.Empty Then

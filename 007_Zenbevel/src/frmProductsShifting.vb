@@ -131,7 +131,7 @@ Public Class frmProductsShifting
     ''' <returns></returns>
     ''' <remarks></remarks>
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Index 0 is the placeholder row inserted by FillCombos and by the source branch of
             ' the change handler, so it means no line item was chosen.

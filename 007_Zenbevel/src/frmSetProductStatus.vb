@@ -197,7 +197,7 @@ Public Class frmSetProductStatus
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.BeforeAdd, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Checks run in this order: an empty grid, then no ticked row, then remaining stock.
             ' Each failure shows its own message and returns False.

@@ -413,7 +413,7 @@ Public Class frmTouchProduct
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If tabTouchGroupDefinition.SelectedIndex = EnumTab.Tab1 Then
                 ' The group name is required only for Save and Update.

@@ -91,7 +91,7 @@ Public Class frmUndefinedPrice
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.SummaryView, Optional ByVal Condition As String = "") As Boolean Implements Utility.Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.Utility.IGeneral.IsValidate
 
     End Function
 
