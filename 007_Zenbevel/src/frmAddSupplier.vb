@@ -73,7 +73,7 @@ Public Class frmAddSupplier
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             ' Field checks run only for Add or Edit. With the default None, the model is still
             ' built and the DAL check still runs.

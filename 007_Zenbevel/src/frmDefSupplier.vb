@@ -126,7 +126,7 @@ Public Class frmDefSupplier
     ''' The GL panel is editable only when GL integration is on and automatic GL account creation is
     ''' off. In every other combination it is disabled.
     ''' </summary>
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             ' The integration flag is stored encrypted and decrypted before conversion. If the
             ' decrypted text is not a boolean, CBool throws and the error goes to the caller.
@@ -149,7 +149,7 @@ Public Class frmDefSupplier
 
 #Region "Enable/Disable Controls"
 
-    Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             If mode = EnumDataMode.[New] Then
                 btnFirst.Enabled = False
@@ -218,7 +218,7 @@ Public Class frmDefSupplier
 #End Region
 
 #Region "Apply Security"
-    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
 
             If Mode.ToString() = EnumDataMode.Delete.ToString Then
@@ -297,7 +297,7 @@ Public Class frmDefSupplier
 
 #Region "Set Model Data"
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             'Validate that All Validating Fields have data and there content must be according to the constraint defined in the database

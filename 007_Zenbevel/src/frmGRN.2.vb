@@ -84,7 +84,7 @@ Partial Public Class frmGRN
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
-    Sub FunAddReportPramaters()
+    Sub FunAddReportPramaters() Implements IReportsInterface.FunAddReportPramaters
         Try
             Dim hstReportPramaters As New Hashtable
             hstReportPramaters.Add("ReportPath", "\Purchase\crptPurchase.rpt")
@@ -341,7 +341,7 @@ Partial Public Class frmGRN
         End Try
     End Sub
 
-    Public Function [Delete](Optional ByVal Condition As String = "") As Boolean
+    Public Function [Delete](Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         Try
             ' Sets the form's Mode field; this is separate from the Mode parameter used by
             ' ApplySecurity.
@@ -438,7 +438,7 @@ Partial Public Class frmGRN
             Dim dtbarcodes As DataTable
 
 
-            dtbarcodes = (New DALReports).GetDataTable(strQuery, Nothing, CommandType.Text)
+            dtbarcodes = (New DAL.DALReports).GetDataTable(strQuery, Nothing, CommandType.Text)
             ddlbarcodes.DisplayMember = "barcode_name"
             ddlbarcodes.ValueMember = "barcode_name"
             ddlbarcodes.DataSource = dtbarcodes

@@ -11,7 +11,7 @@ Partial Public Class frmGRN
     ''' and the data-layer check. The first failing check focuses its control and returns False. A
     ''' caught exception also returns False.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = Utility.EnumDataMode.Edit Or Mode = Utility.EnumDataMode.[New] Then
 

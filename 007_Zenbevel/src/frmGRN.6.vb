@@ -254,4 +254,46 @@ Partial Public Class frmGRN
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Returns True at the first detail line whose pack quantity (column 22) is zero or not a
+    ''' number, moving the grid's current row as ZeroRate does.
+    ''' </summary>
+    Private Function CheckZeroQty() As Boolean
+        Try
+            If grdDtlRecords.RecordCount > 0 Then
+                grdDtlRecords.MoveFirst()
+            End If
+            For incrJ As Integer = 0 To grdDtlRecords.RecordCount - 1
+                If Val("" & grdDtlRecords.GetValue(22)) = 0 Then
+                    Return True
+                End If
+                grdDtlRecords.MoveNext()
+            Next incrJ
+            Return False
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' A new note takes the payment mode (cash or credit) of the supplier's last note at this shop.
+    ''' </summary>
+    Private Sub GetSupplierLastPaymentMode()
+        Try
+            If Mode <> 0 Then Exit Sub
+            If cboSupplier.SelectedIndex <= 0 OrElse Not IsNumeric(cboSupplier.SelectedValue) Then Exit Sub
+            Dim objParams() As SqlClient.SqlParameter = {SQLHelper.CreateParameter("@supplier_id", SqlDbType.Int, CInt(cboSupplier.SelectedValue)), _
+                                                         SQLHelper.CreateParameter("@shop_id", SqlDbType.Int, gObjUserInfo.ShopInfo.ShopID)}
+            Dim objMode As Object = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "SELECT TOP 1 payment_mode FROM tblSupplierInvoice WHERE supplier_id = @supplier_id AND shop_id = @shop_id AND invoice_no <> 'ClosingInv' ORDER BY invoice_date DESC, invoice_id DESC", objParams)
+            If objMode Is Nothing OrElse IsDBNull(objMode) Then Exit Sub
+            If Trim(objMode.ToString) = EnumSaleTransactionType.Cash.ToString Then
+                rdoCash.Checked = True
+            Else
+                rdoCredit.Checked = True
+            End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
 End Class

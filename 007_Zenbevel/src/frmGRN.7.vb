@@ -11,7 +11,7 @@ Partial Public Class frmGRN
     ''' Gets no of skus and if possible load the detail grid with products.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub GetDetailRecords(Optional ByVal PONo As Integer = 0, Optional ByVal SKU As Integer = 0, Optional ByVal Condition As String = "") Implements IGeneral.GetDetailRecords
+    Public Sub GetDetailRecords(Optional ByVal PONo As Integer = 0, Optional ByVal SKU As Integer = 0, Optional ByVal Condition As String = "")
         Dim intNoOfSKUs As Integer
         Dim intPONo As Integer
         ' 6 is the value of DialogResult.Yes, so a repeat product gets more quantity when no

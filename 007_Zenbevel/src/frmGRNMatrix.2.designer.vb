@@ -28,7 +28,7 @@ Partial Class frmGRNMatrix
     Friend WithEvents txtOtherExpense As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
     Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
-    Friend WithEvents UiCtrlGridBar2 As Utility.uiCtrlGridBar
+    Friend WithEvents UiCtrlGridBar2 As uiCtrlGridBar
     Friend WithEvents chkLastClosing As System.Windows.Forms.CheckBox
     Friend WithEvents cboSupplierRecords As System.Windows.Forms.ComboBox
     Friend WithEvents btnNew As System.Windows.Forms.Button
@@ -50,7 +50,7 @@ Partial Class frmGRNMatrix
     Friend WithEvents btnGenerateBarcode As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents grdDtlRecords As Janus.Windows.GridEX.GridEX
-    Friend WithEvents UiCtrlGridBar1 As Utility.uiCtrlGridBar
+    Friend WithEvents UiCtrlGridBar1 As uiCtrlGridBar
     Friend WithEvents btnRates As System.Windows.Forms.Button
     Friend WithEvents gboxProduct As System.Windows.Forms.GroupBox
     Friend WithEvents uiCtrlProductCode As Zenbevel.uiCtrlProductCode

@@ -107,7 +107,7 @@ Partial Public Class frmGRNMatrix
     ''' Fills IN_REPORT for crptPurchase.rpt. The company name and address use the "pm_" keys here,
     ''' not the "Str" keys used by the new report.
     ''' </summary>
-    Public Sub FunAddReportPramaters()
+    Public Sub FunAddReportPramaters() Implements IReportsInterface.FunAddReportPramaters
         Try
             Dim lobjHashTable As New Hashtable
             ' The config value is upper-cased before comparing, so "true" in any case gives 0. Any
@@ -136,7 +136,7 @@ Partial Public Class frmGRNMatrix
         End Try
     End Sub
 
-    Public Function FunAddReportCriteria() As String
+    Public Function FunAddReportCriteria() As String Implements IReportsInterface.FunAddReportCriteria
     End Function
 
 End Class

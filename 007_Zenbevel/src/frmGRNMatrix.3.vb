@@ -291,7 +291,7 @@ Partial Public Class frmGRNMatrix
         ' Active templates sort first, so the first row bound, which becomes the initial
         ' selection, is an active one when any exists.
         strSQLQuery = "SELECT barcode_name, image_name, rpt_file_name, with_size_color, is_active, no_of_rows, no_of_columns,left_margin, top_margin, max_product_code, default_left_margin, default_right_margin From tblTemplateProductBarcode order by  is_active desc"
-        dtbarcode = New DALReports().GetDataTable(strSQLQuery, Nothing, CommandType.Text)
+        dtbarcode = New DAL.DALReports().GetDataTable(strSQLQuery, Nothing, CommandType.Text)
         ddlbarcodes.DisplayMember = "barcode_name"
         ddlbarcodes.ValueMember = "barcode_name"
         ddlbarcodes.DataSource = dtbarcode
@@ -317,7 +317,7 @@ Partial Public Class frmGRNMatrix
                 strSQLQuery = "select  po_id, convert(varchar(10), po_no) as po_no, Convert(varchar(11), po_date, 106) AS po_date, supplier_id, shop_id, UserType as [User Type]  from tblPurchaseOrders Where status = 1 and po_type = 'PurchaseSS'"
             End If
 
-            dtPO = New DALReports().GetDataTable(strSQLQuery, Nothing, CommandType.Text)
+            dtPO = New DAL.DALReports().GetDataTable(strSQLQuery, Nothing, CommandType.Text)
 
             Dim drPO As DataRow
             cboPO.DisplayMember = "po_no"
@@ -349,14 +349,14 @@ Partial Public Class frmGRNMatrix
             Dim dtTime As DateTime
             If Utility.GetSystemConfigurationValue("Shift_Type") = "1" Then
                 ' The time comes from the server clock, not the workstation.
-                dtTime = dtpDate.Value.Date & " " & CommonDAL.GetServerDateTime.ToShortTimeString
+                dtTime = dtpDate.Value.Date & " " & CBOCollectionDAL.GetServerDateTime.ToShortTimeString
             End If
             mobjModel = New SupplierInvoice
             With mobjModel
                 If Mode = Utility.EnumDataMode.Edit Then .shop_id = gObjUserInfo.ShopInfo.ShopID
                 ' Formatting to "hh:mm:ss tt" and converting back keeps only the server's time of
                 ' day and drops its date.
-                .transaction_time = CDate(Format(CommonDAL.GetServerDateTime, "hh:mm:ss tt"))
+                .transaction_time = CDate(Format(CBOCollectionDAL.GetServerDateTime, "hh:mm:ss tt"))
                 ' In Edit mode a fresh invoice ID and batch number are taken from the server.
                 ' Otherwise the loaded intPkId and the batch number in txtBatchNo are reused.
                 .invoice_id = IIf(Mode = Utility.EnumDataMode.Edit, CommonDAL.GetInvoiceID(gObjUserInfo.ShopInfo.ShopID), intPkId)

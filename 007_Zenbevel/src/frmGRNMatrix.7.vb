@@ -35,7 +35,7 @@ Partial Public Class frmGRNMatrix
         End Try
     End Sub
 
-    Public Sub GetDetailRecords(Optional ByVal PONo As Integer = 0, Optional ByVal SKU As Integer = 0, Optional ByVal Condition As String = "") Implements IGeneral.GetDetailRecords
+    Public Sub GetDetailRecords(Optional ByVal PONo As Integer = 0, Optional ByVal SKU As Integer = 0, Optional ByVal Condition As String = "")
         ' 6 is the value of DialogResult.Yes, so when IsShowMessageonduplicateEntry is off, a
         ' repeat scan of a filled size cell adds to it without asking.
         Dim st As Integer = 6
@@ -156,7 +156,7 @@ Partial Public Class frmGRNMatrix
     ''' Every column starts out hidden, unformatted and not selectable; only the columns named below
     ''' are shown again.
     ''' </summary>
-    Public Sub ApplyDetailGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyDetailGridSettings
+    Public Sub ApplyDetailGridSettings(Optional ByVal Condition As String = "")
         Try
             Dim iCtr As Integer
             For iCtr = 0 To grdDtlRecords.RootTable.Columns.Count - 1
@@ -376,4 +376,51 @@ Partial Public Class frmGRNMatrix
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The fixed columns of the detail grid, in the order GRNDAL.GetResultRow and
+    ''' GRNDAL.RetrieveRecord return them; the size columns and the Total Quantity and Total Amount
+    ''' columns follow them, so the member count is the index of the first size column.
+    ''' </summary>
+    Private Enum EnumDtlGrid
+        TransactionDate
+        ProductItemID
+        ProductID
+        ProductCode
+        ProductDescription
+        SizeName
+        CombinationName
+        Unit
+        Price
+        QuantityCasePack
+        RPUnit
+        Total
+        DiscPercent
+        DiscAmount
+        STPercent
+        STAmount
+        NRate
+        OtherCost
+        NetCostPU
+        Cost
+        ReceivedQuantity
+        PendingQuantity
+        TotalCasePacks
+        TotalAmount
+        Sampling
+        Scheme
+        FOC
+        TotalQuantity
+        CostPrice
+        UnitQty
+        ProductBatchNo
+        ExpiryDate
+        Comments
+        delete
+        FOCQty
+        ProductCostType
+        TaxAtRetailPrice
+        Count
+    End Enum
+
 End Class

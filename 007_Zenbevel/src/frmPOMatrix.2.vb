@@ -13,6 +13,52 @@ Partial Public Class frmPOMatrix
 
 #Region "Local Declarations"
 
+    ''' <summary>
+    ''' The fixed columns of grdResults, in the order btnMoveNext_Click and ShowRecord select them;
+    ''' the size columns, Total and Delete follow, so the member count is the index of the first
+    ''' size column.
+    ''' </summary>
+    Private Enum EnumResultsGrid
+        ProductItemID
+        ProductNumber
+        ProductName
+        Size
+        Combination
+        PurchaseUnitFactor
+        Purchaseunit
+        Cat
+        Supp_Article_Code
+        Avg_Sale
+        Cost_Price
+        Theme
+        ProductID
+    End Enum
+
+    ''' <summary>
+    ''' The columns of grdAll in the order GetAllRecords selects them (po_id, shop, PO date, PO
+    ''' number, ref no, supplier id, vendor, delivery, order qty, order value, level, status, status
+    ''' text, change-status button, shop id, address, user type), under the names the screen uses.
+    ''' </summary>
+    Private Enum EnumGrdAllPurchaseOrder
+        pm_id
+        Shop
+        Issue_Date
+        PO_Number
+        po_no
+        product_item_id
+        Vendor_Name
+        Expected_Delivery
+        Quantity
+        Amount
+        product_number
+        Status
+        PO_Status
+        DeleteButton
+        Product_Name
+        [Date]
+        Entery_Date
+    End Enum
+
 #End Region
 
 #Region "Helping Methods"
@@ -187,7 +233,7 @@ Partial Public Class frmPOMatrix
         Try
             ' The mode is kept so later code can tell which mode the screen was last put in.
             LastMode = Mode
-            SetNavigationButtons()
+            SetNavigationButtons(Mode)
 
             ' Modes are compared by name, which here gives the same result as comparing the enum
             ' values.

@@ -89,7 +89,7 @@ Partial Public Class frmPOMatrix
     End Sub
 
     'Validate the data on the form
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Condition is checked before Mode, so a btnMoveNext call never reaches the save,
             ' update or delete checks.
@@ -335,7 +335,7 @@ Partial Public Class frmPOMatrix
 
 #End Region
 
-    Private Sub frmPOMatrix_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPOMatrix_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Try
             SetShopComboOnMDI(False)
         Catch ex As Exception
@@ -343,7 +343,7 @@ Partial Public Class frmPOMatrix
         End Try
     End Sub
 
-    Private Sub frmPOMatrix_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPOMatrix_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             mobjControlList = GetFormSecurityControls(Me.Name)
             ' Rate editing is allowed only when the security list contains an EditableRatePOM

@@ -322,7 +322,7 @@ Partial Public Class frmPOMatrix
                 ApplySecurity(EnumDataMode.New, "")
                 Exit Sub
             End If
-            If grdAll.GetRow.RowType = Janus.Windows.GridEX.RowType.Record Then Exit Sub
+            If grdAll.GetRow.RowType <> Janus.Windows.GridEX.RowType.Record Then Exit Sub
             ShowRecord()
         Catch ex As Exception
             ShowErrorMessage(ex.ToString)

@@ -5,7 +5,7 @@ Imports Utility.Utility
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPOMatrix
     Inherits System.Windows.Forms.Form
-    Implements Zenbevel.IGeneral
+    Implements IGeneral
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -33,8 +33,8 @@ Partial Public Class frmPOMatrix
     Friend WithEvents cmbLineItems As System.Windows.Forms.ComboBox
     Friend WithEvents btnHideShow As System.Windows.Forms.Button
     Friend WithEvents btnPrintCR As System.Windows.Forms.Button
-    Friend WithEvents UiCtrlAddSupplier1 As LSUserControls.uiCtrlAddSupplier
-    Friend WithEvents UiCtrlScreenLock1 As LSUserControls.uiCtrlScreenLock
+    Friend WithEvents UiCtrlAddSupplier1 As uiCtrlAddSupplier
+    Friend WithEvents UiCtrlScreenLock1 As uiCtrlScreenLock
     Friend WithEvents chkHoldProduct As System.Windows.Forms.CheckBox
 
 #Region " Patameters   "

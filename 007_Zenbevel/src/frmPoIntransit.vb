@@ -342,7 +342,7 @@ Public Class frmPoIntransit
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.Close, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Products are checked before shops, so focus moves to the first empty list.
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then

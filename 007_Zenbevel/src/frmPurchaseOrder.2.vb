@@ -7,7 +7,7 @@ Partial Public Class frmPurchaseOrder
     Inherits System.Windows.Forms.Form
 
 #Region "Setting Function Of button"
-    Public Sub SetButtonImages()
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
         ' These keys must exist in the shared image lists, or the buttons show no image.
         btnPrintPO.ImageList = gobjMyBigImageListForOperationBar
         btnPrintPO.ImageKey = "Print"
@@ -27,7 +27,7 @@ Partial Public Class frmPurchaseOrder
 #End Region
 #Region "Fill Combo"
 
-    Public Sub FillCombos(Optional ByVal Condition As String = "")
+    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
         Dim dtblSupplier As DataTable
         Dim drowSupplier As DataRow
         Dim dtblSupplierRecords As DataTable
@@ -73,7 +73,7 @@ Partial Public Class frmPurchaseOrder
 #End Region
 #Region "Select Functions"
 
-    Public Sub GetAllRecords(Optional ByVal Condition As String = "")
+    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
         Dim objPurchaseOrderDAL As New DAL.PurchaseOrderDAL
         Dim dtblPurchaseOrders As DataTable
         Dim strCondition As String = ""
@@ -222,7 +222,7 @@ Partial Public Class frmPurchaseOrder
         End Try
     End Sub
 
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "")
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         Dim booValue As Boolean
 
         Try
@@ -295,7 +295,7 @@ Partial Public Class frmPurchaseOrder
 #End Region
 #Region "Functions for configuration"
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             ' The Add Product button is shown only when the decrypted Version value equals 1. A
             ' decrypt or conversion failure shows the error and leaves the button's visibility
@@ -314,7 +314,7 @@ Partial Public Class frmPurchaseOrder
 
 #End Region
 #Region "Set Navigation button "
-    Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             ' Only List and Edit are handled. Any other mode leaves the navigation buttons as they
             ' were.

@@ -19,7 +19,7 @@ Partial Public Class frmPurchaseOrder
 
 #Region "Clear Screen Controls"
 
-    Public Sub ReSetControls(Optional ByVal Condition As String = "")
+    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
 
         Try
             ' New mode is set first because ApplySecurity below uses it to pick the button states.
@@ -74,7 +74,7 @@ Partial Public Class frmPurchaseOrder
 #End Region
 
 #Region "Apply Security"
-    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
 
         Try
             LastMode = Mode
@@ -227,7 +227,7 @@ Partial Public Class frmPurchaseOrder
 #End Region
 
 #Region "Is Validate"
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         Try
             ' Field checks run for New, and for Edit only when no condition is given.
@@ -334,7 +334,7 @@ Partial Public Class frmPurchaseOrder
 
 #Region "Fill Model"
 
-    Public Sub FillModel(Optional ByVal Condition As String = "")
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
     End Sub
     Public Sub FillModel(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "")
 
@@ -384,7 +384,7 @@ Partial Public Class frmPurchaseOrder
                 .po_ref_no = txtRefNo.Text
                 'resolve issue when user change shop its not posting required data to shop account
                 .shop_id = gObjUserInfo.ShopInfo.ShopID
-                .UserType = IIf(gObjUserInfo.GroupInfo.GroupType = Enumuser_group_types.Shop, "Shop", "HO")
+                .UserType = IIf(gObjUserInfo.GroupInfo.GroupType = UserGroupType.Shop, "Shop", "HO")
                 .ActivityLog.ShopID = gObjUserInfo.ShopInfo.ShopID
                 .ActivityLog.ScreenTitle = TabPgPurchaseOrder.Text 'ScreenTitle
                 .ActivityLog.LogGroup = "Purchase" 'LogGroup
@@ -474,7 +474,7 @@ Partial Public Class frmPurchaseOrder
 
                 'resolve issue when user change shop its not posting required data to shop account
                 .shop_id = gObjUserInfo.ShopInfo.ShopID
-                .UserType = IIf(gObjUserInfo.GroupInfo.GroupType = Enumuser_group_types.Shop, "Shop", "HO")
+                .UserType = IIf(gObjUserInfo.GroupInfo.GroupType = UserGroupType.Shop, "Shop", "HO")
                 .ActivityLog.ShopID = gObjUserInfo.ShopInfo.ShopID
                 .ActivityLog.ScreenTitle = TabPgPurchaseOrder.Text 'ScreenTitle
                 .ActivityLog.LogGroup = "Purchase" 'LogGroup
@@ -521,7 +521,7 @@ Partial Public Class frmPurchaseOrder
 #End Region
 
 #Region "Save"
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
 
         Try
             ' Validation also builds mobjModel, which Add then saves.
@@ -576,7 +576,7 @@ Partial Public Class frmPurchaseOrder
 
 #Region "Update"
 
-    Public Function Update(Optional ByVal Condition As String = "") As Boolean
+    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
 
         Try
             ' When the second tab is active, ShowDetail runs with "ButtonClick" before validation

@@ -11,7 +11,7 @@ Partial Public Class frmPurchaseOrder
     ''' <summary>
     ''' Returns without setting a value, so callers get False even after a successful delete.
     ''' </summary>
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         Try
             ' Delete always runs as an update of an existing order, and ApplyDetailGridSettings
             ' reads Mode to pick the update-mode layout.

@@ -242,7 +242,7 @@ Partial Public Class frmPurchaseReturn
     ''' Deletes the loaded return after backend validation and user confirmation, then reloads the
     ''' lists.
     ''' </summary>
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         Try
             Mode = EnumDataMode.Update
             If TabPurchaseReturn.SelectedIndex = 1 Then

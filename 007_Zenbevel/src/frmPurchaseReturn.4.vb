@@ -116,7 +116,7 @@ Open_Error:
 #Region "Detail Grid relate Function"
 
     'Fetch Detail records
-    Public Sub GetDetailRecords() Implements IGeneral.GetDetailRecords
+    Public Sub GetDetailRecords()
         ' Starting at 6, the value of vbYes, means a duplicate product adds quantity without
         ' asking when IsShowMessageonduplicateEntry is off. Only a No answer from the prompt
         ' leaves the quantity unchanged.
@@ -568,5 +568,35 @@ SupplierChangeError:
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The columns of the detail grid in the order PurchaseReturnDAL.GetDetail and RetrieveRecord
+    ''' return them, under the names the screen uses (product name, size and colour are the detail
+    ''' columns that chkProductDetail shows).
+    ''' </summary>
+    Private Enum DtlGridEnum
+        TransactionDate
+        ProductItemID
+        ProductID
+        ProductDescription
+        ShopName
+        BatchNo
+        MRP
+        Amount
+        ReturnRate
+        Quantity
+        Total
+        SizeID
+        ColorID
+        Comments
+        ProductNumber
+        SizeCode
+        ColorCode
+        CostType
+        IsUserDefine
+        ItemWeight
+        Remove
+        ProductBatchNo
+        ExpiryDate
+    End Enum
 
 End Class

@@ -7,7 +7,7 @@ Partial Public Class frmPurchaseReturnMatrix
     Implements IReportsInterface
 
     'This variable is used for GRN Against PurchaseInvoice
-    Public Sub FunAddBarCodePramaters(ByVal isPrintPreview As Boolean, ByVal LeftMargin As Double, ByVal RightMargin As Double, ByVal TopMargin As Double, ByVal rptFileName As String) Implements IReportsInterface.FunAddBarCodePramaters
+    Public Sub FunAddBarCodePramaters(ByVal isPrintPreview As Boolean, ByVal LeftMargin As Double, ByVal RightMargin As Double, ByVal TopMargin As Double, ByVal rptFileName As String)
         Try
             Dim hshAppUserInfo As Hashtable
             Dim hshRptPrintMargins As Hashtable
@@ -46,7 +46,7 @@ Partial Public Class frmPurchaseReturnMatrix
         End Try
     End Sub
 
-    Public Sub FunAddReportNewPramaters() Implements IReportsInterface.FunAddReportNewPramaters
+    Public Sub FunAddReportNewPramaters()
         Try
             Dim mObjHashTable As Hashtable
             mObjHashTable = New Hashtable

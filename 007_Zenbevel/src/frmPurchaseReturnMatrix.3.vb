@@ -22,7 +22,7 @@ Partial Public Class frmPurchaseReturnMatrix
 
 #Region "General Functions Region"
 
-    Public Sub FillDetail(ByRef mObjModel As Model.SuppPurchaseReturn, ByVal dtSet As DataTable, ByVal RowState As String) Implements IGeneral.FillDetail
+    Public Sub FillDetail(ByRef mObjModel As Model.SuppPurchaseReturn, ByVal dtSet As DataTable, ByVal RowState As String)
         ' The array always keeps one unused slot at the end: it starts with one element and grows
         ' by one after each match, so two matched columns give Length 3. The loop below stops at
         ' Length - 2 so the spare slot is never read.
@@ -276,7 +276,7 @@ Partial Public Class frmPurchaseReturnMatrix
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = 2, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             ' The screen checks run only in Loading or Browse mode. Other modes go straight to

@@ -62,7 +62,7 @@ Partial Public Class frmPurchaseReturnMatrix
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
-    Private Sub uiCtrlProductCode_GetProduct(ByVal sender As LsUserControls.uiCtrlProductCode) Handles uiCtrlProductCode.GetProduct
+    Private Sub uiCtrlProductCode_GetProduct(ByVal sender As uiCtrlProductCode) Handles uiCtrlProductCode.GetProduct
         Try
             RemoveHandler cboPurchaseInv.ValueChanged, AddressOf cboPurchaseInv_ValueChanged
             cboPurchaseInv.Text = gstrComboZeroIndexString

@@ -447,7 +447,7 @@ Public Class frmRptPurchaseDetail
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))

@@ -269,7 +269,7 @@ Public Class frmSuppAccountClosing
     ''' Returns True when validation fails and False when the closing may be saved. Save proceeds
     ''' only on False.
     ''' </summary>
-    Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.NewMode, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             ' Recomputes the balance for the current date first, so the model built below carries

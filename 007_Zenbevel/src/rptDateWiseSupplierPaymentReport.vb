@@ -48,7 +48,7 @@ Public Class rptDateWiseSupplierPaymentReport
     End Sub
 
     'Validate Form Data befor Save or Update
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Only the calendar dates are compared, so a range of a single day passes and the time of
         ' day on either picker is ignored.
         If dtpFromDate.Value.Date > dtpToDate.Value.Date = True Then

@@ -163,7 +163,7 @@ Public Class rptSupplierLedger
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Index 0 is the "---Select---" placeholder added in FillCombos, so anything below 1
             ' means no supplier has been chosen.
