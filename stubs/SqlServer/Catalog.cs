@@ -19,7 +19,7 @@ public sealed class CatTable
     public string Kind;      // U table, V view, P procedure, FN scalar function, IF inline table function, TF table function
     public List<CatColumn> Columns = new();
     public string Definition; // T-SQL text of procedures and functions
-    public CatColumn Find(string name) => Columns.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase));
+    public CatColumn Find(string name) => Columns.FirstOrDefault(c => string.Equals(c.Name?.TrimEnd(), name?.TrimEnd(), StringComparison.OrdinalIgnoreCase));
 }
 
 public sealed class Catalog

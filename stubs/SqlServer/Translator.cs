@@ -73,7 +73,8 @@ public sealed partial class Translator
     PgCmd cmd;
     public Translator(ITranslatorHost host) { this.host = host; }
 
-    public static string Q(string name) => "\"" + name.ToLowerInvariant().Replace("\"", "\"\"") + "\"";
+    // SQL Server compares names without trailing blanks ([Avg_Cost_Price ] is Avg_Cost_Price)
+    public static string Q(string name) => "\"" + name.TrimEnd().ToLowerInvariant().Replace("\"", "\"\"") + "\"";
     public static string ObjKey0(string name) => name.ToLowerInvariant();
     public static string Lit(string s) => "'" + s.Replace("'", "''") + "'";
 
@@ -620,9 +621,9 @@ public sealed partial class Translator
         {
             foreach (var src in sc.Sources)
             {
-                if (qual != null && !string.Equals(src.Alias, qual, StringComparison.OrdinalIgnoreCase)) continue;
+                if (qual != null && !string.Equals(src.Alias?.TrimEnd(), qual.TrimEnd(), StringComparison.OrdinalIgnoreCase)) continue;
                 if (src.Cols == null) { if (qual != null) return (src, null); continue; }
-                var c = src.Cols.FirstOrDefault(x => string.Equals(x.Name, col, StringComparison.OrdinalIgnoreCase));
+                var c = src.Cols.FirstOrDefault(x => string.Equals(x.Name?.TrimEnd(), col.TrimEnd(), StringComparison.OrdinalIgnoreCase));
                 if (c != null) return (src, c);
                 if (qual != null) return (src, null);
             }
