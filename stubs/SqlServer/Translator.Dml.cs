@@ -176,7 +176,7 @@ public sealed partial class Translator
                 case "db_name": return new Ex(Lit(Database), new SqlType("nvarchar", 128));
                 case "db_id": return new Ex("(SELECT oid::int FROM pg_database WHERE datname = current_database())", new SqlType("smallint"));
                 case "user_name": case "suser_name": case "suser_sname": case "current_user": return new Ex("'sa'::text", new SqlType("nvarchar", 128));
-                case "host_name": return new Ex("'localhost'::text", new SqlType("nvarchar", 128));
+                case "host_name": return new Ex(Lit(Environment.MachineName), new SqlType("nvarchar", 128)); // clients connect from this machine only (127.0.0.1)
                 case "app_name": return new Ex("'Zenbevel'::text", new SqlType("nvarchar", 128));
                 case "serverproperty": return new Ex("'ZENBEVEL'::text", new SqlType("nvarchar", 128));
                 case "error_message": return Var("@@error_message");
