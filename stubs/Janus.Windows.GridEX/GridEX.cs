@@ -308,7 +308,7 @@ namespace Janus.Windows.GridEX
             curItem = order.Count > 0 ? KeyOf(order[0]) : null;
             InvalidateTotals();
             SyncGrid();
-            if (curItem != before || before != null) RaiseSelectionChanged();
+            if (curItem != null || before != null) RaiseSelectionChanged();
         }
 
         bool NeedsStructure()
@@ -552,7 +552,7 @@ namespace Janus.Windows.GridEX
             if (kindChanged)
             {
                 Kind k = KindOf(col);
-                if (KindOfGridColumn(gc) != k || k == Kind.Combo)
+                if (KindOfGridColumn(gc) != GridKind(k))
                 {
                     // replace this one column; the rows stay
                     suppress++;
@@ -584,9 +584,12 @@ namespace Janus.Windows.GridEX
         {
             if (gc is DataGridViewCheckBoxColumn) return Kind.Check;
             if (gc is DataGridViewButtonColumn) return Kind.Button;
-            if (gc is DataGridViewComboBoxColumn) return Kind.Combo;
             return Kind.Text;
         }
+
+        /// <summary>The DataGridView column kind used for a column kind: value-list columns are text
+        /// columns whose drop-down is the grid's own (see ShowDropDown).</summary>
+        static Kind GridKind(Kind k) => k == Kind.Combo ? Kind.Text : k;
 
         DataGridViewColumn GridColumnOf(GridEXColumn col)
         {
@@ -645,21 +648,6 @@ namespace Janus.Windows.GridEX
                     return new DataGridViewCheckBoxColumn { ThreeState = c.CheckBoxTriState, ValueType = typeof(bool) };
                 case Kind.Button:
                     return new DataGridViewButtonColumn { FlatStyle = System.Windows.Forms.FlatStyle.Standard };
-                case Kind.Combo:
-                    {
-                        var cb = new DataGridViewComboBoxColumn
-                        {
-                            DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing,
-                            FlatStyle = System.Windows.Forms.FlatStyle.Flat,
-                            ValueMember = "Value",
-                            DisplayMember = "Text"
-                        };
-                        Type vt = ValueTypeOf(c);
-                        foreach (GridEXValueListItem it in c.ValueList)
-                            cb.Items.Add(new ComboItem(ConvertTo(it.Value, vt), it.Text));
-                        cb.ValueType = vt;
-                        return cb;
-                    }
                 default:
                     return new DataGridViewTextBoxColumn { ValueType = ValueTypeOf(c) };
             }
@@ -718,13 +706,24 @@ namespace Janus.Windows.GridEX
             gc.Name = c.Key;
             if (gc.Visible != c.Visible)
             {
+                if (!c.Visible && Grid.CurrentCellAddress.X == gc.Index)
+                {
+                    // move the current cell off the column before hiding it
+                    int r = Grid.CurrentCellAddress.Y;
+                    DataGridViewColumn other = null;
+                    foreach (DataGridViewColumn o in Grid.Columns)
+                        if (o != gc && o.Visible && (other == null || o.DisplayIndex < other.DisplayIndex)) other = o;
+                    suppress++;
+                    try { Grid.CurrentCell = other != null && r >= 0 ? Grid.Rows[r].Cells[other.Index] : null; }
+                    catch (InvalidOperationException) { }
+                    finally { suppress--; }
+                }
                 try { gc.Visible = c.Visible; }
                 catch (InvalidOperationException) { /* the current cell's column; hidden later */ }
             }
             int w = Math.Max(c.Width, 5);
             if (gc.Width != w) gc.Width = w;
-            gc.ReadOnly = !IsAllowEdit || c.EditType == EditType.NoEdit || !c.Selectable || c.IsButton || c.IsLink ||
-                          (PropOf(c)?.IsReadOnly ?? false) && !c.ActAsSelector && c.Bound;
+            gc.ReadOnly = !IsEditable(c) || KindOf(c) == Kind.Check;
             gc.SortMode = automaticSort && c.AllowSort ? DataGridViewColumnSortMode.Programmatic : DataGridViewColumnSortMode.NotSortable;
             gc.DefaultCellStyle.Alignment = Align(c.TextAlignment);
             gc.HeaderCell.Style.Alignment = Align(c.HeaderAlignment);
@@ -740,6 +739,14 @@ namespace Janus.Windows.GridEX
                 bc.Text = c.ButtonText;
                 bc.UseColumnTextForButtonValue = false;
             }
+        }
+
+        /// <summary>Whether the user may change the column's cells.</summary>
+        bool IsEditable(GridEXColumn c)
+        {
+            if (c.ActAsSelector) return true;
+            return IsAllowEdit && c.EditType != EditType.NoEdit && c.Selectable && !c.IsButton && !c.IsLink &&
+                   !(c.Bound && (PropOf(c)?.IsReadOnly ?? false));
         }
 
         static DataGridViewContentAlignment Align(TextAlignment a)
@@ -935,7 +942,7 @@ namespace Janus.Windows.GridEX
             EnsureOrder();
             if (onNewRow && IsAllowAddNew) return MakeRow(-1);
             if (curItem == null && order.Count > 0) curItem = KeyOf(order[0]);
-            if (curItem == null) return null;
+            if (curItem == null) return IsAllowAddNew ? MakeRow(-1) : null;
             return MakeRow(IndexOfItem(curItem));
         }
 
@@ -1126,6 +1133,8 @@ namespace Janus.Windows.GridEX
         /// row typed into the new-record row is added).</summary>
         public bool UpdateData()
         {
+            CommitPendingCheck();
+            if (dropDown != null && dropDown.Visible) CloseDropDown(true);
             if (Grid.IsCurrentCellInEditMode)
             {
                 InGridEvent++;
@@ -1386,7 +1395,6 @@ namespace Janus.Windows.GridEX
             {
                 case Kind.Check: e.Value = ToBool(v); break;
                 case Kind.Button: e.Value = !string.IsNullOrEmpty(c.ButtonText) ? c.ButtonText : FormatValue(c, v, false); break;
-                case Kind.Combo: e.Value = v == DBNull.Value ? null : ConvertQuiet(v, ValueTypeOf(c)); break;
                 default: e.Value = v; break;
             }
         }
@@ -1476,26 +1484,7 @@ namespace Janus.Windows.GridEX
             if (item == null) return;
             object value = e.Value;
             if (value is ComboItem ci) value = ci.Value;
-            if (c.ActAsSelector && !HasProp(c))
-            {
-                SetChecked(item, ToBool(value));
-                return;
-            }
-            if (KindOf(c) == Kind.Check && PropOf(c)?.PropertyType is Type pt && (Nullable.GetUnderlyingType(pt) ?? pt) != typeof(bool))
-                value = ConvertQuiet(ToBool(value), Nullable.GetUnderlyingType(pt) ?? pt);
-            object initial = GetCellValue(item, c);
-            var ue = new UpdatingCellEventArgs(c, initial, value);
-            UpdatingCell?.Invoke(this, ue);
-            if (ue.Cancel) { Grid.InvalidateCell(e.ColumnIndex, e.RowIndex); return; }
-            try { SetCellValue(item, c, ue.Value); }
-            catch (Exception ex) when (ex is FormatException || ex is ArgumentException || ex is InvalidCastException || ex is ConstraintException || ex is NoNullAllowedException)
-            {
-                if (ShowErrors) MessageBox.Show(ex.Message, "Invalid value", MessageBoxButtons.OK, MessageBoxIcon.Warning);
-                return;
-            }
-            rowModified = true;
-            CellUpdated?.Invoke(this, new ColumnActionEventArgs(c));
-            if (UpdateMode == UpdateMode.CellUpdate && item is DataRowView drv && drv.IsEdit && !drv.IsNew) drv.EndEdit();
+            if (!PushValue(item, c, value)) Grid.InvalidateCell(e.ColumnIndex, e.RowIndex);
         }
 
         bool rowModified;
@@ -1550,26 +1539,178 @@ namespace Janus.Windows.GridEX
             var ee = new EditingCellEventArgs(c, GetCellValue(item, c));
             EditingCell?.Invoke(this, ee);
             if (ee.Cancel) { e.Cancel = true; return; }
-            if (KindOf(c) == Kind.Combo) DropDown?.Invoke(this, new ColumnActionEventArgs(c));
+            if (KindOf(c) == Kind.Combo)
+            {
+                e.Cancel = true;
+                int col = e.ColumnIndex, row = e.RowIndex;
+                RunOutsideGridEvent(() => ShowDropDown(col, row));
+            }
         }
 
-        internal void OnCellEndEdit(DataGridViewCellEventArgs e)
-        {
-            var c = ColumnOf(e.ColumnIndex);
-            if (c != null && KindOf(c) == Kind.Combo) DropDownHide?.Invoke(this, new DropDownHideEventArgs(c, dropDownPicked));
-            dropDownPicked = false;
-        }
-
-        bool dropDownPicked;
+        internal void OnCellEndEdit(DataGridViewCellEventArgs e) { }
 
         internal void OnCurrentCellDirty()
         {
             var c = ColumnOf(Grid.CurrentCellAddress.X);
             if (c == null || !Grid.IsCurrentCellDirty) return;
-            Kind k = KindOf(c);
-            if (k == Kind.Combo) dropDownPicked = true;
             CellValueChanged?.Invoke(this, new ColumnActionEventArgs(c));
-            if (k == Kind.Check || k == Kind.Combo) Grid.CommitEdit(DataGridViewDataErrorContexts.Commit);
+        }
+
+        // ---- check cells: toggled by a click or Space; CellValueChanged sees the old value, the
+        // new one is written after it (or by UpdateData inside the handler).
+
+        object pendingCheckItem;
+        GridEXColumn pendingCheckColumn;
+        bool pendingCheckValue;
+
+        internal void ToggleCheck(int columnIndex, int rowIndex)
+        {
+            var c = ColumnOf(columnIndex);
+            if (c == null || KindOf(c) != Kind.Check || !IsEditable(c) || rowIndex < 0) return;
+            EnsureOrder();
+            object item;
+            if (rowIndex < order.Count) item = order[rowIndex];
+            else { item = StartPendingNew(); onNewRow = true; }
+            if (item == null) return;
+            pendingCheckItem = item;
+            pendingCheckColumn = c;
+            pendingCheckValue = !ToBool(GetCellValue(item, c));
+            CellValueChanged?.Invoke(this, new ColumnActionEventArgs(c));
+            CommitPendingCheck();
+            if (rowIndex < Grid.RowCount) Grid.InvalidateRow(rowIndex);
+        }
+
+        bool CommitPendingCheck()
+        {
+            if (pendingCheckItem == null) return true;
+            object item = pendingCheckItem;
+            var c = pendingCheckColumn;
+            pendingCheckItem = null;
+            pendingCheckColumn = null;
+            return PushValue(item, c, pendingCheckValue);
+        }
+
+        /// <summary>Writes a value the user entered: UpdatingCell (may change or cancel it), the
+        /// write, CellUpdated.</summary>
+        bool PushValue(object item, GridEXColumn c, object value)
+        {
+            if (c.ActAsSelector && !HasProp(c))
+            {
+                SetChecked(item, ToBool(value));
+                return true;
+            }
+            if (KindOf(c) == Kind.Check && PropOf(c)?.PropertyType is Type pt && (Nullable.GetUnderlyingType(pt) ?? pt) != typeof(bool))
+                value = ConvertQuiet(ToBool(value), Nullable.GetUnderlyingType(pt) ?? pt);
+            object initial = GetCellValue(item, c);
+            var ue = new UpdatingCellEventArgs(c, initial, value);
+            UpdatingCell?.Invoke(this, ue);
+            if (ue.Cancel) { InvalidateRows(); return false; }
+            try { SetCellValue(item, c, ue.Value); }
+            catch (Exception ex) when (ex is FormatException || ex is ArgumentException || ex is InvalidCastException || ex is ConstraintException || ex is NoNullAllowedException)
+            {
+                if (ShowErrors) MessageBox.Show(ex.Message, "Invalid value", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                return false;
+            }
+            rowModified = true;
+            CellUpdated?.Invoke(this, new ColumnActionEventArgs(c));
+            if (UpdateMode == UpdateMode.CellUpdate && item is DataRowView drv && drv.IsEdit && !drv.IsNew) drv.EndEdit();
+            return true;
+        }
+
+        // ---- value-list cells: a drop-down over the cell, filled after the DropDown event.
+
+        ComboBox dropDown;
+        GridEXColumn dropDownColumn;
+        int dropDownRow = -1;
+        bool dropDownPicked;
+
+        internal void ShowDropDown(int columnIndex, int rowIndex)
+        {
+            var c = ColumnOf(columnIndex);
+            if (c == null || rowIndex < 0 || rowIndex >= Grid.RowCount || !IsEditable(c)) return;
+            if (dropDown != null && dropDown.Visible && dropDownColumn == c && dropDownRow == rowIndex) return;
+            if (dropDown == null)
+            {
+                dropDown = new ComboBox { Visible = false, IntegralHeight = true, DisplayMember = "Text" };
+                dropDown.SelectionChangeCommitted += (s, e) => dropDownPicked = true;
+                dropDown.DropDownClosed += (s, e) => { if (dropDownPicked) CloseDropDown(true); };
+                dropDown.Leave += (s, e) => CloseDropDown(dropDownPicked || dropDown.DropDownStyle == ComboBoxStyle.DropDown);
+                dropDown.KeyDown += (s, e) =>
+                {
+                    if (e.KeyCode == Keys.Escape) { e.Handled = true; CloseDropDown(false); Grid.Focus(); }
+                    else if (e.KeyCode == Keys.Enter || e.KeyCode == Keys.Tab) { e.Handled = true; CloseDropDown(true); Grid.Focus(); }
+                };
+                Grid.Controls.Add(dropDown);
+            }
+            CloseDropDown(false);
+            if (rowIndex < order.Count) { curItem = KeyOf(order[rowIndex]); onNewRow = false; }
+            else onNewRow = true;
+            dropDownColumn = c;
+            dropDownRow = rowIndex;
+            dropDownPicked = false;
+            DropDown?.Invoke(this, new ColumnActionEventArgs(c));
+            object item = rowIndex < order.Count ? order[rowIndex] : pendingNew;
+            object value = item == null ? null : GetCellValue(item, c);
+            dropDown.DropDownStyle = c.EditType == EditType.Combo ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
+            dropDown.Items.Clear();
+            int sel = -1;
+            foreach (GridEXValueListItem it in c.ValueList)
+            {
+                int i = dropDown.Items.Add(new ComboItem(it.Value, it.Text));
+                if (sel < 0 && GridEXValueList.SameValue(it.Value, value)) sel = i;
+            }
+            dropDown.SelectedIndex = sel;
+            if (sel < 0 && dropDown.DropDownStyle == ComboBoxStyle.DropDown) dropDown.Text = Convert.ToString(value);
+            Rectangle r = Grid.GetCellDisplayRectangle(columnIndex, rowIndex, false);
+            dropDown.SetBounds(r.X, r.Y, Math.Max(r.Width, 60), r.Height);
+            dropDown.Font = Grid.Font;
+            dropDown.Visible = true;
+            dropDown.BringToFront();
+            dropDown.Focus();
+            dropDown.DroppedDown = true;
+        }
+
+        void CloseDropDown(bool commit)
+        {
+            if (dropDown == null || !dropDown.Visible || dropDownColumn == null) return;
+            var c = dropDownColumn;
+            int row = dropDownRow;
+            dropDownColumn = null;
+            dropDownRow = -1;
+            bool picked = false;
+            if (commit)
+            {
+                object value = null; bool has = false;
+                if (dropDown.SelectedItem is ComboItem ci) { value = ci.Value; has = true; }
+                else if (dropDown.DropDownStyle == ComboBoxStyle.DropDown && dropDown.Text.Length > 0) { value = dropDown.Text; has = true; }
+                if (has)
+                {
+                    EnsureOrder();
+                    object item = row < order.Count ? order[row] : StartPendingNew();
+                    if (item != null)
+                    {
+                        value = ConvertQuiet(value, ValueTypeOf(c));
+                        picked = PushValue(item, c, value);
+                    }
+                }
+            }
+            dropDown.Visible = false;
+            if (row >= 0 && row < Grid.RowCount) Grid.InvalidateRow(row);
+            DropDownHide?.Invoke(this, new DropDownHideEventArgs(c, picked));
+        }
+
+        internal void OnCellMouseClick(DataGridViewCellMouseEventArgs e)
+        {
+            if (e.RowIndex < 0 || e.ColumnIndex < 0 || e.Button != MouseButtons.Left) return;
+            var c = ColumnOf(e.ColumnIndex);
+            if (c == null) return;
+            Kind k = KindOf(c);
+            if (k == Kind.Check) ToggleCheck(e.ColumnIndex, e.RowIndex);
+            else if (k == Kind.Combo && IsEditable(c))
+            {
+                int col = e.ColumnIndex, row = e.RowIndex;
+                RunOutsideGridEvent(() => ShowDropDown(col, row));
+            }
         }
 
         internal void OnCellContentClick(DataGridViewCellEventArgs e)
@@ -1608,6 +1749,11 @@ namespace Janus.Windows.GridEX
             if ((keyData & Keys.KeyCode) == Keys.Delete && keyData == Keys.Delete && !Grid.IsCurrentCellInEditMode && IsAllowDelete && !onNewRow && curItem != null)
             {
                 Delete();
+                return true;
+            }
+            if (keyData == Keys.Space && !Grid.IsCurrentCellInEditMode && KindOf(ColumnOf(Grid.CurrentCellAddress.X) ?? new GridEXColumn()) == Kind.Check)
+            {
+                ToggleCheck(Grid.CurrentCellAddress.X, Grid.CurrentCellAddress.Y);
                 return true;
             }
             if ((keyData & Keys.KeyCode) == Keys.Escape && onNewRow && pendingNew != null && !Grid.IsCurrentCellInEditMode)
@@ -1788,6 +1934,7 @@ namespace Janus.Windows.GridEX
         protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e) { Guard(() => owner.OnCellBeginEdit(e)); base.OnCellBeginEdit(e); }
         protected override void OnCellEndEdit(DataGridViewCellEventArgs e) { base.OnCellEndEdit(e); Guard(() => owner.OnCellEndEdit(e)); }
         protected override void OnCurrentCellDirtyStateChanged(EventArgs e) { base.OnCurrentCellDirtyStateChanged(e); Guard(owner.OnCurrentCellDirty); }
+        protected override void OnCellMouseClick(DataGridViewCellMouseEventArgs e) { base.OnCellMouseClick(e); Guard(() => owner.OnCellMouseClick(e)); }
         protected override void OnCellContentClick(DataGridViewCellEventArgs e) { base.OnCellContentClick(e); Guard(() => owner.OnCellContentClick(e)); }
         protected override void OnCellDoubleClick(DataGridViewCellEventArgs e) { base.OnCellDoubleClick(e); Guard(() => owner.OnCellDoubleClick(e)); }
         protected override void OnColumnHeaderMouseClick(DataGridViewCellMouseEventArgs e) { base.OnColumnHeaderMouseClick(e); owner.OnHeaderClick(e); }
