@@ -20,6 +20,8 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuSupplier, "frmSuppAccountClosing", "Supplier Account Closing", Function() New frmSuppAccountClosing)
         AddMenuSeparator(mnuSupplier)
         AddFormMenuItem(mnuSupplier, "frmProductPurchaseHistory", "Product Purchase/Sale History", Function() New frmProductPurchaseHistory)
+        AddFormMenuItem(mnuSupplier, "rptPurchaseAndReturn", "F-02 GRN Invoice Wise Report", Function() New rptPurchaseAndReturn)
+        AddFormMenuItem(mnuSupplier, "frmRptGrnDateWiseReport", "F-04 GRN Date Wise Report", Function() New frmRptGrnDateWiseReport)
         AddFormMenuItem(mnuSupplier, "frmPoIntransit", "F-11 Purchase Order Intransit Report", Function() New frmPoIntransit)
         AddFormMenuItem(mnuSupplier, "frmRptPurchaseDetail", "F-05 Purchase Detail Report", Function() New frmRptPurchaseDetail)
         AddFormMenuItem(mnuSupplier, "frmAgeingPayableReport", "A-24 Ageing Payable Report", Function() New frmAgeingPayableReport)
