@@ -22,6 +22,9 @@ namespace C1.Win.C1TrueDBGrid
     {
         readonly Dictionary<string, ValueItems> valueItems = new Dictionary<string, ValueItems>(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, ColumnMergeEnum> merges = new Dictionary<string, ColumnMergeEnum>(StringComparer.OrdinalIgnoreCase);
+        // display settings by data field, given again to columns the DataGridView regenerates
+        internal readonly Dictionary<string, bool> Visibility = new Dictionary<string, bool>(StringComparer.OrdinalIgnoreCase);
+        internal readonly Dictionary<string, int> Widths = new Dictionary<string, int>(StringComparer.OrdinalIgnoreCase);
         readonly C1SplitCollection splits;
         int rowHeight;
 
@@ -128,6 +131,16 @@ namespace C1.Win.C1TrueDBGrid
             var gc = base.Columns[columnIndex];
             if (!valueItems.TryGetValue(gc.DataPropertyName ?? gc.Name, out var vi)) return null;
             return vi.Presentation == PresentationEnum.RadioButton && vi.Values.Count > 0 ? vi : null;
+        }
+
+        protected override void OnColumnAdded(DataGridViewColumnEventArgs e)
+        {
+            base.OnColumnAdded(e);
+            string key = e.Column.DataPropertyName ?? e.Column.Name;
+            if (key == null) return;
+            if (Visibility.TryGetValue(key, out bool v)) e.Column.Visible = v;
+            if (Widths.TryGetValue(key, out int w)) e.Column.Width = w;
+            if (RadioItems(e.Column.Index) != null) e.Column.ReadOnly = true;
         }
 
         protected override void OnDataBindingComplete(DataGridViewBindingCompleteEventArgs e)
@@ -386,8 +399,16 @@ namespace C1.Win.C1TrueDBGrid
         readonly C1TrueDBGrid grid;
         readonly DataGridViewColumn gc;
         internal C1DisplayColumn(C1TrueDBGrid grid, DataGridViewColumn gc) { this.grid = grid; this.gc = gc; }
-        public bool Visible { get => gc.Visible; set => gc.Visible = value; }
-        public int Width { get => gc.Width; set => gc.Width = Math.Max(value, 5); }
+        public bool Visible
+        {
+            get => gc.Visible;
+            set { grid.Visibility[gc.DataPropertyName ?? gc.Name] = value; gc.Visible = value; }
+        }
+        public int Width
+        {
+            get => gc.Width;
+            set { grid.Widths[gc.DataPropertyName ?? gc.Name] = Math.Max(value, 5); gc.Width = Math.Max(value, 5); }
+        }
         public ColumnMergeEnum Merge { get => grid.MergeOf(gc); set => grid.SetMerge(gc, value); }
         public C1DataColumn DataColumn => new C1DataColumn(grid, gc);
     }

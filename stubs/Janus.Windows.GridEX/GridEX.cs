@@ -211,7 +211,26 @@ namespace Janus.Windows.GridEX
         public void RetrieveStructure()
         {
             EnsureList();
-            SetRoot(BuildFromData(), false);
+            var t = BuildFromData();
+            ApplyDesignLayout(t);
+            SetRoot(t, false);
+        }
+
+        /// <summary>The design-time layout's column settings go to the data's columns of the same key;
+        /// layout columns the data lacks (unbound ones) are added.</summary>
+        void ApplyDesignLayout(GridEXTable t)
+        {
+            if (designTimeLayout == null) return;
+            foreach (var kv in designTimeLayout.ColumnSettings())
+            {
+                var col = t.Columns.Find(kv.Key);
+                if (col == null)
+                {
+                    col = new GridEXColumn(kv.Key) { Bound = false, DataMember = "" };
+                    t.Columns.AddQuiet(col);
+                }
+                GridEXLayout.Apply(col, kv.Value);
+            }
         }
 
         public void ClearStructure()

@@ -4,6 +4,7 @@
 // <Caption>..</Caption><DataMember>..</DataMember><Width>..</Width> ...), each child element
 // naming a column property; elements this stand-in has no property for are skipped.
 using System;
+using System.Collections.Generic;
 using System.ComponentModel;
 using System.Globalization;
 using System.Reflection;
@@ -60,6 +61,38 @@ namespace Janus.Windows.GridEX
                 }
             }
             return table;
+        }
+
+        /// <summary>The settings the layout gives each column: key, then (property, text) pairs.</summary>
+        internal List<KeyValuePair<string, List<KeyValuePair<string, string>>>> ColumnSettings()
+        {
+            var result = new List<KeyValuePair<string, List<KeyValuePair<string, string>>>>();
+            if (string.IsNullOrWhiteSpace(LayoutString)) return result;
+            var doc = new XmlDocument();
+            try { doc.LoadXml(LayoutString); }
+            catch (XmlException) { return result; }
+            XmlElement cols = doc.DocumentElement?["RootTable"]?["Columns"];
+            if (cols == null) return result;
+            foreach (XmlNode cn in cols.ChildNodes)
+            {
+                if (!(cn is XmlElement ce)) continue;
+                var settings = new List<KeyValuePair<string, string>>();
+                foreach (XmlNode pn in ce.ChildNodes)
+                    if (pn is XmlElement pe) settings.Add(new KeyValuePair<string, string>(pe.Name, pe.InnerText));
+                result.Add(new KeyValuePair<string, List<KeyValuePair<string, string>>>(ce.GetAttribute("ID"), settings));
+            }
+            return result;
+        }
+
+        /// <summary>Gives a column the layout's settings for it.</summary>
+        internal static void Apply(GridEXColumn col, List<KeyValuePair<string, string>> settings)
+        {
+            foreach (var kv in settings)
+            {
+                if (kv.Key == "Position") { if (int.TryParse(kv.Value, out int p)) col.Order = p; continue; }
+                if (kv.Key == "Type" || kv.Key == "Key") continue;
+                SetProperty(col, kv.Key, kv.Value);
+            }
         }
 
         static void SetProperty(object target, string name, string text)
