@@ -444,7 +444,7 @@ Public Class TransferInvoices
     ''' <summary>
     ''' The "Src" branch returns before the same-database comparison. Other calls always reach it.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.[New], Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         If Condition = "Src" Then
             If Me.txtServerNameSrc.Text.Trim.Length <= 0 Then
                 ShowValidationMessage("Please enter server name.")

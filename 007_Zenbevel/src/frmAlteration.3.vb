@@ -15,7 +15,7 @@ Partial Public Class frmAlteration
 
 #Region "All Over Grid Setting And Validation and deatil grid Fuction"
 
-    Public Sub ApplyDetailGridSettings(Optional ByVal Condition As String = "") Implements Utility.IGeneral.ApplyDetailGridSettings
+    Public Sub ApplyDetailGridSettings(Optional ByVal Condition As String = "")
         Try
             ' Columns are addressed by position, so this depends on the column order of the bound
             ' table. Index 1 holds the detail id, 4 the item name, 5 the quantity, 6 the unit
@@ -396,7 +396,7 @@ Partial Public Class frmAlteration
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.New_Rec, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Dim objDAL As New CommonDAL
         Dim dtmServerDateTime As Date
         Try

@@ -6,7 +6,7 @@ Partial Public Class frmAlteration
 
 #Region " Methods To Handle Standard Functionality (NEW / EDIT / SAVE / CANCEL / DELETE / PRINT)  "
 
-    Public Sub ReSetControls(Optional ByVal Condition As String = "")
+    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
             intPKID = 0
             intSaleID = 0
@@ -74,7 +74,7 @@ Partial Public Class frmAlteration
         End Try
     End Sub
 
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         Try
             If IsValidate() = True Then
                 Dim SKUID As Integer
@@ -108,7 +108,7 @@ Partial Public Class frmAlteration
 
                                 If Not IsDBNull(SKUID) Then
                                     If SKUID <> 0 Then
-                                        MarkSale(mobjModel)
+                                        MarkSale(mobjModel, EnumActions.Save)
                                     End If
                                 End If
                             End If
@@ -149,7 +149,7 @@ Partial Public Class frmAlteration
         End Try
     End Function
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
 
             Dim dtItems As DataTable
@@ -185,14 +185,14 @@ Partial Public Class frmAlteration
         End Try
     End Sub
 
-    Public Sub SetNavigationButtons(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub SetNavigationButtons(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
         Catch Ex As Exception
             Throw Ex
         End Try
     End Sub
 
-    Public Function Update(Optional ByVal Condition As String = "") As Boolean
+    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
         Try
             ' Does nothing while btnUpdate is disabled.
             If btnUpdate.Enabled Then

@@ -30,45 +30,45 @@ Partial Public Class frmAlteration
         Try
             ' The discount is looked up again on a quantity change only when both the alteration
             ' and the order SKU settings exist and are not "0".
-            If e.Column.Index = enumGridDtlEntry.Sale_Quantity AndAlso Not (GetSystemConfigurationValue("Customer_Alteration_SKUID") Is Nothing Or GetSystemConfigurationValue("Customer_Alteration_SKUID") = "0" Or (GetSystemConfigurationValue("Customer_Order_SKUID") Is Nothing Or GetSystemConfigurationValue("Customer_Order_SKUID") = "0")) Then
-                If Not IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductCode).Value) Then
-                    ' The discount ID returned here is discarded, so Sale_Unit_Disc_ID keeps the
+            If e.Column.Index = enumGridDtlEntry.Qty AndAlso Not (GetSystemConfigurationValue("Customer_Alteration_SKUID") Is Nothing Or GetSystemConfigurationValue("Customer_Alteration_SKUID") = "0" Or (GetSystemConfigurationValue("Customer_Order_SKUID") Is Nothing Or GetSystemConfigurationValue("Customer_Order_SKUID") = "0")) Then
+                If Not IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Item_ID).Value) Then
+                    ' The discount ID returned here is discarded, so Sale_Disc_ID keeps the
                     ' value set when the row was added.
-                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Unit_Disc).Value = SaleAndReturnDAL.GetSKUDiscountValue(gObjUserInfo.ShopInfo.ShopID, CInt(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductCode).Value), dtpOrderDate.Value, CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value), CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Quantity).Value), intDiscountID, False)
+                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Unit_Disc).Value = SaleAndReturnDAL.GetSKUDiscountValue(gObjUserInfo.ShopInfo.ShopID, CInt(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Item_ID).Value), dtpOrderDate.Value, CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value), CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Qty).Value), intDiscountID, False)
                     'Here we dont need to put discount id
                 End If
             End If
             ' Empty price, quantity and discount cells are set to 0 first, because the CDbl calls
             ' below throw on DBNull.
-            If e.Column.Index = enumGridDtlEntry.Sale_Quantity Or e.Column.Index = enumGridDtlEntry.ProductUnitPrice Then
-                If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value) Then
-                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value = 0
+            If e.Column.Index = enumGridDtlEntry.Qty Or e.Column.Index = enumGridDtlEntry.UnitPrice Then
+                If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value) Then
+                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value = 0
                 End If
 
-                If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Quantity).Value) Then
-                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Quantity).Value = 0
+                If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Qty).Value) Then
+                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Qty).Value = 0
                 End If
 
                 If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Unit_Disc).Value) Then
                     grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Unit_Disc).Value = 0
                 End If
 
-                If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value) Or grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value Is Nothing Then
-                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value = 0
+                If Convert.IsDBNull(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value) Or grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value Is Nothing Then
+                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value = 0
                 End If
                 Dim Uprice As Double
                 Dim Uqty As Double
-                Uprice = CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Value)
-                Uqty = CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Quantity).Value)
+                Uprice = CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Value)
+                Uqty = CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Qty).Value)
                 Dim oUnitDiscValue As Double = CDbl(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Unit_Disc).Value)
-                If grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductCode).Value IsNot Nothing Then
+                If grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Item_ID).Value IsNot Nothing Then
                     ' Line total = (price - unit discount) × quantity. For example, (100 - 10) × 3
                     ' = 270.
-                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_UnitTotal).Value = ((Uprice - oUnitDiscValue) * Uqty)
+                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.TotalPrice).Value = ((Uprice - oUnitDiscValue) * Uqty)
                 Else
                     ' With no product code, the total comes from the cell text with commas
                     ' removed, and no discount applies. For example, "1,200" × "2" gives 2400.
-                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_UnitTotal).Value = Val(Val(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.ProductUnitPrice).Text.Replace(",", "")) * Val(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Sale_Quantity).Text.Replace(",", "")))
+                    grdDetailEntry.GetRow().Cells(enumGridDtlEntry.TotalPrice).Value = Val(Val(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.UnitPrice).Text.Replace(",", "")) * Val(grdDetailEntry.GetRow().Cells(enumGridDtlEntry.Qty).Text.Replace(",", "")))
                 End If
                 grdDetailEntry.Refresh()
                 ' The totals are recalculated after every price or quantity edit so they track the
@@ -100,7 +100,7 @@ Partial Public Class frmAlteration
         Try
             ' Each deleted row ID is appended after a comma, so the list starts with one. For
             ' example, deleting rows 5 and 9 gives ",5,9".
-            ListOfDeletedIDs = ListOfDeletedIDs & "," & (grdDetailEntry.GetValue(enumGridDtlEntry.RowID)).ToString()
+            ListOfDeletedIDs = ListOfDeletedIDs & "," & (grdDetailEntry.GetValue(enumGridDtlEntry.OrderAltrationDtlID)).ToString()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -118,7 +118,7 @@ Partial Public Class frmAlteration
     Private Sub grdDetailEntry_RecordAdded(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDetailEntry.RecordAdded
         Try
             ' New rows get the delete caption so their button column shows text.
-            grdDetailEntry.SetValue(enumGridDtlEntry.DeleteConstant, "Delete")
+            grdDetailEntry.SetValue(enumGridDtlEntry.Delete, "Delete")
             GetTotal()
             grdDetailEntry.Col = 0
             grdDetailEntry.Row = -1
@@ -280,8 +280,8 @@ Partial Public Class frmAlteration
             ' A product already in the grid is rejected, so each SKU appears on at most one line.
             If grdDetailEntry.RecordCount > 0 Then
                 For Each objInventoryDR In dtblGrdDetailEntry.Rows
-                    If Not IsDBNull(objInventoryDR.Item(enumGridDtlEntry.ProductCode)) Then
-                        If objInventoryDR.Item(enumGridDtlEntry.ProductCode) = txtProductCode.ProductItemID Then
+                    If Not IsDBNull(objInventoryDR.Item(enumGridDtlEntry.Sale_Item_ID)) Then
+                        If objInventoryDR.Item(enumGridDtlEntry.Sale_Item_ID) = txtProductCode.ProductItemID Then
                             ShowValidationMessage(GetMessageString("gstrMsgProductAlreadyExist"))
                             Exit Sub
                         End If
@@ -301,37 +301,37 @@ Partial Public Class frmAlteration
                 Exit Sub
             End If
             objDataRow = dtblGrdDetailEntry.NewRow()
-            objDataRow(enumGridDtlEntry.ProductCode) = txtProductCode.ProductItemID
-            objDataRow(enumGridDtlEntry.ProductName) = txtProductCode.ProductName
+            objDataRow(enumGridDtlEntry.Sale_Item_ID) = txtProductCode.ProductItemID
+            objDataRow(enumGridDtlEntry.ItemName) = txtProductCode.ProductName
             If txtProductCode.IsUserDefine Then
                 Dim dlgUserPrice As New frmUserPrice
                 dlgUserPrice.ShowInTaskbar = False
                 ApplyStyleSheet(dlgUserPrice, dlgUserPrice.Name, "Form")
                 dlgUserPrice.ShowDialog()
-                objDataRow(enumGridDtlEntry.ProductUnitPrice) = dlgUserPrice.SalePrice
+                objDataRow(enumGridDtlEntry.UnitPrice) = dlgUserPrice.SalePrice
                 ' A user-priced item entered with quantity 0 or blank is added as 1.
-                objDataRow(enumGridDtlEntry.Sale_Quantity) = IIf(Val(dlgUserPrice.Qty) = 0, 1, Val(dlgUserPrice.Qty))
+                objDataRow(enumGridDtlEntry.Qty) = IIf(Val(dlgUserPrice.Qty) = 0, 1, Val(dlgUserPrice.Qty))
                 dlgUserPrice = Nothing
             Else
-                objDataRow(enumGridDtlEntry.ProductUnitPrice) = txtProductCode.Price
-                objDataRow(enumGridDtlEntry.Sale_Quantity) = 1
+                objDataRow(enumGridDtlEntry.UnitPrice) = txtProductCode.Price
+                objDataRow(enumGridDtlEntry.Qty) = 1
             End If
-            objDataRow(enumGridDtlEntry.ProductID) = 0
+            objDataRow(enumGridDtlEntry.SalelinetemID) = 0
             ' The discount lookup uses the order date plus the hour and minute of the picker, so
             ' seconds are dropped.
-            objDataRow(enumGridDtlEntry.Sale_Unit_Disc) = SaleAndReturnDAL.GetSKUDiscountValue(gObjUserInfo.ShopInfo.ShopID, CInt(objDataRow(enumGridDtlEntry.ProductCode)), CDate(Format$(dtpOrderDate.Value.Date, "dd/MMM/yyyy") & " " & Format$(dtpOrderDate.Value, "hh:m tt")), CDbl(objDataRow(enumGridDtlEntry.ProductUnitPrice)), CDbl(objDataRow(enumGridDtlEntry.Sale_Quantity)), intDiscountID, False)
+            objDataRow(enumGridDtlEntry.Sale_Unit_Disc) = SaleAndReturnDAL.GetSKUDiscountValue(gObjUserInfo.ShopInfo.ShopID, CInt(objDataRow(enumGridDtlEntry.Sale_Item_ID)), CDate(Format$(dtpOrderDate.Value.Date, "dd/MMM/yyyy") & " " & Format$(dtpOrderDate.Value, "hh:m tt")), CDbl(objDataRow(enumGridDtlEntry.UnitPrice)), CDbl(objDataRow(enumGridDtlEntry.Qty)), intDiscountID, False)
             ' The discount for the whole line is unit discount × quantity. For example, 15 × 2 =
             ' 30.
-            dblDiscount = objDataRow(enumGridDtlEntry.Sale_Unit_Disc) * objDataRow(enumGridDtlEntry.Sale_Quantity)    '''Add for Customer Order SKU
-            objDataRow(enumGridDtlEntry.Sale_Unit_Disc_ID) = intDiscountID
+            dblDiscount = objDataRow(enumGridDtlEntry.Sale_Unit_Disc) * objDataRow(enumGridDtlEntry.Qty)    '''Add for Customer Order SKU
+            objDataRow(enumGridDtlEntry.Sale_Disc_ID) = intDiscountID
             ' Line total = price × quantity - line discount. For example, 200 × 2 - 30 = 370.
-            objDataRow(enumGridDtlEntry.Sale_UnitTotal) = Val(objDataRow(enumGridDtlEntry.ProductUnitPrice)) * Val(objDataRow(enumGridDtlEntry.Sale_Quantity)) - (Val(dblDiscount))
+            objDataRow(enumGridDtlEntry.TotalPrice) = Val(objDataRow(enumGridDtlEntry.UnitPrice)) * Val(objDataRow(enumGridDtlEntry.Qty)) - (Val(dblDiscount))
             dtvAddGridColumns = GetFilterDataFromDataTable(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.DataDictionary.ToString), DataTable), "[Control Type] = 'DataDictionary' AND [Control Name] ='btnGridDelete'", "")
             If dtvAddGridColumns.Count > 0 Then
                 ' The delete caption is read from the data dictionary in the current system
                 ' language. If there is no entry, the cell stays empty.
-                objDataRow(enumGridDtlEntry.DeleteConstant) = dtvAddGridColumns.Item(0).Item(gstrSystemLanguage).ToString
-                dblDeleteContentWidth = objDataRow(enumGridDtlEntry.Sale_UnitTotal)
+                objDataRow(enumGridDtlEntry.Delete) = dtvAddGridColumns.Item(0).Item(gstrSystemLanguage).ToString
+                dblDeleteContentWidth = objDataRow(enumGridDtlEntry.TotalPrice)
             End If
             dtblGrdDetailEntry.Rows.Add(objDataRow)
             grdDetailEntry.DataSource = dtblGrdDetailEntry
@@ -391,9 +391,9 @@ Partial Public Class frmAlteration
                 ' If neither cash nor card is checked, TransactionType is left as the model's
                 ' default.
                 If optCash.Checked Then
-                    .TransactionType = EnumSaleTransactionType.CashSale
+                    .TransactionType = EnumSaleTransactionType.Cash
                 ElseIf optCreditCard.Checked Then
-                    .TransactionType = EnumSaleTransactionType.CreditCardSale
+                    .TransactionType = EnumSaleTransactionType.CreditCard
                 End If
                 ' The whole advance goes to a single payment mode, and the balance is always 0.
                 If optCreditCard.Checked Then
@@ -432,20 +432,20 @@ Partial Public Class frmAlteration
                 For Each drwDetailEntry In dtbDetailEntry.Rows
 
                     ' Rows with no product code add nothing to the sale or to the item total.
-                    If IsDBNull(drwDetailEntry(enumGridDtlEntry.ProductCode)) Then Continue For
-                    If drwDetailEntry(enumGridDtlEntry.ProductCode) <> 0 Or drwDetailEntry(enumGridDtlEntry.ProductCode) <> skuModeID Then
+                    If IsDBNull(drwDetailEntry(enumGridDtlEntry.Sale_Item_ID)) Then Continue For
+                    If drwDetailEntry(enumGridDtlEntry.Sale_Item_ID) <> 0 Or drwDetailEntry(enumGridDtlEntry.Sale_Item_ID) <> skuModeID Then
 
                         'Get values form datarow of datatable and stores these values to the 
                         ' model for insertion.
-                        objSaleRet = New SaleAndReturnItems(CInt(drwDetailEntry(enumGridDtlEntry.ProductID).ToString), CInt(drwDetailEntry(enumGridDtlEntry.ProductCode).ToString), CDbl(drwDetailEntry(enumGridDtlEntry.Sale_Quantity).ToString), CDbl(drwDetailEntry(enumGridDtlEntry.ProductUnitPrice).ToString), 0)
+                        objSaleRet = New SaleAndReturnItems(CInt(drwDetailEntry(enumGridDtlEntry.SalelinetemID).ToString), CInt(drwDetailEntry(enumGridDtlEntry.Sale_Item_ID).ToString), CDbl(drwDetailEntry(enumGridDtlEntry.Qty).ToString), CDbl(drwDetailEntry(enumGridDtlEntry.UnitPrice).ToString), 0)
                         dblUnitDiscount = 0
                         With objSaleRet
                             .ProductBatchNo = 0
                             .ProductUnitDiscount = [Math].Round(drwDetailEntry(enumGridDtlEntry.Sale_Unit_Disc), Utility.Utility.gintAmountRound)
-                            .ProductDiscountID = Val("" & drwDetailEntry(enumGridDtlEntry.Sale_Unit_Disc_ID))
+                            .ProductDiscountID = Val("" & drwDetailEntry(enumGridDtlEntry.Sale_Disc_ID))
                         End With
                         ''.................setting total of alteration...........
-                        totalsaleamount = totalsaleamount + System.Convert.ToDouble(drwDetailEntry(enumGridDtlEntry.Sale_Quantity)) * (System.Convert.ToDouble(drwDetailEntry(enumGridDtlEntry.ProductUnitPrice)) - objSaleRet.ProductUnitDiscount)
+                        totalsaleamount = totalsaleamount + System.Convert.ToDouble(drwDetailEntry(enumGridDtlEntry.Qty)) * (System.Convert.ToDouble(drwDetailEntry(enumGridDtlEntry.UnitPrice)) - objSaleRet.ProductUnitDiscount)
                         .ListOfSaleItems.Add(objSaleRet)
 
                     End If

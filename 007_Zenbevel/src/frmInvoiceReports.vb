@@ -51,7 +51,7 @@ Public Class frmInvoiceReports
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Find, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Only the date parts are compared, so equal dates are allowed and select a single day.
         If dtpFromDate.Value.Date > dtpToDate.Value.Date Then
             MsgBox("Form date must be less than To date")

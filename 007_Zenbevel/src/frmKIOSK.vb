@@ -32,7 +32,7 @@ Public Class frmKIOSK
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
 
     End Function
 
@@ -126,7 +126,7 @@ Public Class frmKIOSK
         End Try
 
     End Sub
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements Utility.IGeneral.SetConfigurationBaseSetting
         Try
             ' When this setting is on, size and variant are hidden and the price row moves up into
             ' the size row, so no empty gap is left between name and price.

@@ -1,7 +1,7 @@
 Partial Class frmNonPaymentTill
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents UiCtrlScreenLock1 As GeneralForm.uiCtrlScreenLock
+    Friend WithEvents UiCtrlScreenLock1 As Zenbevel.uiCtrlScreenLock
     Friend WithEvents lblCopies As System.Windows.Forms.Label
     Friend WithEvents txtNoofCopies As System.Windows.Forms.TextBox
     Friend WithEvents btnSearchInvoice As System.Windows.Forms.Button

@@ -301,7 +301,7 @@ Partial Public Class frmNonPaymentTill
                     Exit Sub
                 End If
             Else
-                If Utility.IsTrialVersion() Then
+                If Utility.IsTrialVersion Then
                     ' On a trial install, 50 or more records for this shop and POS code lock the
                     ' screen into read-only, whatever mode was asked for.
                     If DAL.NonPaymentTillDAL.GetAll(gObjUserInfo.ShopInfo.ShopID, gObjUserInfo.POSCode, 0).Rows.Count >= 50 Then
@@ -412,7 +412,7 @@ Partial Public Class frmNonPaymentTill
 
 #Region "Validation"
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.ReadOnly, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' The item-grid check applies only to New and Browse. The default ReadOnly mode skips
             ' it.

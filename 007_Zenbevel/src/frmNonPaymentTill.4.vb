@@ -11,6 +11,39 @@ Partial Public Class frmNonPaymentTill
 
 #Region "Variable Declarations and Enumerations"
 
+    ''' <summary>
+    ''' The columns of the sale items grid, in the order GetSaleItems builds them. The till has no
+    ''' customer discount, so the customer-discounted total is the line total.
+    ''' </summary>
+    Private Enum EnumGridSaleItems
+        SrNo = 0
+        SaleLineItemID = 1
+        DiscountID = 2
+        ProductItemID = 3
+        ProductCode = 4
+        ProductName = 5
+        BatchNo = 6
+        ConUnit = 7
+        ConversionFactor = 8
+        UnitRate = 9
+        VAT = 10
+        Qty = 11
+        UnitDiscount = 12
+        TotalDiscount = 13
+        Total = 14
+        CustomerDiscountedTotal = 14
+        DeleteButton = 15
+        AvgCost = 16
+        LineItem = 17
+        CustDisc = 18
+        VatValue = 19
+    End Enum
+
+    ''' <summary>TouchScreenButton setting: 10 lays the touch buttons out wide, for a mobile unit.</summary>
+    Private Enum TouchMode
+        Unit_Sale_Mobile = 10
+    End Enum
+
 #End Region
 
 #Region "General Functions"

@@ -563,5 +563,68 @@ Partial Public Class frmNonPaymentTill
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The item buttons of TouchScreenButton 10 are widened to 124 pixels, so only the first ten
+    ''' fit the panel: this fills those ten a page, as LoadTouchItems fills the whole panel, and
+    ''' leaves the buttons past them blank and disabled. Button38.Tag holds how many products have
+    ''' been passed up to the end of this page and Button27.Tag how many are shown on it.
+    ''' </summary>
+    Public Sub LoadTouchItems10(ByVal GroupId As Integer, Optional OldPage As Boolean = False)
+        Const intPageSize As Integer = 10
+        Try
+            If GroupId > 0 Then
+                Button38.Tag = 0
+                Button38.Enabled = True
+                dtTouchLoadedProducts = GetFilterDataFromDataTable(dtTouchProducts, "touch_group_id=" & GroupId, "Touch Product Order").ToTable("Prod")
+            End If
+            Dim i As Integer = 0
+
+            For i = 0 To FlowLayoutPanel2.Controls.Count - 1
+                If TypeOf FlowLayoutPanel2.Controls.Item(i) Is Button Then
+                    FlowLayoutPanel2.Controls.Item(i).Enabled = False
+                    FlowLayoutPanel2.Controls.Item(i).Text = String.Empty
+                End If
+            Next
+            If dtTouchLoadedProducts Is Nothing OrElse dtTouchLoadedProducts.Rows.Count <= 0 Then
+                Button38.Enabled = False
+                Exit Sub
+            End If
+
+            Dim LimitUp As Integer = Val(Button38.Tag)
+            Dim LimitDown As Integer = Val(Button27.Tag)
+            If OldPage Then
+                LimitUp = LimitUp - (LimitDown + intPageSize)
+                If LimitUp < 0 Then LimitUp = 0
+            End If
+            Button27.Enabled = LimitUp > 0
+            Button27.Tag = 0
+
+            Dim intShown As Integer = 0
+            For i = 0 To FlowLayoutPanel2.Controls.Count - 1
+                If TypeOf FlowLayoutPanel2.Controls.Item(i) Is Button AndAlso intShown < intPageSize Then
+                    If dtTouchLoadedProducts.Rows.Count > intShown + LimitUp Then
+                        With dtTouchLoadedProducts.Rows.Item(intShown + LimitUp)
+                            FlowLayoutPanel2.Controls.Item(i).Enabled = True
+                            FlowLayoutPanel2.Controls.Item(i).Text = .Item(3).ToString
+                            ' Column 6 chooses the code kept in the tag, as in LoadTouchItems.
+                            If .Item(6).ToString = "False" Then
+                                FlowLayoutPanel2.Controls.Item(i).Tag = .Item(0).ToString
+                            Else
+                                FlowLayoutPanel2.Controls.Item(i).Tag = .Item(1).ToString
+                            End If
+                        End With
+                        Button27.Tag = Val(Button27.Tag) + 1
+                    End If
+                    intShown += 1
+                End If
+            Next
+            Button38.Tag = LimitUp + Val(Button27.Tag)
+            Button38.Enabled = dtTouchLoadedProducts.Rows.Count > Val(Button38.Tag)
+        Catch ex As Exception
+            ' Errors go to the caller, which shows them.
+            Throw ex
+        End Try
+    End Sub
+
 #End Region
 End Class

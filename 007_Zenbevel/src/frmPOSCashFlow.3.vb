@@ -13,7 +13,7 @@ Partial Public Class frmPOSCashFlow
     ''' ElseIf chain, the Delete rules further down are reached only when the cash check above
     ''' passes.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Edit, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim Result As Boolean = True
 
         If IsDate(dtSDRDate.Value.Date) = False And Mode = Utility.EnumDataMode.New Then

@@ -9,7 +9,7 @@ Partial Public Class frmPOSCashFlow
     Implements IGeneral
     Implements IReportsInterface
 
-    Public Sub CallReport() Implements IReportsInterface.CallReport
+    Public Sub CallReport()
         Dim StrQuery As String = ""
         ' The six account totals are zeroed before gettingOtherCashFlows is called, so each report
         ' starts from zero.

@@ -353,6 +353,27 @@ Partial Public Class frmPOSCashFlow
 
     End Function
 
+    ''' <summary>
+    ''' Misc income of the till since its last closing, up to the row's transaction time: the
+    ''' postings to the 'Misc Income' account head.
+    ''' </summary>
+    Private Function funGetMiscIncome() As Double
+        Dim POSCashFlowManagementDAL As New DAL.POSCashFlowManagementDAL
+        Dim strQuery As String = ""
+        Dim dblMiscIncome As Double = 0
+        strQuery = " SELECT SUM(tblAccountTransactions.amount) FROM tblAccountTransactions " & _
+                   " WHERE tblAccountTransactions.transaction_time <= '" & Format(grdAllRecords.GetRow.Cells(14).Value(), "yyyy-MM-dd hh:mm:ss tt").ToString & "' And transaction_time > '" & POSCashFlowManagementDAL.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")).ToString("yyyy-MM-dd hh:mm:ss tt") & _
+                   "' AND tblAccountTransactions.Shop_ID = " & CInt(UilstShop.SelectedIDs) & " And (tblAccountTransactions.pos_code ='" & SqlText(grdAllRecords.GetRow.Cells(16).Text) & "') " & _
+                   " AND account_id IN (SELECT account_id FROM tblDefAccountHeads WHERE field_name LIKE 'Misc Income') "
+        Dim Report As New DALReports
+        Dim dr As DataRow
+        dr = Report.ReturnDataRow(strQuery, Nothing)
+        If dr IsNot Nothing AndAlso IsDBNull(dr.Item(0)) = False Then
+            dblMiscIncome = dr.Item(0)
+        End If
+        Return dblMiscIncome
+    End Function
+
 	Public Function FunAddReportCriteria() As String Implements IReportsInterface.FunAddReportCriteria
 
 	End Function

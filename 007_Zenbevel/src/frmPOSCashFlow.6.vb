@@ -323,6 +323,230 @@ Partial Public Class frmPOSCashFlow
 
     End Sub
 
+#Region "Entry and Navigation"
+
+    ''' <summary>Empties every entry box of the shift: note counts, their amounts, the totals and the message.</summary>
+    Private Sub ClearObjects()
+        For Each txt As TextBox In New TextBox() {txtPhysicalCash5000, txtPhysicalCash1000, txtPhysicalCash500, txtPhysicalCash100, txtPhysicalCash50, txtPhysicalCash20, txtPhysicalCash10, txtPhysicalCashOthher, _
+                                                  txtPhysicalCash5000Amount, txtPhysicalCash1000Amount, txtPhysicalCash500Amount, txtPhysicalCash100Amount, txtPhysicalCash50Amount, txtPhysicalAmmount20, txtPhysicalCash10Amount, txtPhysicalCashOtherAmount, _
+                                                  txtPhysicalCash, txtCashSubmitted, txtClosingBalance, txtCash, txtCashDifference, txtMessage}
+            txt.Text = String.Empty
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows the shift of the grid's current row: its date, note counts and their amounts,
+    ''' message, submitted, system and physical cash, difference and closing balance (the columns
+    ''' of ShowResult), and leaves the form browsing, with New and Delete available.
+    ''' </summary>
+    Public Sub fillObjects()
+        If grdAllRecords.RowCount <= 0 OrElse grdAllRecords.GetRow Is Nothing Then Exit Sub
+        If grdAllRecords.GetRow.RowType <> Janus.Windows.GridEX.RowType.Record Then Exit Sub
+        ClearObjects()
+        With grdAllRecords.GetRow
+            dtSDRDate.Value = CDate(.Cells(GridCol.colSDRDate).Value)
+            oldDateValue = dtSDRDate.Value
+            txtPhysicalCash5000.Text = Val("" & .Cells(GridCol.colPC5000).Value)
+            txtPhysicalCash1000.Text = Val("" & .Cells(GridCol.colPC1000).Value)
+            txtPhysicalCash500.Text = Val("" & .Cells(GridCol.colPC500).Value)
+            txtPhysicalCash100.Text = Val("" & .Cells(GridCol.colPC100).Value)
+            txtPhysicalCash50.Text = Val("" & .Cells(GridCol.colPC50).Value)
+            txtPhysicalCash20.Text = Val("" & .Cells(GridCol.colPC20).Value)
+            txtPhysicalCash10.Text = Val("" & .Cells(GridCol.colPC10).Value)
+            txtPhysicalCashOthher.Text = Val("" & .Cells(GridCol.colPCOther).Value)
+            txtMessage.Text = "" & .Cells(GridCol.colPoMSG).Value
+            txtPhysicalCash5000_LostFocus(Nothing, Nothing)
+            dbSystemCash = Val("" & .Cells(GridCol.colSystemCash).Value)
+            txtSystemCash.Text = Format(dbSystemCash, AmountFormat)
+            txtCashSubmitted.Text = Format(Val("" & .Cells(GridCol.colSubmittedCash).Value), AmountFormat)
+            txtCash.Text = Format(Val("" & .Cells(GridCol.colPhysicalCash).Value), AmountFormat)
+            txtCashDifference.Text = Format(Val("" & .Cells(GridCol.colCashDifference).Value), AmountFormat)
+            txtClosingBalance.Text = Format(Val("" & .Cells(GridCol.colClosingBalance).Value), AmountFormat)
+        End With
+        ApplySecurity(Utility.EnumDataMode.Update, "")
+    End Sub
+
+    ''' <summary>The amount format of the rounding setting: "0" or "0.00" and so on.</summary>
+    Private ReadOnly Property AmountFormat() As String
+        Get
+            Return IIf(Utility.Utility.gintAmountRound = 0, "0", "0." & New String("0"c, Utility.Utility.gintAmountRound))
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The till's system cash at the shift date, worked out as the save works it out: the
+    ''' closing balance left at its last shift plus its cash transactions since then. The
+    ''' difference and the closing balance follow from the physical and submitted cash.
+    ''' </summary>
+    Public Sub ShowSystemCalculation()
+        Try
+            If UilstShop.SelectedIDs = "" Then Exit Sub
+            Dim intShopID As Integer = CInt(Val(UilstShop.SelectedIDs))
+            Dim objDAL As New DAL.POSCashFlowManagementDAL
+            dbSystemCash = objDAL.GettingPOSOpeningBal(dtSDRDate.Value, gObjUserInfo.POSCode, intShopID) _
+                + objDAL.GettingTotalTransactionValueAfterLastClosing(intShopID, dtSDRDate.Value, CDate(objDAL.funGetMaxPOSDate(intShopID, gObjUserInfo.POSCode)), gObjUserInfo.POSCode)
+            txtSystemCash.Text = Format(dbSystemCash, AmountFormat)
+            ShowCashBalances()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Physical cash less system cash is the difference; physical cash less the cash submitted
+    ''' is the closing balance the till keeps.
+    ''' </summary>
+    Private Sub ShowCashBalances()
+        txtCash.Text = Format(Val(txtPhysicalCash.Text), AmountFormat)
+        txtCashDifference.Text = Format(Val(txtPhysicalCash.Text) - dbSystemCash, AmountFormat)
+        txtClosingBalance.Text = Format(Val(txtPhysicalCash.Text) - Val(txtCashSubmitted.Text), AmountFormat)
+    End Sub
+
+    Private Sub txtPhysicalCash_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPhysicalCash.TextChanged
+        ShowCashBalances()
+    End Sub
+
+    Private Sub txtCashSubmitted_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCashSubmitted.LostFocus
+        ShowCashBalances()
+    End Sub
+
+    ''' <summary>Show System Cash shows the system cash, the counted cash and their difference.</summary>
+    Private Sub chkSystemCash_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSystemCash.CheckedChanged
+        fraSysCash.Visible = chkSystemCash.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Another shop, or another shift date, lists that shop's shifts again and works out the system
+    ''' cash anew; while a new shift is being entered its boxes are kept.
+    ''' </summary>
+    Private Sub UilstShop_SelectedIndexChaned(ByVal sender As Object, ByVal e As IndexEventArgs) Handles UilstShop.SelectedIndexChaned
+        Try
+            If blnLoad Then Exit Sub
+            Dim blnEntering As Boolean = btnSave.Enabled
+            ShowResult()
+            If Not blnEntering Then
+                If grdAllRecords.RowCount > 0 Then
+                    fillObjects()
+                Else
+                    ClearObjects()
+                End If
+            End If
+            ShowSystemCalculation()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>New (Ctrl+N) starts a shift closing at the server's time, with empty counts.</summary>
+    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
+        Try
+            ClearObjects()
+            dtSDRDate.Value = DAL.CBOCollectionDAL.GetServerDateTime
+            oldDateValue = dtSDRDate.Value
+            ApplySecurity(Utility.EnumDataMode.Add, "")
+            ShowSystemCalculation()
+            txtPhysicalCash5000.Focus()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Save (Ctrl+S) checks and, once confirmed, saves the shift and lists the shifts again; Delete
+    ''' (Ctrl+D) checks the current shift may go and, once confirmed, deletes it.
+    ''' </summary>
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click, btnDelete.Click
+        Try
+            If sender Is btnSave Then
+                CalculateTotals()
+                If IsValidate(Utility.EnumDataMode.New) Then
+                    If ShowConfirmationMessage(GetMessageString("gMsgSaveAssurance"), MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                        Save()
+                        dtToDate.Value = DAL.CBOCollectionDAL.GetServerDateTime
+                        ShowResult()
+                        If grdAllRecords.RowCount > 0 Then
+                            grdAllRecords.Row = 0
+                            fillObjects()
+                        Else
+                            ClearObjects()
+                            ApplySecurity(Utility.EnumDataMode.Update, "")
+                        End If
+                    End If
+                End If
+            ElseIf sender Is btnDelete Then
+                If grdAllRecords.RowCount <= 0 OrElse grdAllRecords.GetRow Is Nothing Then Exit Sub
+                If IsValidate(Utility.EnumDataMode.Delete) Then
+                    If ShowConfirmationMessage(GetMessageString("gMsgDeleteConfirm_PrdForm"), MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+                        Delete()
+                        ShowResult()
+                        If grdAllRecords.RowCount > 0 Then
+                            fillObjects()
+                        Else
+                            ClearObjects()
+                            ApplySecurity(Utility.EnumDataMode.Delete, "")
+                        End If
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>Cancel drops the shift being entered and shows the current row again.</summary>
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Try
+            ClearObjects()
+            ApplySecurity(Utility.EnumDataMode.Update, "")
+            If grdAllRecords.RowCount > 0 Then fillObjects() Else ShowSystemCalculation()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>First, Previous, Next and Last move through the listed shifts; the grid shows each.</summary>
+    Private Sub btnFirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFirst.Click, btnPrevious.Click, btnNext.Click, btnLast.Click
+        Try
+            If grdAllRecords.RowCount <= 0 Then Exit Sub
+            If sender Is btnFirst Then
+                grdAllRecords.Row = 0
+            ElseIf sender Is btnPrevious Then
+                If grdAllRecords.Row > 0 Then grdAllRecords.Row = grdAllRecords.Row - 1
+            ElseIf sender Is btnNext Then
+                If grdAllRecords.Row < grdAllRecords.RowCount - 1 Then grdAllRecords.Row = grdAllRecords.Row + 1
+            ElseIf sender Is btnLast Then
+                grdAllRecords.Row = grdAllRecords.RowCount - 1
+            End If
+            fillObjects()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub grdAllRecords_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdAllRecords.SelectionChanged
+        Try
+            If blnLoad Then Exit Sub
+            If grdAllRecords.Row >= 0 AndAlso grdAllRecords.Row <= grdAllRecords.RowCount - 1 Then fillObjects()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>A click on the row already selected shows that shift again, after a New or a Cancel.</summary>
+    Private Sub grdAllRecords_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdAllRecords.MouseDown
+        Try
+            If grdAllRecords.Enabled AndAlso grdAllRecords.RowCount > 0 AndAlso grdAllRecords.Row >= 0 Then fillObjects()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+#End Region
+
 #End Region
 
 End Class

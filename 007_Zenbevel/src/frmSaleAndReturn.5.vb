@@ -74,7 +74,7 @@ Partial Public Class frmSaleAndReturn
     ''' then sets the default sales person. Device errors are shown per device, and any other error
     ''' is rethrown to the caller.
     ''' </summary>
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         ''''''' Summary'''''''''''''''
         ' Read all the configuration from the Database. 
         ' 1. If you need any configuration for button, then write here code.
@@ -507,7 +507,7 @@ Partial Public Class frmSaleAndReturn
     '*  First button means.earlier button enable or disable, 
     '*  Last button means.Current button enable or disable
     '*************************************************************************************
-    Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "")
+    Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             ' And evaluates both sides, so GridEX1.RowCount is read in every mode.
             If mode = EnumDataMode.fill And GridEX1.RowCount > 0 Then   ' If form is in View Mode

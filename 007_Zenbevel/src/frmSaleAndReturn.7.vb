@@ -10,7 +10,7 @@ Partial Public Class frmSaleAndReturn
     Implements IGeneral
 
 #Region "Validation Function"
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Delete, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Mode = Utility.EnumDataMode.New Or Mode = Utility.EnumDataMode.Edit Then
 
@@ -37,18 +37,18 @@ Partial Public Class frmSaleAndReturn
                                 ' proportion to gross total), plus VAT when prices exclude it. For
                                 ' example, a row of 200 with 10% customer discount and marketing
                                 ' 50 on gross 1000 adds 200 - 20 - 10 = 170.
-                                dblTotalCost = dblTotalCost + Math.Abs(objRow.Cells(EnumGridSaleItems.TotalValue).Value) - (Math.Abs(Val(objRow.Cells(EnumGridSaleItems.TotalValue).Text.Replace(",", ""))) * Val(txtCustomer.DiscountPercentage) / 100) - (Val(txtMarketingDiscount.Text.ToString.Replace(",", "")) / Val(txtGrossTotal.Text.ToString.Replace(",", "")) * Math.Abs(Val(objRow.Cells(EnumGridSaleItems.TotalValue).Text.Replace(",", "")))) + IIf(PriceIncludeVat, 0, Math.Abs(Val(objRow.Cells(EnumGridSaleItems.VAT).Value)))
+                                dblTotalCost = dblTotalCost + Math.Abs(objRow.Cells(EnumGridSaleItems.Total).Value) - (Math.Abs(Val(objRow.Cells(EnumGridSaleItems.Total).Text.Replace(",", ""))) * Val(txtCustomer.DiscountPercentage) / 100) - (Val(txtMarketingDiscount.Text.ToString.Replace(",", "")) / Val(txtGrossTotal.Text.ToString.Replace(",", "")) * Math.Abs(Val(objRow.Cells(EnumGridSaleItems.Total).Text.Replace(",", "")))) + IIf(PriceIncludeVat, 0, Math.Abs(Val(objRow.Cells(EnumGridSaleItems.VAT).Value)))
                             Else
                                 ' Per-unit check for sold rows: price after the row discount
                                 ' against unit cost. A hard stop when RestrictBelowCost is set,
                                 ' otherwise the user may confirm and continue.
-                                If (objRow.Cells(EnumGridSaleItems.UnitPrice).Value - objRow.Cells(EnumGridSaleItems.Discount).Value) < objRow.Cells(EnumGridSaleItems.UnitCost).Value Then
+                                If (objRow.Cells(EnumGridSaleItems.UnitRate).Value - objRow.Cells(EnumGridSaleItems.UnitDiscount).Value) < objRow.Cells(EnumGridSaleItems.AvgCost).Value Then
                                     If RestrictBelowCost = True Then
                                         ShowValidationMessage(GetMessageString("gMsgRestrictCostSingle"))
                                         grdSaleReturn.MoveTo(objRow)
                                         Return False
                                     Else
-                                        If ShowConfirmationMessage("{ " & objRow.Cells(EnumGridSaleItems.Product).Text & " } " & GetMessageString("gMsgWarnCostSingle"), MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
+                                        If ShowConfirmationMessage("{ " & objRow.Cells(EnumGridSaleItems.ProductName).Text & " } " & GetMessageString("gMsgWarnCostSingle"), MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
                                             grdSaleReturn.MoveTo(objRow)
                                             Return False
                                         End If
@@ -56,7 +56,7 @@ Partial Public Class frmSaleAndReturn
                                 End If
                                 ' Only sold rows add to this cost total, with the quantity taken
                                 ' as absolute.
-                                dblSumTotalCost = dblSumTotalCost + (objRow.Cells(EnumGridSaleItems.UnitCost).Value * Math.Abs(objRow.Cells(EnumGridSaleItems.Qty).Value))
+                                dblSumTotalCost = dblSumTotalCost + (objRow.Cells(EnumGridSaleItems.AvgCost).Value * Math.Abs(objRow.Cells(EnumGridSaleItems.Qty).Value))
                             End If
                         End If
                     Next
@@ -189,7 +189,7 @@ Partial Public Class frmSaleAndReturn
         Try
             ' Commits any cell still being edited so that the DataSource holds the values shown.
             grdSaleReturn.UpdateData()
-            mobjModel = New SaleAndReturn
+            mobjModel = New Model.SaleAndReturn
             With mobjModel
                 Dim dtServerDateTime As DateTime = CBOCollectionDAL.GetServerDateTime()
 
@@ -258,29 +258,29 @@ Partial Public Class frmSaleAndReturn
                 For Each objRow As DataRow In dtSaleItems.Rows
                     ' The first pass totals the absolute rounded row values, so sale and return
                     ' rows both count positively when shares are taken.
-                    dblTotalAmount = dblTotalAmount + Math.Abs(Math.Round(Val(objRow(EnumGridSaleItems.TotalValue).ToString.Replace(",", "")), gintAmountRound))
+                    dblTotalAmount = dblTotalAmount + Math.Abs(Math.Round(Val(objRow(EnumGridSaleItems.Total).ToString.Replace(",", "")), gintAmountRound))
 
                 Next
                 For Each objRow As DataRow In dtSaleItems.Rows
                     ' Each row's share of that total; a zero total gives every row a zero share.
                     ' For example, rows of 300 and -100 give shares of 0.75 and 0.25.
-                    dblMarkDisRate = IIf(Val(dblTotalAmount) = 0, 0, Math.Abs(Val(objRow(EnumGridSaleItems.TotalValue).ToString.Replace(",", ""))) / Val(dblTotalAmount))
+                    dblMarkDisRate = IIf(Val(dblTotalAmount) = 0, 0, Math.Abs(Val(objRow(EnumGridSaleItems.Total).ToString.Replace(",", ""))) / Val(dblTotalAmount))
                     Dim dblUnitCost As Double
                     Dim dblUnitPrice As Double
                     ' For Single items, or items with no conversion factor, the grid price is used
                     ' as is. The value stored in dblUnitCost here is the rounded quantity.
-                    If objRow(EnumGridSaleItems.ProductType).ToString = "Single" Or Val(objRow(EnumGridSaleItems.AveragePurchase)) = 0 Then
-                        dblUnitPrice = objRow(EnumGridSaleItems.UnitPrice)
+                    If objRow(EnumGridSaleItems.ConUnit).ToString = "Single" Or Val(objRow(EnumGridSaleItems.ConversionFactor)) = 0 Then
+                        dblUnitPrice = objRow(EnumGridSaleItems.UnitRate)
                         dblUnitCost = Math.Round(Val(objRow(EnumGridSaleItems.Qty).ToString.Replace(",", "")), gintQtyRound)
                     Else
-                        If Val(objRow(EnumGridSaleItems.AveragePurchase)) <> 0 Then
+                        If Val(objRow(EnumGridSaleItems.ConversionFactor)) <> 0 Then
                             ' For pack items the price is divided by the factor and the quantity
                             ' multiplied by it. For example, price 120 and quantity 2 with a
                             ' factor of 12 give 10 and 24.
-                            dblUnitPrice = Math.Round(Val(CDbl(objRow(EnumGridSaleItems.UnitPrice).ToString.Replace(",", "")) / CDbl(objRow(EnumGridSaleItems.AveragePurchase).ToString.Replace(",", ""))), gintAmountRound)
+                            dblUnitPrice = Math.Round(Val(CDbl(objRow(EnumGridSaleItems.UnitRate).ToString.Replace(",", "")) / CDbl(objRow(EnumGridSaleItems.ConversionFactor).ToString.Replace(",", ""))), gintAmountRound)
                         End If
-                        If Val(objRow(EnumGridSaleItems.AveragePurchase)) <> 0 Then
-                            dblUnitCost = Math.Round(Val(CDbl(objRow(EnumGridSaleItems.Qty).ToString.Replace(",", "")) * CDbl(objRow(EnumGridSaleItems.AveragePurchase).ToString.Replace(",", ""))), gintQtyRound)
+                        If Val(objRow(EnumGridSaleItems.ConversionFactor)) <> 0 Then
+                            dblUnitCost = Math.Round(Val(CDbl(objRow(EnumGridSaleItems.Qty).ToString.Replace(",", "")) * CDbl(objRow(EnumGridSaleItems.ConversionFactor).ToString.Replace(",", ""))), gintQtyRound)
                         End If
                     End If
                     Dim dblUnitPrice_VATINCLUDE As Double
@@ -293,10 +293,10 @@ Partial Public Class frmSaleAndReturn
                         dblRate_VATINCLUDE = dblUnitPrice
                     Else
                         dblUnitPrice_VATINCLUDE = dblUnitPrice
-                        dblRate_VATINCLUDE = dblUnitPrice + Math.Round(Val(objRow(EnumGridSaleItems.VATTotal).ToString), gintAmountRound)
+                        dblRate_VATINCLUDE = dblUnitPrice + Math.Round(Val(objRow(EnumGridSaleItems.VatRate).ToString), gintAmountRound)
                     End If
 
-                    Dim objSaleAndReturnItems As SaleAndReturnItems = New SaleAndReturnItems(Val("" & objRow(EnumGridSaleItems.StockID)), CInt(objRow(EnumGridSaleItems.ProductID)), dblUnitCost, dblUnitPrice_VATINCLUDE, dblRate_VATINCLUDE)
+                    Dim objSaleAndReturnItems As Model.SaleAndReturnItems = New Model.SaleAndReturnItems(Val("" & objRow(EnumGridSaleItems.SaleLineItemID)), CInt(objRow(EnumGridSaleItems.ProductItemID)), dblUnitCost, dblUnitPrice_VATINCLUDE, dblRate_VATINCLUDE)
                     Dim dblTotalMarketingDiscount As Double = 0
                     With objSaleAndReturnItems
                         dblTotalMarketingDiscount = 0
@@ -304,7 +304,7 @@ Partial Public Class frmSaleAndReturn
                         Try
                             ' A NaN or unconvertible VAT total, such as DBNull, leaves VATValue at
                             ' 0.
-                            If Double.IsNaN(objRow(EnumGridSaleItems.VATTotal)) Then
+                            If Double.IsNaN(objRow(EnumGridSaleItems.VatRate)) Then
                                 .VATValue = 0
                             Else
                                 .VATValue = Math.Round(objRow(EnumGridSaleItems.VatRate), gintAmountRound)
@@ -314,12 +314,12 @@ Partial Public Class frmSaleAndReturn
                         End Try
 
                         .AvgCost = Math.Round(objRow(EnumGridSaleItems.AvgCost), gintAmountRound)
-                        .ProductDiscountID = Val("" & objRow(EnumGridSaleItems.CategoryDiscount))
+                        .ProductDiscountID = Val("" & objRow(EnumGridSaleItems.DiscountID))
                         ' This share uses the signed row total against the gross total, unlike the
                         ' absolute share used for the marketing discount and the adjustment.
-                        If Val(txtGrossTotal.Text.Replace(",", "")) = 0 Then dblTotalMarketingDiscount = 0 Else dblTotalMarketingDiscount = CDbl(objRow(EnumGridSaleItems.TotalValue) / Val(txtGrossTotal.Text.Replace(",", "")))
+                        If Val(txtGrossTotal.Text.Replace(",", "")) = 0 Then dblTotalMarketingDiscount = 0 Else dblTotalMarketingDiscount = CDbl(objRow(EnumGridSaleItems.Total) / Val(txtGrossTotal.Text.Replace(",", "")))
                         If Val(txtCustomer.CustomerTypeID) > 0 Then
-                            .CustomerDiscountPerUnit = Math.Round(Val(objRow(EnumGridSaleItems.MemberDiscount).ToString), gintAmountRound)
+                            .CustomerDiscountPerUnit = Math.Round(Val(objRow(EnumGridSaleItems.CustDisc).ToString), gintAmountRound)
                         Else
                             ' Customers without a type get the header customer discount spread by
                             ' that share, per unit. For example, a row of 200 out of gross 1000,
@@ -333,13 +333,13 @@ Partial Public Class frmSaleAndReturn
                         .MarketingDiscountOnProduct = Math.Round(dblMarkDisRate * Val(IIf(chkMarketDiscount.Checked = True, txtMarketingDiscount.Text.Replace(",", ""), 0)), gintAmountRound)
                         .AdjustmentOnProduct = Math.Round(dblMarkDisRate * Val(txtAdjustment.Text.Replace(",", "")), gintAmountRound)
                         .ProductBatchNo = objRow(EnumGridSaleItems.BatchNo).ToString
-                        If objRow(EnumGridSaleItems.ProductType).ToString = "Single" Or Val(objRow(EnumGridSaleItems.AveragePurchase)) = 0 Then
+                        If objRow(EnumGridSaleItems.ConUnit).ToString = "Single" Or Val(objRow(EnumGridSaleItems.ConversionFactor)) = 0 Then
                             .Con_Factor = 0
                         Else
-                            .Con_Factor = CDbl(objRow(EnumGridSaleItems.AveragePurchase).ToString)
+                            .Con_Factor = CDbl(objRow(EnumGridSaleItems.ConversionFactor).ToString)
                             ' For pack items this replaces the unit discount set above with the
                             ' row discount divided by the factor.
-                            .ProductUnitDiscount = Math.Round(Val(objRow(EnumGridSaleItems.Discount) / objRow(EnumGridSaleItems.AveragePurchase)), gintAmountRound)
+                            .ProductUnitDiscount = Math.Round(Val(objRow(EnumGridSaleItems.UnitDiscount) / objRow(EnumGridSaleItems.ConversionFactor)), gintAmountRound)
                         End If
                     End With
                     If objSaleAndReturnItems.Qty <> 0 Then  'sale item should not be empty 

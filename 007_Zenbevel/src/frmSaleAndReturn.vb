@@ -76,7 +76,7 @@ Partial Public Class frmSaleAndReturn
     Private myDrawer As CashDrawer
     Private device As DeviceInfo
     Private OposPrinter As PosPrinter
-    Private CurrentTextBox As TextBox
+    Private CurrentTextBox As TextBoxBase
     Private ModeStatus As Utility.Utility.EnumDataMode
 
     Private PoleCustomerDisplay As String

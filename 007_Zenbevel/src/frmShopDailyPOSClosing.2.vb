@@ -12,7 +12,7 @@ Partial Public Class frmShopDailyPOSClosing
     ''' Captions and format strings go by position, so the grid source must supply at least 13
     ''' columns in this order: SDR ID first, Cash Difference at index 12.
     ''' </summary>
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IReportsInterface.ApplyGridSettings
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         grdAllRecords.RootTable.Columns(0).Caption = "SDR ID"
         grdAllRecords.RootTable.Columns(1).Caption = "Shop ID"
         grdAllRecords.RootTable.Columns(2).Caption = "Shift Name"
@@ -56,7 +56,7 @@ Partial Public Class frmShopDailyPOSClosing
         grdAllRecords.RootTable.Columns(6).FormatString = gstrDisplayDateFormat & " hh:mm:ss tt"
     End Sub
 
-    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IReportsInterface.ApplySecurity
+    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
             ' Group types 1 and 2 are limited to View unless the decrypted "Version" setting
             ' equals 1. The recursive call passes View, which skips this check, so it runs only

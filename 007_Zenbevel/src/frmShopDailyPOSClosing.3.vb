@@ -61,7 +61,7 @@ Partial Public Class frmShopDailyPOSClosing
     ''' order and stop at the first failure, so the till query runs only once the date, shop and
     ''' duplicate checks pass.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim bln As Boolean = True
 
         If IsDate(Me.dtSDRDate.Value.Date) = False And Mode = EnumDataMode.[New] Then

@@ -66,7 +66,7 @@ Partial Public Class frmShopDailyPOSClosing
     ''' <summary>
     ''' Errors from the calculation are swallowed, so the caller carries on.
     ''' </summary>
-    Public Sub ShowSystemCalculation() Implements IGeneral.ShowSystemCalculation
+    Public Sub ShowSystemCalculation()
         Try
             proSetPosCashNew(dtSDRDate.Value)
         Catch ex As Exception

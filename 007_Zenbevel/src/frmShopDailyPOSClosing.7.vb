@@ -260,7 +260,7 @@ Partial Public Class frmShopDailyPOSClosing
         objShopDailyPOSClosing.CreateView(strCreateView, strDropView)
     End Sub
 
-    Public Sub POSCashFlowMaster() Implements IReportsInterface.POSCashFlowMaster '08
+    Public Sub POSCashFlowMaster() '08
         Dim objShopDailyPOSClosing As New DAL.ShopDailyPOSClosing
 
         Dim strCreateView As String
