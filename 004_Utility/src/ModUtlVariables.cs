@@ -50,5 +50,9 @@ namespace Utility {
 
 		// Message shown when the user has no right to open a screen.
 		public static string gstrMsgRightToViewOption = "You do not have the right to view this option.";
+
+		// The language script the screens' script tools build (frmLangScript, frmSTRBeforeGeneration):
+		// one guarded insert of tblLanguageBasedControls a control; set to Nothing once written.
+		public static System.Text.StringBuilder strLangSQL;
 	}
 }

@@ -68,6 +68,35 @@ namespace Utility {
 			Shop = 3
 		}
 
+		// The same group types under the names the stock transfer screens use: Admin sees every
+		// shop, PowerAdmin the shops given to its group, OtherGroups only the user's own shop.
+		public enum GroupTypes {
+			Admin = 1,
+			PowerAdmin = 2,
+			OtherGroups = 3
+		}
+
+		public enum EnumUserGroupBehavior {
+			Administrator = 1,
+			OrcanationOwner = 2,
+			OrganizationInventoryOfficer = 3
+		}
+
+		// The style sheet names ApplyStyleSheet is given: help screens pass 40.
+		public enum EnumStaticForms {
+			HelpForm = 40
+		}
+
+		public enum EnumControlsForStyleSheet {
+			Form
+		}
+
+		// The names the stock transfer screens give ApplyStyleSheet for a project screen.
+		public static class StyleSheetConstants {
+			public const string ProjectForms = "ProjectForms";
+			public const string Form = "Form";
+		}
+
 		// The group type as the stock transfer screens pass it (see STROneToManyDAL).
 		public enum UserTypeEnum {
 			Admin = 1,
