@@ -1,0 +1,40 @@
+Imports DAL
+Imports Model
+
+' Assemblies on frmDefProduct's assembly tab: the parts added to the grid are saved as "Add" rows,
+' the Delete link sends "Delete" rows, and the tab reloads the parts with GetAssembly.
+Public Class AssemblyTests
+
+    <Fact>
+    Public Sub PartsAreAddedAndRemoved()
+        Dim objLineItem As LineItem = NewLineItem()
+        Dim intAssembly As Integer = ItemOf(NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = ItemOf(NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = ItemOf(NewProduct(objLineItem, 30))
+
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
+        Dim dtParts As DataTable = New ProductDAL().GetAssembly(intAssembly)
+        Assert.Equal(2, dtParts.Rows.Count)
+        Assert.Equal(3.0, CDbl(dtParts.Select("ProductItemID = " & intPart2)(0)("Qty")))
+
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Delete", intAssembly, intPart1, 0)}))
+        dtParts = New ProductDAL().GetAssembly(intAssembly)
+        Assert.Equal(1, dtParts.Rows.Count)
+        Assert.Equal(intPart2, CInt(dtParts.Rows(0)("ProductItemID")))
+    End Sub
+
+    Private Function ItemOf(ByVal objProduct As Product) As Integer
+        Return CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
+    End Function
+
+    Private Function Part(ByVal strState As String, ByVal intAssembly As Integer, ByVal intPart As Integer, ByVal dblQty As Double) As ProductAssembly
+        Dim objPart As New ProductAssembly
+        objPart.RowState = strState
+        objPart.ProductIDAssembly = intAssembly
+        objPart.Product = New Product
+        objPart.Product.ProductID = intPart
+        objPart.Quantity = dblQty
+        Return Logged(objPart, objPart.ActivityLog)
+    End Function
+
+End Class
