@@ -1985,14 +1985,55 @@ namespace Janus.Windows.GridEX
 
         protected override void OnKeyDown(KeyEventArgs e)
         {
-            owner.RaiseKeyDown(e);
+            RaiseDown(e, false);
             if (e.Handled) return;
             if (owner.OnGridKey(e.KeyData)) { e.Handled = true; return; }
             base.OnKeyDown(e);
         }
 
-        protected override void OnKeyUp(KeyEventArgs e) { owner.RaiseKeyUp(e); if (!e.Handled) base.OnKeyUp(e); }
-        protected override void OnKeyPress(KeyPressEventArgs e) { owner.RaiseKeyPress(e); if (!e.Handled) base.OnKeyPress(e); }
+        protected override void OnKeyUp(KeyEventArgs e) { RaiseUp(e); if (!e.Handled) base.OnKeyUp(e); }
+
+        // Keys typed into a cell editor reach the grid's KeyDown/KeyPress/KeyUp handlers too.
+        readonly HashSet<Control> hookedEditors = new HashSet<Control>();
+        protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
+        {
+            base.OnEditingControlShowing(e);
+            var ctl = e.Control;
+            if (ctl == null || !hookedEditors.Add(ctl)) return;
+            ctl.KeyDown += (s, ke) => RaiseDown(ke, true);
+            ctl.KeyPress += (s, ke) => RaisePress(ke, true);
+            ctl.KeyUp += (s, ke) => RaiseUp(ke);
+        }
+
+        // The key that starts an edit can reach both the grid and the new editor; it is raised once
+        // (a repeat from the same control, before the key-up, is raised again).
+        Keys? lastDown;
+        char? lastPress;
+        bool lastDownFromEditor, lastPressFromEditor;
+
+        void RaiseDown(KeyEventArgs e, bool fromEditor)
+        {
+            if (lastDown == e.KeyData && lastDownFromEditor != fromEditor) return;
+            lastDown = e.KeyData;
+            lastDownFromEditor = fromEditor;
+            owner.RaiseKeyDown(e);
+        }
+
+        void RaisePress(KeyPressEventArgs e, bool fromEditor)
+        {
+            if (lastPress == e.KeyChar && lastPressFromEditor != fromEditor) return;
+            lastPress = e.KeyChar;
+            lastPressFromEditor = fromEditor;
+            owner.RaiseKeyPress(e);
+        }
+
+        void RaiseUp(KeyEventArgs e)
+        {
+            lastDown = null;
+            lastPress = null;
+            owner.RaiseKeyUp(e);
+        }
+        protected override void OnKeyPress(KeyPressEventArgs e) { RaisePress(e, false); if (!e.Handled) base.OnKeyPress(e); }
         protected override void OnDoubleClick(EventArgs e) { base.OnDoubleClick(e); owner.RaiseDoubleClick(e); }
         protected override void OnClick(EventArgs e) { base.OnClick(e); owner.RaiseClick(e); }
         protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); owner.RaiseGotFocus(e); }
