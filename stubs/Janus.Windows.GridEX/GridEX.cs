@@ -22,6 +22,8 @@ namespace Janus.Windows.GridEX
     {
         internal readonly InnerGrid Grid;
         readonly TotalBar totalBar;
+        readonly FilterBar filterBar;
+        internal readonly Dictionary<GridEXColumn, string> FilterTexts = new Dictionary<GridEXColumn, string>();
 
         object dataSource;
         string dataMember = "";
@@ -55,6 +57,8 @@ namespace Janus.Windows.GridEX
             totalBar = new TotalBar(this) { Dock = DockStyle.Bottom, Visible = false };
             Controls.Add(Grid);
             Controls.Add(totalBar);
+            filterBar = new FilterBar(this) { Dock = DockStyle.Top, Visible = false };
+            Controls.Add(filterBar);
             Grid.Dock = DockStyle.Fill;
             base.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             Size = new Size(300, 200);
@@ -101,7 +105,14 @@ namespace Janus.Windows.GridEX
         public bool EmptyRows { get; set; }
         public bool RecordNavigator { get; set; }
         public VisualStyle VisualStyle { get; set; }
-        public FilterMode FilterMode { get; set; }
+        /// <summary>Automatic shows a row of boxes over the columns; the rows shown are those whose
+        /// text contains what is typed in each box.</summary>
+        public FilterMode FilterMode
+        {
+            get => filterMode;
+            set { filterMode = value; filterBar.Visible = value == FilterMode.Automatic; filterBar.Arrange(); }
+        }
+        FilterMode filterMode;
         public string FilterRowInfoText { get; set; } = "";
         public GroupTotals GroupTotals { get; set; }
         public GroupMode GroupMode { get; set; }
@@ -411,6 +422,13 @@ namespace Janus.Windows.GridEX
             }
             if (root != null)
             {
+                if (FilterTexts.Count > 0)
+                {
+                    var f = FilterTexts.Where(kv => kv.Key.OwnerTable == root && !string.IsNullOrEmpty(kv.Value)).ToList();
+                    if (f.Count > 0)
+                        items = items.Where(it => f.All(kv => FormatValue(kv.Key, GetCellValue(it, kv.Key), false)
+                            .IndexOf(kv.Value, StringComparison.CurrentCultureIgnoreCase) >= 0)).ToList();
+                }
                 if (root.Filter != null)
                     items = items.Where(it => root.Filter.Matches(new GridEXRow(this, root, it, -1, RowType.Record))).ToList();
                 var keys = new List<KeyValuePair<GridEXColumn, SortOrder>>();
@@ -558,6 +576,7 @@ namespace Janus.Windows.GridEX
 
         internal void OnStructureChanged()
         {
+            FilterTexts.Clear();
             BuildGridColumns();
             InvalidateTotals();
             orderDirty = true;
@@ -597,6 +616,7 @@ namespace Janus.Windows.GridEX
             ApplyColumn(col, gc);
             Grid.InvalidateColumn(gc.Index);
             totalBar.Invalidate();
+            filterBar.Arrange();
         }
 
         static Kind KindOfGridColumn(DataGridViewColumn gc)
@@ -717,6 +737,7 @@ namespace Janus.Windows.GridEX
                 }
             }
             finally { suppress--; }
+            filterBar.Arrange();
         }
 
         void ApplyColumn(GridEXColumn c, DataGridViewColumn gc)
@@ -1029,7 +1050,23 @@ namespace Janus.Windows.GridEX
         }
 
         /// <summary>Removes the filter applied to the rows.</summary>
-        public void RemoveFilters() { root?.RemoveFilter(); }
+        public void RemoveFilters()
+        {
+            FilterTexts.Clear();
+            filterBar.ClearTexts();
+            root?.RemoveFilter();
+            orderDirty = true;
+            SyncGrid();
+        }
+
+        internal void SetFilterText(GridEXColumn c, string text)
+        {
+            FilterTexts[c] = text ?? "";
+            orderDirty = true;
+            InvalidateTotals();
+            SyncGrid();
+            RaiseSelectionChanged();
+        }
 
         public void CheckAllRecords() => SetAllChecked(true);
         public void UnCheckAllRecords() => SetAllChecked(false);
@@ -1837,9 +1874,10 @@ namespace Janus.Windows.GridEX
                 finally { suppress--; }
             }
             totalBar.Invalidate();
+            filterBar.Arrange();
         }
 
-        internal void OnGridScrolled() => totalBar.Invalidate();
+        internal void OnGridScrolled() { totalBar.Invalidate(); filterBar.Arrange(); }
 
         void RaiseSelectionChanged() => SelectionChanged?.Invoke(this, EventArgs.Empty);
 
@@ -2072,6 +2110,62 @@ namespace Janus.Windows.GridEX
             }
             return base.ProcessDataGridViewKey(e);
         }
+    }
+
+    /// <summary>The filter row over the grid: a box over each shown column.</summary>
+    internal class FilterBar : Control
+    {
+        readonly GridEX owner;
+        readonly Dictionary<GridEXColumn, TextBox> boxes = new Dictionary<GridEXColumn, TextBox>();
+        bool clearing;
+
+        internal FilterBar(GridEX owner)
+        {
+            this.owner = owner;
+            Height = 22;
+            BackColor = SystemColors.Control;
+        }
+
+        internal void ClearTexts()
+        {
+            clearing = true;
+            try { foreach (var b in boxes.Values) b.Text = ""; }
+            finally { clearing = false; }
+        }
+
+        /// <summary>Places a box over each shown column (called when columns move, resize or scroll).</summary>
+        internal void Arrange()
+        {
+            if (!Visible) return;
+            var g = owner.Grid;
+            var seen = new HashSet<GridEXColumn>();
+            foreach (DataGridViewColumn gc in g.Columns)
+            {
+                if (!(gc.Tag is GridEXColumn c)) continue;
+                seen.Add(c);
+                if (!boxes.TryGetValue(c, out var tb))
+                {
+                    tb = new TextBox { BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle };
+                    var col = c;
+                    tb.TextChanged += (s, e) => { if (!clearing) owner.SetFilterText(col, ((TextBox)s).Text); };
+                    boxes[c] = tb;
+                    Controls.Add(tb);
+                }
+                Rectangle r = gc.Visible ? g.GetColumnDisplayRectangle(gc.Index, false) : Rectangle.Empty;
+                if (r.Width <= 0) { tb.Visible = false; continue; }
+                tb.SetBounds(r.X, 1, r.Width, Height - 2);
+                tb.Visible = true;
+            }
+            foreach (var c in boxes.Keys.Where(k => !seen.Contains(k)).ToList())
+            {
+                Controls.Remove(boxes[c]);
+                boxes[c].Dispose();
+                boxes.Remove(c);
+            }
+        }
+
+        protected override void OnVisibleChanged(EventArgs e) { base.OnVisibleChanged(e); Arrange(); }
+        protected override void OnResize(EventArgs e) { base.OnResize(e); Arrange(); }
     }
 
     /// <summary>The total row under the grid: each column's total (or the text the program set),
