@@ -310,6 +310,13 @@ namespace Janus.Windows.GridEX
 
         void Bind(object ds, string member)
         {
+            if (ds != null && ReferenceEquals(ds, dataSource) && (member ?? "") == dataMember && list != null)
+            {
+                // the same source again: its rows are read anew, the layout and check marks stay
+                if (root == null || root.Columns.Count == 0) SetRoot(BuildFromData(), true);
+                Refetch();
+                return;
+            }
             Grid.CancelEditQuiet();
             if (bindingList != null) bindingList.ListChanged -= OnListChanged;
             dataSource = ds;
