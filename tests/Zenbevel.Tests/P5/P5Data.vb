@@ -1,0 +1,47 @@
+Imports DAL
+Imports Model
+
+' What the P5 (point of sale) tests share: the configuration the DAL reads, the seeded shop, a
+' till (POS) code of their own so runs don't meet, and reads of what a job wrote.
+Friend NotInheritable Class P5Data
+
+    Friend Shared Sub LoadConfiguration()
+        Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
+    End Sub
+
+    Friend Shared Function NewPOSCode() As String
+        Return "T" & Guid.NewGuid().ToString("N").Substring(0, 7)
+    End Function
+
+    Friend Shared Function ShopID() As Integer
+        Return CInt(Row("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0")(0))
+    End Function
+
+    Friend Shared Function Row(ByVal strSql As String) As DataRow
+        Return New DALReports().ReturnDataRow(strSql, Nothing)
+    End Function
+
+    Friend Shared Function Rows(ByVal strSql As String) As DataTable
+        Return New DALReports().GetDataTable(strSql)
+    End Function
+
+    ''' <summary>
+    ''' A system account head the DAL looks up by name, defined through AccountHeadDAL as the
+    ''' account heads screen defines one when the database has none of that name.
+    ''' </summary>
+    Friend Shared Sub EnsureAccountHead(ByVal strName As String, ByVal strType As String)
+        If Row("SELECT account_id FROM tblDefAccountHeads WHERE field_name = '" & strName & "'") IsNot Nothing Then Exit Sub
+        Dim objHead As New AccountHead
+        objHead.AccountName = strName
+        objHead.AccountCode = strName
+        objHead.AccountType = strType
+        objHead.SortOrder = 1
+        objHead.Comments = ""
+        objHead.ActivityLog.ShopID = -1
+        objHead.ActivityLog.UserID = 1
+        objHead.ActivityLog.ScreenTitle = "P5 tests"
+        objHead.ActivityLog.LogGroup = "Definition"
+        Assert.True(New AccountHeadDAL().Add(objHead))
+    End Sub
+
+End Class

@@ -1,0 +1,79 @@
+Imports DAL
+Imports Model
+
+' POS cash flow (frmPOSCashFlow): the shift closing its Save hands to POSCashFlowManagementDAL, and
+' the Delete of the latest shift.
+Public Class PosCashFlowTests
+
+    ''' <summary>A shift as frmPOSCashFlow.Save fills it from the note counts and the cash submitted.</summary>
+    Private Function Shift(ByVal strPOS As String, ByVal dtDate As Date, ByVal int1000 As Integer, ByVal int100 As Integer, ByVal dblOther As Double, ByVal dblSubmitted As Double) As ModelDailyCashFlow
+        Dim objModel As New ModelDailyCashFlow
+        With objModel
+            .Shop.ShopID = P5Data.ShopID()
+            .PosMsg = "P5 test"
+            .PhysicalCash1000 = int1000
+            .PhysicalCash100 = int100
+            .PhysicalCashOther = dblOther
+            .UpdatedOn = dtDate
+            .TransactionDate = dtDate
+            .SDRDate = dtDate
+            .POSCode = strPOS
+            ' As funGetPOSCode: the till's highest shift id plus one, 1 for its first shift.
+            Dim objNext As Object = P5Data.Row("SELECT MAX(SDR_ID) + 1 FROM tblPosCashFlowReport WHERE Shop_id = " & .Shop.ShopID & " AND Pos_Name = '" & strPOS & "'")(0)
+            .SDRID = If(IsDBNull(objNext), "1", Format(objNext, "00000"))
+            .ShiftName = .SDRID & "_" & strPOS
+            .SumbittedCash = dblSubmitted
+            .UserName = "admin"
+            .ActivityLog.UserID = 1
+            .PhysicalCashTotal = int1000 * 1000 + int100 * 100 + dblOther
+        End With
+        Return objModel
+    End Function
+
+    Private Function Balance(ByVal strPOS As String, ByVal strSDRID As String) As DataRow
+        Return P5Data.Row("SELECT Opening_Balance, System_cash, Physical_Cash, Cash_Difference, closing_balance FROM tblPosOpeningBalance WHERE Pos_name = '" & strPOS & "' AND Pos_Ref_no = '" & strSDRID & "'")
+    End Function
+
+    <Fact>
+    Public Sub ShiftClosingKeepsCountedCashAndCarriesTheBalanceOn()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Head Office", "Liability")
+        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim dtFirst As Date = Date.Today.AddHours(9)
+        Dim objFirst As ModelDailyCashFlow = Shift(strPOS, dtFirst, 2, 3, 45, 2000)
+        Assert.True(New POSCashFlowManagementDAL().InsertData(objFirst))
+
+        ' 2 x 1000 + 3 x 100 + 45 = 2345 counted; 2000 goes to head office, 345 stays in the till.
+        Dim drFirst As DataRow = Balance(strPOS, objFirst.SDRID)
+        Assert.Equal(0.0, CDbl(drFirst("System_cash")))
+        Assert.Equal(2345.0, CDbl(drFirst("Physical_Cash")))
+        Assert.Equal(2345.0, CDbl(drFirst("Cash_Difference")))
+        Assert.Equal(345.0, CDbl(drFirst("closing_balance")))
+        Assert.Equal(-2000.0, CDbl(P5Data.Row("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "' AND credit_for = 'POS CASH'")(0)))
+
+        ' The next shift opens with the 345 left, so that is its system cash.
+        Dim objSecond As ModelDailyCashFlow = Shift(strPOS, dtFirst.AddHours(4), 0, 3, 0, 0)
+        Assert.True(New POSCashFlowManagementDAL().InsertData(objSecond))
+        Dim drSecond As DataRow = Balance(strPOS, objSecond.SDRID)
+        Assert.Equal(345.0, CDbl(drSecond("Opening_Balance")))
+        Assert.Equal(345.0, CDbl(drSecond("System_cash")))
+        Assert.Equal(-45.0, CDbl(drSecond("Cash_Difference")))
+        Assert.Equal(300.0, CDbl(drSecond("closing_balance")))
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAShiftRemovesItsBalanceAndSubmittedCash()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Head Office", "Liability")
+        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim objShift As ModelDailyCashFlow = Shift(strPOS, Date.Today.AddHours(10), 1, 0, 0, 500)
+        Assert.True(New POSCashFlowManagementDAL().InsertData(objShift))
+
+        Call New POSCashFlowManagementDAL().DeleteData(objShift)
+
+        Assert.Equal(0, P5Data.Rows("SELECT SDR_ID FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'").Rows.Count)
+        Assert.Null(Balance(strPOS, objShift.SDRID))
+        Assert.Equal(0, P5Data.Rows("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "'").Rows.Count)
+    End Sub
+
+End Class
