@@ -45,7 +45,6 @@ namespace Janus.Windows.GridEX
         internal int InGridEvent;      // >0 while a DataGridView event runs
         bool raisingLoad;
         bool syncPosted;
-        bool initializing;
         bool totalsDirty = true;
         readonly Dictionary<object, RowState> states = new Dictionary<object, RowState>(RefEq.Instance);
         internal readonly RowState TotalState = new RowState();
@@ -85,7 +84,7 @@ namespace Janus.Windows.GridEX
         public TabKeyBehavior TabKeyBehavior { get => tabKeyBehavior ?? TabKeyBehavior.NextCell; set { tabKeyBehavior = value; ApplyGridSettings(); } }
         public EnterKeyBehavior EnterKeyBehavior { get => enterKeyBehavior ?? EnterKeyBehavior.None; set => enterKeyBehavior = value; }
         internal EnterKeyBehavior? EnterKeyBehaviorSet => enterKeyBehavior;
-        public new ScrollBars ScrollBars { get => scrollBars; set { scrollBars = value; ApplyGridSettings(); } }
+        public ScrollBars ScrollBars { get => scrollBars; set { scrollBars = value; ApplyGridSettings(); } }
         public EditMode EditMode { get => editMode; set { editMode = value; ApplyGridSettings(); } }
         public bool AutomaticSort { get => automaticSort; set { automaticSort = value; ApplyColumns(); } }
         public UpdateMode UpdateMode { get; set; }
@@ -221,7 +220,6 @@ namespace Janus.Windows.GridEX
         /// from its relations).</summary>
         public void RetrieveStructure()
         {
-            EnsureList();
             var t = BuildFromData();
             ApplyDesignLayout(t);
             SetRoot(t, false);
@@ -357,8 +355,6 @@ namespace Janus.Windows.GridEX
             if (names.Count != root.Columns.Count) return true;
             return root.Columns.Any(c => !names.Contains(c.DataMember));
         }
-
-        void EnsureList() { }
 
         void OnListChanged(object sender, ListChangedEventArgs e)
         {
@@ -670,7 +666,6 @@ namespace Janus.Windows.GridEX
             try
             {
                 Grid.CancelEditQuiet();
-                int keepCol = Grid.CurrentCellAddress.X;
                 Grid.Rows.Clear();
                 Grid.Columns.Clear();
                 if (root == null) return;
@@ -1919,8 +1914,8 @@ namespace Janus.Windows.GridEX
 
         // ------------------------------------------------------------------ ISupportInitialize
 
-        public void BeginInit() { initializing = true; }
-        public void EndInit() { initializing = false; ApplyGridSettings(); }
+        public void BeginInit() { }
+        public void EndInit() { ApplyGridSettings(); }
 
         // ------------------------------------------------------------------ events
 
