@@ -652,8 +652,10 @@ namespace Janus.Windows.GridEX
             if (c.IsButton || c.IsLink) return Kind.Button;
             if (c.IsCheck)
             {
+                // a check box shows the value as true/false (numbers: non-zero; text: "True") and
+                // writes it back in the field's own type
                 Type t = ValueTypeOf(c);
-                if (c.ActAsSelector || t == typeof(bool) || t == typeof(object) || !c.Bound) return Kind.Check;
+                if (c.ActAsSelector || t == typeof(bool) || t == typeof(object) || t == typeof(string) || Util.IsNumericType(t) || !c.Bound) return Kind.Check;
             }
             if (c.ValueListIfAny != null && (c.EditType == EditType.DropDownList || c.EditType == EditType.Combo || c.HasValueList))
                 return Kind.Combo;
