@@ -500,7 +500,7 @@ Public Module ModUtlGlobalFunctions
     ''' works for one shop, so the list is hidden at its first shop; a user who works for the own
     ''' shop only (not group type 1 or 2) gets the list at that shop, locked; others choose freely.
     ''' </summary>
-    Public Sub proEnableShops(ByVal lstShop As Object)
+    Public Sub proEnableShops(ByVal lstShop As uiListControl)
         If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") = "1" Then
             lstShop.Visible = False
             If lstShop.ListItem.Items.Count > 0 Then lstShop.ListItem.SelectedIndex = 0

@@ -35,8 +35,11 @@ Public Class uiListControl
     Private menmAddWhichConfiguration As EnumProjectForms
     Private mstrShopOwnerID As String = Nothing
 
+    ''' <summary>The handler of SelectedIndexChaned, as the screens add it by AddHandler.</summary>
+    Public Delegate Sub SelectionChange(ByVal sender As Object, ByVal e As IndexEventArgs)
+
     ''' <summary>Raised when the selection changes, with SelectedIDs.</summary>
-    Public Event SelectedIndexChaned(ByVal sender As Object, ByVal e As IndexEventArgs)
+    Public Event SelectedIndexChaned As SelectionChange
 
     ''' <summary>Raised by the magnifier of a product list; the screen shows its own search.</summary>
     Public Event Magnifire(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -187,12 +190,15 @@ Public Class uiListControl
         End Get
     End Property
 
-    ''' <summary>The texts of the selected items, comma separated.</summary>
+    ''' <summary>
+    ''' The texts of the selected items, comma separated with no space (the claims search splits
+    ''' them on ",").
+    ''' </summary>
     Public ReadOnly Property SelectedItems() As String
         Get
             Dim sbItems As New StringBuilder
             For Each objItem As Object In ListItem.SelectedItems
-                If sbItems.Length > 0 Then sbItems.Append(", ")
+                If sbItems.Length > 0 Then sbItems.Append(",")
                 sbItems.Append(ListItem.GetItemText(objItem))
             Next
             Return sbItems.ToString
