@@ -23,6 +23,8 @@ namespace Janus.Windows.GridEX
         internal readonly InnerGrid Grid;
         readonly TotalBar totalBar;
         readonly FilterBar filterBar;
+        readonly DataGridView detailGrid;      // rows of the first child table (a relation of the data) for the current row
+        readonly Splitter detailSplitter;
         internal readonly Dictionary<GridEXColumn, string> FilterTexts = new Dictionary<GridEXColumn, string>();
 
         object dataSource;
@@ -58,6 +60,17 @@ namespace Janus.Windows.GridEX
             Controls.Add(totalBar);
             filterBar = new FilterBar(this) { Dock = DockStyle.Top, Visible = false };
             Controls.Add(filterBar);
+            detailGrid = new DataGridView
+            {
+                Dock = DockStyle.Bottom, Height = 150, Visible = false, ReadOnly = true, AutoGenerateColumns = true,
+                AllowUserToAddRows = false, AllowUserToDeleteRows = false, RowHeadersVisible = false,
+                SelectionMode = DataGridViewSelectionMode.FullRowSelect, BackgroundColor = SystemColors.Window
+            };
+            detailGrid.DataBindingComplete += (s, e) => ApplyDetailColumns();
+            detailGrid.DataError += (s, e) => e.ThrowException = false;
+            detailSplitter = new Splitter { Dock = DockStyle.Bottom, Visible = false, Height = 4 };
+            Controls.Add(detailSplitter);
+            Controls.Add(detailGrid);
             Grid.Dock = DockStyle.Fill;
             base.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             Size = new Size(300, 200);
@@ -534,6 +547,7 @@ namespace Janus.Windows.GridEX
             finally { suppress--; }
             RaiseLoadingRows();
             totalBar.Invalidate();
+            if (root != null && root.ChildTables.Count > 0) UpdateDetail();
         }
 
         void PlaceCurrentCell()
@@ -1883,7 +1897,48 @@ namespace Janus.Windows.GridEX
 
         internal void OnGridScrolled() { totalBar.Invalidate(); filterBar.Arrange(); }
 
-        void RaiseSelectionChanged() => SelectionChanged?.Invoke(this, EventArgs.Empty);
+        void RaiseSelectionChanged()
+        {
+            UpdateDetail();
+            SelectionChanged?.Invoke(this, EventArgs.Empty);
+        }
+
+        // ------------------------------------------------------------------ child table rows
+
+        /// <summary>When the data has a relation (RootTable.ChildTables), the current row's child rows
+        /// are shown in a list under the grid, with the child table's column settings.</summary>
+        internal void UpdateDetail()
+        {
+            GridEXTable child = root != null && root.ChildTables.Count > 0 ? root.ChildTables[0] : null;
+            bool show = child != null && props != null && props.Find(child.DataMember, true) != null;
+            if (detailGrid.Visible != show) { detailGrid.Visible = show; detailSplitter.Visible = show; }
+            if (!show) { if (detailGrid.DataSource != null) detailGrid.DataSource = null; return; }
+            object item = onNewRow ? null : CurrentItem;
+            object rows = null;
+            if (item != null)
+            {
+                try { rows = props.Find(child.DataMember, true).GetValue(item); }
+                catch (Exception ex) when (ex is RowNotInTableException || ex is DeletedRowInaccessibleException || ex is ArgumentException) { rows = null; }
+            }
+            if (!ReferenceEquals(detailGrid.DataSource, rows)) detailGrid.DataSource = rows;
+            ApplyDetailColumns();
+        }
+
+        void ApplyDetailColumns()
+        {
+            GridEXTable child = root != null && root.ChildTables.Count > 0 ? root.ChildTables[0] : null;
+            if (child == null) return;
+            foreach (DataGridViewColumn gc in detailGrid.Columns)
+            {
+                var c = child.Columns.Find(gc.DataPropertyName);
+                if (c == null) continue;
+                gc.HeaderText = c.Caption;
+                gc.Visible = c.Visible;
+                gc.Width = Math.Max(c.Width, 5);
+                gc.DefaultCellStyle.Format = c.FormatString;
+                gc.DefaultCellStyle.Alignment = Align(c.TextAlignment);
+            }
+        }
 
         // ------------------------------------------------------------------ focus and forwarded input events
 

@@ -87,6 +87,7 @@ namespace Janus.Windows.GridEX
         internal void OnColumnChanged(GridEXColumn col, bool kindChanged)
         {
             if (Grid != null && Grid.RootTable == this) Grid.OnColumnChanged(col, kindChanged);
+            else if (Grid != null && ParentTable != null) Grid.UpdateDetail();
         }
 
         internal void OnColumnsChanged()
