@@ -381,4 +381,55 @@ Public Class STROneToOneDAL
         Return "[" & name.Replace("]", "]]") & "]"
     End Function
 #End Region
+#Region "GRN Loader"
+    ''' <summary>
+    ''' The purchase GRNs received at a shop between two dates (whole days), newest first, with
+    ''' their supplier and total quantity: the list frmSTRLoaderByGRN picks from.
+    ''' </summary>
+    Public Function GetGRNList(ByVal intShopID As Integer, ByVal dtFrom As Date, ByVal dtTo As Date) As DataTable
+        Dim strSQL As String = "SELECT SI.batch_no AS [Batch No], SI.invoice_no AS [Invoice No], SI.invoice_date AS [GRN Date], " & _
+            "tblDefSuppliers.field_name AS Supplier, SUM(PI.transfer_quantity) AS Quantity " & _
+            "FROM tblSupplierInvoice SI INNER JOIN tblProductionInventory PI ON SI.shop_id = PI.shop_id AND SI.batch_no = PI.Batch_No " & _
+            "LEFT OUTER JOIN tblDefSuppliers ON SI.supplier_id = tblDefSuppliers.supplier_id " & _
+            "WHERE SI.shop_id = @ShopID AND PI.batch_type = 'Purchase' AND SI.invoice_no <> 'ClosingInv' " & _
+            "AND SI.invoice_date >= @FromDate AND SI.invoice_date < @ToDate " & _
+            "GROUP BY SI.batch_no, SI.invoice_no, SI.invoice_date, tblDefSuppliers.field_name " & _
+            "ORDER BY SI.invoice_date DESC, SI.batch_no DESC"
+        Using da As New SqlClient.SqlDataAdapter(strSQL, SQLHelper.CON_STR)
+            da.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@ShopID", SqlDbType.Int, intShopID))
+            da.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@FromDate", SqlDbType.DateTime, dtFrom.Date))
+            da.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@ToDate", SqlDbType.DateTime, dtTo.Date.AddDays(1)))
+            Dim dt As New DataTable(Utility.Utility.EnumHashTableKeyConstants.Result.ToString)
+            da.Fill(dt)
+            Return dt
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The SKUs of one purchase GRN of a shop, in the GRN's row order, with their product, size and
+    ''' colour and the quantity received (a SKU entered twice is summed).
+    ''' </summary>
+    Public Function GetGRNItems(ByVal intShopID As Integer, ByVal strBatchNo As String) As DataTable
+        Dim strSQL As String = "SELECT tblDefProducts.Product_Pic, tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefProducts.Item_Name, " & _
+            "tblDefSizes.field_code AS SizeCode, tblDefSizes.field_name AS SizeName, tblProductItem.Size_ID, " & _
+            "tblProductItem.Combinition_ID, tblDefCombinitions.field_code AS ColorCode, tblDefCombinitions.field_name AS ColorName, " & _
+            "SUM(PI.transfer_quantity) AS Quantity " & _
+            "FROM tblProductionInventory PI INNER JOIN tblProductItem ON PI.Product_Item_ID = tblProductItem.Product_Item_ID " & _
+            "LEFT OUTER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id " & _
+            "LEFT OUTER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
+            "LEFT OUTER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
+            "WHERE PI.shop_id = @ShopID AND PI.Batch_No = @BatchNo AND PI.batch_type = 'Purchase' " & _
+            "GROUP BY tblDefProducts.Product_Pic, tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefProducts.Item_Name, " & _
+            "tblDefSizes.field_code, tblDefSizes.field_name, tblProductItem.Size_ID, tblProductItem.Combinition_ID, " & _
+            "tblDefCombinitions.field_code, tblDefCombinitions.field_name " & _
+            "ORDER BY MIN(PI.production_inventory_id)"
+        Using da As New SqlClient.SqlDataAdapter(strSQL, SQLHelper.CON_STR)
+            da.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@ShopID", SqlDbType.Int, intShopID))
+            da.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@BatchNo", SqlDbType.NVarChar, strBatchNo))
+            Dim dt As New DataTable(Utility.Utility.EnumHashTableKeyConstants.Result.ToString)
+            da.Fill(dt)
+            Return dt
+        End Using
+    End Function
+#End Region
 End Class

@@ -594,7 +594,7 @@ Public Class frmAdvanceOrdering
 
     End Function
 
-    Public Sub FunAddReportPramaters()
+    Public Sub FunAddReportPramaters() Implements IReportsInterface.FunAddReportPramaters
         Try
             Dim htParameters As New Hashtable
             htParameters.Add("ReportPath", "\Shop Activiites\crptAdvanceOrder.rpt")

@@ -387,7 +387,7 @@ Public Class frmDispatchAdvanceOrder
 
 
     ' Validate the controls
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Field checks run for Add, and for Edit only when Condition is empty. Every path that
         ' passes them reaches FillModel, and callers then use mobjModel. An exception makes the
         ' function return False, so callers skip the database call.

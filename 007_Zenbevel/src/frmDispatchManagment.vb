@@ -230,7 +230,7 @@ Public Class frmDispatchManagment
     ''' Mode and Condition are not used, so the same checks apply to save, update and delete. On
     ''' success it fills mobjModel.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Read, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If txtBatchNO.Text.Trim = String.Empty Then
                 ShowValidationMessage("Batch NO is required")

@@ -789,7 +789,7 @@ Public Class frmRptSTRDetail
     ''' shop are chosen, since their IDs feed the product filter and the IN lists. On an exception
     ''' the message is shown and the function returns False, the Boolean default.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.BLANK, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Utility
 Public Class frmSTRByInvLevel
     Inherits System.Windows.Forms.Form
-    Implements Zenbevel.IGeneral
+    Implements IGeneral
     ''' <summary>
     ''' The shop list copy bound to cboSourceShop, or re-read for the destination list.
     ''' </summary>
@@ -153,7 +153,7 @@ Public Class frmSTRByInvLevel
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' SelectedIndex is -1 only when nothing is selected, so each check requires at least one
         ' entry.
         If lstCodes.ListItem.SelectedIndex = -1 Then

@@ -177,7 +177,7 @@ Public Class frmSTROneToMany
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Index 0 counts as no selection. Unlike the destination list, the source list is bound
         ' without dropping a leading placeholder row.
         If cboSourceShop.SelectedIndex <= 0 Then

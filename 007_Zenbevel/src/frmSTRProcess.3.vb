@@ -9,7 +9,7 @@ Partial Public Class frmSTRProcess
     ''' Public, so code outside this form can call it. The body is empty, so calling it changes
     ''' nothing on the buttons.
     ''' </summary>
-    Public Sub SetButtonImages()
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
     End Sub
 
 End Class

@@ -463,7 +463,7 @@ Partial Public Class frmSTRProcess
         End Try
     End Sub
 
-    Public Sub FillModel(Optional ByVal Condition As String = "")
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         Return
     End Sub
 

@@ -16,7 +16,7 @@ Partial Public Class frmSTRProcess
 
 #Region "Implements IGeneral"
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Dim blnFound As Boolean = False
         Try
             ' This is the head-office adjustment path. Only these balance checks apply, and the

@@ -11,7 +11,6 @@ Partial Public Class frmSTRProcess
     Implements IGeneral
     Implements IReportsInterface
 
-    Private blnIsFormLoadMode As Boolean
 
     'To Fill the Values
     Private Sub FillOjects()
@@ -147,7 +146,7 @@ Partial Public Class frmSTRProcess
 
 #Region "Setting the Session according to THEIR BRANCH_ID and SHOP_ID"
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
     End Sub
 

@@ -276,7 +276,7 @@ Public Class frmShopPriorityTemplate
 #End Region
 
 #Region "isvalidate"
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.NavigationMode, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' A name made only of spaces counts as empty.
             If txtTemplateName.Text.Trim = String.Empty Then

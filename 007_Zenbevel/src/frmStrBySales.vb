@@ -23,16 +23,16 @@ Public Class frmStrBySales
 #End Region
 
 #Region "Form Methods"
-    Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.ApplyGridSettings
+    Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
 
     End Sub
-    Sub ApplySecurity(ByVal Mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.ApplySecurity
+    Sub ApplySecurity(ByVal Mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
 
     End Sub
-    Function Delete(Optional ByVal Condition As String = "") As Boolean Implements ModInterface.IGeneral.Delete
+    Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
 
     End Function
-    Sub FillCombos(Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.FillCombos
+    Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
         'This Sub is used to load the combo of the form which are necessary to load initially
 
         Try
@@ -103,7 +103,7 @@ Public Class frmStrBySales
 
 
     End Sub
-    Sub FillModel(Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.FillModel
+    Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         Try
             objModel = New STROneToOne
             objModel.FromShopID = cboSourceShop.SelectedValue
@@ -115,10 +115,10 @@ Public Class frmStrBySales
 
     End Sub
 
-    Sub GetAllRecords(Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.GetAllRecords
+    Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
 
     End Sub
-    Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Edit, Optional ByVal Condition As String = "") As Boolean Implements ModInterface.IGeneral.IsValidate
+    Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             'lineitem validation
             If ctrlProductSelection.lstLineItems.SelectedIDs.Length = 0 Then
@@ -146,19 +146,19 @@ Public Class frmStrBySales
         End Try
 
     End Function
-    Sub ReSetControls(Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.ReSetControls
+    Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
 
     End Sub
-    Function Save(Optional ByVal Condition As String = "") As Boolean Implements ModInterface.IGeneral.Save
+    Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
 
     End Function
-    Sub SetButtonImages() Implements ModInterface.IGeneral.SetButtonImages
+    Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
-    Sub SetConfigurationBaseSetting() Implements ModInterface.IGeneral.SetConfigurationBaseSetting
+    Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
     End Sub
-    Sub SetNavigationButtons(ByVal Mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements ModInterface.IGeneral.SetNavigationButtons
+    Sub SetNavigationButtons(ByVal Mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         btnFirst.Enabled = False
         btnPrevious.Enabled = False
         btnNext.Enabled = False
@@ -169,7 +169,7 @@ Public Class frmStrBySales
         btnNew.Enabled = False
         btnCancel.Enabled = False
     End Sub
-    Overloads Function Update(Optional ByVal Condition As String = "") As Boolean Implements ModInterface.IGeneral.Update
+    Overloads Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
 
     End Function
 #End Region
@@ -888,7 +888,7 @@ Public Class frmStrBySales
 
         ' Stock is taken as of the end of the server's current day, for the source shop only. The
         ' row filter below then keeps just the selected items.
-        dtStock = New DALReports().GetDataTable("exec sp_stock '" & _
+        dtStock = New DAL.DALReports().GetDataTable("exec sp_stock '" & _
         CBOCollectionDAL.GetServerDateTime.ToString("yyyy-MM-dd") & " 23:59:59', " & _
         cboSourceShop.SelectedValue & " , 'tbldefproductprice.end_date is null'", Nothing, CommandType.Text)
         Application.DoEvents()
@@ -935,7 +935,7 @@ Public Class frmStrBySales
             " FROM          dbo.tblDefProductInvLevelNBlock) Inv_Level ON Inv.shop_id = Inv_Level.shop_id AND Inv.Product_Item_ID = Inv_Level.Product_Item_ID " &
             "where inv.shop_id = " & objModel.FromShopID & " and inv.product_item_id in (" & objModel.Product_Item_IDs & "))a " &
             " where a.product_item_id in (" & objModel.Product_Item_IDs & ") order by a.product_item_id"
-            dtSource = New DALReports().GetDataTable(strSrcQuery, Nothing, CommandType.Text)
+            dtSource = New DAL.DALReports().GetDataTable(strSrcQuery, Nothing, CommandType.Text)
             ' The primary key on the item lets Merge_STRQty find source rows by PrdItemID. A
             ' repeated item in the result raises ConstraintException here.
             Dim uqc As New UniqueConstraint("SKUID", dtSource.Columns("Product_Item_ID"), True)

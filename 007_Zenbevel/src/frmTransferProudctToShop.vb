@@ -174,7 +174,7 @@ Public Class frmTransferProudctToShop
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim objDAL As New TransferProductToShopDAL
         Try
             ' Generate List validates in Update mode, before any grid exists. Only the product and

@@ -106,7 +106,7 @@ Public Class frmWareHouseStcokTransferReport
         End Try
     End Sub
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         If GetSystemConfigurationValue("Product_Detail") = "1" Then
             lstShopInfo.Visible = False
             lstShopInfo.ListItem.SelectedIndex = 0
@@ -176,7 +176,7 @@ Public Class frmWareHouseStcokTransferReport
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' An empty shop selection is not rejected. The first entry of the list is selected
             ' instead.

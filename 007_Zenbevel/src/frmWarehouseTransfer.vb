@@ -199,7 +199,7 @@ Public Class frmWarehouseTransfer
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.BrowseOnly, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             If Mode = EnumDataMode.GotToAddMode Or Mode = EnumDataMode.GoToUpdateMode Then
                 If gObjUserInfo.ShopInfo.ShopID = 0 Then

@@ -51,7 +51,7 @@ Public Class rptShopInterTransferReport
     #End Region
 
     #Region "Methods"
-    Public Sub SetButtonImages() Implements IGeneral.SetButtonImage
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
 
@@ -228,7 +228,7 @@ Public Class rptShopInterTransferReport
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Browse, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             ' Checks run in this order and stop at the first failure, focusing that control. From
