@@ -1,0 +1,42 @@
+Imports DAL
+Imports Model
+
+' The shop's daily POS closing (frmShopDailyPOSClosing, and frmPOSCashFlow.Save for shops that
+' close automatically): the closing ShopDailyPOSClosing.InsertData writes, whose note slots carry
+' the balances.
+Public Class DailyPosClosingTests
+
+    <Fact>
+    Public Sub ClosingStoresItsBalancesInTheirColumns()
+        P5Data.LoadConfiguration()
+        Dim dtClosing As Date = New Date(2025, 3, 1, 22, 0, 0)
+        Dim objClosing As New ModelPOSClosing
+        With objClosing
+            .Shop.ShopID = P5Data.ShopID()
+            .SDRDate = dtClosing
+            .UpdatedOn = dtClosing
+            .TransactionDate = dtClosing
+            .Message = "P5 closing " & Guid.NewGuid().ToString("N").Substring(0, 6)
+            .ShiftName = "00001"
+            .ActivityLog.UserID = 1
+            ' As frmPOSCashFlow.Save fills it: 10 the opening balance, Other the counted cash, 100
+            ' the cash submitted, 1000 the system cash.
+            .PhysicalCash10 = 150
+            .PhysicalCashOther = 2400
+            .PhysicalCash100 = 2000
+            .PhysicalCash1000 = 2350
+            .ClosingBalance = 400
+            .CashDifference = 50
+        End With
+        Call New ShopDailyPOSClosing().InsertData(objClosing)
+
+        Dim drBalance As DataRow = P5Data.Row("SELECT b.opening_balance, b.Physical_Cash, b.Cash_Submitted, b.System_Cash, b.closing_balance, b.cash_difference FROM tblDefShopOpenBalance b INNER JOIN tblShopDailyReport r ON r.SDR_ID = b.sdr_ref_id AND r.Shop_ID = b.shop_id WHERE r.Franchise_Msg = '" & objClosing.Message & "'")
+        Assert.Equal(150.0, CDbl(drBalance("opening_balance")))
+        Assert.Equal(2400.0, CDbl(drBalance("Physical_Cash")))
+        Assert.Equal(2000.0, CDbl(drBalance("Cash_Submitted")))
+        Assert.Equal(2350.0, CDbl(drBalance("System_Cash")))
+        Assert.Equal(400.0, CDbl(drBalance("closing_balance")))
+        Assert.Equal(50.0, CDbl(drBalance("cash_difference")))
+    End Sub
+
+End Class
