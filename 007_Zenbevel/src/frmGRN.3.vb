@@ -30,7 +30,7 @@ Partial Public Class frmGRN
                 .invoice_id = IIf(Mode = 0, DAL.CommonDAL.GetInvoiceID(gObjUserInfo.ShopInfo.ShopID), intPkId)
                 .Supp_Account_id = txtInvoiceNo.Tag
                 ' Batch_No must be set before FillDetail, which copies it onto every line.
-                .batch_no = IIf(Mode = 0, DAL.CommonDAL.GetNextBatchNo(gobjuserinfo.ShopInfo.ShopID, Utility.EnumTransactionType.GoodReceivedNote, Nothing), Trim(txtBatchNo.Text))
+                .batch_no = IIf(Mode = 0, DAL.CommonDAL.GetNextBatchNo(gobjuserinfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing), Trim(txtBatchNo.Text))
                 .invoice_no = Trim(txtInvoiceNo.Text)
                 ' The chosen day plus the server's 12-hour clock time, e.g. the picked day with
                 ' "03:15:42 PM". FillDetail stamps each line with this value, so it must be set
@@ -45,10 +45,10 @@ Partial Public Class frmGRN
                 ' gintAmountRound places, e.g. 2 places turns 10.456 into 10.46.
                 .invoice_amount = Math.Round(Val(txtInvoiceAmount.Text), gintAmountRound)
                 .total_amount = Math.Round(Val(txtTotalAmount.Text), gintAmountRound)
-                .payment_mode = IIf(rdoCash.Checked, Utility.EnumSaleTransactionType.Cash.ToString, Utility.EnumSaleTransactionType.CreditBank.ToString)
+                .payment_mode = IIf(rdoCash.Checked, Utility.EnumSaleTransactionType.Cash.ToString, Utility.EnumSaleTransactionType.Credit.ToString)
                 .due_date = dtpDueDate.Value.Date
                 .bill_no = Trim(txtBillNo.Text)
-                .batch_type = Utility.EnumTransactionType.GoodReceivedNote.ToString
+                .batch_type = Utility.EnumTransactionType.Purchase.ToString
                 .bill_date = dtpBillDate.Value.Date
                 .adjustment_amount = Val(txtAdjustmentAmount.Text)
                 ' IIf evaluates Val(Trim(cboPO.Value)) even when the placeholder entry is chosen;
@@ -120,7 +120,7 @@ Partial Public Class frmGRN
                     .ProInv.transfer_quantity = Math.Round(Val(dtSet.Rows(i)("Unit Qty")), gintQtyRound)
                     .ProInv.comments = dtSet.Rows(i)("Comments").ToString
                     .ProInv.Batch_No = .batch_no
-                    .ProInv.batch_type = Utility.EnumTransactionType.GoodReceivedNote.ToString
+                    .ProInv.batch_type = Utility.EnumTransactionType.Purchase.ToString
                     .ProInv.Gross_Unit_Price = Math.Round(Val(dtSet.Rows(i)("Rate")), gintAmountRound)
                     .ProInv.Product_Unit_Price = Math.Round(Val(dtSet.Rows(i)("Cost Price")), gintAmountRound)
                     ' A DBNull cell becomes 0 before rounding, because IIf returns the chosen
@@ -196,7 +196,7 @@ Partial Public Class frmGRN
                 Str = Str + " AND tblSupplierInvoice.invoice_no  = '" & Replace(txtInvNo.Text.Trim, "'", "''") & "'"
             End If
             If rdbBoth.Checked = False Then
-                Str += " AND tblSupplierInvoice.payment_mode = '" & IIf(optCash.Checked, Utility.EnumSaleTransactionType.Cash.ToString, Utility.EnumSaleTransactionType.CreditBank.ToString) & "'"
+                Str += " AND tblSupplierInvoice.payment_mode = '" & IIf(optCash.Checked, Utility.EnumSaleTransactionType.Cash.ToString, Utility.EnumSaleTransactionType.Credit.ToString) & "'"
             End If
             ' The date range applies only when the last-closing filter is off.
             If chkLastClosing.Checked = False Then

@@ -251,7 +251,7 @@ Partial Public Class frmGRN
 
             ' A new receipt takes the shop's next batch number, and the invoice number defaults to
             ' the same value.
-            txtBatchNo.Text = DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.EnumTransactionType.GoodReceivedInvoice, Nothing)
+            txtBatchNo.Text = DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing)
             btnRates.Visible = EditableRateGRN
             txtInvoiceNo.Text = txtBatchNo.Text
             gboxProduct.Enabled = True

@@ -367,7 +367,7 @@ Partial Public Class frmGRNMatrix
                 Catch ex As Exception
 
                 End Try
-                .batch_no = IIf(Mode = Utility.EnumDataMode.Edit, CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.EnumTransactionType.Invoice, Nothing), Trim(txtBatchNo.Text))
+                .batch_no = IIf(Mode = Utility.EnumDataMode.Edit, CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing), Trim(txtBatchNo.Text))
                 .invoice_no = Trim(txtInvoiceNo.Text)
                 ' The date comes from the picker and the time from the server. Only the time part
                 ' of transaction_time is carried into the text.
@@ -386,7 +386,7 @@ Partial Public Class frmGRNMatrix
                 .payment_mode = IIf(rdoCash.Checked, EnumSaleTransactionType.Cash.ToString, EnumSaleTransactionType.Credit.ToString)
                 .due_date = dtpDueDate.Value.Date
                 .bill_no = Trim(txtBillNo.Text)
-                .batch_type = EnumTransactionType.Invoice.ToString
+                .batch_type = EnumTransactionType.Purchase.ToString
                 .bill_date = dtpBillDate.Value.Date
                 .adjustment_amount = Val(txtAdjustmentAmount.Text)
                 ' The placeholder entry maps to PO 0.

@@ -79,7 +79,7 @@ Partial Public Class frmGRNMatrix
                         .ProInv.Purchase_qty = CDbl(dtSet.Rows(intIndex2).Item(intColArr(intColCount))) 'Pack Qty
                         .ProInv.comments = dtSet.Rows(intIndex2).Item("Comments").ToString()
                         .ProInv.Batch_No = .batch_no
-                        .ProInv.batch_type = EnumTransactionType.INWARD.ToString()
+                        .ProInv.batch_type = EnumTransactionType.Purchase.ToString()
                         If Not IsDBNull(dtSet.Rows(intIndex2).Item("Rate")) Then
                             ' When Rate is null, both prices keep the model's defaults.
                             .ProInv.Product_Unit_Price = Round(Val(dtSet.Rows(intIndex2).Item("Rate")), gintAmountRound)
@@ -164,8 +164,8 @@ Partial Public Class frmGRNMatrix
             End If
 
             If Not rdbBoth.Checked Then
-                ' Cash maps to CS and any other choice to CR; "both" adds no filter.
-                strCondition += " AND tblSupplierInvoice.payment_mode = '" & IIf(optCash.Checked, EnumSaleTransactionType.CS.ToString, EnumSaleTransactionType.CR.ToString) & "'"
+                ' Cash keeps cash notes and any other choice credit notes; "both" adds no filter.
+                strCondition += " AND tblSupplierInvoice.payment_mode = '" & IIf(optCash.Checked, EnumSaleTransactionType.Cash.ToString, EnumSaleTransactionType.Credit.ToString) & "'"
             End If
 
             ' The date range applies only without the last-closing filter, so the two date filters

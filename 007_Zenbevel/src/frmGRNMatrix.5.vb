@@ -50,7 +50,7 @@ Partial Public Class frmGRNMatrix
             uiCtrlProductCode.CombinitionID = 0
             uiCtrlProductCode.ProductItemID = 0
             uiCtrlProductCode.EditMask = GetProductCodeMask()
-            txtBatchNo.Text = DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.Utility.EnumTransactionType.GRN_ADD_MATRIX)
+            txtBatchNo.Text = DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.Utility.EnumTransactionType.Purchase)
             txtInvoiceNo.Text = txtBatchNo.Text
             btnRates.Visible = EditableRateGRNM
             cboLineItem.Enabled = True

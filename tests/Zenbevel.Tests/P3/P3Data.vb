@@ -1,0 +1,114 @@
+Imports DAL
+Imports Model
+
+' What the P3 (purchasing) tests share: a supplier made as frmDefSupplier's FillModel makes it, a
+' product to buy (P2Data) and a goods receipt note built as frmGRN's FillModel and FillDetail build
+' it, for the first shop of the seed.
+Friend Module P3Data
+
+    Friend Const ShopID As Integer = 1
+
+    ''' <summary>The lists the purchasing DAL reads that the sign-in loads: settings and shops.</summary>
+    Friend Sub LoadLists()
+        P2Data.LoadConfiguration()
+        If String.IsNullOrEmpty(Utility.Utility.gstrSystemLanguage) Then Utility.Utility.gstrSystemLanguage = Utility.Utility.EnumLanguagConstants.ENGL_US.ToString
+        Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetShopList.ToString) = New ShopDAL().GetAll()
+        Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.ProductItem.ToString) = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, ShopID, "1")
+    End Sub
+
+    Friend Function NewSupplier(Optional ByVal dblOpeningBalance As Double = 0) As Supplier
+        Dim objSupplier As Supplier = NewSupplierModel(dblOpeningBalance)
+        Assert.True(New SupplierDAL().IsValidateForSave(objSupplier))
+        Assert.True(New SupplierDAL().Add(objSupplier))
+        Return objSupplier
+    End Function
+
+    Friend Function NewSupplierModel(Optional ByVal dblOpeningBalance As Double = 0) As Supplier
+        LoadLists()
+        Dim objSupplier As New Supplier
+        With objSupplier
+            .SupplierName = P2Data.Unique("Supplier ")
+            .SupplierCode = P2Data.Unique("S")
+            .ContactPerson = ""
+            .Address = ""
+            .SupplierCity = New City
+            .SupplierCity.CityName = ""
+            .Phone1 = ""
+            .Phone2 = ""
+            .Mobile = ""
+            .EMail = ""
+            .Fax = ""
+            .SupplierNTN = ""
+            .OpeningBalance = dblOpeningBalance
+            ' The opening lies before the notes of the tests; a note must come after it.
+            .OpeningDate = Date.Today.AddDays(-30).AddHours(23).AddMinutes(59)
+            .Comments = ""
+            .SupplierGLAccount = New GLAccount
+            .ActivityLog.ShopID = -1
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.LogGroup = "Configuration -> Misc"
+            .ActivityLog.UserID = 1
+        End With
+        Return objSupplier
+    End Function
+
+    ''' <summary>The product item (its only size and colour) of a product made by P2Data.</summary>
+    Friend Function ProductItemID(ByVal objProduct As Product) As Integer
+        Dim objValue As Object = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
+            "SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = @product_id", _
+            New SqlClient.SqlParameter() {SQLHelper.CreateParameter("@product_id", SqlDbType.Int, objProduct.ProductID)})
+        Return CInt(objValue)
+    End Function
+
+    ''' <summary>
+    ''' A note of one line: dblQty packs of one piece at dblRate, paid by strPaymentMode (Cash or
+    ''' Credit), dated dtDate.
+    ''' </summary>
+    Friend Function NewGRN(ByVal objSupplier As Supplier, ByVal intProductItemID As Integer, ByVal dblQty As Double, ByVal dblRate As Double, ByVal strPaymentMode As String, ByVal dtDate As Date, Optional ByVal strInvoiceNo As String = "") As SupplierInvoice
+        Dim objSI As New SupplierInvoice
+        With objSI
+            .shop_id = ShopID
+            .invoice_id = 0
+            .invoice_no = If(strInvoiceNo = "", P2Data.Unique("INV"), strInvoiceNo)
+            .invoice_date = dtDate
+            .prev_invoice_date = dtDate
+            .transaction_time = dtDate
+            .supplier_id = objSupplier.SupplierID
+            .invoice_amount = dblQty * dblRate
+            .total_amount = dblQty * dblRate
+            .payment_mode = strPaymentMode
+            .due_date = dtDate.Date
+            .bill_no = ""
+            .bill_date = dtDate.Date
+            .batch_type = Utility.EnumTransactionType.Purchase.ToString
+            .batch_no = CommonDAL.GetNextBatchNo(ShopID, Utility.EnumTransactionType.Purchase, Nothing)
+            .GRN_Comment = ""
+            .pos_code = ""
+            .ActivityLog.ShopID = ShopID
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.LogGroup = "Purchase"
+            .ActivityLog.UserID = 1
+            .ProInv = New ProductionInventory
+            .ProInv.transaction_date = dtDate
+            .ProInv.shop_id = ShopID
+            .ProInv.Product_Item_ID = intProductItemID
+            .ProInv.transfer_quantity = dblQty
+            .ProInv.comments = ""
+            .ProInv.Batch_No = .batch_no
+            .ProInv.batch_type = Utility.EnumTransactionType.Purchase.ToString
+            .ProInv.Gross_Unit_Price = dblRate
+            .ProInv.Product_Unit_Price = dblRate
+            .ProInv.product_ref_no = "0"
+            .ProInv.product_batch_no = ""
+            .ProInv.Purchase_qty = dblQty
+            .ProInv.Purchase_Unit = "Pcs"
+            .ProInv.Purchase_factor = 1
+            .ProInv.N_Rate = dblRate
+            .ProInv.RowState = "New"
+            .ProInv.Product_Cost_Type = ProductDAL.GetProductCostingMethod(CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "SELECT Product_ID FROM tblProductItem WHERE Product_Item_ID = " & intProductItemID)))
+            .lstProInventory.Add(.ProInv)
+        End With
+        Return objSI
+    End Function
+
+End Module
