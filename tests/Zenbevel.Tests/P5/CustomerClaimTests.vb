@@ -1,0 +1,40 @@
+Imports DAL
+Imports Model
+
+' Customer claims (frmCustomerClaims): a claim saved under the shop's next claim number through
+' CustomerClaimsDAL.AddRcords, then dispatched to head office.
+Public Class CustomerClaimTests
+
+    <Fact>
+    Public Sub ClaimIsNumberedAndDispatchedToHeadOffice()
+        P5Data.LoadConfiguration()
+        Dim objDAL As New CustomerClaimsDAL
+        Dim objClaim As New CustomerClaimsModel
+        objClaim.ShopIDs = CStr(P5Data.ShopID())
+        Dim intERF As Integer = CInt(objDAL.GetLatestERFNo(objClaim).Rows(0)("NewERF"))
+
+        Dim objItem As Product = P2Data.NewProduct(P2Data.NewLineItem(), 80)
+        Dim objClaimed As New Product
+        objClaimed.ProductID = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        objClaimed.Comments = "Seam open"
+        With objClaim
+            .ERFNO = CStr(intERF)
+            .IssueDate = Date.Today
+            .Comments = "P5 claim"
+            .ProductInfo.Add(objClaimed)
+            .ActivityLog.UserID = 1
+        End With
+        Assert.True(objDAL.AddRcords(objClaim))
+        Assert.Equal(intERF + 1, CInt(objDAL.GetLatestERFNo(objClaim).Rows(0)("NewERF")))
+
+        objClaim.Erf_Item_ID = CInt(P5Data.Row("SELECT i.erf_item_id FROM tblExchangeRequestItems i INNER JOIN tblExchangeRequests r ON r.erf_id = i.erf_id WHERE r.shop_id = " & objClaim.ShopIDs & " AND r.erf_no = '" & objClaim.ERFNO & "'")(0))
+        objClaim.ERFID = objClaim.Erf_Item_ID
+        objClaim.ToDate = Date.Today
+        Assert.True(objDAL.UpdateStatus_DispatchToHO(objClaim))
+
+        Dim dtStatus As DataTable = objDAL.GetCustomerClaims(objClaim)
+        Assert.Equal(1, dtStatus.Rows.Count)
+        Assert.Equal(Date.Today, CDate(dtStatus.Rows(0)("disp_to_ho_date")).Date)
+    End Sub
+
+End Class
