@@ -202,8 +202,8 @@ Public Class frmSuppAccountClosing
 
     Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
         Try
-            '----Fill Shops combo
-            Dim dtShops As DataTable = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.Shops.ToString), DataTable).Copy
+            '----Fill Suppliers combo
+            Dim dtShops As DataTable = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.SupplierComboData.ToString), DataTable).Copy
 
             cmbSupplierName.ValueMember = "Supplier ID"
             cmbSupplierName.DisplayMember = "Supplier Name"
@@ -694,7 +694,7 @@ Public Class frmSuppAccountClosing
     Private Sub Search_Supplier()
         Try
             Dim dtShops As DataTable
-            dtShops = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.Shops.ToString), DataTable).Copy
+            dtShops = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.SupplierComboData.ToString), DataTable).Copy
             cmbSupplierName.DisplayMember = "Supplier Name"
             cmbSupplierName.ValueMember = "Supplier ID"
             cmbSupplierName.DataSource = dtShops

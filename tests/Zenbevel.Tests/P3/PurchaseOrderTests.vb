@@ -1,0 +1,64 @@
+Imports DAL
+Imports Model
+
+' The purchase order job of frmPurchaseOrder (FillNewModel and PurchaseOrderDAL.Add), and the open
+' orders the goods receipt screen offers (frmGRN.FillPO reads GRNDAL.GetPO).
+Public Class PurchaseOrderTests
+
+    Private Function NewOrder(ByVal objSupplier As Supplier, ByVal intItem As Integer, ByVal dblQty As Double, ByVal dblRate As Double) As PurchaseOrder
+        Dim objPO As New PurchaseOrder
+        With objPO
+            .UserType = "HO"
+            .po_no = PurchaseOrderDAL.GetPONo(.UserType, P3Data.ShopID)
+            .po_date = Date.Today
+            .po_inv_level = "Min"
+            .supplier_id = objSupplier.SupplierID
+            .status = 1
+            .po_type = Utility.EnumTransactionType.Purchase.ToString
+            .Delivery_Date = Date.Today.AddDays(7)
+            .Destination_address = ""
+            .Payment_Terms = ""
+            .po_ref_no = ""
+            .comments = ""
+            .shop_id = P3Data.ShopID
+            .ActivityLog.ShopID = P3Data.ShopID
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.LogGroup = "Purchase"
+            .ActivityLog.UserID = 1
+            .PODetail = New PurchaseOrderDetail
+            .PODetail.UserType = .UserType
+            .PODetail.product_item_id = intItem
+            .PODetail.po_qty = dblQty
+            .PODetail.Comments = ""
+            .PODetail.Product_Unit_Price = dblRate
+            .PODetail.Purchase_Unit = "Pcs"
+            .PODetail.Purchase_factor = 1
+            .PODetail.Net_Unit_Rate = dblRate
+            .PODetail.Product_Retail_Price = 0
+            .PODetail.Supplier_Article_code = ""
+            .PODetail.shop_id = P3Data.ShopID
+            .PurchaseOrderDetail.Add(.PODetail)
+        End With
+        Return objPO
+    End Function
+
+    <Fact>
+    Public Sub SavedOrderIsOfferedToTheGoodsReceiptUntilClosed()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim objPO As PurchaseOrder = NewOrder(objSupplier, intItem, 12, 30)
+        Call New PurchaseOrderDAL().IsValidateForSave(objPO)
+        Assert.True(New PurchaseOrderDAL().Add(objPO))
+
+        Dim dvOpen As DataView = New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
+        Assert.Equal(1, dvOpen.Count)
+        Dim intPOID As Integer = CInt(dvOpen(0)("po_id"))
+        ' The note made from the order brings its line, all of it still to receive.
+        Assert.Equal(1, New GRNDAL().GetNoOfSKUs(P3Data.ShopID, objSupplier.SupplierID, intPOID))
+
+        Assert.True(New PurchaseOrderDAL().ChangePOStatus(intPOID, "2", P3Data.ShopID))
+        dvOpen = New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
+        Assert.Equal(0, dvOpen.Count)
+    End Sub
+
+End Class
