@@ -104,7 +104,7 @@ Public Class frmCustomizeformControls
             & " tblDefScreenCustomization.ControlName = tblLanguageBasedControls.ControlName " _
             & " Order by tblDefScreenCustomization.SortOrder , ControlCaption"
 
-            Dim objDAlReports As New DALReports
+            Dim objDAlReports As New DAL.DALReports
             Dim objDT As DataTable = objDAlReports.GetDataTable(strSQL, Nothing, CommandType.Text)
             ' Captions of the five product variable labels on frmdefProduct come from system
             ' configuration values and replace the language-based caption.

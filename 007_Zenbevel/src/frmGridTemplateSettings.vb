@@ -64,7 +64,7 @@ Public Class frmGridTemplateSettings
             Dim dt As DataTable = db.GetDataTable(SqlStr)
             Dim newIDs As String = ""
             For Each row As DataRow In dt.Rows
-                newIDs += row("TEMPLATE_MAIN_ID").ToString
+                newIDs += IIf(newIDs = "", "", ",") & row("TEMPLATE_MAIN_ID").ToString
             Next
             Call deleteSpecific(_MyGrid.Name, _FormName, newIDs)
 

@@ -291,7 +291,7 @@ Partial Public Class frmSystemConfiguration
                 ' StretchImage is assigned last, so it is the size mode that applies.
                 .Image = Image.FromStream(MStrm)
                 .SizeMode = PictureBoxSizeMode.CenterImage
-                .BorderStyle = BorderStyle.Fixed3D
+                .BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
                 .SizeMode = PictureBoxSizeMode.StretchImage
             End With
             MStrm.Close()
