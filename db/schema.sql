@@ -77,7 +77,9 @@ GO
 
 CREATE TABLE [dbo].[cboSTRStatus] (
     [STRStatus_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    [field_name] nvarchar(250) NULL
+    [field_name] nvarchar(250) NULL,
+    [Group_Type] nvarchar(50) NULL,
+    [sort_order] int NULL
 )
 GO
 

@@ -339,9 +339,15 @@ GO
 
 SET IDENTITY_INSERT cboSTRStatus ON
 GO
-INSERT INTO cboSTRStatus (STRStatus_id, field_name) VALUES
-    (1, N'Open'),
-    (2, N'Close')
+INSERT INTO cboSTRStatus (STRStatus_id, field_name, Group_Type, sort_order) VALUES
+    (1, N'Open', N'Admin', 1),
+    (2, N'Close', N'Admin', 4),
+    (3, N'Inventory Update', N'Admin', 2),
+    (4, N'Adjustment', N'Admin', 3),
+    (5, N'Open', N'Dispatch', 1),
+    (6, N'Close', N'Dispatch', 2),
+    (7, N'Open', N'Receive', 1),
+    (8, N'Close', N'Receive', 2)
 GO
 SET IDENTITY_INSERT cboSTRStatus OFF
 GO
