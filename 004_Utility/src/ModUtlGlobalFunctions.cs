@@ -156,7 +156,7 @@ namespace Utility {
 		// running bar over the screen (or the screen centre), and the wait cursor.
 		private static frmProgressBar_Dynamic mobjWaitForm;
 
-		public static void ShowProgressBar(string strText, Form objForm) {
+		public static void ShowProgressBar(string strText, Control objForm) {
 			EndProgressBar(objForm);
 			mobjWaitForm = new frmProgressBar_Dynamic(100, strText);
 			mobjWaitForm.PB.Style = ProgressBarStyle.Marquee;
@@ -175,7 +175,7 @@ namespace Utility {
 			mobjWaitForm.Refresh();
 		}
 
-		public static void EndProgressBar(Form objForm) {
+		public static void EndProgressBar(Control objForm) {
 			if (mobjWaitForm != null) {
 				mobjWaitForm.Close();
 				mobjWaitForm.Dispose();
