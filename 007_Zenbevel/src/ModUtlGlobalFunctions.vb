@@ -74,7 +74,7 @@ Public Module ModUtlGlobalFunctions
         Return Global.Utility.ModUtlGlobalFunctions.GetFormSecurityControls(strFormName)
     End Function
 
-    Public Sub ShowProgressBar(Optional ByVal strText As String = "", Optional ByVal objForm As Form = Nothing)
+    Public Sub ShowProgressBar(Optional ByVal strText As String = "", Optional ByVal objForm As Control = Nothing)
         Global.Utility.ModUtlGlobalFunctions.ShowProgressBar(strText, objForm)
     End Sub
 
