@@ -195,7 +195,7 @@ Public Class frmCardDispatchCategory
     ''' Whitespace-only input counts as empty. On success mobjModel is refilled, which Save, Update
     ''' and Delete rely on. If an exception is caught, the result is False.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Me.txtTitle.Text.Trim = String.Empty Then
                 ShowValidationMessage("Title is required")
@@ -257,7 +257,7 @@ Public Class frmCardDispatchCategory
         End Try
     End Function
 
-    Public Sub SetButtonImages()
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
 

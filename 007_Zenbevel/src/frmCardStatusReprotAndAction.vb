@@ -152,7 +152,7 @@ Public Class frmCardStatusReprotAndAction
         End Try
 
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' This fails only when all three combos are at 0. The date pickers and cbocards are
             ' not checked.

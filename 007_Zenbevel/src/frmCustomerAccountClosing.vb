@@ -285,7 +285,7 @@ Public Class frmCustomerAccountClosing
     ''' rather than a value left from an earlier customer. On success it also fills mobjModel, which
     ''' Save and Delete pass to the data layer.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Current, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim lstrSQL As String
         Dim larrQuery As ArrayList
 

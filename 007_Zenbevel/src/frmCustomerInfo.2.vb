@@ -327,7 +327,7 @@ Partial Public Class frmCustomerInfo
     ''' message, so it never returns True. That exception is rethrown to the caller unless its text
     ''' equals one of the duplicate messages checked below.
     ''' </summary>
-    Public Overloads Function Delete(Optional ByVal Condition As String = "") As Boolean
+    Public Overloads Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
 
         Try
             Throw New Exception(GetMessageString("gMsgDelNtAllowed"))

@@ -234,7 +234,7 @@ Partial Public Class frmCustomerInfo
         End Try
     End Sub
 
-    Public Overloads Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Undefined, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Overloads Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim blnReturnValue As Boolean = False
         Dim objCommonDAL As New CommonDAL
         Try

@@ -10,7 +10,6 @@ Imports DAL
 
 Imports Customer_Activation.UIFramework
 Imports VB = Microsoft.VisualBasic
-Imports Interop.CRUFLIDAutomation
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -75,7 +75,7 @@ Public Class frmCustomerLoader
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.[New], Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Dim ObjProgressBar As ToolStripProgressBar = CType(Me.MdiParent, MDIParent1).mdiProgressBar
         Try
 

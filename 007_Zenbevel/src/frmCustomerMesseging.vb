@@ -128,7 +128,7 @@ Public Class frmCustomerMesseging
 #End Region
 
 #Region "Validate Form validations - check for validity of data put by user to optimise from user fillings"
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Load, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If Condition = "Mobile" Then
 
@@ -336,7 +336,7 @@ Public Class frmCustomerMesseging
 #End Region
 
 #Region "Get Records"
-    Public Sub GetRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetRecords
+    Public Sub GetRecords(Optional ByVal Condition As String = "")
         Try
             Dim sBuilder As New System.Text.StringBuilder
             sBuilder.AppendLine(" select tbldefsuppliers.field_name as [Contact Name], tbldefsuppliers.field_code as [Contact Code], 'Vendors' as [Contact Type], tblDefSuppliers.EMail as [E Mail], isnull(tblDefSuppliers.mobile, 'N/A') as [Mobile], isnull(tblDefSuppliers.address,'N/A') as [Address], 0 as [Shop ID] , 0 as [City ID] , 0 as [Area ID] from tblDefSuppliers ")

@@ -372,7 +372,7 @@ Public Class frmCustomerType
     ''' Returns False after showing a message and focusing the offending field. For the
     ''' BackEndDeleteValidation condition it returns the DAL delete check instead.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.IsView, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' An empty sort order becomes 0 in every mode, so it never fails the numeric check.
             If txtSortOrder.Text.Trim = String.Empty Then

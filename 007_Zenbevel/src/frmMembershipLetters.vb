@@ -29,7 +29,7 @@ Public Class frmMembershipLetters
     ''' <summary>
     ''' Both print buttons use the same "Print" image.
     ''' </summary>
-    Public Sub SetButtonImages()
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
         btnPrint.ImageList = gobjMyImageListForOperationBar
         btnPrint.ImageKey = "Print"
         btnCoupansPrint.ImageList = gobjMyImageListForOperationBar
@@ -142,7 +142,7 @@ Public Class frmMembershipLetters
     Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
 
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.Add, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
     End Function
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try

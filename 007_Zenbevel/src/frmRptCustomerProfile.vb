@@ -158,7 +158,7 @@ Public Class frmRptCustomerProfile
     ''' If an exception occurs, the message is shown and the function falls through to its default
     ''' value of False, so printing does not go ahead.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
 
             ' Customer name is the only required field. The other boxes may be left empty, and
