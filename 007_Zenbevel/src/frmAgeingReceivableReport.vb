@@ -48,7 +48,7 @@ Public Class frmAgeingReceivableReport
          
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
     End Function
 
@@ -93,7 +93,7 @@ Public Class frmAgeingReceivableReport
         End Try
     End Sub
 
-    Public Overloads Function Update(Optional ByVal Condition As String = "") As Boolean
+    Public Overloads Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
 
     End Function
 

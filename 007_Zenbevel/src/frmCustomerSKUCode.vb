@@ -138,7 +138,7 @@ Public Class frmCustomerSKUCode
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.MoveFirst, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If grdAllRecords.RecordCount = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgFillSKUValidation"))

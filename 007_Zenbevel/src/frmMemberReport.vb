@@ -206,7 +206,7 @@ Public Class frmMemberReport
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.Update, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' A list whose uichkNot box is clear is an active filter and needs at least one
             ' selection. lstArea is not checked, so areas stay optional. The first failure returns

@@ -168,7 +168,7 @@ Public Class rptCustomerLedger
     ''' The customer code must be non-empty, and From must not be after To when compared by date
     ''' only, ignoring time.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.MoveLast, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             If UiCtrlCustomerCode.Text.Length <= 0 Then
                 ShowErrorMessage(GetMessageString("gMsgSelectValidCustomer"))
@@ -369,7 +369,7 @@ Public Class rptCustomerLedger
                     strqryGrid.AppendLine(" vwCustomerAccountLedger.shop_id = vwCustomerOpeningBalance.shop_id INNER JOIN ")
                     strqryGrid.AppendLine(" tblMemberInfo AS tblMemberInfo ON vwCustomerOpeningBalance.member_id = tblMemberInfo.member_id AND  ")
                     strqryGrid.AppendLine(" vwCustomerOpeningBalance.shop_id = tblMemberInfo.shop_id ")
-                    Dim dtCustomer As DataTable = (New DALReports).GetDataTable(strqryGrid.ToString, , CommandType.Text)
+                    Dim dtCustomer As DataTable = (New DAL.DALReports).GetDataTable(strqryGrid.ToString, , CommandType.Text)
                     dtCustomer.TableName = "Customer Ledger"
 
                     ' The opening row is inserted at position 0 with only Description and Balance
@@ -408,7 +408,7 @@ Public Class rptCustomerLedger
                     strqryGrid.AppendLine(" WHERE     (CONVERT(datetime, CONVERT(varchar, LEFT(tblSales.sale_date, 11), 102), 102) BETWEEN '" & dtpFromDate.Value.ToString("yyyy-MM-dd") & "' AND '" & _
                                             dtpToDate.Value.ToString("yyyy-MM-dd") & "')  ")
                     strqryGrid.AppendLine(" and tblSales.member_id is not null  ")
-                    Dim dtDetail As DataTable = (New DALReports).GetDataTable(strqryGrid.ToString, , CommandType.Text)
+                    Dim dtDetail As DataTable = (New DAL.DALReports).GetDataTable(strqryGrid.ToString, , CommandType.Text)
                     dtDetail.TableName = "Purchase Detail"
                     Dim ds As New DataSet
                     ds.Tables.Add(dtCustomer)

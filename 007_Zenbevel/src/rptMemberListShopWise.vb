@@ -88,7 +88,7 @@ Public Class rptMemberListShopWise
     ''' <param name="Mode">Datamode of the Form</param>
     ''' <returns>True if valid and False if not</returns>
     ''' <remarks></remarks>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.New_, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If lstShopInfo.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))

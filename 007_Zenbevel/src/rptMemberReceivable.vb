@@ -103,7 +103,7 @@ Public Class rptMemberReceivable
     ' Purpose:     Function Purpose is to make validations before an operation take place
     '              i.e Mandatory fields, Master data availability.
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.Undefined, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' A shop must be selected and the from-date must not be after the to-date. Equal dates
             ' are allowed and give a one-day report.
