@@ -445,7 +445,7 @@ Public Class frmEmail
         End Try
     End Sub
 
-    Private Sub grdHelp_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdHelp_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdHelp.DoubleClick
         If grdHelp.GetRow.RowType = Janus.Windows.GridEX.RowType.Record Then
             ' The chosen grid row is handed back through Tag; Escape leaves Tag as Nothing.
             Me.Tag = grdHelp.GetRow
@@ -453,7 +453,7 @@ Public Class frmEmail
         End If
     End Sub
 
-    Private Sub grdHelp_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub grdHelp_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdHelp.KeyUp
         If e.KeyCode = Keys.Escape Then
             Me.Tag = Nothing
             Me.Close()
@@ -464,7 +464,7 @@ Public Class frmEmail
 
     End Sub
 
-    Private Sub grdHelp_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grdHelp_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdHelp.SelectionChanged
         Try
             ' Moves off the empty new-record row to the last real record.
             If grdHelp.GetRow.RowType = Janus.Windows.GridEX.RowType.NewRecord AndAlso grdHelp.RowCount > 0 Then

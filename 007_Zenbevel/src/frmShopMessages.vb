@@ -375,7 +375,7 @@ Public Class frmShopMessages : Implements IGeneral
         lblWordCounter.Text = "Chars : " & Len(txtMessage.Text) & " / 1500"
     End Sub
 
-    Private Sub btnFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFirst.Click, btnPrevious.Click, btnNext.Click, btnLast.Click
         Try
             Dim btnCancel As Button = CType(sender, Button)
 
