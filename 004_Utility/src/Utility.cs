@@ -1041,6 +1041,8 @@ namespace Utility {
 		public static string gstrMsgDuplicateValue = "Value Already Exists";
 		public static string gstrMsgDependentRecordExist = "Dependent Record Exists, therefore the record can not be deleted.";
 		public static string gstrMsgDefaultType = "Only one Customer Type can be default";
+		// Shown by the shop accounting transaction screen when no charge-to account is chosen.
+		public static string gMsgAccountValidation = "Please check: Account.";
 		public static string gstrDuplicateUserID;
 
 		private const string SERVICE_PROVIDER = "Microsoft Base Cryptographic Provider v1.0";

@@ -38,6 +38,14 @@ namespace Utility {
 			NormalGroupType
 		}
 
+		// The same group types under the names the receivable and payable report uses: administrators
+		// and super administrators (group type 1) see every shop, managers (2) their own.
+		public enum enmGroupType {
+			Administrator = 1,
+			SuperAdministrator = 1,
+			Manager = 2
+		}
+
 		// The same group types as EnumGroupType, under the names some screens use.
 		public enum GroupType {
 			All = 1,

@@ -156,7 +156,7 @@ Public Class frmATSDailyWiseReconciliation
 #End Region
 
 #Region "Is Valid Data"
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Retrieve, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' At least one line item and one shop must be selected. The empty list gets the focus.
             If Me.ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then

@@ -65,7 +65,7 @@ Public Class frmShopBankDepositReport
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Dates are checked only when the range is ticked. Otherwise the picker values are not
         ' compared.
         If chkDateRange.Checked Then
@@ -230,7 +230,7 @@ Public Class frmShopBankDepositReport
 
     End Sub
 
-    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As Object, ByVal e As Utility.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
+    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As Object, ByVal e As IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
         strShops = e.IDs
 
     End Sub

@@ -8,11 +8,11 @@ Public Class frmShopCreditCardBankReport
     Dim mobjControlList As System.Collections.Specialized.NameValueCollection
     Dim strShops As String
 
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IReportsInterface.ApplyGridSettings
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         'Nothing
     End Sub
 
-    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IReportsInterface.ApplySecurity
+    Public Sub ApplySecurity(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
             ' On this report screen the data-entry buttons are always off, and navigation stays
             ' off through BrowseMode.
@@ -27,11 +27,11 @@ Public Class frmShopCreditCardBankReport
         End Try
     End Sub
 
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IReportsInterface.Delete
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         'Nothing
     End Function
 
-    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements IReportsInterface.FillCombos
+    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
         ' This replaces the product search help set in the designer with shop search.
         lstShopInfo.WhichHelp = uiListControl.enumWhichHelpForm._ShopSearchHelp
         lstShopInfo.ShowMagnifierButton = True
@@ -40,35 +40,35 @@ Public Class frmShopCreditCardBankReport
 
     End Sub
 
-    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IReportsInterface.FillModel
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         'Nothing
     End Sub
 
-    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IReportsInterface.GetAllRecords
+    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
         'Nothing
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.BrowseMode, Optional ByVal Condition As String = "") As Boolean Implements IReportsInterface.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         'Nothing
     End Function
 
-    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IReportsInterface.ReSetControls
+    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         'Nothing
     End Sub
 
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IReportsInterface.Save
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         'Nothing
     End Function
 
-    Public Sub SetButtonImages() Implements IReportsInterface.SetButtonImages
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
         'Nothing
     End Sub
 
-    Public Sub SetConfigurationBaseSetting() Implements IReportsInterface.SetConfigurationBaseSetting
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         'Nothing
     End Sub
 
-    Public Sub SetNavigationButtons(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IReportsInterface.SetNavigationButtons
+    Public Sub SetNavigationButtons(ByVal Mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             If Mode = EnumDataMode.AddMode Then
                 btnFirst.Enabled = False
@@ -94,7 +94,7 @@ Public Class frmShopCreditCardBankReport
         End Try
     End Sub
 
-    Public Overloads Function Update(Optional ByVal Condition As String = "") As Boolean Implements IReportsInterface.Update
+    Public Overloads Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
         'Nothing
     End Function
 

@@ -285,7 +285,7 @@ Public Class frmShopExpenseReport
 
 #Region "Validation"
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Disabled, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         ' Only the dates are compared, so a range within a single day passes.
         If dtpFromDate.Value.Date > dtpToDate.Value.Date Then
@@ -342,7 +342,7 @@ Public Class frmShopExpenseReport
 
 #Region "Apply Grid Settings"
 
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "")
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
 
         grdAllRecords.RootTable.Columns(EnumGrid.TransactionDate).FormatString = Utility.gstrDisplayDateFormat
         ' When gintAmountRound is 2 the format is "###,###,##0.00", and 1234.56 shows as

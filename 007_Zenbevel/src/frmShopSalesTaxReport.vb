@@ -141,7 +141,7 @@ Public Class frmShopSalesTaxReport
     Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
 
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.[New], Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
     End Function
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
@@ -151,10 +151,10 @@ Public Class frmShopSalesTaxReport
 
     End Function
 
-    Public Sub SetButtonImages()
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
 
     End Sub

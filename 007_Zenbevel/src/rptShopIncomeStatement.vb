@@ -26,7 +26,7 @@ Public Class rptShopIncomeStatement
     ''' Builds the report settings. The display dates use dd/MM/yyyy, while the "@" keys carry
     ''' yyyy-MM-dd, so the two pairs must not be swapped.
     ''' </summary>
-    Public Sub FunAddReportPramaters()
+    Public Sub FunAddReportPramaters() Implements IReportsInterface.FunAddReportPramaters
 
         Dim Id As Integer
 
@@ -121,7 +121,7 @@ Public Class rptShopIncomeStatement
             ' items.
             mobjControlList = GetFormSecurityControls(Me.Name)
             FillCombos()
-            ApplySecurity()
+            ApplySecurity(Utility.EnumDataMode.MODE_NEW)
             ReSetControls()
             UiCtrlReportTemplate1.ConfigureControl()
             lstShopInfo.Visible = False
@@ -184,7 +184,7 @@ Public Class rptShopIncomeStatement
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.MODE_NEW, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         Dim _IsValidate As Boolean
         Try
@@ -239,7 +239,7 @@ Public Class rptShopIncomeStatement
         End Try
     End Sub
 
-    Public Sub ApplySecurity(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.MODE_NEW, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
+    Public Sub ApplySecurity(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
             btnNew.Enabled = False
             btnSave.Enabled = False
