@@ -10,8 +10,8 @@ Imports Utility
 ''' opens the audit viewer.
 ''' </summary>
 Public Class frmCrpProductAudit
-    Implements Zenbevel.IGeneral
-    Implements Zenbevel.IReportsInterface
+    Implements IGeneral
+    Implements IReportsInterface
 
 #Region "Customer Counter Sales Grid"
     ''' <summary>
@@ -226,7 +226,7 @@ Public Class frmCrpProductAudit
     ''' The only rule is that at least one line item is selected. With none, a message is shown,
     ''' focus moves to the list, and no query runs.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.AddNew, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))

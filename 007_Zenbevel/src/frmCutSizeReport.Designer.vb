@@ -29,7 +29,7 @@ Partial Class frmCutSizeReport
         Me.TabPgCriteria = New System.Windows.Forms.TabPage
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.chkProductGroup = New System.Windows.Forms.CheckBox
-        Me.lstShopInfo = New Utility.uiListControl
+        Me.lstShopInfo = New uiListControl
         Me.btnGenerateReport = New System.Windows.Forms.Button
         Me.GroupBox12 = New System.Windows.Forms.GroupBox
         Me.txtToSize = New System.Windows.Forms.TextBox
@@ -37,13 +37,13 @@ Partial Class frmCutSizeReport
         Me.txtFromSize = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.ctrlProductSelection = New Utility.uiCtrlReportCriteria
+        Me.ctrlProductSelection = New uiCtrlReportCriteria
         Me.TabPgResult = New System.Windows.Forms.TabPage
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.btnShowHide = New System.Windows.Forms.Button
         Me.chkProductDetail = New System.Windows.Forms.CheckBox
         Me.grdAllRecords = New Janus.Windows.GridEX.GridEX
-        Me.UiCtrlGridBar1 = New Utility.uiCtrlGridBar
+        Me.UiCtrlGridBar1 = New uiCtrlGridBar
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.btnExit = New System.Windows.Forms.Button
         Me.btnFirst = New System.Windows.Forms.Button
@@ -55,7 +55,7 @@ Partial Class frmCutSizeReport
         Me.btnLast = New System.Windows.Forms.Button
         Me.btnSave = New System.Windows.Forms.Button
         Me.btnNew = New System.Windows.Forms.Button
-        Me.UiCtrlReportTemplate1 = New Utility.uiCtrlReportTemplate
+        Me.UiCtrlReportTemplate1 = New uiCtrlReportTemplate
         Me.TabCategoryWiseSalesReport.SuspendLayout()
         Me.TabPgCriteria.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -144,7 +144,7 @@ Partial Class frmCutSizeReport
         Me.lstShopInfo.ShowSelectall = False
         Me.lstShopInfo.Size = New System.Drawing.Size(214, 402)
         Me.lstShopInfo.TabIndex = 1
-        Me.lstShopInfo.WhichHelp = Utility.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        Me.lstShopInfo.WhichHelp = uiListControl.enumWhichHelpForm._ShopSearchHelp
         '
         'btnGenerateReport
         '
@@ -475,13 +475,13 @@ Partial Class frmCutSizeReport
     Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents lstShopInfo As Utility.uiListControl
-    Friend WithEvents ctrlProductSelection As Utility.uiCtrlReportCriteria
+    Friend WithEvents lstShopInfo As uiListControl
+    Friend WithEvents ctrlProductSelection As uiCtrlReportCriteria
     Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents chkProductDetail As System.Windows.Forms.CheckBox
     Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
-    Friend WithEvents UiCtrlGridBar1 As Utility.uiCtrlGridBar
+    Friend WithEvents UiCtrlGridBar1 As uiCtrlGridBar
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents btnFirst As System.Windows.Forms.Button
@@ -497,7 +497,7 @@ Partial Class frmCutSizeReport
     Friend WithEvents txtToSize As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtFromSize As System.Windows.Forms.TextBox
-    Friend WithEvents UiCtrlReportTemplate1 As Utility.uiCtrlReportTemplate
+    Friend WithEvents UiCtrlReportTemplate1 As uiCtrlReportTemplate
     Friend WithEvents btnShowHide As System.Windows.Forms.Button
     Friend WithEvents chkProductGroup As System.Windows.Forms.CheckBox
 End Class

@@ -190,7 +190,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Cancel, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
         Try
 
@@ -625,13 +625,13 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
             ' Single selection is required: the report query compares shop_id with = against
             ' SelectedIDs, which must hold one ID.
-            lstShopInfo.ListItem.SelectionMode = SelectionMode.One
+            lstShopInfo.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
-            lstProduct.ListItem.SelectionMode = SelectionMode.One
+            lstProduct.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
-            lstLineItems.ListItem.SelectionMode = SelectionMode.One
+            lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
-            lstCombination.ListItem.SelectionMode = SelectionMode.One
+            lstCombination.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
             lstSize.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
@@ -985,10 +985,10 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
             ' Single mode while assigning SelectedValue, so each list ends up holding just the
             ' scanned value.
-            lstLineItems.ListItem.SelectionMode = SelectionMode.One
-            lstProduct.ListItem.SelectionMode = SelectionMode.One
-            lstSize.ListItem.SelectionMode = SelectionMode.One
-            lstCombination.ListItem.SelectionMode = SelectionMode.One
+            lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
+            lstProduct.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
+            lstSize.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
+            lstCombination.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
 
             lstLineItems.ListItem.SelectedValue = UiCtrlProductCode1.LineItemID
             lstProduct.ListItem.SelectedValue = UiCtrlProductCode1.ProductID
@@ -997,10 +997,10 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
             ' After this the user can pick several entries, and IsValidate then reports the lowest
             ' matching product_item_id.
-            lstLineItems.ListItem.SelectionMode = SelectionMode.MultiSimple
-            lstProduct.ListItem.SelectionMode = SelectionMode.MultiSimple
-            lstSize.ListItem.SelectionMode = SelectionMode.MultiSimple
-            lstCombination.ListItem.SelectionMode = SelectionMode.MultiSimple
+            lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+            lstProduct.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+            lstSize.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+            lstCombination.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
 
 
             Me.Cursor = Cursors.Arrow

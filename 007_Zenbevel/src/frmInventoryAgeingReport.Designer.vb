@@ -43,17 +43,17 @@ Partial Class frmInventoryAgeingReport
         Me.CheckBox1 = New System.Windows.Forms.CheckBox
         Me.btnGenerateReport = New System.Windows.Forms.Button
         Me.grpShopInfo = New System.Windows.Forms.GroupBox
-        Me.lstShopInfo = New Utility.uiListControl
+        Me.lstShopInfo = New uiListControl
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.GroupBox5 = New System.Windows.Forms.GroupBox
         Me.dtpAgeingDate = New System.Windows.Forms.DateTimePicker
-        Me.ctrlProductSelection = New Utility.uiCtrlReportCriteria
+        Me.ctrlProductSelection = New uiCtrlReportCriteria
         Me.TabPgResult = New System.Windows.Forms.TabPage
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.grdAllRecords = New Janus.Windows.GridEX.GridEX
-        Me.UiCtrlGridBar2 = New Utility.uiCtrlGridBar
-        Me.UiCtrlReportTemplate1 = New Utility.uiCtrlReportTemplate
-        Me.UiCtrlGridBar1 = New Utility.uiCtrlGridBar
+        Me.UiCtrlGridBar2 = New uiCtrlGridBar
+        Me.UiCtrlReportTemplate1 = New uiCtrlReportTemplate
+        Me.UiCtrlGridBar1 = New uiCtrlGridBar
         Me.chkPic = New System.Windows.Forms.CheckBox
         Me.GroupBox1.SuspendLayout()
         Me.Panel3.SuspendLayout()
@@ -336,7 +336,7 @@ Partial Class frmInventoryAgeingReport
         Me.lstShopInfo.ShowSelectall = True
         Me.lstShopInfo.Size = New System.Drawing.Size(211, 411)
         Me.lstShopInfo.TabIndex = 0
-        Me.lstShopInfo.WhichHelp = Utility.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        Me.lstShopInfo.WhichHelp = uiListControl.enumWhichHelpForm._ShopSearchHelp
         '
         'GroupBox2
         '
@@ -508,7 +508,7 @@ Partial Class frmInventoryAgeingReport
     Friend WithEvents dtpFrom As System.Windows.Forms.DateTimePicker
     Friend WithEvents btnFill As System.Windows.Forms.Button
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents UiCtrlGridBar1 As Utility.uiCtrlGridBar
+    Friend WithEvents UiCtrlGridBar1 As uiCtrlGridBar
     Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
@@ -526,15 +526,15 @@ Partial Class frmInventoryAgeingReport
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents btnGenerateReport As System.Windows.Forms.Button
     Friend WithEvents grpShopInfo As System.Windows.Forms.GroupBox
-    Friend WithEvents lstShopInfo As Utility.uiListControl
+    Friend WithEvents lstShopInfo As uiListControl
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents dtpAgeingDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents ctrlProductSelection As Utility.uiCtrlReportCriteria
+    Friend WithEvents ctrlProductSelection As uiCtrlReportCriteria
     Friend WithEvents TabPgResult As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents grdAllRecords As Janus.Windows.GridEX.GridEX
-    Friend WithEvents UiCtrlGridBar2 As Utility.uiCtrlGridBar
-    Friend WithEvents UiCtrlReportTemplate1 As Utility.uiCtrlReportTemplate
+    Friend WithEvents UiCtrlGridBar2 As uiCtrlGridBar
+    Friend WithEvents UiCtrlReportTemplate1 As uiCtrlReportTemplate
     Friend WithEvents chkPic As System.Windows.Forms.CheckBox
 End Class

@@ -130,7 +130,7 @@ Public Class frmInventoryAgeingReport
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
         Dim strProductDetails As String
 

@@ -183,7 +183,7 @@ Public Class frmInventoryAgeingReport_SaleBased
     ''' <summary>
     ''' Always returns True. It only fills in a default shop and line item when none is chosen.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.EOF, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If lstShopInfo.SelectedIDs.Length = 0 Then
                 lstShopInfo.ListItem.SelectedIndex = 0

@@ -169,7 +169,7 @@ Public Class frmInventoryAverageCostReport
 
     End Function
 
-    Private Sub lstLineItem_SelectedIndexChaned(ByVal sender As Object, ByVal e As Utility.IndexEventArgs)
+    Private Sub lstLineItem_SelectedIndexChaned(ByVal sender As Object, ByVal e As IndexEventArgs)
 
     End Sub
     Private Sub frmInventoryAverageCostReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -392,7 +392,7 @@ Public Class frmInventoryMatrixSnapshot
     ''' At least one line item and one shop must be chosen. Load limits the line item list to a
     ''' single selection.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.[ReadOnly], Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gstrValueRequired"))
@@ -738,7 +738,7 @@ Public Class frmInventoryMatrixSnapshot
             ctrlProductSelection.lstLineItems.btnSelectAll.Visible = False
             ctrlProductSelection.lstLineItems.btnInverse.Visible = False
             ' One line item at a time; AddSizes builds size columns from the selected line items.
-            ctrlProductSelection.lstLineItems.ListItem.SelectionMode = SelectionMode.One
+            ctrlProductSelection.lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             cmbView.SelectedIndex = 0
             SetConfigurationBaseSetting()
             ApplySecurity(EnumDataMode.[ReadOnly], "")

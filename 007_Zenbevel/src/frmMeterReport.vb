@@ -248,7 +248,7 @@ Public Class frmMeterReport
 
 #Region "IsFormValid()"
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Update, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
     End Function
 

@@ -122,7 +122,7 @@ Partial Class frmPhysicalAduitReport
         '
         'lstShopInfo
         '
-        Me.lstShopInfo.AddWhichConfiguration = Zenbevel.Utility.Utility.EnumProjectForms.NotDefined
+        Me.lstShopInfo.AddWhichConfiguration = Utility.Utility.EnumProjectForms.NotDefined
         Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
         Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
         Me.lstShopInfo.disableWhenChecked = False

@@ -217,7 +217,7 @@ Public Class frmPhysicalAduitReport
 
 
             strSQL.AppendLine(" Order By tblDefShops.shop_name,tblDefProducts.Product_number")
-            dt = New DALReports().GetDataTable(strSQL.ToString, Nothing, CommandType.Text)
+            dt = New DAL.DALReports().GetDataTable(strSQL.ToString, Nothing, CommandType.Text)
             Application.DoEvents()
 
             grdAllRecords.DataSource = Nothing
@@ -245,7 +245,7 @@ Public Class frmPhysicalAduitReport
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
     End Function
 

@@ -214,7 +214,7 @@ Partial Public Class frmPhysicalAudit
                 Dim strSelectItemQuery As String = " select Product_item_id, System_Quantity from tblPhysicalInventoryItems "
                 strSelectItemQuery += " where pcheck_id = " & CLng(grdAllRecords.GetRow(EnumGridView.FirstRow).Cells(EnumPhysicalAudit.PCheckID).Text) & ""
                 strSelectItemQuery += " and shop_id = " & mobjModel.ShopID
-                Dim dtNewEnteries As DataTable = New DALReports().GetDataTable(strSelectItemQuery, Nothing, CommandType.Text)
+                Dim dtNewEnteries As DataTable = New DAL.DALReports().GetDataTable(strSelectItemQuery, Nothing, CommandType.Text)
                 If dtNewEnteries.Rows.Count > 0 Then
                     ' Making Product_item_id the primary key is what lets Rows.Find work. Adding
                     ' the constraint throws if the stored items repeat a product item id.
@@ -325,7 +325,7 @@ Partial Public Class frmPhysicalAudit
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Edit, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         'This Function Validate the form and returns a Input Object.
         Try
             ' Clears the implement flag, so a later plain save is not taken as an implementation.

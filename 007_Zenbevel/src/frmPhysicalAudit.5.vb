@@ -100,6 +100,40 @@ Partial Public Class frmPhysicalAudit
         NetSalesAmt         '24
 
     End Enum
+
+    ''' <summary>
+    ''' Columns of grdAllRecords and its DataTable as FillModel and GetAllRecords read them, in the
+    ''' order of PhysicalAuditDAL.GetExistingPhysicalInventory (the same as EnumGridPhyInvChecks);
+    ''' PhysicalQuantityOld is the action type column that marks a row "Add" or "Update".
+    ''' </summary>
+    Enum EnumPhysicalAudit
+        ID
+        ProductCode
+        ProductName
+        Size
+        Combination
+        SystemQuantity
+        PhysicalQuantity
+        QtyDifference
+        ChargedTo
+        Rate
+        Amount
+        Comments
+        ProductItemID
+        ProductNumber
+        PCheckID
+        PCheckItems
+        PhysicalQuantityOld
+        Action
+    End Enum
+
+    ''' <summary>
+    ''' Positions in grdAllRecords: the first row, and the physical quantity column that F9 jumps to.
+    ''' </summary>
+    Enum EnumGridView
+        FirstRow = 0
+        Quantity = EnumPhysicalAudit.PhysicalQuantity
+    End Enum
 #End Region
 
 #Region "Forms Events"
@@ -152,7 +186,7 @@ Partial Public Class frmPhysicalAudit
     ''' <summary>
     ''' Moves the selection off the grid's new-record row onto the last data row.
     ''' </summary>
-    Private Sub grdAllRecords_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdAllRecords_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdAllRecords.SelectionChanged
         Try
             If grdAllRecords.RowCount > 0 Then
                 If grdAllRecords.GetRow.RowType = Janus.Windows.GridEX.RowType.NewRecord Then

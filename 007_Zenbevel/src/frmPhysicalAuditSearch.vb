@@ -153,7 +153,7 @@ Public Class frmPhysicalAuditSearch
             grdAllRecords.RootTable.Columns(13).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
             ' Administrators see the system quantity only when isShowSystemInv is set. Other users
             ' always see it.
-            If gObjUserInfo.GroupInfo.GroupType = GroupTypeEnum.Administrator Then
+            If gObjUserInfo.GroupInfo.GroupType = EnumGroupType.Administrator Then
                 If CBool(GetSystemConfigurationValue("isShowSystemInv")) Then
                     grdAllRecords.RootTable.Columns(5).Visible = True
                 Else
@@ -249,7 +249,7 @@ Public Class frmPhysicalAuditSearch
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.Update, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
     End Function
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
@@ -265,7 +265,7 @@ Public Class frmPhysicalAuditSearch
     ''' Product_Detail sets the starting state of Show Detail. Load still calls the handler directly
     ''' because Checked may not change.
     ''' </summary>
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         chkShowDetail.Checked = CBool(GetSystemConfigurationValue("Product_Detail"))
     End Sub
 

@@ -160,7 +160,7 @@ Public Class frmRptStockMasterReportForMultiStore
 
 #Region "Validate .."
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Browse, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
 

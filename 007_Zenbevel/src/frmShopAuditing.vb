@@ -258,7 +258,7 @@ Public Class frmShopAuditing
     ''' An empty product selection focuses the list and returns False without a message. An empty
     ''' shop selection shows the value-required message. Both exits leave the default value False.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.BROWSE, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = Utility.Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ctrlProductSelection.lstLineItems.ListItem.Focus()

@@ -141,7 +141,7 @@ Public Class frmShopInventoryAudit
 
     End Sub
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
 
         ' When Product_Detail is "1", the shop list is hidden. The first entry is selected in both
         ' cases.
@@ -233,7 +233,7 @@ Public Class frmShopInventoryAudit
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             Return True
         Catch ex As Exception

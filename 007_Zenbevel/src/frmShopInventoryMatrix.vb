@@ -143,65 +143,65 @@ Public Class frmShopInventoryMatrix
                 ' different sizes share a caption such as "R. Price" and are told apart only by
                 ' position. The Else branch below and the CheckedChanged handlers match on these
                 ' short captions, so renaming here means changing every match.
-                If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
+                If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
                     grdAllRecords.RootTable.Columns(intColIndex).Caption = "R. Price"
                 End If
 
-                If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
+                If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
                     grdAllRecords.RootTable.Columns(intColIndex).Caption = "R. Val"
                 End If
 
 
-                If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
+                If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
                     grdAllRecords.RootTable.Columns(intColIndex).Caption = "Cst. Price"
                 End If
 
-                If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
+                If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
                     grdAllRecords.RootTable.Columns(intColIndex).Caption = "Cst. Value"
                 End If
                 If chkShowPrice.Checked = True Then
 
                     If optRetail.Checked = True Then
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
 
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = True
                         End If
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = True
                         End If
                     ElseIf optCost.Checked = True Then
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = True
                         End If
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = True
                         End If
 
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
 
                     Else
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Price" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 10) = "Cost-Value" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
 
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Price" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
-                        If Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
+                        If Strings.Right(grdAllRecords.RootTable.Columns(intColIndex).Caption, 7) = "R-Value" Then
                             grdAllRecords.RootTable.Columns(intColIndex).Visible = False
                         End If
                     End If
@@ -432,7 +432,7 @@ Public Class frmShopInventoryMatrix
             Throw ex
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Current, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
 
@@ -784,7 +784,7 @@ Public Class frmShopInventoryMatrix
             Me.ctrlProductSelection.lstLineItems.btnSelectAll.Visible = False
             Me.ctrlProductSelection.lstLineItems.btnInverse.Visible = False
             ' Only one line item can be chosen, and AddSizes builds the size columns from it.
-            ctrlProductSelection.lstLineItems.ListItem.SelectionMode = SelectionMode.One
+            ctrlProductSelection.lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             cmbView.SelectedIndex = 0
             Me.SetConfigurationBaseSetting()
             ' ApplySecurity reads mobjControlList, so it must run after GetFormSecurityControls

@@ -170,7 +170,7 @@ Public Class frmShopWastage
     Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         ' If product code setup then set size of 0 index as selected
         If GetSystemConfigurationValue("product_code_only").ToUpper = "TRUE" Then
             Me.lstSizes.ListItem.SelectedIndex = 0

@@ -86,7 +86,7 @@ Public Class uiCtrlSessions
             End If
             ' Lets queued window messages run before the modal dialog opens.
             System.Windows.Forms.Application.DoEvents()
-            ApplyStyleSheet(FrmSession, EnumForms.frmPhysicalAuditSessions)
+            ApplyStyleSheet(FrmSession, EnumProjectForms.frmPhysicalAuditSession.ToString)
             FrmSession.ShowDialog()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
