@@ -421,7 +421,7 @@ Partial Public Class frmPOSCashFlow
     ''' </summary>
     Private Sub UilstShop_SelectedIndexChaned(ByVal sender As Object, ByVal e As IndexEventArgs) Handles UilstShop.SelectedIndexChaned
         Try
-            If blnLoad Then Exit Sub
+            If blnLoad OrElse mobjControlList Is Nothing Then Exit Sub
             Dim blnEntering As Boolean = btnSave.Enabled
             ShowResult()
             If Not blnEntering Then
@@ -465,7 +465,13 @@ Partial Public Class frmPOSCashFlow
                         dtToDate.Value = DAL.CBOCollectionDAL.GetServerDateTime
                         ShowResult()
                         If grdAllRecords.RowCount > 0 Then
-                            grdAllRecords.Row = 0
+                            ' The saved shift is shown: this till's row of the new shift id.
+                            For intRow As Integer = 0 To grdAllRecords.RowCount - 1
+                                If grdAllRecords.GetRow(intRow).Cells(GridCol.colPOSName).Text = gObjUserInfo.POSCode AndAlso Val(grdAllRecords.GetRow(intRow).Cells(GridCol.colSDRID).Text) = Val(mobjModel.SDRID) Then
+                                    grdAllRecords.Row = intRow
+                                    Exit For
+                                End If
+                            Next
                             fillObjects()
                         Else
                             ClearObjects()
@@ -529,7 +535,7 @@ Partial Public Class frmPOSCashFlow
 
     Private Sub grdAllRecords_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdAllRecords.SelectionChanged
         Try
-            If blnLoad Then Exit Sub
+            If blnLoad OrElse mobjControlList Is Nothing Then Exit Sub
             If grdAllRecords.Row >= 0 AndAlso grdAllRecords.Row <= grdAllRecords.RowCount - 1 Then fillObjects()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
