@@ -1,7 +1,7 @@
 ''' <summary>
-''' Shop IDs with a fixed meaning. A user or record with no shop (shop 0) belongs to the head
-''' office, as the main window and the shop messages treat shop 0.
+''' Shop IDs with a fixed meaning. The head office is shop -1: the screens log their head office
+''' activity under shop -1 and the shop messages address the head office as -1.
 ''' </summary>
 Public Enum EnumCommonShopID
-    HeadOffice = 0
+    HeadOffice = -1
 End Enum
