@@ -139,11 +139,11 @@ Public Module ModUtlGlobalFunctions
 
     ''' <summary>The shops the signed-in user may work for.</summary>
     Public Sub AddUserShopListToHashTable()
-        SetList(New SecurityUserDAL().GetUserShops(gObjUserInfo), EnumHashTableKeyConstants.GetUserShopList, EnumHashTableKeyConstants.SecurityUserShops, EnumHashTableKeyConstants.Shops, EnumHashTableKeyConstants.Shop)
+        SetList(New SecurityUserDAL().GetUserShops(gObjUserInfo), EnumHashTableKeyConstants.GetUserShopList, EnumHashTableKeyConstants.SecurityUserShops)
     End Sub
 
     Public Sub AddShopListToHashTable()
-        SetList(New ShopDAL().GetAll(), EnumHashTableKeyConstants.GetShopList, EnumHashTableKeyConstants.ShopList)
+        SetList(New ShopDAL().GetAll(), EnumHashTableKeyConstants.GetShopList)
     End Sub
 
     Public Sub AddShopEmployeeListToHashTable()
@@ -282,6 +282,7 @@ Public Module ModUtlGlobalFunctions
         AddCustomToolBarListToHashTable()
         AddProductListToHashTable()
         AddSKUListToHashTable()
+        AddStockTransferListsToHashTable()
         If GetSystemConfigurationValue("ByPassAttributeCollection").ToUpper <> "TRUE" Then
             AddProductAttributeListToHashTable()
         End If

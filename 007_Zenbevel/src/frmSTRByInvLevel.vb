@@ -58,7 +58,7 @@ Public Class frmSTRByInvLevel
             ' Works on a copy, so adding the Name column and removing the placeholder row leave
             ' the shared cached list unchanged. The cached list is assumed to have at least one
             ' row.
-            Dim dtProducts As DataTable = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.ProductList.ToString()), DataTable).Copy
+            Dim dtProducts As DataTable = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.lstLineItems.ToString()), DataTable).Copy
             ' Display text is built from code and name. For code A1 and name Shirts it is "(A1)
             ' Shirts".
             dtProducts.Columns.Add("Name", GetType(System.String), "'(' + [Product Code] + ')   ' + [Line Item Name]")

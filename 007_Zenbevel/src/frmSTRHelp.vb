@@ -57,7 +57,7 @@ Public Class frmSTRHelp
         Me.Close()
     End Sub
 
-    Private Sub grdHelp_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub grdHelp_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdHelp.KeyUp
         If e.KeyCode = Keys.Enter Then
             Me.Tag = Me.grdHelp.GetRow
             Me.Close()

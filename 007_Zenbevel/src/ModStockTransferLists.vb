@@ -1,0 +1,79 @@
+Imports DAL
+Imports Utility.Utility
+
+''' <summary>
+''' The lists the stock transfer screens read back from the program's hash table, under the names
+''' they use: the line items, the user's shops, all shops, the head office users and the SKUs. The
+''' line item and shop lists start with a placeholder row (gstrComboZeroIndexString, ID 0): the
+''' screens take index 0 as nothing chosen, or remove the row before listing. Loaded at sign-in
+''' with the other lists.
+''' </summary>
+Public Module ModStockTransferLists
+
+    Public Sub AddStockTransferListsToHashTable()
+        Dim dtLineItems As DataTable = New LineItemDAL().GetAll("", UserShopID(), UserGroupType())
+        SetSTRList(WithPlaceholder(dtLineItems, "Line Item Name", "Line Item ID"), _
+            EnumHashTableKeyConstants.LineItemData, EnumHashTableKeyConstants.lstLineItems, _
+            EnumHashTableKeyConstants.LineItemTable_HashTable, EnumHashTableKeyConstants.LineItem)
+
+        ' The signed-in user's shops, as the screens' shop combos take them.
+        SetSTRList(WithPlaceholder(New SecurityUserDAL().GetUserShops(gObjUserInfo), "Shop", "Shop ID"), _
+            EnumHashTableKeyConstants.Shops, EnumHashTableKeyConstants.Shop)
+
+        SetSTRList(WithPlaceholder(ShopNames(), "Shop", "Shop ID"), _
+            EnumHashTableKeyConstants.ShopNameTable_HashTable, EnumHashTableKeyConstants.lstFromShop, _
+            EnumHashTableKeyConstants.ShopNameSTR, EnumHashTableKeyConstants.ShopList)
+
+        SetSTRList(New SecurityUserDAL().GetUserList(), EnumHashTableKeyConstants.usertable_HashTable)
+
+        ' The SKUs the STR file loader looks codes up in: the product help's SKU list.
+        SetSTRList(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.GetSKUList.ToString), DataTable), _
+            EnumHashTableKeyConstants.productSTRHelpTable_HashTable)
+    End Sub
+
+    Private Sub SetSTRList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
+        For Each Key As EnumHashTableKeyConstants In Keys
+            gObjMyAppHashTable(Key.ToString) = dtList
+        Next
+    End Sub
+
+    ''' <summary>Every shop as "[code]   name" (Shop), with its ID, code and name, in sort order.</summary>
+    Private Function ShopNames() As DataTable
+        Dim dtShops As New DataTable
+        dtShops.Columns.Add("Shop Code", GetType(String))
+        dtShops.Columns.Add("Shop Name", GetType(String))
+        dtShops.Columns.Add("Shop", GetType(String))
+        dtShops.Columns.Add("Shop ID", GetType(Integer))
+        dtShops.Columns.Add("Sort Order", GetType(Integer))
+        For Each drShop As DataRow In New ShopDAL().GetAll().Select("", "[Sort Order], [Shop Name]")
+            dtShops.Rows.Add(drShop("Shop Code"), drShop("Shop Name"), "[" & drShop("Shop Code").ToString & "]   " & drShop("Shop Name").ToString, _
+                drShop("Shop ID"), Val("" & drShop("Sort Order")))
+        Next
+        Return dtShops
+    End Function
+
+    ''' <summary>A copy of dtList with the placeholder row first (strText the placeholder, strID 0).</summary>
+    Private Function WithPlaceholder(ByVal dtList As DataTable, ByVal strText As String, ByVal strID As String) As DataTable
+        Dim dtCopy As DataTable = dtList.Copy
+        Dim drPlaceholder As DataRow = dtCopy.NewRow
+        For Each dc As DataColumn In dtCopy.Columns
+            If dc.DataType Is GetType(String) Then drPlaceholder(dc) = ""
+        Next
+        drPlaceholder(strText) = gstrComboZeroIndexString
+        drPlaceholder(strID) = 0
+        If dtCopy.Columns.Contains("Sort Order") Then drPlaceholder("Sort Order") = 0
+        dtCopy.Rows.InsertAt(drPlaceholder, 0)
+        Return dtCopy
+    End Function
+
+    Private Function UserShopID() As Integer
+        If gObjUserInfo Is Nothing OrElse gObjUserInfo.ShopInfo Is Nothing Then Return 0
+        Return gObjUserInfo.ShopInfo.ShopID
+    End Function
+
+    Private Function UserGroupType() As String
+        If gObjUserInfo Is Nothing OrElse gObjUserInfo.GroupInfo Is Nothing Then Return "1"
+        Return gObjUserInfo.GroupInfo.GroupType.ToString
+    End Function
+
+End Module
