@@ -249,8 +249,8 @@ INSERT INTO cboTableCollection (cboID, cboTableName, ENGL_US, sortorder, comment
     (2, N'cboProductManufacturedBy', N'Vendor', 2, N'', N'ReadOnly'),
     (1, N'tblDefMamberShipGroups', N'General Public', 1, N'', N'ReadOnly'),
     (1, N'tblPaymentType', N'Cash', 1, N'', N'ReadOnly'),
-    (2, N'tblPaymentType', N'Cheque', 2, N'', N'ReadOnly'),
-    (3, N'tblPaymentType', N'Credit Card', 3, N'', N'ReadOnly'),
+    (2, N'tblPaymentType', N'Credit Card', 2, N'', N'ReadOnly'),
+    (3, N'tblPaymentType', N'Cheque', 3, N'', N'ReadOnly'),
     (1, N'tblSuppPaymentType', N'Cash', 1, N'', N'ReadOnly'),
     (2, N'tblSuppPaymentType', N'Cheque', 2, N'', N'ReadOnly'),
     (1, N'week_days', N'Sunday', 1, N'', N'ReadOnly'),
@@ -354,7 +354,7 @@ GO
 
 SET IDENTITY_INSERT tblPaymentType ON
 GO
-INSERT INTO tblPaymentType (payment_type_id, payment_type) VALUES (1, N'Cash'), (2, N'Cheque'), (3, N'Credit Card')
+INSERT INTO tblPaymentType (payment_type_id, payment_type) VALUES (1, N'Cash'), (2, N'Credit Card'), (3, N'Cheque')
 GO
 SET IDENTITY_INSERT tblPaymentType OFF
 GO
@@ -1075,6 +1075,11 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmCustomerMesseging', N'btnSendEMail', N'Send EMail'),
     (N'frmCustomerMesseging', N'btnSendSMS', N'Send SMS'),
     (N'frmCustomerMesseging', N'btnUpdate', N'Update'),
+    (N'frmCustomerReceipt', N'btnDelete', N'Delete'),
+    (N'frmCustomerReceipt', N'btnExport', N'Export'),
+    (N'frmCustomerReceipt', N'btnPrint', N'Print'),
+    (N'frmCustomerReceipt', N'btnSave', N'Save'),
+    (N'frmCustomerReceipt', N'btnUpdate', N'Update'),
     (N'frmCustomerSKUCode', N'btnDelete', N'Delete'),
     (N'frmCustomerSKUCode', N'btnExport', N'Export'),
     (N'frmCustomerSKUCode', N'btnPrint', N'Print'),
