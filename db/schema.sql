@@ -122,7 +122,8 @@ CREATE TABLE [dbo].[tblAccountTransactions] (
     [Entity_id] int NULL,
     [cc_commission] decimal(18,2) NULL,
     [Transaction_Entity] nvarchar(250) NULL,
-    [customer_order_id] int NULL
+    [customer_order_id] int NULL,
+    [erf_id] int NULL
 )
 GO
 

@@ -396,6 +396,34 @@ GO
 SET IDENTITY_INSERT tblDefShops OFF
 GO
 
+-- The system account heads the program looks up by name (code = name; 'Vendor Purchase' by code for the
+-- goods receipt notes), read only on the account heads screen. Income and Expense are the shop account
+-- types (cboShopAccountType); the heads that move cash out of the till to the head office, the bank or a
+-- vendor are neither and are typed Transfer. Each shop is linked to the heads a new shop gets (ShopDAL).
+INSERT INTO tblDefAccountHeads (field_name, field_code, account_type, sort_order, comments, ReadOnly) VALUES
+    (N'Cash Sales', N'Cash Sales', N'Income', 1, N'', N'ReadOnly'),
+    (N'Credit Card', N'Credit Card', N'Income', 2, N'', N'ReadOnly'),
+    (N'Membership Cash', N'Membership Cash', N'Income', 3, N'', N'ReadOnly'),
+    (N'Customer', N'Customer', N'Income', 4, N'', N'ReadOnly'),
+    (N'Customer Order', N'Customer Order', N'Income', 5, N'', N'ReadOnly'),
+    (N'Misc Income', N'Misc Income', N'Income', 6, N'', N'ReadOnly'),
+    (N'Customer Claims', N'Customer Claims', N'Expense', 7, N'', N'ReadOnly'),
+    (N'Head Office', N'Head Office', N'Transfer', 8, N'', N'ReadOnly'),
+    (N'Bank Account', N'Bank Account', N'Transfer', 9, N'', N'ReadOnly'),
+    (N'Bank Cheque', N'Bank Cheque', N'Transfer', 10, N'', N'ReadOnly'),
+    (N'Other', N'Other', N'Transfer', 11, N'', N'ReadOnly'),
+    (N'Vendor Purchase', N'Vendor Purchase', N'Transfer', 12, N'', N'ReadOnly'),
+    (N'Vendor Consignment', N'Vendor Consignment', N'Transfer', 13, N'', N'ReadOnly'),
+    (N'Credit Membership', N'Credit Membership', N'Income', 14, N'', N'ReadOnly'),
+    (N'Customer / Vendor Checks', N'Customer / Vendor Checks', N'Transfer', 15, N'', N'ReadOnly')
+GO
+INSERT INTO tblAccountShopBAB (shop_id, account_id, budget)
+SELECT s.shop_id, a.account_id, 0 FROM tblDefShops s CROSS JOIN tblDefAccountHeads a
+WHERE a.field_name IN (N'Bank Cheque', N'Customer', N'Customer Order', N'Cash Sales', N'Credit Card', N'Membership Cash', N'Head Office',
+    N'Bank Account', N'Customer Claims', N'Other', N'Vendor Purchase', N'Vendor Consignment', N'Misc Income')
+ORDER BY s.shop_id, a.account_id
+GO
+
 -- Common settings row read at start (membership fees, label settings, replication status).
 INSERT INTO tblMushroomCommon (membership_fee, renewal_fee, membership_card_expiry, membership_duration, expiry_service,
     psr_expiry, shop_priority_validity, LM, TM, label_type, production_product_detail, STR_product_name_report, replication_status)
@@ -1125,6 +1153,11 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmDaySummaryReport', N'btnPrint', N'Print'),
     (N'frmDaySummaryReport', N'btnSave', N'Save'),
     (N'frmDaySummaryReport', N'btnUpdate', N'Update'),
+    (N'frmDefAccountHeads', N'btnDelete', N'Delete'),
+    (N'frmDefAccountHeads', N'btnExport', N'Export'),
+    (N'frmDefAccountHeads', N'btnPrint', N'Print'),
+    (N'frmDefAccountHeads', N'btnSave', N'Save'),
+    (N'frmDefAccountHeads', N'btnUpdate', N'Update'),
     (N'frmDefCalendarSeason', N'btnDelete', N'Delete'),
     (N'frmDefCalendarSeason', N'btnExport', N'Export'),
     (N'frmDefCalendarSeason', N'btnPrint', N'Print'),
