@@ -919,7 +919,7 @@ Public Class CustomerDAL
         Try
             Dim strSQL = "SELECT     tblMemberInfo.member_id AS [Customer ID], " & _
                                " tblMemberInfo.shop_id AS [Shop ID],RIGHT('000' + tblDefShops.ShopMembershipCode ,3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) +" & _
-                               " '-' + CONVERT(varchar(2), tblDefMemberTypes.percentage_code) + " & _
+                               " '-' + CONVERT(varchar(2), tblDefMemberTypes.percentage_code) + '-' + " & _
                                " RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2) AS [Customer No]," & _
                                " tblMemberInfo.member_name AS [Customer Name], tblMemberInfo.Member_Security_Code AS [Customer Security Code], credit_limit as [Credit Limit], " & _
                                "allow_credit as [Allow Credit], " & _

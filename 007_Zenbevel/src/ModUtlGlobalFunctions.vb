@@ -214,16 +214,22 @@ Public Module ModUtlGlobalFunctions
         SetList(New CustomerTypeDAL().GetAll(), EnumHashTableKeyConstants.GetCustomerTypeList)
     End Sub
 
+    ''' <summary>
+    ''' The customer list (one row a member, with its card code): the customer help reads it as
+    ''' MasterCustomers, the customer code box looks typed codes up in it (CustomerTablebyShopID) and
+    ''' finds a member just added in it (CustomerTable).
+    ''' </summary>
     Public Sub AddCustomerListToHashTable()
-        SetList(New CustomerDAL().GetCustomerHelpList(), EnumHashTableKeyConstants.GetCustomerList)
+        SetList(New CustomerDAL().GetCustomerHelpList(), EnumHashTableKeyConstants.GetCustomerList, EnumHashTableKeyConstants.CustomerTable, EnumHashTableKeyConstants.CustomerTablebyShopID, EnumHashTableKeyConstants.MasterCustomers)
     End Sub
 
     Public Sub AddCustomerListToHashTableForH02()
         SetList(New CustomerDAL().GetCustomerHelpListForH02(), EnumHashTableKeyConstants.GetCustomerListForH02)
     End Sub
 
+    ''' <summary>The customer list with the card security codes, where the customer code box looks codes up when IsMembershipSecurity is on.</summary>
     Public Sub AddCustomerListWithSecurityCodeToHashTable()
-        SetList(New CustomerDAL().GetCustomerHelpListWithSecurityCode(), EnumHashTableKeyConstants.GetCustomerListWithSecurityCode)
+        SetList(New CustomerDAL().GetCustomerHelpListWithSecurityCode(), EnumHashTableKeyConstants.GetCustomerListWithSecurityCode, EnumHashTableKeyConstants.CustomerTable_Senatary)
     End Sub
 
     Public Sub AddTemplateListToHashTable()
@@ -277,6 +283,8 @@ Public Module ModUtlGlobalFunctions
         AddCalendarSeasonListToHashTable()
         AddSupplierListToHashTable()
         AddCustomerTypeListToHashTable()
+        AddCustomerListToHashTable()
+        If GetSystemConfigurationValue("IsMembershipSecurity") = "True" Then AddCustomerListWithSecurityCodeToHashTable()
         AddTemplateListToHashTable()
         AddGLLocationListToHashTable()
         AddCustomToolBarListToHashTable()
