@@ -345,10 +345,12 @@ INSERT INTO cboSTRStatus (STRStatus_id, field_name, Group_Type, sort_order) VALU
     (2, N'Close', N'Admin', 4),
     (3, N'Inventory Update', N'Admin', 2),
     (4, N'Adjustment', N'Admin', 3),
-    (5, N'Open', N'Dispatch', 1),
-    (6, N'Close', N'Dispatch', 2),
-    (7, N'Open', N'Receive', 1),
-    (8, N'Close', N'Receive', 2)
+    (5, N'Awaited', N'Dispatch', 1),
+    (6, N'In Process', N'Dispatch', 2),
+    (7, N'Dispatched', N'Dispatch', 3),
+    (8, N'Awaited', N'Receive', 1),
+    (9, N'In Process', N'Receive', 2),
+    (10, N'Received', N'Receive', 3)
 GO
 SET IDENTITY_INSERT cboSTRStatus OFF
 GO
