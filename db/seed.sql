@@ -29,7 +29,7 @@ INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) VALUES
     (21, N'variable_length_code', N'True'),
     (22, N'variable_product_code_length', N'6'),
     (23, N'product_code_datatype', N'1'),
-    (24, N'Product_Detail', N'0'),
+    (24, N'Product_Detail', N'False'),
     (25, N'Age Group', N'Age Group'),
     (26, N'Life Type', N'Life Type'),
     (27, N'Packaging Type', N'Packaging Type'),
