@@ -579,10 +579,10 @@ Partial Public Class frmSTRProcess
             ' The date pickers are only overwritten when the viewer row has a date; otherwise they
             ' keep their current value.
             If grdAllRecords.GetRow.Cells(11).Text <> "" Then
-                dtpDispatchDateShow.Text = CStr(grdAllRecords.GetRow.Cells(11).Value)
+                dtpDispatchDateShow.Value = CDate(grdAllRecords.GetRow.Cells(11).Value)
             End If
             If grdAllRecords.GetRow.Cells(16).Text <> "" Then
-                dtpReceiveDate.Text = CStr(grdAllRecords.GetRow.Cells(16).Value)
+                dtpReceiveDate.Value = CDate(grdAllRecords.GetRow.Cells(16).Value)
             End If
 
         Catch ex As Exception

@@ -39,7 +39,7 @@ Partial Public Class frmSTRProcess
                 lblRecStatusShow.Text = .GetRow.Cells(19).Value.ToString
                 ' An empty date cell leaves the picker showing whatever date it already had.
                 If .GetRow.Cells(16).Value.ToString <> "" Then
-                    dtpReceiveDate.Text = .GetRow.Cells(16).Value
+                    dtpReceiveDate.Value = .GetRow.Cells(16).Value
                 End If
 
                 lblDispatchStatus.Text = .GetRow.Cells(14).Value.ToString
@@ -47,7 +47,7 @@ Partial Public Class frmSTRProcess
                 lblDispatchDeliveryMode.Text = .GetRow.Cells(27).Value.ToString
                 txtDispatchRefNo.Text = .GetRow.Cells(25).Value.ToString
                 If .GetRow.Cells(11).Value.ToString <> "" Then
-                    dtpDispatchDateShow.Text = .GetRow.Cells(11).Value
+                    dtpDispatchDateShow.Value = .GetRow.Cells(11).Value
                 End If
 
                 ' Group types 1 and 2 are head-office. Comments and date changes are enabled only
