@@ -271,14 +271,14 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResult.AppendLine("   WHERE   tblDefShops.shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")")
                 Application.DoEvents()
 
-                If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, "ENCRYPTION_KEY_PLACEHOLDER") <> "1" Then
+                If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, SymmetricEncryption.mconEncryptionKey) <> "1" Then
                     copyOfResult.AppendLine(" AND tblsales.shop_id IN(" & dr.Item(EnumGrid.ShopID) & ")")
                 End If
 
                 copyOfResult.AppendLine(" AND " & ctrlProductSelection.WhereString.Replace("AND tblDefProductPrice.end_date Is Null", ""))
                 copyOfResult.AppendLine("  And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) <= '" & Format(dtpToDate.Value, strDateFormat) & _
                                                      "' And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) >= '" & Format(dtpFromDate.Value, strDateFormat) & "'")
-                copyOfResult.AppendLine("   GROUP BY tblsales.shop_id ,'(' + tblDefShops.shop_code + ')   ' + tblDefShops.Shop_Name  ORDER BY tblDefShops.shop_name")
+                copyOfResult.AppendLine("   GROUP BY tblsales.shop_id ,'(' + tblDefShops.shop_code + ')   ' + tblDefShops.Shop_Name  ORDER BY shop_name")
                 Application.DoEvents()
                 Application.DoEvents()
                 Application.DoEvents()
@@ -465,7 +465,7 @@ Public Class rptFranchiseMovementANDAccountReport
 
             copyOfResultRunningBTime.AppendLine(" WHERE   tblsales.shop_id IN (" & ShopID & ")")
 
-            If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, "ENCRYPTION_KEY_PLACEHOLDER") <> "1" Then
+            If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, SymmetricEncryption.mconEncryptionKey) <> "1" Then
                 copyOfResultRunningBTime.AppendLine(" AND tblsales.shop_id IN(" & ShopID & ")")
             End If
             copyOfResultRunningBTime.AppendLine(" AND " & ctrlProductSelection.WhereString)

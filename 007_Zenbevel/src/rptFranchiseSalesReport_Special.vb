@@ -283,7 +283,7 @@ Public Class rptFranchiseSalesReport_Special
             stringBuilder.AppendLine(" From tblDefShopCommissionSharing")
             stringBuilder.AppendLine(" WHERE     (shop_id = " & lstShopInfo.ListItem.SelectedValue & ")   and   (discount_id = 4) and  (('" & Format(dtpFromDate.Value, strDateFormat) & "' >= start_date) AND ('" & Format(dtpFromDate.Value, strDateFormat) & "' <= end_date OR  end_date IS NULL)) ) MktMarge ON MktMarge.shop_id = tblSales.shop_id")
             stringBuilder.AppendLine(" Where 1=1")
-            If (SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, "ENCRYPTION_KEY_PLACEHOLDER") <> "1") Then
+            If (SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, SymmetricEncryption.mconEncryptionKey) <> "1") Then
                 stringBuilder.AppendLine(" AND tblsales.shop_id IN(" & lstShopInfo.SelectedIDs & ")")
             End If
 
