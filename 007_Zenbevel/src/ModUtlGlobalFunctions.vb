@@ -291,6 +291,7 @@ Public Module ModUtlGlobalFunctions
         AddProductListToHashTable()
         AddSKUListToHashTable()
         AddStockTransferListsToHashTable()
+        AddAccountHeadListToHashTable()
         If GetSystemConfigurationValue("ByPassAttributeCollection").ToUpper <> "TRUE" Then
             AddProductAttributeListToHashTable()
         End If
