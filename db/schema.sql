@@ -1957,7 +1957,7 @@ CREATE TABLE [dbo].[tblStrMasterProductShopData] (
     [shop_id] int NULL,
     [shop_balance] decimal(10,0) NULL,
     [order_quantity] decimal(10,0) NULL,
-    [str_productdata_id] int NULL,
+    [str_productdata_id] int NULL DEFAULT (IDENT_CURRENT('tblStrMasterProductData')),
     [rowguid] uniqueidentifier NOT NULL DEFAULT (newid())
 )
 GO
