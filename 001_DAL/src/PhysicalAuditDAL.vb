@@ -1312,7 +1312,7 @@ Public Class PhysicalAuditDAL
             Dim strtDate As Date
             Dim LastPhysicalCheck As Boolean
 
-            If varLastCheckDate Is Nothing Then
+            If varLastCheckDate Is Nothing OrElse IsDBNull(varLastCheckDate) Then
                 strtDate = Nothing
             Else
                 strtDate = varLastCheckDate

@@ -155,7 +155,7 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddLineItemListToHashTable()
-        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate)
+        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable)
     End Sub
 
     Public Sub AddCategoryListToHashTable()
