@@ -291,6 +291,28 @@ Partial Public Class frmSTRProcess
 
     End Sub
 
+    ''' <summary>
+    ''' Double-clicking the master STR number shows that master STR (its products, shop quantities
+    ''' and delivery media) in frmMasterSTRViewDetail.
+    ''' </summary>
+    Private Sub lblMasterSTRNo_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMasterSTRNo.DoubleClick
+        Try
+            If Val(lblMasterSTRNo.Text) <= 0 Then Exit Sub
+            Dim drMaster() As DataRow = New DAL.STRMasterViewDAL().GetAll().Select("[Master STR #] = " & CInt(Val(lblMasterSTRNo.Text)))
+            If drMaster.Length = 0 Then Exit Sub
+            Dim objfrmView As New frmMasterSTRViewDetail(CInt(Val(lblMasterSTRNo.Text)), IIf(drMaster(0)("Mode").ToString = "1", "Many to One", "One to Many"))
+            For Each objForm As Form In Application.OpenForms
+                If TypeOf objForm Is MDIParent1 Then
+                    CType(objForm, MDIParent1).ShowForm(objfrmView, True)
+                    Exit Sub
+                End If
+            Next
+            objfrmView.ShowDialog()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
     Private Sub grdAllRecords_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdAllRecords.DoubleClick
 
         Try
