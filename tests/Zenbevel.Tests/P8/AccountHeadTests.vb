@@ -1,0 +1,62 @@
+Imports DAL
+Imports Model
+
+' Account heads (frmDefAccountHeads, AccountHeadDAL): a head is saved and listed, names and codes
+' stay unique, a head with entries is kept, and the system heads the data layer looks up are there.
+Public Class AccountHeadTests
+
+    <Fact>
+    Public Sub HeadIsSavedAndListedWithItsType()
+        P8Data.LoadConfiguration()
+        Dim objHead As AccountHead = P8Data.HeadModel(P8Data.Unique("P8 head "), "Expense")
+        Assert.True(New AccountHeadDAL().IsValidateForSave(objHead))
+        Assert.True(New AccountHeadDAL().Add(objHead))
+
+        Dim drHead() As DataRow = New AccountHeadDAL().GetAll().Select("[Account ID] = " & objHead.AccountID)
+        Assert.Single(drHead)
+        Assert.Equal(objHead.AccountName, drHead(0)("Account Name"))
+        Assert.Equal("Expense", drHead(0)("Account Type"))
+    End Sub
+
+    <Fact>
+    Public Sub SecondHeadOfTheSameNameOrCodeIsRefused()
+        Dim objHead As AccountHead = P8Data.NewHead("Income", P8Data.NewShop())
+
+        Dim objSameName As AccountHead = P8Data.HeadModel(objHead.AccountName, "Income")
+        objSameName.AccountCode = P8Data.Unique("C")
+        Assert.Equal(Utility.Utility.gstrMsgDuplicateName, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameName)).Message)
+
+        Dim objSameCode As AccountHead = P8Data.HeadModel(P8Data.Unique("P8 head "), "Income")
+        objSameCode.AccountCode = objHead.AccountCode
+        Assert.Equal(Utility.Utility.gstrMsgDuplicateCode, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameCode)).Message)
+
+        ' Its own row is no duplicate of itself when it is updated.
+        Assert.True(New AccountHeadDAL().IsValidateForSave(objHead))
+    End Sub
+
+    <Fact>
+    Public Sub HeadWithEntriesIsKeptAndOneWithoutGoesWithItsShopLinks()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim objUsed As AccountHead = P8Data.NewHead("Expense", intShopID)
+        P8Data.AddEntry(intShopID, objUsed.AccountID, -40)
+        Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForDelete(objUsed))
+
+        Dim objUnused As AccountHead = P8Data.NewHead("Expense", intShopID)
+        objUnused.ShopID = -1
+        Assert.True(New AccountHeadDAL().IsValidateForDelete(objUnused))
+        Assert.True(New AccountHeadDAL().Deleted(objUnused))
+        Assert.Null(P8Data.Row("SELECT account_id FROM tblDefAccountHeads WHERE account_id = " & objUnused.AccountID))
+        Assert.Null(P8Data.Row("SELECT account_id FROM tblAccountShopBAB WHERE account_id = " & objUnused.AccountID))
+    End Sub
+
+    <Fact>
+    Public Sub SystemHeadsTheDataLayerLooksUpAreThere()
+        ' The goods receipt notes find their cash purchase head by code, the cash screens by name.
+        Dim dtHeads As DataTable = New AccountHeadDAL().GetAll()
+        Assert.Single(dtHeads.Select("[Account Code] = 'Vendor Purchase'"))
+        For Each strName As String In New String() {"Cash Sales", "Credit Card", "Head Office", "Bank Account", "Customer Claims"}
+            Assert.Single(dtHeads.Select("[Account Name] = '" & strName & "' AND [Read Only] = 'ReadOnly'"))
+        Next
+    End Sub
+
+End Class

@@ -1,0 +1,99 @@
+Imports System.Data.SqlClient
+Imports DAL
+Imports Model
+
+' What the P8 (shop accounts and cash) tests share: the settings the DAL reads, a shop of their own
+' (so the sums they check hold whatever other tests wrote), account heads defined as the account
+' heads screen defines them and linked to that shop, and entries as the shop accounting
+' transaction screen saves them.
+Friend NotInheritable Class P8Data
+
+    Friend Shared Sub LoadConfiguration()
+        Utility.Utility.gstrSystemLanguage = "ENGL_US"
+        Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
+    End Sub
+
+    Friend Shared Function Unique(ByVal strPrefix As String) As String
+        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    Friend Shared Function Row(ByVal strSql As String) As DataRow
+        Return New DALReports().ReturnDataRow(strSql, Nothing)
+    End Function
+
+    Friend Shared Function Rows(ByVal strSql As String) As DataTable
+        Return New DALReports().GetDataTable(strSql)
+    End Function
+
+    Friend Shared Function Scalar(ByVal strSql As String, ByVal ParamArray arrParams() As SqlParameter) As Object
+        Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSql, arrParams)
+    End Function
+
+    Friend Shared Function HeadID(ByVal strName As String) As Integer
+        Return CInt(Scalar("SELECT account_id FROM tblDefAccountHeads WHERE field_name = @Name", New SqlParameter("@Name", strName)))
+    End Function
+
+    ''' <summary>A shop of the test's own (ownership as given: 1 own shop, 2 franchise).</summary>
+    Friend Shared Function NewShop(Optional ByVal intOwnership As Integer = 1) As Integer
+        Return CInt(Scalar("INSERT INTO tblDefShops (shop_code, shop_name, shop_group_id, sort_order, ownership, shop_type, city_id, opening_date) " & _
+                           "VALUES (@Code, @Name, 2, 99, @Ownership, 1, 1, '2024-01-01') SELECT SCOPE_IDENTITY()", _
+                           New SqlParameter("@Code", Unique("P8")), New SqlParameter("@Name", Unique("P8 shop ")), New SqlParameter("@Ownership", intOwnership)))
+    End Function
+
+    Friend Shared Sub Link(ByVal intShopID As Integer, ByVal intAccountID As Integer)
+        Scalar("INSERT INTO tblAccountShopBAB (shop_id, account_id, budget) VALUES (@Shop, @Account, 0)", _
+               New SqlParameter("@Shop", intShopID), New SqlParameter("@Account", intAccountID))
+    End Sub
+
+    Friend Shared Sub Logged(ByVal objLog As ActivityLog, ByVal intShopID As Integer)
+        objLog.ShopID = intShopID
+        objLog.UserID = 1
+        objLog.ScreenTitle = "P8 tests"
+        objLog.LogGroup = "Shop Activities"
+    End Sub
+
+    ''' <summary>An account head as frmDefAccountHeads' FillModel builds it for a save.</summary>
+    Friend Shared Function HeadModel(ByVal strName As String, ByVal strType As String) As AccountHead
+        Dim objHead As New AccountHead
+        With objHead
+            .AccountName = strName
+            .AccountCode = strName
+            .AccountType = strType
+            .SortOrder = 50
+            .Comments = ""
+            .ShopID = -1
+        End With
+        Logged(objHead.ActivityLog, -1)
+        Return objHead
+    End Function
+
+    ''' <summary>A head of the test's own, saved and linked to the shop.</summary>
+    Friend Shared Function NewHead(ByVal strType As String, ByVal intShopID As Integer) As AccountHead
+        LoadConfiguration()
+        Dim objHead As AccountHead = HeadModel(Unique("P8 head "), strType)
+        Assert.True(New AccountHeadDAL().IsValidateForSave(objHead))
+        Assert.True(New AccountHeadDAL().Add(objHead))
+        Link(intShopID, objHead.AccountID)
+        Return objHead
+    End Function
+
+    ''' <summary>An entry as frmShopAccountingTransaction saves it (till POS1, now).</summary>
+    Friend Shared Function AddEntry(ByVal intShopID As Integer, ByVal intAccountID As Integer, ByVal dblAmount As Double, Optional ByVal dtWhen As Date = Nothing, Optional ByVal strComments As String = "") As ShopAccountTransaction
+        LoadConfiguration()
+        If dtWhen = Nothing Then dtWhen = Date.Now
+        Dim objEntry As New ShopAccountTransaction
+        With objEntry
+            .ShopID = intShopID
+            .AccountID = intAccountID
+            .Amount = dblAmount
+            .TransactionDate = dtWhen
+            .TransactionTime = dtWhen
+            .Comments = strComments
+            .PosCode = "POS1"
+        End With
+        Logged(objEntry.ActivityLog, intShopID)
+        Assert.True(New ShopAccountTransactionDAL().Add(objEntry))
+        Return objEntry
+    End Function
+
+End Class

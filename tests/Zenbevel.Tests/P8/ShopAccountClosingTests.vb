@@ -1,0 +1,67 @@
+Imports DAL
+Imports Model
+
+' Shop account closing (frmShopAccountClosing, ShopAccountClosingDAL): the balance a new closing
+' proposes, the closings listed newest first, and Delete taking back only the latest one.
+Public Class ShopAccountClosingTests
+
+    ''' <summary>A closing as frmShopAccountClosing's FillModel builds it.</summary>
+    Private Function Closing(ByVal intShopID As Integer, ByVal dtWhen As Date, ByVal dblBalance As Double, ByVal dblDifference As Double) As ShopOpeningBalance
+        Dim objClosing As New ShopOpeningBalance
+        With objClosing
+            .ShopID = intShopID
+            .Dated = dtWhen
+            .TransactionTime = dtWhen
+            .ClosingBalance = dblBalance
+            .CashDifference = dblDifference
+            .Comments = "P8 closing"
+            .FranchiseClosingPayableToHO = New ShopAccountClosingDAL().OpeningPayableToHO
+        End With
+        P8Data.Logged(objClosing.ActivityLog, intShopID)
+        Return objClosing
+    End Function
+
+    <Fact>
+    Public Sub NewClosingIsLastBalancePlusEntriesSinceLessCardTakings()
+        P8Data.LoadConfiguration()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim objIncome As AccountHead = P8Data.NewHead("Income", intShopID)
+        Assert.True(New ShopAccountClosingDAL().Add(Closing(intShopID, Date.Today.AddDays(-1).AddHours(18), 1000, -25)))
+        P8Data.AddEntry(intShopID, objIncome.AccountID, 500, Date.Now.AddMinutes(-3))
+        P8Data.AddEntry(intShopID, P8Data.HeadID("Head Office"), -200, Date.Now.AddMinutes(-2))
+        P8Data.AddEntry(intShopID, P8Data.HeadID("Credit Card"), 300, Date.Now.AddMinutes(-1))
+
+        Dim dtNow As Date = Date.Now
+        Dim objDAL As New ShopAccountClosingDAL
+        ' Yesterday's 1000 less its 25 short, plus 500 - 200 + 300 taken since, less the 300 on cards
+        ' (customer receipts of the window count as well).
+        Dim objBalance As ShopOpeningBalance = objDAL.GetShopClosingBalance(intShopID, dtNow)
+        Assert.True(objBalance.IsValidToCloseAccount)
+        Assert.Equal(975 + 600 + objDAL.GetCustomerBalance(intShopID, dtNow) - 300, objBalance.ClosingBalance, 2)
+
+        ' A closing dated later than now proposes nothing.
+        Assert.False(objDAL.GetShopClosingBalance(intShopID, Date.Now.AddDays(1)).IsValidToCloseAccount)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingsAreListedNewestFirstAndDeleteTakesBackTheLatest()
+        P8Data.LoadConfiguration()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim objDAL As New ShopAccountClosingDAL
+        Assert.True(objDAL.Add(Closing(intShopID, Date.Today.AddDays(-2).AddHours(18), 100, 0)))
+        Assert.True(objDAL.Add(Closing(intShopID, Date.Today.AddDays(-1).AddHours(18), 250, 0)))
+
+        Dim dtClosings As DataTable = objDAL.GetAll(intShopID.ToString)
+        Assert.Equal(2, dtClosings.Rows.Count)
+        Assert.Equal(250D, CDec(dtClosings.Rows(0)("Closing Balance")))
+
+        Dim objDelete As New ShopOpeningBalance
+        objDelete.ShopID = intShopID
+        P8Data.Logged(objDelete.ActivityLog, intShopID)
+        Assert.True(objDAL.Deleted(objDelete))
+        dtClosings = objDAL.GetAll(intShopID.ToString)
+        Assert.Equal(1, dtClosings.Rows.Count)
+        Assert.Equal(100D, CDec(dtClosings.Rows(0)("Closing Balance")))
+    End Sub
+
+End Class
