@@ -511,6 +511,12 @@ Public Class MDIParent1
             Me.Icon = Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Drawing.Bitmap).GetHicon)
         Catch ex As Exception
         End Try
+        Try
+            ' The lists the configuration screens read from the program's hash table.
+            AddConfigurationListsToHashTable()
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
         FillShops()
         LoadCustomToolbar()
         SetProductInformation()

@@ -38,9 +38,9 @@ Partial Public Class frmDefShop
             txtShopCode.Text = IIf(IsDBNull(GrdAllRecords.GetValue(2).ToString), "", GrdAllRecords.GetValue(2).ToString)
             txtAddress.Text = IIf(IsDBNull(GrdAllRecords.GetValue(3).ToString), "", GrdAllRecords.GetValue(3).ToString)
             ddlShopCity.Text = IIf(IsDBNull(GrdAllRecords.GetValue(4).ToString), gstrComboZeroIndexString, GrdAllRecords.GetValue(4).ToString)
-            ddlShopPriority.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(5).ToString), 0, GrdAllRecords.GetValue(5).ToString)
+            ddlShopPriority.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(5).ToString), 0, CInt(Val(GrdAllRecords.GetValue(5).ToString)))
             ddlShopGroup.Text = IIf(IsDBNull(GrdAllRecords.GetValue(6).ToString), gstrComboZeroIndexString, GrdAllRecords.GetValue(6).ToString)
-            ddlShopType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(7).ToString), 0, GrdAllRecords.GetValue(7).ToString)
+            ddlShopType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(7).ToString), 0, CInt(Val(GrdAllRecords.GetValue(7).ToString)))
             If IsDate(GrdAllRecords.GetValue(8).ToString) = False Then
                 dtpShopOpeningDate.Text = CBOCollectionDAL.GetServerDateTime().Date
                 dtpEmployeeStartDate.Checked = False
