@@ -430,7 +430,7 @@ GO
 -- Common settings row read at start (membership fees, label settings, replication status).
 INSERT INTO tblMushroomCommon (membership_fee, renewal_fee, membership_card_expiry, membership_duration, expiry_service,
     psr_expiry, shop_priority_validity, LM, TM, label_type, production_product_detail, STR_product_name_report, replication_status)
-    VALUES (0, 0, N'12', 12, N'0', N'0', N'0', 0, 0, 1, N'', N'', 0)
+    VALUES (0, 0, N'31/Dec/2030', 12, N'0', N'0', N'0', 0, 0, 1, N'', N'', 0)
 GO
 
 -- The forms list (tblSecurityForm): EnumProjectForms members with their enum values, then every form that
