@@ -377,7 +377,9 @@ Public Class STROneToOneDAL
         Next
         Return String.Join(",", parts)
     End Function
+    ''' <summary>The inventory level column, or the number itself ("Send All" passes 0: no level kept).</summary>
     Private Shared Function QuoteColumn(ByVal name As String) As String
+        If IsNumeric(name) Then Return CDbl(name).ToString(Globalization.CultureInfo.InvariantCulture)
         Return "[" & name.Replace("]", "]]") & "]"
     End Function
 #End Region
