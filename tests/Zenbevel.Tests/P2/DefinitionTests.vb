@@ -7,7 +7,7 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub LineItemIsSavedWithItsDefaultSizeAndColour()
-        Dim objLineItem As LineItem = NewLineItem()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
         Dim dtSizes As DataTable = New SizeDAL().GetAll()
         Dim dtColours As DataTable = New CombinationDAL().GetAll()
         ' frmDefProduct takes a product of a line item without size and colour to its READONLY
@@ -18,8 +18,8 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub CategoryIsSavedUnderItsLineItem()
-        Dim objLineItem As LineItem = NewLineItem()
-        Dim objCategory As Category = NewCategory(objLineItem.LineItemID, Unique("Cat "))
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objCategory As Category = NewCategory(objLineItem.LineItemID, P2Data.Unique("Cat "))
         Assert.True(New CategoryDAL().Add(objCategory))
         Dim drRows() As DataRow = New CategoryDAL().GetAll().Select("[Category ID] = " & objCategory.CategoryID)
         Assert.Single(drRows)
@@ -29,36 +29,36 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub CategoryNameIsUniqueWithinItsLineItemOnly()
-        Dim objLineItem As LineItem = NewLineItem()
-        Dim strName As String = Unique("Cat ")
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim strName As String = P2Data.Unique("Cat ")
         Assert.True(New CategoryDAL().Add(NewCategory(objLineItem.LineItemID, strName)))
         Assert.ThrowsAny(Of Exception)(Function() New CategoryDAL().IsValidateForSave(NewCategory(objLineItem.LineItemID, strName)))
-        Assert.True(New CategoryDAL().IsValidateForSave(NewCategory(NewLineItem().LineItemID, strName)))
+        Assert.True(New CategoryDAL().IsValidateForSave(NewCategory(P2Data.NewLineItem().LineItemID, strName)))
     End Sub
 
     <Fact>
     Public Sub CategoryWithSubCategoriesCannotBeDeleted()
-        Dim objCategory As Category = NewCategory(NewLineItem().LineItemID, Unique("Cat "))
+        Dim objCategory As Category = NewCategory(P2Data.NewLineItem().LineItemID, P2Data.Unique("Cat "))
         Assert.True(New CategoryDAL().Add(objCategory))
         Assert.True(New CategoryDAL().IsValidateForDelete(objCategory))
 
         Dim objSubCategory As New SubCategory
         With objSubCategory
             .Line_item_Id = objCategory.CategoryID
-            .Field_Name = Unique("Sub ")
-            .Field_Code = Unique("S")
+            .Field_Name = P2Data.Unique("Sub ")
+            .Field_Code = P2Data.Unique("S")
             .Comments = ""
         End With
-        Assert.True(New SubCategoryDAL().Add(Logged(objSubCategory, objSubCategory.ActivityLog)))
+        Assert.True(New SubCategoryDAL().Add(P2Data.Logged(objSubCategory, objSubCategory.ActivityLog)))
         Assert.ThrowsAny(Of Exception)(Function() New CategoryDAL().IsValidateForDelete(objCategory))
     End Sub
 
     <Fact>
     Public Sub LifeTypeCodeIsUnique()
-        LoadConfiguration()
-        Dim objLifeType As ProductVariable3 = NewLifeType(Unique("Life "), Unique("LT"))
+        P2Data.LoadConfiguration()
+        Dim objLifeType As ProductVariable3 = NewLifeType(P2Data.Unique("Life "), P2Data.Unique("LT"))
         Assert.True(New ProductVariable3DAL().Add(objLifeType))
-        Assert.ThrowsAny(Of Exception)(Function() New ProductVariable3DAL().IsValidateForSave(NewLifeType(Unique("Life "), objLifeType.Field_Code)))
+        Assert.ThrowsAny(Of Exception)(Function() New ProductVariable3DAL().IsValidateForSave(NewLifeType(P2Data.Unique("Life "), objLifeType.Field_Code)))
         Assert.Single(New ProductVariable3DAL().GetAll().Select("[ProductVariable3 ID] = " & objLifeType.Product_Life_Type_ID))
     End Sub
 
@@ -67,10 +67,10 @@ Public Class DefinitionTests
         With objCategory
             .LineItemID = intLineItemID
             .CategoryName = strName
-            .CategoryCode = Unique("C")
+            .CategoryCode = P2Data.Unique("C")
             .Comments = ""
         End With
-        Return Logged(objCategory, objCategory.ActivityLog)
+        Return P2Data.Logged(objCategory, objCategory.ActivityLog)
     End Function
 
     Private Function NewLifeType(ByVal strName As String, ByVal strCode As String) As ProductVariable3
@@ -80,7 +80,7 @@ Public Class DefinitionTests
             .Field_Code = strCode
             .Comments = ""
         End With
-        Return Logged(objLifeType, objLifeType.ActivityLog)
+        Return P2Data.Logged(objLifeType, objLifeType.ActivityLog)
     End Function
 
 End Class

@@ -7,15 +7,15 @@ Public Class DiscountTests
 
     <Fact>
     Public Sub DiscountIsSavedWithTheShopsTicked()
-        LoadConfiguration()
+        P2Data.LoadConfiguration()
         Dim dtShops As DataTable = New DiscountDAL().GetShopList()
         For Each drShop As DataRow In dtShops.Rows
             drShop(0) = (drShop Is dtShops.Rows(0))
         Next
         Dim objDiscount As New Discount
         With objDiscount
-            .DiscountName = Unique("Discount ")
-            .DiscountCode = Unique("D")
+            .DiscountName = P2Data.Unique("Discount ")
+            .DiscountCode = P2Data.Unique("D")
             .Discountstartdate = Date.Today
             .DiscountEndDate = Date.Today.AddDays(30)
             .DiscountStartTime = Date.Today
@@ -33,7 +33,7 @@ Public Class DiscountTests
             .SelectedDaysIDs = "Monday,Tuesday,Wednesday,Thursday,Friday,Saturday,Sunday"
             .DtShops = dtShops
         End With
-        Logged(objDiscount, objDiscount.ActivityLog)
+        P2Data.Logged(objDiscount, objDiscount.ActivityLog)
         Assert.True(New DiscountDAL().Add(objDiscount))
 
         Dim drRows() As DataRow = New DiscountDAL().GetAll().Select("[Discount Code] = '" & objDiscount.DiscountCode & "'")

@@ -4,17 +4,17 @@ Imports Model
 ' What the P2 tests share: the configuration list the DAL reads (the login loads it into the
 ' application's hash table) and a fresh line item, made as frmDefLineItem makes it, to define
 ' categories, templates and products under. Names carry a unique suffix so runs don't collide.
-Friend Module P2Data
+Friend NotInheritable Class P2Data
 
-    Friend Sub LoadConfiguration()
+    Friend Shared Sub LoadConfiguration()
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
     End Sub
 
-    Friend Function Unique(ByVal strPrefix As String) As String
+    Friend Shared Function Unique(ByVal strPrefix As String) As String
         Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
 
-    Friend Function Logged(Of T)(ByVal objModel As T, ByVal objLog As ActivityLog) As T
+    Friend Shared Function Logged(Of T)(ByVal objModel As T, ByVal objLog As ActivityLog) As T
         objLog.ShopID = -1
         objLog.ScreenTitle = "P2 tests"
         objLog.LogGroup = "Definition"
@@ -22,7 +22,7 @@ Friend Module P2Data
         Return objModel
     End Function
 
-    Friend Function NewLineItem() As LineItem
+    Friend Shared Function NewLineItem() As LineItem
         LoadConfiguration()
         Dim objLineItem As New LineItem
         With objLineItem
@@ -41,7 +41,7 @@ Friend Module P2Data
     ''' A product of a line item without sizes and colours, at its READONLY size and colour, with a
     ''' price: what frmDefProduct's FillModel("Product") hands to ProductDAL.Add.
     ''' </summary>
-    Friend Function NewProduct(ByVal objLineItem As LineItem, ByVal dblPrice As Double, Optional ByVal strNumber As String = "") As Product
+    Friend Shared Function NewProduct(ByVal objLineItem As LineItem, ByVal dblPrice As Double, Optional ByVal strNumber As String = "") As Product
         Dim objProduct As New Product
         With objProduct
             .LineItemID = objLineItem.LineItemID
@@ -72,4 +72,4 @@ Friend Module P2Data
         Return objProduct
     End Function
 
-End Module
+End Class

@@ -7,14 +7,14 @@ Public Class ProductChangeTests
 
     <Fact>
     Public Sub SingleProductNumberIsChanged()
-        Dim objProduct As Product = NewProduct(NewLineItem(), 20)
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 20)
         Dim objChange As New ChangeProductNo
         With objChange
             .ChangeType = "Single"
             .OldProductIdFrom = objProduct.ProductNumber
-            .NewProductIdFrom = Unique("N")
+            .NewProductIdFrom = P2Data.Unique("N")
         End With
-        Logged(objChange, objChange.ActivityLog)
+        P2Data.Logged(objChange, objChange.ActivityLog)
         Assert.True(New ChangePorductNoDal().IsValidateForSave(objChange))
         Assert.True(New ChangePorductNoDal().Update(objChange))
         Dim drProduct As DataRow = New DALReports().ReturnDataRow("SELECT Product_number, Product_code FROM tblDefProducts WHERE product_id = " & objProduct.ProductID)
@@ -24,23 +24,23 @@ Public Class ProductChangeTests
 
     <Fact>
     Public Sub NumberInUseOrMissingIsRefused()
-        Dim objLineItem As LineItem = NewLineItem()
-        Dim objFirst As Product = NewProduct(objLineItem, 20)
-        Dim objSecond As Product = NewProduct(objLineItem, 20)
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objFirst As Product = P2Data.NewProduct(objLineItem, 20)
+        Dim objSecond As Product = P2Data.NewProduct(objLineItem, 20)
         Dim objChange As New ChangeProductNo
         objChange.ChangeType = "Single"
         objChange.OldProductIdFrom = objFirst.ProductNumber
         objChange.NewProductIdFrom = objSecond.ProductNumber
         Assert.ThrowsAny(Of Exception)(Function() New ChangePorductNoDal().IsValidateForSave(objChange))
-        objChange.OldProductIdFrom = Unique("missing")
-        objChange.NewProductIdFrom = Unique("N")
+        objChange.OldProductIdFrom = P2Data.Unique("missing")
+        objChange.NewProductIdFrom = P2Data.Unique("N")
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New ChangePorductNoDal().IsValidateForSave(objChange))
         Assert.Equal("Source code does not exist", ex.Message)
     End Sub
 
     <Fact>
     Public Sub NewRetailPriceClosesTheCurrentOne()
-        Dim objProduct As Product = NewProduct(NewLineItem(), 100)
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 100)
         Dim drPrice As DataRow = New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)
         Dim objPrice As New SetProductRetailPrice
         With objPrice
@@ -50,7 +50,7 @@ Public Class ProductChangeTests
             .StartDate = Date.Today.AddDays(10)
             .ActivityLog = New ActivityLog
         End With
-        Logged(objPrice, objPrice.ActivityLog)
+        P2Data.Logged(objPrice, objPrice.ActivityLog)
         Assert.True(New SetProduceRetailPriceDAL().Add(New List(Of SetProductRetailPrice) From {objPrice}))
 
         Dim dtCurrent As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, False)

@@ -8,8 +8,8 @@ Public Class ProductTests
 
     <Fact>
     Public Sub ProductIsSavedWithItsItemAndPrice()
-        Dim objLineItem As LineItem = NewLineItem()
-        Dim objProduct As Product = NewProduct(objLineItem, 250)
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 250)
         Assert.Single(New ProductDAL().GetAll(CStr(objLineItem.LineItemID)).Select("product_id = " & objProduct.ProductID))
         Dim dtPrices As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, False)
         Assert.Equal(1, dtPrices.Rows.Count)
@@ -18,8 +18,8 @@ Public Class ProductTests
 
     <Fact>
     Public Sub DefaultValuesAreKeptOncePerLineItemAndReset()
-        Dim objLineItem As LineItem = NewLineItem()
-        Dim objProduct As Product = NewProduct(objLineItem, 100)
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
         objProduct.CategoryID = 5
         Assert.True(New ProductDAL().SaveProductDefaultValues(objProduct))
         objProduct.CategoryID = 7
@@ -36,29 +36,29 @@ Public Class ProductTests
 
     <Fact>
     Public Sub TemplateNumbersFollowTheProductsAlreadyDefined()
-        Dim objLineItem As LineItem = NewLineItem()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
         Dim objRandom As New Random()
         Dim strCode As String = "Q" & ChrW(65 + objRandom.Next(26)) & ChrW(65 + objRandom.Next(26))
         Dim objTemplate As New Template
         With objTemplate
             .Line_item_Id = objLineItem.LineItemID
-            .Field_Name = Unique("Template ")
+            .Field_Name = P2Data.Unique("Template ")
             .Field_Code = strCode
         End With
-        Assert.True(New TemplateDAL().Add(Logged(objTemplate, objTemplate.ActivityLog)))
+        Assert.True(New TemplateDAL().Add(P2Data.Logged(objTemplate, objTemplate.ActivityLog)))
         Assert.Equal(1, New ProductDAL().GetProductCodeTemplateCount(objLineItem.LineItemID))
         Assert.Equal(strCode, New ProductDAL().GetProductCodeTemplateCode(objLineItem.LineItemID))
 
         ' variable_length_code is on with a length of 6: the template code, zeros, the number.
         Assert.Equal(strCode & "001", New ProductDAL().GetNextProductNo(strCode))
-        NewProduct(objLineItem, 10, strCode & "001")
+        P2Data.NewProduct(objLineItem, 10, strCode & "001")
         Assert.Equal(strCode & "002", New ProductDAL().GetNextProductNo(strCode))
     End Sub
 
     <Fact>
     Public Sub ProductHelpListHasTheColumnsTheProductBoxReads()
-        LoadConfiguration()
-        Dim objProduct As Product = NewProduct(NewLineItem(), 40)
+        P2Data.LoadConfiguration()
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 40)
         Dim dtList As DataTable = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Date.Today, 0, "1")
         ' uiCtrlProductCode reads the chosen row by position: 0 line item, 1 item, 2 product,
         ' 6 code, 7 name, 13 price.
