@@ -96,4 +96,27 @@ Friend NotInheritable Class P8Data
         Return objEntry
     End Function
 
+    ''' <summary>An item to sell (its own line item, size, colour, product and price); returns the item's id and sets the line item's.</summary>
+    Friend Shared Function NewItem(ByRef intLineItemID As Integer) As Integer
+        intLineItemID = CInt(Scalar("INSERT INTO tblDefLineItems (product_code, sort_order, field_name, field_code, comments) VALUES ('P', 99, @Name, @Name, '') SELECT SCOPE_IDENTITY()", New SqlParameter("@Name", Unique("P8 line "))))
+        Dim intSize As Integer = CInt(Scalar("INSERT INTO tblDefSizes (field_code, field_name, sort_order, line_item_id) VALUES ('M', 'Medium', 1, " & intLineItemID & ") SELECT SCOPE_IDENTITY()"))
+        Dim intColour As Integer = CInt(Scalar("INSERT INTO tblDefCombinitions (field_code, field_name, sort_order, line_item_id) VALUES ('RD', 'Red', 1, " & intLineItemID & ") SELECT SCOPE_IDENTITY()"))
+        Dim intProduct As Integer = CInt(Scalar("INSERT INTO tblDefProducts (Product_number, item_name, line_item_id, status, sort_order) VALUES (@Code, 'P8 product', " & intLineItemID & ", 1, 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Code", Unique("P8"))))
+        Dim intItem As Integer = CInt(Scalar("INSERT INTO tblProductItem (Product_ID, Size_ID, Combinition_ID, Avg_Cost_Price) VALUES (" & intProduct & ", " & intSize & ", " & intColour & ", 50) SELECT SCOPE_IDENTITY()"))
+        Scalar("INSERT INTO tblDefProductPrice (product_item_id, product_price, start_date, Product_ID) VALUES (" & intItem & ", 100, '2024-01-01', " & intProduct & ")")
+        Return intItem
+    End Function
+
+    ''' <summary>A sale of the shop (the shop's next sale id) with one line; returns the sale id.</summary>
+    Friend Shared Function AddSale(ByVal intShopID As Integer, ByVal intItemID As Integer, ByVal dtWhen As Date, ByVal dblQty As Double, ByVal dblPrice As Double, Optional ByVal dblVat As Double = 0, Optional ByVal objCardID As Object = Nothing) As Integer
+        Dim intSaleID As Integer = CInt(Scalar("SELECT ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = " & intShopID))
+        Scalar("INSERT INTO tblSales (shop_id, sale_id, sale_date, pos_code, NT_amount, credit_card_id) VALUES (@Shop, @Sale, @When, 'POS1', @Amount, @Card)", _
+               New SqlParameter("@Shop", intShopID), New SqlParameter("@Sale", intSaleID), New SqlParameter("@When", dtWhen), _
+               New SqlParameter("@Amount", dblQty * dblPrice), New SqlParameter("@Card", If(objCardID, CObj(DBNull.Value))))
+        Scalar("INSERT INTO tblSalesLineItems (qty, shop_id, Product_Item_ID, sale_id, Unit_price, pro_vat, is_return_item) VALUES (@Qty, @Shop, @Item, @Sale, @Price, @Vat, @Return)", _
+               New SqlParameter("@Qty", dblQty), New SqlParameter("@Shop", intShopID), New SqlParameter("@Item", intItemID), New SqlParameter("@Sale", intSaleID), _
+               New SqlParameter("@Price", dblPrice), New SqlParameter("@Vat", dblVat), New SqlParameter("@Return", dblQty < 0))
+        Return intSaleID
+    End Function
+
 End Class

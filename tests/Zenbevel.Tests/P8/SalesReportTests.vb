@@ -1,0 +1,65 @@
+Imports DAL
+
+' The shop sales reports of the group, through the DAL calls their screens make: the shop sales tax
+' report (frmShopSalesTaxReport) by day and by invoice, the periodic sales report with sales tax
+' (frmPeriodicSalesReportWithTax) and the day summary (frmDaySummaryReport).
+Public Class SalesReportTests
+
+    ''' <summary>The criteria frmShopSalesTaxReport builds: the line item, the dates and the shop.</summary>
+    Private Function TaxCriteria(ByVal intLineItemID As Integer, ByVal intShopID As Integer) As String
+        Return "tblDefLineItems.line_item_id IN (" & intLineItemID & ")" & vbNewLine & _
+               " And  convert(datetime, convert(varchar, left(tblSales.sale_date ,11),102),102) <= '" & Date.Today.ToString("yyyy-MM-dd") & "' And  convert(datetime, convert(varchar, left(tblSales.sale_date ,11),102),102) >= '" & Date.Today.ToString("yyyy-MM-dd") & "'" & vbNewLine & _
+               " AND tblDefShops.shop_id in( " & intShopID & ")"
+    End Function
+
+    <Fact>
+    Public Sub SalesTaxReportTotalsSalesReturnsAndTaxByDayAndByInvoice()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100, 5)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100, 5)
+
+        Dim dtDays As DataTable = New ShopSalesTaxReportDAL().DisplayReport(TaxCriteria(intLineItem, intShopID), "Day-wise")
+        Assert.Equal(2, dtDays.Rows.Count)
+        Assert.Equal(300D, CDec(dtDays.Compute("SUM([Sales Amount])", "")))
+        Assert.Equal(100D, CDec(dtDays.Compute("SUM([Return Amount])", "")))
+        Assert.Equal(2D, CDec(dtDays.Compute("SUM([Total Qty])", "")))
+        Assert.Equal(10D, CDec(dtDays.Compute("SUM([Sale Tax])", "")))
+
+        Dim dtInvoices As DataTable = New ShopSalesTaxReportDAL().DisplayReport(TaxCriteria(intLineItem, intShopID), "Invoice-wise")
+        Assert.Equal(2, dtInvoices.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub PeriodicSalesReportListsEachSaleWithTheShopsTaxRates()
+        Dim intShopID As Integer = P8Data.NewShop()
+        P8Data.Scalar("UPDATE tblDefShops SET STPercentage = 16, ITPercentage = 1 WHERE shop_id = " & intShopID)
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 2, 250)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-3), 1, 250)
+
+        Dim dtReport As DataTable = New PeriodicSalesReportWithSalesTaxDAL().DisplayReport(intShopID.ToString, "tblDefLineItems.line_item_id IN (" & intLineItem & ")", Date.Today, Date.Today)
+        Assert.Equal(1, dtReport.Rows.Count)
+        Assert.Equal(500D, CDec(dtReport.Rows(0)("Net Sale Value")))
+        Assert.Equal(17D, CDec(dtReport.Rows(0)("Total Tax")))
+    End Sub
+
+    <Fact>
+    Public Sub DaySummaryListsTheItemsSoldInTheShop()
+        P8Data.LoadConfiguration()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        ' The summary lists the items the shop keeps in stock.
+        P8Data.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 6)")
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 4, 100)
+
+        Dim dtReport As DataTable = New DaySummaryReportDAL().DisplaySearch(intShopID, Date.Today, Date.Today.AddDays(1))
+        Dim drItem() As DataRow = dtReport.Select("Product_Item_ID = " & intItem)
+        Assert.Single(drItem)
+        Assert.Equal(4D, CDec(drItem(0)("SaleQty")))
+    End Sub
+
+End Class
