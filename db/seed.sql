@@ -376,7 +376,7 @@ SET IDENTITY_INSERT tblDefShopGroups ON
 GO
 INSERT INTO tblDefShopGroups (shop_group_id, field_name, field_code, sort_order, comments, readonly) VALUES
     (1, N'Warehouse', N'WH', 1, N'', N'ReadOnly'),
-    (2, N'Shop', N'SH', 2, N'', N'ReadOnly')
+    (2, N'Sales Shop', N'SH', 2, N'', N'ReadOnly')
 GO
 SET IDENTITY_INSERT tblDefShopGroups OFF
 GO
