@@ -211,7 +211,9 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddCustomerTypeListToHashTable()
-        SetList(New CustomerTypeDAL().GetAll(), EnumHashTableKeyConstants.GetCustomerTypeList)
+        Dim dtTypes As DataTable = New CustomerTypeDAL().GetAll()
+        SetList(dtTypes, EnumHashTableKeyConstants.GetCustomerTypeList)
+        AddCustomerTypeListsToHashTable(dtTypes)
     End Sub
 
     ''' <summary>
@@ -291,6 +293,7 @@ Public Module ModUtlGlobalFunctions
         AddProductListToHashTable()
         AddSKUListToHashTable()
         AddStockTransferListsToHashTable()
+        AddCustomerListsToHashTable()
         AddAccountHeadListToHashTable()
         If GetSystemConfigurationValue("ByPassAttributeCollection").ToUpper <> "TRUE" Then
             AddProductAttributeListToHashTable()
