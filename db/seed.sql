@@ -2144,6 +2144,7 @@ GO
 -- The messages GetMessageString looks up: tblLanguageBasedControls rows of type UIMessage for all forms
 -- (FormID 9999, EnumProjectForms.ForAllForms), the message id in ControlName, the English text in ENGL_US.
 INSERT INTO tblLanguageBasedControls (FormID, ControlType, ControlName, ENGL_US, Urdu_PK, Arabic_UAE) VALUES
+    (9999, N'DataDictionary', N'btnGridDelete', N'Delete', N'', N''),
     (9999, N'UIMessage', N'MsgDependentRecordExist', N'Dependent record exists, therefore the record can not be deleted.', N'', N''),
     (9999, N'UIMessage', N'MsgIncomeAcctAmtValidation', N'Please check: Income account amount.', N'', N''),
     (9999, N'UIMessage', N'MsgValidateReversal', N'Validate reversal.', N'', N''),

@@ -1087,7 +1087,7 @@ Public Class frmWarehouseTransfer
                 Exit Sub
             End If
             intPkId = IIf(IsDBNull(Me.grdAllRecord.GetValue(EnumGridAll.TransferID).ToString), 0, Convert.ToInt32(Me.grdAllRecord.GetValue(EnumGridAll.TransferID).ToString))
-            Me.dtpTransferDate.Text = IIf(IsDBNull(Me.grdAllRecord.GetValue(EnumGridAll.TransferDate).ToString), " ", Me.grdAllRecord.GetValue(EnumGridAll.TransferDate).ToString)
+            Me.dtpTransferDate.Value = CDate(IIf(IsDBNull(Me.grdAllRecord.GetValue(EnumGridAll.TransferDate).ToString), " ", Me.grdAllRecord.GetValue(EnumGridAll.TransferDate).ToString))
             Me.lblTransferNo.Text = IIf(IsDBNull(Me.grdAllRecord.GetValue(EnumGridAll.TransferNo).ToString), " ", Me.grdAllRecord.GetValue(EnumGridAll.TransferNo).ToString)
             Me.txtComments.Text = IIf(IsDBNull(Me.grdAllRecord.GetValue(EnumGridAll.Comments).ToString), "", Me.grdAllRecord.GetValue(EnumGridAll.Comments).ToString)
             strDeletedIds = String.Empty
