@@ -1,0 +1,70 @@
+Imports DAL
+Imports Model
+Imports System.Windows.Forms
+
+' The P8 screens whose rules live in the screen itself: the shop accounting transaction screen
+' (an expense is saved as money going out, an income entry may not be negative) and the account
+' heads screen (a head saved from the screen, the system heads read only).
+Public Class ScreenTests
+
+    <Fact>
+    Public Sub ExpenseIsSavedAsMoneyOutWhateverSignIsTyped()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim objExpense As AccountHead = P8Data.NewHead("Expense", intShopID)
+        P8Forms.SignIn(intShopID)
+        Using frm As New Zenbevel.frmShopAccountingTransaction
+            frm.Show()
+            P8Forms.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
+            P8Forms.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
+            P8Forms.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
+            frm.Save()
+        End Using
+        Assert.Empty(P8Forms.Messages)
+        Assert.Equal(-250D, CDec(P8Data.Row("SELECT amount FROM tblAccountTransactions WHERE shop_id = " & intShopID & " AND account_id = " & objExpense.AccountID)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub NegativeIncomeEntryIsRefused()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim objIncome As AccountHead = P8Data.NewHead("Income", intShopID)
+        P8Forms.SignIn(intShopID)
+        Using frm As New Zenbevel.frmShopAccountingTransaction
+            frm.Show()
+            P8Forms.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objIncome.AccountID
+            P8Forms.Ctl(Of TextBox)(frm, "txtAmount").Text = "-80"
+            frm.Save()
+        End Using
+        Assert.Equal(New String() {Utility.GetMessageString("MsgIncomeAcctAmtValidation")}, P8Forms.Messages.ToArray())
+        Assert.Null(P8Data.Row("SELECT amount FROM tblAccountTransactions WHERE shop_id = " & intShopID))
+    End Sub
+
+    <Fact>
+    Public Sub HeadSavedFromTheScreenAndSystemHeadsReadOnly()
+        Dim intShopID As Integer = P8Data.NewShop()
+        P8Forms.SignIn(intShopID)
+        Dim strName As String = P8Data.Unique("P8 screen head ")
+        Using frm As New Zenbevel.frmDefAccountHeads
+            frm.Show()
+            frm.ReSetControls()
+            P8Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            P8Forms.Ctl(Of TextBox)(frm, "txtCode").Text = strName
+            P8Forms.Ctl(Of ComboBox)(frm, "ddlAccountType").SelectedValue = "Income"
+            Assert.True(frm.Save())
+
+            ' The list is reloaded, in the screen and in the program's account heads list.
+            Dim drHead() As DataRow = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.AccountHeadsTable.ToString), DataTable).Select("[Account Name] = '" & strName & "'")
+            Assert.Single(drHead)
+            Assert.Equal("Income", drHead(0)("Account Type"))
+
+            Dim grd As Janus.Windows.GridEX.GridEX = P8Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            For intRow As Integer = 0 To grd.RowCount - 1
+                If grd.GetRow(intRow).Cells(1).Value.ToString = "Cash Sales" Then grd.Row = intRow
+            Next
+            Assert.Equal("Cash Sales", P8Forms.Ctl(Of TextBox)(frm, "txtName").Text)
+            Assert.False(P8Forms.Ctl(Of Button)(frm, "btnUpdate").Enabled)
+            Assert.False(P8Forms.Ctl(Of Button)(frm, "btnDelete").Enabled)
+        End Using
+        Assert.Empty(P8Forms.Messages)
+    End Sub
+
+End Class
