@@ -814,8 +814,8 @@ Public Class frmAdvanceOrdering
                 txtRefNo.Text = IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.RefNo).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.RefNo).ToString)
                 txtComments.Text = IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.Comments).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.Comments).ToString)
                 cboCustomer.Text = IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.MemberName).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.MemberName).ToString)
-                dtpOrderDate.Text = IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.orderDate).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.orderDate).ToString)
-                dtpDeliveryDate.Text = IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.DueDate).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.DueDate).ToString)
+                dtpOrderDate.Value = CDate(IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.orderDate).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.orderDate).ToString))
+                dtpDeliveryDate.Value = CDate(IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.DueDate).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.DueDate).ToString))
                 ' Any status other than "Open" ticks Close Order Status.
                 chkOrderStatus.Checked = IIf(grdAllRecord.GetValue(EnumGridAll.Status).ToString = "Open", False, True)
                 lblOrderNo.Text = IIf(IsDBNull((grdAllRecord.GetValue(EnumGridAll.OrderNo).ToString)), " ", grdAllRecord.GetValue(EnumGridAll.OrderNo).ToString)

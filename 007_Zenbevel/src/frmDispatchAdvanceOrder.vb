@@ -1502,7 +1502,7 @@ Public Class frmDispatchAdvanceOrder
             intPkId = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.DispatchID).ToString()), 0, Convert.ToInt32(grdAllRecord.GetValue(EnumGridAll.DispatchID).ToString()))
             txtRefNo.Text = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.RefNo).ToString()), " ", grdAllRecord.GetValue(EnumGridAll.RefNo).ToString())
             cboCustomer.Text = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.MemberName).ToString()), " ", grdAllRecord.GetValue(EnumGridAll.MemberName).ToString())
-            dtpDispatchDate.Text = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.DispatchDate).ToString()), " ", grdAllRecord.GetValue(EnumGridAll.DispatchDate).ToString())
+            dtpDispatchDate.Value = CDate(IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.DispatchDate).ToString()), " ", grdAllRecord.GetValue(EnumGridAll.DispatchDate).ToString()))
             chkDispatchAllOrder.Enabled = False
 
             cboOrder.Value = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.OrderNo).ToString()), gstrComboZeroIndexString, grdAllRecord.GetValue(EnumGridAll.OrderNo).ToString())
