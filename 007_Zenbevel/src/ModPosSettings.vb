@@ -1,14 +1,67 @@
 Imports Utility
+Imports Utility.Utility
 
 ''' <summary>
 ''' The point-of-sale settings and codes that the sale, non-payment till and alteration screens
-''' check: the till settings they read through gobjShopSettings, the user group types and the
-''' licensed product type they compare with, and the retail price methodology codes.
+''' check: the till settings they read through gobjShopSettings, the lists they read at sign-in, the
+''' user group types and the licensed product type they compare with, and the retail price
+''' methodology codes.
 ''' </summary>
 Public Module ModPosSettings
 
     ''' <summary>The sale settings of this installation, read from the configuration when asked.</summary>
     Public gobjShopSettings As New ShopSettings
+
+    ''' <summary>
+    ''' The lists the point of sale screens read back from the program's hash table, under the names
+    ''' they use: the shops of the signed-in user (ShopInfo, the POS cash flow and daily closing shop
+    ''' lists), the shop employees (EmpNames, the sale screen's sales persons), the customers with
+    ''' their type's discount (the sale and claims screens), the SKUs with their cost (the claims
+    ''' screen), the credit cards, the order statuses the alteration search offers and the customer
+    ''' discount of each customer type on each line item. Loaded at sign-in after the lists they are
+    ''' taken from.
+    ''' </summary>
+    Public Sub AddPointOfSaleListsToHashTable()
+        SetPosList(HashList(EnumHashTableKeyConstants.GetUserShopList), EnumHashTableKeyConstants.ShopInfo)
+        SetPosList(HashList(EnumHashTableKeyConstants.GetShopEmployeeList), EnumHashTableKeyConstants.EmpNames)
+        SetPosList(HashList(EnumHashTableKeyConstants.GetCustomerList), EnumHashTableKeyConstants.gDTCustomers, _
+            EnumHashTableKeyConstants.CBOCustomer, EnumHashTableKeyConstants.DiscountProfileDetails)
+        SetPosList(HashList(EnumHashTableKeyConstants.GetSKUList), EnumHashTableKeyConstants.CBOProductItem)
+        SetPosList(New DAL.CreditCardDAL().GetAll(), EnumHashTableKeyConstants.AllCreditCard, EnumHashTableKeyConstants.CREDITCARDCLEANHASHTABLE)
+
+        ' The alteration search: any status, or the open, closed and time barred orders.
+        Dim dtStatus As New DataTable
+        dtStatus.Columns.Add("Status ID", GetType(Integer))
+        dtStatus.Columns.Add("Status Name", GetType(String))
+        dtStatus.Rows.Add(0, "All")
+        dtStatus.Rows.Add(1, "Open")
+        dtStatus.Rows.Add(2, "Closed")
+        dtStatus.Rows.Add(3, "Time Barred")
+        SetPosList(dtStatus, EnumHashTableKeyConstants.STATUSFORALTERATIONHASHTABLE)
+
+        ' A customer type's discount applies to the lines of every line item.
+        Dim dtDiscount As New DataTable
+        dtDiscount.Columns.Add("Customer Type ID", GetType(Integer))
+        dtDiscount.Columns.Add("Line Item ID", GetType(Integer))
+        dtDiscount.Columns.Add("Discount Percentage", GetType(Double))
+        Dim dtLineItems As DataTable = New DAL.LineItemDAL().GetAll()
+        For Each drType As DataRow In New DAL.CustomerTypeDAL().GetAll().Rows
+            For Each drLineItem As DataRow In dtLineItems.Rows
+                dtDiscount.Rows.Add(drType("Customer Type ID"), drLineItem("Line Item ID"), Val("" & drType("Discount Percentage")))
+            Next
+        Next
+        SetPosList(dtDiscount, EnumHashTableKeyConstants.CustomerDiscountValue)
+    End Sub
+
+    Private Function HashList(ByVal Key As EnumHashTableKeyConstants) As DataTable
+        Return CType(gObjMyAppHashTable(Key.ToString), DataTable)
+    End Function
+
+    Private Sub SetPosList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
+        For Each Key As EnumHashTableKeyConstants In Keys
+            gObjMyAppHashTable(Key.ToString) = dtList
+        Next
+    End Sub
 
 End Module
 

@@ -295,6 +295,7 @@ Public Module ModUtlGlobalFunctions
         AddStockTransferListsToHashTable()
         AddCustomerListsToHashTable()
         AddAccountHeadListToHashTable()
+        AddPointOfSaleListsToHashTable()
         If GetSystemConfigurationValue("ByPassAttributeCollection").ToUpper <> "TRUE" Then
             AddProductAttributeListToHashTable()
         End If
