@@ -100,7 +100,7 @@ CREATE TABLE [dbo].[tblAccountShopBAB] (
     [account_shop_BAB_id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [shop_id] int NULL,
     [account_id] int NULL,
-    [Accumulative_balance] decimal(18,2) NULL,
+    [Accumulative_balance] decimal(18,2) NULL DEFAULT (0),
     [budget] decimal(18,2) NULL,
     [Comments] nvarchar(max) NULL,
     [Account_Balance] decimal(18,2) NULL
@@ -2849,20 +2849,24 @@ BEGIN
 END
 GO
 
--- Transactions dated after the server's today (sales, GRNs, STRs), for the check before closing.
+-- Transactions of a shop dated after the given day (sales, GRNs, STRs): the post dated entries
+-- screen (frmPostDatedEnteries) passes the shop and its from date; without them, every shop after
+-- the server's today.
 CREATE PROCEDURE dbo.spFutureDateTransactions
+    @ShopID int = NULL,
+    @FromDate datetime = NULL
 AS
 BEGIN
     SET NOCOUNT ON
     DECLARE @Today datetime
-    SET @Today = DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), GETDATE(), 120), 120))
-    SELECT 'Sale' AS [Transaction], shop_id AS [Shop ID], CONVERT(varchar(50), sale_id) AS [Reference], sale_date AS [Date] FROM tblSales WHERE sale_date >= @Today
+    SET @Today = DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), ISNULL(@FromDate, GETDATE()), 120), 120))
+    SELECT 'Sale' AS [Transaction], shop_id AS [Shop ID], CONVERT(varchar(50), sale_id) AS [Reference], sale_date AS [Date] FROM tblSales WHERE sale_date >= @Today AND (@ShopID IS NULL OR shop_id = @ShopID)
     UNION ALL
-    SELECT 'Purchase', shop_id, invoice_no, invoice_date FROM tblSupplierInvoice WHERE invoice_date >= @Today
+    SELECT 'Purchase', shop_id, invoice_no, invoice_date FROM tblSupplierInvoice WHERE invoice_date >= @Today AND (@ShopID IS NULL OR shop_id = @ShopID)
     UNION ALL
-    SELECT 'STR Dispatch', dispatch_shop_id, str_number, dispatch_date FROM tblStrs WHERE dispatch_date >= @Today
+    SELECT 'STR Dispatch', dispatch_shop_id, str_number, dispatch_date FROM tblStrs WHERE dispatch_date >= @Today AND (@ShopID IS NULL OR dispatch_shop_id = @ShopID)
     UNION ALL
-    SELECT 'STR Receive', receive_shop_id, str_number, receive_date FROM tblStrs WHERE receive_date >= @Today
+    SELECT 'STR Receive', receive_shop_id, str_number, receive_date FROM tblStrs WHERE receive_date >= @Today AND (@ShopID IS NULL OR receive_shop_id = @ShopID)
 END
 GO
 
