@@ -2,7 +2,8 @@ Imports DAL
 
 ' The shop sales reports of the group, through the DAL calls their screens make: the shop sales tax
 ' report (frmShopSalesTaxReport) by day and by invoice, the periodic sales report with sales tax
-' (frmPeriodicSalesReportWithTax) and the day summary (frmDaySummaryReport).
+' (frmPeriodicSalesReportWithTax), the day summary (frmDaySummaryReport) and the post dated entries
+' (frmPostDatedEnteries).
 Public Class SalesReportTests
 
     ''' <summary>The criteria frmShopSalesTaxReport builds: the line item, the dates and the shop.</summary>
@@ -60,6 +61,21 @@ Public Class SalesReportTests
         Dim drItem() As DataRow = dtReport.Select("Product_Item_ID = " & intItem)
         Assert.Single(drItem)
         Assert.Equal(4D, CDec(drItem(0)("SaleQty")))
+    End Sub
+
+    <Fact>
+    Public Sub PostDatedEntriesAreTheShopsTransactionsAfterTheDay()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 1, 100)
+        Dim intLater As Integer = P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(2).AddHours(10), 1, 100)
+
+        ' As the screen calls it: the shop and the from date.
+        Dim dtEntries As DataTable = P8Data.Rows("Exec spFutureDateTransactions " & intShopID & " , '" & Date.Today.ToString("yyyy-MM-dd hh:mm:ss tt") & "' ")
+        Assert.Equal(1, dtEntries.Rows.Count)
+        Assert.Equal("Sale", dtEntries.Rows(0)("Transaction"))
+        Assert.Equal(intLater.ToString, dtEntries.Rows(0)("Reference").ToString)
     End Sub
 
 End Class
