@@ -84,8 +84,25 @@ Public Class frmDashBoardConfiguration
 
     End Sub
 
+    ''' <summary>
+    ''' Saves every statistic's tick and sort order (FillModelLocal over the whole screen) and shows
+    ''' the stored values again.
+    ''' </summary>
     Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
-
+        Try
+            Dim objResult As DialogResult = DialogResult.Yes
+            If gblnShowSaveConfirmationMessages Then objResult = ShowConfirmationMessage(GetMessageString("gstrMsgUpdate"), MessageBoxDefaultButton.Button1)
+            If objResult <> DialogResult.Yes Then Return False
+            objModelArray.Clear()
+            FillModelLocal(Me)
+            If New DAL.DashboardConfigurationDAL().Update(mobjSysConfg) Then
+                If gblnShowAfterUpdateMessages Then ShowInformationMessage(GetMessageString("gstrMsgAfterUpdate"))
+                DisplayRecord()
+                Return True
+            End If
+        Catch ex As Exception
+            Throw ex
+        End Try
     End Function
 
     ''' <summary>
@@ -311,8 +328,9 @@ Public Class frmDashBoardConfiguration
             mobjSysConfg = Nothing
         End Try
     End Sub
+    ''' <summary>The stored dashboard settings: Key, Value (ticked) and SortOrder.</summary>
     Public Shared Function GetDashboardConfiguration() As DataView
-
+        Return New DAL.DashboardConfigurationDAL().GetAll().DefaultView
     End Function
 
     ''' <summary>

@@ -380,7 +380,8 @@ Public Class frmShopDeviceConfig
             ' Binding cboPOS raises SelectedIndexChanged, which loads the saved devices through
             ' GetAllRecords.
             FillCombos()
-            cboPOS.SelectedItem = gObjUserInfo.POSCode
+            ' Only an item of the list is selected (a value that is not one leaves the selection as it is).
+            If cboPOS.Items.Contains(gObjUserInfo.POSCode) Then cboPOS.SelectedItem = gObjUserInfo.POSCode
             ApplySecurity(EnumDataMode.Edit)
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
