@@ -6,7 +6,7 @@ Public Class CustomerPaymentDAL
 
     Public Function IsValidateForSave(ByVal ObjMODALCustomerPayment As Model.CustomerPayment) As Boolean
         Dim strSql As String
-        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustomerPayment.ToString
+        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustPayment.ToString
         Try
 
             strSql = "SELECT closing_date as LastClosing From tblMemberClosing Where (member_id =  " & ObjMODALCustomerPayment.Customer.MemberID & ")"
@@ -281,7 +281,7 @@ Public Class CustomerPaymentDAL
         Dim objcnnection As New SqlConnection(SQLHelper.CON_STR)
         Dim dtTrans As Date
         Dim dtTransactionTime As DateTime
-        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustomerPayment.ToString
+        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustPayment.ToString
 
         objcnnection.Open()
         Dim objTrans As SqlClient.SqlTransaction
@@ -382,7 +382,7 @@ Public Class CustomerPaymentDAL
     End Function
     Public Function GetAll(ByVal CustomerId As Integer, Optional ByVal ShopId As Integer = 0) As DataTable
         Dim objCustomerpayment As SqlDataAdapter
-        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustomerPayment.ToString
+        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustPayment.ToString
         Try
             Dim strsql As String = ""
             strsql = "SELECT     dbo.tblMemberReceipts.member_receipt_id AS [Customer Payment ID], dbo.tblMemberReceipts.receipt_no AS [Customer Payment No], " & _
@@ -658,8 +658,8 @@ Public Class CustomerPaymentDAL
         Dim ServerDate As Date
         Dim dblClosingBalance As Double
         Dim dblClosingAmount As Double
-        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustomerPayment.ToString
-        Dim strReceiptType As String = Utility.Utility.EnumTransactionType.CustomerReceipt.ToString
+        Dim strPaymentType As String = Utility.Utility.EnumTransactionType.CustPayment.ToString
+        Dim strReceiptType As String = Utility.Utility.EnumTransactionType.CustReceipt.ToString
         Try
 
             Dim strSQL As String

@@ -5,7 +5,7 @@ Public Class CustomerReceiptDAL
 
 #Region "IsValidateForSave"
     Public Function IsValidateForSave(ByVal ObjMODALCustomerReceipt As CustomerReceipt, ByVal ShopID As Double) As Boolean
-        Dim StrTransactionReceipt As String = Utility.EnumTransactionType.Customer.ToString
+        Dim StrTransactionReceipt As String = Utility.EnumTransactionType.CustReceipt.ToString
         Dim sql As String
         Try
             sql = "SELECT closing_date as LastClosing From tblMemberClosing Where (member_id =  " & ObjMODALCustomerReceipt.Customer.memberId & ")"
@@ -45,7 +45,7 @@ Public Class CustomerReceiptDAL
 
 #Region "IsValidateForUpdateDelete"
     Public Function IsValidateForUpdateDelete(ByVal ObjMODALCustomerReceipt As CustomerReceipt, ByVal dtTrans As Date, ByVal ShopID As Double) As Boolean
-        Dim StrTransactionReceipt As String = Utility.EnumTransactionType.Customer.ToString
+        Dim StrTransactionReceipt As String = Utility.EnumTransactionType.CustReceipt.ToString
         Dim sql As String
         Try
             'Check for Same Receipt NO  against Customer
@@ -259,7 +259,7 @@ Public Class CustomerReceiptDAL
 #Region "Function Add"
     Public Function Add(ByVal objCustomerReceipt As CustomerReceipt) As Boolean
         Dim con As New SqlClient.SqlConnection(SQLHelper.CON_STR)
-        Dim TransactionReceipt As String = Utility.EnumTransactionType.Customer.ToString
+        Dim TransactionReceipt As String = Utility.EnumTransactionType.CustReceipt.ToString
         con.Open()
         Dim myTrans As SqlClient.SqlTransaction
         myTrans = con.BeginTransaction()
@@ -338,7 +338,7 @@ Public Class CustomerReceiptDAL
 #Region "function GetAll() "
     Public Function GetAll(ByVal CustomerId As Integer, Optional ByVal ShopId As Integer = 0) As DataTable
         Dim da As SqlDataAdapter
-        Dim TransactionReceipt As String = Utility.EnumTransactionType.Customer.ToString
+        Dim TransactionReceipt As String = Utility.EnumTransactionType.CustReceipt.ToString
         Try
             Dim sql As String
 
@@ -591,8 +591,8 @@ Public Class CustomerReceiptDAL
         Dim totalSales As Double
         Dim totalReceipts As Double
         Dim totalPayments As Double
-        Dim TransactionReceipt As String = Utility.EnumTransactionType.Customer.ToString
-        Dim TransactionPayment As String = Utility.EnumTransactionType.CustomerPayment.ToString
+        Dim TransactionReceipt As String = Utility.EnumTransactionType.CustReceipt.ToString
+        Dim TransactionPayment As String = Utility.EnumTransactionType.CustPayment.ToString
         totalReceipts = 0
         totalPayments = 0
         Try
@@ -660,7 +660,7 @@ Public Class CustomerReceiptDAL
 
     Public Function GetAllCustomer(ByVal dptFromDate As Date, ByVal dptToDate As Date, ByVal CustomerId As Integer, ByVal ShopId As String) As DataTable
         Dim da As SqlDataAdapter
-        Dim TransactionReceipt As String = Utility.EnumTransactionType.Customer.ToString
+        Dim TransactionReceipt As String = Utility.EnumTransactionType.CustReceipt.ToString
         Try
             Dim sql As String
             If CustomerId > 0 Then

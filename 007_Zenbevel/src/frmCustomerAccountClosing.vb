@@ -580,12 +580,12 @@ Public Class frmCustomerAccountClosing
                 lstrSQL = " SELECT SUM(NT_amount) AS totalSales," & _
                                       " (SELECT     SUM(amount) AS total_receipts" & _
                                       " From tblMemberReceipts" & _
-                                      " WHERE (transaction_type = '" & EnumTransactionType.Receipt.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
+                                      " WHERE (transaction_type = '" & EnumTransactionType.CustReceipt.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
                                       " (convert(Datetime,Replace(CONVERT(varchar(11), transaction_date, 106),' ','-')) BETWEEN '" & Format(vLastClosing.AddDays(1), "dd-MMM-yyyy") & "' AND  '" & Format(ClosingDate, "dd-MMM-yyyy") & "'))  " & _
                                       " AS total_receipts," & _
                                       " (SELECT     SUM(amount) AS total_payments" & _
                                       " From tblMemberReceipts" & _
-                                      " WHERE  (transaction_type = '" & EnumTransactionType.Issue.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
+                                      " WHERE  (transaction_type = '" & EnumTransactionType.CustPayment.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
                                       " (convert(Datetime,Replace(CONVERT(varchar(11), transaction_date, 106),' ','-')) BETWEEN '" & Format(vLastClosing.AddDays(1), "dd-MMM-yyyy") & "' AND  '" & Format(ClosingDate, "dd-MMM-yyyy") & "'))  " & _
                                       " AS total_payments" & _
                                       " From tblSales" & _
@@ -625,12 +625,12 @@ Public Class frmCustomerAccountClosing
                 lstrSQL = " SELECT SUM(NT_amount) AS totalSales," & _
                                      " (SELECT     SUM(amount) AS total_receipts" & _
                                      " From tblMemberReceipts" & _
-                                     " WHERE (transaction_type = '" & EnumTransactionType.Receipt.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
+                                     " WHERE (transaction_type = '" & EnumTransactionType.CustReceipt.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
                                      " (convert(Datetime,Replace(CONVERT(varchar(11), transaction_date, 106),' ','-')) BETWEEN '" & Format(vLastClosing.AddDays(1), "dd-MMM-yyyy") & "' AND  '" & Format(ClosingDate, "dd-MMM-yyyy") & "'))  " & _
                                      " AS total_receipts," & _
                                      " (SELECT     SUM(amount) AS total_payments" & _
                                      " From tblMemberReceipts" & _
-                                     " WHERE  (transaction_type = '" & EnumTransactionType.Issue.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
+                                     " WHERE  (transaction_type = '" & EnumTransactionType.CustPayment.ToString() & "') AND (member_id = " & cmbMember.SelectedValue & ") and (shop_id = " & gObjUserInfo.ShopInfo.ShopID & ") AND " & _
                                      " (convert(Datetime,Replace(CONVERT(varchar(11), transaction_date, 106),' ','-')) BETWEEN '" & Format(vLastClosing.AddDays(1), "dd-MMM-yyyy") & "' AND  '" & Format(ClosingDate, "dd-MMM-yyyy") & "'))  " & _
                                      " AS total_payments" & _
                                      " From tblSales" & _
