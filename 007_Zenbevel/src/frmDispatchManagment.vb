@@ -199,8 +199,8 @@ Public Class frmDispatchManagment
                 .BatchNO = CInt(txtBatchNO.Text)
                 .GatePassNO = txtGatePassNO.Text
                 .Quantity = CInt(txtQuantity.Text)
-                ' CDate parses the dd/MM/yyyy picker text using the current culture's date order.
-                .DispatchDate = CDate(DateTimePicker1.Text)
+                ' The picker's day (its dd/MM/yyyy text read back whatever the culture's date order).
+                .DispatchDate = DateTimePicker1.Value.Date
                 .TransType = CInt(ddlTransType.SelectedValue)
                 .Remarks = txtRemarks.Text
             End With
