@@ -1,0 +1,76 @@
+Imports DAL
+Imports Model
+Imports System.Windows.Forms
+
+' P2 screens driven as a user would: a category saved from the category screen, and the product
+' pick list of the product code box choosing a product.
+Public Class P2ScreenTests
+
+    <Fact>
+    Public Sub CategoryIsSavedFromItsScreen()
+        P2Forms.SignIn()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
+        Dim strName As String = P2Data.Unique("Cat ")
+        Using frm As New Zenbevel.frmDefCategory
+            frm.Show()
+            P2Forms.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
+            P2Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            P2Forms.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
+            Assert.True(frm.Save())
+            Assert.Equal(1, P2Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+        End Using
+        Assert.Empty(P2Forms.Messages)
+        Assert.Single(New CategoryDAL().GetAll().Select("[Category Name] = '" & strName & "' AND [Line Item ID] = " & objLineItem.LineItemID))
+    End Sub
+
+    <Fact>
+    Public Sub CategoryNameTakenInTheLineItemIsRefused()
+        P2Forms.SignIn()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
+        Dim strName As String = P2Data.Unique("Cat ")
+        Using frm As New Zenbevel.frmDefCategory
+            frm.Show()
+            P2Forms.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
+            For intTry As Integer = 1 To 2
+                P2Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
+                P2Forms.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
+                frm.Save()
+            Next
+        End Using
+        Assert.Equal(New String() {Utility.Utility.gstrMsgDuplicateName}, P2Forms.Messages.ToArray())
+        Assert.Single(New CategoryDAL().GetAll().Select("[Category Name] = '" & strName & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub ProductPickListChoosesTheTypedProduct()
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 45)
+        P2Forms.SignIn()
+        Dim rowChosen As Janus.Windows.GridEX.GridEXRow = Nothing
+        Using frm As New Zenbevel.frmProductCodeHelp
+            frm.ProductHelpKey = Keys.F1
+            frm.WhichKeyPressed = Keys.F1
+            AddHandler frm.ProductSelected, Sub(sender As Object, e As EventArgs)
+                                                 rowChosen = CType(frm.Tag, Janus.Windows.GridEX.GridEXRow)
+                                                 frm.Close()
+                                             End Sub
+            frm.Show()
+            P2Forms.Ctl(Of TextBox)(frm, "txtProductName").Text = objProduct.ItemName
+            Dim grd As Janus.Windows.GridEX.GridEX = P2Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
+            Assert.Equal(1, grd.RowCount)
+            grd.Row = 0
+            SendKeyDown(P2Forms.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
+        End Using
+        Assert.NotNull(rowChosen)
+        Assert.Equal(objProduct.ProductID, CInt(rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductID).Value))
+        Assert.Equal(objProduct.ItemName, rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductName).Text)
+    End Sub
+
+    ' Raises KeyDown on a text box as a key press would.
+    Private Shared Sub SendKeyDown(ByVal txt As TextBox, ByVal key As Keys)
+        Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        mi.Invoke(txt, New Object() {New KeyEventArgs(key)})
+    End Sub
+
+End Class
