@@ -4,7 +4,8 @@ Imports System.Windows.Forms
 
 ' The P8 screens whose rules live in the screen itself: the shop accounting transaction screen
 ' (an expense is saved as money going out, an income entry may not be negative) and the account
-' heads screen (a head saved from the screen, the system heads read only).
+' heads screen (a head saved from the screen, the system heads read only) and the account ledger
+' (opening balance, the entries of the range and the closing balance).
 Public Class ScreenTests
 
     <Fact>
@@ -65,6 +66,27 @@ Public Class ScreenTests
             Assert.False(P8Forms.Ctl(Of Button)(frm, "btnDelete").Enabled)
         End Using
         Assert.Empty(P8Forms.Messages)
+    End Sub
+
+    <Fact(Skip:="SQL Server stand-in: ORDER BY transaction_date after a UNION whose first select names it AS Dated fails; SQL Server orders by that item")>
+    Public Sub LedgerShowsOpeningEntriesOfTheRangeAndClosing()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim objHead As AccountHead = P8Data.NewHead("Income", intShopID)
+        P8Data.AddEntry(intShopID, objHead.AccountID, 1000, Date.Today.AddDays(-10))
+        P8Data.AddEntry(intShopID, objHead.AccountID, 500, Date.Today.AddHours(9))
+        P8Data.AddEntry(intShopID, objHead.AccountID, -200, Date.Today.AddHours(10))
+        P8Forms.SignIn(intShopID)
+        Using frm As New Zenbevel.frmAccountLedger
+            frm.Show()
+            P8Forms.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
+            P8Forms.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            P8Forms.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            P8Forms.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
+            Assert.Empty(P8Forms.Messages)
+            Assert.Equal("1000", P8Forms.Ctl(Of TextBox)(frm, "txtOpening").Text)
+            Assert.Equal(2, P8Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+            Assert.Equal("1300", P8Forms.Ctl(Of TextBox)(frm, "txtClosing").Text)
+        End Using
     End Sub
 
 End Class
