@@ -472,7 +472,7 @@ Public Class frmDispatchManagment
                 txtBatchNO.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.BatchNO).ToString()), 0, Convert.ToInt32(grdAllRecords.GetValue(EnumGridDispatchManagement.BatchNO).ToString()))
                 txtGatePassNO.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.GatePassNO).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.GatePassNO).ToString())
                 txtQuantity.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.Quantity).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.Quantity).ToString())
-                DateTimePicker1.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.DisDate).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.DisDate).ToString())
+                DateTimePicker1.Value = CDate(IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.DisDate).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.DisDate).ToString()))
                 ddlTransType.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.TransType).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.TransType).ToString())
                 txtRemarks.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.Remarks).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.Remarks).ToString())
 

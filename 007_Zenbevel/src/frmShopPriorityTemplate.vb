@@ -238,7 +238,7 @@ Public Class frmShopPriorityTemplate
             lstPriorities = New List(Of ShopPriorityTemplate)
             Dim intCounter As Integer
 
-            For intCounter = 1 To grdAllRecords.RecordCount
+            For intCounter = 0 To grdAllRecords.RecordCount - 1
 
                 mobjModel = New ShopPriorityTemplate
                 With mobjModel
