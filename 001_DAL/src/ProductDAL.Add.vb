@@ -12,13 +12,13 @@ Partial Public Class ProductDAL
         conn.Open()
         Dim mySQLTrans As SqlTransaction = conn.BeginTransaction
         Try
-            Dim strColumns As String = "Product_number, line_item_id, item_name, sort_order, category_id, Gender, Average_cost, product_life_type, " & _
+            Dim strColumns As String = "Product_number, Product_code, line_item_id, item_name, sort_order, category_id, Gender, Average_cost, product_life_type, " & _
                 "calendar_season_id, Technical_details, supplier_id, Basic_designed, Value_addition_by_ID, Product_group_id, Acquire_type, " & _
                 "Manufacture_type, Purchase_type, Packaging_code_id, Age_groups_id, status, IsDefault, mem_discount_criteria, custom_discount, " & _
                 "number_of_pieces, Creation_Date, Product_Thumbnail, Product_Pic, subcategory_id, Cost_Type, IsUserDefine, Other_Code, " & _
                 "Pur_Con_Unit, Pur_Con_factor, Tax_At_Retail_Price, Sale_Tax, Barcode_Print, vat, vat_type"
             Dim arrValues() As Object = { _
-                objProduct.ProductNumber, objProduct.LineItemID, objProduct.ItemName, objProduct.SortOrder, ZeroAsNull(objProduct.CategoryID), _
+                objProduct.ProductNumber, objProduct.ProductCode, objProduct.LineItemID, objProduct.ItemName, objProduct.SortOrder, ZeroAsNull(objProduct.CategoryID), _
                 objProduct.Gender, objProduct.AverageCost, objProduct.ProductLifeType, ZeroAsNull(objProduct.CalendarSeasonID), _
                 objProduct.TechnicalDetails, ZeroAsNull(objProduct.SupplierID), objProduct.BasicDesigned, ZeroAsNull(objProduct.ValueAdditionByID), _
                 ZeroAsNull(objProduct.ProductGroupID), ZeroAsNull(objProduct.AcquireType), ZeroAsNull(objProduct.ManufactureType), _

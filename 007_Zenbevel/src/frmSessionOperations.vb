@@ -240,6 +240,14 @@ Public Class frmSessionOperations
     End Sub
 
     ''' <summary>
+    ''' The dialog stays on the tab its caller opened it on: each button of the sessions bar reads
+    ''' back only what its own tab does.
+    ''' </summary>
+    Private Sub tabSessions_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles tabSessions.Selecting
+        If e.TabPageIndex <> menmSelectedTab Then e.Cancel = True
+    End Sub
+
+    ''' <summary>
     ''' Opens the current session in frmPhysicalAuditSession with its saved rows. A merged session
     ''' opens read-only there.
     ''' </summary>
