@@ -2338,7 +2338,9 @@ CREATE TABLE [dbo].[tblTempSalesTrendAnalysis] (
 GO
 
 CREATE TABLE [dbo].[tblTempSelection] (
-    [SelectedNo] int NULL
+    [SelectedNo] nvarchar(100) NULL,
+    [SelectedID] bigint NULL,
+    [shop_id] int NULL
 )
 GO
 
