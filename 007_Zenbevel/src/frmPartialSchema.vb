@@ -16,7 +16,7 @@ Partial Public Class frmPartialSchema
             lstShops.ConfigureControl()
             lstShops.Visible = True
             'GL option is only available when integrated with GL
-            If Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("integrated_with_gl"), "ENCRYPTION_KEY") <> "1" Then
+            If Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("integrated_with_gl"), Utility.Utility.SymmetricEncryption.mconEncryptionKey) <> "1" Then
                 ' Any value other than "1" turns the GL option off. Unchecking raises
                 ' CheckedChanged only if the box was checked, and that handler then disables
                 ' grpGL.

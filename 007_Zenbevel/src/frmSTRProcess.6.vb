@@ -85,7 +85,7 @@ Partial Public Class frmSTRProcess
                 ' CDbl throws on a non-numeric decrypted Version value, and the Catch rethrows it.
                 ' When this condition holds on receipt, the dispatch and receive totals must match
                 ' exactly.
-                If CDbl(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "<ENCRYPTION_KEY>")) = 2.0 Or GetSystemConfigurationValue("Block_Adjustment") = "True" Then
+                If CDbl(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), SymmetricEncryption.mconEncryptionKey)) = 2.0 Or GetSystemConfigurationValue("Block_Adjustment") = "True" Then
                     If grdDispatchReceipt.GetTotalRow.Cells(9).Value <> grdDispatchReceipt.GetTotalRow.Cells(7).Value Then
                         ShowErrorMessage("Dispatch and Receive quantity must be equal")
                         ' Exit Function returns the Boolean default, False, so the save is refused
@@ -219,7 +219,7 @@ Partial Public Class frmSTRProcess
                                 ' In this configuration the receipt copies the dispatched
                                 ' quantities and locks editing, which meets the equal-quantity
                                 ' rule that IsValidate enforces on receipt.
-                                If (SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "<ENCRYPTION_KEY>") = "2") Or GetSystemConfigurationValue("Block_Adjustment") = "True" Then
+                                If (SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), SymmetricEncryption.mconEncryptionKey) = "2") Or GetSystemConfigurationValue("Block_Adjustment") = "True" Then
                                     Call btnReceivedCopy_Click(Nothing, Nothing)
                                     grdDispatchReceipt.AllowEdit = InheritableBoolean.False
                                     txtReceiveProducts.Enabled = False
