@@ -215,7 +215,8 @@ Public Class PhysicalAuditReversalDAL
                    " WHERE  status = @status AND shop_id = " & intShopId
             Dim arrParams() As SqlParameter = {New SqlParameter("@status", If(strStatus, ""))}
             Dim dtCheckDate As Date
-            dtCheckDate = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, arrParams)
+            Dim objCheckDate As Object = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, arrParams)
+            If Not IsDBNull(objCheckDate) Then dtCheckDate = objCheckDate
             ' Nothing for a Date is its default value, which callers test for to mean no audit
             ' found.
             If dtCheckDate <> Nothing Then
