@@ -233,7 +233,15 @@ namespace Janus.Windows.GridEX
         /// from its relations).</summary>
         public void RetrieveStructure()
         {
+            RetrieveStructure(true);
+        }
+
+        /// <summary>As RetrieveStructure(); with false only the root table's columns are built (no
+        /// child tables from the relations).</summary>
+        public void RetrieveStructure(bool retrieveAllTables)
+        {
             var t = BuildFromData();
+            if (!retrieveAllTables) t.ChildTables.Clear();
             ApplyDesignLayout(t);
             SetRoot(t, false);
         }
