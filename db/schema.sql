@@ -2568,6 +2568,34 @@ BEGIN
 END
 GO
 
+-- The pieces of a delimited string as rows (items), empty pieces left out: the customer types' line
+-- item discounts are kept in their comments as "lineItemId,discount|lineItemId,discount".
+CREATE FUNCTION dbo.Split2 (@String nvarchar(max), @Delimiter nvarchar(10))
+RETURNS @Items TABLE (items nvarchar(max))
+AS
+BEGIN
+    DECLARE @Index int
+    DECLARE @Item nvarchar(max)
+    SET @String = ISNULL(@String, '')
+    WHILE LEN(@String) > 0
+    BEGIN
+        SET @Index = CHARINDEX(@Delimiter, @String)
+        IF @Index = 0
+        BEGIN
+            SET @Item = @String
+            SET @String = ''
+        END
+        ELSE
+        BEGIN
+            SET @Item = LEFT(@String, @Index - 1)
+            SET @String = SUBSTRING(@String, @Index + LEN(@Delimiter), LEN(@String))
+        END
+        IF LEN(@Item) > 0 INSERT INTO @Items (items) VALUES (@Item)
+    END
+    RETURN
+END
+GO
+
 -- Same lookup for the language translator's scripts; NULL when the form is unknown (the callers
 -- ISNULL it to 9999, the id for all forms).
 CREATE FUNCTION dbo.GetFormID_LangScript (@FormName nvarchar(250))

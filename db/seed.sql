@@ -388,6 +388,16 @@ GO
 SET IDENTITY_INSERT tblDefCities OFF
 GO
 
+-- The membership groups the customer reports join (tblDefMembershipGroups.group_id), the same as the
+-- groups the customer screens list from cboTableCollection (tblDefMamberShipGroups).
+SET IDENTITY_INSERT tblDefMembershipGroups ON
+GO
+INSERT INTO tblDefMembershipGroups (group_id, field_name, field_code, sort_order, comments, readonly)
+SELECT cboID, ENGL_US, CONVERT(nvarchar(100), cboID), sortorder, comments, readonly FROM cboTableCollection WHERE cboTableName = N'tblDefMamberShipGroups'
+GO
+SET IDENTITY_INSERT tblDefMembershipGroups OFF
+GO
+
 SET IDENTITY_INSERT tblDefShops ON
 GO
 INSERT INTO tblDefShops (shop_id, shop_code, shop_name, shop_group_id, sort_order, ShopMembershipCode, address, phone1, city_id,
