@@ -152,7 +152,7 @@ Public Class uiCtrlCustomerCode
                 ' If the configured version decrypts to "1", the add button is enabled whatever
                 ' IsShopUser says. If reading or decrypting fails, the enabled state follows
                 ' IsShopUser.
-                Dim strVersion As String = Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("Version"), "YOUR_ENCRYPTION_KEY")
+                Dim strVersion As String = Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("Version"), Utility.Utility.SymmetricEncryption.mconEncryptionKey)
                 If strVersion = "1" Then
                     btnAddCustomer.Enabled = True
                 End If
@@ -385,6 +385,8 @@ Public Class uiCtrlCustomerCode
             HaveEndDate = False
         Else
             blnFound = True
+            ' The full customer number, as a pick in the help dialog sets it.
+            Text = dvData(0)(2).ToString
             ' Columns are read by position: 0 ID, 1 shop, 3 name, 5 credit limit, 6 allow credit,
             ' 7 discount, 9 type, 10 end date. The cached tables must keep this order, which
             ' matches the help grid cells read in ShowHelp.
