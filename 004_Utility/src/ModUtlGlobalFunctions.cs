@@ -82,7 +82,8 @@ namespace Utility {
 			Utility.EnumHashTableKeyConstants.DictionaryHashTable,
 			Utility.EnumHashTableKeyConstants.FormControlCaption,
 			Utility.EnumHashTableKeyConstants.ControlList,
-			Utility.EnumHashTableKeyConstants.FrameControlList
+			Utility.EnumHashTableKeyConstants.FrameControlList,
+			Utility.EnumHashTableKeyConstants.All
 		};
 
 		// Loads the language texts of the screens and messages (tblLanguageBasedControls, with the

@@ -1184,7 +1184,7 @@ Public Class frmShopStockAudit
             intPkId = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.AuditID).ToString), 0, Convert.ToInt32(grdAllRecord.GetValue(EnumGridAll.AuditID).ToString))
             ' Looked up here so a later Update or Delete posts against the same sale.
             intSaleID = GetSaleID(intPkId, gObjUserInfo.ShopInfo.ShopID)
-            dtpAuditDate.Text = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.AuditDate).ToString), " ", grdAllRecord.GetValue(EnumGridAll.AuditDate).ToString)
+            dtpAuditDate.Value = CDate(IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.AuditDate).ToString), " ", grdAllRecord.GetValue(EnumGridAll.AuditDate).ToString))
             lblAuditNo.Text = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.AuditNo).ToString), " ", grdAllRecord.GetValue(EnumGridAll.AuditNo).ToString)
             txtComments.Text = IIf(IsDBNull(grdAllRecord.GetValue(EnumGridAll.Comments).ToString), "", grdAllRecord.GetValue(EnumGridAll.Comments).ToString)
             strDeletedIds = String.Empty
