@@ -2988,8 +2988,10 @@ BEGIN
 END
 GO
 
--- Members' mailing labels (@Flag 1: members of the cities in @CityIds, else of the shops in @ShopIds),
--- members whose mail is not blocked.
+-- Members' letters, mailing labels and discount coupons, as the letters screen asks for them: @Flag 0
+-- the members of the cities in @CityIds, 1 of the shops in @ShopIds, 3 of both, 2 all; of those, the
+-- members the screen ticked (their numbers in tblTempSelection) when it ticked any; members whose
+-- mail is not blocked.
 CREATE PROCEDURE dbo.spMembershipMailingLabel
     @Flag int,
     @CityIds nvarchar(1000),
@@ -2997,15 +2999,23 @@ CREATE PROCEDURE dbo.spMembershipMailingLabel
 AS
 BEGIN
     SET NOCOUNT ON
-    SELECT tblMemberInfo.member_id, tblMemberInfo.member_no, tblMemberInfo.member_name, tblMemberInfo.house_address, tblMemberInfo.street_address,
+    SELECT tblMemberInfo.member_id, tblMemberInfo.member_no,
+        RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-'
+            + CONVERT(varchar(2), tblDefMemberTypes.percentage_code) + '-' + RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2) AS customer_no,
+        tblMemberInfo.member_name, tblMemberInfo.house_address, tblMemberInfo.street_address,
         tblMemberInfo.block_address, tblMemberInfo.cust_Address, tblDefCityAreas.field_name AS Area, tblDefCities.field_name AS City,
-        tblMemberInfo.country, tblMemberInfo.phone_Mobile, tblDefShops.shop_name
+        tblMemberInfo.country, tblMemberInfo.phone_Mobile, tblDefShops.shop_name, tblDefMemberTypes.discount_percentage
     FROM tblMemberInfo LEFT OUTER JOIN tblDefCities ON tblMemberInfo.City_ID = tblDefCities.city_id
         LEFT OUTER JOIN tblDefCityAreas ON tblMemberInfo.City_Area_ID = tblDefCityAreas.City_Area_ID
         LEFT OUTER JOIN tblDefShops ON tblMemberInfo.shop_id = tblDefShops.shop_id
+        LEFT OUTER JOIN tblDefMemberTypes ON tblMemberInfo.member_type_id = tblDefMemberTypes.member_type_id
     WHERE ISNULL(tblMemberInfo.mailing_status, 1) <> 0
-      AND ((@Flag = 1 AND ',' + REPLACE(ISNULL(@CityIds, ''), ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblMemberInfo.City_ID) + ',%')
-        OR (@Flag <> 1 AND ',' + REPLACE(ISNULL(@ShopIds, ''), ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblMemberInfo.shop_id) + ',%'))
+      AND (@Flag NOT IN (0, 3) OR ',' + REPLACE(ISNULL(@CityIds, ''), ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblMemberInfo.City_ID) + ',%')
+      AND (@Flag NOT IN (1, 3) OR ',' + REPLACE(ISNULL(@ShopIds, ''), ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblMemberInfo.shop_id) + ',%')
+      AND (NOT EXISTS (SELECT * FROM tblTempSelection)
+        OR RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-'
+            + CONVERT(varchar(2), tblDefMemberTypes.percentage_code) + '-' + RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2)
+            IN (SELECT SelectedNo FROM tblTempSelection))
     ORDER BY tblMemberInfo.member_name
 END
 GO
