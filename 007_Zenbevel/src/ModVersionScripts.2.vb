@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports DAL
+Imports DAL.CBOCollectionDAL
 Partial Module ModVersionScripts
     ''' <summary>
     ''' Queues the 6120 release scripts, runs them unless this is a replicated subscriber, logs

@@ -63,7 +63,7 @@ Public Class frmAutoBackup
     ''' <summary>
     ''' No checks are made, so Update goes straight to the user's confirmation.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ''return true if validation is successful
             Return True
@@ -118,7 +118,7 @@ Public Class frmAutoBackup
     Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             Dim strVersion As String
             strVersion = Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("Version"), "f")

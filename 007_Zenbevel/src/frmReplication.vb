@@ -193,6 +193,52 @@ Public Class frmReplication
         Return 0
     End Function
 
+    ''' <summary>
+    ''' Runs the merge agent once for this database's subscription: Initialize, Run and Terminate,
+    ''' with each step of the agent shown through SQLMerge_Status. Publisher and publication must
+    ''' both be filled, as on the data synchronization screen.
+    ''' </summary>
+    Private Sub cmdStartReplication_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            If Trim(txtPublisher.Text) <> "" And txtPublicationName.Text <> "" Then
+                IsReplactionStarted = True
+                ProgressBar.Value = 0
+                ProgressBar.Visible = True
+                SetMsg(GetMessageString("gMsgStartMergReplInfo"))
+                cmdStartReplication.Enabled = False
+                cmdConnect.Enabled = False
+
+                SQLMerge = New SQLMerge()
+                AddHandler SQLMerge.Status, AddressOf SQLMerge_Status
+                SQLMerge.Initialize()
+                SQLMerge.Run()
+                SQLMerge.Terminate()
+
+                IsReplactionStarted = False
+                cmdStartReplication.Enabled = True
+                cmdConnect.Enabled = True
+                ProgressBar.Value = 0
+                ProgressBar.Visible = False
+                MsgBox(GetMessageString("gMsgReplicationCompConfirm"), MsgBoxStyle.Information)
+            Else
+                If txtPublisher.Text = "" And txtPublicationName.Text = "" Then
+                    SetMsg(GetMessageString("gMsgPublisherAndPublicationValidation"))
+                ElseIf txtPublisher.Text = "" Then
+                    SetMsg(GetMessageString("gMsgPublisherNameValidation"))
+                ElseIf txtPublicationName.Text = "" Then
+                    SetMsg(GetMessageString("gMsgPublicationNameNotFound"))
+                End If
+            End If
+        Catch ex As Exception
+            IsReplactionStarted = False
+            SetMsg(ex.Message & " - " & GetMessageString("gMsgSQLRepFailureConfirm"))
+            ProgressBar.Value = 0
+            ProgressBar.Visible = False
+            cmdStartReplication.Enabled = True
+            cmdConnect.Enabled = True
+        End Try
+    End Sub
+
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Me.Close()
     End Sub

@@ -164,7 +164,7 @@ Public Class frmReplicationReport
             Cn.Dispose()
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Cancel, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
     End Function
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
     End Sub

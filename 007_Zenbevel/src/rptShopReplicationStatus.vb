@@ -100,7 +100,7 @@ Public Class rptShopReplicationStatus
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.[New], Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
         Catch ex As Exception
