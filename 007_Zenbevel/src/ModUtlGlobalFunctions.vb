@@ -155,7 +155,7 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddLineItemListToHashTable()
-        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable)
+        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable, EnumHashTableKeyConstants.htLineItems, EnumHashTableKeyConstants.DataTableMasterLineItems)
     End Sub
 
     Public Sub AddCategoryListToHashTable()
@@ -191,11 +191,11 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddSizeListToHashTable()
-        SetList(New SizeDAL().GetAll(), EnumHashTableKeyConstants.GetSizeList)
+        SetList(New SizeDAL().GetAll(), EnumHashTableKeyConstants.GetSizeList, EnumHashTableKeyConstants.htSizes, EnumHashTableKeyConstants.DataTableMasterSize)
     End Sub
 
     Public Sub AddCombinitionListToHashTable()
-        SetList(New CombinationDAL().GetAll(), EnumHashTableKeyConstants.GetCombinationList)
+        SetList(New CombinationDAL().GetAll(), EnumHashTableKeyConstants.GetCombinationList, EnumHashTableKeyConstants.htCombinitions, EnumHashTableKeyConstants.DataTableMasterCombination)
     End Sub
 
     Public Sub AddCalendarSeasonListToHashTable()
@@ -249,7 +249,7 @@ Public Module ModUtlGlobalFunctions
 
     ''' <summary>The product list of the product help (one row a product).</summary>
     Public Sub AddProductListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct)
     End Sub
 
     ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price).</summary>
