@@ -155,7 +155,7 @@ Public Class frmATSGrdProductExpired
       Throw ex
     End Try
   End Sub
-  Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Blank, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+  Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
     Try
       If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
         ShowValidationMessage(GetMessageString("gMsgValueRequired"))

@@ -199,7 +199,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Other, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Checks run in order, and only the first failure shows a message. Items must be chosen
         ' before shops are checked, and shops before dates.
         If uiReportCriteria.BasicLineItemIDs.Length <= 0 Then

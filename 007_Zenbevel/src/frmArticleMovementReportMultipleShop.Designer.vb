@@ -13,7 +13,7 @@ Partial Class frmArticleMovementReportMultipleShop
         Me.btnGenerateButton = New System.Windows.Forms.Button
         Me.GroupBox5 = New System.Windows.Forms.GroupBox
         Me.chkProductGroup = New System.Windows.Forms.CheckBox
-        Me.UilstShop = New Utility.uiListControl
+        Me.UilstShop = New uiListControl
         Me.GroupBox7 = New System.Windows.Forms.GroupBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.optNew = New System.Windows.Forms.RadioButton
@@ -23,7 +23,7 @@ Partial Class frmArticleMovementReportMultipleShop
         Me.Label2 = New System.Windows.Forms.Label
         Me.dtFromDate = New System.Windows.Forms.DateTimePicker
         Me.GroupBox10 = New System.Windows.Forms.GroupBox
-        Me.uiReportCriteria = New Utility.uiCtrlReportCriteria
+        Me.uiReportCriteria = New uiCtrlReportCriteria
         Me.tabResult = New System.Windows.Forms.TabPage
         Me.GroupBox11 = New System.Windows.Forms.GroupBox
         Me.btnGridFormat = New System.Windows.Forms.Button
@@ -42,7 +42,7 @@ Partial Class frmArticleMovementReportMultipleShop
         Me.optBoth = New System.Windows.Forms.RadioButton
         Me.optAmount = New System.Windows.Forms.RadioButton
         Me.optQuantity = New System.Windows.Forms.RadioButton
-        Me.UiCtrlGridBar = New Utility.uiCtrlGridBar
+        Me.UiCtrlGridBar = New uiCtrlGridBar
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.btnExit = New System.Windows.Forms.Button
         Me.btnFirst = New System.Windows.Forms.Button
@@ -55,7 +55,7 @@ Partial Class frmArticleMovementReportMultipleShop
         Me.btnSave = New System.Windows.Forms.Button
         Me.btnNew = New System.Windows.Forms.Button
         Me.Label1 = New System.Windows.Forms.Label
-        Me.UiCtrlReportTemplate1 = New Utility.uiCtrlReportTemplate
+        Me.UiCtrlReportTemplate1 = New uiCtrlReportTemplate
         Me.UitabControl.SuspendLayout()
         Me.tabCriteria.SuspendLayout()
         Me.GroupBox5.SuspendLayout()
@@ -148,7 +148,7 @@ Partial Class frmArticleMovementReportMultipleShop
         Me.UilstShop.ShowSelectall = True
         Me.UilstShop.Size = New System.Drawing.Size(217, 386)
         Me.UilstShop.TabIndex = 0
-        Me.UilstShop.WhichHelp = Utility.uiListControl.enumWhichHelpForm._ShopSearchHelp
+        Me.UilstShop.WhichHelp = uiListControl.enumWhichHelpForm._ShopSearchHelp
         '
         'GroupBox7
         '

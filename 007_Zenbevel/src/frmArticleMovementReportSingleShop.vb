@@ -92,7 +92,7 @@ Public Class frmArticleMovementReportSingleShop
     Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
 
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.ReadOnly1, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
 
     End Function
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls

@@ -233,7 +233,7 @@ Public Class frmAtsInventorySnapshot
         End Try
     End Sub
 
-    Public Sub SetConfigurationBaseSetting() Implements IReportsInterface.SetConfigurationBaseSetting
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             chkProductDetail.Checked = CType(GetSystemConfigurationValue("Product_Detail"), Boolean)
             ' When Product_Detail is "1", the shop panel is hidden but the first shop is still
@@ -304,7 +304,7 @@ Public Class frmAtsInventorySnapshot
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.EOF, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             ' A line item and a shop are both required, and the first missing one gets focus.

@@ -186,7 +186,7 @@ Public Class frmAtsMonthlySalesReport
 
 #Region "Validate"
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.Save, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Only the date parts are compared, so a range within one day is valid.
             If Me.dtpFromDate.Value.Date > Me.dtpToDate.Value.Date Then

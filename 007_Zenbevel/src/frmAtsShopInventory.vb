@@ -185,7 +185,7 @@ Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGe
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.EOF, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         'check weather the form is valid for proceed or not 
         Try
             ' At least one line item and one shop are required. This also keeps the shop IN list

@@ -112,7 +112,7 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
             Throw ex
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Browsing, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
             If dtpFromDate.Value.Date > dtpToDate.Value.Date Then

@@ -156,7 +156,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Browse, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
 
 
@@ -525,7 +525,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
     End Sub
 
 
-    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As System.Object, ByVal e As Utility.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
+    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As System.Object, ByVal e As Zenbevel.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
 
     End Sub
 

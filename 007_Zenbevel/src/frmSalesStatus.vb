@@ -209,7 +209,7 @@ Public Class frmSalesStatus
             Throw (ex)
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             Return True
         Catch ex As Exception

@@ -276,7 +276,7 @@ Public Class frmrptGMROI
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = 2, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))

@@ -104,7 +104,7 @@ Public Class rptCategoryWiseSalesReport
     End Sub
 
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             ' Even when the shop list is hidden, the first shop is still selected so the shop
             ' check in IsValidate passes.

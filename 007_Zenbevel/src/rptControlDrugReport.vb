@@ -120,7 +120,7 @@ Public Class rptControlDrugReport
 
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = 2, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
 
     End Function
 
@@ -203,6 +203,7 @@ Public Class rptControlDrugReport
 
     Private Sub btnHelp_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         frmHelp.ShowDialog()
+        txtProduct.Text = product_code
     End Sub
 
     Private Sub btnGenerateReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerateReport.Click
@@ -232,6 +233,7 @@ Public Class rptControlDrugReport
     Private Sub txtProduct_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtProduct.KeyDown
         If e.KeyCode = Keys.F1 Then
             frmHelp.ShowDialog()
+            txtProduct.Text = product_code
         End If
     End Sub
 End Class

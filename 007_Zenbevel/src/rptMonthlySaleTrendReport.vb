@@ -153,7 +153,7 @@ Public Class rptMonthlySaleTrendReport
             Throw ex
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.Current, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
         Try
             ' One line item and at least one shop are required. The size columns and both queries
             ' are built from these selections.
@@ -497,7 +497,7 @@ Public Class rptMonthlySaleTrendReport
     End Sub
     Private Sub frmShopSalesReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ctrlProductSelection.lstLineItems.ListItem.SelectionMode = SelectionMode.One
+            ctrlProductSelection.lstLineItems.ListItem.SelectionMode = System.Windows.Forms.SelectionMode.One
             ctrlProductSelection.lstLineItems.btnInverse.Enabled = False
             ctrlProductSelection.lstLineItems.btnSelectAll.Enabled = False
             mobjControlList = GetFormSecurityControls(Name)
@@ -548,7 +548,7 @@ Public Class rptMonthlySaleTrendReport
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
-    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As Object, ByVal e As Utility.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
+    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As Object, ByVal e As Zenbevel.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
         Try
             ' strShopIDs is set only here, and ShowResult puts it into the sales query's IN list.
             strShopIDs = e.IDs

@@ -165,7 +165,7 @@ Public Class rptProductPriceChangeReport
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.New, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Equal dates pass, giving a one-day range.
             If dtpFromDate.Value > dtpToDate.Value Then

@@ -29,7 +29,7 @@ Public Class rptProductPriceWithProfitMargin
         Try
             Dim tblTempTable As DataTable
 
-            tblTempTable = gObjMyAppHashTable(gobjEnumHash.DefLineItems.ToString()).Copy
+            tblTempTable = gObjMyAppHashTable(EnumHashTableKeyConstants.LineItems.ToString()).Copy
 
             tblTempTable.Columns.Add("Name", GetType(String), "'(' + [Product Code] + ')   ' + [Line Item Name]")
 
@@ -115,18 +115,18 @@ Public Class rptProductPriceWithProfitMargin
     Public Sub SetNavigationButtons(ByVal mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
 
-            If mode = gEnumDataMode.Add Then
+            If mode = EnumDataMode.Add Then
                 btnFirst.Enabled = False
                 btnPrevious.Enabled = False
                 btnNext.Enabled = False
                 btnLast.Enabled = False
-            ElseIf mode = gEnumDataMode.Edit Then
+            ElseIf mode = EnumDataMode.Edit Then
                 btnFirst.Enabled = True
                 btnPrevious.Enabled = True
                 btnNext.Enabled = True
                 btnLast.Enabled = True
 
-            ElseIf mode = gEnumDataMode.View Then
+            ElseIf mode = EnumDataMode.View Then
                 btnFirst.Enabled = False
                 btnPrevious.Enabled = False
                 btnNext.Enabled = False
@@ -151,7 +151,7 @@ Public Class rptProductPriceWithProfitMargin
             'security acess accordingly
             btnNew.Enabled = False : btnSave.Enabled = False : btnUpdate.Enabled = False : btnDelete.Enabled = False
             btnCancel.Enabled = False
-            SetNavigationButtons(gEnumDataMode.View)
+            SetNavigationButtons(EnumDataMode.View)
 
             Me.grdAllRecords.Enabled = True
             If mobjControlList("btnExport") Is Nothing Then
@@ -274,7 +274,7 @@ Public Class rptProductPriceWithProfitMargin
 
             FillCombos()
             SetConfigurationBaseSetting()
-            ApplySecurity(gEnumDataMode.View)
+            ApplySecurity(EnumDataMode.View)
 
             Me.UiCtrlReportTemplate1.ConfigureControl()
             Me.grdAllRecords.FilterMode = Janus.Windows.GridEX.FilterMode.Automatic
@@ -375,7 +375,7 @@ Public Class rptProductPriceWithProfitMargin
             If lstLineItems.ListItem.SelectedItems.Count <= 0 Then Exit Sub
 
             Dim frm As frmAttributeSelectionHelp = New frmAttributeSelectionHelp(Me.lstLineItems.SelectedIDs)
-            ApplyStyleSheet(frm, HelpForm._ProductSearchHelp, "Form")
+            ApplyStyleSheet(frm, uiListControl.enumWhichHelpForm._ProductSearchHelp, "Form")
 
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 strQry = New StringBuilder

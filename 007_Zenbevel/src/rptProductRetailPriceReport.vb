@@ -191,7 +191,7 @@ Public Class rptProductRetailPriceReport
     ''' Returns True only when at least one line item is selected. Otherwise Exit Function returns
     ''' the default False after the message and focus change.
     ''' </summary>
-    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.READ, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.IsValidate
 
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then

@@ -256,7 +256,7 @@ Public Class rptSalePersonWiseSaleReport
         End Try
     End Sub
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             chkProductDetail.Checked = GetSystemConfigurationValue("Product_Detail")
             If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") = "1" Then
@@ -320,7 +320,7 @@ Public Class rptSalePersonWiseSaleReport
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.None, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))

@@ -163,7 +163,7 @@ Partial Class rptSalesAndStock
         '
         'lstShopInfo
         '
-        Me.lstShopInfo.AddWhichConfiguration = CType(9999, Zenbevel.Utility.Utility.EnumProjectForms)
+        Me.lstShopInfo.AddWhichConfiguration = CType(9999, Utility.Utility.EnumProjectForms)
         Me.lstShopInfo.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
         Me.lstShopInfo.BackColor = System.Drawing.Color.Transparent
         Me.lstShopInfo.disableWhenChecked = False

@@ -1,6 +1,6 @@
-Imports Zenbevel.DAL
-Imports Zenbevel.Utility
-Imports Zenbevel.Utility.Utility
+Imports DAL
+Imports Utility
+Imports Utility.Utility
 Imports System.Text
 Imports Janus.Windows.GridEX
 
@@ -231,7 +231,7 @@ Public Class rptSalesAndStock
         End Try
     End Sub
 
-    Public Sub SetConfigurationBaseSetting()
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             'Setting based on configuration
             If GetSystemConfigurationValue("Product_Detail") = "1" Then

@@ -274,7 +274,7 @@ Public Class rptShopDayWiseMovement
             Throw ex
         End Try
     End Sub
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Filter, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' Only a from-date after the to-date is rejected, so a one-day range passes. The
             ' function returns False by default when it exits here.
@@ -428,7 +428,7 @@ Public Class rptShopDayWiseMovement
             DtToDate = Format(dtpToDate.Value, "yyyy-MM-dd")
             ' Day count between the two dates, with times dropped by the text round trip. Example:
             ' the 1st to the 4th gives 3, and the loop below builds 4 rows.
-            intdays = DateDiff(DateInterval.Day, dtFromDate, DtToDate)
+            intdays = DateDiff(DateInterval.Day, dtFromDate, CDate(DtToDate))
 
             dtbl = New DataTable
             If dtbl.Columns.Count > 0 Then dtbl.Columns.Clear()

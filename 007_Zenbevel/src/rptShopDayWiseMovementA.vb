@@ -46,11 +46,11 @@ Public Class rptShopDayWiseMovementA
         Closing_Cost
     End Enum
 
-    Public Sub SetButtonImages() Implements Zenbevel.IGeneral.SetButtonImages
+    Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
 
     End Sub
 
-    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.FillCombos
+    Public Sub FillCombos(Optional ByVal Condition As String = "") Implements IGeneral.FillCombos
         Try
             Dim dtbItems As DataTable
             If gObjUserInfo.GroupInfo.GroupType = EnumGroupType.Admin Or gObjUserInfo.GroupInfo.GroupType = EnumGroupType.Sale Then
@@ -72,11 +72,11 @@ Public Class rptShopDayWiseMovementA
 
     End Sub
 
-    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.GetAllRecords
+    Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
 
     End Sub
 
-    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.ApplyGridSettings
+    Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         Try
 
             grdAllRecords.RootTable.Columns(EnumGridDetail.Trans_Date).Caption = "Date"
@@ -234,7 +234,7 @@ Public Class rptShopDayWiseMovementA
         End Try
     End Sub
 
-    Public Sub SetConfigurationBaseSetting() Implements Zenbevel.IGeneral.SetConfigurationBaseSetting
+    Public Sub SetConfigurationBaseSetting() Implements IGeneral.SetConfigurationBaseSetting
         Try
             If Not GetSystemConfigurationValue("Version") = "1" Then
                 cmbShop.SelectedIndex = 0
@@ -248,7 +248,7 @@ Public Class rptShopDayWiseMovementA
         End Try
     End Sub
 
-    Public Sub SetNavigationButtons(ByVal mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.SetNavigationButtons
+    Public Sub SetNavigationButtons(ByVal mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             If mode = EnumDataMode.[New] Then
                 btnFirst.Enabled = False
@@ -271,11 +271,11 @@ Public Class rptShopDayWiseMovementA
         End Try
     End Sub
 
-    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.ReSetControls
+    Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
 
     End Sub
 
-    Public Sub ApplySecurity(ByVal Mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.ApplySecurity
+    Public Sub ApplySecurity(ByVal Mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
             btnNew.Enabled = False
             btnSave.Enabled = False
@@ -298,7 +298,7 @@ Public Class rptShopDayWiseMovementA
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.Disabled, Optional ByVal Condition As String = "") As Boolean Implements Zenbevel.IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             If dtpFromDate.Value > dtpToDate.Value Then
                 ShowValidationMessage(GetMessageString("gMsgFrmDtMustLesThnToDt"))
@@ -316,19 +316,19 @@ Public Class rptShopDayWiseMovementA
         End Try
     End Function
 
-    Public Sub FillModel(Optional ByVal Condition As String = "") Implements Zenbevel.IGeneral.FillModel
+    Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
 
     End Sub
 
-    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements Zenbevel.IGeneral.Save
+    Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
 
     End Function
 
-    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements Zenbevel.IGeneral.Update
+    Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
 
     End Function
 
-    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements Zenbevel.IGeneral.Delete
+    Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
 
     End Function
 

@@ -196,7 +196,7 @@ Public Class rptShopWiseSalesReport
         End Try
     End Sub
 
-    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.Update, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
+    Public Function IsValidate(Optional ByVal Mode As Utility.Utility.EnumDataMode = EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         Try
             ' At least one line item and at least one shop must be selected before the query is
             ' built.
@@ -395,7 +395,7 @@ Public Class rptShopWiseSalesReport
         End Try
     End Sub
 
-    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As Object, ByVal e As Utility.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
+    Private Sub lstShopInfo_SelectedIndexChaned(ByVal sender As Object, ByVal e As Zenbevel.IndexEventArgs) Handles lstShopInfo.SelectedIndexChaned
         Try
             ' These are the shop IDs that ShowResult places in its IN list.
             strShopIDs = e.IDs
