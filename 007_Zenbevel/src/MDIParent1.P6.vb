@@ -11,6 +11,7 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuCustomers, "frmCustomerSKUCode", "Customer Barcodes", Function() New frmCustomerSKUCode)
         AddFormMenuItem(mnuCustomers, "frmCustomerLoader", "Customer Loader", Function() New frmCustomerLoader)
         AddFormMenuItem(mnuCustomers, "frmCustomerAccountClosing", "Customer Account Closing", Function() New frmCustomerAccountClosing)
+        AddFormMenuItem(mnuCustomers, "frmCustomerReceipt", "Customer Receipt", Function() New frmCustomerReceipt)
         AddFormMenuItem(mnuCustomers, "frmCustomerMesseging", "Customer Messeging", Function() New frmCustomerMesseging)
         AddFormMenuItem(mnuCustomers, "frmMemberAddressBlockage", "Block / Un-Block Customer", Function() New frmMemberAddressBlockage)
         AddMenuSeparator(mnuCustomers)
