@@ -1,0 +1,23 @@
+''' <summary>
+''' Screen group P2: the menu items of the product definition, product search, cost price list and
+''' discount screens (see MDIParent1.P2.vb).
+''' </summary>
+Partial Public Class MDIParent1
+
+    Private Sub AddMenuP2ProductDefinition()
+        AddFormMenuItem(mnuInventoryMgmt, "frmDefProduct", "Product Definition", Function() New frmDefProduct)
+    End Sub
+
+    Private Sub AddMenuP2SearchProduct()
+        AddFormMenuItem(mnuInventoryMgmt, "frmSearchProduct", "Search Product", Function() New frmSearchProduct)
+    End Sub
+
+    Private Sub AddMenuP2CostPriceList()
+        AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductCostPrice", "Change Product Cost Price (Product List)", Function() New frmChangeProductCostPrice11)
+    End Sub
+
+    Private Sub AddMenuP2Discounts()
+        AddFormMenuItem(mnuInventoryMgmt, "frmDiscounts", "Discount", Function() New frmDiscounts)
+    End Sub
+
+End Class
