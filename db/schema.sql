@@ -1430,8 +1430,8 @@ CREATE TABLE [dbo].[tblPurchaseOrders] (
     [status] int NULL,
     [po_date] datetime NULL,
     [po_ref_no] nvarchar(100) NULL,
-    [po_no] nvarchar(100) NULL,
-    [po_inv_level] decimal(18,2) NULL,
+    [po_no] int NULL,
+    [po_inv_level] nvarchar(50) NULL,
     [UserType] nvarchar(50) NULL,
     [Delivery_Date] datetime NULL,
     [po_type] nvarchar(50) NULL,
@@ -2686,7 +2686,8 @@ BEGIN
         + N'tblDefProducts.Product_number, tblDefProducts.item_name, tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_name AS ColorName, '
         + N'ISNULL(Stock.closingstock, 0) AS closingstock, ISNULL(tblDefProductPrice.product_price, 0) AS price, '
         + N'ISNULL(Stock.closingstock, 0) * ISNULL(tblDefProductPrice.product_price, 0) AS Amount, '
-        + N'ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostRate, ISNULL(Stock.closingstock, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostValue '
+        + N'ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostRate, ISNULL(Stock.closingstock, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostValue, '
+        + N'tblDefProducts.Product_code AS product_code '
         + N'FROM tblProductItem INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
         + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
         + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
