@@ -293,6 +293,7 @@ Public Module ModUtlGlobalFunctions
         AddProductListToHashTable()
         AddSKUListToHashTable()
         AddStockTransferListsToHashTable()
+        AddReportListsToHashTable()
         AddCustomerListsToHashTable()
         AddAccountHeadListToHashTable()
         AddPointOfSaleListsToHashTable()
