@@ -3050,3 +3050,33 @@ BEGIN
     SELECT 0 AS [Received Records]
 END
 GO
+
+-- Head office side of the same synchronisation, which the shop runs on head office through the
+-- publisher's linked server: sending reports how many data log rows wait for the shop (at most
+-- @MaxRecord), receiving reports that nothing arrived.
+CREATE PROCEDURE dbo.SP_SendQueue_FromHO
+    @ShopId int,
+    @ShopName nvarchar(250),
+    @Publisher nvarchar(250),
+    @MaxRecord int
+AS
+BEGIN
+    SET NOCOUNT ON
+    DECLARE @Waiting int
+    SELECT @Waiting = COUNT(*) FROM TblDATALOG
+    WHERE ',' + ISNULL(Shop_ids, '') + ',' LIKE '%,' + CONVERT(varchar(20), @ShopId) + ',%'
+    IF @Waiting > @MaxRecord SET @Waiting = @MaxRecord
+    SELECT @Waiting AS [Queued Records]
+END
+GO
+
+CREATE PROCEDURE dbo.SP_ReceiveQueue_AtHO
+    @ShopId int,
+    @ShopName nvarchar(250),
+    @IsHOConnected varchar(10)
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT 0 AS [Received Records]
+END
+GO

@@ -75,7 +75,9 @@ Public Module UtilityDAL
     ''' Runs the release scripts named in colScripts (paths under strPath, such as
     ''' Release\6052_1_a_Drop_fnGetSalesOtherIncome.sql) in list order on the database, each
     ''' script batch by batch (batches end at a line holding only GO), and notes each script in the
-    ''' update log. The first failing script stops the run with an error naming it.
+    ''' update log. A script that is not there (a release shipped without it) is noted in the log as
+    ''' not found and left out, so a missing release folder does not stop the program's start. The
+    ''' first failing script stops the run with an error naming it.
     ''' </summary>
     Public Sub funExecuteScriptFile(ByVal strPath As String, ByVal colScripts As Collection, ByVal VersionNo As Double)
         RunScripts(strPath, colScripts, VersionNo)
@@ -94,6 +96,10 @@ Public Module UtilityDAL
         For Each objScript As Object In colScripts
             Dim strFile As String = CStr(objScript)
             Dim strScript As String
+            If Not File.Exists(strPath & "\" & strFile) Then
+                funSaveToFile(strLogPath, "Not found: " & strFile, VersionNo)
+                Continue For
+            End If
             Try
                 strScript = File.ReadAllText(strPath & "\" & strFile)
             Catch ex As Exception

@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Screen group P10 (database administration, releases and replication): the items of mnuDatabase
 ''' and its mnuReplication submenu. Each opens its screen as a child of the main window through
-''' ShowForm. Screens that another screen opens have no item here.
+''' ShowForm. Screens that another screen opens have no item here. The shop release update
+''' (ModShopReleaseUpdate.funShopVersionUpdate), which nothing else calls, has its item too.
 ''' </summary>
 Partial Public Class MDIParent1
 
@@ -13,6 +14,11 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuDatabase, "frmPrepareDBforSSBServer", "Prepare DB for SSB Server", Function() New frmPrepareDBforSSBServer)
         AddFormMenuItem(mnuDatabase, "frmConfigurationTransferUtility", "Configuration Transfer Utility", Function() New frmConfigurationTransferUtility)
         AddFormMenuItem(mnuDatabase, "frmWebstoreDeployment", "Webstore Deployment", Function() New frmWebstoreDeployment)
+        ' The shop release update (ModShopReleaseUpdate) is no screen: its item runs it at once.
+        Dim mnuShopReleaseUpdate As New ToolStripMenuItem("Shop Release Update")
+        mnuShopReleaseUpdate.Name = "mnuShopReleaseUpdate"
+        AddHandler mnuShopReleaseUpdate.Click, Sub(sender As Object, e As EventArgs) funShopVersionUpdate()
+        mnuDatabase.DropDownItems.Add(mnuShopReleaseUpdate)
         AddFormMenuItem(mnuReplication, "frmReplication", "Data Transfer", Function() New frmReplication)
         AddFormMenuItem(mnuReplication, "frmReplicationReport", "Data Transfer Report", Function() New frmReplicationReport)
         AddFormMenuItem(mnuReplication, "rptReplicationErrorLog", "Replication Error Log", Function() New rptReplicationErrorLog)
