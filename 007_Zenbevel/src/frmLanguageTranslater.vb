@@ -208,7 +208,8 @@ Public Class frmLanguageTranslater
             End If
 
             If Me.lstFormCategories.SelectedItems <> "" Then
-                str = str & " And tblSecurityForm.Form_Category in (" & Me.lstFormCategories.SelectedItems & ")"
+                ' The list gives the category names comma separated; each is quoted for the IN list.
+                str = str & " And tblSecurityForm.Form_Category in ('" & Me.lstFormCategories.SelectedItems.Replace("'", "''").Replace(",", "','") & "')"
             End If
             str = str & " ORDER BY tblSecurityForm.form_label,tblLanguageBasedControls.ControlType"
             _Datatable = New DAL.DALReports().GetDataTable(str, Nothing, CommandType.Text)
