@@ -353,8 +353,8 @@ Public Class frmShopAuditing
             Application.DoEvents()
             ' Both branches compute StockIn as received quantity, minus the summed qty of return
             ' lines, plus WastagePlus and AdjustmentPlus. WastageMinus and AdjustmentMinus are
-            ' negative or absent, so adding them lowers StockOut. For example, dispatched 10, sold
-            ' 20 and WastageMinus -5 give a StockOut of 25.
+            ' negative or absent and are subtracted, as StockBalance does, so their size adds to
+            ' StockOut. For example, dispatched 10, sold 20 and WastageMinus -5 give a StockOut of 35.
             If GetSystemConfigurationValue("product_code_only").ToUpper = "TRUE" Then
                 ' With product_code_only on, ProductCode is the bare product number. The
                 ' combination then appears only in Colors, which ApplyGridSettings hides.
@@ -362,7 +362,7 @@ Public Class frmShopAuditing
                         " tblDefProducts.Product_number AS ProductCode,tblDefProducts.item_name AS ProductName, " & _
                         "tblDefCombinitions.field_code AS Colors, ISNULL(Production.Production, 0) as Production , " & _
                         "ISNULL(StrReceive.StrReceivedQty, 0) - ISNULL(TotReturns.TotReturns, 0) + ISNULL(WastagePlus.WastagePlus, 0) + ISNULL(AdjustmentPlus.AdjustmentPlus, 0) AS StockIn, " & _
-                        "ISNULL(StrDispatched.StrDispatchedQty, 0) + ISNULL(TotSales.TotSales, 0) + ISNULL(WastageMinus.WastageMinus, 0) + ISNULL(AdjustmentMinus.AdjustmentMinus, 0) AS StockOut, " & _
+                        "ISNULL(StrDispatched.StrDispatchedQty, 0) + ISNULL(TotSales.TotSales, 0) - ISNULL(WastageMinus.WastageMinus, 0) - ISNULL(AdjustmentMinus.AdjustmentMinus, 0) AS StockOut, " & _
                         "0.00 AS Balance, tblShopProductInventory.quantity AS SystemInv, 0.00 AS Diff "
             Else
                 ' ProductCode joins the number, size and combination codes with hyphens, so "P1",
@@ -371,7 +371,7 @@ Public Class frmShopAuditing
                 strSQL = "SELECT tblShopProductInventory.Product_Item_ID, tblShopProductInventory.shop_id, tblDefShops.shop_name, " & _
               "tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS ProductCode,tblDefProducts.item_name AS ProductName, " & _
               "tblDefCombinitions.field_code AS Colors, ISNULL(Production.Production, 0) AS Production, ISNULL(StrReceive.StrReceivedQty, 0) -  ISNULL(TotReturns.TotReturns, 0) + ISNULL(WastagePlus.WastagePlus, 0) + ISNULL(AdjustmentPlus.AdjustmentPlus, 0) AS StockIn, " & _
-              "ISNULL(StrDispatched.StrDispatchedQty, 0) + ISNULL(TotSales.TotSales, 0) + ISNULL(WastageMinus.WastageMinus, 0) + ISNULL(AdjustmentMinus.AdjustmentMinus, 0) AS StockOut, " & _
+              "ISNULL(StrDispatched.StrDispatchedQty, 0) + ISNULL(TotSales.TotSales, 0) - ISNULL(WastageMinus.WastageMinus, 0) - ISNULL(AdjustmentMinus.AdjustmentMinus, 0) AS StockOut, " & _
               "0.00 AS Balance, tblShopProductInventory.quantity AS SystemInv, 0.00 AS Diff "
             End If
 
