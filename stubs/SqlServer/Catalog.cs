@@ -168,6 +168,7 @@ END $$;
 CREATE OR REPLACE FUNCTION tsql_date(v text, style int) RETURNS timestamp LANGUAGE plpgsql STABLE AS $$
 BEGIN
   IF v IS NULL THEN RETURN NULL; END IF;
+  IF v ~ '[A-Za-z]{3}' THEN RETURN tsql_date(v); END IF;
   IF style IN (103, 3) THEN RETURN to_timestamp(btrim(v), 'DD/MM/YYYY HH24:MI:SS')::timestamp; END IF;
   IF style IN (104, 4) THEN RETURN to_timestamp(btrim(v), 'DD.MM.YYYY')::timestamp; END IF;
   IF style IN (105, 5) THEN RETURN to_timestamp(btrim(v), 'DD-MM-YYYY')::timestamp; END IF;

@@ -346,7 +346,10 @@ public sealed partial class Translator
                     if (wrapR) rs = "SELECT " + string.Join(", ", re) + " FROM (" + rr.Sql + ") AS _u";
                 }
                 var res = new QueryOut { Sql = "(" + ls + ") " + op + " (" + rs + ")", Cols = cols };
-                res.Sql += OrderOffset(b.OrderByClause, b.OffsetClause, new Scope(outer), cols);
+                QueryExpression first = b.FirstQueryExpression;
+                while (first is BinaryQueryExpression || first is QueryParenthesisExpression)
+                    first = first is BinaryQueryExpression fb2 ? fb2.FirstQueryExpression : ((QueryParenthesisExpression)first).QueryExpression;
+                res.Sql += OrderOffset(b.OrderByClause, b.OffsetClause, new Scope(outer), cols, first as QuerySpecification);
                 return res;
             }
         }
@@ -364,10 +367,10 @@ public sealed partial class Translator
         return sql;
     }
 
-    string OrderOffset(OrderByClause ob, OffsetClause off, Scope s, List<CatColumn> outCols)
+    string OrderOffset(OrderByClause ob, OffsetClause off, Scope s, List<CatColumn> outCols, QuerySpecification firstSpec = null)
     {
         var sb = new StringBuilder();
-        if (ob != null) sb.Append(" ORDER BY " + string.Join(", ", ob.OrderByElements.Select(o => OrderItem(o, s, outCols))));
+        if (ob != null) sb.Append(" ORDER BY " + string.Join(", ", ob.OrderByElements.Select(o => OrderItem(o, s, outCols, firstSpec))));
         if (off != null)
         {
             sb.Append(" OFFSET " + E(off.OffsetExpression, s).Sql);
@@ -376,15 +379,33 @@ public sealed partial class Translator
         return sb.ToString();
     }
 
-    string OrderItem(ExpressionWithSortOrder o, Scope s, List<CatColumn> outCols)
+    string OrderItem(ExpressionWithSortOrder o, Scope s, List<CatColumn> outCols, QuerySpecification firstSpec = null)
     {
         string x;
+        int pos;
         // an output column named as written (alias) takes precedence when the sources lack it
         if (o.Expression is ColumnReferenceExpression cr && cr.MultiPartIdentifier?.Identifiers.Count == 1 && outCols != null
             && outCols.Count(c => string.Equals(c.Name, cr.MultiPartIdentifier.Identifiers[0].Value, StringComparison.OrdinalIgnoreCase)) == 1)
             x = Q(cr.MultiPartIdentifier.Identifiers[0].Value);
+        // after a UNION, a column of the first select named by its source name (table-qualified or not)
+        else if ((pos = FirstSelectColumn(o.Expression, firstSpec, outCols)) >= 0)
+            x = PgAliasOf(outCols[pos], pos);
         else x = E(o.Expression, s).Sql;
         return x + (o.SortOrder == SortOrder.Descending ? " DESC" : " ASC") + (o.SortOrder == SortOrder.Descending ? " NULLS LAST" : " NULLS FIRST");
+    }
+
+    static int FirstSelectColumn(ScalarExpression e, QuerySpecification first, List<CatColumn> outCols)
+    {
+        if (first == null || outCols == null || e is not ColumnReferenceExpression cr || cr.MultiPartIdentifier == null) return -1;
+        if (first.SelectElements.Count != outCols.Count || first.SelectElements.Any(el => el is not SelectScalarExpression)) return -1;
+        var want = cr.MultiPartIdentifier.Identifiers.Select(i => i.Value).Reverse().ToList();
+        for (int i = 0; i < first.SelectElements.Count; i++)
+        {
+            if (((SelectScalarExpression)first.SelectElements[i]).Expression is not ColumnReferenceExpression sc || sc.MultiPartIdentifier == null) continue;
+            var have = sc.MultiPartIdentifier.Identifiers.Select(x => x.Value).Reverse().ToList();
+            if (have.Count >= want.Count && want.Select((w, k) => string.Equals(w.TrimEnd(), have[k].TrimEnd(), StringComparison.OrdinalIgnoreCase)).All(m => m)) return i;
+        }
+        return -1;
     }
 
     QueryOut Spec(QuerySpecification qs, Scope outer, bool inner)

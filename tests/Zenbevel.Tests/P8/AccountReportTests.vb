@@ -26,7 +26,7 @@ Public Class AccountReportTests
         Assert.Equal(2, P8Data.Rows("SELECT Amount FROM vwGrnDateWiseReport WHERE shop_name = '" & strShop & "'").Rows.Count)
     End Sub
 
-    <Fact(Skip:="SQL Server stand-in: CONVERT(datetime, LEFT(sale_date, 11), 104) of a month-name date ('Dec 15 2026') fails; SQL Server reads it whatever the style")>
+    <Fact>
     Public Sub CreditCardBankReportSumsTheShopsCardSalesByCard()
         Dim intShopID As Integer = P8Data.NewShop()
         Dim strCard As String = P8Data.Unique("P8 card ")

@@ -68,7 +68,7 @@ Public Class ScreenTests
         Assert.Empty(P8Forms.Messages)
     End Sub
 
-    <Fact(Skip:="SQL Server stand-in: ORDER BY transaction_date after a UNION whose first select names it AS Dated fails; SQL Server orders by that item")>
+    <Fact>
     Public Sub LedgerShowsOpeningEntriesOfTheRangeAndClosing()
         Dim intShopID As Integer = P8Data.NewShop()
         Dim objHead As AccountHead = P8Data.NewHead("Income", intShopID)
