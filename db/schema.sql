@@ -2721,7 +2721,7 @@ BEGIN
 END
 GO
 
--- Closing quantity by SKU and shop at the end of a day for a list of shops ('1,2,3').
+-- Closing quantity by SKU and shop at the end of a day for a list of shops ('1,2,3'), with the SKU's product number, size code and colour.
 CREATE PROCEDURE dbo.SP_Get_ItemClosingBalance_MultipleShops
     @ToDate datetime,
     @ShopIDs varchar(4000),
@@ -2732,10 +2732,15 @@ BEGIN
     SET NOCOUNT ON
     DECLARE @EndOfDay datetime
     SET @EndOfDay = DATEADD(ss, -1, DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @ToDate, 120), 120)))
-    SELECT Stock.Product_Item_ID, tblDefShops.shop_id AS ShopID, SUM(Stock.closingstock) AS ClosingQty
+    SELECT Stock.Product_Item_ID, tblDefShops.shop_id AS ShopID, SUM(Stock.closingstock) AS ClosingQty,
+        tblDefProducts.Product_number AS Product_Number, tblDefSizes.field_code AS Size, tblDefCombinitions.field_name AS Comb
     FROM tblDefShops CROSS APPLY dbo.Stock(@EndOfDay, tblDefShops.shop_id) AS Stock
+    INNER JOIN tblProductItem ON tblProductItem.Product_Item_ID = Stock.Product_Item_ID
+    INNER JOIN tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID
+    INNER JOIN tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID
+    INNER JOIN tblDefCombinitions ON tblDefCombinitions.combinition_id = tblProductItem.Combinition_ID
     WHERE ',' + REPLACE(@ShopIDs, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblDefShops.shop_id) + ',%'
-    GROUP BY Stock.Product_Item_ID, tblDefShops.shop_id
+    GROUP BY Stock.Product_Item_ID, tblDefShops.shop_id, tblDefProducts.Product_number, tblDefSizes.field_code, tblDefCombinitions.field_name
 END
 GO
 
