@@ -1,0 +1,161 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Windows.Forms
+Imports DAL
+
+' The database administration screens: the automatic backup schedule (frmAutoBackup), setting a
+' table's identity value (frmSetIdentityValue), the web store deployment scripts
+' (frmWebstoreDeployment) and the shop release update (ModShopReleaseUpdate, from its item on the
+' main window's database menu).
+Public Class AdministrationTests
+
+    Private Shared Function Setting(ByVal strName As String) As String
+        Return Convert.ToString(P10Env.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = @Name", New SqlParameter("@Name", strName)))
+    End Function
+
+    <Fact>
+    Public Sub AutoBackupStoresItsTimesAndInterval()
+        P10Env.SignIn()
+        Dim strKeys() As String = {"BackupTime1", "BackupTime2", "BackupTime3", "ReplicationInterval"}
+        Dim colOld As New Dictionary(Of String, String)
+        For Each strKey As String In strKeys
+            colOld(strKey) = Setting(strKey)
+        Next
+        Dim dtBackup As Date = Date.Today.AddHours(21).AddMinutes(30)
+        Try
+            Using frm As New Zenbevel.frmAutoBackup
+                frm.Show()
+                Dim dtpTime1 As DateTimePicker = P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime1")
+                dtpTime1.Value = dtBackup
+                dtpTime1.Checked = True
+                P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked = False
+                P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime3").Checked = False
+                P10Env.Ctl(Of NumericUpDown)(frm, "txtMins").Value = 45
+                P10Env.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+            End Using
+            Assert.Equal(dtBackup.ToShortTimeString, Setting("BackupTime1"))
+            Assert.Equal("", Setting("BackupTime2"))
+            Assert.Equal("45", Setting("ReplicationInterval"))
+
+            ' Opened again, the screen shows the stored time and leaves the empty slots unticked.
+            Using frm As New Zenbevel.frmAutoBackup
+                frm.Show()
+                Assert.True(P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime1").Checked)
+                Assert.Equal(dtBackup.ToShortTimeString, P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime1").Value.ToShortTimeString)
+                Assert.False(P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked)
+                Assert.Equal(45D, P10Env.Ctl(Of NumericUpDown)(frm, "txtMins").Value)
+            End Using
+        Finally
+            For Each strKey As String In strKeys
+                Call New SystemConfigurationDAL().UpdateRCMSKey(strKey, colOld(strKey))
+            Next
+            Zenbevel.ModUtlGlobalFunctions.AddSystemConfigurationListToHashTable()
+        End Try
+    End Sub
+
+    ''' <summary>Chooses strTable on the set identity screen and sets its identity.</summary>
+    Private Shared Sub SetIdentity(ByVal strTable As String)
+        Using frm As New Zenbevel.frmSetIdentityValue
+            frm.Show()
+            P10Env.Ctl(Of ComboBox)(frm, "cboTables").SelectedValue = strTable
+            P10Env.Messages.Clear()
+            P10Env.Ctl(Of Button)(frm, "btnSetIdentity").PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SetIdentityMovesTheCounterPastTheHighestRow()
+        P10Env.SignIn()
+        ' A row written with its own identity value leaves the table's counter behind it.
+        Dim intHigh As Integer = CInt(P10Env.Scalar("SELECT ISNULL(MAX(Message_Log_ID), 0) + 50 FROM tblAlertMessages"))
+        P10Env.Scalar("SET IDENTITY_INSERT tblAlertMessages ON INSERT INTO tblAlertMessages (Message_Log_ID, Message_Title) VALUES (@ID, 'P10 identity') SET IDENTITY_INSERT tblAlertMessages OFF", New SqlParameter("@ID", intHigh))
+        SetIdentity("tblAlertMessages")
+        Assert.Equal({"Identity column reseed completed successfully."}, P10Env.Messages.ToArray())
+        ' The counter is set to the highest value + 1, so the next row comes one after that.
+        Dim intNext As Integer = CInt(P10Env.Scalar("INSERT INTO tblAlertMessages (Message_Title) VALUES ('P10 identity') SELECT SCOPE_IDENTITY()"))
+        Assert.Equal(intHigh + 2, intNext)
+    End Sub
+
+    <Fact>
+    Public Sub SetIdentityOfATableWithoutIdentitySaysSo()
+        P10Env.SignIn()
+        SetIdentity("tblSSB_ErrorLog")
+        Assert.Equal({"No Identity column is defined in selected table."}, P10Env.Messages.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Runs the web store deployment with its script list (..\..\Utilities\Webstore from the
+    ''' working folder) naming strScripts, of which strPresent are in the scripts folder.
+    ''' </summary>
+    Private Shared Function Deploy(ByVal strScripts() As String, ByVal colPresent As Dictionary(Of String, String)) As DataTable
+        Dim strRoot As String = Path.Combine(Path.GetTempPath(), P10Env.Unique("p10webstore"))
+        Dim strWork As String = Path.Combine(strRoot, "bin", "Debug")
+        Dim strFolder As String = Path.Combine(strRoot, "scripts")
+        Directory.CreateDirectory(strWork)
+        Directory.CreateDirectory(Path.Combine(strRoot, "Utilities", "Webstore"))
+        Directory.CreateDirectory(strFolder)
+        Dim sbList As New System.Text.StringBuilder("<Scripts>")
+        For Each strScript As String In strScripts
+            sbList.Append("<File><Name>" & strScript & "</Name><Checked></Checked><Status></Status><Detail></Detail></File>")
+        Next
+        sbList.Append("</Scripts>")
+        File.WriteAllText(Path.Combine(strRoot, "Utilities", "Webstore", "webstoreDeploymentScriptsList.xml"), sbList.ToString)
+        For Each objScript As KeyValuePair(Of String, String) In colPresent
+            File.WriteAllText(Path.Combine(strFolder, objScript.Key), objScript.Value)
+        Next
+        Dim strOldFolder As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = strWork
+        Try
+            Using frm As New Zenbevel.frmWebstoreDeployment
+                frm.Show()
+                P10Env.Ctl(Of TextBox)(frm, "TextBox1").Text = strFolder
+                P10Env.Messages.Clear()
+                P10Env.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+                Dim dsList As DataSet = CType(P10Env.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail").DataSource, DataSet)
+                Return dsList.Tables("File")
+            End Using
+        Finally
+            Environment.CurrentDirectory = strOldFolder
+            Directory.Delete(strRoot, True)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub WebstoreDeploymentRunsItsScriptsInOrder()
+        P10Env.SignIn()
+        Dim strMark As String = P10Env.Unique("P10 webstore ")
+        Dim colScripts As New Dictionary(Of String, String)
+        colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
+        colScripts("2_log.sql") = "UPDATE tblSSB_ErrorLog SET MessageBody = MessageBody + '2' WHERE ErrMsg = '" & strMark & "'"
+        Dim dtList As DataTable = Deploy({"1_log.sql", "2_log.sql"}, colScripts)
+        Assert.Equal({"Database updated successfully."}, P10Env.Messages.ToArray())
+        Assert.Equal("12", CStr(P10Env.Scalar("SELECT MessageBody FROM tblSSB_ErrorLog WHERE ErrMsg = @Mark", New SqlParameter("@Mark", strMark))))
+        Assert.Equal({"Complete", "Complete"}, dtList.Rows.Cast(Of DataRow).Select(Function(dr) CStr(dr("Status"))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub WebstoreDeploymentRunsNothingWhenAScriptIsMissing()
+        P10Env.SignIn()
+        Dim strMark As String = P10Env.Unique("P10 webstore ")
+        Dim colScripts As New Dictionary(Of String, String)
+        colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
+        Dim dtList As DataTable = Deploy({"1_log.sql", "2_missing.sql"}, colScripts)
+        Assert.Equal({"Some files not found please make sure the availability."}, P10Env.Messages.ToArray())
+        Assert.Equal(0, CInt(P10Env.Scalar("SELECT COUNT(*) FROM tblSSB_ErrorLog WHERE ErrMsg = @Mark", New SqlParameter("@Mark", strMark))))
+        Assert.Equal("Not Found.", CStr(dtList.Rows(1)("Checked")))
+    End Sub
+
+    <Fact>
+    Public Sub ShopReleaseUpdateGoesThroughReleasesWithoutTheirFiles()
+        P10Env.SignIn()
+        Dim strLog As String = Path.Combine(Application.StartupPath, "UpdateLog", "6015.log")
+        Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
+        P10Env.Messages.Clear()
+        Using frmMain As New Zenbevel.MDIParent1
+            P10Env.Ctl(Of ToolStripMenuItem)(frmMain, "mnuDatabase").DropDownItems("mnuShopReleaseUpdate").PerformClick()
+        End Using
+        Assert.Equal({P10Env.Message("gMsgSuccessfullyCompleted")}, P10Env.Messages.ToArray())
+        Assert.Contains("Not found: Release\6015_5_sp_Stock.sql", File.ReadAllLines(strLog).Skip(intLines))
+    End Sub
+
+End Class

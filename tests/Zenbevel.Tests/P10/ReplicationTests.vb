@@ -1,0 +1,131 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports DAL
+
+' Data transfer (frmReplication): the merge agent runs once for the subscription named by the
+' configured publisher and the user's shop; without a publisher nothing runs. Data synchronisation
+' (frmSychData) makes the same check.
+Public Class ReplicationTests
+
+    ''' <summary>Runs strAction with the PublisherName setting the screens read, removed again after.</summary>
+    Private Shared Sub WithPublisher(ByVal strPublisher As String, ByVal objAction As Action)
+        P10Env.Scalar("INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) SELECT MAX(config_no) + 1, 'PublisherName', @Value FROM tblRCMSConfiguration", New SqlParameter("@Value", strPublisher))
+        Try
+            objAction()
+        Finally
+            P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DataTransferRunsTheMergeAgentToItsEnd()
+        P10Env.SignIn()
+        WithPublisher("HEADOFFICE", Sub()
+                                        Using frm As New Zenbevel.frmReplication
+                                            frm.Show()
+                                            Assert.Equal("HEADOFFICE", P10Env.Ctl(Of TextBox)(frm, "txtPublisher").Text)
+                                            P10Env.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+                                            P10Env.Messages.Clear()
+                                            P10Env.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+                                            Assert.Equal({P10Env.Message("gMsgReplicationCompConfirm")}, P10Env.Messages.ToArray())
+                                            Assert.Equal("Status : Merge process terminated", P10Env.Ctl(Of Label)(frm, "lblStatus").Text)
+                                            Assert.True(P10Env.Ctl(Of Button)(frm, "cmdStartReplication").Enabled)
+                                        End Using
+                                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DataTransferWithoutPublisherAsksForIt()
+        P10Env.SignIn()
+        P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
+        Using frm As New Zenbevel.frmReplication
+            frm.Show()
+            P10Env.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+            P10Env.Messages.Clear()
+            P10Env.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+            Assert.Empty(P10Env.Messages)
+            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), P10Env.Ctl(Of Label)(frm, "lblStatus").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DataSynchronisationWithoutPublisherAsksForIt()
+        P10Env.SignIn()
+        P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
+        Using frm As New Zenbevel.frmSychData
+            frm.Show()
+            P10Env.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+            P10Env.Messages.Clear()
+            P10Env.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+            Assert.Empty(P10Env.Messages)
+            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), P10Env.Ctl(Of Label)(frm, "lblStatus").Text)
+        End Using
+    End Sub
+
+End Class
+
+' The replication reports: the service broker error log (rptReplicationErrorLog) and the shops'
+' replication status (rptShopReplicationStatus) by last synchronisation date and status.
+Public Class ReplicationReportTests
+
+    <Fact>
+    Public Sub ErrorLogListsTheLoggedErrors()
+        P10Env.SignIn()
+        Dim strError As String = P10Env.Unique("P10 broker error ")
+        P10Env.Scalar("INSERT INTO tblSSB_ErrorLog (ErrMsg, TimeStamp, MessageBody, ConversationHandler) VALUES (@Msg, GETDATE(), 'body', 'handler')", New SqlParameter("@Msg", strError))
+        Using frm As New Zenbevel.rptReplicationErrorLog
+            frm.Show()
+            P10Env.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Dim dtLog As DataTable = CType(P10Env.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Assert.Single(dtLog.Select("[Error Message] = '" & strError & "'"))
+            Assert.Equal(1, P10Env.Ctl(Of TabControl)(frm, "TabShopRepReport").SelectedIndex)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Runs the report for the seeded shop marked replicated, with its broker status and last
+    ''' synchronisation (11 May 2031) stored; the shop's rows are put back after.
+    ''' </summary>
+    Private Shared Function ShopStatusReport(ByVal intStatusIndex As Integer, ByRef dtResult As DataTable) As List(Of String)
+        P10Env.SignIn()
+        Dim intShop As Integer = CInt(P10Env.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+        Dim objShop As New SqlParameter("@Shop", intShop)
+        Dim blnReplicated As Object = P10Env.Scalar("SELECT IsReplecatedShop FROM tblDefShops WHERE shop_id = " & intShop)
+        P10Env.Scalar("UPDATE tblDefShops SET IsReplecatedShop = 1 WHERE shop_id = " & intShop)
+        P10Env.Scalar("INSERT INTO tblShopConfiguration (Config_Name, Config_Value, shop_id) VALUES ('SSB_Status', 'Ok', " & intShop & ")")
+        P10Env.Scalar("INSERT INTO tblShopConfiguration (Config_Name, Config_Value, shop_id) VALUES ('LastSyncDateTime', '2031-05-11 10:00:00', " & intShop & ")")
+        Try
+            Using frm As New Zenbevel.rptShopReplicationStatus
+                frm.Show()
+                P10Env.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").SelectItemsByIDs(intShop.ToString)
+                P10Env.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = New Date(2031, 5, 10)
+                P10Env.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = New Date(2031, 5, 11)
+                P10Env.Ctl(Of ComboBox)(frm, "cboStatus").SelectedIndex = intStatusIndex
+                P10Env.Messages.Clear()
+                P10Env.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+                dtResult = TryCast(P10Env.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+                Return New List(Of String)(P10Env.Messages)
+            End Using
+        Finally
+            P10Env.Scalar("DELETE FROM tblShopConfiguration WHERE shop_id = " & intShop & " AND Config_Name IN ('SSB_Status', 'LastSyncDateTime')")
+            P10Env.Scalar("UPDATE tblDefShops SET IsReplecatedShop = @Flag WHERE shop_id = " & intShop, New SqlParameter("@Flag", If(blnReplicated, CObj(DBNull.Value))))
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ShopStatusListsTheReplicatedShopsLastSync()
+        Dim dtResult As DataTable = Nothing
+        Assert.Empty(ShopStatusReport(0, dtResult))
+        Assert.Equal(1, dtResult.Rows.Count)
+        Assert.Equal("Ok", CStr(dtResult.Rows(0)("Status")))
+        Assert.Equal(New Date(2031, 5, 11, 10, 0, 0), CDate(dtResult.Rows(0)("Last Sync Date")))
+    End Sub
+
+    <Fact>
+    Public Sub ShopStatusOfAnotherStatusFindsNothing()
+        Dim dtResult As DataTable = Nothing
+        ' Status "Blocked" (index 1) while the shop's status is Ok.
+        Assert.Equal({P10Env.Message("gMsgRecordNoFoundValidatin")}, ShopStatusReport(1, dtResult).ToArray())
+    End Sub
+
+End Class
