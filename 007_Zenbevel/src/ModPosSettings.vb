@@ -17,7 +17,7 @@ Public Module ModPosSettings
     ''' they use: the shops of the signed-in user (ShopInfo, the POS cash flow and daily closing shop
     ''' lists), the shop employees (EmpNames, the sale screen's sales persons), the customers with
     ''' their type's discount (the sale and claims screens), the SKUs with their cost (the claims
-    ''' screen), the credit cards, the order statuses the alteration search offers and the customer
+    ''' screen), the credit cards, the language texts (BasicSettingForms), the order statuses the alteration search offers and the customer
     ''' discount of each customer type on each line item. Loaded at sign-in after the lists they are
     ''' taken from.
     ''' </summary>
@@ -28,6 +28,8 @@ Public Module ModPosSettings
             EnumHashTableKeyConstants.CBOCustomer, EnumHashTableKeyConstants.DiscountProfileDetails)
         SetPosList(HashList(EnumHashTableKeyConstants.GetSKUList), EnumHashTableKeyConstants.CBOProductItem)
         SetPosList(New DAL.CreditCardDAL().GetAll(), EnumHashTableKeyConstants.AllCreditCard, EnumHashTableKeyConstants.CREDITCARDCLEANHASHTABLE)
+        ' The sale screen reads its grid's Delete caption from the language texts under this name.
+        SetPosList(HashList(EnumHashTableKeyConstants.GetLanguageBasedControlList), EnumHashTableKeyConstants.BasicSettingForms)
 
         ' The alteration search: any status, or the open, closed and time barred orders.
         Dim dtStatus As New DataTable
