@@ -6,7 +6,7 @@
 Partial Public Class MDIParent1
 
     Private Sub AddMenuP4()
-        AddFormMenuItem(mnuStockTransfers, "frmSTRProcess", "Process STR", Function() New frmSTRProcess)
+        AddMenuP4STRProcess()
         AddFormMenuItem(mnuStockTransfers, "frmSTROneToMany", "Single Source - Multiple Destination", Function() New frmSTROneToMany)
         AddFormMenuItem(mnuStockTransfers, "frmMasterSTROneToOne", "STR Single Source - Single Destination", Function() New frmMasterSTROneToOne)
         AddFormMenuItem(mnuStockTransfers, "frmSTRByInvLevel", "STR By Shp Inventory Level", Function() New frmSTRByInvLevel)
@@ -25,6 +25,11 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuStockTransfers, "frmWareHouseStcokTransferReport", "D-28 Warehouse Stcok Transfer Report", Function() New frmWareHouseStcokTransferReport)
         AddFormMenuItem(mnuStockTransfers, "rptShopInterTransferReport", "E-21 Shop Inter TransferReport", Function() New rptShopInterTransferReport)
         AddFormMenuItem(mnuStockTransfers, "frmRptInTransitStock", "D-01 In Transit Stock", Function() New frmRptInTransitStock)
+    End Sub
+
+    ' The Process STR item is added by MDIParent1.P4.Pending.vb, which comes into the build with
+    ' that screen; until then this call is dropped.
+    Partial Private Sub AddMenuP4STRProcess()
     End Sub
 
 End Class
