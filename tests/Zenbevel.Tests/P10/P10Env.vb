@@ -18,18 +18,43 @@ Friend NotInheritable Class P10Env
         Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
         Messages.Clear()
         If tmrAnswer Is Nothing Then
-            ' Message boxes are modal: their loop runs this timer, which notes and closes them.
+            ' Message boxes are modal: their loop runs this timer. Other test classes answer boxes
+            ' with timers of their own, so a box is noted by a message filter, which sees the loop's
+            ' messages before any timer runs, and closed here only when no other answerer has closed
+            ' it a while later.
+            Application.AddMessageFilter(New MessageNoter)
             tmrAnswer = New Timer With {.Interval = 100}
             AddHandler tmrAnswer.Tick, AddressOf AnswerMessages
             tmrAnswer.Start()
         End If
     End Sub
 
-    Private Shared Sub AnswerMessages(ByVal sender As Object, ByVal e As EventArgs)
+    Private Class MessageNoter
+        Implements IMessageFilter
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            NoteMessages()
+            Return False
+        End Function
+    End Class
+
+    Private Shared ReadOnly dicNoted As New Dictionary(Of Form, Date)
+
+    Private Shared Sub NoteMessages()
         For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If frmOpen.GetType().Name.Contains("MessageBox") Then
+            If frmOpen.GetType().Name.Contains("MessageBox") AndAlso Not dicNoted.ContainsKey(frmOpen) Then
+                dicNoted(frmOpen) = Date.Now
                 Dim fldText As FieldInfo = frmOpen.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Messages.Add(If(fldText Is Nothing, frmOpen.Text, CStr(fldText.GetValue(frmOpen))))
+            End If
+        Next
+    End Sub
+
+    Private Shared Sub AnswerMessages(ByVal sender As Object, ByVal e As EventArgs)
+        NoteMessages()
+        For Each frmOpen As Form In dicNoted.Keys.ToList()
+            If frmOpen.IsDisposed OrElse Not Application.OpenForms.Cast(Of Form)().Contains(frmOpen) Then
+                dicNoted.Remove(frmOpen)
+            ElseIf (Date.Now - dicNoted(frmOpen)).TotalMilliseconds > 250 Then
                 frmOpen.DialogResult = DialogResult.Yes
                 frmOpen.Close()
             End If

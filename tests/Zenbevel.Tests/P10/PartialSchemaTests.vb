@@ -147,7 +147,9 @@ Public Class PartialSchemaValidationTests
     <Fact>
     Public Sub NoShopSelectedMakesNoDatabase()
         P10Env.SignIn()
-        Dim intDatabases As Integer = CInt(P10Env.Scalar("SELECT COUNT(*) FROM master..sysdatabases"))
+        Dim strSnapshots As String = "SELECT COUNT(*) FROM master..sysdatabases WHERE LOWER(name) LIKE LOWER(@Name) + '_snapshot_%'"
+        Dim strDatabase As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
+        Dim intSnapshots As Integer = CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase)))
         Using frm As New Zenbevel.frmPartialSchema
             frm.Show()
             P10Env.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").DeSelect()
@@ -155,7 +157,7 @@ Public Class PartialSchemaValidationTests
             P10Env.Ctl(Of Button)(frm, "btnCreate").PerformClick()
         End Using
         Assert.Equal({P10Env.Message("gMsgShopSelectionValidation")}, P10Env.Messages.ToArray())
-        Assert.Equal(intDatabases, CInt(P10Env.Scalar("SELECT COUNT(*) FROM master..sysdatabases")))
+        Assert.Equal(intSnapshots, CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase))))
     End Sub
 
 End Class

@@ -1,0 +1,42 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+
+' The data deletion utility (frmDeleteTransactions): before deleting, Get Transactions counts for
+' each shop what would go, the transactions up to the day before the shop's last closed physical
+' audit on or before the till date.
+Public Class DeleteTransactionsTests
+
+    ''' <summary>Get Transactions for the shop, non-replicated, till the end of 2000; the shop's row.</summary>
+    Private Shared Function Preview(ByVal intShop As Integer, ByRef blnDeleteEnabled As Boolean) As DataRow
+        Using frm As New Zenbevel.frmDeleteTransactions
+            frm.Show()
+            P10Env.Ctl(Of RadioButton)(frm, "OptNonReplicated").Checked = True
+            P10Env.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
+            P10Env.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
+            P10Env.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
+            P10Env.Messages.Clear()
+            P10Env.Ctl(Of Button)(frm, "BtnGetTransaction").PerformClick()
+            Assert.Empty(P10Env.Messages)
+            blnDeleteEnabled = P10Env.Ctl(Of Button)(frm, "btnDeleteTransactions").Enabled
+            Dim dtCounts As DataTable = CType(P10Env.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Assert.Equal(1, dtCounts.Rows.Count)
+            Return dtCounts.Rows(0)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub GetTransactionsCountsTheShopsAccountsBeforeItsLastAudit()
+        P10Env.SignIn()
+        Dim intShop As Integer = CInt(P10Env.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+        P10Env.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (@Shop, '2000-06-15', 'Close', 1)", New SqlParameter("@Shop", intShop))
+        Dim blnDeleteEnabled As Boolean
+        Dim dblBefore As Double = CDbl(Preview(intShop, blnDeleteEnabled)("Account"))
+        For Each strDate As String In New String() {"2000-01-10", "2000-06-15"}
+            P10Env.Scalar("INSERT INTO tblAccountTransactions (shop_id, account_id, amount, transaction_date) VALUES (@Shop, 1, 10, @When)", New SqlParameter("@Shop", intShop), New SqlParameter("@When", Date.Parse(strDate)))
+        Next
+        ' Only the transaction before the audit day counts.
+        Assert.Equal(dblBefore + 1, CDbl(Preview(intShop, blnDeleteEnabled)("Account")))
+        Assert.True(blnDeleteEnabled)
+    End Sub
+
+End Class
