@@ -1,0 +1,59 @@
+Imports DAL
+Imports Model
+
+' Customer receipts (frmCustomerReceipt, CustomerReceiptDAL): a credit customer's receipt is kept as a
+' CustReceipt and lowers what the customer owes since the last closing; a customer with no opening
+' balance, a receipt number used twice in the shop and a receipt dated before the last closing are
+' refused.
+Public Class CustomerReceiptTests
+
+    <Fact>
+    Public Sub ReceiptLowersWhatTheCustomerOwes()
+        P6Data.LoadConfiguration()
+        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
+        Dim objReceipt As CustomerReceipt = P6Data.NewReceipt(objCustomer, 300)
+
+        Dim drReceipt As DataRow = P6Data.Row("SELECT transaction_type, amount FROM tblMemberReceipts WHERE member_receipt_id = " & objReceipt.CustomerReceiptID)
+        Assert.Equal("CustReceipt", drReceipt("transaction_type"))
+        Assert.Equal(300D, CDec(drReceipt("amount")))
+        Assert.Equal(300D, CDec(P6Data.Row("SELECT amount FROM tblAccountTransactions WHERE credit_for = 'Customer Sales' AND entity_id = " & objReceipt.CustomerReceiptID)(0)))
+
+        Dim objAccount As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 0)
+        Assert.True(New CustomerReceiptDAL().CalculateSalesAgainstCustomer(objAccount))
+        Assert.Equal(1000, objAccount.LastClosingAmount)
+        Assert.Equal(300, objAccount.ReceiveAmount)
+        Assert.Equal(0, objAccount.SaleAmount)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerWithoutOpeningBalanceIsRefused()
+        P6Data.LoadConfiguration()
+        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), False)
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(P6Data.ReceiptModel(objCustomer, 100), objCustomer.Shop.ShopID))
+        Assert.Equal("Define Customer Opening Balance First", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptNumberUsedTwiceInTheShopIsRefused()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objFirst As Customer = P6Data.NewCustomer(intShopID, True, 500)
+        P6Data.NewReceipt(objFirst, 100, "R-1")
+        Dim objSecond As Customer = P6Data.NewCustomer(intShopID, True, 500)
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(P6Data.ReceiptModel(objSecond, 50, "R-1"), intShopID))
+        Assert.Equal("Receipt No already exists against Customer", ex.Message)
+        ' Another shop may use the same number.
+        P6Data.NewReceipt(P6Data.NewCustomer(P6Data.NewShop(), True, 500), 50, "R-1")
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptOnOrBeforeTheLastClosingIsRefused()
+        P6Data.LoadConfiguration()
+        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
+        Dim objReceipt As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 100)
+        objReceipt.TransactionDate = objCustomer.OpeningDate.AddHours(-1)
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(objReceipt, objCustomer.Shop.ShopID))
+        Assert.StartsWith("Receipt date must be greater than Last Closing of Customer", ex.Message)
+    End Sub
+
+End Class

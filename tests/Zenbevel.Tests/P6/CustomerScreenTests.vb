@@ -1,0 +1,73 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports DAL
+Imports Model
+
+' The P6 screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
+' for a typed card number, the account closing screen's balance (carried balance + credit sales +
+' payments - receipts) and the messaging screen's recipients (the ticked rows only).
+Public Class CustomerScreenTests
+
+    <Fact>
+    Public Sub ReceiptScreenTakesAReceiptForTheTypedCardNumber()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 1000)
+        P6Data.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCustomerReceipt
+            frm.Show()
+            Dim ctlCode As Zenbevel.uiCtrlCustomerCode = P6Data.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "txtCustomerCode")
+            Dim txtCode As MaskedTextBox = P6Data.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
+            txtCode.Text = "000001-01"
+            ctlCode.txtCustomerCode_Validating(txtCode, New System.ComponentModel.CancelEventArgs)
+            Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
+            Assert.Equal("1000", P6Data.Ctl(Of TextBox)(frm, "txtReceivable").Text)
+
+            P6Data.Ctl(Of TextBox)(frm, "txtReceiptNo").Text = "R-100"
+            P6Data.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
+            Assert.True(frm.Save())
+            Assert.Equal("750", P6Data.Ctl(Of TextBox)(frm, "txtReceivable").Text)
+        End Using
+        Assert.Equal(250D, CDec(P6Data.Row("SELECT amount FROM tblMemberReceipts WHERE receipt_no = 'R-100' AND member_id = " & objCustomer.MemberID)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub AccountClosingScreenCarriesSalesAndPaymentsLessReceipts()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 1000)
+        P6Data.NewReceipt(objCustomer, 300)
+        P6Data.Scalar("INSERT INTO tblSales (shop_id, member_id, MemberShopid, sale_date, NT_amount, isCreditSale) VALUES (" & intShopID & ", " & objCustomer.MemberID & ", " & intShopID & ", GETDATE(), 400, 1) SELECT 1")
+        P6Data.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCustomerAccountClosing
+            frm.Show()
+            P6Data.Ctl(Of ComboBox)(frm, "cmbMember").SelectedValue = objCustomer.MemberID
+            Assert.Equal("1100", P6Data.Ctl(Of TextBox)(frm, "txtClosingBalance").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MessagesGoToTheTickedCustomersOnly()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objTicked As Customer = P6Data.NewCustomer(intShopID, False)
+        Dim objLeft As Customer = P6Data.NewCustomer(intShopID, False)
+        P6Data.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCustomerMesseging
+            frm.Show()
+            Dim grd As Janus.Windows.GridEX.GridEX = P6Data.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdHelp")
+            Dim blnFound As Boolean = False
+            For intRow As Integer = 0 To grd.RowCount - 1
+                If CStr(grd.GetRow(intRow).Cells(Zenbevel.frmCustomerMesseging.EnumGridHelp.CustomerName).Value) = objTicked.MemberName Then
+                    grd.GetRow(intRow).IsChecked = True
+                    blnFound = True
+                End If
+            Next
+            Assert.True(blnFound)
+            frm.BuildMobile()
+            Dim strMobiles As String = CStr(GetType(Zenbevel.frmCustomerMesseging).GetField("StrMobile", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm))
+            Assert.Equal(objTicked.PhoneMobile & "; ", strMobiles)
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,68 @@
+Imports DAL
+Imports Model
+
+' Customers (frmCustomerInfo, CustomerDAL): a credit customer is saved with the opening balance as
+' its first closing and the shop's next number taken; the card number the customer lists carry is
+' the one a typed code is looked up by; per line item discounts of a customer type are read from its
+' comments.
+Public Class CustomerTests
+
+    <Fact>
+    Public Sub CreditCustomerIsSavedWithItsOpeningBalanceAndTheNextNumber()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 750)
+        Assert.Equal(1, objCustomer.MemberNo)
+        Assert.Equal(2, New CustomerDAL().GetNextNo(intShopID))
+
+        Dim drCustomer As DataRow = P6Data.Row("SELECT member_name, allow_credit, gender, card_duplicate_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID)
+        Assert.Equal(objCustomer.MemberName, drCustomer("member_name"))
+        Assert.True(CBool(drCustomer("allow_credit")))
+        Assert.Equal("Male", drCustomer("gender"))
+        Assert.Equal(750D, CDec(P6Data.Row("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & objCustomer.MemberID)(0)))
+        ' A cash customer has no opening closing.
+        Dim objCash As Customer = P6Data.NewCustomer(intShopID, False)
+        Assert.Null(P6Data.Row("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & objCash.MemberID))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerListCarriesTheCardNumberTypedCodesAreLookedUpBy()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 100)
+        Dim strShopCode As String = CStr(P6Data.Row("SELECT ShopMembershipCode FROM tblDefShops WHERE shop_id = " & intShopID)(0))
+        Dim strExpected As String = Right("000" & strShopCode, 3) & "-000001-1-01"
+
+        Dim drListed() As DataRow = New CustomerDAL().GetCustomerHelpList().Select("[Customer ID] = " & objCustomer.MemberID)
+        Assert.Single(drListed)
+        Assert.Equal(strExpected, drListed(0)("Customer No"))
+        ' The code box turns a typed "000001-01" into the full number of that form and looks it up in this list.
+        Assert.Matches("^\d{3}-000001-\d+-01$", New CustomerDAL().GetPrevCustomerCode("000001-01"))
+    End Sub
+
+    <Fact>
+    Public Sub LineItemDiscountsKeptInTheTypesCommentsAreSplitPerLineItem()
+        P6Data.LoadConfiguration()
+        Dim dtConfig As DataTable = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString), DataTable)
+        Dim drSetting() As DataRow = dtConfig.Select("[Configuration Name] = 'Multiple_Customer_Disc'")
+        If drSetting.Length = 0 Then
+            dtConfig.Rows.Add(dtConfig.NewRow())
+            drSetting = New DataRow() {dtConfig.Rows(dtConfig.Rows.Count - 1)}
+            drSetting(0)("Configuration Name") = "Multiple_Customer_Disc"
+        End If
+        drSetting(0)("Configuration Value") = "True"
+        Try
+            Dim intTypeID As Integer = P6Data.NewType(0)
+            P6Data.Scalar("UPDATE tblDefMemberTypes SET comments = '3,10|7,5.5' WHERE member_type_id = " & intTypeID & " SELECT 1")
+            Dim drDiscounts() As DataRow = New CustomerTypeDAL().GetLineItemDiscount().Select("[Customer Type ID] = " & intTypeID, "[Line Item Id]")
+            Assert.Equal(2, drDiscounts.Length)
+            Assert.Equal(3, CInt(drDiscounts(0)("Line Item Id")))
+            Assert.Equal(10D, CDec(drDiscounts(0)("Discount Percentage")))
+            Assert.Equal(7, CInt(drDiscounts(1)("Line Item Id")))
+            Assert.Equal(5.5D, CDec(drDiscounts(1)("Discount Percentage")))
+        Finally
+            P6Data.LoadConfiguration()
+        End Try
+    End Sub
+
+End Class
