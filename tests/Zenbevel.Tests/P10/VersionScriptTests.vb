@@ -1,0 +1,53 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' The version updates the login screen runs when the database's Schema_Version is older than the
+' program (ModVersionScripts, a module of the program reached by its name): the releases between
+' the two, and a release step whose scripts (Release\NNNN_....sql beside the program) are not there.
+Public Class VersionScriptTests
+
+    Private Shared Function Run(ByVal strName As String, ByVal ParamArray objArgs() As Object) As Object
+        Dim typScripts As Type = GetType(Zenbevel.MDIParent1).Assembly.GetType("Zenbevel.ModVersionScripts")
+        Assert.True(typScripts IsNot Nothing, "ModVersionScripts is not in the program's build")
+        Try
+            Return typScripts.GetMethod(strName, BindingFlags.Public Or BindingFlags.Static).Invoke(Nothing, objArgs)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ReleasesBetweenTheSchemaAndTheProgram()
+        Assert.Equal(New Double() {6016, 6017, 6018, 0}, CType(Run("GetVersionsDelta", 6015.0, 6018.0), Double()))
+    End Sub
+
+    <Fact>
+    Public Sub NoReleaseWhenTheSchemaIsCurrent()
+        Assert.Equal(New Double() {0}, CType(Run("GetVersionsDelta", 6121.0, 6121.0), Double()))
+    End Sub
+
+    <Fact>
+    Public Sub SchemaOlderThanTheFirstReleaseIsRefused()
+        P10Env.SignIn()
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() Run("GetVersionsDelta", 6005.0, 6121.0))
+        Assert.Equal(P10Env.Message("gMsgSchemaVerMsg"), ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub ReleaseWithoutItsScriptsGoesOnAndLogsThem()
+        P10Env.SignIn()
+        ' Not replicated, as the database's common settings row says.
+        Dim dtDatabase As New DataTable
+        dtDatabase.Columns.Add("replication status", GetType(Boolean))
+        dtDatabase.Rows.Add(False)
+        Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.DBHashTable.ToString) = dtDatabase
+        Dim strLog As String = Path.Combine(Application.StartupPath, "UpdateLog", "6120.log")
+        Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
+        P10Env.Messages.Clear()
+        Assert.True(CBool(Run("funVersionUpdate", 6120.0)))
+        Assert.Empty(P10Env.Messages)
+        Assert.Contains("Not found: Release\6120_AAS_2_2808_MsgBoxScripts.sql", File.ReadAllLines(strLog).Skip(intLines))
+    End Sub
+
+End Class
