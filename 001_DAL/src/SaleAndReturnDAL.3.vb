@@ -30,10 +30,10 @@ Partial Public Class SaleAndReturnDAL
         Dim Rec2 As SqlDataReader
         Dim lngAccountRecordID As Long
 
-        ' CCCommission is set only for the two card types. For eCash and eReturn it stays at 0,
-        ' and that 0 is what the return rows store in cc_commission.
+        ' CCCommission is set only for the two card types. For Cash and Credit it stays at 0,
+        ' and that 0 is what the credit sale rows store in cc_commission.
         Select Case objSaleAndReturn.TransactionType
-            Case EnumSaleTransactionType.eCreditCardSales
+            Case EnumSaleTransactionType.CreditCard
 
                 strSQL = "SELECT IsNull(sc.credit_card_commission,0) as credit_card_commission FROM tblDefCreditCards cc, tblDefShopCreditCards sc " & _
                 " WHERE cc.credit_card_id = sc.credit_card_id AND " & _
@@ -53,7 +53,7 @@ Partial Public Class SaleAndReturnDAL
                         CCCommission = 0
                     End If
                 End Using
-            Case EnumSaleTransactionType.eCreditSales
+            Case EnumSaleTransactionType.CashCredit
 
                 strSQL = "SELECT IsNull(sc.credit_card_commission,0) as credit_card_commission FROM tblDefCreditCards cc, tblDefShopCreditCards sc " & _
                 " WHERE cc.credit_card_id = sc.credit_card_id AND " & _
@@ -124,9 +124,9 @@ Partial Public Class SaleAndReturnDAL
                 Loop
             End If
         End Using
-        ' eCreditSales skips the lookup of existing rows and goes straight to the insert-or-delete
+        ' CashCredit skips the lookup of existing rows and goes straight to the insert-or-delete
         ' branch.
-        If objSaleAndReturn.TransactionType <> EnumSaleTransactionType.eCreditSales Then
+        If objSaleAndReturn.TransactionType <> EnumSaleTransactionType.CashCredit Then
             ' shop_id passes through CSng here and in the update and delete filters. ShopID must
             ' therefore convert to a number, or InvalidCastException is thrown.
             strSQL = "select sale_id from tblAccountTransactions " & _
@@ -142,7 +142,7 @@ Partial Public Class SaleAndReturnDAL
                     ' Any other action leaves them as they are.
                     If MyAction = EnumActions.eUpdate Then
                         RecAc.Read()
-                        If objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCash Then
+                        If objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash Then
                             strSQL = "update tblAccountTransactions set " & _
                             " shop_id = '" & CSng(objSaleAndReturn.Shop.ShopID) & "' , account_id='" & CashSalesAccountID & "' , " & _
                             " transaction_date= '" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:mm:ss tt") & "', " & _
@@ -159,7 +159,7 @@ Partial Public Class SaleAndReturnDAL
                             objSaleAndReturn.ActivityLog.SQLType = "UPDATE"
                             objSaleAndReturn.ActivityLog.SQL = strSQL
                             UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCreditCardSales Then
+                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditCard Then
                             strSQL = "update tblAccountTransactions set " & _
                             " shop_id = '" & ToSqlLiteralText(objSaleAndReturn.Shop.ShopID) & "' , account_id= '" & CreditCardAccountID & "', transaction_date= '" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:mm:ss tt") & "', " & _
                             " comments = 'Credit Card Sales by Customer', " & _
@@ -176,8 +176,8 @@ Partial Public Class SaleAndReturnDAL
                             objSaleAndReturn.ActivityLog.SQLType = "UPDATE"
                             objSaleAndReturn.ActivityLog.SQL = strSQL
                             UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eReturn Then
-                            ' NetTotal is negated on the caller's object so that the return is
+                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.Credit Then
+                            ' NetTotal is negated on the caller's object so that the credit sale is
                             ' stored as a negative amount. It is negated back after logging. If a
                             ' statement throws in between, the object keeps the negated total.
                             objSaleAndReturn.NetTotal = objSaleAndReturn.NetTotal * -1
@@ -220,7 +220,7 @@ Partial Public Class SaleAndReturnDAL
                     ' With no rows yet, every action except eDelete inserts. eDelete has nothing
                     ' to remove and leaves the function.
                     If MyAction <> EnumActions.eDelete Then
-                        If objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCash Then
+                        If objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash Then
                             ' The first row of the cash pair. The trailing SELECT returns its
                             ' identity through ExecuteScaler.
                             strSQL = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, " & _
@@ -244,7 +244,7 @@ Partial Public Class SaleAndReturnDAL
                             objSaleAndReturn.ActivityLog.TableName = "tblAccountTransactions"
                             objSaleAndReturn.ActivityLog.SQLType = "INSERT"
                             UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCreditCardSales Then
+                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditCard Then
 
                             ' Card pair: it posts NetTotal to the Credit Card account, with the
                             ' commission stored unrounded.
@@ -265,7 +265,7 @@ Partial Public Class SaleAndReturnDAL
                             objSaleAndReturn.ActivityLog.TableName = "tblAccountTransactions"
                             objSaleAndReturn.ActivityLog.SQLType = "INSERT"
                             UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCreditSales Then
+                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit Then
                             strSQL = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, " & _
                             "sale_id, Comments,credit_for,transaction_time,pos_code,isCreditSales) values " & _
                             "('" & ToSqlLiteralText(objSaleAndReturn.Shop.ShopID) & "','" & CashSalesAccountID & "', '" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:mm:ss tt") & "','" & _
@@ -301,12 +301,12 @@ Partial Public Class SaleAndReturnDAL
                             objSaleAndReturn.ActivityLog.TableName = "tblAccountTransactions"
                             objSaleAndReturn.ActivityLog.SQLType = "INSERT"
                             UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eReturn Then
-                            ' Same sign flip as the update path: a return with NetTotal 300 is
+                        ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.Credit Then
+                            ' Same sign flip as the update path: a credit sale with NetTotal 300 is
                             ' stored as -300 in both rows, and the sign is restored once both rows
                             ' are logged.
                             objSaleAndReturn.NetTotal = objSaleAndReturn.NetTotal * -1
-                            ' Return pair on the Customer account, with isCreditSales set to 1 and
+                            ' Credit sale on the Customer account, with isCreditSales set to 1 and
                             ' the negated total.
                             strSQL = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, " & _
                             "sale_id, Comments, cc_commission, credit_for,transaction_time,pos_code,isCreditSales ) values " & _
@@ -334,7 +334,7 @@ Partial Public Class SaleAndReturnDAL
                 End If
             End Using
         Else
-            ' Reached only for eCreditSales. No check for existing rows is made here, so every
+            ' Reached only for CashCredit. No check for existing rows is made here, so every
             ' action other than eDelete inserts a new set of rows.
             If MyAction = EnumActions.eDelete Then
                 ' Removes every account row of this sale in this shop, then leaves without posting
@@ -350,7 +350,7 @@ Partial Public Class SaleAndReturnDAL
                 UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
                 Exit Function
             Else
-                If objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCash Then
+                If objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash Then
                     strSQL = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, " & _
                             "sale_id, Comments,credit_for,transaction_time,pos_code,isCreditSales) values " & _
                             "('" & ToSqlLiteralText(objSaleAndReturn.Shop.ShopID) & "','" & CashSalesAccountID & "', '" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:mm:ss tt") & "','" & _
@@ -367,7 +367,7 @@ Partial Public Class SaleAndReturnDAL
                     objSaleAndReturn.ActivityLog.TableName = "tblAccountTransactions"
                     objSaleAndReturn.ActivityLog.SQLType = "INSERT"
                     UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCreditCardSales Then
+                ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditCard Then
 
                     strSQL = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, " & _
                     "sale_id, Comments, cc_commission, credit_for,transaction_time,pos_code,isCreditSales) values " & _
@@ -386,9 +386,9 @@ Partial Public Class SaleAndReturnDAL
                     objSaleAndReturn.ActivityLog.TableName = "tblAccountTransactions"
                     objSaleAndReturn.ActivityLog.SQLType = "INSERT"
                     UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eCreditSales Then
+                ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit Then
 
-                    ' eCreditSales splits one sale in two. A cash pair goes on the Cash Sales
+                    ' CashCredit splits one sale in two. A cash pair goes on the Cash Sales
                     ' account for CashAmount, and a card pair goes on the Credit Card account for
                     ' CreditCardAmount, four rows in all. With CashAmount 400 and CreditCardAmount
                     ' 600, two rows hold 400 and two hold 600.
@@ -429,7 +429,7 @@ Partial Public Class SaleAndReturnDAL
                     objSaleAndReturn.ActivityLog.TableName = "tblAccountTransactions"
                     objSaleAndReturn.ActivityLog.SQLType = "INSERT"
                     UtilityDAL.BuildSQLLog(objSaleAndReturn.ActivityLog, Trans)
-                ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.eReturn Then
+                ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.Credit Then
                     objSaleAndReturn.NetTotal = objSaleAndReturn.NetTotal * -1
 
                     strSQL = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, " & _

@@ -58,4 +58,30 @@ Public Class SaleTests
         Assert.Equal(500.0, CDbl(dtLast.Rows(0)("Net Total")))
     End Sub
 
+    ''' <summary>
+    ''' The payment option of the sale screen decides the account the invoice is posted to: cash to
+    ''' Cash Sales, card to Credit Card, credit to the Customer account as a negative amount with the
+    ''' invoice marked as a credit sale.
+    ''' </summary>
+    <Theory>
+    <InlineData(Utility.Utility.EnumSaleTransactionType.Cash, "Cash Sales", 300.0, False)>
+    <InlineData(Utility.Utility.EnumSaleTransactionType.CreditCard, "Credit Card", 300.0, False)>
+    <InlineData(Utility.Utility.EnumSaleTransactionType.Credit, "Customer", -300.0, True)>
+    Public Sub SaleIsPostedToTheAccountOfItsPayment(ByVal enmType As Utility.Utility.EnumSaleTransactionType, ByVal strAccount As String, ByVal dblAmount As Double, ByVal blnCreditSale As Boolean)
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        P5Data.EnsureAccountHead("Credit Card", "Income")
+        P5Data.EnsureAccountHead("Customer", "Income")
+        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 150))
+        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), intItem, 2, 150)
+        objSale.TransactionType = enmType
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+
+        Dim dtPosted As DataTable = P5Data.Rows("SELECT h.field_name, t.amount FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & objSale.Shop.ShopID & " AND t.sale_id = " & objSale.SaleID & " AND t.pos_code = '" & objSale.UserInfo.POSCode & "'")
+        Assert.Equal(1, dtPosted.Rows.Count)
+        Assert.Equal(strAccount, dtPosted.Rows(0)("field_name"))
+        Assert.Equal(dblAmount, CDbl(dtPosted.Rows(0)("amount")))
+        Assert.Equal(blnCreditSale, Not IsDBNull(P5Data.Row("SELECT isCreditSale FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
+    End Sub
+
 End Class
