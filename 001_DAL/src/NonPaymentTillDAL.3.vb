@@ -23,17 +23,17 @@ Partial Public Class NonPaymentTillDAL
             'Check if a credit sale and cash Sale
             Dim isCreditSale As Boolean = False
             Dim isMixSale As Boolean = False
-            If objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashSale Then
+            If objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash Then
                 isMixSale = False
                 objSaleAndReturn.CreditCard.CreditCardID = Nothing
-            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditSale Then
+            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditCard Then
                 isCreditSale = False
                 isMixSale = False
-            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditCardSale Then
+            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.Credit Then
                 isCreditSale = True
                 isMixSale = False
                 objSaleAndReturn.CreditCard.CreditCardID = Nothing
-            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.MixSale Then
+            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit Then
                 isCreditSale = False
                 isMixSale = True
             End If
@@ -61,7 +61,7 @@ Partial Public Class NonPaymentTillDAL
                                 & " isCreditSale =" & IIf(isCreditSale, 1, "NULL") & ", " _
                                 & " invoice_type =" & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " _
                                 & " isMixSale =" & IIf(isMixSale, 1, "NULL") & ", " _
-                                & " Cash_amt =" & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashSale, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.MixSale, objSaleAndReturn.CashAmount, 0)) & ", " _
+                                & " Cash_amt =" & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit, objSaleAndReturn.CashAmount, 0)) & ", " _
                                 & " Card_amt =" & objSaleAndReturn.CreditCardAmount & ", " _
                                 & " vat = " & objSaleAndReturn.VATAmount & ", " _
                                 & " MemberShopID = " & objSaleAndReturn.CustomerShopID & "" _
@@ -86,7 +86,7 @@ Partial Public Class NonPaymentTillDAL
                                 & " '" & Replace(CStr(objSaleAndReturn.UserInfo.POSCode), "'", "''") & "', Null, " _
                                 & IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & "," & objSaleAndReturn.CashAmount & "," & objSaleAndReturn.BalanceAmount & ", " & " " _
                                 & IIf(isCreditSale, 1, "NULL") & " , " _
-                                & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & IIf(isMixSale, 1, "NULL") & "," & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashSale, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.MixSale, objSaleAndReturn.CashAmount, 0)) & "," & objSaleAndReturn.CreditCardAmount & "," & objSaleAndReturn.VATAmount & ",'" & objSaleAndReturn.CustomerShopID & "','" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString() & "') " _
+                                & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & IIf(isMixSale, 1, "NULL") & "," & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit, objSaleAndReturn.CashAmount, 0)) & "," & objSaleAndReturn.CreditCardAmount & "," & objSaleAndReturn.VATAmount & ",'" & objSaleAndReturn.CustomerShopID & "','" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString() & "') " _
                                 & " Select max(sale_id) as NewSaleID from tblSalesNPTill WHERE Shop_id = " & objSaleAndReturn.Shop.ShopID & " AND left(left('000000000',9-len(sale_id)) + convert(varchar(9),sale_id),2) = '" & currentYear & "' "
                     objSaleAndReturn.SaleID = SQLHelper.ExecuteScaler(trn, CommandType.Text, strSQL, Nothing)
                     objSaleAndReturn.ActivityLog.SQLType = "INSERT"

@@ -12,17 +12,17 @@ Partial Public Class SaleAndReturnDAL
         Try
             Dim IsCredit As Boolean = False
             Dim IsChequeSale As Boolean = False
-            If objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashSale Then
+            If objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash Then
                 IsChequeSale = False
                 objSaleAndReturn.CreditCard.CreditCardID = 0
-            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.BalanceSale Then
+            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditCard Then
                 IsCredit = False
                 IsChequeSale = False
-            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CreditSale Then
+            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.Credit Then
                 IsCredit = True
                 IsChequeSale = False
                 objSaleAndReturn.CreditCard.CreditCardID = 0
-            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.MixSale Then
+            ElseIf objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit Then
                 IsCredit = False
                 IsChequeSale = True
             End If

@@ -35,6 +35,8 @@ Public Class NonPaymentBillTests
         End With
         Dim strMsg As String = ""
         Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, strMsg))
+        ' The till's bills are cash bills: their whole total is the cash amount.
+        Assert.Equal(360.0, CDbl(P5Data.Row("SELECT Cash_amt FROM tblSalesNPTill WHERE shop_id = " & objBill.Shop.ShopID & " AND sale_id = " & objBill.SaleID)(0)))
 
         Dim dtFound As DataTable = NonPaymentTillDAL.SearchInvoices(objBill.Shop.ShopID, "", CStr(objBill.SaleID), New DateTime(1900, 1, 1), Date.Today.AddDays(1))
         Assert.Equal(1, dtFound.Rows.Count)
