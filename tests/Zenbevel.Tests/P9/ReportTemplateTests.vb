@@ -1,0 +1,83 @@
+Imports System.Windows.Forms
+Imports DAL
+
+' The report template bar of the report screens (uiCtrlReportTemplate) and its dialog
+' (frmReportTemplate): a template saved from the dialog under the screen's name with the screen's
+' control values, a second template of the same name refused, and a default template with dates
+' counted from the current day setting the screen's dates when the screen opens. Each test hosts
+' the bar on a form of its own name, so other screens' templates don't meet it.
+Public Class P9ReportTemplateTests
+
+    Private Function HostForm(ByRef bar As Zenbevel.uiCtrlReportTemplate, ByRef dtpFrom As DateTimePicker, ByRef dtpTo As DateTimePicker) As Form
+        Dim frm As New Form With {.Name = P8Data.Unique("P9Report")}
+        dtpFrom = New DateTimePicker
+        dtpTo = New DateTimePicker
+        bar = New Zenbevel.uiCtrlReportTemplate
+        frm.Controls.AddRange(New Control() {dtpFrom, dtpTo, bar})
+        frm.Show()
+        bar.Form = frm
+        bar.StartDateTimePicker = dtpFrom
+        bar.EndDateTimePicker = dtpTo
+        bar.ConfigureControl()
+        Return frm
+    End Function
+
+    Private Function SaveFromDialog(ByVal bar As Zenbevel.uiCtrlReportTemplate, ByVal strName As String) As DialogResult
+        Using dlg As New Zenbevel.frmReportTemplate
+            dlg.Control = bar
+            dlg.Show()
+            P8Forms.Ctl(Of TextBox)(dlg, "txtTemplateName").Text = strName
+            P8Forms.Ctl(Of Button)(dlg, "btnSave").PerformClick()
+            Return dlg.DialogResult
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DialogSavesTheTemplateWithTheScreensValuesAndRefusesTheSameNameTwice()
+        P8Forms.SignIn(P8Data.NewShop())
+        Dim bar As Zenbevel.uiCtrlReportTemplate = Nothing, dtpFrom As DateTimePicker = Nothing, dtpTo As DateTimePicker = Nothing
+        Using frm As Form = HostForm(bar, dtpFrom, dtpTo)
+            ' What the bar's manage button gathers before it opens the dialog.
+            bar.ReportReference = frm.Name
+            bar.FromDate = Date.Today
+            bar.ToDate = Date.Today
+            bar.HashTable = New Hashtable From {{"chkDetail", True}}
+
+            Assert.Equal(DialogResult.OK, SaveFromDialog(bar, "Weekly"))
+            Dim dtMain As DataTable = P8Data.Rows("SELECT TEMPLATE_MAIN_ID, TEMPLATE_NAME FROM tblReportTemplateMain WHERE REPORT_REFERENCE = '" & frm.Name & "'")
+            Assert.Equal(1, dtMain.Rows.Count)
+            Assert.Equal("Weekly", dtMain.Rows(0)("TEMPLATE_NAME"))
+            Assert.Equal("True", P8Data.Row("SELECT KEY_VALUES FROM tblReportTemplateDetail WHERE KEY_NAME = 'chkDetail' AND TEMPLATE_MAIN_ID = " & dtMain.Rows(0)("TEMPLATE_MAIN_ID").ToString)(0))
+
+            P8Forms.Messages.Clear()
+            Assert.NotEqual(DialogResult.OK, SaveFromDialog(bar, "Weekly"))
+            Assert.Single(P8Forms.Messages)
+            Assert.Equal(1, P8Data.Rows("SELECT TEMPLATE_MAIN_ID FROM tblReportTemplateMain WHERE REPORT_REFERENCE = '" & frm.Name & "'").Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DefaultTemplateSetsTheDatesCountedFromToday()
+        P8Forms.SignIn(P8Data.NewShop())
+        Dim strName As String = P8Data.Unique("P9Report")
+        Dim objTemplate As New Model.ReportTemplate With {.ReportReference = strName, .TemplateName = "Last week", .DefaultFlag = 1, _
+            .DateTypeRangeFlagFrom = 1, .RelativeDaysFrom = -7, .DateTypeRangeFlagTo = 1, .RelativeDaysTo = 0, .HashTable = New Hashtable}
+        Assert.True(New ReportTemplateDAL().Add(objTemplate))
+
+        Using frm As New Form With {.Name = strName}
+            Dim dtpFrom As New DateTimePicker With {.Value = Date.Today.AddYears(-1)}
+            Dim dtpTo As New DateTimePicker With {.Value = Date.Today.AddYears(-1)}
+            Dim bar As New Zenbevel.uiCtrlReportTemplate
+            frm.Controls.AddRange(New Control() {dtpFrom, dtpTo, bar})
+            frm.Show()
+            bar.Form = frm
+            bar.StartDateTimePicker = dtpFrom
+            bar.EndDateTimePicker = dtpTo
+            bar.ConfigureControl()
+            Assert.Equal(Date.Today.AddDays(-7), dtpFrom.Value.Date)
+            Assert.Equal(Date.Today, dtpTo.Value.Date)
+        End Using
+        Assert.Empty(P8Forms.Messages)
+    End Sub
+
+End Class
