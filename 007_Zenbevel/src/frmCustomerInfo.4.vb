@@ -354,7 +354,7 @@ Partial Public Class frmCustomerInfo
         Dim blnUpdate As DialogResult = Windows.Forms.DialogResult.Yes
 
         Try
-            If IsValidate(Utility.Utility.EnumDataMode.Edit, "") = True Then
+            If IsValidate(Utility.Utility.EnumDataMode.IsEdit, "") = True Then
 
                 'confirmation message if user want to save
                 blnUpdate = ModUtlGlobalFunctions.ShowConfirmationMessage(ModUtlGlobalFunctions.GetMessageString("gstrMsgUpdate"), MessageBoxDefaultButton.Button1)

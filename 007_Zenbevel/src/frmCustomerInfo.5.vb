@@ -58,8 +58,8 @@ Partial Public Class frmCustomerInfo
             ' the same width GetNextNo produces. A value longer than six characters makes the
             ' count negative, which throws and ends up in the Catch.
             Me.txtCustomerNo.Text = New String("0"c, 6 - grdAllRecords.GetValue(2).ToString.Length) & grdAllRecords.GetValue(2).ToString()
-            cboCustomerType.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(9)), ModUtlVariables.gstrComboZeroIndexString, grdAllRecords.GetValue(9).ToString())
-            cboCustomerGroup.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(26)), ModUtlVariables.gstrComboZeroIndexString, grdAllRecords.GetValue(26).ToString())
+            cboCustomerType.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(9)), ModUtlVariables.gstrComboZeroIndexString, grdAllRecords.GetValue(9))
+            cboCustomerGroup.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(26)), ModUtlVariables.gstrComboZeroIndexString, grdAllRecords.GetValue(26))
             If Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("integrated_with_gl"), "f") Then
                 txtGLAccount.Text = IIf(IsDBNull(grdAllRecords.GetValue(39)), "", grdAllRecords.GetValue(39).ToString())
             End If
@@ -115,8 +115,8 @@ Partial Public Class frmCustomerInfo
                 Me.dtpEndDate.Value = CDate(grdAllRecords.GetValue(33).ToString)
                 Me.dtpEndDate.Checked = True
             End If
-            cboCity.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(17)), 0, grdAllRecords.GetValue(17).ToString)
-            cboArea.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(18)), 0, grdAllRecords.GetValue(18).ToString)
+            cboCity.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(17)), 0, grdAllRecords.GetValue(17))
+            cboArea.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(18)), 0, grdAllRecords.GetValue(18))
             txtAddress.Text = IIf(IsDBNull(grdAllRecords.GetValue(37)), 0, grdAllRecords.GetValue(37).ToString)
 
             txtPhoneOffice.Text = IIf(IsDBNull(grdAllRecords.GetValue(22)), "", grdAllRecords.GetValue(22).ToString)
