@@ -208,7 +208,7 @@ Public Class frmMeterReport
         ' The report runs only when the petroleum line item is configured. Val gives 0 for a blank
         ' or non-numeric value, and then the grid keeps whatever it showed before.
         If Val(GetSystemConfigurationValue("PetroleumProductLineItem")) <> 0 Then
-            ddlLineItem.SelectedValue = Val(GetSystemConfigurationValue("PetroleumProductLineItem"))
+            ddlLineItem.SelectedValue = CInt(Val(GetSystemConfigurationValue("PetroleumProductLineItem")))
 
             Dim strPrimarySql As String
             ' MeterReading is the quantity from the audit plus sales made after it, for example
