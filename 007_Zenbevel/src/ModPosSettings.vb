@@ -17,9 +17,10 @@ Public Module ModPosSettings
     ''' they use: the shops of the signed-in user (ShopInfo, the POS cash flow and daily closing shop
     ''' lists), the shop employees (EmpNames, the sale screen's sales persons), the customers with
     ''' their type's discount (the sale and claims screens), the SKUs with their cost (the claims
-    ''' screen), the credit cards, the language texts (BasicSettingForms), the order statuses the alteration search offers and the customer
-    ''' discount of each customer type on each line item. Loaded at sign-in after the lists they are
-    ''' taken from.
+    ''' screen), the credit cards (the sale screen's with the placeholder row first, as its index 0
+    ''' means no card; the alteration screen's without), the language texts (BasicSettingForms), the
+    ''' order statuses the alteration search offers and the customer discount of each customer type
+    ''' on each line item. Loaded at sign-in after the lists they are taken from.
     ''' </summary>
     Public Sub AddPointOfSaleListsToHashTable()
         SetPosList(HashList(EnumHashTableKeyConstants.GetUserShopList), EnumHashTableKeyConstants.ShopInfo)
@@ -27,7 +28,8 @@ Public Module ModPosSettings
         SetPosList(HashList(EnumHashTableKeyConstants.GetCustomerList), EnumHashTableKeyConstants.gDTCustomers, _
             EnumHashTableKeyConstants.CBOCustomer, EnumHashTableKeyConstants.DiscountProfileDetails)
         SetPosList(HashList(EnumHashTableKeyConstants.GetSKUList), EnumHashTableKeyConstants.CBOProductItem)
-        SetPosList(New DAL.CreditCardDAL().GetAll(), EnumHashTableKeyConstants.AllCreditCard, EnumHashTableKeyConstants.CREDITCARDCLEANHASHTABLE)
+        SetPosList(HashList(EnumHashTableKeyConstants.CREDIT_CARD), EnumHashTableKeyConstants.AllCreditCard)
+        SetPosList(New DAL.CreditCardDAL().GetAll(), EnumHashTableKeyConstants.CREDITCARDCLEANHASHTABLE)
         ' The sale screen reads its grid's Delete caption from the language texts under this name.
         SetPosList(HashList(EnumHashTableKeyConstants.GetLanguageBasedControlList), EnumHashTableKeyConstants.BasicSettingForms)
 
