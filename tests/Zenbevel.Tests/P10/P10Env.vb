@@ -8,57 +8,19 @@ Imports DAL
 ' reads and writes of the test database or of another database on the same server.
 Friend NotInheritable Class P10Env
 
-    Friend Shared ReadOnly Messages As New List(Of String)
-    Private Shared tmrAnswer As Timer
+    ''' <summary>The texts of the message boxes shown since SignIn (noted and answered Yes by MessageBoxes).</summary>
+    Friend Shared ReadOnly Property Messages As List(Of String)
+        Get
+            Return MessageBoxes.Seen
+        End Get
+    End Property
 
     Friend Shared Sub SignIn()
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New SecurityUserDAL().FindValidUser("admin", "admin")
         Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
-        Messages.Clear()
-        If tmrAnswer Is Nothing Then
-            ' Message boxes are modal: their loop runs this timer. Other test classes answer boxes
-            ' with timers of their own, so a box is noted by a message filter, which sees the loop's
-            ' messages before any timer runs, and closed here only when no other answerer has closed
-            ' it a while later.
-            Application.AddMessageFilter(New MessageNoter)
-            tmrAnswer = New Timer With {.Interval = 100}
-            AddHandler tmrAnswer.Tick, AddressOf AnswerMessages
-            tmrAnswer.Start()
-        End If
-    End Sub
-
-    Private Class MessageNoter
-        Implements IMessageFilter
-        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
-            NoteMessages()
-            Return False
-        End Function
-    End Class
-
-    Private Shared ReadOnly dicNoted As New Dictionary(Of Form, Date)
-
-    Private Shared Sub NoteMessages()
-        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If frmOpen.GetType().Name.Contains("MessageBox") AndAlso Not dicNoted.ContainsKey(frmOpen) Then
-                dicNoted(frmOpen) = Date.Now
-                Dim fldText As FieldInfo = frmOpen.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Messages.Add(If(fldText Is Nothing, frmOpen.Text, CStr(fldText.GetValue(frmOpen))))
-            End If
-        Next
-    End Sub
-
-    Private Shared Sub AnswerMessages(ByVal sender As Object, ByVal e As EventArgs)
-        NoteMessages()
-        For Each frmOpen As Form In dicNoted.Keys.ToList()
-            If frmOpen.IsDisposed OrElse Not Application.OpenForms.Cast(Of Form)().Contains(frmOpen) Then
-                dicNoted.Remove(frmOpen)
-            ElseIf (Date.Now - dicNoted(frmOpen)).TotalMilliseconds > 250 Then
-                frmOpen.DialogResult = DialogResult.Yes
-                frmOpen.Close()
-            End If
-        Next
+        MessageBoxes.Start()
     End Sub
 
     ''' <summary>A control of the screen by its designer name.</summary>

@@ -6,8 +6,12 @@ Imports DAL
 ' screens' controls (Friend to the program) and the messages a screen shows, answered and kept.
 Friend NotInheritable Class P2Forms
 
-    Friend Shared ReadOnly Messages As New List(Of String)
-    Private Shared tmrAnswer As Timer
+    ''' <summary>The texts of the message boxes shown since SignIn (noted and answered Yes by MessageBoxes).</summary>
+    Friend Shared ReadOnly Property Messages As List(Of String)
+        Get
+            Return MessageBoxes.Seen
+        End Get
+    End Property
 
     Friend Shared Sub SignIn()
         P2Data.LoadConfiguration()
@@ -18,24 +22,7 @@ Friend NotInheritable Class P2Forms
             GetType(Zenbevel.ModUtlGlobalFunctions).GetMethod(strList).Invoke(Nothing, Nothing)
         Next
         Utility.ModUtlVariables.gblnShowSaveConfirmationMessages = False
-        Messages.Clear()
-        If tmrAnswer Is Nothing Then
-            ' Message boxes are modal: their loop runs this timer, which notes and closes them.
-            tmrAnswer = New Timer With {.Interval = 100}
-            AddHandler tmrAnswer.Tick, AddressOf AnswerMessages
-            tmrAnswer.Start()
-        End If
-    End Sub
-
-    Private Shared Sub AnswerMessages(ByVal sender As Object, ByVal e As EventArgs)
-        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If frmOpen.GetType().Name.Contains("MessageBox") Then
-                Dim fldText As FieldInfo = frmOpen.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Messages.Add(If(fldText Is Nothing, frmOpen.Text, CStr(fldText.GetValue(frmOpen))))
-                frmOpen.DialogResult = DialogResult.Yes
-                frmOpen.Close()
-            End If
-        Next
+        MessageBoxes.Start()
     End Sub
 
     ''' <summary>A control of the screen by its designer name.</summary>

@@ -116,6 +116,7 @@ Friend NotInheritable Class P6Data
         Zenbevel.ModUtlGlobalFunctions.AddCustomerListToHashTable()
         Zenbevel.ModCustomerLists.AddCustomerListsToHashTable()
         Utility.ModUtlVariables.gblnShowSaveConfirmationMessages = False
+        MessageBoxes.Start()
     End Sub
 
     ''' <summary>A control of the screen by its designer name.</summary>

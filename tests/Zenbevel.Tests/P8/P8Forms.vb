@@ -7,8 +7,12 @@ Imports DAL
 ' answered Yes and kept so a test can read them.
 Friend NotInheritable Class P8Forms
 
-    Friend Shared ReadOnly Messages As New List(Of String)
-    Private Shared tmrAnswer As Timer
+    ''' <summary>The texts of the message boxes shown since SignIn (noted and answered Yes by MessageBoxes).</summary>
+    Friend Shared ReadOnly Property Messages As List(Of String)
+        Get
+            Return MessageBoxes.Seen
+        End Get
+    End Property
 
     ''' <summary>Signs in as the administrator for the shop, with the lists the sign-in loads.</summary>
     Friend Shared Sub SignIn(ByVal intShopID As Integer)
@@ -21,49 +25,7 @@ Friend NotInheritable Class P8Forms
         Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
         Zenbevel.ModAccountHeadLists.AddAccountHeadListToHashTable()
         Utility.ModUtlVariables.gblnShowSaveConfirmationMessages = False
-        Messages.Clear()
-        If tmrAnswer Is Nothing Then
-            ' Message boxes are modal: their loop runs this timer. Other test classes answer boxes
-            ' with timers of their own, so a box is noted by a message filter, which sees the loop's
-            ' messages before any timer runs, and closed here only when no other answerer has
-            ' closed it a while later.
-            Application.AddMessageFilter(New MessageNoter)
-            tmrAnswer = New Timer With {.Interval = 100}
-            AddHandler tmrAnswer.Tick, AddressOf AnswerMessages
-            tmrAnswer.Start()
-        End If
-    End Sub
-
-    Private Class MessageNoter
-        Implements IMessageFilter
-        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
-            NoteMessages(Nothing, EventArgs.Empty)
-            Return False
-        End Function
-    End Class
-
-    Private Shared ReadOnly dicNoted As New Dictionary(Of Form, Date)
-
-    Private Shared Sub NoteMessages(ByVal sender As Object, ByVal e As EventArgs)
-        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If frmOpen.GetType().Name.Contains("MessageBox") AndAlso Not dicNoted.ContainsKey(frmOpen) Then
-                dicNoted(frmOpen) = Date.Now
-                Dim fldText As FieldInfo = frmOpen.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Messages.Add(If(fldText Is Nothing, frmOpen.Text, CStr(fldText.GetValue(frmOpen))))
-            End If
-        Next
-    End Sub
-
-    Private Shared Sub AnswerMessages(ByVal sender As Object, ByVal e As EventArgs)
-        NoteMessages(sender, e)
-        For Each frmOpen As Form In dicNoted.Keys.ToList()
-            If frmOpen.IsDisposed OrElse Not Application.OpenForms.Cast(Of Form)().Contains(frmOpen) Then
-                dicNoted.Remove(frmOpen)
-            ElseIf (Date.Now - dicNoted(frmOpen)).TotalMilliseconds > 250 Then
-                frmOpen.DialogResult = DialogResult.Yes
-                frmOpen.Close()
-            End If
-        Next
+        MessageBoxes.Start()
     End Sub
 
     ''' <summary>A control of the screen by its designer name.</summary>
