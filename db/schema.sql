@@ -1400,8 +1400,9 @@ CREATE TABLE [dbo].[tblProductItem] (
 GO
 
 CREATE TABLE [dbo].[tblProductsBlocked] (
-    [Shop_ID] int NULL,
-    [Product_Item_ID] int NULL
+    [Shop_ID] int NOT NULL,
+    [Product_Item_ID] int NOT NULL,
+    PRIMARY KEY ([Shop_ID], [Product_Item_ID])
 )
 GO
 
