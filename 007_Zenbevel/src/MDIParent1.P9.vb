@@ -6,6 +6,7 @@ Partial Public Class MDIParent1
 
     Private Sub AddMenuP9()
         AddFormMenuItem(mnuReports, "frmrptGMROI", "C-01 GMROI Report", Function() New frmrptGMROI)
+        AddFormMenuItem(mnuReports, "rptShopSalesReport", "C-11 Shop Sales Report", Function() New rptShopSalesReport)
         AddFormMenuItem(mnuReports, "rptSalePersonWiseSaleReport", "C-12 Sale Person Wise Sale Report", Function() New rptSalePersonWiseSaleReport)
         AddFormMenuItem(mnuReports, "rptCategoryWiseSalesReport", "C-13 Category Wise Sales Report", Function() New rptCategoryWiseSalesReport)
         AddFormMenuItem(mnuReports, "rptSalesAndStock", "C-22 Sales And Stock Report", Function() New rptSalesAndStock)

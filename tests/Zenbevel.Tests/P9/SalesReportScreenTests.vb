@@ -1,7 +1,8 @@
 Imports System.Windows.Forms
 
 ' The sales reports of the group through their screens: the day wise sales report (the chosen
-' shop's sales of each day, returns taken off; a from date after the to date refused). The tests
+' shop's sales of each day, returns taken off; a from date after the to date refused) and the shop
+' sales report (each item the chosen shop sold in the range, with its net sales). The tests
 ' use the P8 helpers for a shop of their own, an item, its sales and the signed-in user.
 Public Class P9SalesReportScreenTests
 
@@ -42,6 +43,34 @@ Public Class P9SalesReportScreenTests
         Dim intShopID As Integer = P8Data.NewShop()
         Using frm As Zenbevel.rptDayWiseSaleReport = OpenDayWiseReport(intShopID, Date.Today, Date.Today.AddDays(-1))
             Assert.Equal(New String() {Utility.GetMessageString("gMsgFrmDtMustLesThnToDt")}, P8Forms.Messages.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShopSalesReportListsTheItemsTheShopSoldInTheRange()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
+        P8Forms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptShopSalesReport
+            frm.Show()
+            Dim lst As Zenbevel.uiListControl = P8Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            lst.DeSelect()
+            lst.SelectItemsByIDs(intShopID.ToString)
+            P8Forms.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            P8Forms.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            P8Forms.Messages.Clear()
+            P8Forms.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
+            Dim grd As Janus.Windows.GridEX.GridEX = P8Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Assert.Equal(1, grd.RowCount)
+            Assert.Equal("M", grd.GetRow(0).Cells("Size").Value.ToString)
+            Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
+            Assert.Equal(200D, CDec(grd.GetRow(0).Cells("Net Sales").Value))
         End Using
     End Sub
 
