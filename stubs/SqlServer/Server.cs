@@ -167,7 +167,16 @@ public sealed class Session
         try
         {
             pg = PgConnections.Open(settings, db, db.Equals("master", StringComparison.OrdinalIgnoreCase) || db.Equals("tempdb", StringComparison.OrdinalIgnoreCase));
-            Engine.Prepare(pg);
+            try { Engine.Prepare(pg); }
+            catch (NpgsqlException e) when (e is not PostgresException || ((PostgresException)e).SqlState.StartsWith("57P"))
+            {
+                // A pooled connection whose database was dropped and made again (tools/services --fresh)
+                // has lost its server: the pool's connections to it are dropped and a new one is opened.
+                NpgsqlConnection.ClearPool(pg);
+                try { pg.Dispose(); } catch { }
+                pg = PgConnections.Open(settings, db, false);
+                Engine.Prepare(pg);
+            }
         }
         catch (PostgresException e) when (e.SqlState == "3D000")
         {
