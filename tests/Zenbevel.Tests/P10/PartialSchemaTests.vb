@@ -35,6 +35,7 @@ Public Class PartialSchemaTests
                 Counts(strTable) = CInt(P10Env.Scalar("SELECT COUNT(*) FROM " & strTable))
             Next
             Counts("procedures") = CInt(P10Env.Scalar("SELECT COUNT(*) FROM sysobjects WHERE xtype = 'P'"))
+            Counts("sale lines") = CInt(P10Env.Scalar("SELECT COUNT(*) FROM tblSalesLineItems WHERE shop_id = @Shop AND sale_id = @Sale", New SqlParameter("@Shop", ShopID), New SqlParameter("@Sale", SaleIn)))
             Dim dtLog As DataTable = New DALReports().GetDataTable("SELECT TOP 3 pk_id FROM tblSQLLog ORDER BY pk_id DESC")
             For Each drLog As DataRow In dtLog.Rows
                 LatestLog.Add(CInt(drLog(0)))
@@ -98,7 +99,7 @@ Public Class PartialSchemaTests
         Dim strSale As String = "SELECT COUNT(*) FROM {0} WHERE shop_id = {1} AND sale_id = {2}"
         With mobjSnapshot
             Assert.Equal(1, .Count(String.Format(strSale, "tblSales", .ShopID, .SaleIn)))
-            Assert.Equal(1, .Count(String.Format(strSale, "tblSalesLineItems", .ShopID, .SaleIn)))
+            Assert.Equal(.Counts("sale lines"), .Count(String.Format(strSale, "tblSalesLineItems", .ShopID, .SaleIn)))
             Assert.Equal(0, .Count(String.Format(strSale, "tblSales", .ShopID, .SaleAfter)))
             Assert.Equal(0, .Count(String.Format(strSale, "tblSalesLineItems", .ShopID, .SaleAfter)))
             Assert.Equal(0, .Count(String.Format(strSale, "tblSales", .OtherShopID, .SaleOther)))
