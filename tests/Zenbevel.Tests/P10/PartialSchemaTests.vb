@@ -129,7 +129,7 @@ Public Class PartialSchemaTests
     <Fact>
     Public Sub IdentityGoesOnAfterTheCopiedRows()
         Dim intHighest As Integer = mobjSnapshot.Count("SELECT MAX(invoice_no) FROM tblSales")
-        Dim intNew As Integer = CInt(P10Env.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (1, 1, GETDATE()) SELECT SCOPE_IDENTITY()"))
+        Dim intNew As Integer = CInt(P10Env.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (" & (mobjSnapshot.OtherShopID + 1) & ", 1, GETDATE()) SELECT SCOPE_IDENTITY()"))
         Assert.Equal(intHighest + 1, intNew)
     End Sub
 
