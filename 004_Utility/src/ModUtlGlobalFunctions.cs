@@ -23,8 +23,8 @@ namespace Utility {
 			MessageBox.Show(strMessage, Caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 		}
 
-		public static void ShowInformationMessage(string strMessage) {
-			MessageBox.Show(strMessage, Caption, MessageBoxButtons.OK, MessageBoxIcon.Information);
+		public static DialogResult ShowInformationMessage(string strMessage) {
+			return MessageBox.Show(strMessage, Caption, MessageBoxButtons.OK, MessageBoxIcon.Information);
 		}
 
 		// Asks Yes/No; DefaultButton says which answer Enter gives.

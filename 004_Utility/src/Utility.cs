@@ -1043,6 +1043,11 @@ namespace Utility {
 		public static string gstrMsgDefaultType = "Only one Customer Type can be default";
 		// Shown by the shop accounting transaction screen when no charge-to account is chosen.
 		public static string gMsgAccountValidation = "Please check: Account.";
+		// Shown by the product screen when no line item is chosen.
+		public static string gMsgLineItemReqValidation = "Please check: Line item required.";
+		// Fonts of the translated captions (labels) and of the entry controls (inputs) on the discount screen.
+		public static Font gobjDefaultFontSettingForLables = new Font("Microsoft Sans Serif", 8.25F);
+		public static Font gobjDefaultFontSettingForInput = new Font("Microsoft Sans Serif", 8.25F);
 		public static string gstrDuplicateUserID;
 
 		private const string SERVICE_PROVIDER = "Microsoft Base Cryptographic Provider v1.0";
@@ -1117,7 +1122,7 @@ namespace Utility {
 			}
 		}
 
-		public static DataView GetFilterDataFromDataTable(DataTable objDataTable, string RecordFilterCriteria, string Sort = "") {
+		public static DataView GetFilterDataFromDataTable(DataTable objDataTable, string RecordFilterCriteria = "", string Sort = "") {
 			DataView objDataView = new DataView(objDataTable, RecordFilterCriteria, Sort, DataViewRowState.CurrentRows);
 			return objDataView;
 		}

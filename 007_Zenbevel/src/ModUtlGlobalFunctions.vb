@@ -62,9 +62,9 @@ Public Module ModUtlGlobalFunctions
         Global.Utility.ModUtlGlobalFunctions.ShowValidationMessage(strMessage)
     End Sub
 
-    Public Sub ShowInformationMessage(ByVal strMessage As String)
-        Global.Utility.ModUtlGlobalFunctions.ShowInformationMessage(strMessage)
-    End Sub
+    Public Function ShowInformationMessage(ByVal strMessage As String) As DialogResult
+        Return Global.Utility.ModUtlGlobalFunctions.ShowInformationMessage(strMessage)
+    End Function
 
     Public Function ShowConfirmationMessage(ByVal strMessage As String, Optional ByVal DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1) As DialogResult
         Return Global.Utility.ModUtlGlobalFunctions.ShowConfirmationMessage(strMessage, DefaultButton)
@@ -121,7 +121,7 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddMushroomCommonListToHashTable()
-        SetList(New CBOCollectionDAL().GetMushroomCommonList(), EnumHashTableKeyConstants.GetMushroomCommonList)
+        SetList(New CBOCollectionDAL().GetMushroomCommonList(), EnumHashTableKeyConstants.GetMushroomCommonList, EnumHashTableKeyConstants.DBHashTable)
     End Sub
 
     Public Sub AddComputerListToHashTable()

@@ -146,6 +146,8 @@ namespace Janus.Windows.GridEX
         public bool AllowColumnDrag { get; set; } = true;
         public bool AllowRemoveColumns { get; set; }
         public bool AllowCardSizing { get; set; }
+        public bool CardHeaders { get; set; } = true;
+        public InheritableBoolean ExpandableGroups { get; set; }
         public bool ColumnAutoResize
         {
             get => Grid.AutoSizeColumnsMode == DataGridViewAutoSizeColumnsMode.Fill;
