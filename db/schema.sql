@@ -731,6 +731,7 @@ GO
 
 CREATE TABLE [dbo].[tblDefScreenCustomization] (
     [ControlName] nvarchar(250) NULL,
+    [ControlCaption] nvarchar(250) NULL,
     [FormID] int NULL,
     [Hidden] bit NULL,
     [SortOrder] int NULL

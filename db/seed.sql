@@ -441,7 +441,47 @@ GO
 -- Common settings row read at start (membership fees, label settings, replication status).
 INSERT INTO tblMushroomCommon (membership_fee, renewal_fee, membership_card_expiry, membership_duration, expiry_service,
     psr_expiry, shop_priority_validity, LM, TM, label_type, production_product_detail, STR_product_name_report, replication_status)
-    VALUES (0, 0, N'31/Dec/2030', 12, N'0', N'0', N'0', 0, 0, 1, N'', N'', 0)
+    VALUES (0, 0, N'2030-12-31', 12, N'0', N'0', N'0', 0, 0, 1, N'', N'', 0)
+GO
+
+-- Dashboard settings: one row per box of the dashboard configuration screen (its Tags), none shown.
+INSERT INTO tblDashBoardConfiguration (Dash_Board_Key, Dash_Board_Value, Sort_Order) VALUES
+    (N'MasterStatistics', N'False', 0),
+    (N'NoOfProducts', N'False', 0),
+    (N'NoOfSKUs', N'False', 0),
+    (N'NoOfCustomers', N'False', 0),
+    (N'NoOfSuppliers', N'False', 0),
+    (N'Sales', N'False', 0),
+    (N'MonthlySalesGraph', N'False', 0),
+    (N'WeeklySalesGraph', N'False', 0),
+    (N'LastMonthSales', N'False', 0),
+    (N'LastWeekSales', N'False', 0),
+    (N'BestSalesShop', N'False', 0),
+    (N'BestProductsSales', N'False', 0),
+    (N'Purchase', N'False', 0),
+    (N'MonthlyPurchaseGraph', N'False', 0),
+    (N'WeeklyPurchaseGraph', N'False', 0),
+    (N'LastMonthPurchase', N'False', 0),
+    (N'LastWeekPurchase', N'False', 0),
+    (N'BestPurchaseShop', N'False', 0),
+    (N'BestProductsPurchase', N'False', 0),
+    (N'Inventory', N'False', 0),
+    (N'TotalInventory', N'False', 0),
+    (N'InventoryAtCost', N'False', 0),
+    (N'InventoryAtRetail', N'False', 0),
+    (N'InventoryTurns', N'False', 0),
+    (N'InventoryTrunsMonth', N'False', 0),
+    (N'InventoryTrunsQuarter', N'False', 0),
+    (N'InventoryTurnsYear', N'False', 0),
+    (N'SalesToStockRatio', N'False', 0),
+    (N'StockRatioQuarter', N'False', 0),
+    (N'StockRatioYear', N'False', 0),
+    (N'Accounts', N'False', 0),
+    (N'Payables', N'False', 0),
+    (N'Receivables', N'False', 0),
+    (N'CreditCardReceivables', N'False', 0),
+    (N'CustomerClub', N'False', 0),
+    (N'BestCustomers', N'False', 0)
 GO
 
 -- The forms list (tblSecurityForm): EnumProjectForms members with their enum values, then every form that
