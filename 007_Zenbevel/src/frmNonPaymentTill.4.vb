@@ -457,9 +457,9 @@ Partial Public Class frmNonPaymentTill
                 ' CInt throws if Invoice # is not numeric. With a non-empty Condition the textbox
                 ' keeps its current text while mintPkId still changes.
                 mintPkId = CInt(objSaleInfoRow("Invoice #"))
-                dtSaleDate.Text = CDate(objSaleInfoRow("Sale Date")).Date
+                dtSaleDate.Value = CDate(objSaleInfoRow("Sale Date")).Date
                 ' The stored time is shown here, but FillModel does not read dtSaleTime.
-                dtSaleTime.Text = Format(CDate(objSaleInfoRow("Sale Date")), "hh:mm:ss tt")
+                dtSaleTime.Value = CDate(objSaleInfoRow("Sale Date"))
                 txtEmployeeCode.Text = "" & objSaleInfoRow("Sale Person Code")
                 txtEmployeeName.Text = "" & objSaleInfoRow("Sale Person Name")
                 txtEmployeeCode.Text = "" & objSaleInfoRow("Sale Person Code")

@@ -33,10 +33,10 @@ Partial Public Class frmSaleAndReturn
                 ' The invoice ID is stored for every Condition.
                 mintPkId = CInt(objSaleInfoRow("Invoice #"))
 
-                Me.dtSaleDate.Text = CStr(CDate(objSaleInfoRow("Sale Date")).Date)
-                ' Date and time are split across two pickers from the same value. 14:05:09 becomes
-                ' "02:05:09 PM".
-                Me.dtSaleTime.Text = Format(CDate(objSaleInfoRow("Sale Date")), "hh:mm:ss tt")
+                Me.dtSaleDate.Value = CDate(objSaleInfoRow("Sale Date")).Date
+                ' Date and time are split across two pickers from the same value, set by value (Mono's
+                ' picker parses Text only in its own format); the time picker shows only the time.
+                Me.dtSaleTime.Value = CDate(objSaleInfoRow("Sale Date"))
 
                 ' Prefixing "" turns a DBNull into an empty string, and Val of an empty string
                 ' gives 0.
