@@ -183,7 +183,8 @@ INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) VALUES
     (175, N'IsSubtractMarketingDiscount', N'False'),
     (176, N'IsSubtractUnitDiscount', N'False'),
     (177, N'AllowTransBeforePhysical', N'True'),
-    (178, N'Customer_Display_Message', N'')
+    (178, N'Customer_Display_Message', N''),
+    (179, N'Alert_Generated_Date', N'')
 GO
 
 INSERT INTO tblGlConfiguration (config_no, config_name, config_value) VALUES (1, N'IsEncryptionUpdated', N'True')
