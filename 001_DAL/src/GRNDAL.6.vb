@@ -27,7 +27,7 @@ Partial Public Class GRNDAL
 
             Dim DRSuppAccount As DataRow
             Dim objDALReports As New DALReports
-            strSQL = "select * from tblSupplierAccounts where transaction_id = '" & objSI.invoice_id & "' and transaction_type = '" & EnumTransactionType.SupplierInvoice.ToString & "'"
+            strSQL = "select * from tblSupplierAccounts where transaction_id = '" & objSI.invoice_id & "' and transaction_type = '" & EnumTransactionType.Purchase.ToString & "'"
             DRSuppAccount = objDALReports.ReturnDataRow(strSQL, trans)
 
 
@@ -46,7 +46,7 @@ Partial Public Class GRNDAL
             ElseIf objSI.payment_mode = EnumSaleTransactionType.CashSale.ToString Then
                 If DRSuppAccount IsNot Nothing Then
                     Dim objCommon As New CommonDAL()
-                    objCommon.DeleteSupplierLedger(objSI.invoice_id, EnumTransactionType.SupplierInvoice.ToString, modCLedger.Shop.ShopID, trans)
+                    objCommon.DeleteSupplierLedger(objSI.invoice_id, EnumTransactionType.Purchase.ToString, modCLedger.Shop.ShopID, trans)
                 End If
             End If
 
@@ -76,7 +76,7 @@ Partial Public Class GRNDAL
             tblVendorAccountMaxID = 0
             If objSI.payment_mode = EnumSaleTransactionType.CreditSale.ToString Then
                 Dim objDALReports1 As New DALReports
-                strSQL = "select * from tblSupplierAccounts where transaction_id = '" & objSI.invoice_id & "' and transaction_type = '" & EnumTransactionType.SupplierInvoice.ToString & "'"
+                strSQL = "select * from tblSupplierAccounts where transaction_id = '" & objSI.invoice_id & "' and transaction_type = '" & EnumTransactionType.Purchase.ToString & "'"
                 DRSuppAccount = objDALReports1.ReturnDataRow(strSQL, trans)
                 tblVendorAccountMaxID = IIf(IsDBNull(DRSuppAccount("supp_account_id")), 0, DRSuppAccount("supp_account_id"))
 
@@ -179,7 +179,7 @@ Partial Public Class GRNDAL
             MaintainShopAcc(objSI, trans, "Delete")
 
             Dim objclsLedger As New CommonDAL
-            objclsLedger.DeleteSupplierLedger(objSI.invoice_id, EnumTransactionType.SupplierInvoice.ToString, objSI.shop_id, trans)
+            objclsLedger.DeleteSupplierLedger(objSI.invoice_id, EnumTransactionType.Purchase.ToString, objSI.shop_id, trans)
             '****00000 Supplier Account Update End000000****
             DeleteDetail(objSI, trans)
 
@@ -303,7 +303,7 @@ Partial Public Class GRNDAL
                      & "            (SELECT     shop_id, Batch_No, SUM(transfer_quantity) AS Qty " _
                      & "            From tblProductionInventory where batch_Type  = 'Purchase'       GROUP BY shop_id, Batch_No) A ON A.shop_id = tblSupplierInvoice.shop_id AND A.Batch_No = tblSupplierInvoice.batch_no LEFT OUTER JOIN " _
                      & "            tblSupplierAccounts ON tblSupplierInvoice.invoice_id = tblSupplierAccounts.transaction_id AND " _
-                     & "            tblSupplierInvoice.shop_id = tblSupplierAccounts.shop_id AND tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.SupplierInvoice.ToString & "' LEFT OUTER JOIN " _
+                     & "            tblSupplierInvoice.shop_id = tblSupplierAccounts.shop_id AND tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.Purchase.ToString & "' LEFT OUTER JOIN " _
                      & "            tblPurchaseOrders ON tblSupplierInvoice.po_id = tblPurchaseOrders.po_id  " & strCondition & ""
             Dim dad As New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
             Dim dt As New DataTable

@@ -63,7 +63,7 @@ Partial Public Class GRNDAL
                    "                       dbo.tblDefSizes.size_id = dbo.tblProductItem.Size_ID INNER JOIN " & _
                    "                       dbo.tblProductionInventory ON dbo.tblProductItem.Product_Item_ID = dbo.tblProductionInventory.Product_Item_ID  " & _
                    "WHERE     (dbo.tblDefProducts.status = 1) AND (dbo.tblProductionInventory.shop_id = @ShopID) AND (dbo.tblProductionInventory.Batch_No = @BatchNo) AND " & _
-                   "                       tblproductioninventory.Batch_Type = '" & EnumTransactionType.GoodReceivedNote.ToString & "' ORDER By tblProductionInventory.production_inventory_id "
+                   "                       tblproductioninventory.Batch_Type = '" & EnumTransactionType.Purchase.ToString & "' ORDER By tblProductionInventory.production_inventory_id "
             ' Fill opens and closes the connection itself, so no explicit connection handling is
             ' needed here.
             DA = New SqlDataAdapter(sSql, SQLHelper.CON_STR)
