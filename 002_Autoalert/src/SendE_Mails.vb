@@ -26,6 +26,9 @@ Public Class SendE_Mails
 
         ' Add any initialization after the InitializeComponent() call.
         Me.WindowState = FormWindowState.Minimized
+        ' CON_STR as Form1 writes it (and Zenbevel's login copies it here) is encrypted; decrypted
+        ' once as Zenbevel's login does, so the DAL connects.
+        If Not DAL.SQLHelper.CON_STR.Contains("Data Source") Then DAL.SQLHelper.CON_STR = Utility.Utility.SymmetricEncryption.Decrypt(DAL.SQLHelper.CON_STR, "f")
 
 
     End Sub

@@ -17,7 +17,8 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.Autoalert.SendE_Mails
+            ' "Autoalert.exe /connection" opens the connection settings screen (Form1) instead of the mailer.
+            If Me.CommandLineArgs.Contains("/connection") Then Me.MainForm = Global.Autoalert.Form1 Else Me.MainForm = Global.Autoalert.SendE_Mails
         End Sub
     End Class
 End Namespace
