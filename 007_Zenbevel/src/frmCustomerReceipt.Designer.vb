@@ -76,6 +76,8 @@ Partial Class frmCustomerReceipt
         Me.txtBankName = New System.Windows.Forms.TextBox()
         Me.lblChequeNo = New System.Windows.Forms.Label()
         Me.txtChequeNo = New System.Windows.Forms.TextBox()
+        Me.optReceipt = New System.Windows.Forms.RadioButton()
+        Me.optPayment = New System.Windows.Forms.RadioButton()
         Me.Panel1.SuspendLayout()
         Me.TabReceipt.SuspendLayout()
         Me.TabPgReceipt.SuspendLayout()
@@ -296,6 +298,8 @@ Partial Class frmCustomerReceipt
         Me.grpReceipt.Controls.Add(Me.cmbCreditCard)
         Me.grpReceipt.Controls.Add(Me.txtComments)
         Me.grpReceipt.Controls.Add(Me.grpCheque)
+        Me.grpReceipt.Controls.Add(Me.optReceipt)
+        Me.grpReceipt.Controls.Add(Me.optPayment)
         Me.grpReceipt.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.grpReceipt.Location = New System.Drawing.Point(315, 55)
         Me.grpReceipt.Name = "grpReceipt"
@@ -627,6 +631,26 @@ Partial Class frmCustomerReceipt
         Me.txtChequeNo.TabIndex = 1
         Me.txtChequeNo.MaxLength = 100
         '
+        'optReceipt
+        '
+        Me.optReceipt.Checked = True
+        Me.optReceipt.Location = New System.Drawing.Point(320, 17)
+        Me.optReceipt.Name = "optReceipt"
+        Me.optReceipt.Size = New System.Drawing.Size(90, 20)
+        Me.optReceipt.TabIndex = 7
+        Me.optReceipt.TabStop = True
+        Me.optReceipt.Text = "Receipt"
+        Me.optReceipt.UseVisualStyleBackColor = True
+        '
+        'optPayment
+        '
+        Me.optPayment.Location = New System.Drawing.Point(420, 17)
+        Me.optPayment.Name = "optPayment"
+        Me.optPayment.Size = New System.Drawing.Size(90, 20)
+        Me.optPayment.TabIndex = 8
+        Me.optPayment.Text = "Payment"
+        Me.optPayment.UseVisualStyleBackColor = True
+        '
         'grpCheque
         '
         Me.grpCheque.Controls.Add(Me.lblBankName)
@@ -721,4 +745,6 @@ Partial Class frmCustomerReceipt
     Friend WithEvents txtBankName As System.Windows.Forms.TextBox
     Friend WithEvents lblChequeNo As System.Windows.Forms.Label
     Friend WithEvents txtChequeNo As System.Windows.Forms.TextBox
+    Friend WithEvents optReceipt As System.Windows.Forms.RadioButton
+    Friend WithEvents optPayment As System.Windows.Forms.RadioButton
 End Class

@@ -4,11 +4,12 @@ Imports Utility.Utility
 Imports Janus.Windows.GridEX
 
 ''' <summary>
-''' Customer receipts: money a credit customer pays in against his account, by cash, credit card
-''' or cheque. The welcome screen opens it. For the customer picked in the code box it shows the
-''' account since the last closing (carried balance, credit sales, receipts, payments and what is
-''' still receivable), lists his receipts in this shop, and saves, updates and deletes them through
-''' CustomerReceiptDAL. The selected receipt prints as rptCustomerReceipt.
+''' Customer receipts and payments: money a credit customer pays in against his account, or money
+''' paid out to him (Payment), by cash, credit card or cheque. The welcome screen opens it. For the
+''' customer picked in the code box it shows the account since the last closing (carried balance,
+''' credit sales, receipts, payments and what is still receivable), lists his receipts (or payments)
+''' in this shop, and saves, updates and deletes them through CustomerReceiptDAL (CustomerPaymentDAL).
+''' The selected entry prints as rptCustomerReceipt.
 ''' </summary>
 Public Class frmCustomerReceipt
     Implements IGeneral
@@ -122,7 +123,7 @@ Public Class frmCustomerReceipt
         Try
             If IsValidate(EnumDataMode.Update, "Delete") Then
                 If ShowConfirmationMessage(GetMessageString("gstrMsgDelete"), MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                    If (New CustomerReceiptDAL).Deleted(mobjModel) Then
+                    If If(optPayment.Checked, (New CustomerPaymentDAL).Deleted(PaymentModel()), (New CustomerReceiptDAL).Deleted(mobjModel)) Then
                         GetAllRecords()
                         Return True
                     End If
@@ -195,7 +196,11 @@ Public Class frmCustomerReceipt
     Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
         Try
             ShowAccountSummary()
-            grdAllRecords.DataSource = (New CustomerReceiptDAL).GetAll(txtCustomerCode.CustomerID, gObjUserInfo.ShopInfo.ShopID)
+            If optPayment.Checked Then
+                grdAllRecords.DataSource = (New CustomerPaymentDAL).GetAll(txtCustomerCode.CustomerID, gObjUserInfo.ShopInfo.ShopID)
+            Else
+                grdAllRecords.DataSource = (New CustomerReceiptDAL).GetAll(txtCustomerCode.CustomerID, gObjUserInfo.ShopInfo.ShopID)
+            End If
             grdAllRecords.RetrieveStructure()
             ApplyGridSettings()
             If grdAllRecords.RecordCount = 0 Then
@@ -250,13 +255,21 @@ Public Class frmCustomerReceipt
             FillModel()
             Dim objDAL As New CustomerReceiptDAL
             If Mode = EnumDataMode.Add Then
-                objDAL.IsValidateForSave(mobjModel, gObjUserInfo.ShopInfo.ShopID)
+                If optPayment.Checked Then
+                    Call New CustomerPaymentDAL().IsValidateForSave(PaymentModel())
+                Else
+                    objDAL.IsValidateForSave(mobjModel, gObjUserInfo.ShopInfo.ShopID)
+                End If
                 Call New CommonDAL().checkTransactionAllowedOrNot(gObjUserInfo.ShopInfo.ShopID, "" & gObjUserInfo.POSCode, mobjModel.TransactionDate)
             Else
                 ' A delete keeps the stored date; an update must pass for the stored day and the
                 ' new one.
                 If Condition = "Delete" Then mobjModel.TransactionDate = DBTransDate
-                objDAL.IsValidateForUpdateDelete(mobjModel, DBTransDate, gObjUserInfo.ShopInfo.ShopID)
+                If optPayment.Checked Then
+                    Call New CustomerPaymentDAL().IsValidateForUpdateDelete(PaymentModel(), DBTransDate)
+                Else
+                    objDAL.IsValidateForUpdateDelete(mobjModel, DBTransDate, gObjUserInfo.ShopInfo.ShopID)
+                End If
             End If
             Return True
         Catch ex As Exception
@@ -290,7 +303,7 @@ Public Class frmCustomerReceipt
                     msgResult = ShowConfirmationMessage(GetMessageString("gstrMsgSave"), MessageBoxDefaultButton.Button1)
                 End If
                 If msgResult = Windows.Forms.DialogResult.Yes Then
-                    If (New CustomerReceiptDAL).Add(mobjModel) Then
+                    If If(optPayment.Checked, (New CustomerPaymentDAL).Add(PaymentModel()), (New CustomerReceiptDAL).Add(mobjModel)) Then
                         GetAllRecords()
                         ReSetControls()
                         Return True
@@ -325,7 +338,7 @@ Public Class frmCustomerReceipt
         Try
             If IsValidate(EnumDataMode.Update, "Update") Then
                 If ShowConfirmationMessage(GetMessageString("gstrMsgUpdate"), MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                    If (New CustomerReceiptDAL).Update(mobjModel) Then
+                    If If(optPayment.Checked, (New CustomerPaymentDAL).Update(PaymentModel()), (New CustomerReceiptDAL).Update(mobjModel)) Then
                         Dim intID As Integer = mobjModel.CustomerReceiptID
                         GetAllRecords()
                         ' The selection stays on the updated receipt.
@@ -406,6 +419,33 @@ Public Class frmCustomerReceipt
         End If
         txtCreditLimit.Text = txtCustomerCode.CustomerCreditLimit
     End Sub
+
+    ''' <summary>
+    ''' The entry as a payment to the customer, for CustomerPaymentDAL: the same fields as the
+    ''' receipt FillModel has just filled.
+    ''' </summary>
+    Private Function PaymentModel() As CustomerPayment
+        Dim objPayment As New CustomerPayment
+        With objPayment
+            .CustomerPaymentID = mobjModel.CustomerReceiptID
+            .Customer = mobjModel.Customer
+            .MemberShopID = mobjModel.MemberShopID
+            .CreditLimit = mobjModel.CreditLimit
+            .Shop = mobjModel.Shop
+            .PaymentNO = mobjModel.ReceiptNO
+            .TransactionDate = mobjModel.TransactionDate
+            .TransactionTime = mobjModel.TransactionTime
+            .Amount = mobjModel.Amount
+            .PaymentTypeID = mobjModel.PaymentTypeID
+            .BankName = mobjModel.BankName
+            .ChequeNo = mobjModel.ChequeNo
+            .CreditCard = mobjModel.CreditCard
+            .Comments = mobjModel.Comments
+            .PostCode = mobjModel.PostCode
+            .ActivityLog = mobjModel.ActivityLog
+        End With
+        Return objPayment
+    End Function
 
 #End Region
 
@@ -535,23 +575,39 @@ Public Class frmCustomerReceipt
                 Exit Sub
             End If
             With grdAllRecords.GetRow
+                ' While the grid is rebound (receipts and payments name their columns apart) its row
+                ' has no values yet.
+                If Not IsNumeric(.Cells(EnumGrid.ReceiptID).Value) OrElse Not IsDate(.Cells(EnumGrid.ReceiptDate).Value) Then Exit Sub
                 intPkId = CInt(.Cells(EnumGrid.ReceiptID).Value)
-                txtReceiptNo.Text = "" & .Cells(EnumGrid.ReceiptNo).Value.ToString
+                txtReceiptNo.Text = "" & .Cells(EnumGrid.ReceiptNo).Value
                 DBTransDate = CDate(.Cells(EnumGrid.ReceiptDate).Value)
                 dtpReceiptDate.Value = DBTransDate
-                txtAmount.Text = "" & .Cells(EnumGrid.Amount).Value.ToString
+                txtAmount.Text = "" & .Cells(EnumGrid.Amount).Value
                 cmbPaymentType.SelectedValue = CInt(.Cells(EnumGrid.PaymentTypeID).Value)
-                txtBankName.Text = "" & .Cells(EnumGrid.BankName).Value.ToString
-                txtChequeNo.Text = "" & .Cells(EnumGrid.ChequeNo).Value.ToString
+                txtBankName.Text = "" & .Cells(EnumGrid.BankName).Value
+                txtChequeNo.Text = "" & .Cells(EnumGrid.ChequeNo).Value
                 If IsDBNull(.Cells(EnumGrid.CreditCardID).Value) Then
                     cmbCreditCard.SelectedIndex = 0
                 Else
                     cmbCreditCard.SelectedValue = CInt(.Cells(EnumGrid.CreditCardID).Value)
                 End If
-                txtComments.Text = "" & .Cells(EnumGrid.Comments).Value.ToString
+                txtComments.Text = "" & .Cells(EnumGrid.Comments).Value
             End With
             cmbPaymentType_SelectedIndexChanged(Nothing, Nothing)
             ApplySecurity(EnumDataMode.Update)
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Switching between receipts and payments lists the customer's entries of that kind.
+    ''' </summary>
+    Private Sub optReceipt_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optReceipt.CheckedChanged, optPayment.CheckedChanged
+        Try
+            ' The designer checks Receipt before the screen has loaded.
+            If mobjControlList Is Nothing Then Exit Sub
+            If CType(sender, RadioButton).Checked Then GetAllRecords()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

@@ -1,8 +1,9 @@
 Imports DAL
 Imports Model
 
-' Customer receipts (frmCustomerReceipt, CustomerReceiptDAL): a credit customer's receipt is kept as a
-' CustReceipt and lowers what the customer owes since the last closing; a customer with no opening
+' Customer receipts and payments (frmCustomerReceipt, CustomerReceiptDAL, CustomerPaymentDAL): a credit
+' customer's receipt is kept as a CustReceipt and lowers what the customer owes since the last
+' closing, a payment to him is a CustPayment and raises it; a customer with no opening
 ' balance, a receipt number used twice in the shop and a receipt dated before the last closing are
 ' refused.
 Public Class CustomerReceiptTests
@@ -23,6 +24,36 @@ Public Class CustomerReceiptTests
         Assert.Equal(1000, objAccount.LastClosingAmount)
         Assert.Equal(300, objAccount.ReceiveAmount)
         Assert.Equal(0, objAccount.SaleAmount)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentToTheCustomerRaisesWhatIsOwed()
+        P6Data.LoadConfiguration()
+        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
+        Dim objReceipt As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 120)
+        Dim objPayment As New CustomerPayment
+        With objPayment
+            .Customer = objReceipt.Customer
+            .Shop = objReceipt.Shop
+            .MemberShopID = objReceipt.MemberShopID
+            .PaymentNO = "P-1"
+            .TransactionDate = objReceipt.TransactionDate
+            .Amount = 120
+            .PaymentTypeID = objReceipt.PaymentTypeID
+            .BankName = ""
+            .ChequeNo = ""
+            .Comments = ""
+            .PostCode = "POS1"
+            .ActivityLog = objReceipt.ActivityLog
+        End With
+        Assert.True(New CustomerPaymentDAL().IsValidateForSave(objPayment))
+        Assert.True(New CustomerPaymentDAL().Add(objPayment))
+        Assert.Equal("CustPayment", P6Data.Row("SELECT transaction_type FROM tblMemberReceipts WHERE member_receipt_id = " & objPayment.CustomerPaymentID)(0))
+
+        Dim objAccount As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 0)
+        Assert.True(New CustomerReceiptDAL().CalculateSalesAgainstCustomer(objAccount))
+        Assert.Equal(120, objAccount.PaidAmount)
+        Assert.Equal(0, objAccount.ReceiveAmount)
     End Sub
 
     <Fact>
