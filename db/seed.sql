@@ -886,7 +886,11 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1203, N'uiCtrlReportCriteria', N'uiCtrlReportCriteria', N'ui Ctrl Report Criteria', N'Reports', 1, 394, 0),
     (1204, N'uiCtrlReportTemplate', N'uiCtrlReportTemplate', N'ui Ctrl Report Template', N'Reports', 1, 395, 0),
     (1205, N'uiCtrlScreenLock', N'uiCtrlScreenLock', N'ui Ctrl Screen Lock', N'Configuration', 1, 396, 0),
-    (1206, N'uiCtrlSessions', N'uiCtrlSessions', N'ui Ctrl Sessions', N'Configuration', 1, 397, 0)
+    (1206, N'uiCtrlSessions', N'uiCtrlSessions', N'ui Ctrl Sessions', N'Configuration', 1, 397, 0),
+    (1207, N'frmDefProdcutVariable3', N'frmDefProdcutVariable3', N'Def Product Variable3', N'Inventory', 1, 398, 0),
+    (1208, N'frmDefProductVariable4', N'frmDefProductVariable4', N'Def Product Variable4', N'Inventory', 1, 399, 0),
+    (1209, N'frmRptGrnDateWiseReport', N'frmRptGrnDateWiseReport', N'Rpt Grn Date Wise Report', N'Reports', 1, 400, 0),
+    (1210, N'rptPurchaseAndReturn', N'rptPurchaseAndReturn', N'Purchase And Return', N'Reports', 1, 401, 0)
 GO
 SET IDENTITY_INSERT tblSecurityForm OFF
 GO
@@ -2165,8 +2169,33 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'uiCtrlSessions', N'btnExport', N'Export'),
     (N'uiCtrlSessions', N'btnPrint', N'Print'),
     (N'uiCtrlSessions', N'btnSave', N'Save'),
-    (N'uiCtrlSessions', N'btnUpdate', N'Update')
+    (N'uiCtrlSessions', N'btnUpdate', N'Update'),
+    (N'frmDefProdcutVariable3', N'btnDelete', N'Delete'),
+    (N'frmDefProdcutVariable3', N'btnExport', N'Export'),
+    (N'frmDefProdcutVariable3', N'btnPrint', N'Print'),
+    (N'frmDefProdcutVariable3', N'btnSave', N'Save'),
+    (N'frmDefProdcutVariable3', N'btnUpdate', N'Update'),
+    (N'frmDefProductVariable4', N'btnDelete', N'Delete'),
+    (N'frmDefProductVariable4', N'btnExport', N'Export'),
+    (N'frmDefProductVariable4', N'btnPrint', N'Print'),
+    (N'frmDefProductVariable4', N'btnSave', N'Save'),
+    (N'frmDefProductVariable4', N'btnUpdate', N'Update'),
+    (N'frmRptGrnDateWiseReport', N'btnDelete', N'Delete'),
+    (N'frmRptGrnDateWiseReport', N'btnExport', N'Export'),
+    (N'frmRptGrnDateWiseReport', N'btnPrint', N'Print'),
+    (N'frmRptGrnDateWiseReport', N'btnSave', N'Save'),
+    (N'frmRptGrnDateWiseReport', N'btnUpdate', N'Update'),
+    (N'rptPurchaseAndReturn', N'btnDelete', N'Delete'),
+    (N'rptPurchaseAndReturn', N'btnExport', N'Export'),
+    (N'rptPurchaseAndReturn', N'btnPrint', N'Print'),
+    (N'rptPurchaseAndReturn', N'btnSave', N'Save'),
+    (N'rptPurchaseAndReturn', N'btnUpdate', N'Update')
 ) AS v (FormName, ControlName, ControlCaption) INNER JOIN tblSecurityForm f ON f.Form_Name_New = v.FormName
+GO
+
+-- The barcode label template the product and goods receipt screens print with (the active one).
+INSERT INTO tblTemplateProductBarcode (is_active, rpt_file_name, image_name, barcode_name, with_size_color, left_margin, top_margin, no_of_rows, max_product_code, default_left_margin, default_right_margin, no_of_columns)
+VALUES (1, N'rptBarcode.rpt', N'', N'Standard Label', 0, 0, 0, 10, 20, 0, 0, 3)
 GO
 
 -- The administrators group (group type 1: all shops) and its rights.
