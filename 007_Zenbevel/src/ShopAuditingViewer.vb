@@ -208,6 +208,10 @@ Public Class ShopAuditingViewer
         ' This entry must exist and must carry a ReportPath key, which is used as the report file
         ' name.
         objHashTableParamter = Utility.Utility.gObjMyAppHashTable.Item(Utility.Utility.EnumHashTableKeyConstants.CrystalReportParam)
+        ' The shop audit and product audit reports leave their request under their own keys.
+        For Each enmKey As Utility.Utility.EnumHashTableKeyConstants In New Utility.Utility.EnumHashTableKeyConstants() {Utility.Utility.EnumHashTableKeyConstants.ReportTemplate_btnGenerateReport_Click, Utility.Utility.EnumHashTableKeyConstants.Report_Pramaters}
+            If objHashTableParamter Is Nothing AndAlso Utility.Utility.gObjMyAppHashTable.ContainsKey(enmKey) Then objHashTableParamter = Utility.Utility.gObjMyAppHashTable.Item(enmKey) : Utility.Utility.gObjMyAppHashTable.Remove(enmKey)
+        Next
         objReportViewOption = Utility.Utility.gObjMyAppHashTable.Item(Utility.Utility.EnumHashTableKeyConstants.ReportViewOption)
         ' The parameter and view-option entries are taken only once and then removed. The criteria
         ' entry is left in the table.
