@@ -1,0 +1,50 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' The start of the program through the login screen's own code: frmLogin's start (licence check,
+' the common settings it reads), then the login button with demo/demo, which opens the main window.
+Public Class LoginScreenTests
+
+    <Fact>
+    Public Sub DemoLogsInAndTheMainWindowOpens()
+        MessageBoxes.Start()
+        ' No licence is registered: the registration dialog opens and is left as the trial button leaves it.
+        Dim tmrTrial As New Timer With {.Interval = 100}
+        AddHandler tmrTrial.Tick, Sub()
+                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                          If TypeOf frmOpen Is Zenbevel.frmRegisterProduct Then frmOpen.Close()
+                                      Next
+                                  End Sub
+        tmrTrial.Start()
+        Dim frmStart As New Zenbevel.frmLogin
+        tmrTrial.Stop()
+        ' The start shows no box: its replication check reads the common settings row.
+        Assert.Empty(MessageBoxes.Seen)
+        Assert.False(Zenbevel.frmLogin.IsReplicationDone())
+
+        Ctl(Of TextBox)(frmStart, "txtLoginID").Text = "demo"
+        Ctl(Of TextBox)(frmStart, "txtLoginPassword").Text = "demo"
+        Dim btnLogin As Label = Ctl(Of Label)(frmStart, "btnLogin")
+        GetType(Zenbevel.frmLogin).GetMethod("Label1_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmStart, New Object() {btnLogin, EventArgs.Empty})
+        Application.DoEvents()
+
+        Dim frmMain As Zenbevel.MDIParent1 = Application.OpenForms.OfType(Of Zenbevel.MDIParent1)().Single()
+        Try
+            Assert.Empty(MessageBoxes.Seen)
+            Assert.Equal("demo", Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.LoginID, ignoreCase:=True)
+            Assert.True(frmMain.Visible)
+            Assert.False(frmStart.Visible)
+            Assert.False(Ctl(Of ToolStripMenuItem)(frmMain, "mnuReplication").Enabled)
+        Finally
+            ' Closing the main window ends the program (Application.Exit), so it is put away unclosed.
+            frmMain.Hide()
+            frmMain.Dispose()
+            frmStart.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function Ctl(Of T)(ByVal frm As Form, ByVal strName As String) As T
+        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
+    End Function
+
+End Class
