@@ -564,7 +564,9 @@ Public Class frmLogin
                     System.IO.File.Copy("Zenbevel.exe.config", "Autoalert.exe.config")
                 End If
                 Dim strPath As String
-                strPath = Application.StartupPath & "\Autoalert.exe"
+                ' Joined with the system's separator: under Mono a backslash in the started path leaves
+                ' Autoalert with the wrong folder, where it can't find its DAL.
+                strPath = System.IO.Path.Combine(Application.StartupPath, "Autoalert.exe")
                 Dim st As Double
                 st = Shell(strPath, AppWinStyle.MinimizedFocus, False, -1)
             End If
