@@ -105,7 +105,7 @@ Public Class SMSProgressBar
             ComboBox1.SelectedIndex = 0
             SetupDataTable()
             GridEX1.TotalRow = Janus.Windows.GridEX.InheritableBoolean.True
-            PictureBox1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\Images\loadingAnimation.gif")
+            PictureBox1.Image = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "loadingAnimation.gif"))
         Catch ex As Exception
 
         End Try

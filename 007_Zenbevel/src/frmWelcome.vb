@@ -85,7 +85,7 @@ Public Class frmWelcome
             If IO.File.Exists(Application.StartupPath + "\Images\ClientImage\ClientImage.jpg") Then
                 ' Image.FromFile keeps the file open for as long as the image is in use, so
                 ' ClientImage.jpg stays locked while this form shows it.
-                pbClientImage.Image = Image.FromFile(Application.StartupPath + "\Images\ClientImage\ClientImage.jpg")
+                pbClientImage.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "ClientImage", "ClientImage.jpg"))
                 pbClientImage.Show()
             Else
                 pbClientImage.Hide()
@@ -97,7 +97,7 @@ Public Class frmWelcome
         Finally
             ' This runs whether or not the logo loaded. An exception raised here is outside the
             ' Catch above, so welcome.png must be present in the Images folder.
-            Me.BackgroundImage = Image.FromFile(Application.StartupPath + "\Images\welcome.png")
+            Me.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "welcome.png"))
         End Try
 
     End Sub
