@@ -1,0 +1,68 @@
+Imports DAL
+Imports Model
+
+' The physical audit of frmPhysicalAudit: the count its grid saves (IsValidate hands the model to
+' PhysicalAuditDAL.IsValidateForSave, Save to Add), the open count read back
+' (GetExistingPhysicalInventory), its implementation into the shop's stock (IsValidForImplementation
+' and Add with ImplementPhysicalAudit), and frmPhysicalAuditReversal's reversal of it.
+Public Class PhysicalAuditTests
+
+    <Fact>
+    Public Sub CountIsSavedOpenThenImplementedIntoShopStock()
+        Dim objShop As New P7Shop
+        objShop.SaveCount(8, 5)
+        Assert.Equal("Open", objShop.Statuses())
+
+        ' Reopening the screen shows the count with the system quantity it was taken against.
+        Dim dtOpen As DataTable = New PhysicalAuditDAL().GetExistingPhysicalInventory(objShop.ShopID, Date.Today)
+        Dim drA As DataRow = dtOpen.Select("Product_Item_ID = " & objShop.ItemA)(0)
+        Assert.Equal(10.0, CDbl(drA("System Qty")))
+        Assert.Equal(8.0, CDbl(drA("Physical Qty")))
+        Assert.Equal(-2.0, CDbl(drA("Qty Difference")))
+        Assert.Equal(-200.0, CDbl(drA("Amount")))
+        ' A saved count does not touch the stock.
+        Assert.Equal(10.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+
+        objShop.Implement()
+        Assert.Equal("Close", objShop.Statuses())
+        Assert.Equal(8.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal(5.0, P7Data.Stock(objShop.ShopID, objShop.ItemB))
+        ' The shortage is booked as physical audit wastage of the shop.
+        Dim dtWastage As DataTable = New DALReports().GetDataTable("SELECT d.Product_Item_ID, d.Qty FROM tblShopWastageDetails d INNER JOIN tblDefWastages w ON w.wastage_id = d.wastage_id WHERE w.field_name = 'PhyInv Wastage' AND d.Shop_ID = " & objShop.ShopID, Nothing, CommandType.Text)
+        Assert.Equal(1, dtWastage.Rows.Count)
+        Assert.Equal(objShop.ItemA, CInt(dtWastage.Rows(0)("Product_Item_ID")))
+        Assert.Equal(2.0, CDbl(dtWastage.Rows(0)("Qty")))
+    End Sub
+
+    <Fact>
+    Public Sub ReversalPutsTheStockBackAndReopensTheCount()
+        Dim objShop As New P7Shop
+        objShop.SaveCount(8, 5)
+        ' Nothing to reverse while a count is open.
+        Assert.False(New PhysicalAuditReversalDAL().IsValidForReversal(objShop.ShopID))
+        objShop.Implement()
+
+        Dim dtAudits As DataTable = New PhysicalAuditReversalDAL().FillPhysicalAudits(objShop.ShopID)
+        Assert.Equal(1, dtAudits.Rows.Count)
+        Assert.True(New PhysicalAuditReversalDAL().IsValidForReversal(objShop.ShopID))
+        Assert.True(New PhysicalAuditReversalDAL().RevertLastPhysicalAudit(objShop.ShopID, CDate(dtAudits.Rows(0)(0))))
+
+        Assert.Equal(10.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal("Open", objShop.Statuses())
+        Assert.Equal(0, New DALReports().GetDataTable("SELECT * FROM tblShopWastageDetails WHERE Shop_ID = " & objShop.ShopID, Nothing, CommandType.Text).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub NoCountOnOrBeforeTheLastImplementedOne()
+        Dim objShop As New P7Shop
+        objShop.SaveCount(8, 5)
+        objShop.Implement()
+        Dim objNext As PhysicalInventoryChecks = P7Data.Count(objShop.ShopID, objShop.LineItem, Date.Today, New Dictionary(Of Integer, Double))
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New PhysicalAuditDAL().IsValidateForSave(objNext))
+        Assert.StartsWith("Physical Audit  Date must be greater than last physical date", ex.Message)
+        ' The next day is allowed.
+        objNext.CheckDate = objNext.CheckDate.AddDays(1)
+        Assert.True(New PhysicalAuditDAL().IsValidateForSave(objNext))
+    End Sub
+
+End Class

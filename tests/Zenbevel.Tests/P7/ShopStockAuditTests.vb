@@ -1,0 +1,61 @@
+Imports DAL
+Imports Model
+
+' The shop stock audit of frmShopStockAudit: FillModel's audit of counted lines, IsValidate's
+' checks (ShopStockAuditDAL.AuditValidation, IsValidateForInsert), Save's ShopStockAuditDAL.Add, and
+' the audit list and lines the screen reads back (GetAll, RetrieveRecord).
+Public Class ShopStockAuditTests
+
+    Private Function NewAudit(ByVal intShopID As Integer, ByVal intItem As Integer, ByVal dblRate As Double, ByVal dblCounted As Double) As ShopStockAudit
+        Dim objAudit As New ShopStockAudit
+        With objAudit
+            .ShopStockAuditNo = CInt(ShopStockAuditDAL.GetStockAuditNo())
+            .ShopStockAuditDate = Date.Now
+            .Comments = "P7 tests"
+            .ShopID = intShopID
+            .POSCode = "P7"
+            .ActivityLog.ShopID = intShopID
+            .ActivityLog.ScreenTitle = "Shop Stock Audit"
+            .ActivityLog.LogGroup = "Shop Activities"
+            .ActivityLog.UserID = 1
+            .StockAuditDetail = New ShopStockAuditDetail
+            .StockAuditDetail.ProductItemID = intItem
+            .StockAuditDetail.ProductRate = dblRate
+            .StockAuditDetail.SystemQty = 0
+            .StockAuditDetail.Inventory1 = dblCounted
+            .StockAuditDetail.TotalQty = dblCounted
+            .StockAuditDetail.ShopID = intShopID
+            .StockAuditDetailList.Add(.StockAuditDetail)
+        End With
+        Return objAudit
+    End Function
+
+    <Fact>
+    Public Sub CountedAuditIsSavedWithItsLines()
+        Dim objShop As New P7Shop
+        Dim objAudit As ShopStockAudit = NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)
+        Assert.True(New ShopStockAuditDAL().AuditValidation(objAudit))
+        Assert.True(New ShopStockAuditDAL().IsValidateForInsert(objAudit))
+        Assert.True(New ShopStockAuditDAL().Add(objAudit))
+
+        Dim dtList As DataTable = New ShopStockAuditDAL().GetAll(" Where (SSA.shop_id='" & objShop.ShopID & "')")
+        Assert.Equal(1, dtList.Rows.Count)
+        Assert.Equal(7.0, CDbl(dtList.Rows(0)("Total Qty")))
+        Assert.Equal(700.0, CDbl(dtList.Rows(0)("Total Value")))
+        Dim dtLines As DataTable = New ShopStockAuditDAL().RetrieveRecord(CInt(dtList.Rows(0)("Audit ID")), objShop.ShopID)
+        Assert.Equal(1, dtLines.Rows.Count)
+        Assert.Equal(7.0, CDbl(dtLines.Rows(0)("Inv1")))
+        Assert.Equal(7.0, CDbl(dtLines.Rows(0)("Difference")))
+        Assert.Equal(700.0, CDbl(dtLines.Rows(0)("Difference Value")))
+    End Sub
+
+    <Fact>
+    Public Sub AuditMustComeAfterTheLastImplementedPhysicalAudit()
+        Dim objShop As New P7Shop
+        objShop.SaveCount(8, 5)
+        objShop.Implement()
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New ShopStockAuditDAL().AuditValidation(NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)))
+        Assert.StartsWith("Action Failed. Stock Audit date must be greater than the last Physical Audit date", ex.Message)
+    End Sub
+
+End Class
