@@ -342,13 +342,14 @@ public sealed partial class Translator
         if (u.FromClause != null)
         {
             from = string.Join(", ", u.FromClause.TableReferences.Select(t => TableRef(t, scope)));
-            var src = scope.Sources.FirstOrDefault(x => string.Equals(x.Alias, targetName, StringComparison.OrdinalIgnoreCase));
+            string srcName = SourceNameOf(u.FromClause, targetName);
+            var src = scope.Sources.FirstOrDefault(x => string.Equals(x.Alias, srcName, StringComparison.OrdinalIgnoreCase));
             if (src != null)
             {
                 join = "\"_t\".ctid = " + src.PgAlias + ".ctid";
                 // the alias may name another table than the target's name says
                 if (tab == null || src.Cols != null) setTab = src.Cols != null ? new CatTable { Columns = src.Cols } : tab;
-                var realKey = FindAliasTable(u.FromClause, targetName);
+                var realKey = FindAliasTable(u.FromClause, srcName);
                 if (realKey != null) { rel = Q(realKey); key = realKey; setTab = host.Lookup(realKey) ?? setTab; }
             }
             else scope.Sources.Add(new Src { Alias = targetName, Cols = tab?.Columns, PgAlias = Q(targetName) });
@@ -418,6 +419,28 @@ public sealed partial class Translator
         cmd.Sql = sb.ToString();
     }
 
+    // The FROM source that is the UPDATE/DELETE target: the one named (or aliased) as the target, else,
+    // as SQL Server binds it, the only reference to the target's table under an alias of its own.
+    static string SourceNameOf(FromClause f, string target)
+    {
+        var aliases = new List<string>();
+        bool named = false;
+        void Walk(TableReference t)
+        {
+            switch (t)
+            {
+                case NamedTableReference n:
+                    if (string.Equals(n.Alias?.Value ?? n.SchemaObject.BaseIdentifier.Value, target, StringComparison.OrdinalIgnoreCase)) named = true;
+                    else if (n.Alias != null && string.Equals(n.SchemaObject.BaseIdentifier.Value, target, StringComparison.OrdinalIgnoreCase)) aliases.Add(n.Alias.Value);
+                    break;
+                case JoinTableReference j: Walk(j.FirstTableReference); Walk(j.SecondTableReference); break;
+                case JoinParenthesisTableReference p: Walk(p.Join); break;
+            }
+        }
+        foreach (var t in f.TableReferences) Walk(t);
+        return !named && aliases.Count == 1 ? aliases[0] : target;
+    }
+
     static string FindAliasTable(FromClause f, string alias)
     {
         string found = null;
@@ -448,10 +471,11 @@ public sealed partial class Translator
         if (d.FromClause != null)
         {
             string from = string.Join(", ", d.FromClause.TableReferences.Select(t => TableRef(t, scope)));
-            var src = scope.Sources.FirstOrDefault(x => string.Equals(x.Alias, targetName, StringComparison.OrdinalIgnoreCase));
+            string srcName = SourceNameOf(d.FromClause, targetName);
+            var src = scope.Sources.FirstOrDefault(x => string.Equals(x.Alias, srcName, StringComparison.OrdinalIgnoreCase));
             if (src != null)
             {
-                var realKey = FindAliasTable(d.FromClause, targetName);
+                var realKey = FindAliasTable(d.FromClause, srcName);
                 if (realKey != null) rel = Q(realKey);
                 sb.Append(rel + " AS \"_t\" USING " + from);
                 conds.Add("\"_t\".ctid = " + src.PgAlias + ".ctid");

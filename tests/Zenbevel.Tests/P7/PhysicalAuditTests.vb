@@ -38,7 +38,7 @@ Public Class PhysicalAuditTests
     ' (UPDATE tblShopProductInventory ... FROM tblShopProductInventory shop_inv, ...), which SQL
     ' Server takes as the same rows; the SQL Server stand-in joins the table to itself instead and
     ' rewrites every shop's stock, so this waits for the stand-in.
-    <Fact(Skip:="SQL Server stand-in: UPDATE target named by an alias in FROM")>
+    <Fact>
     Public Sub ReversalPutsTheStockBackAndReopensTheCount()
         Dim objShop As New P7Shop
         objShop.SaveCount(8, 5)
