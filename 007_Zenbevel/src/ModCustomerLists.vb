@@ -13,25 +13,25 @@ Public Module ModCustomerLists
 
     Public Sub AddCustomerListsToHashTable()
         Dim dtCities As DataTable = New CityDAL().GetAll()
-        SetCustomerList(WithPlaceholder(dtCities, "City Name", "City ID"), _
+        SetList(WithPlaceholder(dtCities, "City Name", "City ID"), _
             EnumHashTableKeyConstants.EnumCITY, EnumHashTableKeyConstants.CITIES_LIST, EnumHashTableKeyConstants.hst_CityArea)
-        SetCustomerList(dtCities, EnumHashTableKeyConstants.CityInfo)
-        SetCustomerList(WithPlaceholder(New AreaDAL().GetAll(), "Area Name", "Area ID"), _
+        SetList(dtCities, EnumHashTableKeyConstants.CityInfo)
+        SetList(WithPlaceholder(New AreaDAL().GetAll(), "Area Name", "Area ID"), _
             EnumHashTableKeyConstants.AreaInfo, EnumHashTableKeyConstants.AREAS_LIST, EnumHashTableKeyConstants.hst_CityAreaDetail)
 
         Dim objCBO As New CBOCollectionDAL
-        SetCustomerList(WithPlaceholder(objCBO.GetGenderList(), "Gender Title", "Gender ID"), _
+        SetList(WithPlaceholder(objCBO.GetGenderList(), "Gender Title", "Gender ID"), _
             EnumHashTableKeyConstants.Gender, EnumHashTableKeyConstants.hst_Gender)
-        SetCustomerList(WithPlaceholder(objCBO.GetMemberShipGroups(), "Member Ship Group Name", "Member Ship Group ID"), _
+        SetList(WithPlaceholder(objCBO.GetMemberShipGroups(), "Member Ship Group Name", "Member Ship Group ID"), _
             EnumHashTableKeyConstants.MemberShip_Group, EnumHashTableKeyConstants.hst_CustomerGroup)
-        SetCustomerList(WithPlaceholder(New CreditCardDAL().GetAll(), "Credit Card Name", "Credit Card ID"), _
+        SetList(WithPlaceholder(New CreditCardDAL().GetAll(), "Credit Card Name", "Credit Card ID"), _
             EnumHashTableKeyConstants.CREDIT_CARD)
         ' Membership fee, renewal fee and card expiry: the screens read the first row.
-        SetCustomerList(objCBO.GetMushroomCommonList(), _
+        SetList(objCBO.GetMushroomCommonList(), _
             EnumHashTableKeyConstants.MembershipFee, EnumHashTableKeyConstants.hst_ShopSetting, EnumHashTableKeyConstants.ApplicationInfo_HasTable)
 
         Dim dtShops As DataTable = New ShopDAL().GetAll()
-        SetCustomerList(dtShops, EnumHashTableKeyConstants.hst_Shop)
+        SetList(dtShops, EnumHashTableKeyConstants.hst_Shop)
         ' The signed-in user's shops (ShopInfo, which the point of sale lists publish) also carry
         ' their membership code, which the customer screen reads from it.
         Dim dtUserShops As DataTable = CType(gObjMyAppHashTable(EnumHashTableKeyConstants.GetUserShopList.ToString), DataTable)
@@ -42,11 +42,11 @@ Public Module ModCustomerLists
                 If drFound.Length > 0 Then drShop("Shop Membership Code") = drFound(0)("Shop Membership Code")
             Next
         End If
-        SetCustomerList(WithPlaceholder(dtShops, "Shop Name", "Shop ID"), EnumHashTableKeyConstants.ShopInfo_HasTable)
+        SetList(WithPlaceholder(dtShops, "Shop Name", "Shop ID"), EnumHashTableKeyConstants.ShopInfo_HasTable)
         ' Every shop as "[code]   name" with its placeholder, as the stock transfer lists hold it.
-        SetCustomerList(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.ShopNameTable_HashTable.ToString), DataTable), EnumHashTableKeyConstants.eShops)
+        SetList(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.ShopNameTable_HashTable.ToString), DataTable), EnumHashTableKeyConstants.eShops)
 
-        SetCustomerList(New GLAccountDAL().GetAll(), EnumHashTableKeyConstants.ChartOfAccounts)
+        SetList(New GLAccountDAL().GetAll(), EnumHashTableKeyConstants.ChartOfAccounts)
     End Sub
 
     ''' <summary>
@@ -54,29 +54,11 @@ Public Module ModCustomerLists
     ''' has just read (at sign-in, and when the customer types screen lists them again).
     ''' </summary>
     Public Sub AddCustomerTypeListsToHashTable(ByVal dtTypes As DataTable)
-        SetCustomerList(WithPlaceholder(dtTypes, "Customer Type Name", "Customer Type ID"), _
+        SetList(WithPlaceholder(dtTypes, "Customer Type Name", "Customer Type ID"), _
             EnumHashTableKeyConstants.CUSTOMER_TYPE, EnumHashTableKeyConstants.CustomerType_HashTable, _
             EnumHashTableKeyConstants.hst_CustomerType, EnumHashTableKeyConstants.MembershipType)
     End Sub
 
-    Private Sub SetCustomerList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
-        For Each Key As EnumHashTableKeyConstants In Keys
-            gObjMyAppHashTable(Key.ToString) = dtList
-        Next
-    End Sub
 
-    ''' <summary>A copy of dtList with the placeholder row first (strText the placeholder, strID 0).</summary>
-    Private Function WithPlaceholder(ByVal dtList As DataTable, ByVal strText As String, ByVal strID As String) As DataTable
-        Dim dtCopy As DataTable = dtList.Copy
-        Dim drPlaceholder As DataRow = dtCopy.NewRow
-        For Each dc As DataColumn In dtCopy.Columns
-            If dc.DataType Is GetType(String) Then drPlaceholder(dc) = ""
-        Next
-        drPlaceholder(strText) = gstrComboZeroIndexString
-        drPlaceholder(strID) = 0
-        If dtCopy.Columns.Contains("Sort Order") Then drPlaceholder("Sort Order") = 0
-        dtCopy.Rows.InsertAt(drPlaceholder, 0)
-        Return dtCopy
-    End Function
 
 End Module

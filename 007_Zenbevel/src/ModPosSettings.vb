@@ -23,15 +23,15 @@ Public Module ModPosSettings
     ''' on each line item. Loaded at sign-in after the lists they are taken from.
     ''' </summary>
     Public Sub AddPointOfSaleListsToHashTable()
-        SetPosList(HashList(EnumHashTableKeyConstants.GetUserShopList), EnumHashTableKeyConstants.ShopInfo)
-        SetPosList(HashList(EnumHashTableKeyConstants.GetShopEmployeeList), EnumHashTableKeyConstants.EmpNames)
-        SetPosList(HashList(EnumHashTableKeyConstants.GetCustomerList), EnumHashTableKeyConstants.gDTCustomers, _
+        SetList(HashList(EnumHashTableKeyConstants.GetUserShopList), EnumHashTableKeyConstants.ShopInfo)
+        SetList(HashList(EnumHashTableKeyConstants.GetShopEmployeeList), EnumHashTableKeyConstants.EmpNames)
+        SetList(HashList(EnumHashTableKeyConstants.GetCustomerList), EnumHashTableKeyConstants.gDTCustomers, _
             EnumHashTableKeyConstants.CBOCustomer, EnumHashTableKeyConstants.DiscountProfileDetails)
-        SetPosList(HashList(EnumHashTableKeyConstants.GetSKUList), EnumHashTableKeyConstants.CBOProductItem)
-        SetPosList(HashList(EnumHashTableKeyConstants.CREDIT_CARD), EnumHashTableKeyConstants.AllCreditCard)
-        SetPosList(New DAL.CreditCardDAL().GetAll(), EnumHashTableKeyConstants.CREDITCARDCLEANHASHTABLE)
+        SetList(HashList(EnumHashTableKeyConstants.GetSKUList), EnumHashTableKeyConstants.CBOProductItem)
+        SetList(HashList(EnumHashTableKeyConstants.CREDIT_CARD), EnumHashTableKeyConstants.AllCreditCard)
+        SetList(New DAL.CreditCardDAL().GetAll(), EnumHashTableKeyConstants.CREDITCARDCLEANHASHTABLE)
         ' The sale screen reads its grid's Delete caption from the language texts under this name.
-        SetPosList(HashList(EnumHashTableKeyConstants.GetLanguageBasedControlList), EnumHashTableKeyConstants.BasicSettingForms)
+        SetList(HashList(EnumHashTableKeyConstants.GetLanguageBasedControlList), EnumHashTableKeyConstants.BasicSettingForms)
 
         ' The alteration search: any status, or the open, closed and time barred orders.
         Dim dtStatus As New DataTable
@@ -41,7 +41,7 @@ Public Module ModPosSettings
         dtStatus.Rows.Add(1, "Open")
         dtStatus.Rows.Add(2, "Closed")
         dtStatus.Rows.Add(3, "Time Barred")
-        SetPosList(dtStatus, EnumHashTableKeyConstants.STATUSFORALTERATIONHASHTABLE)
+        SetList(dtStatus, EnumHashTableKeyConstants.STATUSFORALTERATIONHASHTABLE)
 
         ' A customer type's discount applies to the lines of every line item.
         Dim dtDiscount As New DataTable
@@ -54,18 +54,13 @@ Public Module ModPosSettings
                 dtDiscount.Rows.Add(drType("Customer Type ID"), drLineItem("Line Item ID"), Val("" & drType("Discount Percentage")))
             Next
         Next
-        SetPosList(dtDiscount, EnumHashTableKeyConstants.CustomerDiscountValue)
+        SetList(dtDiscount, EnumHashTableKeyConstants.CustomerDiscountValue)
     End Sub
 
     Private Function HashList(ByVal Key As EnumHashTableKeyConstants) As DataTable
         Return CType(gObjMyAppHashTable(Key.ToString), DataTable)
     End Function
 
-    Private Sub SetPosList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
-        For Each Key As EnumHashTableKeyConstants In Keys
-            gObjMyAppHashTable(Key.ToString) = dtList
-        Next
-    End Sub
 
 End Module
 

@@ -10,21 +10,16 @@ Imports Utility.Utility
 Public Module ModReportLists
 
     Public Sub AddReportListsToHashTable()
-        SetReportList(ReportList(EnumHashTableKeyConstants.gProductsListHashKey), _
+        SetList(ReportList(EnumHashTableKeyConstants.gProductsListHashKey), _
             EnumHashTableKeyConstants.LineItemsTable, EnumHashTableKeyConstants._tblDefLineItems)
-        SetReportList(ReportList(EnumHashTableKeyConstants.GetSizeList), EnumHashTableKeyConstants.SizeTable)
-        SetReportList(ReportList(EnumHashTableKeyConstants.GetShopEmployeeList), EnumHashTableKeyConstants.EMPLOYEE_INFO)
-        SetReportList(ReportList(EnumHashTableKeyConstants.ShopNameTable_HashTable), EnumHashTableKeyConstants.DefShopList)
+        SetList(ReportList(EnumHashTableKeyConstants.GetSizeList), EnumHashTableKeyConstants.SizeTable)
+        SetList(ReportList(EnumHashTableKeyConstants.GetShopEmployeeList), EnumHashTableKeyConstants.EMPLOYEE_INFO)
+        SetList(ReportList(EnumHashTableKeyConstants.ShopNameTable_HashTable), EnumHashTableKeyConstants.DefShopList)
     End Sub
 
     Private Function ReportList(ByVal Key As EnumHashTableKeyConstants) As DataTable
         Return CType(gObjMyAppHashTable(Key.ToString), DataTable)
     End Function
 
-    Private Sub SetReportList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
-        For Each Key As EnumHashTableKeyConstants In Keys
-            gObjMyAppHashTable(Key.ToString) = dtList
-        Next
-    End Sub
 
 End Module

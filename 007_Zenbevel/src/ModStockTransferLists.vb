@@ -68,20 +68,6 @@ Public Module ModStockTransferLists
         Return dtShops
     End Function
 
-    ''' <summary>A copy of dtList with the placeholder row first (strText the placeholder, strID 0).</summary>
-    Private Function WithPlaceholder(ByVal dtList As DataTable, ByVal strText As String, ByVal strID As String) As DataTable
-        Dim dtCopy As DataTable = dtList.Copy
-        Dim drPlaceholder As DataRow = dtCopy.NewRow
-        For Each dc As DataColumn In dtCopy.Columns
-            If dc.DataType Is GetType(String) Then drPlaceholder(dc) = ""
-        Next
-        drPlaceholder(strText) = gstrComboZeroIndexString
-        drPlaceholder(strID) = 0
-        If dtCopy.Columns.Contains("Sort Order") Then drPlaceholder("Sort Order") = 0
-        dtCopy.Rows.InsertAt(drPlaceholder, 0)
-        Return dtCopy
-    End Function
-
     Private Function UserShopID() As Integer
         If gObjUserInfo Is Nothing OrElse gObjUserInfo.ShopInfo Is Nothing Then Return 0
         Return gObjUserInfo.ShopInfo.ShopID

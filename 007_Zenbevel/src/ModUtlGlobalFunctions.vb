@@ -98,11 +98,26 @@ Public Module ModUtlGlobalFunctions
     ''' Keeps dtList in the application hash table under each of the keys (the list's own key and
     ''' the other names under which screens read the same list back).
     ''' </summary>
-    Private Sub SetList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
+    Friend Sub SetList(ByVal dtList As DataTable, ByVal ParamArray Keys() As EnumHashTableKeyConstants)
         For Each Key As EnumHashTableKeyConstants In Keys
             gObjMyAppHashTable(Key.ToString) = dtList
         Next
     End Sub
+
+    ''' <summary>A copy of dtList with a first row strFirst (ID 0) before the others; strFirst is the
+    ''' combo placeholder unless given.</summary>
+    Friend Function WithPlaceholder(ByVal dtList As DataTable, ByVal strText As String, ByVal strID As String, Optional ByVal strFirst As String = Nothing) As DataTable
+        Dim dtCopy As DataTable = dtList.Copy
+        Dim drFirst As DataRow = dtCopy.NewRow
+        For Each dc As DataColumn In dtCopy.Columns
+            If dc.DataType Is GetType(String) Then drFirst(dc) = ""
+        Next
+        drFirst(strText) = If(strFirst, gstrComboZeroIndexString)
+        drFirst(strID) = 0
+        If dtCopy.Columns.Contains("Sort Order") Then drFirst("Sort Order") = 0
+        dtCopy.Rows.InsertAt(drFirst, 0)
+        Return dtCopy
+    End Function
 
     ''' <summary>The signed-in user's shop (0 before sign-in).</summary>
     Private Function UserShopID() As Integer
