@@ -419,6 +419,7 @@ Public Class frmStrBySales
                 For Each frmChild As Form In Application.OpenForms
                     If frmChild.Name = frmSTRBeforeGeneration.Name Then
                         frmChild.BringToFront()
+                        frmPrgBar.Dispose()
                         Exit Sub
                     End If
                 Next
