@@ -1540,6 +1540,14 @@ namespace Janus.Windows.GridEX
             Type t = ValueTypeOf(c);
             if (e.Value is string s)
             {
+                // a date shown with the column's FormatString reads back with that format
+                if (t == typeof(DateTime) && !string.IsNullOrEmpty(c.FormatString)
+                    && DateTime.TryParseExact(s, c.FormatString, CultureInfo.CurrentCulture, DateTimeStyles.None, out DateTime dt))
+                {
+                    e.Value = dt;
+                    e.ParsingApplied = true;
+                    return;
+                }
                 try
                 {
                     object v = ConvertTo(s, t);
