@@ -58,7 +58,7 @@ namespace Janus.Windows.GridEX.EditControls
         public VisualStyle VisualStyle { get; set; }
 
         /// <summary>The chosen row's ValueMember value (Nothing when no row is chosen). Setting it
-        /// chooses the row with that value.</summary>
+        /// chooses the row with that value (an editable combo shows a value not in its list as text).</summary>
         public object Value
         {
             get
@@ -76,6 +76,8 @@ namespace Janus.Windows.GridEX.EditControls
                     if (GridEXValueList.SameValue(v, value)) { SelectedIndex = i; return; }
                 }
                 SelectedIndex = -1;
+                // an editable combo shows a value that is not in its list as its text
+                if (DropDownStyle == ComboBoxStyle.DropDown) Text = Convert.ToString(value);
             }
         }
 
