@@ -1,0 +1,49 @@
+Imports DAL
+Imports Model
+
+' Warehouse transfers (frmWarehouseTransfer): a product line shows the stock received at the shop
+' by goods receipt notes as its warehouse quantity, and a saved transfer moves that quantity on to
+' the shop's own quantity.
+Public Class WarehouseTransferTests
+
+    Private Function Line(ByVal intItem As Integer) As DataRow
+        Return New WarehouseTransferDAL().GetDetail(P4Data.Warehouse, intItem).Rows(0)
+    End Function
+
+    <Fact>
+    Public Sub ReceivedStockIsTheWarehouseQuantityAndATransferMovesItToTheShop()
+        Dim strBatchNo As String = ""
+        Dim intItem As Integer = P4Data.ReceivedItem(40, strBatchNo)
+        Dim drLine As DataRow = Line(intItem)
+        Assert.Equal(40.0, CDbl(drLine("WH Qty")))
+        Assert.Equal(0.0, CDbl(drLine("Shop Qty")))
+
+        ' As FillModel and FillModelDetail fill it from the screen's grid.
+        Dim objWT As New WarehouseTransfer
+        With objWT
+            .WarehouseTransferNo = WarehouseTransferDAL.GetTransferNo
+            .WarehouseTransferDate = Date.Now
+            .Comments = ""
+            .ShopID = P4Data.Warehouse
+            .ActivityLog.ShopID = P4Data.Warehouse
+            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.LogGroup = "Shop Activities"
+            .ActivityLog.UserID = 1
+            Dim objDetail As New WarehouseTransferDetail
+            objDetail.shop_ID = P4Data.Warehouse
+            objDetail.Product_Item_ID = intItem
+            objDetail.ProductRate = CDbl(drLine("Product Rate"))
+            objDetail.TransferQty = 15
+            objDetail.WarehouseQty = 40
+            objDetail.ShopQty = 0
+            objDetail.RowState = "Add"
+            .TransferDetailList.Add(objDetail)
+        End With
+        Assert.True(New WarehouseTransferDAL().Add(objWT))
+
+        drLine = Line(intItem)
+        Assert.Equal(25.0, CDbl(drLine("WH Qty")))
+        Assert.Equal(15.0, CDbl(drLine("Shop Qty")))
+    End Sub
+
+End Class
