@@ -73,6 +73,7 @@ namespace Utility {
 			Utility.EnumHashTableKeyConstants.MessagesMaster,
 			Utility.EnumHashTableKeyConstants.MainLanguage,
 			Utility.EnumHashTableKeyConstants.DictionaryControls,
+			Utility.EnumHashTableKeyConstants.DDorderingOrder,
 			Utility.EnumHashTableKeyConstants.MyAppTable_ControlDescription,
 			Utility.EnumHashTableKeyConstants.ControlLanguageText,
 			Utility.EnumHashTableKeyConstants.LanguageTranslations,

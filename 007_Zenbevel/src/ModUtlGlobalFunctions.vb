@@ -170,55 +170,81 @@ Public Module ModUtlGlobalFunctions
     End Sub
 
     Public Sub AddLineItemListToHashTable()
-        SetList(New LineItemDAL().GetAll("", UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable, EnumHashTableKeyConstants.htLineItems, EnumHashTableKeyConstants.DataTableMasterLineItems)
+        Dim dtLineItems As DataTable = New LineItemDAL().GetAll("", UserShopID(), UserGroupType())
+        SetList(dtLineItems, EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable, EnumHashTableKeyConstants.htLineItems, EnumHashTableKeyConstants.DataTableMasterLineItems, EnumHashTableKeyConstants.gEnumLineItems, EnumHashTableKeyConstants.Filter_LineItems, EnumHashTableKeyConstants.LineItem_DataSource, EnumHashTableKeyConstants.HashLineItem)
+        SetList(WithPlaceholder(dtLineItems, "Line Item Name", "Line Item ID"), EnumHashTableKeyConstants.ProjectProductLineItems, EnumHashTableKeyConstants.gDtLineItem, EnumHashTableKeyConstants.hshLineItems)
     End Sub
 
     Public Sub AddCategoryListToHashTable()
-        SetList(New CategoryDAL().GetAll(), EnumHashTableKeyConstants.GetCategoryList)
+        Dim dtCategories As DataTable = New CategoryDAL().GetAll()
+        SetList(dtCategories, EnumHashTableKeyConstants.GetCategoryList)
+        SetList(WithPlaceholder(dtCategories, "Category Name", "Category ID"), EnumHashTableKeyConstants.Category, EnumHashTableKeyConstants.Category_HashTable, EnumHashTableKeyConstants.HashLineItemWise, EnumHashTableKeyConstants.MappedLineItemAndCategoryList, EnumHashTableKeyConstants._HighPriorityCategoryForAllWithCheck)
     End Sub
 
     Public Sub AddSubCategoryListToHashTable()
-        SetList(New SubCategoryDAL().GetAll(), EnumHashTableKeyConstants.GetSubCategoryList)
+        Dim dtSubCategories As DataTable = New SubCategoryDAL().GetAll()
+        SetList(dtSubCategories, EnumHashTableKeyConstants.GetSubCategoryList)
+        SetList(WithPlaceholder(dtSubCategories, "SubCategory Name", "SubCategory ID"), EnumHashTableKeyConstants.SubCategory, EnumHashTableKeyConstants.SubCategoryList, EnumHashTableKeyConstants.SubCategory_HashTable, EnumHashTableKeyConstants.HashSubCategory, EnumHashTableKeyConstants._HighPrioritySubCategoryForAllWithCheck)
     End Sub
 
     Public Sub AddProductGroupListToHashTable()
-        SetList(New ProductGroupDAL().GetAll(), EnumHashTableKeyConstants.GetProductGroupList)
+        Dim dtGroups As DataTable = New ProductGroupDAL().GetAll()
+        SetList(dtGroups, EnumHashTableKeyConstants.GetProductGroupList)
+        SetList(WithPlaceholder(dtGroups, "Product Group Name", "Product Group ID"), EnumHashTableKeyConstants.ProductGroup, EnumHashTableKeyConstants.ProductGroup_HashTable, EnumHashTableKeyConstants.HashProductGroupWiseLineitem, EnumHashTableKeyConstants.MappedLineItemAndProductGroupList, EnumHashTableKeyConstants._HighPriorityProductGroupsForAllWithoutZero)
     End Sub
 
     Public Sub AddProductVariable1ListToHashTable()
-        SetList(New ProductVariable1DAL().GetAll(), EnumHashTableKeyConstants.GetProductVariable1List)
+        Dim dtVariables As DataTable = New ProductVariable1DAL().GetAll()
+        SetList(dtVariables, EnumHashTableKeyConstants.GetProductVariable1List)
+        SetList(WithPlaceholder(dtVariables, GetSystemConfigurationValue("Age Group") & " Name", "ProductVariable1 ID"), EnumHashTableKeyConstants.AgeGroup, EnumHashTableKeyConstants.ProductVariable1_HashTable, EnumHashTableKeyConstants.HashProductVariable1WiseLineitem, EnumHashTableKeyConstants.MappedLineItemAndAgeGroupList, EnumHashTableKeyConstants._HighPriorityAgeGroupsForAll)
     End Sub
 
     Public Sub AddProductVariable2ListToHashTable()
-        SetList(New ProductVariable2DAL().GetAll(), EnumHashTableKeyConstants.GetProductVariable2List)
+        Dim dtVariables As DataTable = New ProductVariable2DAL().GetAll()
+        SetList(dtVariables, EnumHashTableKeyConstants.GetProductVariable2List)
+        SetList(WithPlaceholder(dtVariables, GetSystemConfigurationValue("Packaging Type") & " Name", "ProductVariable2 ID"), EnumHashTableKeyConstants.PackagingType, EnumHashTableKeyConstants.ProductVariable2_HashTable, EnumHashTableKeyConstants.HashProductVariable2WiseLineitem, EnumHashTableKeyConstants.MappedLineItemAndPackagingCodeList, EnumHashTableKeyConstants._HighPriorityPackagingCodesForAll)
     End Sub
 
     Public Sub AddProductVariable3ListToHashTable()
-        SetList(New ProductVariable3DAL().GetAll(), EnumHashTableKeyConstants.GetProductVariable3List)
+        Dim dtVariables As DataTable = New ProductVariable3DAL().GetAll()
+        SetList(dtVariables, EnumHashTableKeyConstants.GetProductVariable3List)
+        SetList(WithPlaceholder(dtVariables, GetSystemConfigurationValue("Life Type") & " Name", "ProductVariable3 ID"), EnumHashTableKeyConstants.LifeType, EnumHashTableKeyConstants.ProductVariable3_HashTable, EnumHashTableKeyConstants.HashProductVariable3, EnumHashTableKeyConstants.ProductLifeTypeList, EnumHashTableKeyConstants._HighPriorityProductLifeTypeForAll)
     End Sub
 
     Public Sub AddProductVariable4ListToHashTable()
-        SetList(New ProductVariable4DAL().GetAll(), EnumHashTableKeyConstants.GetProductVariable4List)
+        Dim dtVariables As DataTable = New ProductVariable4DAL().GetAll()
+        SetList(dtVariables, EnumHashTableKeyConstants.GetProductVariable4List)
+        SetList(WithPlaceholder(dtVariables, GetSystemConfigurationValue("Product Gender") & " Name", "ProductVariable4 ID"), EnumHashTableKeyConstants.ProductGender, EnumHashTableKeyConstants.ProductVariable4_HashTable, EnumHashTableKeyConstants.HashProductVariable4, EnumHashTableKeyConstants.ProductGenderList, EnumHashTableKeyConstants._HighPriorityProductGenderForAll)
     End Sub
 
     Public Sub AddProductVariable5ListToHashTable()
-        SetList(New ProductVariable5DAL().GetAll(), EnumHashTableKeyConstants.GetProductVariable5List)
+        Dim dtVariables As DataTable = New ProductVariable5DAL().GetAll()
+        SetList(dtVariables, EnumHashTableKeyConstants.GetProductVariable5List)
+        SetList(WithPlaceholder(dtVariables, GetSystemConfigurationValue("Value Addition") & " Name", "ProductVariable5 ID"), EnumHashTableKeyConstants.ValueAddition, EnumHashTableKeyConstants.ProductVariable5_HashTable, EnumHashTableKeyConstants.HashProductVariable5, EnumHashTableKeyConstants.ProductValueAdditionByList, EnumHashTableKeyConstants._HighPriorityValueAddedByForAll)
     End Sub
 
     Public Sub AddSizeListToHashTable()
-        SetList(New SizeDAL().GetAll(), EnumHashTableKeyConstants.GetSizeList, EnumHashTableKeyConstants.htSizes, EnumHashTableKeyConstants.DataTableMasterSize)
+        Dim dtSizes As DataTable = New SizeDAL().GetAll()
+        SetList(dtSizes, EnumHashTableKeyConstants.GetSizeList, EnumHashTableKeyConstants.htSizes, EnumHashTableKeyConstants.DataTableMasterSize, EnumHashTableKeyConstants.ProductSizes)
+        SetList(WithPlaceholder(dtSizes, "Size Name", "Size ID"), EnumHashTableKeyConstants.Sizes, EnumHashTableKeyConstants.Size)
     End Sub
 
     Public Sub AddCombinitionListToHashTable()
-        SetList(New CombinationDAL().GetAll(), EnumHashTableKeyConstants.GetCombinationList, EnumHashTableKeyConstants.htCombinitions, EnumHashTableKeyConstants.DataTableMasterCombination)
+        Dim dtCombinations As DataTable = New CombinationDAL().GetAll()
+        SetList(dtCombinations, EnumHashTableKeyConstants.GetCombinationList, EnumHashTableKeyConstants.htCombinitions, EnumHashTableKeyConstants.DataTableMasterCombination, EnumHashTableKeyConstants.ProductCombinations)
+        SetList(WithPlaceholder(dtCombinations, "Combinition Name", "Combinition ID"), EnumHashTableKeyConstants.Combinations, EnumHashTableKeyConstants.Combinition)
     End Sub
 
     Public Sub AddCalendarSeasonListToHashTable()
-        SetList(New CalSeasonDAL().GetAll(), EnumHashTableKeyConstants.GetCalendarSeasonList)
+        Dim dtSeasons As DataTable = New CalSeasonDAL().GetAll()
+        SetList(dtSeasons, EnumHashTableKeyConstants.GetCalendarSeasonList)
+        SetList(WithPlaceholder(dtSeasons, "Calendar Season Name", "Calendar Season ID"), EnumHashTableKeyConstants.CalendarSeason, EnumHashTableKeyConstants.CalenderSeason_HashTable, EnumHashTableKeyConstants.HashCalendarSeason, EnumHashTableKeyConstants.CalendarSeasonList, EnumHashTableKeyConstants._HighPriorityCalendarSeasonForAll)
     End Sub
 
     Public Sub AddSupplierListToHashTable()
-        SetList(New SupplierDAL().GetAll(), EnumHashTableKeyConstants.GetSupplierList)
+        Dim dtSuppliers As DataTable = New SupplierDAL().GetAll()
+        SetList(dtSuppliers, EnumHashTableKeyConstants.GetSupplierList)
+        SetList(WithPlaceholder(dtSuppliers, "Supplier Name", "Supplier ID"), EnumHashTableKeyConstants.Supplier, EnumHashTableKeyConstants.CostCenter_HashTable, EnumHashTableKeyConstants.HashSupplier, EnumHashTableKeyConstants._HighPrioritySupplierForAll)
     End Sub
 
     Public Sub AddGLAccountListToHashTable()
@@ -264,12 +290,12 @@ Public Module ModUtlGlobalFunctions
 
     ''' <summary>The product list of the product help (one row a product).</summary>
     Public Sub AddProductListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct, EnumHashTableKeyConstants.Product, EnumHashTableKeyConstants.ProductCode_DataSource, EnumHashTableKeyConstants.ProductNames, EnumHashTableKeyConstants.ProductList)
     End Sub
 
     ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price).</summary>
     Public Sub AddSKUListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts)
     End Sub
 
     ''' <summary>The attributes of every SKU and of every product that the reports group by.</summary>
@@ -312,6 +338,7 @@ Public Module ModUtlGlobalFunctions
         AddCustomerListsToHashTable()
         AddAccountHeadListToHashTable()
         AddPointOfSaleListsToHashTable()
+        AddProductListsToHashTable()
         If GetSystemConfigurationValue("ByPassAttributeCollection").ToUpper <> "TRUE" Then
             AddProductAttributeListToHashTable()
         End If
