@@ -184,7 +184,8 @@ INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) VALUES
     (176, N'IsSubtractUnitDiscount', N'False'),
     (177, N'AllowTransBeforePhysical', N'True'),
     (178, N'Customer_Display_Message', N''),
-    (179, N'Alert_Generated_Date', N'')
+    (179, N'Alert_Generated_Date', N''),
+    (180, N'PublisherName', N'127.0.0.1,1433')
 GO
 
 INSERT INTO tblGlConfiguration (config_no, config_name, config_value) VALUES (1, N'IsEncryptionUpdated', N'True')

@@ -250,7 +250,7 @@ Public Class frmDefProductVariable2
             ' the widths and hidden columns are lost.
             Me.grdAllRecords.RetrieveStructure()
             Me.ApplyGridSettings()
-            Call AddProductVariable1ListToHashTable()
+            Call AddProductVariable2ListToHashTable()
             ' An empty grid raises no SelectionChanged, so it is called here to clear the fields
             ' and reset the buttons.
             If Me.grdAllRecords.RecordCount = 0 Then

@@ -753,11 +753,15 @@ Public Class uiCtrlProductCode
                     End If
                 End If
             End If
+            ' Mono's MaskedTextBox drops its text when the mask changes (.NET keeps it), so the code
+            ' is put back after the mask is set.
+            Dim strCode As String = Me.txtProductCode.Text
             If Not Me.ProductHelpKey = Keys.None Then
                 Me.txtProductCode.Mask = ModUtlGlobalFunctions.GetProductCodeMask(isSizeColorActive)
             ElseIf Not (Me.SKUHelpKey = Keys.None And Me.SKUShopWiseHelpKey = Keys.None) Then
                 Me.txtProductCode.Mask = ModUtlGlobalFunctions.GetProductCodeMask(isSizeColorActive)
             End If
+            Me.txtProductCode.Text = strCode
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
