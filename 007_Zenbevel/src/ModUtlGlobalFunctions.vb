@@ -171,8 +171,8 @@ Public Module ModUtlGlobalFunctions
 
     Public Sub AddLineItemListToHashTable()
         Dim dtLineItems As DataTable = New LineItemDAL().GetAll("", UserShopID(), UserGroupType())
-        SetList(dtLineItems, EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable, EnumHashTableKeyConstants.htLineItems, EnumHashTableKeyConstants.DataTableMasterLineItems, EnumHashTableKeyConstants.gEnumLineItems, EnumHashTableKeyConstants.Filter_LineItems, EnumHashTableKeyConstants.LineItem_DataSource, EnumHashTableKeyConstants.HashLineItem)
-        SetList(WithPlaceholder(dtLineItems, "Line Item Name", "Line Item ID"), EnumHashTableKeyConstants.ProjectProductLineItems, EnumHashTableKeyConstants.gDtLineItem, EnumHashTableKeyConstants.hshLineItems)
+        SetList(dtLineItems, EnumHashTableKeyConstants.GetLineItemList, EnumHashTableKeyConstants.LineItemList, EnumHashTableKeyConstants.tblProductTemplate, EnumHashTableKeyConstants.ProductLookUpTable, EnumHashTableKeyConstants.htLineItems, EnumHashTableKeyConstants.DataTableMasterLineItems, EnumHashTableKeyConstants.gEnumLineItems, EnumHashTableKeyConstants.Filter_LineItems, EnumHashTableKeyConstants.LineItem_DataSource, EnumHashTableKeyConstants.HashLineItem)
+        SetList(WithPlaceholder(dtLineItems, "Line Item Name", "Line Item ID"), EnumHashTableKeyConstants.LineItems, EnumHashTableKeyConstants.ProjectProductLineItems, EnumHashTableKeyConstants.gDtLineItem, EnumHashTableKeyConstants.hshLineItems)
     End Sub
 
     Public Sub AddCategoryListToHashTable()
@@ -413,7 +413,8 @@ Public Module ModUtlGlobalFunctions
     ''' The input mask of a product code: product_code_length characters (digits when
     ''' product_code_datatype is 1, Numeric, else letters or digits), all required unless
     ''' variable_length_code (then up to variable_product_code_length, else product_code_length);
-    ''' with size and colour, the size and colour codes (up to 3 characters each) follow after "-".
+    ''' a product of a line item with size and colour always has the fixed product_code_length (the
+    ''' product box pads its code with zeros to that length).
     ''' </summary>
     Public Function GetProductCodeMask(Optional ByVal blnWithSizeColor As Boolean = False) As String
         Dim intLength As Integer = CInt(Val(GetSystemConfigurationValue("product_code_length")))
@@ -428,7 +429,6 @@ Public Module ModUtlGlobalFunctions
         Else
             strMask = New String(IIf(blnNumeric, "0"c, "A"c), intLength)
         End If
-        If blnWithSizeColor Then strMask &= "-aaa-aaa"
         Return strMask
     End Function
 
