@@ -456,9 +456,11 @@ Public Class frmDefCalendarSeason
                 ' A null date leaves the picker unchecked, which FillModel then sends as
                 ' Date.MinValue.
                 dtpFromDate.Checked = CBool(IIf(IsDBNull(grdAllRecords.GetValue(EnumGridCalSeason.StartSeason)), False, True))
-                dtpFromDate.Text = CStr((IIf(IsDBNull((grdAllRecords.GetValue(EnumGridCalSeason.StartSeason)).ToString), Date.MinValue, (grdAllRecords.GetValue(EnumGridCalSeason.StartSeason)).ToString)))
+                ' Set as values: Mono's DateTimePicker takes Text only in its custom format (a null date
+                ' leaves today, as an empty Text does).
+                dtpFromDate.Value = CDate(IIf(IsDate(grdAllRecords.GetValue(EnumGridCalSeason.StartSeason)), grdAllRecords.GetValue(EnumGridCalSeason.StartSeason), Now))
                 dtpEndDate.Checked = CBool(IIf(IsDBNull(grdAllRecords.GetValue(EnumGridCalSeason.EndSeason)), False, True))
-                dtpEndDate.Text = CStr((IIf(IsDBNull((grdAllRecords.GetValue(EnumGridCalSeason.EndSeason)).ToString), Date.MinValue, (grdAllRecords.GetValue(EnumGridCalSeason.EndSeason)).ToString)))
+                dtpEndDate.Value = CDate(IIf(IsDate(grdAllRecords.GetValue(EnumGridCalSeason.EndSeason)), grdAllRecords.GetValue(EnumGridCalSeason.EndSeason), Now))
                 ' Val reads only the leading number, so "12abc" becomes 12.
                 txtSortOrder.Text = CStr((IIf(IsDBNull((grdAllRecords.GetValue(EnumGridCalSeason.SortOrder)).ToString), 0, Convert.ToInt32(Val((grdAllRecords.GetValue(EnumGridCalSeason.SortOrder)).ToString)))))
                 txtComments.Text = CStr((IIf(IsDBNull((grdAllRecords.GetValue(EnumGridCalSeason.Comments)).ToString), " ", (grdAllRecords.GetValue(EnumGridCalSeason.Comments)).ToString)))

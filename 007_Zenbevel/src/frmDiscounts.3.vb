@@ -410,9 +410,10 @@ Partial Public Class frmDiscounts
                 ' The default window runs from the server's date through six days later, seven
                 ' days in all, with times from 12:01 AM to 11:59 PM.
                 .dtpEndDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date.AddDays(6)
-                .dtpStartTime.Text = DAL.CBOCollectionDAL.GetServerDateTime.Date & " " & "12:01 AM"
+                ' Set as values: Mono's DateTimePicker takes Text only in its custom format (hh:mm tt).
+                .dtpStartTime.Value = CDate(DAL.CBOCollectionDAL.GetServerDateTime.Date & " " & "12:01 AM")
 
-                .dtpEndTime.Text = DAL.CBOCollectionDAL.GetServerDateTime.Date & " " & "11:59 PM"
+                .dtpEndTime.Value = CDate(DAL.CBOCollectionDAL.GetServerDateTime.Date & " " & "11:59 PM")
 
                 .chkAllTimes.Checked = True
                 .optAllDays.Checked = True

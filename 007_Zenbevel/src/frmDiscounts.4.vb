@@ -540,8 +540,9 @@ Partial Public Class frmDiscounts
             intPKID = grdAllRecords.GetValue(DiscountEnum.ID).ToString
             txtDiscName.Text = (grdAllRecords.GetValue(DiscountEnum.Name)).ToString
             txtCode.Text = (grdAllRecords.GetValue(DiscountEnum.Code)).ToString
-            dtpStartTime.Text = (grdAllRecords.GetValue(DiscountEnum.StTime)).ToString
-            dtpEndTime.Text = (grdAllRecords.GetValue(DiscountEnum.EndTime)).ToString
+            ' Set as values: Mono's DateTimePicker takes Text only in its custom format (hh:mm tt).
+            dtpStartTime.Value = CDate(grdAllRecords.GetValue(DiscountEnum.StTime))
+            dtpEndTime.Value = CDate(grdAllRecords.GetValue(DiscountEnum.EndTime))
             txtSortOrder.Text = (grdAllRecords.GetValue(DiscountEnum.SortOrder)).ToString
             txtComments.Text = (grdAllRecords.GetValue(DiscountEnum.Comment)).ToString
 
