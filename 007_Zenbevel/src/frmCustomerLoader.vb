@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Microsoft.Jet.OLEDB
 
 Public Class frmCustomerLoader
     Implements IGeneral

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Microsoft.Jet.OLEDB
 Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Utility.Utility

@@ -4,7 +4,7 @@ Imports System.Data
 Imports DAL
 Imports Model
 Imports Utility
-Imports System.Data.OleDb
+Imports Microsoft.Jet.OLEDB
 
 ''' <summary>
 ''' Customer type maintenance screen implementing IGeneral. Load reads configuration, fills the

@@ -1,0 +1,55 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Model
+
+' The customer loader (frmCustomerLoader): an Excel 8.0 workbook (CustomerLoader.xls beside this file:
+' name, type, gender, credit limit, opening balance, expiry date, city, area, phones, email,
+' occupation) is read through the Jet provider's stand-in into the grid, and its customers are saved
+' in the signed-in shop with their type, city and opening balance; outside edition 1 the head office
+' (administrators) group may not load.
+Public Class CustomerLoaderTests
+
+    Private Shared Function Workbook() As String
+        ' The loader cuts the file name at its first dot, so the workbook is copied to a dotless folder.
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), P6Data.Unique("p6loader") & ".xls")
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(CustomerLoaderTests).Assembly.Location), "..", "..", "P6", "CustomerLoader.xls"), strFile, True)
+        Return strFile
+    End Function
+
+    <Fact>
+    Public Sub LoadedCustomersAreSavedInTheShop()
+        Dim intShopID As Integer = P6Data.NewShop()
+        P6Data.SignIn(intShopID)
+        Using frmMain As New Zenbevel.MDIParent1, frm As New Zenbevel.frmCustomerLoader
+            frm.MdiParent = frmMain
+            frm.Show()
+            P6Data.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = Workbook()
+            frm.proReadExcelFile()
+            Dim grd As Janus.Windows.GridEX.GridEX = P6Data.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Assert.Equal(13, grd.RootTable.Columns.Count)
+            Assert.Equal("Bilal Khan", grd.GetRow(0).Cells(0).Value)
+            Assert.Equal(5000.0, grd.GetRow(0).Cells(3).Value)
+            Assert.True(frm.Save())
+        End Using
+        Dim drCustomer As DataRow = P6Data.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, c.field_name AS city_name " & _
+                                               "FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id JOIN tblDefCities c ON c.city_id = m.city_id " & _
+                                               "WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Bilal Khan'")
+        Assert.Equal(5000D, CDec(drCustomer("credit_limit")))
+        Assert.Equal("Loaded Type", drCustomer("type_name"))
+        Assert.Equal("Lahore", drCustomer("city_name"))
+        Assert.Equal("03001111111", drCustomer("phone_mobile"))
+        Assert.Equal(250D, CDec(P6Data.Scalar("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & drCustomer("member_id"))))
+        Assert.Equal("Sana Iqbal", P6Data.Scalar("SELECT member_name FROM tblMemberInfo WHERE shop_id = " & intShopID & " AND gender = 'Female'"))
+    End Sub
+
+    <Fact>
+    Public Sub HeadOfficeGroupLoadsNothingInThisEdition()
+        P6Data.SignIn(P6Data.NewShop())
+        Using frm As New Zenbevel.frmCustomerLoader
+            frm.Show()
+            Assert.False(P6Data.Ctl(Of Button)(frm, "btnLoadFile").Enabled)
+            Assert.False(P6Data.Ctl(Of Button)(frm, "btnSaveCustomers").Enabled)
+        End Using
+    End Sub
+
+End Class
