@@ -25,12 +25,12 @@ Partial Public Class NonPaymentTillDAL
             Total_Sales = Val("" & SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, Strsql, Nothing))
             Strsql = "SELECT     SUM(amount) AS total_receipts"
             Strsql = Strsql & " From tblMemberReceipts"
-            Strsql = Strsql & " WHERE  (transaction_type = '" & Utility.Utility.EnumTransactionType.Credit.ToString() & "') AND (member_id = " & CustomerId & ")"
+            Strsql = Strsql & " WHERE  (transaction_type = '" & Utility.Utility.EnumTransactionType.CustReceipt.ToString() & "') AND (member_id = " & CustomerId & ")"
             Strsql = Strsql & " AND (transaction_date >= '" & CustLastClosing & "') and shop_id =" & ShopId & ""
             Total_Receipts = Val("" & SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, Strsql, Nothing))
             Strsql = "SELECT     SUM(amount) AS total_payments"
             Strsql = Strsql & " From tblMemberReceipts"
-            Strsql = Strsql & " WHERE  (transaction_type = '" & Utility.Utility.EnumTransactionType.Debit.ToString() & "') AND (member_id = " & CustomerId & ")"
+            Strsql = Strsql & " WHERE  (transaction_type = '" & Utility.Utility.EnumTransactionType.CustPayment.ToString() & "') AND (member_id = " & CustomerId & ")"
             Strsql = Strsql & " AND (transaction_date  >= '" & CustLastClosing & "')and shop_id =" & ShopId & " "
             Total_Payments = Val("" & SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, Strsql, Nothing))
 

@@ -146,7 +146,7 @@ Partial Public Class SaleAndReturnDAL
             strQuery &= " WHERE  (transaction_type = @TransactionType) AND (member_id = @MemberID)"
             strQuery &= " AND (transaction_date >= @FromDate) and shop_id = @ShopID"
             total_receipts = Val("" & SqlHelper.ExecuteScaler(SqlHelper.CON_STR, CommandType.Text, strQuery, _
-                                    New SqlParameter() {New SqlParameter("@TransactionType", SqlDbType.NVarChar) With {.Value = EnumTransactionType.DR.ToString}, _
+                                    New SqlParameter() {New SqlParameter("@TransactionType", SqlDbType.NVarChar) With {.Value = EnumTransactionType.CustReceipt.ToString}, _
                                                         New SqlParameter("@MemberID", SqlDbType.Float) With {.Value = CustomerId}, _
                                                         New SqlParameter("@FromDate", SqlDbType.DateTime) With {.Value = closingToSecond}, _
                                                         New SqlParameter("@ShopID", SqlDbType.Int) With {.Value = ShopId}}))
@@ -158,7 +158,7 @@ Partial Public Class SaleAndReturnDAL
             strQuery &= " AND (transaction_date  >= @FromDate)and shop_id = @ShopID "
 
             total_payments = Val("" & SqlHelper.ExecuteScaler(SqlHelper.CON_STR, CommandType.Text, strQuery, _
-                                    New SqlParameter() {New SqlParameter("@TransactionType", SqlDbType.NVarChar) With {.Value = EnumTransactionType.CR.ToString}, _
+                                    New SqlParameter() {New SqlParameter("@TransactionType", SqlDbType.NVarChar) With {.Value = EnumTransactionType.CustPayment.ToString}, _
                                                         New SqlParameter("@MemberID", SqlDbType.Float) With {.Value = CustomerId}, _
                                                         New SqlParameter("@FromDate", SqlDbType.DateTime) With {.Value = closingToSecond}, _
                                                         New SqlParameter("@ShopID", SqlDbType.Int) With {.Value = ShopId}}))

@@ -3,7 +3,7 @@ Imports Model
 
 ' Customer receipts and payments (frmCustomerReceipt, CustomerReceiptDAL, CustomerPaymentDAL): a credit
 ' customer's receipt is kept as a CustReceipt and lowers what the customer owes since the last
-' closing, a payment to him is a CustPayment and raises it; a customer with no opening
+' closing (in the till's balance too), a payment to him is a CustPayment and raises it; a customer with no opening
 ' balance, a receipt number used twice in the shop and a receipt dated before the last closing are
 ' refused.
 Public Class CustomerReceiptTests
@@ -30,30 +30,23 @@ Public Class CustomerReceiptTests
     Public Sub PaymentToTheCustomerRaisesWhatIsOwed()
         P6Data.LoadConfiguration()
         Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
-        Dim objReceipt As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 120)
-        Dim objPayment As New CustomerPayment
-        With objPayment
-            .Customer = objReceipt.Customer
-            .Shop = objReceipt.Shop
-            .MemberShopID = objReceipt.MemberShopID
-            .PaymentNO = "P-1"
-            .TransactionDate = objReceipt.TransactionDate
-            .Amount = 120
-            .PaymentTypeID = objReceipt.PaymentTypeID
-            .BankName = ""
-            .ChequeNo = ""
-            .Comments = ""
-            .PostCode = "POS1"
-            .ActivityLog = objReceipt.ActivityLog
-        End With
-        Assert.True(New CustomerPaymentDAL().IsValidateForSave(objPayment))
-        Assert.True(New CustomerPaymentDAL().Add(objPayment))
+        Dim objPayment As CustomerPayment = P6Data.NewPayment(objCustomer, 120)
         Assert.Equal("CustPayment", P6Data.Row("SELECT transaction_type FROM tblMemberReceipts WHERE member_receipt_id = " & objPayment.CustomerPaymentID)(0))
 
         Dim objAccount As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 0)
         Assert.True(New CustomerReceiptDAL().CalculateSalesAgainstCustomer(objAccount))
         Assert.Equal(120, objAccount.PaidAmount)
         Assert.Equal(0, objAccount.ReceiveAmount)
+    End Sub
+
+    <Fact>
+    Public Sub TillShowsWhatTheCustomerOwesAfterReceiptsAndPayments()
+        P6Data.LoadConfiguration()
+        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
+        P6Data.NewReceipt(objCustomer, 300)
+        Assert.Equal(700L, SaleAndReturnDAL.GetCustomerCurrentOutStanding(objCustomer.Shop.ShopID, objCustomer.MemberID))
+        P6Data.NewPayment(objCustomer, 50)
+        Assert.Equal(750L, SaleAndReturnDAL.GetCustomerCurrentOutStanding(objCustomer.Shop.ShopID, objCustomer.MemberID))
     End Sub
 
     <Fact>

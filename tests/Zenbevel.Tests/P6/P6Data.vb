@@ -81,6 +81,29 @@ Friend NotInheritable Class P6Data
         Return objReceipt
     End Function
 
+    ''' <summary>A payment to the customer saved through CustomerPaymentDAL.Add as the customer receipt screen fills it.</summary>
+    Friend Shared Function NewPayment(ByVal objCustomer As Customer, ByVal dblAmount As Double) As CustomerPayment
+        Dim objReceipt As CustomerReceipt = ReceiptModel(objCustomer, dblAmount)
+        Dim objPayment As New CustomerPayment
+        With objPayment
+            .Customer = objReceipt.Customer
+            .Shop = objReceipt.Shop
+            .MemberShopID = objReceipt.MemberShopID
+            .PaymentNO = Unique("P")
+            .TransactionDate = objReceipt.TransactionDate
+            .Amount = dblAmount
+            .PaymentTypeID = objReceipt.PaymentTypeID
+            .BankName = ""
+            .ChequeNo = ""
+            .Comments = ""
+            .PostCode = "POS1"
+            .ActivityLog = objReceipt.ActivityLog
+        End With
+        Assert.True(New CustomerPaymentDAL().IsValidateForSave(objPayment))
+        Assert.True(New CustomerPaymentDAL().Add(objPayment))
+        Return objPayment
+    End Function
+
     Friend Shared Function ReceiptModel(ByVal objCustomer As Customer, ByVal dblAmount As Double, Optional ByVal strNo As String = "") As CustomerReceipt
         Dim objReceipt As New CustomerReceipt
         With objReceipt
