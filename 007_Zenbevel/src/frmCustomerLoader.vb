@@ -178,7 +178,7 @@ Public Class frmCustomerLoader
                                         Exit Do
                                     End If
                                 Loop
-                                sqlstr = "Insert Into tblDefMemberTypes ([Field_Name],[field_code],[discount_percentage],[Percentage_code],[comments],[readonly],[Sort_order],[default_type], [EarningPointsPercentage])"
+                                sqlstr = "Insert Into tblDefMemberTypes ([Field_Name],[field_code],[discount_percentage],[Percentage_code],[readonly],[Sort_order],[default_type], [EarningPointsPercentage])"
                                 sqlstr += " Values  ('Ordinary','Ordenary', 0, '" & intPercentageCode & "','False', Null, 1, Null) select ident_current('tblDefMemberTypes')"
                                 .MemberTypeID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                             Else
@@ -208,7 +208,7 @@ Public Class frmCustomerLoader
                                     End If
                                 Loop
 
-                                sqlstr = "Insert Into tblDefMemberTypes ([Field_Name],[field_code],[discount_percentage],[comments],[readonly],[Sort_order],[default_type], [EarningPointsPercentage])"
+                                sqlstr = "Insert Into tblDefMemberTypes ([Field_Name],[field_code],[discount_percentage],[Percentage_code],[readonly],[Sort_order],[default_type], [EarningPointsPercentage])"
                                 sqlstr += " Values  ('" & funFilterReserveText(strCustomerType) & "','" & funFilterReserveText(strCustomerType) & "' , 0," & strPercentageCode & ",'False', Null, 1, Null) select ident_current('tblDefMemberTypes')"
                                 .MemberTypeID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                             Else

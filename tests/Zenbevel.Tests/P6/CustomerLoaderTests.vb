@@ -5,7 +5,8 @@ Imports Model
 ' The customer loader (frmCustomerLoader): an Excel 8.0 workbook (CustomerLoader.xls beside this file:
 ' name, type, gender, credit limit, opening balance, expiry date, city, area, phones, email,
 ' occupation) is read through the Jet provider's stand-in into the grid, and its customers are saved
-' in the signed-in shop with their type, city and opening balance; outside edition 1 the head office
+' in the signed-in shop with their type (made with its percentage code when new; Ordinary when
+' none is given), city and opening balance; outside edition 1 the head office
 ' (administrators) group may not load.
 Public Class CustomerLoaderTests
 
@@ -19,6 +20,7 @@ Public Class CustomerLoaderTests
     <Fact>
     Public Sub LoadedCustomersAreSavedInTheShop()
         Dim intShopID As Integer = P6Data.NewShop()
+        Dim strType As String = P6Data.Unique("Loaded ")
         P6Data.SignIn(intShopID)
         Using frmMain As New Zenbevel.MDIParent1, frm As New Zenbevel.frmCustomerLoader
             frm.MdiParent = frmMain
@@ -29,17 +31,22 @@ Public Class CustomerLoaderTests
             Assert.Equal(13, grd.RootTable.Columns.Count)
             Assert.Equal("Bilal Khan", grd.GetRow(0).Cells(0).Value)
             Assert.Equal(5000.0, grd.GetRow(0).Cells(3).Value)
+            ' A type of this run's own, as if the sheet named it.
+            CType(grd.DataSource, DataTable).Rows(0)(1) = strType
             Assert.True(frm.Save())
         End Using
-        Dim drCustomer As DataRow = P6Data.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, c.field_name AS city_name " & _
+        Dim drCustomer As DataRow = P6Data.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, t.percentage_code, t.comments, c.field_name AS city_name " & _
                                                "FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id JOIN tblDefCities c ON c.city_id = m.city_id " & _
                                                "WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Bilal Khan'")
         Assert.Equal(5000D, CDec(drCustomer("credit_limit")))
-        Assert.Equal("Loaded Type", drCustomer("type_name"))
+        Assert.Equal(strType, drCustomer("type_name"))
+        Assert.NotEqual("", drCustomer("percentage_code").ToString())
+        Assert.True(IsDBNull(drCustomer("comments")))
         Assert.Equal("Lahore", drCustomer("city_name"))
         Assert.Equal("03001111111", drCustomer("phone_mobile"))
         Assert.Equal(250D, CDec(P6Data.Scalar("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & drCustomer("member_id"))))
-        Assert.Equal("Sana Iqbal", P6Data.Scalar("SELECT member_name FROM tblMemberInfo WHERE shop_id = " & intShopID & " AND gender = 'Female'"))
+        ' A row without a type gets the Ordinary type.
+        Assert.Equal("Ordinary", P6Data.Scalar("SELECT t.field_name FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Sana Iqbal'"))
     End Sub
 
     <Fact>
