@@ -1,6 +1,6 @@
 Imports System.Collections.Specialized
 Imports System.Data.SqlClient
-Imports System.Data.OleDb
+Imports Microsoft.Jet.OLEDB
 Imports Model
 Imports Utility
 Imports DAL
