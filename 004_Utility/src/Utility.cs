@@ -838,7 +838,9 @@ namespace Utility {
 			ProductsDropDown,
 			ProductsDropDownWithRetailPrice,
 			ProductsDropDownWithRetailPriceandStock,
-			NotApplicableProduct
+			// The SKU list the block screen filters by product, size and colour: the product help
+			// list builds no other list of items, so it is the items' list with their retail price.
+			NotApplicableProduct = ProductsDropDownWithRetailPrice
 		}
 
 		public enum EnumProductTemplateHelp {

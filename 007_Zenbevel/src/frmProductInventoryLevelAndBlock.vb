@@ -1268,6 +1268,9 @@ Public Class frmProductInventoryLevelAndBlock
     ''' that permission.
     ''' </summary>
     Private Sub TabPgCriteria_Enter(sender As System.Object, e As System.EventArgs) Handles TabPgCriteria.Enter
+        ' Under Mono the first tab is entered when the screen is shown in the main window, before
+        ' Load has read the rights; Load sets the buttons then.
+        If mobjControlList Is Nothing Then Exit Sub
         If mobjControlList.Item("btnSave") Is Nothing = True Then
             btnSave.Enabled = False
         Else
