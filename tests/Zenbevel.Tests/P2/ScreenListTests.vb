@@ -1,0 +1,143 @@
+Imports DAL
+Imports Model
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' P2 screens opened after the sign-in has loaded its lists (FillApplicationHashTable), as the menu
+' opens them: a product typed into the product definition screen is saved with its code (padded to
+' the fixed length for a line item with sizes and colours), an item is blocked from the block
+' screen, the price actions line up with the screens' action positions, and the discount screen
+' opens on the whole day.
+Public Class ScreenListTests
+
+    Private Shared Sub SignInWithLists()
+        P2Forms.SignIn()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        MessageBoxes.Start()
+    End Sub
+
+    ' A product typed into frmDefProduct as a user does: line item, New, code, name, price, Save.
+    Private Shared Function SaveTypedProduct(ByVal objLineItem As LineItem, ByVal strCode As String) As String
+        Dim strName As String = P2Data.Unique("Typed ")
+        Using frm As New Zenbevel.frmDefProduct
+            frm.Show()
+            P2Forms.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            P2Forms.Ctl(Of Button)(frm, "btnNew").PerformClick()
+            Dim ucCode As Zenbevel.uiCtrlProductCode = P2Forms.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
+            Dim txtCode As MaskedTextBox = CType(ucCode.GetType().GetProperty("txtProductCode", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(ucCode, Nothing), MaskedTextBox)
+            txtCode.Focus()
+            txtCode.Text = strCode
+            P2Forms.Ctl(Of TextBox)(frm, "txtName").Focus()
+            Application.DoEvents()
+            P2Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            P2Forms.Ctl(Of TextBox)(frm, "txtPrice").Text = "150"
+            P2Forms.Ctl(Of TextBox)(frm, "txtAvgCost").Text = "100"
+            For Each strGrid As String In New String() {"grdSizes", "grdCombinations"}
+                Dim dtChoice As DataTable = TryCast(P2Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).DataSource, DataTable)
+                If dtChoice IsNot Nothing Then
+                    For Each drChoice As DataRow In dtChoice.Rows
+                        drChoice("Selector") = True
+                    Next
+                End If
+            Next
+            frm.Save("")
+        End Using
+        Dim dtSaved As DataTable = New DALReports().GetDataTable("SELECT product_code FROM tblDefProducts WHERE line_item_id = " & objLineItem.LineItemID & " AND item_name = '" & strName & "'")
+        Assert.Equal(1, dtSaved.Rows.Count)
+        Return CStr(dtSaved.Rows(0)(0))
+    End Function
+
+    Private Shared Function RandomCode(ByVal intDigits As Integer) As String
+        Return (CLng(New Random().Next(1, CInt(10 ^ intDigits - 1)))).ToString
+    End Function
+
+    <Fact>
+    Public Sub ProductTypedInTheDefinitionScreenIsSavedWithItsCode()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        SignInWithLists()
+        Dim strCode As String = RandomCode(6)
+        Assert.Equal(strCode, SaveTypedProduct(objLineItem, strCode))
+        Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SizeAndColourProductCodeIsPaddedToTheFixedLength()
+        P2Data.LoadConfiguration()
+        Dim objLineItem As New LineItem
+        With objLineItem
+            .LineItemName = P2Data.Unique("Sized ")
+            .LineItemCode = P2Data.Unique("S")
+            .ProductCode = ""
+            .Comments = ""
+            .SortOrder = 1
+            .WithSizeAndColor = True
+        End With
+        Assert.True(New LineItemDAL().Add(P2Data.Logged(objLineItem, objLineItem.ActivityLog)))
+        SignInWithLists()
+        Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
+        Dim strCode As String = RandomCode(intLength - 1)
+        Assert.Equal(strCode.PadLeft(intLength, "0"c), SaveTypedProduct(objLineItem, strCode))
+        Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ItemIsBlockedFromTheBlockScreen()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 40)
+        Dim intItemID As Integer = CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
+        SignInWithLists()
+        Dim intShopID As Integer = gObjUserShopID()
+        Using frm As New Zenbevel.frmBlockProducts
+            frm.Show()
+            Assert.Empty(P2Forms.Messages)
+            P2Forms.Ctl(Of ListBox)(frm, "lstLineItems").SelectedValue = objLineItem.LineItemID
+            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstCodes").SelectItemsByIDs(CStr(objProduct.ProductID))
+            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstSizes").SelectAll()
+            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstCombinitions").SelectAll()
+            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(CStr(intShopID))
+            P2Forms.Ctl(Of CheckBox)(frm, "chkBlock").Checked = True
+            frm.Save("")
+        End Using
+        Assert.Empty(P2Forms.Messages)
+        Assert.Equal(1, New DALReports().GetDataTable("SELECT * FROM tblProductsBlocked WHERE Product_Item_ID = " & intItemID & " AND Shop_ID = " & intShopID).Rows.Count)
+    End Sub
+
+    Private Shared Function gObjUserShopID() As Integer
+        Return Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.ShopInfo.ShopID
+    End Function
+
+    <Fact>
+    Public Sub PriceActionsStandAtTheScreensActionPositions()
+        SignInWithLists()
+        Using frm As New Zenbevel.frmDefShopPrices
+            frm.Show()
+            Dim cboActions As ComboBox = P2Forms.Ctl(Of ComboBox)(frm, "cboActions")
+            Dim lstNames As New List(Of String)
+            For Each drvAction As DataRowView In cboActions.Items
+                lstNames.Add(CStr(drvAction("Action Name")))
+            Next
+            ' frmDefShopPrices.EnumCboActions: select, % of retail price, flat increase, flat decrease.
+            Assert.Equal(New String() {Utility.ModUtlVariables.gstrComboZeroIndexString, "% of Retail Price", "Flat Increment", "Flat Decrement"}, lstNames.ToArray())
+        End Using
+        Using frm As New Zenbevel.frmChangeProductCostPrice11
+            frm.Show()
+            Assert.Equal(CInt(Zenbevel.frmChangeProductCostPrice11.EnumCboActions.Flate_Decreament) + 1, P2Forms.Ctl(Of ComboBox)(frm, "cboActions").Items.Count)
+        End Using
+        Assert.Empty(P2Forms.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub DiscountScreenOpensOnTheWholeDay()
+        SignInWithLists()
+        Using frm As New Zenbevel.frmDiscounts
+            frm.Show()
+            ' "All times" is ticked on opening: the day from 12:00 AM to 11:59 PM.
+            Assert.True(P2Forms.Ctl(Of CheckBox)(frm, "chkAllTimes").Checked)
+            Assert.Equal(TimeSpan.Zero, P2Forms.Ctl(Of DateTimePicker)(frm, "dtpStartTime").Value.TimeOfDay)
+            Assert.Equal(New TimeSpan(23, 59, 0), P2Forms.Ctl(Of DateTimePicker)(frm, "dtpEndTime").Value.TimeOfDay)
+        End Using
+        Assert.Empty(P2Forms.Messages)
+    End Sub
+
+End Class
