@@ -3,17 +3,20 @@ Imports Model
 
 ' Warehouse transfers (frmWarehouseTransfer): a product line shows the stock received at the shop
 ' by goods receipt notes as its warehouse quantity, and a saved transfer moves that quantity on to
-' the shop's own quantity.
+' the shop's own quantity. The shop is one of its own (P7Data), as the notes are matched to the
+' shop's supplier invoices by batch number.
 Public Class WarehouseTransferTests
 
+    Private ReadOnly intShop As Integer = P7Data.NewShop()
+
     Private Function Line(ByVal intItem As Integer) As DataRow
-        Return New WarehouseTransferDAL().GetDetail(P4Data.Warehouse, intItem).Rows(0)
+        Return New WarehouseTransferDAL().GetDetail(intShop, intItem).Rows(0)
     End Function
 
     <Fact>
     Public Sub ReceivedStockIsTheWarehouseQuantityAndATransferMovesItToTheShop()
-        Dim strBatchNo As String = ""
-        Dim intItem As Integer = P4Data.ReceivedItem(40, strBatchNo)
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
+        P7Data.Receive(intShop, intItem, 40, 20, 100, Date.Today.AddDays(-1))
         Dim drLine As DataRow = Line(intItem)
         Assert.Equal(40.0, CDbl(drLine("WH Qty")))
         Assert.Equal(0.0, CDbl(drLine("Shop Qty")))
@@ -24,13 +27,13 @@ Public Class WarehouseTransferTests
             .WarehouseTransferNo = WarehouseTransferDAL.GetTransferNo
             .WarehouseTransferDate = Date.Now
             .Comments = ""
-            .ShopID = P4Data.Warehouse
-            .ActivityLog.ShopID = P4Data.Warehouse
+            .ShopID = intShop
+            .ActivityLog.ShopID = intShop
             .ActivityLog.ScreenTitle = "P4 tests"
             .ActivityLog.LogGroup = "Shop Activities"
             .ActivityLog.UserID = 1
             Dim objDetail As New WarehouseTransferDetail
-            objDetail.shop_ID = P4Data.Warehouse
+            objDetail.shop_ID = intShop
             objDetail.Product_Item_ID = intItem
             objDetail.ProductRate = CDbl(drLine("Product Rate"))
             objDetail.TransferQty = 15
