@@ -1,4 +1,4 @@
-#Region "Imports Statements"
+﻿#Region "Imports Statements"
 
 Imports System.Configuration
 Imports DAL
@@ -244,12 +244,12 @@ Public Class MDIParent1
             lblUser.Text = "User: " & gObjUserInfo.UserName
             If gObjUserInfo.ShopInfo.ShopID = 0 Then
                 lblShop.Text = "Shop:"
-                Me.Text = "Zenbevel"
+                Me.Text = "Zenbevel" & IIf(IsTrialVersion, " (Trial)", "")
             Else
                 lblShop.Text = "Shop: [" & gObjUserInfo.ShopInfo.ShopCode & "] " & gObjUserInfo.ShopInfo.ShopName
-                Me.Text = "Zenbevel - " & gObjUserInfo.ShopInfo.ShopName
+                ' Built whole: under Mono, Text read back holds the maximized child's name too.
+                Me.Text = "Zenbevel - " & gObjUserInfo.ShopInfo.ShopName & IIf(IsTrialVersion, " (Trial)", "")
             End If
-            Me.Text = Me.Text & IIf(IsTrialVersion, " (Trial)", "")
             lblDate.Text = "Date: " & Format(CBOCollectionDAL.GetServerDateTime, "dd-MMM-yyyy")
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -471,7 +471,7 @@ Public Class frmLogin
         Try
             ' The icon path is relative to the current directory. If loading fails, the default
             ' icon stays.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(Image.FromFile("images\Zenbevel2.ico"), Bitmap).GetHicon)
+            Me.Icon = System.Drawing.Icon.FromHandle(CType(Image.FromFile("Images\Zenbevel2.ico"), Bitmap).GetHicon)
         Catch ex As Exception
         End Try
         Me.lblVersion.Text = IIf(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") = 1, gStrMsgPersonalEdition, IIf(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") = 2, gStrMsgProfessionalEdition, gStrMsgEnterPriseEdition)) & " " & My.Application.Info.Version.ToString(4)
