@@ -469,9 +469,9 @@ Public Class frmLogin
 
     Private Sub frmLogin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' The icon path is relative to the current directory. If loading fails, the default
-            ' icon stays.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(Image.FromFile("Images\Zenbevel2.ico"), Bitmap).GetHicon)
+            ' The icon beside the program (under Mono a relative path with a backslash is not found).
+            ' If loading fails, the default icon stays.
+            Me.Icon = System.Drawing.Icon.FromHandle(CType(Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Zenbevel2.ico")), Bitmap).GetHicon)
         Catch ex As Exception
         End Try
         Me.lblVersion.Text = IIf(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") = 1, gStrMsgPersonalEdition, IIf(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") = 2, gStrMsgProfessionalEdition, gStrMsgEnterPriseEdition)) & " " & My.Application.Info.Version.ToString(4)

@@ -30,7 +30,7 @@ Public Class frmRegisterProduct
     Private Sub frmRegisterProduct_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Any failure to load the icon is ignored, so the form still opens.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(Image.FromFile("Images\Zenbevel2.ico"), Bitmap).GetHicon)
+            Me.Icon = System.Drawing.Icon.FromHandle(CType(Image.FromFile(IO.Path.Combine(Application.StartupPath, "Images", "Zenbevel2.ico")), Bitmap).GetHicon)
         Catch ex As Exception
         End Try
 

@@ -53,10 +53,10 @@ Imports System.Data.SqlClient
     Dim TempTab As TabPage
     ''' <summary>
     ''' ArrayList stores its items as Object, so values read back need a cast, and nothing stops
-    ''' items of mixed types from being added. Dim at class level makes the field Private, and it is
-    ''' Nothing until assigned.
+    ''' items of mixed types from being added. Dim at class level makes the field Private; Update
+    ''' empties it and fills it again for each save.
     ''' </summary>
-    Dim objModelArray As ArrayList
+    Dim objModelArray As New ArrayList
     ''' <summary>
     ''' Integer fields start at 0, so a read before assignment sees 0 for both this ID and the one
     ''' below.
@@ -64,7 +64,8 @@ Imports System.Data.SqlClient
     Private IntCustOrderSKUID As Integer
     Private IntCustAlterationSKUID As Integer
     ''' <summary>
-    ''' This starts as False until it is assigned.
+    ''' True until the GL integration box is unticked and the DAL refuses the change, so a save from
+    ''' a tab without that box is not blocked.
     ''' </summary>
-    Private BlnIntgValidation As Boolean
+    Private BlnIntgValidation As Boolean = True
 End Class
