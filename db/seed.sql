@@ -487,6 +487,7 @@ GO
 
 -- The forms list (tblSecurityForm): EnumProjectForms members with their enum values, then every form that
 -- reads its security controls by name (GetFormSecurityControls(Me.Name)) or that the menu opens.
+-- EmailAlertsON marks the reports whose saved templates report alerts offer (the ones the alert generator makes).
 SET IDENTITY_INSERT tblSecurityForm ON
 GO
 INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM_CATEGORY, IsInUse, SortOrder, EmailAlertsON) VALUES
@@ -514,7 +515,7 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (21, N'frmProductInventoryLevelAndBlock', N'frmProductInventoryLevelAndBlock', N'Product Inventory Level And Block', N'Inventory', 1, 22, 0),
     (22, N'frmPoIntransit', N'frmPoIntransit', N'Po Intransit', N'Configuration', 1, 23, 0),
     (23, N'frmGrdRptPoBalanc', N'frmGrdRptPoBalanc', N'Grd Rpt Po Balanc', N'Reports', 1, 24, 0),
-    (24, N'frmRptGRNReport', N'frmRptGRNReport', N'Rpt GRNReport', N'Reports', 1, 25, 0),
+    (24, N'frmRptGRNReport', N'frmRptGRNReport', N'Rpt GRNReport', N'Reports', 1, 25, 1),
     (25, N'frmRptGRNDateWiseReport', N'frmRptGRNDateWiseReport', N'Rpt GRNDate Wise Report', N'Reports', 1, 26, 0),
     (26, N'frmRptInTransitStock', N'frmRptInTransitStock', N'Rpt In Transit Stock', N'Reports', 1, 27, 0),
     (27, N'frmShopAutding', N'frmShopAutding', N'Shop Autding', N'Configuration', 1, 28, 0),
@@ -699,9 +700,9 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1016, N'frmAgeingPayableReport', N'frmAgeingPayableReport', N'Ageing Payable Report', N'Reports', 1, 207, 0),
     (1017, N'frmAgeingReceivableReport', N'frmAgeingReceivableReport', N'Ageing Receivable Report', N'Reports', 1, 208, 0),
     (1018, N'frmAlertRcmsConfigurations', N'frmAlertRcmsConfigurations', N'Alert Rcms Configurations', N'Configuration', 1, 209, 0),
-    (1019, N'frmArticleMovementReportMultipleShop', N'frmArticleMovementReportMultipleShop', N'Article Movement Report Multiple Shop', N'Reports', 1, 210, 0),
+    (1019, N'frmArticleMovementReportMultipleShop', N'frmArticleMovementReportMultipleShop', N'Article Movement Report Multiple Shop', N'Reports', 1, 210, 1),
     (1020, N'frmArticleMovementReportSingleShop', N'frmArticleMovementReportSingleShop', N'Article Movement Report Single Shop', N'Reports', 1, 211, 0),
-    (1021, N'frmAtsInventorySnapshot', N'frmAtsInventorySnapshot', N'Ats Inventory Snapshot', N'Reports', 1, 212, 0),
+    (1021, N'frmAtsInventorySnapshot', N'frmAtsInventorySnapshot', N'Ats Inventory Snapshot', N'Reports', 1, 212, 1),
     (1022, N'frmAtsMonthlySalesReport', N'frmAtsMonthlySalesReport', N'Ats Monthly Sales Report', N'Reports', 1, 213, 0),
     (1023, N'frmAtsSalesTrendAnalysis', N'frmAtsSalesTrendAnalysis', N'Ats Sales Trend Analysis', N'Reports', 1, 214, 0),
     (1024, N'frmAtsShopInventory', N'frmAtsShopInventory', N'Ats Shop Inventory', N'Stock Audit', 1, 215, 0),
@@ -854,7 +855,7 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1171, N'rptControlDrugReport', N'rptControlDrugReport', N'Control Drug Report', N'Reports', 1, 362, 0),
     (1172, N'rptCustomerLedger', N'rptCustomerLedger', N'Customer Ledger', N'Reports', 1, 363, 0),
     (1173, N'rptDateWiseSupplierPaymentReport', N'rptDateWiseSupplierPaymentReport', N'Date Wise Supplier Payment Report', N'Reports', 1, 364, 0),
-    (1174, N'rptDayWiseSaleReport', N'rptDayWiseSaleReport', N'Day Wise Sale Report', N'Reports', 1, 365, 0),
+    (1174, N'rptDayWiseSaleReport', N'rptDayWiseSaleReport', N'Day Wise Sale Report', N'Reports', 1, 365, 1),
     (1175, N'rptFranchiseMovementANDAccountReport', N'rptFranchiseMovementANDAccountReport', N'Franchise Movement ANDAccount Report', N'Reports', 1, 366, 0),
     (1176, N'rptFranchiseSalesReport', N'rptFranchiseSalesReport', N'Franchise Sales Report', N'Reports', 1, 367, 0),
     (1177, N'rptFranchiseSalesReport_Special', N'rptFranchiseSalesReport_Special', N'Franchise Sales Report Special', N'Reports', 1, 368, 0),
@@ -878,7 +879,7 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1195, N'rptShopInterTransferReport', N'rptShopInterTransferReport', N'Shop Inter Transfer Report', N'Reports', 1, 386, 0),
     (1196, N'rptShopReplicationStatus', N'rptShopReplicationStatus', N'Shop Replication Status', N'Reports', 1, 387, 0),
     (1197, N'rptShopSalePosition', N'rptShopSalePosition', N'Shop Sale Position', N'Reports', 1, 388, 0),
-    (1198, N'rptShopWiseSalesReport', N'rptShopWiseSalesReport', N'Shop Wise Sales Report', N'Reports', 1, 389, 0),
+    (1198, N'rptShopWiseSalesReport', N'rptShopWiseSalesReport', N'Shop Wise Sales Report', N'Reports', 1, 389, 1),
     (1199, N'rptSupplierLedger', N'rptSupplierLedger', N'Supplier Ledger', N'Reports', 1, 390, 0),
     (1200, N'uiCtrlAddSupplier', N'uiCtrlAddSupplier', N'ui Ctrl Add Supplier', N'Purchase', 1, 391, 0),
     (1201, N'uiCtrlCustomerCode', N'uiCtrlCustomerCode', N'ui Ctrl Customer Code', N'Customers', 1, 392, 0),

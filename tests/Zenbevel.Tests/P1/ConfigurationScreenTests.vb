@@ -1,0 +1,89 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports DAL
+
+' The system configuration screen (frmSystemConfiguration) and the validation utility
+' (frmValidations) through their own code, signed in as the administrator with the lists the sign-in
+' loads; their message boxes are answered Yes.
+Public Class ConfigurationScreenTests
+
+    <Fact>
+    Public Sub UpdateSavesTheSettingsOfTheShownTab()
+        SignIn()
+        Dim strOld As String = ConfigValue("HO_Number")
+        Dim strNew As String = Unique("HO-")
+        Dim frmConfig As New Zenbevel.frmSystemConfiguration
+        Try
+            frmConfig.Show()
+            Application.DoEvents()
+            Ctl(Of TextBox)(frmConfig, "txtHONumber").Text = strNew
+            ' The company tab holds no GL integration box: the first update of the screen saves it.
+            frmConfig.Update()
+            Assert.Equal(strNew, ConfigValue("HO_Number"))
+            Assert.Equal(strNew, Utility.Utility.GetSystemConfigurationValue("HO_Number"))
+        Finally
+            frmConfig.Dispose()
+            Call New SystemConfigurationDAL().UpdateRCMSKey("HO_Number", strOld)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ValidationFindsAndInsertsAMissingConfigurationKey()
+        SignIn()
+        ' A key of the reference list (ZenbevelObjects\RCMSKeys.xml) that the program never reads.
+        Dim strKey As String = "Customer_Display_Message"
+        ' The utility reads its lists from beside the program; here the program is the test runner.
+        Dim strObjects As String = IO.Path.Combine(Application.StartupPath, "ZenbevelObjects")
+        IO.Directory.CreateDirectory(strObjects)
+        For Each strFile As String In IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ConfigurationScreenTests).Assembly.Location), "ZenbevelObjects"))
+            IO.File.Copy(strFile, IO.Path.Combine(strObjects, IO.Path.GetFileName(strFile)), True)
+        Next
+        Dim objDAL As New DALReports
+        objDAL.GetDataTable("DELETE FROM tblRCMSConfiguration WHERE config_name = 'Customer_Display_Message'")
+        Dim frmCheck As New Zenbevel.frmValidations
+        Try
+            frmCheck.Show()
+            Application.DoEvents()
+            Assert.True(Ctl(Of ListBox)(frmCheck, "lstAllTables").Items.Count > 100)
+            Click(frmCheck, "btnFindMissingObjects_Click")
+            Assert.Equal(0, Ctl(Of ListBox)(frmCheck, "lstMissingTables").Items.Count)
+
+            Click(frmCheck, "btnValidateData_Click")
+            Dim lstMissing As ListBox = Ctl(Of ListBox)(frmCheck, "lstRCMSConfigMissingValues")
+            Assert.Equal(1, lstMissing.Items.Count)
+            Assert.Equal("[178] " & strKey, lstMissing.GetItemText(lstMissing.Items(0)))
+
+            Click(frmCheck, "btnInsertMissingRCMSKeys_Click")
+            Assert.Equal(1, objDAL.GetDataTable("SELECT config_no FROM tblRCMSConfiguration WHERE config_name = 'Customer_Display_Message'").Rows.Count)
+        Finally
+            frmCheck.Dispose()
+            If objDAL.GetDataTable("SELECT config_no FROM tblRCMSConfiguration WHERE config_name = 'Customer_Display_Message'").Rows.Count = 0 Then
+                Call New ValidationsDAL().InsertRCMSKeys("178", strKey, "")
+            End If
+        End Try
+    End Sub
+
+    Private Shared Sub SignIn()
+        LoadConfiguration()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New SecurityUserDAL().FindValidUser("admin", "admin")
+        Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Zenbevel.ModConfigurationLists.AddConfigurationListsToHashTable()
+        MessageBoxes.Start()
+    End Sub
+
+    Private Shared Function ConfigValue(ByVal strName As String) As String
+        Return New DALReports().GetDataTable("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = '" & strName & "'").Rows(0)(0).ToString()
+    End Function
+
+    Private Shared Sub Click(ByVal frm As Form, ByVal strHandler As String)
+        frm.GetType().GetMethod(strHandler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Ctl(Of T)(ByVal frm As Form, ByVal strName As String) As T
+        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
+    End Function
+
+End Class
