@@ -184,7 +184,8 @@ INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) VALUES
     (176, N'IsSubtractUnitDiscount', N'False'),
     (177, N'AllowTransBeforePhysical', N'True'),
     (178, N'Customer_Display_Message', N''),
-    (179, N'Alert_Generated_Date', N'')
+    (179, N'Alert_Generated_Date', N''),
+    (180, N'PublisherName', N'127.0.0.1,1433')
 GO
 
 INSERT INTO tblGlConfiguration (config_no, config_name, config_value) VALUES (1, N'IsEncryptionUpdated', N'True')
@@ -242,8 +243,10 @@ INSERT INTO cboTableCollection (cboID, cboTableName, ENGL_US, sortorder, comment
     (3, N'cboRetailPriceMethodology', N'Customer Type Based', 3, N'', N'ReadOnly'),
     (1, N'Defualt_Scanning_Mode', N'Single Scan', 1, N'', N'ReadOnly'),
     (2, N'Defualt_Scanning_Mode', N'Quantity Scan', 2, N'', N'ReadOnly'),
-    (1, N'CboProdPriceActions', N'Add', 1, N'', N'ReadOnly'),
-    (2, N'CboProdPriceActions', N'Update', 2, N'', N'ReadOnly'),
+    (1, N'CboProdPriceActions', N'% of Retail Price', 1, N'', N'ReadOnly'),
+    (2, N'CboProdPriceActions', N'% of Cost Price', 2, N'', N'ReadOnly'),
+    (3, N'CboProdPriceActions', N'Flat Increment', 3, N'', N'ReadOnly'),
+    (4, N'CboProdPriceActions', N'Flat Decrement', 4, N'', N'ReadOnly'),
     (1, N'cboProductAcquireType', N'Purchase', 1, N'', N'ReadOnly'),
     (2, N'cboProductAcquireType', N'Production', 2, N'', N'ReadOnly'),
     (1, N'cboProductPurchaseType', N'Local', 1, N'', N'ReadOnly'),
