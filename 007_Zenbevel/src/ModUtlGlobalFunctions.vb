@@ -295,7 +295,7 @@ Public Module ModUtlGlobalFunctions
 
     ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price).</summary>
     Public Sub AddSKUListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts, EnumHashTableKeyConstants.ProductItem)
     End Sub
 
     ''' <summary>The attributes of every SKU and of every product that the reports group by.</summary>

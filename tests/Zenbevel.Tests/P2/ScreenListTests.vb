@@ -6,8 +6,8 @@ Imports System.Windows.Forms
 ' P2 screens opened after the sign-in has loaded its lists (FillApplicationHashTable), as the menu
 ' opens them: a product typed into the product definition screen is saved with its code (padded to
 ' the fixed length for a line item with sizes and colours), an item is blocked from the block
-' screen, the price actions line up with the screens' action positions, and the discount screen
-' opens on the whole day.
+' screen, an assembly is made and taken apart on the assembly screen, the price actions line up with
+' the screens' action positions, and the discount screen opens on the whole day.
 Public Class ScreenListTests
 
     Private Shared Sub SignInWithLists()
@@ -105,6 +105,41 @@ Public Class ScreenListTests
 
     Private Shared Function gObjUserShopID() As Integer
         Return Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.ShopInfo.ShopID
+    End Function
+
+    <Fact>
+    Public Sub AssemblyIsMadeFromItsPartsAndTakenApart()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim intAssembly As Integer = ItemOf(P2Data.NewProduct(objLineItem, 100))
+        Dim intPart As Integer = ItemOf(P2Data.NewProduct(objLineItem, 20))
+        Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
+        ' The assembly's stock comes in as a GRN of the configured assembly supplier.
+        Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & P2Data.Unique("Assembler ") & "', '" & P2Data.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
+        Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
+        SignInWithLists()
+        Using mdi As New Zenbevel.MDIParent1
+            mdi.Show()
+            For Each strAction As String In New String() {"btnCreate", "btnDismantle"}
+                Dim frm As New Zenbevel.frmProductAssemblyCreationDismantling
+                mdi.ShowForm(frm)
+                Application.DoEvents()
+                P2Forms.Ctl(Of ComboBox)(frm, "cmbCode").SelectedValue = intAssembly
+                Application.DoEvents()
+                P2Forms.Ctl(Of TextBox)(frm, "txtQty").Text = "1"
+                P2Forms.Ctl(Of Button)(frm, strAction).PerformClick()
+                frm.Close()
+            Next
+        End Using
+        Dim strMoves As String = "SELECT batch_type, transfer_quantity FROM tblProductionInventory WHERE product_item_id = {0} ORDER BY production_inventory_id"
+        Dim dtAssembly As DataTable = New DALReports().GetDataTable(String.Format(strMoves, intAssembly))
+        Dim dtPart As DataTable = New DALReports().GetDataTable(String.Format(strMoves, intPart))
+        Assert.Equal(New String() {"GoodsReceiveNote 1", "AssemblyTransaction -1"}, dtAssembly.Rows.Cast(Of DataRow).Select(Function(dr) dr(0).ToString & " " & CDbl(dr(1)).ToString).ToArray())
+        Assert.Equal(New String() {"AssemblyTransaction -2", "GoodsReceiveNote 2"}, dtPart.Rows.Cast(Of DataRow).Select(Function(dr) dr(0).ToString & " " & CDbl(dr(1)).ToString).ToArray())
+    End Sub
+
+    Private Shared Function ItemOf(ByVal objProduct As Product) As Integer
+        Return CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
     End Function
 
     <Fact>
