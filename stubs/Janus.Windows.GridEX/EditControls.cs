@@ -107,6 +107,14 @@ namespace Janus.Windows.GridEX.EditControls
         }
 
         protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); CheckValueChanged(); }
+
+        /// <summary>A row picked from the list shows its text, also when it was already the selected
+        /// row under other typed text (Mono keeps the text then).</summary>
+        protected override void OnSelectionChangeCommitted(EventArgs e)
+        {
+            if (SelectedIndex >= 0 && SelectedIndex < Items.Count && Text != GetItemText(Items[SelectedIndex])) Text = GetItemText(Items[SelectedIndex]);
+            base.OnSelectionChangeCommitted(e);
+        }
         protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); CheckValueChanged(); }
 
         protected override void OnDataSourceChanged(EventArgs e)
