@@ -217,7 +217,7 @@ Public Class frmCustomerLoader
                         End If
 
                         'Select GroupID
-                        sqlstr = "Select ID from cboTableCollection Where CboTableName Like 'tblDefMamberShipGroups' And Engl_US Like 'General Public'"
+                        sqlstr = "Select cboID from cboTableCollection Where CboTableName Like 'tblDefMamberShipGroups' And Engl_US Like 'General Public'"
                         .GroupID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                         If Convert.ToString(Me.grdAllRecords.GetRow(intCount).Cells(EnumGrid.Gender).Value) = "Male" Then
                             .Gender = "Male"

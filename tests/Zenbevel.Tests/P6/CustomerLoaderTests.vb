@@ -5,9 +5,9 @@ Imports Model
 ' The customer loader (frmCustomerLoader): an Excel 8.0 workbook (CustomerLoader.xls beside this file:
 ' name, type, gender, credit limit, opening balance, expiry date, city, area, phones, email,
 ' occupation) is read through the Jet provider's stand-in into the grid, and its customers are saved
-' in the signed-in shop with their type (made with its percentage code when new; Ordinary when
-' none is given), city and opening balance; outside edition 1 the head office
-' (administrators) group may not load.
+' in the signed-in shop in the General Public group, with their type (made with its percentage code
+' when new; Ordinary when none is given), city and opening balance; outside edition 1 the head
+' office (administrators) group may not load.
 Public Class CustomerLoaderTests
 
     Private Shared Function Workbook() As String
@@ -35,14 +35,16 @@ Public Class CustomerLoaderTests
             CType(grd.DataSource, DataTable).Rows(0)(1) = strType
             Assert.True(frm.Save())
         End Using
-        Dim drCustomer As DataRow = P6Data.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, t.percentage_code, t.comments, c.field_name AS city_name " & _
+        Dim drCustomer As DataRow = P6Data.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, t.percentage_code, t.comments, c.field_name AS city_name, g.field_name AS group_name " & _
                                                "FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id JOIN tblDefCities c ON c.city_id = m.city_id " & _
+                                               "JOIN tblDefMembershipGroups g ON g.group_id = m.group_id " & _
                                                "WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Bilal Khan'")
         Assert.Equal(5000D, CDec(drCustomer("credit_limit")))
         Assert.Equal(strType, drCustomer("type_name"))
         Assert.NotEqual("", drCustomer("percentage_code").ToString())
         Assert.True(IsDBNull(drCustomer("comments")))
         Assert.Equal("Lahore", drCustomer("city_name"))
+        Assert.Equal("General Public", drCustomer("group_name"))
         Assert.Equal("03001111111", drCustomer("phone_mobile"))
         Assert.Equal(250D, CDec(P6Data.Scalar("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & drCustomer("member_id"))))
         ' A row without a type gets the Ordinary type.
