@@ -2250,23 +2250,6 @@ INSERT INTO TblSecurityUser (GROUP_ID, User_name, user_log_id, User_log_Password
     (2, N'Shop Staff', N'shop', N'BDF3E3D526B0F8E9F5D297C9AC542EF5', N'', N'', 2, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
 GO
 
--- A shop group (group type 3) with the same rights, and its user (login shop, password shop): in
--- this edition the screens that enter a shop's own data (customer definition, customer loader)
--- are for shop users; the head office groups view and update.
-SET IDENTITY_INSERT tblSecurityGroup ON
-GO
-INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, SHOP_ID, GROUP_COMMENTS) VALUES (2, N'Shop Users', 3, 0, 1, N'')
-GO
-SET IDENTITY_INSERT tblSecurityGroup OFF
-GO
-INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl
-GO
-INSERT INTO TblSecurityUser (GROUP_ID, User_name, user_log_id, User_log_Password, USER_EMAIL, USER_COMMENTS, Shop_id, end_date,
-    isCostUser, SystemLanguage, IsRightToLeft, IsWebUser, ApplyAdjustment, ApplyOpenAdjustment, RestrictPOSCustomerEntry,
-    RestrictPOSProductEntry, AllowPOSDiscountEditing, AllowPOSPriceEditing) VALUES
-    (2, N'Shop User', N'shop', N'BDF3E3D526B0F8E9F5D297C9AC542EF5', N'', N'', 1, NULL, 0, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
-GO
-
 -- This computer, registered as the head-office POS (the login looks its name up in tblComputerList).
 INSERT INTO tblComputerList (computer_name, POS_code, ISHeadOfficeComputer, computer_Type, NP_Till)
     VALUES (HOST_NAME(), N'POS1', 1, N'POS', 0)
