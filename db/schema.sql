@@ -2674,7 +2674,9 @@ GO
 -- tblDefProducts, tblDefProductPrice ...) are applied with EXEC of the built statement, as the
 -- callers expect; 'Nothing' or an empty text means no criteria.
 
--- Closing stock of a shop at a moment with the SKU's code, name, size, colour, price and cost.
+-- Closing stock of a shop at a moment with the SKU's code, name, size, colour, price, the product's
+-- attributes (named as the attribute selection names them) and cost, in the column order the
+-- inventory snapshot's grid reads by position (frmAtsInventorySnapshot.EnumGridDetail), then the keys.
 CREATE PROCEDURE dbo.sp_stock
     @todate datetime,
     @ShopId int,
@@ -2683,16 +2685,35 @@ AS
 BEGIN
     SET NOCOUNT ON
     DECLARE @sql nvarchar(max)
-    SET @sql = N'SELECT tblProductItem.Product_Item_ID, '
+    SET @sql = N'SELECT '
         + N'tblDefProducts.Product_number + ''-'' + tblDefSizes.field_code + ''-'' + tblDefCombinitions.field_code AS ProductCode, '
-        + N'tblDefProducts.Product_number, tblDefProducts.item_name, tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_name AS ColorName, '
+        + N'tblDefProducts.item_name, tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_name AS ColorName, '
         + N'ISNULL(Stock.closingstock, 0) AS closingstock, ISNULL(tblDefProductPrice.product_price, 0) AS price, '
         + N'ISNULL(Stock.closingstock, 0) * ISNULL(tblDefProductPrice.product_price, 0) AS Amount, '
+        + N'tblDefLineItems.field_name AS [Line Item], cboProductGender.field_name AS Gender, cboProductLifeType.field_name AS [Life Type], '
+        + N'tblDefCalendarSeasons.field_name AS [Calender Season], tblDefCategory.field_name AS Category, tblDefDefects.field_name AS [Sub Category], '
+        + N'tblDefProductValueAdditionBy.field_name AS [Value Addition], tblDefPackagingCodes.field_name AS [Packaging Code], tblDefAgeGroups.field_name AS [Age Group], '
+        + N'tblDefProductGroups.field_name AS [Product Group], cboProductAcquireType.field_name AS [Acquire Type], cboProductManufacturedBy.field_name AS [Manufacture Type], '
+        + N'cboProductPurchaseType.field_name AS [Purchase Type], cboCostType.ENGL_US AS [Cost Type], '
         + N'ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostRate, ISNULL(Stock.closingstock, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0) AS CostValue, '
-        + N'tblDefProducts.Product_code AS product_code '
+        + N'tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefProducts.Product_code AS product_code '
         + N'FROM tblProductItem INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
         + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
         + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
+        + N'LEFT OUTER JOIN tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id '
+        + N'LEFT OUTER JOIN tblDefCategory ON tblDefProducts.category_id = tblDefCategory.category_id '
+        + N'LEFT OUTER JOIN tblDefDefects ON tblDefProducts.subcategory_id = tblDefDefects.defect_id '
+        + N'LEFT OUTER JOIN tblDefProductGroups ON tblDefProducts.Product_group_id = tblDefProductGroups.product_group_id '
+        + N'LEFT OUTER JOIN cboProductGender ON tblDefProducts.Gender = cboProductGender.Product_Gender_ID '
+        + N'LEFT OUTER JOIN cboProductLifeType ON tblDefProducts.product_life_type = cboProductLifeType.Product_Life_Type_ID '
+        + N'LEFT OUTER JOIN tblDefCalendarSeasons ON tblDefProducts.calendar_season_id = tblDefCalendarSeasons.calendar_season_id '
+        + N'LEFT OUTER JOIN tblDefProductValueAdditionBy ON tblDefProducts.Value_addition_by_ID = tblDefProductValueAdditionBy.Value_Addition_By_ID '
+        + N'LEFT OUTER JOIN tblDefAgeGroups ON tblDefProducts.Age_groups_id = tblDefAgeGroups.age_group_id '
+        + N'LEFT OUTER JOIN tblDefPackagingCodes ON tblDefProducts.Packaging_code_id = tblDefPackagingCodes.packaging_code_id '
+        + N'LEFT OUTER JOIN cboProductPurchaseType ON CASE WHEN (tblDefProducts.Purchase_type = '''') THEN NULL ELSE tblDefProducts.Purchase_type END = cboProductPurchaseType.Product_Purchase_Type_ID '
+        + N'LEFT OUTER JOIN cboProductManufacturedBy ON tblDefProducts.Manufacture_type = cboProductManufacturedBy.Product_Manufactured_By_Id '
+        + N'LEFT OUTER JOIN cboProductAcquireType ON CASE WHEN (tblDefProducts.Acquire_type = '''') THEN NULL ELSE tblDefProducts.Acquire_type END = cboProductAcquireType.Product_Acquire_Type_ID '
+        + N'LEFT OUTER JOIN cboTableCollection cboCostType ON tblDefProducts.Cost_Type = cboCostType.cboID AND cboCostType.cboTableName = ''cboCostType'' '
         + N'LEFT OUTER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id '
         + N'LEFT OUTER JOIN dbo.Stock(''' + CONVERT(nvarchar(30), @todate, 121) + N''', ' + CONVERT(nvarchar(20), @ShopId) + N') AS Stock '
         + N'ON tblProductItem.Product_Item_ID = Stock.Product_Item_ID '
