@@ -89,6 +89,51 @@ public sealed class Engine : ITranslatorHost
 
     public SqlType VarType(string name) => FindVar(name)?.Type;
 
+    /// <summary>
+    /// A table of another database named in three parts ([Db].dbo.Table). PostgreSQL reads no other
+    /// database in a query, so the table is imported from it as a foreign table (postgres_fdw, which
+    /// PostgreSQL ships) into a schema named after that database, afresh each time so that it has
+    /// the table's columns as they are now; tab is that database's catalog entry for it (types).
+    /// Null when the name is this connection's own database.
+    /// </summary>
+    public string OtherDatabaseTable(string database, string table, out CatTable tab)
+    {
+        tab = null;
+        string db = database.ToLowerInvariant();
+        if (db == Database.ToLowerInvariant() || db == Pg.Database.ToLowerInvariant()) return null;
+        using (var c = new NpgsqlCommand("SELECT 1 FROM pg_database WHERE datname = " + Translator.Lit(db), Pg))
+        {
+            if (c.ExecuteScalar() == null) throw new TsqlError(911, $"Database '{database}' does not exist. Make sure that the name is entered correctly.");
+        }
+        var csb = new NpgsqlConnectionStringBuilder(Pg.ConnectionString);
+        string srv = "zb_db_" + System.Text.RegularExpressions.Regex.Replace(db, "[^a-z0-9_]", "_");
+        var steps = new[]
+        {
+            "CREATE EXTENSION IF NOT EXISTS postgres_fdw",
+            $"DO $zb$ BEGIN IF NOT EXISTS (SELECT 1 FROM pg_foreign_server WHERE srvname = {Translator.Lit(srv)}) THEN" +
+            $" CREATE SERVER {Translator.Q(srv)} FOREIGN DATA WRAPPER postgres_fdw OPTIONS (host {Translator.Lit(csb.Host ?? "127.0.0.1")}, port {Translator.Lit(csb.Port.ToString())}, dbname {Translator.Lit(db)});" +
+            $" CREATE USER MAPPING FOR CURRENT_USER SERVER {Translator.Q(srv)} OPTIONS (user {Translator.Lit(csb.Username ?? "postgres")}); END IF; END $zb$",
+            $"CREATE SCHEMA IF NOT EXISTS {Translator.Q(srv)}",
+            $"DROP FOREIGN TABLE IF EXISTS {Translator.Q(srv)}.{Translator.Q(table)}",
+            $"IMPORT FOREIGN SCHEMA public LIMIT TO ({Translator.Q(table)}) FROM SERVER {Translator.Q(srv)} INTO {Translator.Q(srv)}",
+        };
+        foreach (var step in steps)
+            using (var c = new NpgsqlCommand(step, Pg)) c.ExecuteNonQuery();
+        using (var c = new NpgsqlCommand($"SELECT count(*) FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace WHERE n.nspname = {Translator.Lit(srv)} AND c.relname = {Translator.Lit(table)}", Pg))
+            if (Convert.ToInt64(c.ExecuteScalar()) == 0) throw new TsqlError(208, $"Invalid object name '{database}.dbo.{table}'.");
+        try
+        {
+            csb.Database = db;
+            using var oc = new NpgsqlConnection(csb.ConnectionString);
+            oc.Open();
+            var oCat = Catalog.For(db);
+            oCat.Check(oc);
+            tab = oCat.Get(oc, table);
+        }
+        catch (PostgresException) { tab = null; }   // a database not made through the stand-in: PostgreSQL's own types
+        return Translator.Q(srv) + "." + Translator.Q(table);
+    }
+
     Variable FindVar(string name)
     {
         if (name.StartsWith("@@")) return globals.TryGetValue(name, out var g) ? g : null;

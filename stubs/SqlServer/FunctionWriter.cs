@@ -15,6 +15,7 @@ public sealed class FunctionWriter : ITranslatorHost
 
     readonly Dictionary<string, CatTable> tableVars = new(StringComparer.OrdinalIgnoreCase);
     public CatTable Lookup(string name) => tableVars.TryGetValue(name, out var t) ? t : engine.Lookup(name);
+    public string OtherDatabaseTable(string database, string table, out CatTable tab) => engine.OtherDatabaseTable(database, table, out tab);
     public SqlType VarType(string name) => vars.TryGetValue(name, out var t) ? t : null;
 
     string returnTable; List<CatColumn> returnCols;

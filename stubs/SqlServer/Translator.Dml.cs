@@ -174,6 +174,7 @@ public sealed partial class Translator
                 }
                 case "object_name": return new Ex($"(SELECT name FROM sysobjects WHERE id = {A(0).Sql} LIMIT 1)", new SqlType("nvarchar", 128));
                 case "db_name": return new Ex(Lit(Database), new SqlType("nvarchar", 128));
+                case "schema_name": return new Ex("'dbo'::text", new SqlType("nvarchar", 128)); // one schema: every object is dbo's (schema_id 1)
                 case "db_id": return new Ex("(SELECT oid::int FROM pg_database WHERE datname = current_database())", new SqlType("smallint"));
                 case "user_name": case "suser_name": case "suser_sname": case "current_user": return new Ex("'sa'::text", new SqlType("nvarchar", 128));
                 case "host_name": return new Ex(Lit(Environment.MachineName), new SqlType("nvarchar", 128)); // clients connect from this machine only (127.0.0.1)
@@ -237,7 +238,12 @@ public sealed partial class Translator
         switch (t)
         {
             case NamedTableReference n:
-                { var key = ObjKey(n.SchemaObject); return (Q(key), key, host.Lookup(key)); }
+                {
+                    var key = ObjKey(n.SchemaObject);
+                    if (n.SchemaObject.DatabaseIdentifier != null && host.OtherDatabaseTable(n.SchemaObject.DatabaseIdentifier.Value, key, out _) != null)
+                        throw new TsqlError(4701, $"The SQL Server stand-in writes only to the database of the connection, not to '{n.SchemaObject.DatabaseIdentifier.Value}.{n.SchemaObject.BaseIdentifier.Value}'.");
+                    return (Q(key), key, host.Lookup(key));
+                }
             case VariableTableReference v:
                 { var key = "@" + v.Variable.Name.TrimStart('@').ToLowerInvariant(); return (Q(key), key, host.Lookup(key)); }
         }

@@ -65,6 +65,7 @@ public interface ITranslatorHost
 {
     CatTable Lookup(string name);         // tables, views, temp tables, functions
     SqlType VarType(string name);         // declared T-SQL variable (with @), null if none
+    string OtherDatabaseTable(string database, string table, out CatTable tab); // [Db].dbo.Table of another database, null for this one
 }
 
 public sealed partial class Translator
@@ -511,6 +512,11 @@ public sealed partial class Translator
                 List<CatColumn> cols = null;
                 string rel;
                 if (n.SchemaObject.SchemaIdentifier == null && ctes.TryGetValue(key, out var cc)) { cols = cc; rel = Q(key); }
+                else if (n.SchemaObject.DatabaseIdentifier != null && host.OtherDatabaseTable(n.SchemaObject.DatabaseIdentifier.Value, key, out var other) is string orel)
+                {
+                    s.Sources.Add(new Src { Alias = alias, Cols = other?.Columns, PgAlias = Q(alias) });
+                    return orel + " AS " + Q(alias);
+                }
                 else
                 {
                     var tab = host.Lookup(key);

@@ -140,6 +140,36 @@ Public Class PartialSchemaTests
         Assert.True(mobjSnapshot.Count("SELECT COUNT(*) FROM vwPosCash") >= 0)
     End Sub
 
+    ''' <summary>
+    ''' The configuration transfer utility with the snapshot as the program's database and this one
+    ''' as the source on the same server: its tables are read from the other database ([Db].dbo.x),
+    ''' so a row only the snapshot had is gone and the source's rows are there.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfigurationTransferCopiesFromTheOtherDatabase()
+        Dim strSource As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
+        Dim strOnlyHere As String = P10Env.Unique("P10 gender ")
+        P10Env.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'P10', 99)")
+        Dim intGenders As Integer = CInt(P10Env.Scalar("SELECT COUNT(*) FROM cboProductGender"))
+        Dim strConStr As String = SQLHelper.CON_STR
+        SQLHelper.CON_STR = P10Env.ConnectionTo(mobjSnapshot.DatabaseName)
+        Try
+            Using frm As New Zenbevel.frmConfigurationTransferUtility
+                frm.Show()
+                P10Env.Ctl(Of ComboBox)(frm, "cmbServer").Text = New SqlConnectionStringBuilder(SQLHelper.CON_STR).DataSource
+                P10Env.Ctl(Of ComboBox)(frm, "cmbDataBases").Text = strSource
+                P10Env.Messages.Clear()
+                P10Env.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
+            End Using
+        Finally
+            SQLHelper.CON_STR = strConStr
+        End Try
+        Assert.Equal("Configuration has been tranfered successfully", P10Env.Messages.Last())
+        Assert.Equal(intGenders, mobjSnapshot.Count("SELECT COUNT(*) FROM cboProductGender"))
+        Assert.Equal(0, mobjSnapshot.Count("SELECT COUNT(*) FROM cboProductGender WHERE field_name = '" & strOnlyHere & "'"))
+        Assert.Equal(CInt(P10Env.Scalar("SELECT COUNT(*) FROM tblDefProducts")), mobjSnapshot.Count("SELECT COUNT(*) FROM tblDefProducts"))
+    End Sub
+
 End Class
 
 ' The schema snapshot's check before anything is made.
