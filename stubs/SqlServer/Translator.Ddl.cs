@@ -114,6 +114,21 @@ public sealed partial class Translator
                 string key = ObjKey(at.SchemaObjectName);
                 var parts = new List<string>(); var cols = new List<CatColumn>();
                 foreach (var c in at.Definition.ColumnDefinitions) { parts.Add("ADD COLUMN " + ColumnDef(c, parts, out var col)); cols.Add(col); }
+                // A whole-number decimal column (numeric(10,0)) referencing an integer key: PostgreSQL
+                // makes no foreign key between numeric and integer, so the column takes the key's type.
+                foreach (var fk in at.Definition.TableConstraints.OfType<ForeignKeyConstraintDefinition>())
+                    for (int i = 0; i < fk.Columns.Count && i < fk.ReferencedTableColumns.Count; i++)
+                    {
+                        var fc = host.Lookup(key)?.Find(fk.Columns[i].Value);
+                        var rc = host.Lookup(ObjKey(fk.ReferenceTableName))?.Find(fk.ReferencedTableColumns[i].Value);
+                        if (fc?.Type == null || rc?.Type == null || fc.Identity || !(fc.Type.Name is "numeric" or "decimal") || fc.Type.Scale != 0) continue;
+                        if (rc.Type.IsInteger)
+                        {
+                            parts.Add("ALTER COLUMN " + Q(fc.Name) + " TYPE " + rc.Type.PgType);
+                            cmd.After.Add($"UPDATE _tsql_columns SET sqltype = {Lit(rc.Type.ToString())} WHERE tbl = {Lit(key)} AND col = {Lit(fc.Name.TrimEnd().ToLowerInvariant())}");
+                        }
+                        else if (rc.Identity) parts.Add("ALTER COLUMN " + Q(fc.Name) + " TYPE bigint"); // a numeric identity is a bigint here
+                    }
                 foreach (var k in at.Definition.TableConstraints) { var s = TableConstraint(k); if (s != null) parts.Add("ADD " + s); }
                 foreach (var k in at.Definition.TableConstraints.OfType<DefaultConstraintDefinition>())
                     parts.Add("ALTER COLUMN " + Q(k.Column.Value) + " SET DEFAULT " + DefaultExpr(k.Expression, host.Lookup(key)?.Find(k.Column.Value)?.Type));
