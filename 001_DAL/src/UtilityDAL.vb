@@ -77,7 +77,8 @@ Public Module UtilityDAL
     ''' script batch by batch (batches end at a line holding only GO), and notes each script in the
     ''' update log. A script that is not there (a release shipped without it) is noted in the log as
     ''' not found and left out, so a missing release folder does not stop the program's start. The
-    ''' first failing script stops the run with an error naming it.
+    ''' first failing script stops the run with an error naming it. When all have run, the
+    ''' database's Schema_Version is VersionNo.
     ''' </summary>
     Public Sub funExecuteScriptFile(ByVal strPath As String, ByVal colScripts As Collection, ByVal VersionNo As Double)
         RunScripts(strPath, colScripts, VersionNo)
@@ -122,6 +123,10 @@ Public Module UtilityDAL
             End Using
             funSaveToFile(strLogPath, "Executed: " & strFile, VersionNo)
         Next
+        ' The release is in: the database's schema is of that version now (frmLogin reads
+        ' Schema_Version again after the updates; a release may have no scripts at all).
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblRCMSConfiguration SET config_value = @Version WHERE config_name = 'Schema_Version'", _
+                                  New SqlParameter() {New SqlParameter("@Version", VersionNo.ToString())})
     End Sub
 
 End Module

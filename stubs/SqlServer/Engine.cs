@@ -94,13 +94,14 @@ public sealed class Engine : ITranslatorHost
     /// database in a query, so the table is imported from it as a foreign table (postgres_fdw, which
     /// PostgreSQL ships) into a schema named after that database, afresh each time so that it has
     /// the table's columns as they are now; tab is that database's catalog entry for it (types).
-    /// Null when the name is this connection's own database.
+    /// Null when the name is this connection's own database or a system database.
     /// </summary>
     public string OtherDatabaseTable(string database, string table, out CatTable tab)
     {
         tab = null;
         string db = database.ToLowerInvariant();
         if (db == Database.ToLowerInvariant() || db == Pg.Database.ToLowerInvariant()) return null;
+        if (db is "master" or "tempdb" or "msdb" or "model") return null;   // the system views and temp tables are this connection's
         using (var c = new NpgsqlCommand("SELECT 1 FROM pg_database WHERE datname = " + Translator.Lit(db), Pg))
         {
             if (c.ExecuteScalar() == null) throw new TsqlError(911, $"Database '{database}' does not exist. Make sure that the name is entered correctly.");

@@ -44,8 +44,15 @@ Public Class VersionScriptTests
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.DBHashTable.ToString) = dtDatabase
         Dim strLog As String = Path.Combine(Application.StartupPath, "UpdateLog", "6120.log")
         Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
+        Dim strSchema As String = CStr(P10Env.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = 'Schema_Version'"))
         P10Env.Messages.Clear()
-        Assert.True(CBool(Run("funVersionUpdate", 6120.0)))
+        Try
+            Assert.True(CBool(Run("funVersionUpdate", 6120.0)))
+            ' The release is in, so the schema is of its version.
+            Assert.Equal("6120", CStr(P10Env.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = 'Schema_Version'")))
+        Finally
+            P10Env.Scalar("UPDATE tblRCMSConfiguration SET config_value = @Schema WHERE config_name = 'Schema_Version'", New Data.SqlClient.SqlParameter("@Schema", strSchema))
+        End Try
         Assert.Empty(P10Env.Messages)
         Assert.Contains("Not found: Release\6120_AAS_2_2808_MsgBoxScripts.sql", File.ReadAllLines(strLog).Skip(intLines))
     End Sub
