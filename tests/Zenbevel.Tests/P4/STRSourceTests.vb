@@ -5,20 +5,26 @@ Imports DAL
 ' the inventory level kept back (frmSTRByInvLevel, STROneToOneDAL.GetShopProductQtyCrnt_invLevel).
 Public Class STRSourceTests
 
+    ''' <summary>
+    ''' The notes are received at a shop of its own (P7Data), as the loader matches a shop's supplier
+    ''' invoices to its stock lines by batch number.
+    ''' </summary>
     <Fact>
     Public Sub GRNLoaderListsTheShopsGRNAndItsItems()
-        Dim strBatch As String = ""
-        Dim intItem As Integer = P4Data.ReceivedItem(12, strBatch)
+        Dim intShop As Integer = P7Data.NewShop()
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
+        P7Data.Receive(intShop, intItem, 12, 20, 100, Date.Today.AddDays(-1))
+        Dim strBatch As String = P4Data.Scalar("SELECT MAX(batch_no) FROM tblProductionInventory WHERE shop_id = " & intShop).ToString
         Dim objDAL As New STROneToOneDAL
 
-        Dim drGRN() As DataRow = objDAL.GetGRNList(P4Data.Warehouse, Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'")
+        Dim drGRN() As DataRow = objDAL.GetGRNList(intShop, Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'")
         Assert.Equal(1, drGRN.Length)
         Assert.Equal(12.0, CDbl(drGRN(0)("Quantity")))
-        Assert.Empty(objDAL.GetGRNList(P4Data.Shop, Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'"))
+        Assert.Empty(objDAL.GetGRNList(P7Data.NewShop(), Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'"))
         ' The date range is whole days: a GRN of yesterday is not in today's list.
-        Assert.Empty(objDAL.GetGRNList(P4Data.Warehouse, Date.Today, Date.Today).Select("[Batch No] = '" & strBatch & "'"))
+        Assert.Empty(objDAL.GetGRNList(intShop, Date.Today, Date.Today).Select("[Batch No] = '" & strBatch & "'"))
 
-        Dim dtItems As DataTable = objDAL.GetGRNItems(P4Data.Warehouse, strBatch)
+        Dim dtItems As DataTable = objDAL.GetGRNItems(intShop, strBatch)
         Assert.Equal(1, dtItems.Rows.Count)
         Assert.Equal(intItem, CInt(dtItems.Rows(0)("Product_Item_ID")))
         Assert.Equal(12.0, CDbl(dtItems.Rows(0)("Quantity")))
