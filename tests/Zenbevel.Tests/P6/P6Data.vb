@@ -27,11 +27,11 @@ Friend NotInheritable Class P6Data
         Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSql, arrParams)
     End Function
 
-    ''' <summary>A sales shop of the test's own, with a membership code of its own.</summary>
+    ''' <summary>A sales shop of the test's own, with a membership code of its own (next membership number 1, as the seed's shops).</summary>
     Friend Shared Function NewShop() As Integer
         Dim strCode As String = CStr(CInt(Scalar("SELECT ISNULL(MAX(shop_id), 0) FROM tblDefShops")) + 100)
         Return CInt(Scalar("INSERT INTO tblDefShops (shop_code, shop_name, shop_group_id, sort_order, ownership, shop_type, city_id, opening_date, ShopMembershipCode, last_membership_no) " & _
-                           "VALUES (@Code, @Name, 2, 99, 1, 1, 1, '2024-01-01', @Code, 0) SELECT SCOPE_IDENTITY()", _
+                           "VALUES (@Code, @Name, 2, 99, 1, 1, 1, '2024-01-01', @Code, 1) SELECT SCOPE_IDENTITY()", _
                            New SqlParameter("@Code", strCode), New SqlParameter("@Name", Unique("P6 shop "))))
     End Function
 
@@ -138,6 +138,7 @@ Friend NotInheritable Class P6Data
         Zenbevel.ModUtlGlobalFunctions.AddUserShopListToHashTable()
         Zenbevel.ModUtlGlobalFunctions.AddCustomerListToHashTable()
         Zenbevel.ModCustomerLists.AddCustomerListsToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.AddCustomerTypeListToHashTable()
         Utility.ModUtlVariables.gblnShowSaveConfirmationMessages = False
         MessageBoxes.Start()
     End Sub

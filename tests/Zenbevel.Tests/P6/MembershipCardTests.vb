@@ -1,0 +1,29 @@
+Imports System.Windows.Forms
+Imports Model
+
+' Bulk membership cards (frmDefMembershipCard, CustomerDAL.GetAllBulkInfo / AddBulkCardInfo): the
+' cards generated for a shop go on from the shop's next membership number, after the customers
+' already defined there, and are saved as members of the chosen type.
+Public Class MembershipCardTests
+
+    <Fact>
+    Public Sub BulkCardsGoOnAfterTheShopsCustomers()
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, False)
+        P6Data.SignIn(intShopID)
+        Using frm As New Zenbevel.frmDefMembershipCard
+            frm.Show()
+            P6Data.Ctl(Of ComboBox)(frm, "cboShop").SelectedValue = intShopID
+            P6Data.Ctl(Of ComboBox)(frm, "cboMembershipType").SelectedValue = objCustomer.MemberTypeID
+            P6Data.Ctl(Of TextBox)(frm, "txtMemershipCards").Text = "1"
+            P6Data.Ctl(Of Button)(frm, "btnGenerateMemberCards").PerformClick()
+            frm.Save()
+        End Using
+        Dim drCard As DataRow = P6Data.Row("SELECT member_no, member_type_id, status FROM tblMemberInfo WHERE shop_id = " & intShopID & " AND member_id <> " & objCustomer.MemberID)
+        Assert.Equal(objCustomer.MemberNo + 1, CInt(drCard("member_no")))
+        Assert.Equal(objCustomer.MemberTypeID, CInt(drCard("member_type_id")))
+        Assert.Equal("Applied", drCard("status"))
+    End Sub
+
+End Class
