@@ -35,7 +35,7 @@ Partial Public Class GRNDAL
             modCLedger = New Model.SupplierLedger()
             modCLedger = FillModelSupplierLedger(objSI)
 
-            If objSI.payment_mode = EnumSaleTransactionType.CreditSale.ToString() Then
+            If objSI.payment_mode = EnumSaleTransactionType.Credit.ToString() Then
                 If Not DRSuppAccount Is Nothing Then
                     Dim objMCommon As New CommonDAL()
                     objMCommon.UpdateSupplierLedger(modCLedger, trans)
@@ -43,7 +43,7 @@ Partial Public Class GRNDAL
                     Dim objMCommon As New CommonDAL()
                     objMCommon.SaveSupplierLedger(modCLedger, trans)
                 End If
-            ElseIf objSI.payment_mode = EnumSaleTransactionType.CashSale.ToString Then
+            ElseIf objSI.payment_mode = EnumSaleTransactionType.Cash.ToString Then
                 If DRSuppAccount IsNot Nothing Then
                     Dim objCommon As New CommonDAL()
                     objCommon.DeleteSupplierLedger(objSI.invoice_id, EnumTransactionType.Purchase.ToString, modCLedger.Shop.ShopID, trans)
@@ -62,7 +62,7 @@ Partial Public Class GRNDAL
             objSI.ActivityLog.TableName = "tblAccountTransactions"
             UtilityDAL.BuildSQLLog(objSI.ActivityLog, trans)
 
-            If objSI.payment_mode = EnumSaleTransactionType.CreditSale.ToString() Then
+            If objSI.payment_mode = EnumSaleTransactionType.Credit.ToString() Then
 
                 strSQL = "select max(supp_account_id)as ID from tblSupplierAccounts where transaction_type = '" & SqlStringLiteralBody(objSI.batch_type) & "'"
                 Dim tblSupplierAccountMaxID As Double = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
@@ -74,7 +74,7 @@ Partial Public Class GRNDAL
 
             Dim tblVendorAccountMaxID As New Integer
             tblVendorAccountMaxID = 0
-            If objSI.payment_mode = EnumSaleTransactionType.CreditSale.ToString Then
+            If objSI.payment_mode = EnumSaleTransactionType.Credit.ToString Then
                 Dim objDALReports1 As New DALReports
                 strSQL = "select * from tblSupplierAccounts where transaction_id = '" & objSI.invoice_id & "' and transaction_type = '" & EnumTransactionType.Purchase.ToString & "'"
                 DRSuppAccount = objDALReports1.ReturnDataRow(strSQL, trans)

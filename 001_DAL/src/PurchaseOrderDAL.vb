@@ -435,7 +435,7 @@ Public Class PurchaseOrderDAL
 
             str = str & "   FROM " & DB_OWNER & "tblPurchaseOrders Left JOIN " & DB_OWNER & "tblDefSuppliers ON " & DB_OWNER & "tblPurchaseOrders.supplier_id = " & DB_OWNER & "tblDefSuppliers.supplier_id Left JOIN " & DB_OWNER & "tblPurchaseOrderDetail ON " & DB_OWNER & "tblPurchaseOrders.po_id = " & DB_OWNER & "tblPurchaseOrderDetail.po_id Left JOIN " _
             & "    " & DB_OWNER & "tblDefShops ON " & DB_OWNER & "tblPurchaseOrders.shop_id = " & DB_OWNER & "tblDefShops.shop_id " _
-            & "   Where  " & DB_OWNER & "tblPurchaseOrders.po_type ='" & EnumTransactionType.TradeSupplierPurchase.ToString & "' " & strCondition _
+            & "   Where  " & DB_OWNER & "tblPurchaseOrders.po_type ='" & EnumTransactionType.Purchase.ToString & "' " & strCondition _
             & "   GROUP BY " & DB_OWNER & "tblPurchaseOrders.po_id, " & DB_OWNER & "tblPurchaseOrders.po_date, " _
             & DB_OWNER & "tblPurchaseOrders.po_no, " & DB_OWNER & "tblPurchaseOrders.po_ref_no, " & DB_OWNER & "tblPurchaseOrders.supplier_id, " _
             & DB_OWNER & "tblDefSuppliers.field_name , " & DB_OWNER & "tblPurchaseOrders.Delivery_Date, " & DB_OWNER & "tblPurchaseOrders.po_inv_level, " _

@@ -217,8 +217,12 @@ Public Module ModUtlGlobalFunctions
         SetList(New CalSeasonDAL().GetAll(), EnumHashTableKeyConstants.GetCalendarSeasonList)
     End Sub
 
+    ''' <summary>The suppliers; the purchasing screens' supplier combos take them with the placeholder row (ID 0) first.</summary>
     Public Sub AddSupplierListToHashTable()
-        SetList(New SupplierDAL().GetAll(), EnumHashTableKeyConstants.GetSupplierList)
+        Dim dtSuppliers As DataTable = New SupplierDAL().GetAll()
+        SetList(dtSuppliers, EnumHashTableKeyConstants.GetSupplierList)
+        SetList(WithPlaceholder(dtSuppliers, "Supplier Name", "Supplier ID"), EnumHashTableKeyConstants.SupplierList, EnumHashTableKeyConstants.SupplierComboData, _
+            EnumHashTableKeyConstants.Suppliers, EnumHashTableKeyConstants.AllSuppliers, EnumHashTableKeyConstants.lstSupplier, EnumHashTableKeyConstants.Supplier, EnumHashTableKeyConstants.SuppliersKey)
     End Sub
 
     Public Sub AddGLAccountListToHashTable()
@@ -267,9 +271,9 @@ Public Module ModUtlGlobalFunctions
         SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct)
     End Sub
 
-    ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price).</summary>
+    ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price); the goods receipt compares its prices with it when a note is saved (ProductItem) or edited (LocalCentralShopLevelInventory_DtID).</summary>
     Public Sub AddSKUListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.ProductItem, EnumHashTableKeyConstants.LocalCentralShopLevelInventory_DtID)
     End Sub
 
     ''' <summary>The attributes of every SKU and of every product that the reports group by.</summary>
@@ -309,6 +313,7 @@ Public Module ModUtlGlobalFunctions
         AddSKUListToHashTable()
         AddStockTransferListsToHashTable()
         AddReportListsToHashTable()
+        AddPurchaseListsToHashTable()
         AddCustomerListsToHashTable()
         AddAccountHeadListToHashTable()
         AddPointOfSaleListsToHashTable()

@@ -398,6 +398,8 @@ Partial Public Class frmGRN
                 CType(MdiParent, MDIParent1).ddlShop.Focus()
             End If
             ' The PO list is refilled every time the form is activated.
+            ' Mono raises Activated of an MDI child before its Load; Load fills the PO list then.
+            If cboSupplier.DataSource Is Nothing Then Exit Sub
             FillPO()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -135,7 +135,7 @@ Partial Public Class frmGRN
             ' the Tag.
             txtInvoiceNo.Tag = IIf(IsDBNull(grdAllRecords.GetValue(13).ToString), 0, Convert.ToInt32(Val(grdAllRecords.GetValue(13).ToString)))
 
-            cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(5).ToString), "", grdAllRecords.GetValue(5).ToString)
+            cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(5).ToString), "", grdAllRecords.GetValue(5))
 
             txtBatchNo.Text = IIf(IsDBNull(grdAllRecords.GetValue(11).ToString), "", grdAllRecords.GetValue(11).ToString)
             txtBillNo.Text = IIf(IsDBNull(grdAllRecords.GetValue(9).ToString), "", grdAllRecords.GetValue(9).ToString)

@@ -95,7 +95,7 @@ Partial Public Class frmGRN
             Dim tblGetDetailRecordsTable As DataTable = New GRNDAL().GetDetail(uiCtrlProductCode.ProductItemID, dtpDate.Value, intNoOfSKUs, gObjUserInfo.ShopInfo.ShopID, intPONo, "")
             EndProgressBar(Me)
 
-            If gstrSystemLanguage <> EnumLanguagConstants.English.ToString Then
+            If gstrSystemLanguage <> EnumLanguagConstants.ENGL_US.ToString Then
                 If tblGetDetailRecordsTable.Rows.Count > 0 Then
                     Dim rows As DataView = GetFilterDataFromDataTable(gObjMyAppHashTable(EnumHashTableKeyConstants.DataDictionaryFilteredTable.ToString), "[Control Type] = 'DataDictionary' AND [Control Name] ='btnGridDelete'", "")
                     For Each row As DataRow In tblGetDetailRecordsTable.Rows

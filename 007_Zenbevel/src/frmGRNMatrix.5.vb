@@ -237,6 +237,8 @@ Partial Public Class frmGRNMatrix
                 CType(Me.MdiParent, MDIParent1).ddlShop.Visible = True
                 CType(Me.MdiParent, MDIParent1).ddlShop.Focus()
             End If
+            ' Mono raises Activated of an MDI child before its Load; Load fills the PO list then.
+            If cboSupplier.DataSource Is Nothing Then Exit Sub
             FillPO()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

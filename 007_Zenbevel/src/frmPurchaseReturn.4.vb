@@ -35,7 +35,7 @@ Partial Public Class frmPurchaseReturn
             ' batch no., 7 invoice no., 8 invoice date, 9 invoice batch no., 10 invoice
             ' amount, 11 supplier, 12 comments.
             intPkId = IIf(IsDBNull(grdAllRecords.GetValue(0).ToString), 0, Convert.ToInt32(grdAllRecords.GetValue(0).ToString))
-            cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(11).ToString), "", grdAllRecords.GetValue(11).ToString)
+            cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(11).ToString), "", grdAllRecords.GetValue(11))
             txtBatchNo.Text = IIf(IsDBNull(grdAllRecords.GetValue(6).ToString), "", grdAllRecords.GetValue(6).ToString)
             If IsDBNull(grdAllRecords.GetValue(8).ToString) = False Then
                 If grdAllRecords.GetValue(8).ToString <> "" Then
@@ -156,7 +156,7 @@ Open_Error:
 
             dtbDetail = New PurchaseReturnDAL().GetDetail(uiCtrlProductCode.Text, uiCtrlProductCode.ProductItemID, uiCtrlProductCode.ProductID, uiCtrlProductCode.SizeCode, uiCtrlProductCode.CombinitionCode, dtpDate.Value, gObjUserInfo.ShopInfo.ShopID, 0, "")
 
-            If gstrSystemLanguage <> EnumLanguagConstants.eng.ToString Then
+            If gstrSystemLanguage <> EnumLanguagConstants.ENGL_US.ToString Then
                 Dim drView As DataView
                 If dtbDetail.Rows.Count > 0 Then
                     ' Replaces the Delete column text with the label for the current language
@@ -231,7 +231,7 @@ GetDetailRecordsError:
 
             dtbDetail = New PurchaseReturnDAL().GetDetail(Val(txtInvBatchNo.Text), gObjUserInfo.ShopInfo.ShopID)
 
-            If gstrSystemLanguage <> EnumLanguagConstants.eng.ToString Then
+            If gstrSystemLanguage <> EnumLanguagConstants.ENGL_US.ToString Then
 
                 If dtbDetail.Rows.Count > 0 Then
                     drView = GetFilterDataFromDataTable(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.dtDictionary.ToString), DataTable), "[Control Type] = 'DataDictionary' AND [Control Name] ='btnGridDelete'", "")

@@ -300,7 +300,7 @@ Partial Public Class frmPurchaseReturnMatrix
             End If
 
             intPkId = IIf(IsDBNull(grdAllRecords.GetValue(0).ToString), 0, Convert.ToInt32(grdAllRecords.GetValue(0).ToString))
-            cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(11).ToString), "", grdAllRecords.GetValue(11).ToString)
+            cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(11).ToString), "", grdAllRecords.GetValue(11))
             txtBatchNo.Text = IIf(IsDBNull(grdAllRecords.GetValue(6)), "", grdAllRecords.GetValue(6).ToString)
             dtpDate.Value = IIf(IsDBNull(grdAllRecords.GetValue(8)), Now, grdAllRecords.GetValue(8).ToString)
             dtpReturnDate.Value = IIf(IsDBNull(grdAllRecords.GetValue(2)), Now, grdAllRecords.GetValue(2).ToString)

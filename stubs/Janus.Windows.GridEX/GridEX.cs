@@ -1219,7 +1219,8 @@ namespace Janus.Windows.GridEX
         {
             CommitPendingCheck();
             if (dropDown != null && dropDown.Visible) CloseDropDown(true);
-            if (Grid.IsCurrentCellInEditMode)
+            // a CellUpdated handler calling UpdateData runs inside the grid's own commit of the cell
+            if (Grid.IsCurrentCellInEditMode && !pushingValue)
             {
                 InGridEvent++;
                 try { if (!Grid.EndEdit()) return false; }
@@ -1568,8 +1569,12 @@ namespace Janus.Windows.GridEX
             if (item == null) return;
             object value = e.Value;
             if (value is ComboItem ci) value = ci.Value;
-            if (!PushValue(item, c, value)) Grid.InvalidateCell(e.ColumnIndex, e.RowIndex);
+            pushingValue = true;
+            try { if (!PushValue(item, c, value)) Grid.InvalidateCell(e.ColumnIndex, e.RowIndex); }
+            finally { pushingValue = false; }
         }
+
+        bool pushingValue;
 
         bool rowModified;
 
