@@ -969,8 +969,6 @@ namespace Utility {
 			BrowseData,
 			_New,
 			ListView,
-			New_Mode,
-			UpdateDataMode,
 			NavigationDisable,
 			Undo,
 			Dataview,
@@ -1018,7 +1016,10 @@ namespace Utility {
 			INIT,
 			MODE_PRINT,
 			RecordLoad,
-			Navigation
+			Navigation,
+			// the purchase order screen keeps its mode as a number: 0 a new order, 1 a saved one
+			New_Mode = New,
+			UpdateDataMode = Edit
 		}
 
 		public static Hashtable gObjMyAppHashTable = new Hashtable();

@@ -145,7 +145,7 @@ Public Class frmGRNPosting
             intCount = dtMain.Rows.Count - 1
             ' Row 0 of the result is taken as the last posting, so the list must come back newest
             ' first.
-            Me.dtpLastPosting.Text = dtMain.Rows.Item(0)("Posting Date").ToString
+            Me.dtpLastPosting.Value = dtMain.Rows.Item(0)("Posting Date")
             grdAllRecords.DataSource = dtMain
             grdAllRecords.RetrieveStructure()
             btnDelete.Enabled = True

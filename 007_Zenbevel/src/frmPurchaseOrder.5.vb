@@ -17,7 +17,7 @@ Partial Public Class frmPurchaseOrder
                 ReSetControls("")
                 Exit Sub
             End If
-            Me.Mode = EnumDataMode.Show
+            Me.Mode = EnumDataMode.UpdateDataMode
             ' On the second tab, the header is refreshed only by a "ButtonClick" call.
             If Me.TabPurchaseOrder.SelectedIndex = 1 And Condition <> "ButtonClick" Then Exit Sub
             ' A total row has no order behind it, so move the selection back one row instead of
@@ -32,8 +32,8 @@ Partial Public Class frmPurchaseOrder
             Me.intPkId = IIf(IsDBNull(Me.grdAllRecords.GetValue(1).ToString), 0, Convert.ToInt32(Me.grdAllRecords.GetValue(1).ToString))
             Me.txtRefNo.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(4).ToString), " ", Me.grdAllRecords.GetValue(4).ToString)
             Me.cboSupplier.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(6).ToString), " ", Me.grdAllRecords.GetValue(6).ToString)
-            Me.dtpIssueDate.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(2).ToString), " ", Me.grdAllRecords.GetValue(2).ToString)
-            Me.dtpDeliveryDate.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(7).ToString), " ", Me.grdAllRecords.GetValue(7).ToString)
+            Me.dtpIssueDate.Value = IIf(IsDBNull(Me.grdAllRecords.GetValue(2).ToString), " ", Me.grdAllRecords.GetValue(2))
+            Me.dtpDeliveryDate.Value = IIf(IsDBNull(Me.grdAllRecords.GetValue(7).ToString), " ", Me.grdAllRecords.GetValue(7))
             Me.txtAddress.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(12).ToString), " ", Me.grdAllRecords.GetValue(12).ToString)
 
             If Me.grdAllRecords.GetValue(10).ToString = "Max" Then

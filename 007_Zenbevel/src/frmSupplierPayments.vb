@@ -647,7 +647,7 @@ Public Class frmSupplierPayments
                 txtInvoiceAmount.Text = String.Empty
             End If
             txtAdjustmentAmount.Text = IIf(IsDBNull(grdAllRecords.GetRow.Cells(EnumGrid.AdjustmentAmount).Text), "", grdAllRecords.GetRow.Cells(EnumGrid.AdjustmentAmount).Text)
-            dtpPaymentDate.Text = IIf(IsDBNull(grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Text), "", grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Text)
+            dtpPaymentDate.Value = IIf(IsDBNull(grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Text), "", grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Value)
             ' The stored date is kept as a date value. IsValidate uses it for records that already
             ' exist.
             DBTransDate = CDate(grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Value)
