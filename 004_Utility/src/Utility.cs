@@ -862,7 +862,6 @@ namespace Utility {
 			View,
 			Save,
 			None,
-			New_Rec,
 			Other,
 			ReadOnly1,
 			EOF,
@@ -1017,9 +1016,11 @@ namespace Utility {
 			MODE_PRINT,
 			RecordLoad,
 			Navigation,
-			// the purchase order screen keeps its mode as a number: 0 a new order, 1 a saved one
+			// the purchase order and purchase return screens keep their mode as a number: 0 a new
+			// record, 1 a saved one
 			New_Mode = New,
-			UpdateDataMode = Edit
+			UpdateDataMode = Edit,
+			New_Rec = New
 		}
 
 		public static Hashtable gObjMyAppHashTable = new Hashtable();

@@ -346,7 +346,7 @@ Partial Public Class frmPurchaseReturn
                 ' strDeletedIds carries one leading separator character that Remove(0, 1) strips,
                 ' e.g. ",12,15" becomes "12,15". This only happens in Update mode and only when
                 ' the string is non-empty.
-                If Mode = EnumDataMode.Update And strDeletedIds <> "" Then
+                If Mode = EnumDataMode.Edit And strDeletedIds <> "" Then
                     .DeletedIDs = strDeletedIds.Remove(0, 1)
                 End If
 
