@@ -2011,7 +2011,7 @@ CREATE TABLE [dbo].[tblSupplierAccounts] (
     [supplier_id] int NULL,
     [amount] decimal(18,2) NULL,
     [shop_id] int NULL,
-    [cheque_bounce_status] int NULL
+    [cheque_bounce_status] int NULL DEFAULT (0)
 )
 GO
 

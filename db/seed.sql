@@ -256,6 +256,7 @@ INSERT INTO cboTableCollection (cboID, cboTableName, ENGL_US, sortorder, comment
     (3, N'tblPaymentType', N'Cheque', 3, N'', N'ReadOnly'),
     (1, N'tblSuppPaymentType', N'Cash', 1, N'', N'ReadOnly'),
     (2, N'tblSuppPaymentType', N'Cheque', 2, N'', N'ReadOnly'),
+    (3, N'tblSuppPaymentType', N'Bank Transfer', 3, N'', N'ReadOnly'),
     (1, N'week_days', N'Sunday', 1, N'', N'ReadOnly'),
     (2, N'week_days', N'Monday', 2, N'', N'ReadOnly'),
     (3, N'week_days', N'Tuesday', 3, N'', N'ReadOnly'),
@@ -364,7 +365,7 @@ GO
 SET IDENTITY_INSERT tblPaymentType OFF
 GO
 
-INSERT INTO tblSuppPaymentType (payment_type) VALUES (N'Cash'), (N'Cheque')
+INSERT INTO tblSuppPaymentType (payment_type) VALUES (N'Cash'), (N'Cheque'), (N'Bank Transfer')
 GO
 
 INSERT INTO tblMemberCardStatus (ID, Description) VALUES (1, N'Active'), (2, N'Blocked'), (3, N'Lost')

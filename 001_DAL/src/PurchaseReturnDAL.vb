@@ -377,7 +377,7 @@ Public Class PurchaseReturnDAL
             DeleteDetail(objPR, Trans)
 
             Dim comm As CommonDAL = New CommonDAL
-            comm.DeleteSupplierLedger(objPR.return_id, Utility.EnumTransactionType.PurchaseReturn.ToString(), objPR.shop_id, Trans)
+            comm.DeleteSupplierLedger(objPR.return_id, Utility.EnumTransactionType.Return.ToString(), objPR.shop_id, Trans)
 
             Sql = "Delete from tblSuppPurchaseReturn where (return_id = '" & objPR.return_id & "') and (shop_id= '" & objPR.shop_id & "')"
             SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, Sql, Nothing, 0)
@@ -517,7 +517,7 @@ Public Class PurchaseReturnDAL
             Try
                 If (Utility.GetSystemConfigurationValue("is_weighted_price")) Then ' If setting is on, will get latest batch cost price
                     Sql = "SELECT     MAX(ISNULL(Product_Unit_Price, 0)) AS Product_Unit_Price " & _
-                            " FROM         tblProductionInventory WHERE     (Product_Item_ID = " & product_item_id & ") AND (batch_type IN ('" & Utility.EnumTransactionType.Purchase.ToString() & "', '" & Utility.EnumTransactionType.PurchaseReturn.ToString() & "')) " & _
+                            " FROM         tblProductionInventory WHERE     (Product_Item_ID = " & product_item_id & ") AND (batch_type IN ('" & Utility.EnumTransactionType.Purchase.ToString() & "', '" & Utility.EnumTransactionType.Return.ToString() & "')) " & _
                             " GROUP BY production_inventory_id " & _
                             " ORDER BY production_inventory_id DESC"
 
@@ -608,7 +608,7 @@ Public Class PurchaseReturnDAL
                       "  dbo.tblProductionInventory ON dbo.tblProductItem.Product_Item_ID = dbo.tblProductionInventory.Product_Item_ID INNER JOIN " & _
                       "  dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
                       " WHERE     (dbo.tblDefProducts.status = 1) AND (dbo.tblProductionInventory.shop_id = '" & ShopID & "') AND (dbo.tblProductionInventory.Batch_No = '" & BatchNo & "') AND " & _
-                      "  (dbo.tblProductionInventory.batch_type = '" & Utility.EnumTransactionType.PurchaseReturn.ToString() & "') " & _
+                      "  (dbo.tblProductionInventory.batch_type = '" & Utility.EnumTransactionType.Return.ToString() & "') " & _
                       "And    ((convert(datetime,'" & dtDate.ToString("dd/MMM/yyyy") & "',102) >= Start_Date      and convert(datetime,'" & dtDate.ToString("dd/MMM/yyyy") & "',102) <= End_date and end_date is not null)      OR (convert(datetime,'" & dtDate.ToString("dd/MMM/yyyy") & "',102) >= Start_Date and End_Date is null )) "
 
                 sqlAdapter = New SqlDataAdapter(Sql, SQLHelper.CON_STR)
@@ -675,7 +675,7 @@ Public Class PurchaseReturnDAL
                       "                       dbo.tblProductionInventory ON dbo.tblProductItem.Product_Item_ID = dbo.tblProductionInventory.Product_Item_ID INNER JOIN " & _
                       "                       dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
                       " WHERE     (dbo.tblDefProducts.status = 1) AND (dbo.tblProductionInventory.shop_id = '" & ShopID & "') AND (dbo.tblProductionInventory.Batch_No = '" & BatchNo & "') AND " & _
-                      "                       (dbo.tblDefProductPrice.end_date IS NULL) and tblproductioninventory.Batch_Type = '" & Utility.EnumTransactionType.PurchaseReturn.ToString() & "'"
+                      "                       (dbo.tblDefProductPrice.end_date IS NULL) and tblproductioninventory.Batch_Type = '" & Utility.EnumTransactionType.Return.ToString() & "'"
 
                 sqlAdapter = New SqlDataAdapter(Sql, SQLHelper.CON_STR)
                 dt = New DataTable
@@ -1288,7 +1288,7 @@ Public Class PurchaseReturnDAL
                 sql = "SELECT    ISNULL(Gross_Unit_Price, 0) / ISNULL(Purchase_factor, 1)  AS Gross_Unit_Price , ISNULL(Total_Expanse_PerUnit,0) as [Other Cost] ,ISNULL( Product_Unit_Price ,0) as [Net Cost PU]   FROM         tblProductionInventory  " & _
                       "  WHERE     production_inventory_id = (                                         SELECT    MAX(production_inventory_id)  " & _
                       "  FROM         tblProductionInventory  WHERE     (Product_Item_ID = " & Product_Item_ID & ") " & _
-                      "AND (batch_type IN ('" & Utility.EnumTransactionType.Purchase.ToString() & "', '" & Utility.EnumTransactionType.PurchaseReturn.ToString() & "'))                                      )"
+                      "AND (batch_type IN ('" & Utility.EnumTransactionType.Purchase.ToString() & "', '" & Utility.EnumTransactionType.Return.ToString() & "'))                                      )"
                 Dim rdr As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, sql, Nothing)
                 Using rdr
                     If rdr.HasRows Then

@@ -125,7 +125,7 @@ Public Class SupplierPaymentDAL
                         "WHERE (tblSupplierPayments.supplier_id = " & SupplierID & _
                         ") AND (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & _
                         ClosingDate & "', 102)) " & _
-                        "AND (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.VendorPayment.ToString & "')"
+                        "AND (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.Payment.ToString & "')"
 
             Using dr As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
                     sqlhelper.CON_STR, CommandType.Text, strSQL)
@@ -146,7 +146,7 @@ Public Class SupplierPaymentDAL
                         "WHERE (tblSuppPurchaseReturn.supplier_id = " & SupplierID & _
                         ") AND (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & _
                         ClosingDate & "', 102)) AND (tblSupplierAccounts.transaction_type = '" & _
-                        Utility.EnumTransactionType.VendorReturn.ToString & "')"
+                        Utility.EnumTransactionType.Return.ToString & "')"
 
             Using dr As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
                  SqlHelper.CON_STR, CommandType.Text, strSQL)
@@ -337,7 +337,7 @@ Public Class SupplierPaymentDAL
             Dim objCommonDAL As New CommonDAL
             objCommonDAL.SaveCustomerAndVendorAccounts(objAccounts, objSQLTrans, IIf(objPayments.PaymentMode.ID = 1, False, True))
 
-            objCommonDAL.DeleteSupplierLedger(objPayments.ID, Utility.EnumTransactionType.VendorPayment.ToString, objPayments.Shop.ShopID, objSQLTrans)
+            objCommonDAL.DeleteSupplierLedger(objPayments.ID, Utility.EnumTransactionType.Payment.ToString, objPayments.Shop.ShopID, objSQLTrans)
 
             objPayments.ActivityLog.FormAction = "Delete"
             objPayments.ActivityLog.LogRef = objPayments.ID
@@ -372,7 +372,7 @@ Public Class SupplierPaymentDAL
             " (select cboID, " & Utility.gstrSystemLanguage & " as payment_type from cboTableCollection where cboTableName = 'tblSuppPaymentType')as tblSuppPaymentType ON  " & _
             " tblSupplierPayments.payment_type_id = tblSuppPaymentType.cboID  INNER JOIN tblSupplierAccounts ON tblSupplierPayments.shop_id = tblSupplierAccounts.shop_id  " & _
             "AND tblSupplierPayments.supplier_payment_id = tblSupplierAccounts.transaction_id " & _
-            " LEFT OUTER JOIN tblSupplierInvoice ON  tblSupplierPayments.invoice_id = tblSupplierInvoice.invoice_id  WHERE (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.VendorPayment.ToString & "') and  (tblSupplierPayments.supplier_id = '" & _
+            " LEFT OUTER JOIN tblSupplierInvoice ON  tblSupplierPayments.invoice_id = tblSupplierInvoice.invoice_id  WHERE (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.Payment.ToString & "') and  (tblSupplierPayments.supplier_id = '" & _
                                     SupplierID & "')"
 
             If PayClosingValue = 1 Then
@@ -424,7 +424,7 @@ Public Class SupplierPaymentDAL
                      " tblSupplierPayments.supplier_payment_id = tblSupplierAccounts.transaction_id ON  " & _
                      " tblDefSuppliers.supplier_id = tblSupplierPayments.supplier_id LEFT OUTER JOIN " & _
                      " tblSupplierInvoice ON tblSupplierPayments.invoice_id = tblSupplierInvoice.invoice_id " & _
-                     " WHERE     (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.VendorPayment.ToString & "') and  (tblSupplierPayments.supplier_id = '" & _
+                     " WHERE     (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.Payment.ToString & "') and  (tblSupplierPayments.supplier_id = '" & _
                                     SupplierID & "') and CONVERT(datetime, CONVERT(varchar, LEFT(tblSupplierAccounts.tranaction_date, 11), 102), 102) " & _
                                     "BETWEEN Convert(Datetime,'" & Format(dptFromDate, "yyyy-MM-dd") & "',102) and Convert(Datetime,'" & _
                                     Format(dptToDate, "yyyy-MM-dd") & "',102)"
@@ -457,7 +457,7 @@ Public Class SupplierPaymentDAL
                  " tblSupplierPayments.supplier_payment_id = tblSupplierAccounts.transaction_id ON  " & _
                  " tblDefSuppliers.supplier_id = tblSupplierPayments.supplier_id LEFT OUTER JOIN " & _
                  " tblSupplierInvoice ON tblSupplierPayments.invoice_id = tblSupplierInvoice.invoice_id " & _
-                 " WHERE     (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.VendorPayment.ToString & "') and " & _
+                 " WHERE     (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.Payment.ToString & "') and " & _
                                   "CONVERT(datetime, CONVERT(varchar, LEFT(tblSupplierAccounts.tranaction_date, 11), 102), 102) " & _
                                   "BETWEEN Convert(Datetime,'" & Format(dptFromDate, "yyyy-MM-dd") & "',102) and Convert(Datetime,'" & _
                                   Format(dptToDate, "yyyy-MM-dd") & "',102)"

@@ -327,7 +327,7 @@ Partial Public Class frmPurchaseReturn
                 .invoice_id = invoice_id
                 ' A new return takes the next batch number for this shop and the PurchaseReturn
                 ' type. An update keeps the batch number shown in the text box.
-                .return_batchno = IIf(Mode = EnumDataMode.New_Rec, DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, EnumTransactionType.PurchaseReturn, Nothing), Trim(txtBatchNo.Text))
+                .return_batchno = IIf(Mode = EnumDataMode.New_Rec, DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, EnumTransactionType.Return, Nothing), Trim(txtBatchNo.Text))
                 .return_no = Trim(txtPurchaseReturnNo.Text)
                 .return_date = dtpReturnDate.Value
                 ' For a new return, the previous date is the return date without its time part.
@@ -340,7 +340,7 @@ Partial Public Class frmPurchaseReturn
                 .shop_id = gObjUserInfo.ShopInfo.ShopID
                 ' The placeholder row at index 0 gives supplier 0.
                 .supplier_id = CInt(cboSupplier.SelectedValue)
-                .batch_type = EnumTransactionType.PurchaseReturn.ToString
+                .batch_type = EnumTransactionType.Return.ToString
                 .comments = Trim(txtComments.Text)
 
                 ' strDeletedIds carries one leading separator character that Remove(0, 1) strips,
@@ -427,7 +427,7 @@ Partial Public Class frmPurchaseReturn
                         .ProInv.transfer_quantity = Math.Round(Val((dtSet.Rows(intCount)("Return Qty"))), gintQtyRound) * (-1)
                         .ProInv.comments = dtSet.Rows(intCount)("Comments").ToString
                         .ProInv.Batch_No = .return_batchno
-                        .ProInv.batch_type = EnumTransactionType.PurchaseReturn.ToString
+                        .ProInv.batch_type = EnumTransactionType.Return.ToString
 
                         .ProInv.Product_Unit_Price = Math.Round(Val(dtSet.Rows(intCount)("Rate")), gintAmountRound)
 

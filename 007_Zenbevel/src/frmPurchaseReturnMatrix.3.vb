@@ -93,7 +93,7 @@ Partial Public Class frmPurchaseReturnMatrix
                         objModel.ProInv.Purchase_qty = dtSet.Rows(i)(intArrCols(intDcCount))
                         objModel.ProInv.comments = dtSet.Rows(i).Item("Comments").ToString()
                         objModel.ProInv.Batch_No = objModel.return_batchno
-                        objModel.ProInv.batch_type = EnumTransactionType.PurchaseReturn.ToString
+                        objModel.ProInv.batch_type = EnumTransactionType.Return.ToString
                         ' When Rate is null, both unit prices keep their default values.
                         If Not IsDBNull(dtSet.Rows(i)("Rate")) Then
                             objModel.ProInv.Product_Unit_Price = Math.Round(Val(dtSet.Rows(i)("Rate")), gintAmountRound)
@@ -240,7 +240,7 @@ Partial Public Class frmPurchaseReturnMatrix
         Dim strSearch As String = ""
         Dim dtbResult As DataTable
         Try
-            strSearch = " Where (tblSuppPurchaseReturn.shop_id = '" & gObjUserInfo.ShopInfo.ShopID & "') " & " AND (tblSupplierAccounts.transaction_type = '" & EnumTransactionType.PurchaseReturn.ToString & "')"
+            strSearch = " Where (tblSuppPurchaseReturn.shop_id = '" & gObjUserInfo.ShopInfo.ShopID & "') " & " AND (tblSupplierAccounts.transaction_type = '" & EnumTransactionType.Return.ToString & "')"
             ' A selected value of 0 means all suppliers.
             If cboSupplierRecords.SelectedValue <> 0 Then
                 strSearch = strSearch & " AND (tblSuppPurchaseReturn.supplier_id  = '" & cboSupplierRecords.SelectedValue & "') "
@@ -384,8 +384,8 @@ Partial Public Class frmPurchaseReturnMatrix
             Me.uiCtrlProductCode.EditMask = GetProductCodeMask(False)
             ' The return number and the batch number both start from the same next batch number
             ' for this shop.
-            txtPurchaseReturnNo.Text = CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, EnumTransactionType.PurchaseReturn, Nothing)
-            txtBatchNo.Text = CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, EnumTransactionType.PurchaseReturn, Nothing)
+            txtPurchaseReturnNo.Text = CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, EnumTransactionType.Return, Nothing)
+            txtBatchNo.Text = CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, EnumTransactionType.Return, Nothing)
             cboLineItem.Enabled = True
             gboxProduct.Enabled = True
             TabGRN.TabIndex = 0

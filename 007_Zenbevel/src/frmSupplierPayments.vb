@@ -271,7 +271,7 @@ Public Class frmSupplierPayments
                 ' formatted as dd/MMM/yyyy hh:mm:ss tt.
                 .SupplierLedger.TransactionDate = Format(CDate(dtpPaymentDate.Value.Date & " " & Format(ServerDate, "hh:mm:ss tt")), "dd/MMM/yyyy hh:mm:ss tt")
                 .SupplierLedger.ChequeBounce = chkCheckBounce.Checked
-                .SupplierLedger.TransactionType = EnumTransactionType.SuppPayment.ToString
+                .SupplierLedger.TransactionType = EnumTransactionType.Payment.ToString
                 .SupplierLedger.ActivityLog = .ActivityLog
                 ' This takes the payment ID set above, so a new payment passes its default ID to
                 ' the ledger.
