@@ -7,6 +7,7 @@ Public Class STRListTests
     <Fact>
     Public Sub ShopAndLineItemListsStartWithThePlaceholder()
         P2Data.LoadConfiguration()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
         P2Data.NewLineItem()
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New SecurityUserDAL().FindValidUser("admin", "admin")
         Zenbevel.ModUtlGlobalFunctions.AddSKUListToHashTable()
