@@ -393,7 +393,7 @@ Public Class STROneToOneDAL
             "tblDefSuppliers.field_name AS Supplier, SUM(PI.transfer_quantity) AS Quantity " & _
             "FROM tblSupplierInvoice SI INNER JOIN tblProductionInventory PI ON SI.shop_id = PI.shop_id AND SI.batch_no = PI.Batch_No " & _
             "LEFT OUTER JOIN tblDefSuppliers ON SI.supplier_id = tblDefSuppliers.supplier_id " & _
-            "WHERE SI.shop_id = @ShopID AND PI.batch_type = 'Purchase' AND SI.invoice_no <> 'ClosingInv' " & _
+            "WHERE SI.shop_id = @ShopID AND PI.batch_type = 'Purchase' AND SI.invoice_no <> 'ClosingInv' AND ISNULL(SI.IsAssembly, 0) = 0 " & _
             "AND SI.invoice_date >= @FromDate AND SI.invoice_date < @ToDate " & _
             "GROUP BY SI.batch_no, SI.invoice_no, SI.invoice_date, tblDefSuppliers.field_name " & _
             "ORDER BY SI.invoice_date DESC, SI.batch_no DESC"

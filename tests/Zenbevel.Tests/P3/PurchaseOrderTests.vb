@@ -49,6 +49,10 @@ Public Class PurchaseOrderTests
         Dim objPO As PurchaseOrder = NewOrder(objSupplier, intItem, 12, 30)
         Call New PurchaseOrderDAL().IsValidateForSave(objPO)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
+        ' The order screen's list shows it, open, for its supplier.
+        Dim dtList As DataTable = New PurchaseOrderDAL().GetAll("and tblPurchaseOrders.supplier_id = " & objSupplier.SupplierID & " ")
+        Assert.Equal(1, dtList.Rows.Count)
+        Assert.Equal("Open", dtList.Rows(0)("PO Status").ToString)
 
         Dim dvOpen As DataView = New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
         Assert.Equal(1, dvOpen.Count)

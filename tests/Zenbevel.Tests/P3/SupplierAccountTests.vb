@@ -1,0 +1,90 @@
+Imports DAL
+Imports Model
+
+' The supplier account the purchasing jobs keep: a credit note edited on frmGRN (GRNDAL.Update)
+' carries its new total to the ledger, and a payment saved as frmSupplierPayments' FillModel
+' builds it is read back by the payment summary and the payments list of that screen.
+Public Class SupplierAccountTests
+
+    Private Shared Function SignedIn() As SecurityUser
+        P3Data.LoadLists()
+        Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objUser
+        ' The lists the sign-in loads that the note's edit reads: the prices of the SKUs and the
+        ' account heads (the 'Vendor Purchase' head of the cash account).
+        Zenbevel.ModUtlGlobalFunctions.AddSKUListToHashTable()
+        Zenbevel.ModAccountHeadLists.AddAccountHeadListToHashTable()
+        Return objUser
+    End Function
+
+    Private Shared Function LedgerAmount(ByVal intTransactionID As Integer, ByVal strType As String) As Object
+        Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
+            "SELECT SUM(amount) FROM tblSupplierAccounts WHERE transaction_id = " & intTransactionID & " AND transaction_type = '" & strType & "'")
+    End Function
+
+    <Fact>
+    Public Sub EditedCreditNoteCarriesItsNewTotalToTheLedger()
+        Dim objUser As SecurityUser = SignedIn()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
+        objSI.User = objUser
+        Assert.True(New GRNDAL().Add(objSI))
+        Assert.Equal(100.0, CDbl(LedgerAmount(objSI.invoice_id, "Purchase")))
+
+        ' The line goes from 5 to 8 packs; the note and the ledger follow.
+        objSI.ProInv.transfer_quantity = 8
+        objSI.ProInv.Purchase_qty = 8
+        objSI.invoice_amount = 160
+        objSI.total_amount = 160
+        Assert.True(New GRNDAL().Update(objSI, Utility.EnumSaleTransactionType.Credit.ToString))
+        Assert.Equal(160.0, CDbl(LedgerAmount(objSI.invoice_id, "Purchase")))
+
+        ' Paid in cash instead, the note leaves the supplier's account.
+        objSI.payment_mode = Utility.EnumSaleTransactionType.Cash.ToString
+        Assert.True(New GRNDAL().Update(objSI, Utility.EnumSaleTransactionType.Credit.ToString))
+        Assert.True(IsDBNull(LedgerAmount(objSI.invoice_id, "Purchase")))
+    End Sub
+
+    <Fact>
+    Public Sub PaymentIsReadBackByTheSummaryAndTheList()
+        Dim objUser As SecurityUser = SignedIn()
+        Dim objSupplier As Supplier = P3Data.NewSupplier(2000)
+        Dim objPayment As New SupplierPayments
+        With objPayment
+            .Supplier = objSupplier
+            .PaymentDate = Date.Today
+            .PaymentAmount = 750
+            .PaymentMode = New SupplierPaymentMode
+            .PaymentMode.ID = 1
+            .PaymentMode.Name = "Cash"
+            .Invoice = New Invoice
+            .Shop = New Shop
+            .Shop.ShopID = P3Data.ShopID
+            .User = objUser
+            .ActivityLog = New ActivityLog
+            .ActivityLog.LogGroup = "Purchase"
+            .ActivityLog.UserID = 1
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ShopID = -1
+            .SupplierLedger = New SupplierLedger
+            .SupplierLedger.Shop = .Shop
+            .SupplierLedger.Supplier = objSupplier
+            .SupplierLedger.Amount = 750
+            .SupplierLedger.TransactionDate = Now
+            .SupplierLedger.TransactionType = Utility.EnumTransactionType.Payment.ToString
+            .SupplierLedger.ActivityLog = .ActivityLog
+        End With
+        Assert.True(New SupplierPaymentDAL().Add(objPayment))
+
+        Dim dtClosing As Date = New SupplierPaymentDAL().GetPurchaseLastClosingDate(objSupplier.SupplierID)
+        Dim objSummary As SupplierPayments = New SupplierPaymentDAL().GetPaymentDetail(objSupplier.SupplierID, dtClosing)
+        Assert.Equal(2000.0, objSummary.OpeningBalance)
+        Assert.Equal(750.0, objSummary.PaidAmount)
+        Dim dtPayments As DataTable = New SupplierPaymentDAL().GetAll(objSupplier.SupplierID, 0, dtClosing)
+        Assert.Equal(1, dtPayments.Rows.Count)
+        ' The screen reads the list's cheque bounce flag as a Boolean: a cash payment is not bounced.
+        Assert.Equal(0, CInt(dtPayments.Rows(0)("cheque_bounce_status")))
+    End Sub
+
+End Class
