@@ -2796,32 +2796,48 @@ AS
 BEGIN
     SET NOCOUNT ON
     DECLARE @sql nvarchar(max)
-    SET @sql = N'SELECT tblPurchaseOrders.po_id AS [PO ID], tblPurchaseOrders.po_no AS [PO No], tblPurchaseOrders.po_date AS [PO Date], '
-        + N'tblDefSuppliers.field_name AS Supplier, tblProductItem.Product_Item_ID, '
+    DECLARE @lines nvarchar(max)
+    -- One row a line of the shop's open orders: what was ordered and what the notes made from the
+    -- order received; @StrCriteria (the report criteria, on tblDefProducts and the current
+    -- tblDefProductPrice) narrows the products.
+    SET @lines = N'SELECT tblPurchaseOrders.po_no AS PoRef, tblProductItem.Product_Item_ID, '
         + N'tblDefProducts.Product_number + ''-'' + tblDefSizes.field_code + ''-'' + tblDefCombinitions.field_code AS ProductCode, '
-        + N'tblDefProducts.item_name AS [Product Name], tblDefSizes.field_name AS Size, tblDefCombinitions.field_name AS Colour, '
-        + N'SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) AS [PO Qty], ISNULL(MAX(Recv.ReceivedQty), 0) AS [Received Qty], '
-        + N'SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) - ISNULL(MAX(Recv.ReceivedQty), 0) AS [In Transit Qty], '
-        + N'(SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) - ISNULL(MAX(Recv.ReceivedQty), 0)) * MAX(ISNULL(tblPurchaseOrderDetail.Product_Unit_Price, 0)) AS [In Transit Value] '
+        + N'tblDefProducts.Product_number AS ProductNo, tblDefProducts.item_name AS ProductName, '
+        + N'tblDefCombinitions.field_name AS Colour, tblDefSizes.field_name AS Size, '
+        + N'ISNULL(tblPurchaseOrderDetail.Product_Unit_Price, 0) AS Rate, ISNULL(tblPurchaseOrderDetail.po_qty, 0) AS OrderQty, '
+        + N'ISNULL(Recv.ReceivedQty, 0) AS ReceiveQty '
         + N'FROM tblPurchaseOrders INNER JOIN tblPurchaseOrderDetail ON tblPurchaseOrders.po_id = tblPurchaseOrderDetail.po_id '
-        + N'INNER JOIN tblDefSuppliers ON tblPurchaseOrders.supplier_id = tblDefSuppliers.supplier_id '
         + N'INNER JOIN tblProductItem ON tblPurchaseOrderDetail.product_item_id = tblProductItem.Product_Item_ID '
         + N'INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
         + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
         + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
+        + N'LEFT OUTER JOIN tblDefProductPrice ON tblDefProductPrice.Product_Item_ID = tblProductItem.Product_Item_ID '
         + N'LEFT OUTER JOIN (SELECT tblSupplierInvoice.po_id, tblProductionInventory.Product_Item_ID, SUM(tblProductionInventory.transfer_quantity) AS ReceivedQty '
         + N'FROM tblSupplierInvoice INNER JOIN tblProductionInventory ON tblSupplierInvoice.batch_no = tblProductionInventory.Batch_No '
         + N'AND tblSupplierInvoice.shop_id = tblProductionInventory.shop_id WHERE tblProductionInventory.batch_type = ''Purchase'' '
         + N'GROUP BY tblSupplierInvoice.po_id, tblProductionInventory.Product_Item_ID) Recv '
         + N'ON Recv.po_id = tblPurchaseOrders.po_id AND Recv.Product_Item_ID = tblPurchaseOrderDetail.product_item_id '
-        + N'WHERE tblPurchaseOrders.shop_id = ' + CONVERT(nvarchar(20), @ShopId) + N' '
+        + N'WHERE tblPurchaseOrders.status = 1 AND tblPurchaseOrders.shop_id = ' + CONVERT(nvarchar(20), @ShopId) + N' '
     IF ISNULL(LTRIM(RTRIM(@StrCriteria)), '') NOT IN ('', 'Nothing')
-        SET @sql = @sql + N'AND ' + @StrCriteria + N' '
-    SET @sql = @sql + N'GROUP BY tblPurchaseOrders.po_id, tblPurchaseOrders.po_no, tblPurchaseOrders.po_date, tblDefSuppliers.field_name, '
-        + N'tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefSizes.field_code, tblDefCombinitions.field_code, '
-        + N'tblDefProducts.item_name, tblDefSizes.field_name, tblDefCombinitions.field_name '
-        + N'HAVING SUM(ISNULL(tblPurchaseOrderDetail.po_qty, 0)) - ISNULL(MAX(Recv.ReceivedQty), 0) > 0 '
-        + N'ORDER BY tblPurchaseOrders.po_date, tblPurchaseOrders.po_no'
+        SET @lines = @lines + N'AND ' + @StrCriteria + N' '
+    -- The columns in the order frmPoIntransit reads them for each summary: its key, the order
+    -- (PO Ref), the rate, the quantity still in transit, its value, ordered and received.
+    IF @SummaryOption = 'Color'
+        SET @sql = N'SELECT Colour AS field_name, PoRef AS [PO Ref], MAX(Rate) AS Rate, SUM(OrderQty - ReceiveQty) AS [Po InTransit], '
+            + N'SUM((OrderQty - ReceiveQty) * Rate) AS Amount, SUM(OrderQty) AS [Order Qty], SUM(ReceiveQty) AS [Receive Qty] '
+            + N'FROM (' + @lines + N') T GROUP BY Colour, PoRef ORDER BY Colour, PoRef'
+    ELSE IF @SummaryOption = 'Size'
+        SET @sql = N'SELECT Size, PoRef AS [PO Ref], MAX(Rate) AS Rate, SUM(OrderQty - ReceiveQty) AS [Po InTransit], '
+            + N'SUM((OrderQty - ReceiveQty) * Rate) AS Amount, SUM(OrderQty) AS [Order Qty], SUM(ReceiveQty) AS [Receive Qty] '
+            + N'FROM (' + @lines + N') T GROUP BY Size, PoRef ORDER BY Size, PoRef'
+    ELSE IF @SummaryOption = 'ProductNo'
+        SET @sql = N'SELECT ProductNo AS [Product Code], PoRef AS [PO Ref], MAX(Rate) AS Rate, SUM(OrderQty - ReceiveQty) AS [Po InTransit], '
+            + N'SUM((OrderQty - ReceiveQty) * Rate) AS Amount, SUM(OrderQty) AS [Order Qty], SUM(ReceiveQty) AS [Receive Qty] '
+            + N'FROM (' + @lines + N') T GROUP BY ProductNo, PoRef ORDER BY ProductNo, PoRef'
+    ELSE
+        SET @sql = N'SELECT Product_Item_ID, ProductCode AS [Product Code], ProductName AS [Product Name], Colour, Size, PoRef AS [PO Ref], '
+            + N'Rate, OrderQty - ReceiveQty AS [Po InTransit], (OrderQty - ReceiveQty) * Rate AS Amount, OrderQty AS [Order Qty], ReceiveQty AS [Receive Qty] '
+            + N'FROM (' + @lines + N') T ORDER BY PoRef, ProductCode'
     EXEC (@sql)
 END
 GO
