@@ -166,7 +166,7 @@ public sealed class Session
         }
         try
         {
-            pg = PgConnections.Open(settings, db, db.Equals("master", StringComparison.OrdinalIgnoreCase) || db.Equals("tempdb", StringComparison.OrdinalIgnoreCase));
+            pg = PgConnections.Open(settings, db, db.Equals("master", StringComparison.OrdinalIgnoreCase) || db.Equals("tempdb", StringComparison.OrdinalIgnoreCase) || db.Equals(Distribution.Name, StringComparison.OrdinalIgnoreCase));
             try { Engine.Prepare(pg); }
             catch (NpgsqlException e) when (e is not PostgresException || ((PostgresException)e).SqlState.StartsWith("57P"))
             {
@@ -188,6 +188,7 @@ public sealed class Session
         }
         database = db;
         engine = new Engine(pg, db) { Log = settings.Verbose ? Log : null };
+        Distribution.Ensure(engine, db);
         if (packetSize < 512 || packetSize > 32767) packetSize = 4096;
         w.EnvChange(1, db, "master");
         w.Message(false, 5701, 2, 0, $"Changed database context to '{db}'.");
