@@ -2212,6 +2212,32 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
 ) AS v (FormName, ControlName, ControlCaption) INNER JOIN tblSecurityForm f ON f.Form_Name_New = v.FormName
 GO
 
+-- The product screen's parts that Customize Form Controls can hide (frmDefProduct reads them by name), all shown.
+INSERT INTO tblDefScreenCustomization (FormID, ControlName, ControlCaption, Hidden, SortOrder)
+SELECT f.FORM_ID, v.ControlName, v.ControlCaption, 0, v.SortOrder FROM (VALUES
+    (N'GroupBox1', N'Line Item Based', 1),
+    (N'lblCategory', N'Category', 2),
+    (N'lblSubCategory', N'Sub Category', 3),
+    (N'lblProductGroup', N'Product Group', 4),
+    (N'lblSupplier', N'Supplier', 5),
+    (N'lblCalendarSeason', N'Cal. Season', 6),
+    (N'lblProductVariable1', N'Product Variable 1', 7),
+    (N'lblProductVariable2', N'Product Variable 2', 8),
+    (N'lblProductVariable3', N'Product Variable 3', 9),
+    (N'lblProductVariable4', N'Product Variable 4', 10),
+    (N'lblProductVariable5', N'Product Variable 5', 11),
+    (N'lblNoPieces', N'No of Pieces', 12),
+    (N'GroupBox2', N'Manufacturer and Purchase Type', 13),
+    (N'grpOwnership', N'Ownership', 14),
+    (N'GroupBox3', N'Purchase Conversion', 15),
+    (N'GroupBox4', N'Sales Tax', 16),
+    (N'GroupBox5', N'VAT', 17),
+    (N'grpInvoiceOptions', N'Product Based', 18),
+    (N'grpBoxInvLevel', N'Inventory Level', 19),
+    (N'btnProductPicture', N'Select Image', 20)
+) AS v (ControlName, ControlCaption, SortOrder) INNER JOIN tblSecurityForm f ON f.Form_Name_New = N'frmDefProduct'
+GO
+
 -- The barcode label template the product and goods receipt screens print with (the active one).
 INSERT INTO tblTemplateProductBarcode (is_active, rpt_file_name, image_name, barcode_name, with_size_color, left_margin, top_margin, no_of_rows, max_product_code, default_left_margin, default_right_margin, no_of_columns)
 VALUES (1, N'rptBarcode.rpt', N'', N'Standard Label', 0, 0, 0, 10, 20, 0, 0, 3)

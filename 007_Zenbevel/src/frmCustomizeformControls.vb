@@ -36,7 +36,7 @@ Public Class frmCustomizeformControls
             Me.grdAllRecords.GroupIndent = 50
             Me.grdAllRecords.TotalRow = Janus.Windows.GridEX.InheritableBoolean.True
             Me.grdAllRecords.EmptyRows = False
-            Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.False
+            Me.grdAllRecords.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.True
             Me.grdAllRecords.RootTable.Columns(EnumGrid.FormCaption).EditType = Janus.Windows.GridEX.EditType.NoEdit
             Me.grdAllRecords.RootTable.Columns(EnumGrid.ControlName).EditType = Janus.Windows.GridEX.EditType.NoEdit
 
