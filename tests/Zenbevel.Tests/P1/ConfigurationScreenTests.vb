@@ -63,6 +63,26 @@ Public Class ConfigurationScreenTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub HiddenTickOfAProductScreenPartIsSaved()
+        SignIn()
+        Dim frmCustomize As New Zenbevel.frmCustomizeformControls
+        Dim objDAL As New DALReports
+        Try
+            frmCustomize.Show()
+            Application.DoEvents()
+            Dim grdParts As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmCustomize, "grdAllRecords")
+            Assert.Equal(Janus.Windows.GridEX.InheritableBoolean.True, grdParts.AllowEdit)
+            Dim dtParts As DataTable = CType(grdParts.DataSource, DataTable)
+            dtParts.Select("ControlName = 'lblSupplier'")(0)("Hidden") = True
+            frmCustomize.Save()
+            Assert.Equal(1, objDAL.GetDataTable("SELECT ControlName FROM tblDefScreenCustomization WHERE ControlName = 'lblSupplier' AND Hidden = 1").Rows.Count)
+        Finally
+            frmCustomize.Dispose()
+            objDAL.GetDataTable("UPDATE tblDefScreenCustomization SET Hidden = 0 WHERE ControlName = 'lblSupplier'")
+        End Try
+    End Sub
+
     Private Shared Sub SignIn()
         LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
