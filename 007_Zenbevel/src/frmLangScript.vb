@@ -92,7 +92,7 @@ Public Class frmLangScript
                     objRPt = CType(objCont, uiCtrlReportTemplate)
                     Write_TextFile(frmTitle, "utlReportTemplate", objRPt.Name & ".lblRptTemp", objRPt.btnManageTemplate.Text)
                 End If
-                dtLangScript = Create_Language_Script(objCont, frmName)
+                dtLangScript = Create_Language_Script(objCont, frmTitle & "-" & frmName)
 
             End If
 

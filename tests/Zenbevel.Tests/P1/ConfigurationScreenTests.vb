@@ -83,6 +83,29 @@ Public Class ConfigurationScreenTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub LanguageScriptListsTheControlsInsideAFormsPanels()
+        ' The script goes to LangScript beside the program (here the test runner).
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "LangScript"))
+        Dim strName As String = Unique("frmLang")
+        Dim frmOpen As New Form With {.Name = strName, .Text = "Lang Test"}
+        Dim pnlInner As New Panel With {.Name = "pnlInner"}
+        pnlInner.Controls.Add(New Label With {.Name = "lblInner", .Text = "Inner caption"})
+        frmOpen.Controls.Add(pnlInner)
+        Dim frmScript As New Zenbevel.frmLangScript
+        Try
+            frmOpen.Show()
+            Click(frmScript, "Button1_Click")
+            Dim strScript As String = IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "LangScript", strName & ".txt"))
+            Assert.Contains("GetFormID_LangScript('" & strName & "') AND ControlType='Label' and ControlName='lblInner'", strScript)
+            Assert.Contains("N'Inner caption'", strScript)
+        Finally
+            frmOpen.Dispose()
+            frmScript.Dispose()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "LangScript", strName & ".txt"))
+        End Try
+    End Sub
+
     Private Shared Sub SignIn()
         LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
