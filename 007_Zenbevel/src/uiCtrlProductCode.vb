@@ -1096,11 +1096,14 @@ execute:
                         End If
                     End If
                 End If
+                ' The chosen code is put back after the mask is set (Mono's MaskedTextBox drops it).
+                Dim strChosenCode As String = Me.txtProductCode.Text
                 If Not Me.ProductHelpKey = Keys.None Then
                     Me.txtProductCode.Mask = ModUtlGlobalFunctions.GetProductCodeMask(isSizeColorActive2)
                 ElseIf Not (Me.SKUHelpKey = Keys.None And Me.SKUShopWiseHelpKey = Keys.None) Then
                     Me.txtProductCode.Mask = ModUtlGlobalFunctions.GetProductCodeMask(isSizeColorActive2)
                 End If
+                Me.txtProductCode.Text = strChosenCode
             Else
                 If ClearAfterSelection Then
                     txtProductCode.Mask = ""
@@ -1123,11 +1126,14 @@ execute:
                 End If
 
 
+                ' The chosen code is put back after the mask is set (Mono's MaskedTextBox drops it).
+                Dim strChosenCode As String = Me.txtProductCode.Text
                 If Not Me.ProductHelpKey = Keys.None Then
                     Me.txtProductCode.Mask = ModUtlGlobalFunctions.GetProductCodeMask(isSizeColorActive)
                 ElseIf Not (Me.SKUHelpKey = Keys.None And Me.SKUShopWiseHelpKey = Keys.None) Then
                     Me.txtProductCode.Mask = ModUtlGlobalFunctions.GetProductCodeMask(isSizeColorActive)
                 End If
+                Me.txtProductCode.Text = strChosenCode
 
                 frm.Close()
                 Exit Sub
