@@ -65,4 +65,31 @@ Public Class PurchaseOrderTests
         Assert.Equal(0, dvOpen.Count)
     End Sub
 
+    ''' <summary>The in-transit report (frmPoIntransit through PoIntransitDal): what an open order still awaits.</summary>
+    <Fact>
+    Public Sub OpenOrderIsInTransitUntilReceived()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 50)
+        Dim intItem As Integer = P3Data.ProductItemID(objProduct)
+        Dim objPO As PurchaseOrder = NewOrder(objSupplier, intItem, 12, 30)
+        Assert.True(New PurchaseOrderDAL().Add(objPO))
+        Dim dvOpen As New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
+        Dim intPOID As Integer = CInt(dvOpen(0)("po_id"))
+        ' The criteria the report control builds: the products chosen, at their current price.
+        Dim strCriteria As String = " tblDefProducts.product_id = " & objProduct.ProductID & " AND tblDefProductPrice.end_date Is Null"
+
+        Dim dtTransit As DataTable = New PoIntransitDal().GetRecords("No", P3Data.ShopID, strCriteria)
+        Assert.Equal(1, dtTransit.Rows.Count)
+        Assert.Equal(12.0, CDbl(dtTransit.Rows(0)("Po InTransit")))
+        Assert.Equal(360.0, CDbl(dtTransit.Rows(0)("Amount")))
+
+        ' A note made from the order receives 5 of the 12; the order stays open with 7 to come.
+        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 30, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
+        objSI.po_id = intPOID
+        Assert.True(New GRNDAL().Add(objSI))
+        dtTransit = New PoIntransitDal().GetRecords("No", P3Data.ShopID, strCriteria)
+        Assert.Equal(7.0, CDbl(dtTransit.Rows(0)("Po InTransit")))
+        Assert.Equal(5.0, CDbl(dtTransit.Rows(0)("Receive Qty")))
+    End Sub
+
 End Class

@@ -87,4 +87,54 @@ Public Class SupplierAccountTests
         Assert.Equal(0, CInt(dtPayments.Rows(0)("cheque_bounce_status")))
     End Sub
 
+    <Fact>
+    Public Sub PurchaseReturnIsCountedByThePaymentSummary()
+        SignedIn()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 10, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
+        Assert.True(New GRNDAL().Add(objSI))
+
+        ' 3 of the note's 10 go back, as frmPurchaseReturn's FillModel and FillDetail build a new return.
+        Dim objReturn As New SuppPurchaseReturn
+        With objReturn
+            .shop_id = P3Data.ShopID
+            .return_id = 0
+            .invoice_id = objSI.invoice_id
+            .return_batchno = CommonDAL.GetNextBatchNo(P3Data.ShopID, Utility.EnumTransactionType.Return, Nothing)
+            .return_no = P2Data.Unique("R")
+            .return_date = Now
+            .prev_return_date = Date.Today
+            .return_amount = -60
+            .supplier_id = objSupplier.SupplierID
+            .batch_type = Utility.EnumTransactionType.Return.ToString
+            .comments = ""
+            .ActivityLog.ShopID = P3Data.ShopID
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.LogGroup = "Purchase"
+            .ActivityLog.UserID = 1
+            .ProInv = New ProductionInventory
+            .ProInv.transaction_date = .return_date
+            .ProInv.shop_id = P3Data.ShopID
+            .ProInv.Product_Item_ID = intItem
+            .ProInv.transfer_quantity = -3
+            .ProInv.comments = ""
+            .ProInv.Batch_No = .return_batchno
+            .ProInv.batch_type = .batch_type
+            .ProInv.Product_Unit_Price = 20
+            .ProInv.product_ref_no = ""
+            .ProInv.Purchase_factor = 1
+            .ProInv.price = 50
+            .ProInv.RowState = "New"
+            .lstProInventory.Add(.ProInv)
+        End With
+        Assert.True(New PurchaseReturnDAL().Add(objReturn))
+
+        Dim dtClosing As Date = New SupplierPaymentDAL().GetPurchaseLastClosingDate(objSupplier.SupplierID)
+        Dim objSummary As SupplierPayments = New SupplierPaymentDAL().GetPaymentDetail(objSupplier.SupplierID, dtClosing)
+        Assert.Equal(200.0, objSummary.TotalPurchases)
+        ' The screen shows the returns with the sign turned: 60 less to pay.
+        Assert.Equal(-60.0, objSummary.TotalReturns)
+    End Sub
+
 End Class
