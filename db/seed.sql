@@ -367,6 +367,11 @@ GO
 INSERT INTO tblSuppPaymentType (payment_type) VALUES (N'Cash'), (N'Cheque')
 GO
 
+-- The credit card a card sale is taken with (the program has no screen that defines cards; the shop
+-- screen links defined cards to a shop).
+INSERT INTO tblDefCreditCards (field_name, field_code, sort_order, comments, readonly) VALUES (N'Visa', N'VISA', 1, N'', N'')
+GO
+
 INSERT INTO tblMemberCardStatus (ID, Description) VALUES (1, N'Active'), (2, N'Blocked'), (3, N'Lost')
 GO
 
@@ -2203,18 +2208,26 @@ SET IDENTITY_INSERT tblSecurityGroup ON
 GO
 INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, SHOP_ID, GROUP_COMMENTS) VALUES (1, N'Administrators', 1, 0, 1, N'')
 GO
+-- The shop's till users (group type 3: their own shop only), who keep the POS cash flow and the daily
+-- POS closing of their shop.
+INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, SHOP_ID, GROUP_COMMENTS) VALUES (2, N'Shop Users', 3, 0, 2, N'')
+GO
 SET IDENTITY_INSERT tblSecurityGroup OFF
 GO
 INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 1, ControlID FROM tblSecurityFormControl
 GO
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl
+GO
 
--- Users: the administrator (login admin) and the trial login that the login screen fills in (demo).
+-- Users: the administrator (login admin), the trial login that the login screen fills in (demo) and the
+-- Main Shop till user (login shop).
 -- Passwords are stored as SymmetricEncryption.Encrypt(password, "f"), which FindValidUser decrypts.
 INSERT INTO TblSecurityUser (GROUP_ID, User_name, user_log_id, User_log_Password, USER_EMAIL, USER_COMMENTS, Shop_id, end_date,
     isCostUser, SystemLanguage, IsRightToLeft, IsWebUser, ApplyAdjustment, ApplyOpenAdjustment, RestrictPOSCustomerEntry,
     RestrictPOSProductEntry, AllowPOSDiscountEditing, AllowPOSPriceEditing) VALUES
     (1, N'Administrator', N'admin', N'2D0FC9028C1BD4F4A79014C35C866492', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
-    (1, N'Demo', N'demo', N'E5B6385A9C1B19E790327D78B92E95E7', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
+    (1, N'Demo', N'demo', N'E5B6385A9C1B19E790327D78B92E95E7', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
+    (2, N'Shop User', N'shop', N'BDF3E3D526B0F8E9F5D297C9AC542EF5', N'', N'', 2, NULL, 0, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
 GO
 
 -- This computer, registered as the head-office POS (the login looks its name up in tblComputerList).

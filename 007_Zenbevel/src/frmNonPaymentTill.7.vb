@@ -106,11 +106,11 @@ Partial Public Class frmNonPaymentTill
         ' The report settings read below come from the shared hash table after this call.
         DAL.NonPaymentTillDAL.proPrintInvoiceNew(objSQMdlSaleAndReturn, IsPrint, IsExport, False)
         strCriteriaList = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.CriteriaList)
-        objHashTableParamter = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.HashTableParameter)
-        objReportViewOption = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.ReportView)
+        objHashTableParamter = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.PrintInvoice)
+        objReportViewOption = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.PrintVariables)
         'clearing of hash table
-        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.HashTableParameter)
-        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.ReportView)
+        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.PrintInvoice)
+        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.PrintVariables)
 
 
         Dim objReportDocument As New CrystalDecisions.CrystalReports.Engine.ReportDocument

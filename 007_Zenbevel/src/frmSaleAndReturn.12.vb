@@ -14,6 +14,9 @@ Partial Public Class frmSaleAndReturn
     ''' </summary>
     Private Sub frmSaleAndReturn_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Try
+            ' Mono activates an MDI child when its window state is set, before Load has read the
+            ' settings this reads; Load's own activation follows.
+            If mobjConfigVariablesList Is Nothing Then Exit Sub
             SetShopComboOnMDI(True)
             ' On the search tab the entry fields are not shown, so focus is left alone.
             If TabSaleAndReturn.SelectedTab.Name = Me.TabPgSearch.Name Then Exit Sub
