@@ -208,7 +208,7 @@ Partial Public Class frmNonPaymentTill
                     If eResult = Windows.Forms.DialogResult.Yes Then
 
                         Dim strMessage As String = ""
-                        If New DAL.NonPaymentTillDAL().Add(mobjModel, EnumActions.Added, strMessage) = True Then
+                        If New DAL.NonPaymentTillDAL().Add(mobjModel, EnumActions.Save, strMessage) = True Then
 
                             ' The sale is already stored at this point. A printing error is only
                             ' shown and does not change the True result.
@@ -312,7 +312,7 @@ Partial Public Class frmNonPaymentTill
                         Dim strMessage As String = ""
 
 
-                        If New DAL.NonPaymentTillDAL().Add(mobjModel, EnumActions.Updated, strMessage) = True Then
+                        If New DAL.NonPaymentTillDAL().Add(mobjModel, EnumActions.Update, strMessage) = True Then
 
                             mobjDTSales = Nothing
                             GridEX1.DataSource = mobjDTSales

@@ -243,7 +243,7 @@ Partial Public Class frmNonPaymentTill
 
                 objSaleAndReturn.SaleID = Val(GridEX1.GetRow.Cells("Invoice #").Value)
                 objList.Add(objSaleAndReturn)
-                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Deleted)
+                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Delete)
                 ' The no-record message stays off while the list reloads, because deleting the
                 ' last bill empties it. Finally turns it back on even if the delete fails.
                 blnShowNoRecordFoundMsg = False
@@ -278,7 +278,7 @@ Partial Public Class frmNonPaymentTill
                     objList.Add(objSaleAndReturn)
 
                 Next
-                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Deleted)
+                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Delete)
                 blnShowNoRecordFoundMsg = False
                 GetAllRecords("Search")
                 blnShowNoRecordFoundMsg = True
