@@ -789,7 +789,8 @@ GO
 CREATE TABLE [dbo].[tblDefShopExpenseSharing] (
     [account_id] int NULL,
     [shop_id] int NULL,
-    [sharing_percentage] decimal(18,2) NULL
+    [sharing_percentage] decimal(18,2) NULL,
+    [start_date] datetime NULL
 )
 GO
 
