@@ -371,6 +371,11 @@ GO
 INSERT INTO tblSuppPaymentType (payment_type) VALUES (N'Cash'), (N'Cheque'), (N'Bank Transfer')
 GO
 
+-- The credit card a card sale is taken with (the program has no screen that defines cards; the shop
+-- screen links defined cards to a shop).
+INSERT INTO tblDefCreditCards (field_name, field_code, sort_order, comments, readonly) VALUES (N'Visa', N'VISA', 1, N'', N'')
+GO
+
 INSERT INTO tblMemberCardStatus (ID, Description) VALUES (1, N'Active'), (2, N'Blocked'), (3, N'Lost')
 GO
 
@@ -1526,7 +1531,9 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmNonPaymentTill', N'btnExport', N'Export'),
     (N'frmNonPaymentTill', N'btnPrint', N'Print'),
     (N'frmNonPaymentTill', N'btnSave', N'Save'),
+    (N'frmNonPaymentTill', N'btnSearchInvoice', N'Search Invoice'),
     (N'frmNonPaymentTill', N'btnUpdate', N'Update'),
+    (N'frmNonPaymentTill', N'txtNoofCopies', N'No Of Copies'),
     (N'frmOffilePosConfiguration', N'btnDelete', N'Delete'),
     (N'frmOffilePosConfiguration', N'btnExport', N'Export'),
     (N'frmOffilePosConfiguration', N'btnPrint', N'Print'),
@@ -1770,16 +1777,22 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmSTRTemplate', N'btnPrint', N'Print'),
     (N'frmSTRTemplate', N'btnSave', N'Save'),
     (N'frmSTRTemplate', N'btnUpdate', N'Update'),
+    (N'frmSaleAndReturn', N'CheckBox1', N'All POS'),
     (N'frmSaleAndReturn', N'HideAmountonSearch', N'Hide Amounton Search'),
+    (N'frmSaleAndReturn', N'NpRescaning', N'Non Payment Bill Rescanning'),
     (N'frmSaleAndReturn', N'btnDelete', N'Delete'),
     (N'frmSaleAndReturn', N'btnExport', N'Export'),
     (N'frmSaleAndReturn', N'btnGridDelete', N'Grid Delete'),
     (N'frmSaleAndReturn', N'btnHold', N'Hold'),
     (N'frmSaleAndReturn', N'btnIHCancel', N'IHCancel'),
     (N'frmSaleAndReturn', N'btnPrint', N'Print'),
+    (N'frmSaleAndReturn', N'btnReturn', N'Return'),
     (N'frmSaleAndReturn', N'btnSave', N'Save'),
+    (N'frmSaleAndReturn', N'btnSearchInvoice', N'Search Invoice'),
     (N'frmSaleAndReturn', N'btnUpdate', N'Update'),
     (N'frmSaleAndReturn', N'dtSaleDate', N'dt Sale Date'),
+    (N'frmSaleAndReturn', N'txtComments', N'Comments'),
+    (N'frmSaleAndReturn', N'txtNoofCopies', N'No Of Copies'),
     (N'frmSaleAndReturnKeysHelp', N'btnDelete', N'Delete'),
     (N'frmSaleAndReturnKeysHelp', N'btnExport', N'Export'),
     (N'frmSaleAndReturnKeysHelp', N'btnPrint', N'Print'),
