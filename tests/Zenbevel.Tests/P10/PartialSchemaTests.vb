@@ -145,7 +145,7 @@ Public Class PartialSchemaTests
     ''' as the source on the same server: its tables are read from the other database ([Db].dbo.x),
     ''' so a row only the snapshot had is gone and the source's rows are there.
     ''' </summary>
-    <Fact(Skip:="SQL Server stand-in on 1433: three-part names of another database (runs once the shared stand-in is restarted)")>
+    <Fact>
     Public Sub ConfigurationTransferCopiesFromTheOtherDatabase()
         Dim strSource As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
         Dim strOnlyHere As String = P10Env.Unique("P10 gender ")
