@@ -494,7 +494,7 @@ Public Class PhysicalAuditSessionsDAL
             Dim strQuery As String
             Dim da As SqlClient.SqlDataAdapter
             ' Product-size-color 
-            If Not Utility.GetSystemConfigurationValue("product_code_only") Then
+            If Not CBool(Utility.GetSystemConfigurationValue("product_code_only")) Then
                 strQuery = "SELECT tblProductItem.Product_Item_ID, " & _
                     "tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS ProductCode, "
             Else

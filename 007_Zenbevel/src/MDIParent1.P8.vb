@@ -7,6 +7,7 @@ Partial Public Class MDIParent1
     Private Sub AddMenuP8()
         AddFormMenuItem(mnuAccounts, "frmDefAccountHeads", "Account Heads", Function() New frmDefAccountHeads)
         AddFormMenuItem(mnuAccounts, "frmShopAccountingTransaction", "Shop Accounting Transaction", Function() New frmShopAccountingTransaction)
+        AddFormMenuItem(mnuAccounts, "frmShopAccountClosing", "Shop Account Closing", Function() New frmShopAccountClosing)
         AddFormMenuItem(mnuAccounts, "frmAccountLedger", "Account Ledger", Function() New frmAccountLedger)
         AddFormMenuItem(mnuAccounts, "frmGLAccountsConfig", "GL Accounts Configuration", Function() New frmGLAccountsConfig)
         AddFormMenuItem(mnuAccounts, "frmPostDatedEnteries", "B-05 Post Dated Entries", Function() New frmPostDatedEnteries)
