@@ -2826,8 +2826,11 @@ BEGIN
 END
 GO
 
--- A shop's day: stock at the start of the day after @todate's day, the day's receipts, dispatches,
--- sales and returns, and the closing stock, one row for the shop.
+-- A shop's day (the day after @todate's day), in the column order the daily reconciliation screen
+-- (frmATSDailyWiseReconciliation) reads by position: the shop, then for opening stock, production
+-- (goods received), STRs received, STRs dispatched, sales, sales returns and closing stock each the
+-- quantity, its value at average cost and its value at the current retail price, of the items that
+-- @StrCriteria (the product selection's WHERE fragment) picks.
 CREATE PROCEDURE dbo.SP_DailyReconciliation
     @todate datetime,
     @ShopId int,
@@ -2835,27 +2838,46 @@ CREATE PROCEDURE dbo.SP_DailyReconciliation
 AS
 BEGIN
     SET NOCOUNT ON
-    DECLARE @DayStart datetime, @DayEnd datetime
+    DECLARE @DayStart datetime, @DayEnd datetime, @sql nvarchar(max), @s nvarchar(30), @e nvarchar(30), @o nvarchar(30), @shop nvarchar(20)
     SET @DayStart = DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @todate, 120), 120))
     SET @DayEnd = DATEADD(ss, -1, DATEADD(dd, 1, @DayStart))
-    SELECT tblDefShops.shop_id AS [Shop ID], '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name AS Shop, @DayStart AS [Date],
-        ISNULL((SELECT SUM(closingstock) FROM dbo.Stock(DATEADD(ss, -1, @DayStart), @ShopId)), 0) AS [Opening Stock],
-        ISNULL((SELECT SUM(transfer_quantity) FROM tblProductionInventory WHERE shop_id = @ShopId AND transaction_date BETWEEN @DayStart AND @DayEnd), 0) AS [Purchases],
-        ISNULL((SELECT SUM(tblStrItems.receive_quantity) FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id
-                WHERE tblStrs.receive_shop_id = @ShopId AND tblStrs.receive_status = 'Received' AND tblStrs.receive_date BETWEEN @DayStart AND @DayEnd), 0) AS [Received],
-        ISNULL((SELECT SUM(tblStrItems.Net_Dispatch_qty) FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id
-                WHERE tblStrs.dispatch_shop_id = @ShopId AND tblStrs.dispatch_status IN ('Dispatched', 'Inventory Update', 'Inventory Adjusted')
-                  AND tblStrs.dispatch_date BETWEEN @DayStart AND @DayEnd), 0) AS [Dispatched],
-        ISNULL((SELECT SUM(tblSalesLineItems.qty) FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id
-                AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE tblSales.shop_id = @ShopId AND tblSalesLineItems.qty > 0
-                AND tblSales.sale_date BETWEEN @DayStart AND @DayEnd), 0) AS [Sales],
-        ISNULL((SELECT -SUM(tblSalesLineItems.qty) FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id
-                AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE tblSales.shop_id = @ShopId AND tblSalesLineItems.qty < 0
-                AND tblSales.sale_date BETWEEN @DayStart AND @DayEnd), 0) AS [Returns],
-        ISNULL((SELECT SUM(closingstock) FROM dbo.Stock(@DayEnd, @ShopId)), 0) AS [Closing Stock],
-        ISNULL((SELECT SUM(quantity) FROM tblShopProductInventory WHERE shop_id = @ShopId), 0) AS [Current Stock]
-    FROM tblDefShops
-    WHERE tblDefShops.shop_id = @ShopId
+    SET @s = CONVERT(nvarchar(30), @DayStart, 121)
+    SET @e = CONVERT(nvarchar(30), @DayEnd, 121)
+    SET @o = CONVERT(nvarchar(30), DATEADD(ss, -1, @DayStart), 121)
+    SET @shop = CONVERT(nvarchar(20), @ShopId)
+    SET @sql = N'SELECT tblDefShops.shop_id AS [Shop ID], ''('' + tblDefShops.shop_code + '') '' + tblDefShops.shop_name AS Shop, '
+        + N'SUM(ISNULL(Op.closingstock, 0)) AS [Opening], SUM(ISNULL(Op.closingstock, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Opening Cost], SUM(ISNULL(Op.closingstock, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Opening Retail], '
+        + N'SUM(ISNULL(Prod.Qty, 0)) AS [Production], SUM(ISNULL(Prod.Qty, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Production Cost], SUM(ISNULL(Prod.Qty, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Production Retail], '
+        + N'SUM(ISNULL(Rcv.Qty, 0)) AS [Stock In], SUM(ISNULL(Rcv.Qty, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Stock In Cost], SUM(ISNULL(Rcv.Qty, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Stock In Retail], '
+        + N'SUM(ISNULL(Disp.Qty, 0)) AS [Stock Out], SUM(ISNULL(Disp.Qty, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Stock Out Cost], SUM(ISNULL(Disp.Qty, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Stock Out Retail], '
+        + N'SUM(ISNULL(Sal.Qty, 0)) AS [Sales], SUM(ISNULL(Sal.Qty, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Sales Cost], SUM(ISNULL(Sal.Qty, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Sales Retail], '
+        + N'SUM(ISNULL(Ret.Qty, 0)) AS [Sales Return], SUM(ISNULL(Ret.Qty, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Sales Return Cost], SUM(ISNULL(Ret.Qty, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Sales Return Retail], '
+        + N'SUM(ISNULL(Cl.closingstock, 0)) AS [Closing], SUM(ISNULL(Cl.closingstock, 0) * ISNULL(tblProductItem.Avg_Cost_Price, 0)) AS [Closing Cost], SUM(ISNULL(Cl.closingstock, 0) * ISNULL(tblDefProductPrice.product_price, 0)) AS [Closing Retail] '
+        + N'FROM tblDefShops CROSS JOIN tblProductItem INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id '
+        + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
+        + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
+        + N'LEFT OUTER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id AND tblDefProductPrice.end_date IS NULL '
+        + N'LEFT OUTER JOIN dbo.Stock(''' + @o + N''', ' + @shop + N') AS Op ON Op.Product_Item_ID = tblProductItem.Product_Item_ID '
+        + N'LEFT OUTER JOIN dbo.Stock(''' + @e + N''', ' + @shop + N') AS Cl ON Cl.Product_Item_ID = tblProductItem.Product_Item_ID '
+        + N'LEFT OUTER JOIN (SELECT Product_Item_ID, SUM(transfer_quantity) AS Qty FROM tblProductionInventory WHERE shop_id = ' + @shop
+        + N' AND transaction_date BETWEEN ''' + @s + N''' AND ''' + @e + N''' GROUP BY Product_Item_ID) AS Prod ON Prod.Product_Item_ID = tblProductItem.Product_Item_ID '
+        + N'LEFT OUTER JOIN (SELECT tblStrItems.product_item_id, SUM(tblStrItems.receive_quantity) AS Qty FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id '
+        + N'WHERE tblStrs.receive_shop_id = ' + @shop + N' AND tblStrs.receive_status = ''Received'' AND tblStrs.receive_date BETWEEN ''' + @s + N''' AND ''' + @e + N''' '
+        + N'GROUP BY tblStrItems.product_item_id) AS Rcv ON Rcv.product_item_id = tblProductItem.Product_Item_ID '
+        + N'LEFT OUTER JOIN (SELECT tblStrItems.product_item_id, SUM(tblStrItems.Net_Dispatch_qty) AS Qty FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id '
+        + N'WHERE tblStrs.dispatch_shop_id = ' + @shop + N' AND tblStrs.dispatch_status IN (''Dispatched'', ''Inventory Update'', ''Inventory Adjusted'') AND tblStrs.dispatch_date BETWEEN ''' + @s + N''' AND ''' + @e + N''' '
+        + N'GROUP BY tblStrItems.product_item_id) AS Disp ON Disp.product_item_id = tblProductItem.Product_Item_ID '
+        + N'LEFT OUTER JOIN (SELECT tblSalesLineItems.Product_Item_ID, SUM(tblSalesLineItems.qty) AS Qty FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id '
+        + N'AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE tblSales.shop_id = ' + @shop + N' AND tblSalesLineItems.qty > 0 AND tblSales.sale_date BETWEEN ''' + @s + N''' AND ''' + @e + N''' '
+        + N'GROUP BY tblSalesLineItems.Product_Item_ID) AS Sal ON Sal.Product_Item_ID = tblProductItem.Product_Item_ID '
+        + N'LEFT OUTER JOIN (SELECT tblSalesLineItems.Product_Item_ID, -SUM(tblSalesLineItems.qty) AS Qty FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id '
+        + N'AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE tblSales.shop_id = ' + @shop + N' AND tblSalesLineItems.qty < 0 AND tblSales.sale_date BETWEEN ''' + @s + N''' AND ''' + @e + N''' '
+        + N'GROUP BY tblSalesLineItems.Product_Item_ID) AS Ret ON Ret.Product_Item_ID = tblProductItem.Product_Item_ID '
+        + N'WHERE tblDefShops.shop_id = ' + @shop + N' '
+    IF ISNULL(LTRIM(RTRIM(@StrCriteria)), '') NOT IN ('', 'Nothing')
+        SET @sql = @sql + N'AND ' + @StrCriteria + N' '
+    SET @sql = @sql + N'GROUP BY tblDefShops.shop_id, tblDefShops.shop_code, tblDefShops.shop_name'
+    EXEC (@sql)
 END
 GO
 
