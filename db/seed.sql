@@ -184,7 +184,8 @@ INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) VALUES
     (176, N'IsSubtractUnitDiscount', N'False'),
     (177, N'AllowTransBeforePhysical', N'True'),
     (178, N'Customer_Display_Message', N''),
-    (179, N'Alert_Generated_Date', N'')
+    (179, N'Alert_Generated_Date', N''),
+    (180, N'PublisherName', N'127.0.0.1,1433')
 GO
 
 INSERT INTO tblGlConfiguration (config_no, config_name, config_value) VALUES (1, N'IsEncryptionUpdated', N'True')
@@ -242,8 +243,10 @@ INSERT INTO cboTableCollection (cboID, cboTableName, ENGL_US, sortorder, comment
     (3, N'cboRetailPriceMethodology', N'Customer Type Based', 3, N'', N'ReadOnly'),
     (1, N'Defualt_Scanning_Mode', N'Single Scan', 1, N'', N'ReadOnly'),
     (2, N'Defualt_Scanning_Mode', N'Quantity Scan', 2, N'', N'ReadOnly'),
-    (1, N'CboProdPriceActions', N'Add', 1, N'', N'ReadOnly'),
-    (2, N'CboProdPriceActions', N'Update', 2, N'', N'ReadOnly'),
+    (1, N'CboProdPriceActions', N'% of Retail Price', 1, N'', N'ReadOnly'),
+    (2, N'CboProdPriceActions', N'% of Cost Price', 2, N'', N'ReadOnly'),
+    (3, N'CboProdPriceActions', N'Flat Increment', 3, N'', N'ReadOnly'),
+    (4, N'CboProdPriceActions', N'Flat Decrement', 4, N'', N'ReadOnly'),
     (1, N'cboProductAcquireType', N'Purchase', 1, N'', N'ReadOnly'),
     (2, N'cboProductAcquireType', N'Production', 2, N'', N'ReadOnly'),
     (1, N'cboProductPurchaseType', N'Local', 1, N'', N'ReadOnly'),
@@ -405,8 +408,8 @@ GO
 INSERT INTO tblDefShops (shop_id, shop_code, shop_name, shop_group_id, sort_order, ShopMembershipCode, address, phone1, city_id,
     ownership, shop_type, shop_priority, IsReplecatedShop, STApplicable, Print_STN, print_NTN, STPercentage, ITPercentage,
     opening_date, last_membership_no, last_Invoice, isWholeSales, IsMembershipSecurity, isInvoiceHolding, comments) VALUES
-    (1, N'WH', N'Main Warehouse', 1, 1, N'01', N'', N'', 1, 1, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 0, 0, 0, 0, 0, N''),
-    (2, N'SH01', N'Main Shop', 2, 2, N'02', N'', N'', 1, 1, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 0, 0, 0, 0, 0, N'')
+    (1, N'WH', N'Main Warehouse', 1, 1, N'01', N'', N'', 1, 1, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 1, 0, 0, 0, 0, N''),
+    (2, N'SH01', N'Main Shop', 2, 2, N'02', N'', N'', 1, 1, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 1, 0, 0, 0, 0, N'')
 GO
 SET IDENTITY_INSERT tblDefShops OFF
 GO
@@ -487,6 +490,7 @@ GO
 
 -- The forms list (tblSecurityForm): EnumProjectForms members with their enum values, then every form that
 -- reads its security controls by name (GetFormSecurityControls(Me.Name)) or that the menu opens.
+-- EmailAlertsON marks the reports whose saved templates report alerts offer (the ones the alert generator makes).
 SET IDENTITY_INSERT tblSecurityForm ON
 GO
 INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM_CATEGORY, IsInUse, SortOrder, EmailAlertsON) VALUES
@@ -514,7 +518,7 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (21, N'frmProductInventoryLevelAndBlock', N'frmProductInventoryLevelAndBlock', N'Product Inventory Level And Block', N'Inventory', 1, 22, 0),
     (22, N'frmPoIntransit', N'frmPoIntransit', N'Po Intransit', N'Configuration', 1, 23, 0),
     (23, N'frmGrdRptPoBalanc', N'frmGrdRptPoBalanc', N'Grd Rpt Po Balanc', N'Reports', 1, 24, 0),
-    (24, N'frmRptGRNReport', N'frmRptGRNReport', N'Rpt GRNReport', N'Reports', 1, 25, 0),
+    (24, N'frmRptGRNReport', N'frmRptGRNReport', N'Rpt GRNReport', N'Reports', 1, 25, 1),
     (25, N'frmRptGRNDateWiseReport', N'frmRptGRNDateWiseReport', N'Rpt GRNDate Wise Report', N'Reports', 1, 26, 0),
     (26, N'frmRptInTransitStock', N'frmRptInTransitStock', N'Rpt In Transit Stock', N'Reports', 1, 27, 0),
     (27, N'frmShopAutding', N'frmShopAutding', N'Shop Autding', N'Configuration', 1, 28, 0),
@@ -699,9 +703,9 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1016, N'frmAgeingPayableReport', N'frmAgeingPayableReport', N'Ageing Payable Report', N'Reports', 1, 207, 0),
     (1017, N'frmAgeingReceivableReport', N'frmAgeingReceivableReport', N'Ageing Receivable Report', N'Reports', 1, 208, 0),
     (1018, N'frmAlertRcmsConfigurations', N'frmAlertRcmsConfigurations', N'Alert Rcms Configurations', N'Configuration', 1, 209, 0),
-    (1019, N'frmArticleMovementReportMultipleShop', N'frmArticleMovementReportMultipleShop', N'Article Movement Report Multiple Shop', N'Reports', 1, 210, 0),
+    (1019, N'frmArticleMovementReportMultipleShop', N'frmArticleMovementReportMultipleShop', N'Article Movement Report Multiple Shop', N'Reports', 1, 210, 1),
     (1020, N'frmArticleMovementReportSingleShop', N'frmArticleMovementReportSingleShop', N'Article Movement Report Single Shop', N'Reports', 1, 211, 0),
-    (1021, N'frmAtsInventorySnapshot', N'frmAtsInventorySnapshot', N'Ats Inventory Snapshot', N'Reports', 1, 212, 0),
+    (1021, N'frmAtsInventorySnapshot', N'frmAtsInventorySnapshot', N'Ats Inventory Snapshot', N'Reports', 1, 212, 1),
     (1022, N'frmAtsMonthlySalesReport', N'frmAtsMonthlySalesReport', N'Ats Monthly Sales Report', N'Reports', 1, 213, 0),
     (1023, N'frmAtsSalesTrendAnalysis', N'frmAtsSalesTrendAnalysis', N'Ats Sales Trend Analysis', N'Reports', 1, 214, 0),
     (1024, N'frmAtsShopInventory', N'frmAtsShopInventory', N'Ats Shop Inventory', N'Stock Audit', 1, 215, 0),
@@ -854,7 +858,7 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1171, N'rptControlDrugReport', N'rptControlDrugReport', N'Control Drug Report', N'Reports', 1, 362, 0),
     (1172, N'rptCustomerLedger', N'rptCustomerLedger', N'Customer Ledger', N'Reports', 1, 363, 0),
     (1173, N'rptDateWiseSupplierPaymentReport', N'rptDateWiseSupplierPaymentReport', N'Date Wise Supplier Payment Report', N'Reports', 1, 364, 0),
-    (1174, N'rptDayWiseSaleReport', N'rptDayWiseSaleReport', N'Day Wise Sale Report', N'Reports', 1, 365, 0),
+    (1174, N'rptDayWiseSaleReport', N'rptDayWiseSaleReport', N'Day Wise Sale Report', N'Reports', 1, 365, 1),
     (1175, N'rptFranchiseMovementANDAccountReport', N'rptFranchiseMovementANDAccountReport', N'Franchise Movement ANDAccount Report', N'Reports', 1, 366, 0),
     (1176, N'rptFranchiseSalesReport', N'rptFranchiseSalesReport', N'Franchise Sales Report', N'Reports', 1, 367, 0),
     (1177, N'rptFranchiseSalesReport_Special', N'rptFranchiseSalesReport_Special', N'Franchise Sales Report Special', N'Reports', 1, 368, 0),
@@ -878,7 +882,7 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1195, N'rptShopInterTransferReport', N'rptShopInterTransferReport', N'Shop Inter Transfer Report', N'Reports', 1, 386, 0),
     (1196, N'rptShopReplicationStatus', N'rptShopReplicationStatus', N'Shop Replication Status', N'Reports', 1, 387, 0),
     (1197, N'rptShopSalePosition', N'rptShopSalePosition', N'Shop Sale Position', N'Reports', 1, 388, 0),
-    (1198, N'rptShopWiseSalesReport', N'rptShopWiseSalesReport', N'Shop Wise Sales Report', N'Reports', 1, 389, 0),
+    (1198, N'rptShopWiseSalesReport', N'rptShopWiseSalesReport', N'Shop Wise Sales Report', N'Reports', 1, 389, 1),
     (1199, N'rptSupplierLedger', N'rptSupplierLedger', N'Supplier Ledger', N'Reports', 1, 390, 0),
     (1200, N'uiCtrlAddSupplier', N'uiCtrlAddSupplier', N'ui Ctrl Add Supplier', N'Purchase', 1, 391, 0),
     (1201, N'uiCtrlCustomerCode', N'uiCtrlCustomerCode', N'ui Ctrl Customer Code', N'Customers', 1, 392, 0),
@@ -1232,6 +1236,21 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmDefCustomerPrices', N'btnPrint', N'Print'),
     (N'frmDefCustomerPrices', N'btnSave', N'Save'),
     (N'frmDefCustomerPrices', N'btnUpdate', N'Update'),
+    (N'frmDefCategory', N'btnDelete', N'Delete'),
+    (N'frmDefCategory', N'btnExport', N'Export'),
+    (N'frmDefCategory', N'btnPrint', N'Print'),
+    (N'frmDefCategory', N'btnSave', N'Save'),
+    (N'frmDefCategory', N'btnUpdate', N'Update'),
+    (N'frmDefProductGroups', N'btnDelete', N'Delete'),
+    (N'frmDefProductGroups', N'btnExport', N'Export'),
+    (N'frmDefProductGroups', N'btnPrint', N'Print'),
+    (N'frmDefProductGroups', N'btnSave', N'Save'),
+    (N'frmDefProductGroups', N'btnUpdate', N'Update'),
+    (N'frmDefSubCategory', N'btnDelete', N'Delete'),
+    (N'frmDefSubCategory', N'btnExport', N'Export'),
+    (N'frmDefSubCategory', N'btnPrint', N'Print'),
+    (N'frmDefSubCategory', N'btnSave', N'Save'),
+    (N'frmDefSubCategory', N'btnUpdate', N'Update'),
     (N'frmDefLineItem', N'btnDelete', N'Delete'),
     (N'frmDefLineItem', N'btnExport', N'Export'),
     (N'frmDefLineItem', N'btnPrint', N'Print'),
@@ -2223,13 +2242,27 @@ GO
 INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 1, ControlID FROM tblSecurityFormControl
 GO
 
--- Users: the administrator (login admin) and the trial login that the login screen fills in (demo).
+-- The shop staff group (group type 3: the user's own shop only), with the same rights, for the
+-- screens whose work is done at a shop, not at the head office (STR dispatch and receipt).
+SET IDENTITY_INSERT tblSecurityGroup ON
+GO
+INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, SHOP_ID, GROUP_COMMENTS) VALUES (2, N'Shop Staff', 3, 0, 1, N'')
+GO
+SET IDENTITY_INSERT tblSecurityGroup OFF
+GO
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl
+GO
+
+-- Users: the administrator (login admin), the trial login that the login screen fills in (demo), and
+-- the shop staff of the warehouse (wh/wh) and of the shop (shop/shop).
 -- Passwords are stored as SymmetricEncryption.Encrypt(password, "f"), which FindValidUser decrypts.
 INSERT INTO TblSecurityUser (GROUP_ID, User_name, user_log_id, User_log_Password, USER_EMAIL, USER_COMMENTS, Shop_id, end_date,
     isCostUser, SystemLanguage, IsRightToLeft, IsWebUser, ApplyAdjustment, ApplyOpenAdjustment, RestrictPOSCustomerEntry,
     RestrictPOSProductEntry, AllowPOSDiscountEditing, AllowPOSPriceEditing) VALUES
     (1, N'Administrator', N'admin', N'2D0FC9028C1BD4F4A79014C35C866492', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
-    (1, N'Demo', N'demo', N'E5B6385A9C1B19E790327D78B92E95E7', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
+    (1, N'Demo', N'demo', N'E5B6385A9C1B19E790327D78B92E95E7', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
+    (2, N'Warehouse Staff', N'wh', N'2DB7746F2E329CD5C29E6F95CAB4DEE0', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
+    (2, N'Shop Staff', N'shop', N'BDF3E3D526B0F8E9F5D297C9AC542EF5', N'', N'', 2, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
 GO
 
 -- This computer, registered as the head-office POS (the login looks its name up in tblComputerList).
