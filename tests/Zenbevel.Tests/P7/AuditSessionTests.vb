@@ -61,4 +61,18 @@ Public Class AuditSessionTests
         Assert.Equal(0, New PhysicalAuditSessionsDAL().ViewSessions(New String() {strFile}).Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub StockedProductsOutsideTheOpenCountAreLoadedAsASession()
+        Dim objShop As New P7Shop
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), P2Data.Unique("P7") & "_Not_In_Physical_Audit_O.rtf")
+        Dim objDAL As New PhysicalAuditSessionsDAL
+        Dim dtBefore As DataTable = objDAL.GetProductsNotIncludedInPhyAudit(objShop.ShopID, strFile)
+        Assert.Equal(1, dtBefore.Select("Product_Item_ID = " & objShop.ItemA).Length)
+        Assert.True(File.Exists(strFile))
+
+        objShop.SaveCount(10, 5)
+        Dim dtAfter As DataTable = objDAL.GetProductsNotIncludedInPhyAudit(objShop.ShopID, strFile)
+        Assert.Equal(0, dtAfter.Select("Product_Item_ID = " & objShop.ItemA).Length)
+    End Sub
+
 End Class
