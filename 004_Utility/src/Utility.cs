@@ -864,7 +864,6 @@ namespace Utility {
 			View,
 			Save,
 			None,
-			New_Rec,
 			Other,
 			ReadOnly1,
 			EOF,
@@ -971,8 +970,6 @@ namespace Utility {
 			BrowseData,
 			_New,
 			ListView,
-			New_Mode,
-			UpdateDataMode,
 			NavigationDisable,
 			Undo,
 			Dataview,
@@ -1020,7 +1017,12 @@ namespace Utility {
 			INIT,
 			MODE_PRINT,
 			RecordLoad,
-			Navigation
+			Navigation,
+			// the purchase order and purchase return screens keep their mode as a number: 0 a new
+			// record, 1 a saved one
+			New_Mode = New,
+			UpdateDataMode = Edit,
+			New_Rec = New
 		}
 
 		public static Hashtable gObjMyAppHashTable = new Hashtable();

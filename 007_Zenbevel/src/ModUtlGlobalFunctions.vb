@@ -241,10 +241,12 @@ Public Module ModUtlGlobalFunctions
         SetList(WithPlaceholder(dtSeasons, "Calendar Season Name", "Calendar Season ID"), EnumHashTableKeyConstants.CalendarSeason, EnumHashTableKeyConstants.CalenderSeason_HashTable, EnumHashTableKeyConstants.HashCalendarSeason, EnumHashTableKeyConstants.CalendarSeasonList, EnumHashTableKeyConstants._HighPriorityCalendarSeasonForAll)
     End Sub
 
+    ''' <summary>The suppliers; the purchasing screens' supplier combos take them with the placeholder row (ID 0) first.</summary>
     Public Sub AddSupplierListToHashTable()
         Dim dtSuppliers As DataTable = New SupplierDAL().GetAll()
         SetList(dtSuppliers, EnumHashTableKeyConstants.GetSupplierList)
-        SetList(WithPlaceholder(dtSuppliers, "Supplier Name", "Supplier ID"), EnumHashTableKeyConstants.Supplier, EnumHashTableKeyConstants.CostCenter_HashTable, EnumHashTableKeyConstants.HashSupplier, EnumHashTableKeyConstants._HighPrioritySupplierForAll)
+        SetList(WithPlaceholder(dtSuppliers, "Supplier Name", "Supplier ID"), EnumHashTableKeyConstants.Supplier, EnumHashTableKeyConstants.CostCenter_HashTable, EnumHashTableKeyConstants.HashSupplier, EnumHashTableKeyConstants._HighPrioritySupplierForAll, _
+            EnumHashTableKeyConstants.SupplierList, EnumHashTableKeyConstants.SupplierComboData, EnumHashTableKeyConstants.Suppliers, EnumHashTableKeyConstants.AllSuppliers, EnumHashTableKeyConstants.lstSupplier, EnumHashTableKeyConstants.SuppliersKey)
     End Sub
 
     Public Sub AddGLAccountListToHashTable()
@@ -293,9 +295,9 @@ Public Module ModUtlGlobalFunctions
         SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct, EnumHashTableKeyConstants.Product, EnumHashTableKeyConstants.ProductCode_DataSource, EnumHashTableKeyConstants.ProductNames, EnumHashTableKeyConstants.ProductList)
     End Sub
 
-    ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price).</summary>
+    ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price); the goods receipt compares its prices with it when a note is saved (ProductItem) or edited (LocalCentralShopLevelInventory_DtID).</summary>
     Public Sub AddSKUListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts, EnumHashTableKeyConstants.ProductItem)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts, EnumHashTableKeyConstants.ProductItem, EnumHashTableKeyConstants.LocalCentralShopLevelInventory_DtID)
     End Sub
 
     ''' <summary>The attributes of every SKU and of every product that the reports group by.</summary>
@@ -335,6 +337,7 @@ Public Module ModUtlGlobalFunctions
         AddSKUListToHashTable()
         AddStockTransferListsToHashTable()
         AddReportListsToHashTable()
+        AddPurchaseListsToHashTable()
         AddCustomerListsToHashTable()
         AddAccountHeadListToHashTable()
         AddPointOfSaleListsToHashTable()

@@ -271,7 +271,7 @@ Public Class frmSupplierPayments
                 ' formatted as dd/MMM/yyyy hh:mm:ss tt.
                 .SupplierLedger.TransactionDate = Format(CDate(dtpPaymentDate.Value.Date & " " & Format(ServerDate, "hh:mm:ss tt")), "dd/MMM/yyyy hh:mm:ss tt")
                 .SupplierLedger.ChequeBounce = chkCheckBounce.Checked
-                .SupplierLedger.TransactionType = EnumTransactionType.SuppPayment.ToString
+                .SupplierLedger.TransactionType = EnumTransactionType.Payment.ToString
                 .SupplierLedger.ActivityLog = .ActivityLog
                 ' This takes the payment ID set above, so a new payment passes its default ID to
                 ' the ledger.
@@ -647,7 +647,7 @@ Public Class frmSupplierPayments
                 txtInvoiceAmount.Text = String.Empty
             End If
             txtAdjustmentAmount.Text = IIf(IsDBNull(grdAllRecords.GetRow.Cells(EnumGrid.AdjustmentAmount).Text), "", grdAllRecords.GetRow.Cells(EnumGrid.AdjustmentAmount).Text)
-            dtpPaymentDate.Text = IIf(IsDBNull(grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Text), "", grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Text)
+            dtpPaymentDate.Value = IIf(IsDBNull(grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Text), "", grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Value)
             ' The stored date is kept as a date value. IsValidate uses it for records that already
             ' exist.
             DBTransDate = CDate(grdAllRecords.GetRow.Cells(EnumGrid.TransDate).Value)
