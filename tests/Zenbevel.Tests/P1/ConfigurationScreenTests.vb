@@ -63,6 +63,49 @@ Public Class ConfigurationScreenTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub HiddenTickOfAProductScreenPartIsSaved()
+        SignIn()
+        Dim frmCustomize As New Zenbevel.frmCustomizeformControls
+        Dim objDAL As New DALReports
+        Try
+            frmCustomize.Show()
+            Application.DoEvents()
+            Dim grdParts As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmCustomize, "grdAllRecords")
+            Assert.Equal(Janus.Windows.GridEX.InheritableBoolean.True, grdParts.AllowEdit)
+            Dim dtParts As DataTable = CType(grdParts.DataSource, DataTable)
+            dtParts.Select("ControlName = 'lblSupplier'")(0)("Hidden") = True
+            frmCustomize.Save()
+            Assert.Equal(1, objDAL.GetDataTable("SELECT ControlName FROM tblDefScreenCustomization WHERE ControlName = 'lblSupplier' AND Hidden = 1").Rows.Count)
+        Finally
+            frmCustomize.Dispose()
+            objDAL.GetDataTable("UPDATE tblDefScreenCustomization SET Hidden = 0 WHERE ControlName = 'lblSupplier'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LanguageScriptListsTheControlsInsideAFormsPanels()
+        ' The script goes to LangScript beside the program (here the test runner).
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "LangScript"))
+        Dim strName As String = Unique("frmLang")
+        Dim frmOpen As New Form With {.Name = strName, .Text = "Lang Test"}
+        Dim pnlInner As New Panel With {.Name = "pnlInner"}
+        pnlInner.Controls.Add(New Label With {.Name = "lblInner", .Text = "Inner caption"})
+        frmOpen.Controls.Add(pnlInner)
+        Dim frmScript As New Zenbevel.frmLangScript
+        Try
+            frmOpen.Show()
+            Click(frmScript, "Button1_Click")
+            Dim strScript As String = IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "LangScript", strName & ".txt"))
+            Assert.Contains("GetFormID_LangScript('" & strName & "') AND ControlType='Label' and ControlName='lblInner'", strScript)
+            Assert.Contains("N'Inner caption'", strScript)
+        Finally
+            frmOpen.Dispose()
+            frmScript.Dispose()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "LangScript", strName & ".txt"))
+        End Try
+    End Sub
+
     Private Shared Sub SignIn()
         LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
