@@ -106,11 +106,11 @@ Partial Public Class frmNonPaymentTill
         ' The report settings read below come from the shared hash table after this call.
         DAL.NonPaymentTillDAL.proPrintInvoiceNew(objSQMdlSaleAndReturn, IsPrint, IsExport, False)
         strCriteriaList = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.CriteriaList)
-        objHashTableParamter = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.HashTableParameter)
-        objReportViewOption = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.ReportView)
+        objHashTableParamter = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.PrintInvoice)
+        objReportViewOption = gObjMyAppHashTable.Item(EnumHashTableKeyConstants.PrintVariables)
         'clearing of hash table
-        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.HashTableParameter)
-        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.ReportView)
+        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.PrintInvoice)
+        gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.PrintVariables)
 
 
         Dim objReportDocument As New CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -243,7 +243,7 @@ Partial Public Class frmNonPaymentTill
 
                 objSaleAndReturn.SaleID = Val(GridEX1.GetRow.Cells("Invoice #").Value)
                 objList.Add(objSaleAndReturn)
-                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Deleted)
+                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Delete)
                 ' The no-record message stays off while the list reloads, because deleting the
                 ' last bill empties it. Finally turns it back on even if the delete fails.
                 blnShowNoRecordFoundMsg = False
@@ -278,7 +278,7 @@ Partial Public Class frmNonPaymentTill
                     objList.Add(objSaleAndReturn)
 
                 Next
-                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Deleted)
+                DAL.NonPaymentTillDAL.DeleteSearched(objList, EnumActions.Delete)
                 blnShowNoRecordFoundMsg = False
                 GetAllRecords("Search")
                 blnShowNoRecordFoundMsg = True
