@@ -299,7 +299,7 @@ CREATE TABLE [dbo].[tblCustomToolbar] (
     [Link_screen_name] nvarchar(250) NULL,
     [Caption] nvarchar(250) NULL,
     [ToolTip] nvarchar(250) NULL,
-    [Status] int NULL,
+    [Status] bit NULL,
     [ButtonImage] image NULL,
     [Width] int NULL,
     [Height] int NULL,

@@ -366,7 +366,8 @@ namespace Janus.Windows.GridEX
             curItem = order.Count > 0 ? KeyOf(order[0]) : null;
             InvalidateTotals();
             SyncGrid();
-            if (curItem != null || before != null) RaiseSelectionChanged();
+            if (curItem != null) RaiseSelectionChanged();
+            else if (before != null) UpdateDetail();
         }
 
         bool NeedsStructure()
@@ -877,6 +878,7 @@ namespace Janus.Windows.GridEX
         {
             if (item == null || c == null) return;
             if (c.ActAsSelector && !HasProp(c)) { SetChecked(item, ToBool(value)); return; }
+            StateOf(item, false)?.Texts?.Remove(c); // a text set by the program gives way to the new value
             var pd = PropOf(c);
             if (pd != null)
             {
