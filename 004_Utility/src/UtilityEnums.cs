@@ -39,11 +39,11 @@ namespace Utility {
 		}
 
 		// The same group types under the names the receivable and payable report uses: administrators
-		// and super administrators (group type 1) see every shop, managers (2) their own.
+		// and super administrators (group type 1) see every shop, managers (3, shop users) their own.
 		public enum enmGroupType {
 			Administrator = 1,
 			SuperAdministrator = 1,
-			Manager = 2
+			Manager = 3
 		}
 
 		// The same group types as EnumGroupType, under the names some screens use.

@@ -70,6 +70,7 @@ Public Class rptControlDrugReport
 
             Me.ApplySecurity(CType(2, EnumDataMode))
             Me.lstShopInfo.ConfigureControl()
+            Me.lstShopInfo.SelectItemsByIDs(CStr(gObjUserInfo.ShopInfo.ShopID))
 
             Dim rptControlDrugReport As rptControlDrugReport = New rptControlDrugReport
             ApplyStyleSheet(rptControlDrugReport, "rptControlDrugReport", "Form")

@@ -1,0 +1,28 @@
+Imports System.Windows.Forms
+
+' A-05 payable and receivable for a shop user (group type 3): the shop combo holds the user's own
+' shop only, and it is selected.
+Public Class P8ReceivablePayableShopUserTests
+
+    <Fact>
+    Public Sub ShopUserGetsTheOwnShopOnly()
+        Dim intShopID As Integer = P8Data.NewShop()
+        P8Forms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.GroupInfo.GroupType = 3
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        P8Forms.Messages.Clear()
+        Try
+            Using frm As New Zenbevel.rptReceivableandPayable
+                frm.Show()
+                Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
+                Dim ddl As ComboBox = P8Forms.Ctl(Of ComboBox)(frm, "ddlShop")
+                Assert.Equal(1, ddl.Items.Count)
+                Assert.Equal(intShopID, CInt(ddl.SelectedValue))
+            End Using
+        Finally
+            Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.GroupInfo.GroupType = 1
+            Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        End Try
+    End Sub
+
+End Class

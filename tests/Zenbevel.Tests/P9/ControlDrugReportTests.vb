@@ -1,0 +1,27 @@
+Imports System.Windows.Forms
+
+' E-25 control drug report through its screen: the shop list is hidden, so the report runs for the
+' signed-in shop (the shop's sales of the item in the range land in tblRptControlDrugs).
+Public Class P9ControlDrugReportTests
+
+    <Fact>
+    Public Sub ControlDrugReportRunsForTheSignedInShop()
+        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        P8Forms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptControlDrugReport
+            frm.Show()
+            Zenbevel.rptControlDrugReport.product_item_id = intItem
+            Zenbevel.rptControlDrugReport.product_code = "CD" & intItem
+            P8Forms.Ctl(Of TextBox)(frm, "txtProduct").Text = "CD" & intItem
+            P8Forms.Messages.Clear()
+            P8Forms.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
+            Assert.Equal(3D, CDec(P8Data.Scalar("select sum(Qty) from tblRptControlDrugs where [Invoice Type] = 'Sale'")))
+        End Using
+    End Sub
+
+End Class
