@@ -30,6 +30,8 @@ Public Class ToolbarAlertAndRightsTests
         Assert.Single(dtButtons.Rows)
         Assert.Equal("Toolbar Customization", dtButtons.Rows(0)("FORM_LABEL").ToString())
         Assert.Equal("Toolbar", dtButtons.Rows(0)("ToolTip").ToString())
+        ' The screen counts a row as active by its Status text "True".
+        Assert.Equal("True", dtButtons.Rows(0)("Status").ToString())
 
         Assert.True(objDAL.Delete(1, -1, "Toolbar Customization", 1))
         Assert.Empty(objDAL.GetAllRecords(1).Rows)
