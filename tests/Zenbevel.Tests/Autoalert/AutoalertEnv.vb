@@ -17,11 +17,6 @@ Friend NotInheritable Class AutoalertEnv
         End Get
     End Property
 
-    ''' <summary>A control of the screen by its designer name.</summary>
-    Friend Shared Function Ctl(Of T)(ByVal frm As Form, ByVal strName As String) As T
-        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
-    End Function
-
     ''' <summary>Calls the screen's event handler strName as its control would.</summary>
     Friend Shared Sub Raise(ByVal frm As Form, ByVal strName As String, ByVal e As EventArgs)
         frm.GetType().GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, e})

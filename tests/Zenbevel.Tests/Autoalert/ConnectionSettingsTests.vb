@@ -9,10 +9,10 @@ Imports System.Windows.Forms
 Public Class ConnectionSettingsTests
 
     Private Shared Sub Fill(ByVal frm As Autoalert.Form1, ByVal strServer As String)
-        AutoalertEnv.Ctl(Of TextBox)(frm, "txtServerName").Text = strServer
-        AutoalertEnv.Ctl(Of TextBox)(frm, "txtDBName").Text = New SqlConnectionStringBuilder(DAL.SQLHelper.CON_STR).InitialCatalog
-        AutoalertEnv.Ctl(Of TextBox)(frm, "txtUserName").Text = "sa"
-        AutoalertEnv.Ctl(Of TextBox)(frm, "txtPass").Text = "Zenbevel#2026"
+        FormControls.Ctl(Of TextBox)(frm, "txtServerName").Text = strServer
+        FormControls.Ctl(Of TextBox)(frm, "txtDBName").Text = New SqlConnectionStringBuilder(DAL.SQLHelper.CON_STR).InitialCatalog
+        FormControls.Ctl(Of TextBox)(frm, "txtUserName").Text = "sa"
+        FormControls.Ctl(Of TextBox)(frm, "txtPass").Text = "Zenbevel#2026"
     End Sub
 
     <Fact>
@@ -21,12 +21,12 @@ Public Class ConnectionSettingsTests
         Using frm As New Autoalert.Form1
             frm.Show()
             Fill(frm, "127.0.0.1,1433")
-            AutoalertEnv.Ctl(Of Button)(frm, "Button5").PerformClick()
+            FormControls.Ctl(Of Button)(frm, "Button5").PerformClick()
             Assert.Equal({"Test Connection Succeeded"}, AutoalertEnv.Messages.ToArray())
 
             MessageBoxes.Start()
             Fill(frm, "127.0.0.1,1")
-            AutoalertEnv.Ctl(Of Button)(frm, "Button5").PerformClick()
+            FormControls.Ctl(Of Button)(frm, "Button5").PerformClick()
             ' The reason first, then the verdict.
             Assert.Equal(2, AutoalertEnv.Messages.Count)
             Assert.Equal("Connection Failed", AutoalertEnv.Messages(1))
@@ -41,7 +41,7 @@ Public Class ConnectionSettingsTests
             frm.Show()
             Fill(frm, "127.0.0.1,1433")
             ' The name the user confirms in the save dialog.
-            AutoalertEnv.Ctl(Of SaveFileDialog)(frm, "SaveFileDialog1").FileName = strFile
+            FormControls.Ctl(Of SaveFileDialog)(frm, "SaveFileDialog1").FileName = strFile
             Dim e As New CancelEventArgs
             AutoalertEnv.Raise(frm, "SaveFileDialog1_FileOk", e)
             Assert.False(e.Cancel)

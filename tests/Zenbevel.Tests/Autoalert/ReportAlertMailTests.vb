@@ -44,10 +44,10 @@ Public Class ReportAlertMailTests
             Using frm As New Autoalert.SendE_Mails
                 frm.Show()
                 ' From the tray: Show Report Engine, then Send Messages Now.
-                AutoalertEnv.Ctl(Of ToolStripMenuItem)(frm, "ShowReportEngineToolStripMenuItem").PerformClick()
-                AutoalertEnv.Ctl(Of Button)(frm, "Button1").PerformClick()
+                FormControls.Ctl(Of ToolStripMenuItem)(frm, "ShowReportEngineToolStripMenuItem").PerformClick()
+                FormControls.Ctl(Of Button)(frm, "Button1").PerformClick()
                 Application.DoEvents()
-                AutoalertEnv.Ctl(Of NotifyIcon)(frm, "NotifyIcon1").Visible = False
+                FormControls.Ctl(Of NotifyIcon)(frm, "NotifyIcon1").Visible = False
             End Using
             ' Sent messages leave the queue.
             Assert.Equal(0, CInt(AutoalertEnv.Scalar("SELECT COUNT(*) FROM tblAlertMessages WHERE Message_Log_ID = @ID", New SqlParameter("@ID", intMessage))))

@@ -125,8 +125,4 @@ Public Class ConfigurationScreenTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Function Ctl(Of T)(ByVal frm As Form, ByVal strName As String) As T
-        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
-    End Function
-
 End Class

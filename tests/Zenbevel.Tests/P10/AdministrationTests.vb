@@ -25,13 +25,13 @@ Public Class AdministrationTests
         Try
             Using frm As New Zenbevel.frmAutoBackup
                 frm.Show()
-                Dim dtpTime1 As DateTimePicker = P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime1")
+                Dim dtpTime1 As DateTimePicker = FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime1")
                 dtpTime1.Value = dtBackup
                 dtpTime1.Checked = True
-                P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked = False
-                P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime3").Checked = False
-                P10Env.Ctl(Of NumericUpDown)(frm, "txtMins").Value = 45
-                P10Env.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+                FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked = False
+                FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime3").Checked = False
+                FormControls.Ctl(Of NumericUpDown)(frm, "txtMins").Value = 45
+                FormControls.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
             End Using
             Assert.Equal(dtBackup.ToShortTimeString, Setting("BackupTime1"))
             Assert.Equal("", Setting("BackupTime2"))
@@ -40,10 +40,10 @@ Public Class AdministrationTests
             ' Opened again, the screen shows the stored time and leaves the empty slots unticked.
             Using frm As New Zenbevel.frmAutoBackup
                 frm.Show()
-                Assert.True(P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime1").Checked)
-                Assert.Equal(dtBackup.ToShortTimeString, P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime1").Value.ToShortTimeString)
-                Assert.False(P10Env.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked)
-                Assert.Equal(45D, P10Env.Ctl(Of NumericUpDown)(frm, "txtMins").Value)
+                Assert.True(FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime1").Checked)
+                Assert.Equal(dtBackup.ToShortTimeString, FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime1").Value.ToShortTimeString)
+                Assert.False(FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked)
+                Assert.Equal(45D, FormControls.Ctl(Of NumericUpDown)(frm, "txtMins").Value)
             End Using
         Finally
             For Each strKey As String In strKeys
@@ -57,9 +57,9 @@ Public Class AdministrationTests
     Private Shared Sub SetIdentity(ByVal strTable As String)
         Using frm As New Zenbevel.frmSetIdentityValue
             frm.Show()
-            P10Env.Ctl(Of ComboBox)(frm, "cboTables").SelectedValue = strTable
+            FormControls.Ctl(Of ComboBox)(frm, "cboTables").SelectedValue = strTable
             P10Env.Messages.Clear()
-            P10Env.Ctl(Of Button)(frm, "btnSetIdentity").PerformClick()
+            FormControls.Ctl(Of Button)(frm, "btnSetIdentity").PerformClick()
         End Using
     End Sub
 
@@ -108,10 +108,10 @@ Public Class AdministrationTests
         Try
             Using frm As New Zenbevel.frmWebstoreDeployment
                 frm.Show()
-                P10Env.Ctl(Of TextBox)(frm, "TextBox1").Text = strFolder
+                FormControls.Ctl(Of TextBox)(frm, "TextBox1").Text = strFolder
                 P10Env.Messages.Clear()
-                P10Env.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
-                Dim dsList As DataSet = CType(P10Env.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail").DataSource, DataSet)
+                FormControls.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+                Dim dsList As DataSet = CType(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail").DataSource, DataSet)
                 Return dsList.Tables("File")
             End Using
         Finally
@@ -152,7 +152,7 @@ Public Class AdministrationTests
         Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
         P10Env.Messages.Clear()
         Using frmMain As New Zenbevel.MDIParent1
-            P10Env.Ctl(Of ToolStripMenuItem)(frmMain, "mnuDatabase").DropDownItems("mnuShopReleaseUpdate").PerformClick()
+            FormControls.Ctl(Of ToolStripMenuItem)(frmMain, "mnuDatabase").DropDownItems("mnuShopReleaseUpdate").PerformClick()
         End Using
         Assert.Equal({P10Env.Message("gMsgSuccessfullyCompleted")}, P10Env.Messages.ToArray())
         Assert.Contains("Not found: Release\6015_5_sp_Stock.sql", File.ReadAllLines(strLog).Skip(intLines))

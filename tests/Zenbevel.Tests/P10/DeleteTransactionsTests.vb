@@ -10,15 +10,15 @@ Public Class DeleteTransactionsTests
     Private Shared Function Preview(ByVal intShop As Integer, ByRef blnDeleteEnabled As Boolean) As DataRow
         Using frm As New Zenbevel.frmDeleteTransactions
             frm.Show()
-            P10Env.Ctl(Of RadioButton)(frm, "OptNonReplicated").Checked = True
-            P10Env.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
-            P10Env.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
-            P10Env.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
+            FormControls.Ctl(Of RadioButton)(frm, "OptNonReplicated").Checked = True
+            FormControls.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
+            FormControls.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
+            FormControls.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
             P10Env.Messages.Clear()
-            P10Env.Ctl(Of Button)(frm, "BtnGetTransaction").PerformClick()
+            FormControls.Ctl(Of Button)(frm, "BtnGetTransaction").PerformClick()
             Assert.Empty(P10Env.Messages)
-            blnDeleteEnabled = P10Env.Ctl(Of Button)(frm, "btnDeleteTransactions").Enabled
-            Dim dtCounts As DataTable = CType(P10Env.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            blnDeleteEnabled = FormControls.Ctl(Of Button)(frm, "btnDeleteTransactions").Enabled
+            Dim dtCounts As DataTable = CType(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
             Assert.Equal(1, dtCounts.Rows.Count)
             Return dtCounts.Rows(0)
         End Using

@@ -23,11 +23,6 @@ Friend NotInheritable Class P10Env
         MessageBoxes.Start()
     End Sub
 
-    ''' <summary>A control of the screen by its designer name.</summary>
-    Friend Shared Function Ctl(Of T)(ByVal frm As Form, ByVal strName As String) As T
-        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
-    End Function
-
     ''' <summary>The text of the language message strKey, as the screens show it.</summary>
     Friend Shared Function Message(ByVal strKey As String) As String
         Return Zenbevel.ModUtlGlobalFunctions.GetMessageString(strKey)

@@ -43,16 +43,16 @@ Public Class PartialSchemaTests
 
             Using frm As New Zenbevel.frmPartialSchema
                 frm.Show()
-                P10Env.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(ShopID.ToString)
-                P10Env.Ctl(Of CheckBox)(frm, "chkSales").Checked = True
-                Dim dtpFrom As DateTimePicker = P10Env.Ctl(Of DateTimePicker)(frm, "dtpSalesFrom")
-                Dim dtpTo As DateTimePicker = P10Env.Ctl(Of DateTimePicker)(frm, "dtpSalesTo")
+                FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(ShopID.ToString)
+                FormControls.Ctl(Of CheckBox)(frm, "chkSales").Checked = True
+                Dim dtpFrom As DateTimePicker = FormControls.Ctl(Of DateTimePicker)(frm, "dtpSalesFrom")
+                Dim dtpTo As DateTimePicker = FormControls.Ctl(Of DateTimePicker)(frm, "dtpSalesTo")
                 dtpFrom.Value = New Date(2031, 5, 10) : dtpFrom.Checked = True
                 dtpTo.Value = New Date(2031, 5, 12) : dtpTo.Checked = True
-                P10Env.Ctl(Of CheckBox)(frm, "chkSQLLog").Checked = True
-                P10Env.Ctl(Of TextBox)(frm, "txtSQLLog").Text = "3"
+                FormControls.Ctl(Of CheckBox)(frm, "chkSQLLog").Checked = True
+                FormControls.Ctl(Of TextBox)(frm, "txtSQLLog").Text = "3"
                 P10Env.Messages.Clear()
-                P10Env.Ctl(Of Button)(frm, "btnCreate").PerformClick()
+                FormControls.Ctl(Of Button)(frm, "btnCreate").PerformClick()
                 Messages.AddRange(P10Env.Messages)
             End Using
             Dim strMessage As String = Messages.LastOrDefault()
@@ -156,10 +156,10 @@ Public Class PartialSchemaTests
         Try
             Using frm As New Zenbevel.frmConfigurationTransferUtility
                 frm.Show()
-                P10Env.Ctl(Of ComboBox)(frm, "cmbServer").Text = New SqlConnectionStringBuilder(SQLHelper.CON_STR).DataSource
-                P10Env.Ctl(Of ComboBox)(frm, "cmbDataBases").Text = strSource
+                FormControls.Ctl(Of ComboBox)(frm, "cmbServer").Text = New SqlConnectionStringBuilder(SQLHelper.CON_STR).DataSource
+                FormControls.Ctl(Of ComboBox)(frm, "cmbDataBases").Text = strSource
                 P10Env.Messages.Clear()
-                P10Env.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
+                FormControls.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
             End Using
         Finally
             SQLHelper.CON_STR = strConStr
@@ -183,9 +183,9 @@ Public Class PartialSchemaValidationTests
         Dim intSnapshots As Integer = CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase)))
         Using frm As New Zenbevel.frmPartialSchema
             frm.Show()
-            P10Env.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").DeSelect()
+            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").DeSelect()
             P10Env.Messages.Clear()
-            P10Env.Ctl(Of Button)(frm, "btnCreate").PerformClick()
+            FormControls.Ctl(Of Button)(frm, "btnCreate").PerformClick()
         End Using
         Assert.Equal({P10Env.Message("gMsgShopSelectionValidation")}, P10Env.Messages.ToArray())
         Assert.Equal(intSnapshots, CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase))))

@@ -14,11 +14,11 @@ Public Class P2ScreenTests
         Dim strName As String = P2Data.Unique("Cat ")
         Using frm As New Zenbevel.frmDefCategory
             frm.Show()
-            P2Forms.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
-            P2Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
-            P2Forms.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
+            FormControls.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
+            FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            FormControls.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
             Assert.True(frm.Save())
-            Assert.Equal(1, P2Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+            Assert.Equal(1, FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
         End Using
         Assert.Empty(P2Forms.Messages)
         Assert.Single(New CategoryDAL().GetAll().Select("[Category Name] = '" & strName & "' AND [Line Item ID] = " & objLineItem.LineItemID))
@@ -32,10 +32,10 @@ Public Class P2ScreenTests
         Dim strName As String = P2Data.Unique("Cat ")
         Using frm As New Zenbevel.frmDefCategory
             frm.Show()
-            P2Forms.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
+            FormControls.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
             For intTry As Integer = 1 To 2
-                P2Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
-                P2Forms.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
+                FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
+                FormControls.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
                 frm.Save()
             Next
         End Using
@@ -56,11 +56,11 @@ Public Class P2ScreenTests
                                                  frm.Close()
                                              End Sub
             frm.Show()
-            P2Forms.Ctl(Of TextBox)(frm, "txtProductName").Text = objProduct.ItemName
-            Dim grd As Janus.Windows.GridEX.GridEX = P2Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
+            FormControls.Ctl(Of TextBox)(frm, "txtProductName").Text = objProduct.ItemName
+            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
             Assert.Equal(1, grd.RowCount)
             grd.Row = 0
-            SendKeyDown(P2Forms.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
+            SendKeyDown(FormControls.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
         End Using
         Assert.NotNull(rowChosen)
         Assert.Equal(objProduct.ProductID, CInt(rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductID).Value))

@@ -23,8 +23,8 @@ Public Class ProductLoaderTests
             Dim frm As New Zenbevel.frmProductLoader
             mdi.ShowForm(frm)
             Application.DoEvents()
-            P2Forms.Ctl(Of ComboBox)(frm, "cmbLineItem").SelectedValue = objLineItem.LineItemID
-            P2Forms.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = strFile
+            FormControls.Ctl(Of ComboBox)(frm, "cmbLineItem").SelectedValue = objLineItem.LineItemID
+            FormControls.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = strFile
             frm.proReadExcelFile()
             frm.Save("")
             frm.Close()

@@ -22,19 +22,19 @@ Public Class ScreenListTests
         Dim strName As String = P2Data.Unique("Typed ")
         Using frm As New Zenbevel.frmDefProduct
             frm.Show()
-            P2Forms.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
-            P2Forms.Ctl(Of Button)(frm, "btnNew").PerformClick()
-            Dim ucCode As Zenbevel.uiCtrlProductCode = P2Forms.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
+            FormControls.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            FormControls.Ctl(Of Button)(frm, "btnNew").PerformClick()
+            Dim ucCode As Zenbevel.uiCtrlProductCode = FormControls.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
             Dim txtCode As MaskedTextBox = CType(ucCode.GetType().GetProperty("txtProductCode", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(ucCode, Nothing), MaskedTextBox)
             txtCode.Focus()
             txtCode.Text = strCode
-            P2Forms.Ctl(Of TextBox)(frm, "txtName").Focus()
+            FormControls.Ctl(Of TextBox)(frm, "txtName").Focus()
             Application.DoEvents()
-            P2Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
-            P2Forms.Ctl(Of TextBox)(frm, "txtPrice").Text = "150"
-            P2Forms.Ctl(Of TextBox)(frm, "txtAvgCost").Text = "100"
+            FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            FormControls.Ctl(Of TextBox)(frm, "txtPrice").Text = "150"
+            FormControls.Ctl(Of TextBox)(frm, "txtAvgCost").Text = "100"
             For Each strGrid As String In New String() {"grdSizes", "grdCombinations"}
-                Dim dtChoice As DataTable = TryCast(P2Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).DataSource, DataTable)
+                Dim dtChoice As DataTable = TryCast(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).DataSource, DataTable)
                 If dtChoice IsNot Nothing Then
                     For Each drChoice As DataRow In dtChoice.Rows
                         drChoice("Selector") = True
@@ -91,12 +91,12 @@ Public Class ScreenListTests
         Using frm As New Zenbevel.frmBlockProducts
             frm.Show()
             Assert.Empty(P2Forms.Messages)
-            P2Forms.Ctl(Of ListBox)(frm, "lstLineItems").SelectedValue = objLineItem.LineItemID
-            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstCodes").SelectItemsByIDs(CStr(objProduct.ProductID))
-            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstSizes").SelectAll()
-            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstCombinitions").SelectAll()
-            P2Forms.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(CStr(intShopID))
-            P2Forms.Ctl(Of CheckBox)(frm, "chkBlock").Checked = True
+            FormControls.Ctl(Of ListBox)(frm, "lstLineItems").SelectedValue = objLineItem.LineItemID
+            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstCodes").SelectItemsByIDs(CStr(objProduct.ProductID))
+            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstSizes").SelectAll()
+            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstCombinitions").SelectAll()
+            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(CStr(intShopID))
+            FormControls.Ctl(Of CheckBox)(frm, "chkBlock").Checked = True
             frm.Save("")
         End Using
         Assert.Empty(P2Forms.Messages)
@@ -124,10 +124,10 @@ Public Class ScreenListTests
                 Dim frm As New Zenbevel.frmProductAssemblyCreationDismantling
                 mdi.ShowForm(frm)
                 Application.DoEvents()
-                P2Forms.Ctl(Of ComboBox)(frm, "cmbCode").SelectedValue = intAssembly
+                FormControls.Ctl(Of ComboBox)(frm, "cmbCode").SelectedValue = intAssembly
                 Application.DoEvents()
-                P2Forms.Ctl(Of TextBox)(frm, "txtQty").Text = "1"
-                P2Forms.Ctl(Of Button)(frm, strAction).PerformClick()
+                FormControls.Ctl(Of TextBox)(frm, "txtQty").Text = "1"
+                FormControls.Ctl(Of Button)(frm, strAction).PerformClick()
                 frm.Close()
             Next
         End Using
@@ -147,7 +147,7 @@ Public Class ScreenListTests
         SignInWithLists()
         Using frm As New Zenbevel.frmDefShopPrices
             frm.Show()
-            Dim cboActions As ComboBox = P2Forms.Ctl(Of ComboBox)(frm, "cboActions")
+            Dim cboActions As ComboBox = FormControls.Ctl(Of ComboBox)(frm, "cboActions")
             Dim lstNames As New List(Of String)
             For Each drvAction As DataRowView In cboActions.Items
                 lstNames.Add(CStr(drvAction("Action Name")))
@@ -157,7 +157,7 @@ Public Class ScreenListTests
         End Using
         Using frm As New Zenbevel.frmChangeProductCostPrice11
             frm.Show()
-            Assert.Equal(CInt(Zenbevel.frmChangeProductCostPrice11.EnumCboActions.Flate_Decreament) + 1, P2Forms.Ctl(Of ComboBox)(frm, "cboActions").Items.Count)
+            Assert.Equal(CInt(Zenbevel.frmChangeProductCostPrice11.EnumCboActions.Flate_Decreament) + 1, FormControls.Ctl(Of ComboBox)(frm, "cboActions").Items.Count)
         End Using
         Assert.Empty(P2Forms.Messages)
     End Sub
@@ -168,9 +168,9 @@ Public Class ScreenListTests
         Using frm As New Zenbevel.frmDiscounts
             frm.Show()
             ' "All times" is ticked on opening: the day from 12:00 AM to 11:59 PM.
-            Assert.True(P2Forms.Ctl(Of CheckBox)(frm, "chkAllTimes").Checked)
-            Assert.Equal(TimeSpan.Zero, P2Forms.Ctl(Of DateTimePicker)(frm, "dtpStartTime").Value.TimeOfDay)
-            Assert.Equal(New TimeSpan(23, 59, 0), P2Forms.Ctl(Of DateTimePicker)(frm, "dtpEndTime").Value.TimeOfDay)
+            Assert.True(FormControls.Ctl(Of CheckBox)(frm, "chkAllTimes").Checked)
+            Assert.Equal(TimeSpan.Zero, FormControls.Ctl(Of DateTimePicker)(frm, "dtpStartTime").Value.TimeOfDay)
+            Assert.Equal(New TimeSpan(23, 59, 0), FormControls.Ctl(Of DateTimePicker)(frm, "dtpEndTime").Value.TimeOfDay)
         End Using
         Assert.Empty(P2Forms.Messages)
     End Sub

@@ -25,9 +25,9 @@ Public Class CustomerLoaderTests
         Using frmMain As New Zenbevel.MDIParent1, frm As New Zenbevel.frmCustomerLoader
             frm.MdiParent = frmMain
             frm.Show()
-            P6Data.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = Workbook()
+            FormControls.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = Workbook()
             frm.proReadExcelFile()
-            Dim grd As Janus.Windows.GridEX.GridEX = P6Data.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(13, grd.RootTable.Columns.Count)
             Assert.Equal("Bilal Khan", grd.GetRow(0).Cells(0).Value)
             Assert.Equal(5000.0, grd.GetRow(0).Cells(3).Value)
@@ -56,8 +56,8 @@ Public Class CustomerLoaderTests
         P6Data.SignIn(P6Data.NewShop())
         Using frm As New Zenbevel.frmCustomerLoader
             frm.Show()
-            Assert.False(P6Data.Ctl(Of Button)(frm, "btnLoadFile").Enabled)
-            Assert.False(P6Data.Ctl(Of Button)(frm, "btnSaveCustomers").Enabled)
+            Assert.False(FormControls.Ctl(Of Button)(frm, "btnLoadFile").Enabled)
+            Assert.False(FormControls.Ctl(Of Button)(frm, "btnSaveCustomers").Enabled)
         End Using
     End Sub
 

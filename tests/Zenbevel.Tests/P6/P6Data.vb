@@ -143,9 +143,4 @@ Friend NotInheritable Class P6Data
         MessageBoxes.Start()
     End Sub
 
-    ''' <summary>A control of the screen by its designer name.</summary>
-    Friend Shared Function Ctl(Of T)(ByVal frm As Control, ByVal strName As String) As T
-        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
-    End Function
-
 End Class

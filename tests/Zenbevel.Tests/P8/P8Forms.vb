@@ -28,9 +28,4 @@ Friend NotInheritable Class P8Forms
         MessageBoxes.Start()
     End Sub
 
-    ''' <summary>A control of the screen by its designer name.</summary>
-    Friend Shared Function Ctl(Of T)(ByVal frm As Form, ByVal strName As String) As T
-        Return CType(frm.GetType().GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(frm, Nothing), T)
-    End Function
-
 End Class

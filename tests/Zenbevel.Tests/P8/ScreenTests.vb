@@ -15,9 +15,9 @@ Public Class ScreenTests
         P8Forms.SignIn(intShopID)
         Using frm As New Zenbevel.frmShopAccountingTransaction
             frm.Show()
-            P8Forms.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
-            P8Forms.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
-            P8Forms.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
+            FormControls.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
+            FormControls.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
+            FormControls.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
             frm.Save()
         End Using
         Assert.Empty(P8Forms.Messages)
@@ -31,8 +31,8 @@ Public Class ScreenTests
         P8Forms.SignIn(intShopID)
         Using frm As New Zenbevel.frmShopAccountingTransaction
             frm.Show()
-            P8Forms.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objIncome.AccountID
-            P8Forms.Ctl(Of TextBox)(frm, "txtAmount").Text = "-80"
+            FormControls.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objIncome.AccountID
+            FormControls.Ctl(Of TextBox)(frm, "txtAmount").Text = "-80"
             frm.Save()
         End Using
         Assert.Equal(New String() {Utility.GetMessageString("MsgIncomeAcctAmtValidation")}, P8Forms.Messages.ToArray())
@@ -47,9 +47,9 @@ Public Class ScreenTests
         Using frm As New Zenbevel.frmDefAccountHeads
             frm.Show()
             frm.ReSetControls()
-            P8Forms.Ctl(Of TextBox)(frm, "txtName").Text = strName
-            P8Forms.Ctl(Of TextBox)(frm, "txtCode").Text = strName
-            P8Forms.Ctl(Of ComboBox)(frm, "ddlAccountType").SelectedValue = "Income"
+            FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            FormControls.Ctl(Of TextBox)(frm, "txtCode").Text = strName
+            FormControls.Ctl(Of ComboBox)(frm, "ddlAccountType").SelectedValue = "Income"
             Assert.True(frm.Save())
 
             ' The list is reloaded, in the screen and in the program's account heads list.
@@ -57,13 +57,13 @@ Public Class ScreenTests
             Assert.Single(drHead)
             Assert.Equal("Income", drHead(0)("Account Type"))
 
-            Dim grd As Janus.Windows.GridEX.GridEX = P8Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             For intRow As Integer = 0 To grd.RowCount - 1
                 If grd.GetRow(intRow).Cells(1).Value.ToString = "Cash Sales" Then grd.Row = intRow
             Next
-            Assert.Equal("Cash Sales", P8Forms.Ctl(Of TextBox)(frm, "txtName").Text)
-            Assert.False(P8Forms.Ctl(Of Button)(frm, "btnUpdate").Enabled)
-            Assert.False(P8Forms.Ctl(Of Button)(frm, "btnDelete").Enabled)
+            Assert.Equal("Cash Sales", FormControls.Ctl(Of TextBox)(frm, "txtName").Text)
+            Assert.False(FormControls.Ctl(Of Button)(frm, "btnUpdate").Enabled)
+            Assert.False(FormControls.Ctl(Of Button)(frm, "btnDelete").Enabled)
         End Using
         Assert.Empty(P8Forms.Messages)
     End Sub
@@ -78,14 +78,14 @@ Public Class ScreenTests
         P8Forms.SignIn(intShopID)
         Using frm As New Zenbevel.frmAccountLedger
             frm.Show()
-            P8Forms.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
-            P8Forms.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
-            P8Forms.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
-            P8Forms.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
+            FormControls.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
+            FormControls.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            FormControls.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            FormControls.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
             Assert.Empty(P8Forms.Messages)
-            Assert.Equal("1000", P8Forms.Ctl(Of TextBox)(frm, "txtOpening").Text)
-            Assert.Equal(2, P8Forms.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
-            Assert.Equal("1300", P8Forms.Ctl(Of TextBox)(frm, "txtClosing").Text)
+            Assert.Equal("1000", FormControls.Ctl(Of TextBox)(frm, "txtOpening").Text)
+            Assert.Equal(2, FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+            Assert.Equal("1300", FormControls.Ctl(Of TextBox)(frm, "txtClosing").Text)
         End Using
     End Sub
 

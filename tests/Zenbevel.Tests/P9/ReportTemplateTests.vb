@@ -26,8 +26,8 @@ Public Class P9ReportTemplateTests
         Using dlg As New Zenbevel.frmReportTemplate
             dlg.Control = bar
             dlg.Show()
-            P8Forms.Ctl(Of TextBox)(dlg, "txtTemplateName").Text = strName
-            P8Forms.Ctl(Of Button)(dlg, "btnSave").PerformClick()
+            FormControls.Ctl(Of TextBox)(dlg, "txtTemplateName").Text = strName
+            FormControls.Ctl(Of Button)(dlg, "btnSave").PerformClick()
             Return dlg.DialogResult
         End Using
     End Function
