@@ -3119,8 +3119,8 @@ END
 GO
 
 -- Head office side of the same synchronisation, which the shop runs on head office through the
--- publisher's linked server: sending reports how many data log rows wait for the shop (at most
--- @MaxRecord), receiving reports that nothing arrived.
+-- publisher's linked server: sending reports, as the shop side does, how many data log rows wait
+-- for the shop (at most @MaxRecord), receiving reports that nothing arrived.
 CREATE PROCEDURE dbo.SP_SendQueue_FromHO
     @ShopId int,
     @ShopName nvarchar(250),
@@ -3129,11 +3129,7 @@ CREATE PROCEDURE dbo.SP_SendQueue_FromHO
 AS
 BEGIN
     SET NOCOUNT ON
-    DECLARE @Waiting int
-    SELECT @Waiting = COUNT(*) FROM TblDATALOG
-    WHERE ',' + ISNULL(Shop_ids, '') + ',' LIKE '%,' + CONVERT(varchar(20), @ShopId) + ',%'
-    IF @Waiting > @MaxRecord SET @Waiting = @MaxRecord
-    SELECT @Waiting AS [Queued Records]
+    EXEC dbo.SP_SendQueue_FromShop @ShopId, @ShopName, @Publisher, @MaxRecord
 END
 GO
 
