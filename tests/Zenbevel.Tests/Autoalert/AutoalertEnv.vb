@@ -22,10 +22,6 @@ Friend NotInheritable Class AutoalertEnv
         frm.GetType().GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, e})
     End Sub
 
-    Friend Shared Function Unique(ByVal strPrefix As String) As String
-        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Friend Shared Function Scalar(ByVal strSql As String, ByVal ParamArray objParams() As SqlParameter) As Object
         Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSql, objParams)
     End Function

@@ -9,10 +9,10 @@ Imports System.Windows.Forms
 Public Class ConnectionSettingsTests
 
     Private Shared Sub Fill(ByVal frm As Autoalert.Form1, ByVal strServer As String)
-        FormControls.Ctl(Of TextBox)(frm, "txtServerName").Text = strServer
-        FormControls.Ctl(Of TextBox)(frm, "txtDBName").Text = New SqlConnectionStringBuilder(DAL.SQLHelper.CON_STR).InitialCatalog
-        FormControls.Ctl(Of TextBox)(frm, "txtUserName").Text = "sa"
-        FormControls.Ctl(Of TextBox)(frm, "txtPass").Text = "Zenbevel#2026"
+        TestHelpers.Ctl(Of TextBox)(frm, "txtServerName").Text = strServer
+        TestHelpers.Ctl(Of TextBox)(frm, "txtDBName").Text = New SqlConnectionStringBuilder(DAL.SQLHelper.CON_STR).InitialCatalog
+        TestHelpers.Ctl(Of TextBox)(frm, "txtUserName").Text = "sa"
+        TestHelpers.Ctl(Of TextBox)(frm, "txtPass").Text = "Zenbevel#2026"
     End Sub
 
     <Fact>
@@ -21,12 +21,12 @@ Public Class ConnectionSettingsTests
         Using frm As New Autoalert.Form1
             frm.Show()
             Fill(frm, "127.0.0.1,1433")
-            FormControls.Ctl(Of Button)(frm, "Button5").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "Button5").PerformClick()
             Assert.Equal({"Test Connection Succeeded"}, AutoalertEnv.Messages.ToArray())
 
             MessageBoxes.Start()
             Fill(frm, "127.0.0.1,1")
-            FormControls.Ctl(Of Button)(frm, "Button5").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "Button5").PerformClick()
             ' The reason first, then the verdict.
             Assert.Equal(2, AutoalertEnv.Messages.Count)
             Assert.Equal("Connection Failed", AutoalertEnv.Messages(1))
@@ -36,12 +36,12 @@ Public Class ConnectionSettingsTests
     <Fact>
     Public Sub WrittenFileGivesZenbevelTheConnection()
         MessageBoxes.Start()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), AutoalertEnv.Unique("zenbevel") & ".exe.config")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("zenbevel") & ".exe.config")
         Using frm As New Autoalert.Form1
             frm.Show()
             Fill(frm, "127.0.0.1,1433")
             ' The name the user confirms in the save dialog.
-            FormControls.Ctl(Of SaveFileDialog)(frm, "SaveFileDialog1").FileName = strFile
+            TestHelpers.Ctl(Of SaveFileDialog)(frm, "SaveFileDialog1").FileName = strFile
             Dim e As New CancelEventArgs
             AutoalertEnv.Raise(frm, "SaveFileDialog1_FileOk", e)
             Assert.False(e.Cancel)

@@ -16,7 +16,7 @@ Public Class ReportAlertMailTests
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
         ' A recipient, and a report template of the shop wise sales report (its advanced criterion a
         ' condition, as the report joins it with AND), of this test's own.
-        Dim strName As String = AutoalertEnv.Unique("alert")
+        Dim strName As String = TestHelpers.Unique("alert")
         Dim strEmail As String = strName & "@example.com"
         Dim intUser As Integer = CInt(AutoalertEnv.Scalar("INSERT INTO TblSecurityUser (User_name, user_log_id, USER_EMAIL) VALUES (@Name, @Name, @Email) SELECT SCOPE_IDENTITY()", New SqlParameter("@Name", strName), New SqlParameter("@Email", strEmail)))
         Dim intTemplate As Integer = CInt(AutoalertEnv.Scalar("INSERT INTO tblReportTemplateMain (REPORT_REFERENCE, TEMPLATE_NAME, FROM_DATE, TO_DATE, SHOPS, ADVANCE_QUERY) VALUES ('rptShopWiseSalesReport', @Name, @From, @To, '1', '1=1') SELECT SCOPE_IDENTITY()", New SqlParameter("@Name", strName), New SqlParameter("@From", Today.AddDays(-30)), New SqlParameter("@To", Today)))
@@ -44,10 +44,10 @@ Public Class ReportAlertMailTests
             Using frm As New Autoalert.SendE_Mails
                 frm.Show()
                 ' From the tray: Show Report Engine, then Send Messages Now.
-                FormControls.Ctl(Of ToolStripMenuItem)(frm, "ShowReportEngineToolStripMenuItem").PerformClick()
-                FormControls.Ctl(Of Button)(frm, "Button1").PerformClick()
+                TestHelpers.Ctl(Of ToolStripMenuItem)(frm, "ShowReportEngineToolStripMenuItem").PerformClick()
+                TestHelpers.Ctl(Of Button)(frm, "Button1").PerformClick()
                 Application.DoEvents()
-                FormControls.Ctl(Of NotifyIcon)(frm, "NotifyIcon1").Visible = False
+                TestHelpers.Ctl(Of NotifyIcon)(frm, "NotifyIcon1").Visible = False
             End Using
             ' Sent messages leave the queue.
             Assert.Equal(0, CInt(AutoalertEnv.Scalar("SELECT COUNT(*) FROM tblAlertMessages WHERE Message_Log_ID = @ID", New SqlParameter("@ID", intMessage))))

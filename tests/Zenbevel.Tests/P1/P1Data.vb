@@ -17,10 +17,6 @@ Friend Module P1Data
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.AccountSchemes.ToString) = New AccountHeadDAL().GetAll()
     End Sub
 
-    Friend Function Unique(ByVal strPrefix As String) As String
-        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Friend Sub Logged(ByVal objLog As ActivityLog, ByVal strScreen As String)
         objLog.ShopID = -1
         objLog.ScreenTitle = strScreen

@@ -25,13 +25,13 @@ Public Class AdministrationTests
         Try
             Using frm As New Zenbevel.frmAutoBackup
                 frm.Show()
-                Dim dtpTime1 As DateTimePicker = FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime1")
+                Dim dtpTime1 As DateTimePicker = TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTime1")
                 dtpTime1.Value = dtBackup
                 dtpTime1.Checked = True
-                FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked = False
-                FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime3").Checked = False
-                FormControls.Ctl(Of NumericUpDown)(frm, "txtMins").Value = 45
-                FormControls.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked = False
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTime3").Checked = False
+                TestHelpers.Ctl(Of NumericUpDown)(frm, "txtMins").Value = 45
+                TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
             End Using
             Assert.Equal(dtBackup.ToShortTimeString, Setting("BackupTime1"))
             Assert.Equal("", Setting("BackupTime2"))
@@ -40,10 +40,10 @@ Public Class AdministrationTests
             ' Opened again, the screen shows the stored time and leaves the empty slots unticked.
             Using frm As New Zenbevel.frmAutoBackup
                 frm.Show()
-                Assert.True(FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime1").Checked)
-                Assert.Equal(dtBackup.ToShortTimeString, FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime1").Value.ToShortTimeString)
-                Assert.False(FormControls.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked)
-                Assert.Equal(45D, FormControls.Ctl(Of NumericUpDown)(frm, "txtMins").Value)
+                Assert.True(TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTime1").Checked)
+                Assert.Equal(dtBackup.ToShortTimeString, TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTime1").Value.ToShortTimeString)
+                Assert.False(TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTime2").Checked)
+                Assert.Equal(45D, TestHelpers.Ctl(Of NumericUpDown)(frm, "txtMins").Value)
             End Using
         Finally
             For Each strKey As String In strKeys
@@ -57,9 +57,9 @@ Public Class AdministrationTests
     Private Shared Sub SetIdentity(ByVal strTable As String)
         Using frm As New Zenbevel.frmSetIdentityValue
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "cboTables").SelectedValue = strTable
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboTables").SelectedValue = strTable
             P10Env.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "btnSetIdentity").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnSetIdentity").PerformClick()
         End Using
     End Sub
 
@@ -88,7 +88,7 @@ Public Class AdministrationTests
     ''' working folder) naming strScripts, of which strPresent are in the scripts folder.
     ''' </summary>
     Private Shared Function Deploy(ByVal strScripts() As String, ByVal colPresent As Dictionary(Of String, String)) As DataTable
-        Dim strRoot As String = Path.Combine(Path.GetTempPath(), P10Env.Unique("p10webstore"))
+        Dim strRoot As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p10webstore"))
         Dim strWork As String = Path.Combine(strRoot, "bin", "Debug")
         Dim strFolder As String = Path.Combine(strRoot, "scripts")
         Directory.CreateDirectory(strWork)
@@ -108,10 +108,10 @@ Public Class AdministrationTests
         Try
             Using frm As New Zenbevel.frmWebstoreDeployment
                 frm.Show()
-                FormControls.Ctl(Of TextBox)(frm, "TextBox1").Text = strFolder
+                TestHelpers.Ctl(Of TextBox)(frm, "TextBox1").Text = strFolder
                 P10Env.Messages.Clear()
-                FormControls.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
-                Dim dsList As DataSet = CType(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail").DataSource, DataSet)
+                TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+                Dim dsList As DataSet = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail").DataSource, DataSet)
                 Return dsList.Tables("File")
             End Using
         Finally
@@ -123,7 +123,7 @@ Public Class AdministrationTests
     <Fact>
     Public Sub WebstoreDeploymentRunsItsScriptsInOrder()
         P10Env.SignIn()
-        Dim strMark As String = P10Env.Unique("P10 webstore ")
+        Dim strMark As String = TestHelpers.Unique("P10 webstore ")
         Dim colScripts As New Dictionary(Of String, String)
         colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
         colScripts("2_log.sql") = "UPDATE tblSSB_ErrorLog SET MessageBody = MessageBody + '2' WHERE ErrMsg = '" & strMark & "'"
@@ -136,7 +136,7 @@ Public Class AdministrationTests
     <Fact>
     Public Sub WebstoreDeploymentRunsNothingWhenAScriptIsMissing()
         P10Env.SignIn()
-        Dim strMark As String = P10Env.Unique("P10 webstore ")
+        Dim strMark As String = TestHelpers.Unique("P10 webstore ")
         Dim colScripts As New Dictionary(Of String, String)
         colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
         Dim dtList As DataTable = Deploy({"1_log.sql", "2_missing.sql"}, colScripts)
@@ -152,7 +152,7 @@ Public Class AdministrationTests
         Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
         P10Env.Messages.Clear()
         Using frmMain As New Zenbevel.MDIParent1
-            FormControls.Ctl(Of ToolStripMenuItem)(frmMain, "mnuDatabase").DropDownItems("mnuShopReleaseUpdate").PerformClick()
+            TestHelpers.Ctl(Of ToolStripMenuItem)(frmMain, "mnuDatabase").DropDownItems("mnuShopReleaseUpdate").PerformClick()
         End Using
         Assert.Equal({P10Env.Message("gMsgSuccessfullyCompleted")}, P10Env.Messages.ToArray())
         Assert.Contains("Not found: Release\6015_5_sp_Stock.sql", File.ReadAllLines(strLog).Skip(intLines))

@@ -10,15 +10,15 @@ Public Class DeleteTransactionsTests
     Private Shared Function Preview(ByVal intShop As Integer, ByRef blnDeleteEnabled As Boolean) As DataRow
         Using frm As New Zenbevel.frmDeleteTransactions
             frm.Show()
-            FormControls.Ctl(Of RadioButton)(frm, "OptNonReplicated").Checked = True
-            FormControls.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
-            FormControls.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
-            FormControls.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
+            TestHelpers.Ctl(Of RadioButton)(frm, "OptNonReplicated").Checked = True
+            TestHelpers.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
             P10Env.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "BtnGetTransaction").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "BtnGetTransaction").PerformClick()
             Assert.Empty(P10Env.Messages)
-            blnDeleteEnabled = FormControls.Ctl(Of Button)(frm, "btnDeleteTransactions").Enabled
-            Dim dtCounts As DataTable = CType(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            blnDeleteEnabled = TestHelpers.Ctl(Of Button)(frm, "btnDeleteTransactions").Enabled
+            Dim dtCounts As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
             Assert.Equal(1, dtCounts.Rows.Count)
             Return dtCounts.Rows(0)
         End Using

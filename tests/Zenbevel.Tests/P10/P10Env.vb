@@ -28,10 +28,6 @@ Friend NotInheritable Class P10Env
         Return Zenbevel.ModUtlGlobalFunctions.GetMessageString(strKey)
     End Function
 
-    Friend Shared Function Unique(ByVal strPrefix As String) As String
-        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Friend Shared Function Scalar(ByVal strSql As String, ByVal ParamArray objParams() As SqlParameter) As Object
         Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSql, objParams)
     End Function

@@ -29,7 +29,7 @@ Public Class PartialSchemaTests
             P10Env.Scalar("INSERT INTO tblPurchaseOrders (shop_id, po_date, po_no) VALUES (@Shop, '2031-05-11', 1)", New SqlParameter("@Shop", ShopID))
             For intLog As Integer = 1 To 4
                 P10Env.Scalar("INSERT INTO tblSQLLog (time_stamp, sql_type, table_name, sql_statement, shop_id, user_id) VALUES (GETDATE(), 'INSERT', 'tblP10', @Sql, @Shop, 1)", _
-                              New SqlParameter("@Sql", P10Env.Unique("P10 log ")), New SqlParameter("@Shop", ShopID))
+                              New SqlParameter("@Sql", TestHelpers.Unique("P10 log ")), New SqlParameter("@Shop", ShopID))
             Next
             For Each strTable As String In New String() {"tblDefShops", "tblSecurityForm", "tblRCMSConfiguration", "tblPurchaseOrders"}
                 Counts(strTable) = CInt(P10Env.Scalar("SELECT COUNT(*) FROM " & strTable))
@@ -43,16 +43,16 @@ Public Class PartialSchemaTests
 
             Using frm As New Zenbevel.frmPartialSchema
                 frm.Show()
-                FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(ShopID.ToString)
-                FormControls.Ctl(Of CheckBox)(frm, "chkSales").Checked = True
-                Dim dtpFrom As DateTimePicker = FormControls.Ctl(Of DateTimePicker)(frm, "dtpSalesFrom")
-                Dim dtpTo As DateTimePicker = FormControls.Ctl(Of DateTimePicker)(frm, "dtpSalesTo")
+                TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(ShopID.ToString)
+                TestHelpers.Ctl(Of CheckBox)(frm, "chkSales").Checked = True
+                Dim dtpFrom As DateTimePicker = TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpSalesFrom")
+                Dim dtpTo As DateTimePicker = TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpSalesTo")
                 dtpFrom.Value = New Date(2031, 5, 10) : dtpFrom.Checked = True
                 dtpTo.Value = New Date(2031, 5, 12) : dtpTo.Checked = True
-                FormControls.Ctl(Of CheckBox)(frm, "chkSQLLog").Checked = True
-                FormControls.Ctl(Of TextBox)(frm, "txtSQLLog").Text = "3"
+                TestHelpers.Ctl(Of CheckBox)(frm, "chkSQLLog").Checked = True
+                TestHelpers.Ctl(Of TextBox)(frm, "txtSQLLog").Text = "3"
                 P10Env.Messages.Clear()
-                FormControls.Ctl(Of Button)(frm, "btnCreate").PerformClick()
+                TestHelpers.Ctl(Of Button)(frm, "btnCreate").PerformClick()
                 Messages.AddRange(P10Env.Messages)
             End Using
             Dim strMessage As String = Messages.LastOrDefault()
@@ -148,7 +148,7 @@ Public Class PartialSchemaTests
     <Fact>
     Public Sub ConfigurationTransferCopiesFromTheOtherDatabase()
         Dim strSource As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
-        Dim strOnlyHere As String = P10Env.Unique("P10 gender ")
+        Dim strOnlyHere As String = TestHelpers.Unique("P10 gender ")
         P10Env.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'P10', 99)")
         Dim intGenders As Integer = CInt(P10Env.Scalar("SELECT COUNT(*) FROM cboProductGender"))
         Dim strConStr As String = SQLHelper.CON_STR
@@ -156,10 +156,10 @@ Public Class PartialSchemaTests
         Try
             Using frm As New Zenbevel.frmConfigurationTransferUtility
                 frm.Show()
-                FormControls.Ctl(Of ComboBox)(frm, "cmbServer").Text = New SqlConnectionStringBuilder(SQLHelper.CON_STR).DataSource
-                FormControls.Ctl(Of ComboBox)(frm, "cmbDataBases").Text = strSource
+                TestHelpers.Ctl(Of ComboBox)(frm, "cmbServer").Text = New SqlConnectionStringBuilder(SQLHelper.CON_STR).DataSource
+                TestHelpers.Ctl(Of ComboBox)(frm, "cmbDataBases").Text = strSource
                 P10Env.Messages.Clear()
-                FormControls.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
+                TestHelpers.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
             End Using
         Finally
             SQLHelper.CON_STR = strConStr
@@ -183,9 +183,9 @@ Public Class PartialSchemaValidationTests
         Dim intSnapshots As Integer = CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase)))
         Using frm As New Zenbevel.frmPartialSchema
             frm.Show()
-            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").DeSelect()
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").DeSelect()
             P10Env.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "btnCreate").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnCreate").PerformClick()
         End Using
         Assert.Equal({P10Env.Message("gMsgShopSelectionValidation")}, P10Env.Messages.ToArray())
         Assert.Equal(intSnapshots, CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase))))

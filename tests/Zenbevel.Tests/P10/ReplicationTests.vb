@@ -23,13 +23,13 @@ Public Class ReplicationTests
         WithPublisher("HEADOFFICE", Sub()
                                         Using frm As New Zenbevel.frmReplication
                                             frm.Show()
-                                            Assert.Equal("HEADOFFICE", FormControls.Ctl(Of TextBox)(frm, "txtPublisher").Text)
-                                            FormControls.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+                                            Assert.Equal("HEADOFFICE", TestHelpers.Ctl(Of TextBox)(frm, "txtPublisher").Text)
+                                            TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
                                             P10Env.Messages.Clear()
-                                            FormControls.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+                                            TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
                                             Assert.Equal({P10Env.Message("gMsgReplicationCompConfirm")}, P10Env.Messages.ToArray())
-                                            Assert.Equal("Status : Merge process terminated", FormControls.Ctl(Of Label)(frm, "lblStatus").Text)
-                                            Assert.True(FormControls.Ctl(Of Button)(frm, "cmdStartReplication").Enabled)
+                                            Assert.Equal("Status : Merge process terminated", TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
+                                            Assert.True(TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").Enabled)
                                         End Using
                                     End Sub)
     End Sub
@@ -40,11 +40,11 @@ Public Class ReplicationTests
         P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
         Using frm As New Zenbevel.frmReplication
             frm.Show()
-            FormControls.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
             P10Env.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
             Assert.Empty(P10Env.Messages)
-            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), FormControls.Ctl(Of Label)(frm, "lblStatus").Text)
+            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
         End Using
     End Sub
 
@@ -54,11 +54,11 @@ Public Class ReplicationTests
         P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
         Using frm As New Zenbevel.frmSychData
             frm.Show()
-            FormControls.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
             P10Env.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
             Assert.Empty(P10Env.Messages)
-            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), FormControls.Ctl(Of Label)(frm, "lblStatus").Text)
+            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
         End Using
     End Sub
 
@@ -71,14 +71,14 @@ Public Class ReplicationReportTests
     <Fact>
     Public Sub ErrorLogListsTheLoggedErrors()
         P10Env.SignIn()
-        Dim strError As String = P10Env.Unique("P10 broker error ")
+        Dim strError As String = TestHelpers.Unique("P10 broker error ")
         P10Env.Scalar("INSERT INTO tblSSB_ErrorLog (ErrMsg, TimeStamp, MessageBody, ConversationHandler) VALUES (@Msg, GETDATE(), 'body', 'handler')", New SqlParameter("@Msg", strError))
         Using frm As New Zenbevel.rptReplicationErrorLog
             frm.Show()
-            FormControls.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-            Dim dtLog As DataTable = CType(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Dim dtLog As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
             Assert.Single(dtLog.Select("[Error Message] = '" & strError & "'"))
-            Assert.Equal(1, FormControls.Ctl(Of TabControl)(frm, "TabShopRepReport").SelectedIndex)
+            Assert.Equal(1, TestHelpers.Ctl(Of TabControl)(frm, "TabShopRepReport").SelectedIndex)
         End Using
     End Sub
 
@@ -97,13 +97,13 @@ Public Class ReplicationReportTests
         Try
             Using frm As New Zenbevel.rptShopReplicationStatus
                 frm.Show()
-                FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").SelectItemsByIDs(intShop.ToString)
-                FormControls.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = New Date(2031, 5, 10)
-                FormControls.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = New Date(2031, 5, 11)
-                FormControls.Ctl(Of ComboBox)(frm, "cboStatus").SelectedIndex = intStatusIndex
+                TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").SelectItemsByIDs(intShop.ToString)
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = New Date(2031, 5, 10)
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = New Date(2031, 5, 11)
+                TestHelpers.Ctl(Of ComboBox)(frm, "cboStatus").SelectedIndex = intStatusIndex
                 P10Env.Messages.Clear()
-                FormControls.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-                dtResult = TryCast(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+                TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+                dtResult = TryCast(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
                 Return New List(Of String)(P10Env.Messages)
             End Using
         Finally

@@ -19,7 +19,7 @@ Public Class DefinitionTests
     <Fact>
     Public Sub CategoryIsSavedUnderItsLineItem()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objCategory As Category = NewCategory(objLineItem.LineItemID, P2Data.Unique("Cat "))
+        Dim objCategory As Category = NewCategory(objLineItem.LineItemID, TestHelpers.Unique("Cat "))
         Assert.True(New CategoryDAL().Add(objCategory))
         Dim drRows() As DataRow = New CategoryDAL().GetAll().Select("[Category ID] = " & objCategory.CategoryID)
         Assert.Single(drRows)
@@ -30,7 +30,7 @@ Public Class DefinitionTests
     <Fact>
     Public Sub CategoryNameIsUniqueWithinItsLineItemOnly()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim strName As String = P2Data.Unique("Cat ")
+        Dim strName As String = TestHelpers.Unique("Cat ")
         Assert.True(New CategoryDAL().Add(NewCategory(objLineItem.LineItemID, strName)))
         Assert.ThrowsAny(Of Exception)(Function() New CategoryDAL().IsValidateForSave(NewCategory(objLineItem.LineItemID, strName)))
         Assert.True(New CategoryDAL().IsValidateForSave(NewCategory(P2Data.NewLineItem().LineItemID, strName)))
@@ -38,15 +38,15 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub CategoryWithSubCategoriesCannotBeDeleted()
-        Dim objCategory As Category = NewCategory(P2Data.NewLineItem().LineItemID, P2Data.Unique("Cat "))
+        Dim objCategory As Category = NewCategory(P2Data.NewLineItem().LineItemID, TestHelpers.Unique("Cat "))
         Assert.True(New CategoryDAL().Add(objCategory))
         Assert.True(New CategoryDAL().IsValidateForDelete(objCategory))
 
         Dim objSubCategory As New SubCategory
         With objSubCategory
             .Line_item_Id = objCategory.CategoryID
-            .Field_Name = P2Data.Unique("Sub ")
-            .Field_Code = P2Data.Unique("S")
+            .Field_Name = TestHelpers.Unique("Sub ")
+            .Field_Code = TestHelpers.Unique("S")
             .Comments = ""
         End With
         Assert.True(New SubCategoryDAL().Add(P2Data.Logged(objSubCategory, objSubCategory.ActivityLog)))
@@ -56,9 +56,9 @@ Public Class DefinitionTests
     <Fact>
     Public Sub LifeTypeCodeIsUnique()
         P2Data.LoadConfiguration()
-        Dim objLifeType As ProductVariable3 = NewLifeType(P2Data.Unique("Life "), P2Data.Unique("LT"))
+        Dim objLifeType As ProductVariable3 = NewLifeType(TestHelpers.Unique("Life "), TestHelpers.Unique("LT"))
         Assert.True(New ProductVariable3DAL().Add(objLifeType))
-        Assert.ThrowsAny(Of Exception)(Function() New ProductVariable3DAL().IsValidateForSave(NewLifeType(P2Data.Unique("Life "), objLifeType.Field_Code)))
+        Assert.ThrowsAny(Of Exception)(Function() New ProductVariable3DAL().IsValidateForSave(NewLifeType(TestHelpers.Unique("Life "), objLifeType.Field_Code)))
         Assert.Single(New ProductVariable3DAL().GetAll().Select("[ProductVariable3 ID] = " & objLifeType.Product_Life_Type_ID))
     End Sub
 
@@ -67,7 +67,7 @@ Public Class DefinitionTests
         With objCategory
             .LineItemID = intLineItemID
             .CategoryName = strName
-            .CategoryCode = P2Data.Unique("C")
+            .CategoryCode = TestHelpers.Unique("C")
             .Comments = ""
         End With
         Return P2Data.Logged(objCategory, objCategory.ActivityLog)

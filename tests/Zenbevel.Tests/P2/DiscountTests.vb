@@ -14,8 +14,8 @@ Public Class DiscountTests
         Next
         Dim objDiscount As New Discount
         With objDiscount
-            .DiscountName = P2Data.Unique("Discount ")
-            .DiscountCode = P2Data.Unique("D")
+            .DiscountName = TestHelpers.Unique("Discount ")
+            .DiscountCode = TestHelpers.Unique("D")
             .Discountstartdate = Date.Today
             .DiscountEndDate = Date.Today.AddDays(30)
             .DiscountStartTime = Date.Today

@@ -10,10 +10,6 @@ Friend NotInheritable Class P2Data
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
     End Sub
 
-    Friend Shared Function Unique(ByVal strPrefix As String) As String
-        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Friend Shared Function Logged(Of T)(ByVal objModel As T, ByVal objLog As ActivityLog) As T
         objLog.ShopID = -1
         objLog.ScreenTitle = "P2 tests"

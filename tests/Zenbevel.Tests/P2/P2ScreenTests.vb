@@ -11,14 +11,14 @@ Public Class P2ScreenTests
         P2Forms.SignIn()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
-        Dim strName As String = P2Data.Unique("Cat ")
+        Dim strName As String = TestHelpers.Unique("Cat ")
         Using frm As New Zenbevel.frmDefCategory
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
-            FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
-            FormControls.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
+            TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            TestHelpers.Ctl(Of TextBox)(frm, "txtCode").Text = TestHelpers.Unique("C")
             Assert.True(frm.Save())
-            Assert.Equal(1, FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+            Assert.Equal(1, TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
         End Using
         Assert.Empty(P2Forms.Messages)
         Assert.Single(New CategoryDAL().GetAll().Select("[Category Name] = '" & strName & "' AND [Line Item ID] = " & objLineItem.LineItemID))
@@ -29,13 +29,13 @@ Public Class P2ScreenTests
         P2Forms.SignIn()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
-        Dim strName As String = P2Data.Unique("Cat ")
+        Dim strName As String = TestHelpers.Unique("Cat ")
         Using frm As New Zenbevel.frmDefCategory
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItems").SelectedValue = objLineItem.LineItemID
             For intTry As Integer = 1 To 2
-                FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
-                FormControls.Ctl(Of TextBox)(frm, "txtCode").Text = P2Data.Unique("C")
+                TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
+                TestHelpers.Ctl(Of TextBox)(frm, "txtCode").Text = TestHelpers.Unique("C")
                 frm.Save()
             Next
         End Using
@@ -56,11 +56,11 @@ Public Class P2ScreenTests
                                                  frm.Close()
                                              End Sub
             frm.Show()
-            FormControls.Ctl(Of TextBox)(frm, "txtProductName").Text = objProduct.ItemName
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
+            TestHelpers.Ctl(Of TextBox)(frm, "txtProductName").Text = objProduct.ItemName
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
             Assert.Equal(1, grd.RowCount)
             grd.Row = 0
-            SendKeyDown(FormControls.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
+            SendKeyDown(TestHelpers.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
         End Using
         Assert.NotNull(rowChosen)
         Assert.Equal(objProduct.ProductID, CInt(rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductID).Value))

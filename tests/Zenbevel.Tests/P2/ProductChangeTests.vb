@@ -12,7 +12,7 @@ Public Class ProductChangeTests
         With objChange
             .ChangeType = "Single"
             .OldProductIdFrom = objProduct.ProductNumber
-            .NewProductIdFrom = P2Data.Unique("N")
+            .NewProductIdFrom = TestHelpers.Unique("N")
         End With
         P2Data.Logged(objChange, objChange.ActivityLog)
         Assert.True(New ChangePorductNoDal().IsValidateForSave(objChange))
@@ -32,8 +32,8 @@ Public Class ProductChangeTests
         objChange.OldProductIdFrom = objFirst.ProductNumber
         objChange.NewProductIdFrom = objSecond.ProductNumber
         Assert.ThrowsAny(Of Exception)(Function() New ChangePorductNoDal().IsValidateForSave(objChange))
-        objChange.OldProductIdFrom = P2Data.Unique("missing")
-        objChange.NewProductIdFrom = P2Data.Unique("N")
+        objChange.OldProductIdFrom = TestHelpers.Unique("missing")
+        objChange.NewProductIdFrom = TestHelpers.Unique("N")
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New ChangePorductNoDal().IsValidateForSave(objChange))
         Assert.Equal("Source code does not exist", ex.Message)
     End Sub

@@ -16,15 +16,15 @@ Public Class ProductLoaderTests
         Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         MessageBoxes.Start()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), P2Data.Unique("p2loader") & ".xlsx")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p2loader") & ".xlsx")
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ProductLoaderTests).Assembly.Location), "..", "..", "P2", "ProductLoader.xlsx"), strFile, True)
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
             Dim frm As New Zenbevel.frmProductLoader
             mdi.ShowForm(frm)
             Application.DoEvents()
-            FormControls.Ctl(Of ComboBox)(frm, "cmbLineItem").SelectedValue = objLineItem.LineItemID
-            FormControls.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = strFile
+            TestHelpers.Ctl(Of ComboBox)(frm, "cmbLineItem").SelectedValue = objLineItem.LineItemID
+            TestHelpers.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = strFile
             frm.proReadExcelFile()
             frm.Save("")
             frm.Close()

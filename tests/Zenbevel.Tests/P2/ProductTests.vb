@@ -42,7 +42,7 @@ Public Class ProductTests
         Dim objTemplate As New Template
         With objTemplate
             .Line_item_Id = objLineItem.LineItemID
-            .Field_Name = P2Data.Unique("Template ")
+            .Field_Name = TestHelpers.Unique("Template ")
             .Field_Code = strCode
         End With
         Assert.True(New TemplateDAL().Add(P2Data.Logged(objTemplate, objTemplate.ActivityLog)))

@@ -19,22 +19,22 @@ Public Class ScreenListTests
 
     ' A product typed into frmDefProduct as a user does: line item, New, code, name, price, Save.
     Private Shared Function SaveTypedProduct(ByVal objLineItem As LineItem, ByVal strCode As String) As String
-        Dim strName As String = P2Data.Unique("Typed ")
+        Dim strName As String = TestHelpers.Unique("Typed ")
         Using frm As New Zenbevel.frmDefProduct
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
-            FormControls.Ctl(Of Button)(frm, "btnNew").PerformClick()
-            Dim ucCode As Zenbevel.uiCtrlProductCode = FormControls.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            TestHelpers.Ctl(Of Button)(frm, "btnNew").PerformClick()
+            Dim ucCode As Zenbevel.uiCtrlProductCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
             Dim txtCode As MaskedTextBox = CType(ucCode.GetType().GetProperty("txtProductCode", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(ucCode, Nothing), MaskedTextBox)
             txtCode.Focus()
             txtCode.Text = strCode
-            FormControls.Ctl(Of TextBox)(frm, "txtName").Focus()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtName").Focus()
             Application.DoEvents()
-            FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
-            FormControls.Ctl(Of TextBox)(frm, "txtPrice").Text = "150"
-            FormControls.Ctl(Of TextBox)(frm, "txtAvgCost").Text = "100"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPrice").Text = "150"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtAvgCost").Text = "100"
             For Each strGrid As String In New String() {"grdSizes", "grdCombinations"}
-                Dim dtChoice As DataTable = TryCast(FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).DataSource, DataTable)
+                Dim dtChoice As DataTable = TryCast(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).DataSource, DataTable)
                 If dtChoice IsNot Nothing Then
                     For Each drChoice As DataRow In dtChoice.Rows
                         drChoice("Selector") = True
@@ -66,8 +66,8 @@ Public Class ScreenListTests
         P2Data.LoadConfiguration()
         Dim objLineItem As New LineItem
         With objLineItem
-            .LineItemName = P2Data.Unique("Sized ")
-            .LineItemCode = P2Data.Unique("S")
+            .LineItemName = TestHelpers.Unique("Sized ")
+            .LineItemCode = TestHelpers.Unique("S")
             .ProductCode = ""
             .Comments = ""
             .SortOrder = 1
@@ -91,12 +91,12 @@ Public Class ScreenListTests
         Using frm As New Zenbevel.frmBlockProducts
             frm.Show()
             Assert.Empty(P2Forms.Messages)
-            FormControls.Ctl(Of ListBox)(frm, "lstLineItems").SelectedValue = objLineItem.LineItemID
-            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstCodes").SelectItemsByIDs(CStr(objProduct.ProductID))
-            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstSizes").SelectAll()
-            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstCombinitions").SelectAll()
-            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(CStr(intShopID))
-            FormControls.Ctl(Of CheckBox)(frm, "chkBlock").Checked = True
+            TestHelpers.Ctl(Of ListBox)(frm, "lstLineItems").SelectedValue = objLineItem.LineItemID
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstCodes").SelectItemsByIDs(CStr(objProduct.ProductID))
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstSizes").SelectAll()
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstCombinitions").SelectAll()
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").SelectItemsByIDs(CStr(intShopID))
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkBlock").Checked = True
             frm.Save("")
         End Using
         Assert.Empty(P2Forms.Messages)
@@ -115,7 +115,7 @@ Public Class ScreenListTests
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
         ' The assembly's stock comes in as a GRN of the configured assembly supplier.
-        Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & P2Data.Unique("Assembler ") & "', '" & P2Data.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
+        Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & TestHelpers.Unique("Assembler ") & "', '" & TestHelpers.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
         Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
         SignInWithLists()
         Using mdi As New Zenbevel.MDIParent1
@@ -124,10 +124,10 @@ Public Class ScreenListTests
                 Dim frm As New Zenbevel.frmProductAssemblyCreationDismantling
                 mdi.ShowForm(frm)
                 Application.DoEvents()
-                FormControls.Ctl(Of ComboBox)(frm, "cmbCode").SelectedValue = intAssembly
+                TestHelpers.Ctl(Of ComboBox)(frm, "cmbCode").SelectedValue = intAssembly
                 Application.DoEvents()
-                FormControls.Ctl(Of TextBox)(frm, "txtQty").Text = "1"
-                FormControls.Ctl(Of Button)(frm, strAction).PerformClick()
+                TestHelpers.Ctl(Of TextBox)(frm, "txtQty").Text = "1"
+                TestHelpers.Ctl(Of Button)(frm, strAction).PerformClick()
                 frm.Close()
             Next
         End Using
@@ -147,7 +147,7 @@ Public Class ScreenListTests
         SignInWithLists()
         Using frm As New Zenbevel.frmDefShopPrices
             frm.Show()
-            Dim cboActions As ComboBox = FormControls.Ctl(Of ComboBox)(frm, "cboActions")
+            Dim cboActions As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboActions")
             Dim lstNames As New List(Of String)
             For Each drvAction As DataRowView In cboActions.Items
                 lstNames.Add(CStr(drvAction("Action Name")))
@@ -157,7 +157,7 @@ Public Class ScreenListTests
         End Using
         Using frm As New Zenbevel.frmChangeProductCostPrice11
             frm.Show()
-            Assert.Equal(CInt(Zenbevel.frmChangeProductCostPrice11.EnumCboActions.Flate_Decreament) + 1, FormControls.Ctl(Of ComboBox)(frm, "cboActions").Items.Count)
+            Assert.Equal(CInt(Zenbevel.frmChangeProductCostPrice11.EnumCboActions.Flate_Decreament) + 1, TestHelpers.Ctl(Of ComboBox)(frm, "cboActions").Items.Count)
         End Using
         Assert.Empty(P2Forms.Messages)
     End Sub
@@ -168,9 +168,9 @@ Public Class ScreenListTests
         Using frm As New Zenbevel.frmDiscounts
             frm.Show()
             ' "All times" is ticked on opening: the day from 12:00 AM to 11:59 PM.
-            Assert.True(FormControls.Ctl(Of CheckBox)(frm, "chkAllTimes").Checked)
-            Assert.Equal(TimeSpan.Zero, FormControls.Ctl(Of DateTimePicker)(frm, "dtpStartTime").Value.TimeOfDay)
-            Assert.Equal(New TimeSpan(23, 59, 0), FormControls.Ctl(Of DateTimePicker)(frm, "dtpEndTime").Value.TimeOfDay)
+            Assert.True(TestHelpers.Ctl(Of CheckBox)(frm, "chkAllTimes").Checked)
+            Assert.Equal(TimeSpan.Zero, TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpStartTime").Value.TimeOfDay)
+            Assert.Equal(New TimeSpan(23, 59, 0), TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpEndTime").Value.TimeOfDay)
         End Using
         Assert.Empty(P2Forms.Messages)
     End Sub

@@ -27,8 +27,8 @@ Friend Module P3Data
         LoadLists()
         Dim objSupplier As New Supplier
         With objSupplier
-            .SupplierName = P2Data.Unique("Supplier ")
-            .SupplierCode = P2Data.Unique("S")
+            .SupplierName = TestHelpers.Unique("Supplier ")
+            .SupplierCode = TestHelpers.Unique("S")
             .ContactPerson = ""
             .Address = ""
             .SupplierCity = New City
@@ -69,7 +69,7 @@ Friend Module P3Data
         With objSI
             .shop_id = ShopID
             .invoice_id = 0
-            .invoice_no = If(strInvoiceNo = "", P2Data.Unique("INV"), strInvoiceNo)
+            .invoice_no = If(strInvoiceNo = "", TestHelpers.Unique("INV"), strInvoiceNo)
             .invoice_date = dtDate
             .prev_invoice_date = dtDate
             .transaction_time = dtDate

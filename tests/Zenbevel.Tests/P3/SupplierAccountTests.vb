@@ -102,7 +102,7 @@ Public Class SupplierAccountTests
             .return_id = 0
             .invoice_id = objSI.invoice_id
             .return_batchno = CommonDAL.GetNextBatchNo(P3Data.ShopID, Utility.EnumTransactionType.Return, Nothing)
-            .return_no = P2Data.Unique("R")
+            .return_no = TestHelpers.Unique("R")
             .return_date = Now
             .prev_return_date = Date.Today
             .return_amount = -60

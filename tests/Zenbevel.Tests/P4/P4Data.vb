@@ -45,7 +45,7 @@ Friend NotInheritable Class P4Data
         Dim objSTR As New Model.strBeforeGeneration
         With objSTR
             .Inc_SourceQty = "False"
-            .STR_RefNo = P2Data.Unique("P4 ")
+            .STR_RefNo = TestHelpers.Unique("P4 ")
             .STRDate = Date.Today
             .STR_Products = dtProducts
             .Destination_Shop = dtShops

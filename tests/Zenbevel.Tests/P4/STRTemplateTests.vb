@@ -10,7 +10,7 @@ Public Class STRTemplateTests
         Dim intSize As Integer = CInt(New SizeDAL().GetAll().Select("[Line Item ID] = " & objLineItem.LineItemID)(0)("Size ID"))
         Dim objTemplate As New Model.STRTemplate
         With objTemplate
-            .FieldName = P2Data.Unique("Template ")
+            .FieldName = TestHelpers.Unique("Template ")
             .Comments = ""
             .LineItemID = objLineItem.LineItemID
             .ActivityLog.ShopID = -1

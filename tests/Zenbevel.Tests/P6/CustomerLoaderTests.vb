@@ -12,7 +12,7 @@ Public Class CustomerLoaderTests
 
     Private Shared Function Workbook() As String
         ' The loader cuts the file name at its first dot, so the workbook is copied to a dotless folder.
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), P6Data.Unique("p6loader") & ".xls")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p6loader") & ".xls")
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(CustomerLoaderTests).Assembly.Location), "..", "..", "P6", "CustomerLoader.xls"), strFile, True)
         Return strFile
     End Function
@@ -20,14 +20,14 @@ Public Class CustomerLoaderTests
     <Fact>
     Public Sub LoadedCustomersAreSavedInTheShop()
         Dim intShopID As Integer = P6Data.NewShop()
-        Dim strType As String = P6Data.Unique("Loaded ")
+        Dim strType As String = TestHelpers.Unique("Loaded ")
         P6Data.SignIn(intShopID)
         Using frmMain As New Zenbevel.MDIParent1, frm As New Zenbevel.frmCustomerLoader
             frm.MdiParent = frmMain
             frm.Show()
-            FormControls.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = Workbook()
+            TestHelpers.Ctl(Of OpenFileDialog)(frm, "OpenFileDialog1").FileName = Workbook()
             frm.proReadExcelFile()
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(13, grd.RootTable.Columns.Count)
             Assert.Equal("Bilal Khan", grd.GetRow(0).Cells(0).Value)
             Assert.Equal(5000.0, grd.GetRow(0).Cells(3).Value)
@@ -56,8 +56,8 @@ Public Class CustomerLoaderTests
         P6Data.SignIn(P6Data.NewShop())
         Using frm As New Zenbevel.frmCustomerLoader
             frm.Show()
-            Assert.False(FormControls.Ctl(Of Button)(frm, "btnLoadFile").Enabled)
-            Assert.False(FormControls.Ctl(Of Button)(frm, "btnSaveCustomers").Enabled)
+            Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnLoadFile").Enabled)
+            Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnSaveCustomers").Enabled)
         End Using
     End Sub
 

@@ -16,17 +16,17 @@ Public Class CustomerScreenTests
         P6Data.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerReceipt
             frm.Show()
-            Dim ctlCode As Zenbevel.uiCtrlCustomerCode = FormControls.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "txtCustomerCode")
-            Dim txtCode As MaskedTextBox = FormControls.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
+            Dim ctlCode As Zenbevel.uiCtrlCustomerCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "txtCustomerCode")
+            Dim txtCode As MaskedTextBox = TestHelpers.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
             txtCode.Text = "000001-01"
             ctlCode.txtCustomerCode_Validating(txtCode, New System.ComponentModel.CancelEventArgs)
             Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
-            Assert.Equal("1000", FormControls.Ctl(Of TextBox)(frm, "txtReceivable").Text)
+            Assert.Equal("1000", TestHelpers.Ctl(Of TextBox)(frm, "txtReceivable").Text)
 
-            FormControls.Ctl(Of TextBox)(frm, "txtReceiptNo").Text = "R-100"
-            FormControls.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtReceiptNo").Text = "R-100"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
             Assert.True(frm.Save())
-            Assert.Equal("750", FormControls.Ctl(Of TextBox)(frm, "txtReceivable").Text)
+            Assert.Equal("750", TestHelpers.Ctl(Of TextBox)(frm, "txtReceivable").Text)
         End Using
         Assert.Equal(250D, CDec(P6Data.Row("SELECT amount FROM tblMemberReceipts WHERE receipt_no = 'R-100' AND member_id = " & objCustomer.MemberID)(0)))
     End Sub
@@ -41,8 +41,8 @@ Public Class CustomerScreenTests
         P6Data.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerAccountClosing
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "cmbMember").SelectedValue = objCustomer.MemberID
-            Assert.Equal("1100", FormControls.Ctl(Of TextBox)(frm, "txtClosingBalance").Text)
+            TestHelpers.Ctl(Of ComboBox)(frm, "cmbMember").SelectedValue = objCustomer.MemberID
+            Assert.Equal("1100", TestHelpers.Ctl(Of TextBox)(frm, "txtClosingBalance").Text)
         End Using
     End Sub
 
@@ -55,7 +55,7 @@ Public Class CustomerScreenTests
         P6Data.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerMesseging
             frm.Show()
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdHelp")
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdHelp")
             Dim blnFound As Boolean = False
             For intRow As Integer = 0 To grd.RowCount - 1
                 If CStr(grd.GetRow(intRow).Cells(Zenbevel.frmCustomerMesseging.EnumGridHelp.CustomerName).Value) = objTicked.MemberName Then

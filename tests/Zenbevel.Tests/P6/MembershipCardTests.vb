@@ -14,10 +14,10 @@ Public Class MembershipCardTests
         P6Data.SignIn(intShopID)
         Using frm As New Zenbevel.frmDefMembershipCard
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "cboShop").SelectedValue = intShopID
-            FormControls.Ctl(Of ComboBox)(frm, "cboMembershipType").SelectedValue = objCustomer.MemberTypeID
-            FormControls.Ctl(Of TextBox)(frm, "txtMemershipCards").Text = "1"
-            FormControls.Ctl(Of Button)(frm, "btnGenerateMemberCards").PerformClick()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboShop").SelectedValue = intShopID
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboMembershipType").SelectedValue = objCustomer.MemberTypeID
+            TestHelpers.Ctl(Of TextBox)(frm, "txtMemershipCards").Text = "1"
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateMemberCards").PerformClick()
             frm.Save()
         End Using
         Dim drCard As DataRow = P6Data.Row("SELECT member_no, member_type_id, status FROM tblMemberInfo WHERE shop_id = " & intShopID & " AND member_id <> " & objCustomer.MemberID)

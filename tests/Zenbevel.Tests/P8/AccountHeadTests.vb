@@ -8,7 +8,7 @@ Public Class AccountHeadTests
     <Fact>
     Public Sub HeadIsSavedAndListedWithItsType()
         P8Data.LoadConfiguration()
-        Dim objHead As AccountHead = P8Data.HeadModel(P8Data.Unique("P8 head "), "Expense")
+        Dim objHead As AccountHead = P8Data.HeadModel(TestHelpers.Unique("P8 head "), "Expense")
         Assert.True(New AccountHeadDAL().IsValidateForSave(objHead))
         Assert.True(New AccountHeadDAL().Add(objHead))
 
@@ -23,10 +23,10 @@ Public Class AccountHeadTests
         Dim objHead As AccountHead = P8Data.NewHead("Income", P8Data.NewShop())
 
         Dim objSameName As AccountHead = P8Data.HeadModel(objHead.AccountName, "Income")
-        objSameName.AccountCode = P8Data.Unique("C")
+        objSameName.AccountCode = TestHelpers.Unique("C")
         Assert.Equal(Utility.Utility.gstrMsgDuplicateName, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameName)).Message)
 
-        Dim objSameCode As AccountHead = P8Data.HeadModel(P8Data.Unique("P8 head "), "Income")
+        Dim objSameCode As AccountHead = P8Data.HeadModel(TestHelpers.Unique("P8 head "), "Income")
         objSameCode.AccountCode = objHead.AccountCode
         Assert.Equal(Utility.Utility.gstrMsgDuplicateCode, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameCode)).Message)
 

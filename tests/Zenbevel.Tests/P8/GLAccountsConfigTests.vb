@@ -6,7 +6,7 @@ Imports Model
 Public Class GLAccountsConfigTests
 
     Private Function NewSupplier() As Integer
-        Return CInt(P8Data.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & P8Data.Unique("P8 supplier ") & "', '" & P8Data.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
+        Return CInt(P8Data.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & TestHelpers.Unique("P8 supplier ") & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
     End Function
 
     Private Function NewGLAccount(ByVal strCode As String) As Integer
@@ -42,7 +42,7 @@ Public Class GLAccountsConfigTests
     <Fact>
     Public Sub MappedSupplierIsListedWithItsGLAccountAndCanBeUnmapped()
         Dim intSupplierID As Integer = NewSupplier()
-        Dim strCode As String = P8Data.Unique("GL")
+        Dim strCode As String = TestHelpers.Unique("GL")
         Dim intGLID As Integer = NewGLAccount(strCode)
         Assert.Equal(intGLID, CInt(New GLAccountsConfigDAL().GetDetailofAccCode(strCode).Rows(0)("COA Dtl ID")))
 
@@ -58,7 +58,7 @@ Public Class GLAccountsConfigTests
     <Fact>
     Public Sub NothingIsWrittenWithoutGLIntegration()
         Dim intSupplierID As Integer = NewSupplier()
-        Dim intGLID As Integer = NewGLAccount(P8Data.Unique("GL"))
+        Dim intGLID As Integer = NewGLAccount(TestHelpers.Unique("GL"))
         WithGLIntegration("0", Sub() Assert.True(New GLAccountsConfigDAL().SaveSuppMapping(Mapping(intSupplierID, intGLID))))
         Assert.True(IsDBNull(P8Data.Row("SELECT gl_acc_supplier FROM tblDefSuppliers WHERE supplier_id = " & intSupplierID)(0)))
     End Sub

@@ -13,10 +13,6 @@ Friend NotInheritable Class P8Data
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
     End Sub
 
-    Friend Shared Function Unique(ByVal strPrefix As String) As String
-        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
     Friend Shared Function Row(ByVal strSql As String) As DataRow
         Return New DALReports().ReturnDataRow(strSql, Nothing)
     End Function

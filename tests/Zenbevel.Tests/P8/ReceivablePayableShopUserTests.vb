@@ -15,7 +15,7 @@ Public Class P8ReceivablePayableShopUserTests
             Using frm As New Zenbevel.rptReceivableandPayable
                 frm.Show()
                 Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
-                Dim ddl As ComboBox = FormControls.Ctl(Of ComboBox)(frm, "ddlShop")
+                Dim ddl As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "ddlShop")
                 Assert.Equal(1, ddl.Items.Count)
                 Assert.Equal(intShopID, CInt(ddl.SelectedValue))
             End Using

@@ -15,9 +15,9 @@ Public Class ScreenTests
         P8Forms.SignIn(intShopID)
         Using frm As New Zenbevel.frmShopAccountingTransaction
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
-            FormControls.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
-            FormControls.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
+            TestHelpers.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
             frm.Save()
         End Using
         Assert.Empty(P8Forms.Messages)
@@ -31,8 +31,8 @@ Public Class ScreenTests
         P8Forms.SignIn(intShopID)
         Using frm As New Zenbevel.frmShopAccountingTransaction
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objIncome.AccountID
-            FormControls.Ctl(Of TextBox)(frm, "txtAmount").Text = "-80"
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objIncome.AccountID
+            TestHelpers.Ctl(Of TextBox)(frm, "txtAmount").Text = "-80"
             frm.Save()
         End Using
         Assert.Equal(New String() {Utility.GetMessageString("MsgIncomeAcctAmtValidation")}, P8Forms.Messages.ToArray())
@@ -43,13 +43,13 @@ Public Class ScreenTests
     Public Sub HeadSavedFromTheScreenAndSystemHeadsReadOnly()
         Dim intShopID As Integer = P8Data.NewShop()
         P8Forms.SignIn(intShopID)
-        Dim strName As String = P8Data.Unique("P8 screen head ")
+        Dim strName As String = TestHelpers.Unique("P8 screen head ")
         Using frm As New Zenbevel.frmDefAccountHeads
             frm.Show()
             frm.ReSetControls()
-            FormControls.Ctl(Of TextBox)(frm, "txtName").Text = strName
-            FormControls.Ctl(Of TextBox)(frm, "txtCode").Text = strName
-            FormControls.Ctl(Of ComboBox)(frm, "ddlAccountType").SelectedValue = "Income"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            TestHelpers.Ctl(Of TextBox)(frm, "txtCode").Text = strName
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlAccountType").SelectedValue = "Income"
             Assert.True(frm.Save())
 
             ' The list is reloaded, in the screen and in the program's account heads list.
@@ -57,13 +57,13 @@ Public Class ScreenTests
             Assert.Single(drHead)
             Assert.Equal("Income", drHead(0)("Account Type"))
 
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             For intRow As Integer = 0 To grd.RowCount - 1
                 If grd.GetRow(intRow).Cells(1).Value.ToString = "Cash Sales" Then grd.Row = intRow
             Next
-            Assert.Equal("Cash Sales", FormControls.Ctl(Of TextBox)(frm, "txtName").Text)
-            Assert.False(FormControls.Ctl(Of Button)(frm, "btnUpdate").Enabled)
-            Assert.False(FormControls.Ctl(Of Button)(frm, "btnDelete").Enabled)
+            Assert.Equal("Cash Sales", TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text)
+            Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnUpdate").Enabled)
+            Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnDelete").Enabled)
         End Using
         Assert.Empty(P8Forms.Messages)
     End Sub
@@ -78,14 +78,14 @@ Public Class ScreenTests
         P8Forms.SignIn(intShopID)
         Using frm As New Zenbevel.frmAccountLedger
             frm.Show()
-            FormControls.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
-            FormControls.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
-            FormControls.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
-            FormControls.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
             Assert.Empty(P8Forms.Messages)
-            Assert.Equal("1000", FormControls.Ctl(Of TextBox)(frm, "txtOpening").Text)
-            Assert.Equal(2, FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
-            Assert.Equal("1300", FormControls.Ctl(Of TextBox)(frm, "txtClosing").Text)
+            Assert.Equal("1000", TestHelpers.Ctl(Of TextBox)(frm, "txtOpening").Text)
+            Assert.Equal(2, TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+            Assert.Equal("1300", TestHelpers.Ctl(Of TextBox)(frm, "txtClosing").Text)
         End Using
     End Sub
 

@@ -16,9 +16,9 @@ Public Class P9ControlDrugReportTests
             frm.Show()
             Zenbevel.rptControlDrugReport.product_item_id = intItem
             Zenbevel.rptControlDrugReport.product_code = "CD" & intItem
-            FormControls.Ctl(Of TextBox)(frm, "txtProduct").Text = "CD" & intItem
+            TestHelpers.Ctl(Of TextBox)(frm, "txtProduct").Text = "CD" & intItem
             P8Forms.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
             Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
             Assert.Equal(3D, CDec(P8Data.Scalar("select sum(Qty) from tblRptControlDrugs where [Invoice Type] = 'Sale'")))
         End Using

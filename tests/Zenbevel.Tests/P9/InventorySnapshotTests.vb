@@ -15,13 +15,13 @@ Public Class P9InventorySnapshotTests
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.frmAtsInventorySnapshot
             frm.Show()
-            Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = FormControls.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
+            Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
             CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
-            FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").ListItem.SelectedValue = intShopID
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").ListItem.SelectedValue = intShopID
             P8Forms.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
             Assert.Empty(P8Forms.Messages)
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(1, grd.RowCount)
             Assert.Equal("Line Item", grd.RootTable.Columns(7).Key)
             Assert.Equal("CostValue", grd.RootTable.Columns(22).Key)

@@ -9,7 +9,7 @@ Imports DAL
 Public Class P9ReportTemplateTests
 
     Private Function HostForm(ByRef bar As Zenbevel.uiCtrlReportTemplate, ByRef dtpFrom As DateTimePicker, ByRef dtpTo As DateTimePicker) As Form
-        Dim frm As New Form With {.Name = P8Data.Unique("P9Report")}
+        Dim frm As New Form With {.Name = TestHelpers.Unique("P9Report")}
         dtpFrom = New DateTimePicker
         dtpTo = New DateTimePicker
         bar = New Zenbevel.uiCtrlReportTemplate
@@ -26,8 +26,8 @@ Public Class P9ReportTemplateTests
         Using dlg As New Zenbevel.frmReportTemplate
             dlg.Control = bar
             dlg.Show()
-            FormControls.Ctl(Of TextBox)(dlg, "txtTemplateName").Text = strName
-            FormControls.Ctl(Of Button)(dlg, "btnSave").PerformClick()
+            TestHelpers.Ctl(Of TextBox)(dlg, "txtTemplateName").Text = strName
+            TestHelpers.Ctl(Of Button)(dlg, "btnSave").PerformClick()
             Return dlg.DialogResult
         End Using
     End Function
@@ -59,7 +59,7 @@ Public Class P9ReportTemplateTests
     <Fact>
     Public Sub DefaultTemplateSetsTheDatesCountedFromToday()
         P8Forms.SignIn(P8Data.NewShop())
-        Dim strName As String = P8Data.Unique("P9Report")
+        Dim strName As String = TestHelpers.Unique("P9Report")
         Dim objTemplate As New Model.ReportTemplate With {.ReportReference = strName, .TemplateName = "Last week", .DefaultFlag = 1, _
             .DateTypeRangeFlagFrom = 1, .RelativeDaysFrom = -7, .DateTypeRangeFlagTo = 1, .RelativeDaysTo = 0, .HashTable = New Hashtable}
         Assert.True(New ReportTemplateDAL().Add(objTemplate))

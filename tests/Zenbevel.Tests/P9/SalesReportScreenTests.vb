@@ -11,13 +11,13 @@ Public Class P9SalesReportScreenTests
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim frm As New Zenbevel.rptDayWiseSaleReport
         frm.Show()
-        Dim lst As Zenbevel.uiListControl = FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+        Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
         lst.DeSelect()
         lst.SelectItemsByIDs(intShopID.ToString)
-        FormControls.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = dtFrom
-        FormControls.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = dtTo
+        TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = dtFrom
+        TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = dtTo
         P8Forms.Messages.Clear()
-        FormControls.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+        TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
         Return frm
     End Function
 
@@ -31,7 +31,7 @@ Public Class P9SalesReportScreenTests
         P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
         Using frm As Zenbevel.rptDayWiseSaleReport = OpenDayWiseReport(intShopID, Date.Today, Date.Today)
             Assert.Empty(P8Forms.Messages)
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(1, grd.RowCount)
             Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
             Assert.Equal(200D, CDec(grd.GetRow(0).Cells("Retail Value").Value))
@@ -58,15 +58,15 @@ Public Class P9SalesReportScreenTests
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.rptShopSalesReport
             frm.Show()
-            Dim lst As Zenbevel.uiListControl = FormControls.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
             lst.DeSelect()
             lst.SelectItemsByIDs(intShopID.ToString)
-            FormControls.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
-            FormControls.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
             P8Forms.Messages.Clear()
-            FormControls.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
             Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
-            Dim grd As Janus.Windows.GridEX.GridEX = FormControls.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(1, grd.RowCount)
             Assert.Equal("M", grd.GetRow(0).Cells("Size").Value.ToString)
             Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
