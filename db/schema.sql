@@ -2919,7 +2919,8 @@ BEGIN
 END
 GO
 
--- Items whose batches expire on or before a date, with the stock of those batches.
+-- Items whose batches expire after a date, with the stock of those batches (the expiry report takes
+-- it off the closing stock, leaving the stock of the batches that expire by then).
 CREATE PROCEDURE dbo.spGetUpperExpiryItem
     @ExpiryDate datetime,
     @ShopIDs varchar(4000),
@@ -2937,7 +2938,7 @@ BEGIN
         + N'INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id '
         + N'INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id '
         + N'LEFT OUTER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id AND tblDefProductPrice.end_date IS NULL '
-        + N'WHERE tblProductionInventory.expiry_date <= ''' + CONVERT(nvarchar(30), @ExpiryDate, 121) + N''' '
+        + N'WHERE tblProductionInventory.expiry_date > ''' + CONVERT(nvarchar(30), @ExpiryDate, 121) + N''' '
         + N'AND '','' + ''' + REPLACE(REPLACE(@ShopIDs, ' ', ''), '''', '') + N''' + '','' LIKE ''%,'' + CONVERT(varchar(20), tblProductionInventory.shop_id) + '',%'' '
         + ISNULL(@ItemCriteria, N'') + N' '
         + N'GROUP BY tblProductionInventory.shop_id, tblProductItem.Product_Item_ID, tblDefProducts.Product_number, tblDefSizes.field_code, '

@@ -286,23 +286,23 @@ Public Class frmAtsSalesTrendAnalysis
                 End If
             End If
 
-            ' Sales Only keeps line items with qty <= 0 and Returns Only keeps qty >= 0, so a
+            ' Sales Only keeps line items with qty >= 0 and Returns Only keeps qty <= 0, so a
             ' zero-quantity line passes either filter. Sales & Return adds no quantity clause.
             If optSalesOnly.Checked Then
-                If strCondition.Trim.Length > 0 Then
-                    Application.DoEvents()
-                    strCondition += " AND tblSalesLineItems.qty <= 0"
-                Else
-                    Application.DoEvents()
-                    strCondition += " tblSalesLineItems.qty <= 0"
-                End If
-            ElseIf optReturnsOnly.Checked Then
                 If strCondition.Trim.Length > 0 Then
                     Application.DoEvents()
                     strCondition += " AND tblSalesLineItems.qty >= 0"
                 Else
                     Application.DoEvents()
                     strCondition += " tblSalesLineItems.qty >= 0"
+                End If
+            ElseIf optReturnsOnly.Checked Then
+                If strCondition.Trim.Length > 0 Then
+                    Application.DoEvents()
+                    strCondition += " AND tblSalesLineItems.qty <= 0"
+                Else
+                    Application.DoEvents()
+                    strCondition += " tblSalesLineItems.qty <= 0"
                 End If
             End If
             Application.DoEvents()
