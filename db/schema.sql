@@ -780,7 +780,7 @@ CREATE TABLE [dbo].[tblDefShopEmployees] (
     [readonly] nvarchar(50) NULL,
     [salary] decimal(18,2) NULL,
     [end_date] datetime NULL,
-    [IsSalesperson] bit NULL,
+    [IsSalesperson] int NULL,
     [start_date] datetime NULL,
     [sort_order] int NULL
 )
