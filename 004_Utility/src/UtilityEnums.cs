@@ -38,10 +38,11 @@ namespace Utility {
 			NormalGroupType
 		}
 
-		// The same group types under the names the receivable and payable report uses: administrators
-		// and super administrators (group type 1) see every shop, managers (3, shop users) their own.
+		// The same group types under the names the receivable and payable report uses: super
+		// administrators (group type 1) and administrators (2) see every shop, managers (3, shop users)
+		// their own.
 		public enum enmGroupType {
-			Administrator = 1,
+			Administrator = 2,
 			SuperAdministrator = 1,
 			Manager = 3
 		}
