@@ -839,6 +839,7 @@ public sealed class Engine : ITranslatorHost
                 if (p.ParameterValue is VariableReference vr && p.IsOutput) { outVar = vr.Name; var fv = FindVar(vr.Name); val = fv?.Value; t = fv?.Type; }
                 else if (p.ParameterValue is ColumnReferenceExpression cre && cre.MultiPartIdentifier.Count == 1 && cre.ColumnType == ColumnType.Regular)
                 { val = cre.MultiPartIdentifier.Identifiers[0].Value; t = SqlType.NVarChar(); } // bare word argument
+                else if (p.ParameterValue is IdentifierLiteral il) { val = il.Value; t = SqlType.NVarChar(); } // bare word as the parser gives it
                 else if (p.ParameterValue is DefaultLiteral) { val = null; t = null; }
                 else { val = Eval(p.ParameterValue, null, text); }
                 args.Add((p.Variable?.Name, val, t, outVar));

@@ -62,6 +62,29 @@ Public Class ReplicationTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The data transfer report lists each merge agent's latest session from the distributor's
+    ''' database.
+    ''' </summary>
+    <Fact>
+    Public Sub DataTransferReportShowsEachAgentsLatestSession()
+        P10Env.SignIn()
+        Dim strPublication As String = TestHelpers.Unique("P10 publication ")
+        Dim strDistribution As String = P10Env.ConnectionTo("distribution")
+        Dim intAgent As Integer = CInt(SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_agents (name, publication) VALUES (@Pub, @Pub) SELECT SCOPE_IDENTITY()", New SqlParameter() {New SqlParameter("@Pub", strPublication)}))
+        For intInserts As Integer = 1 To 2
+            SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_sessions (agent_id, start_time, upload_inserts) VALUES (@Agent, GETDATE(), @Inserts)", _
+                                    New SqlParameter() {New SqlParameter("@Agent", intAgent), New SqlParameter("@Inserts", intInserts)})
+        Next
+        Using frm As New Zenbevel.frmReplicationReport
+            frm.Show()
+            Dim dtReport As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Dim drRows() As DataRow = dtReport.Select("publication = '" & strPublication & "'")
+            Assert.Single(drRows)
+            Assert.Equal(2, CInt(drRows(0)("Upload_Inserts")))
+        End Using
+    End Sub
+
 End Class
 
 ' The replication reports: the service broker error log (rptReplicationErrorLog) and the shops'
