@@ -3,7 +3,8 @@ Imports Model
 
 ' Shop opening balances of credit cards and franchises
 ' (frmShopOpenningBalanceForCreditCardAndFrenchise, ShopCreditCardFranchiseOpenningDAL): the amounts
-' go on the shop's latest daily report and its closing; a franchise shop keeps its payable.
+' go on the shop's latest daily report and its closing; a company owned shop (ownership 2) gets no
+' franchise payable.
 Public Class OpeningBalanceTests
 
     ''' <summary>A daily report of the shop with its closing (as the daily POS closing leaves them).</summary>
@@ -38,12 +39,12 @@ Public Class OpeningBalanceTests
     End Sub
 
     <Fact>
-    Public Sub FranchiseOwnedShopKeepsItsPayableAndShopWithoutReportIsSkipped()
-        Dim intFranchise As Integer = P8Data.NewShop(2)
-        Dim intSDR As Integer = DailyReport(intFranchise, Date.Today.AddDays(-1))
+    Public Sub CompanyOwnedShopGetsNoFranchisePayableAndShopWithoutReportIsSkipped()
+        Dim intOwn As Integer = P8Data.NewShop(2)
+        Dim intSDR As Integer = DailyReport(intOwn, Date.Today.AddDays(-1))
         Dim intNoReport As Integer = P8Data.NewShop(1)
 
-        Assert.True(New ShopCreditCardFranchiseOpenningDAL().Add(New List(Of ShopCreditCardFranchiseOpenning) From {Opening(intFranchise, "2", 700, 90), Opening(intNoReport, "1", 5, 5)}))
+        Assert.True(New ShopCreditCardFranchiseOpenningDAL().Add(New List(Of ShopCreditCardFranchiseOpenning) From {Opening(intOwn, "2", 700, 90), Opening(intNoReport, "1", 5, 5)}))
 
         Assert.Equal(700D, CDec(P8Data.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intSDR)(0)))
         Assert.Equal(0D, CDec(P8Data.Row("SELECT Frenchise_Closing_PayableTo_HO FROM tblDefShopOpenBalance WHERE sdr_ref_id = " & intSDR)(0)))

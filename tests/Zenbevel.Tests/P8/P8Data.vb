@@ -29,8 +29,8 @@ Friend NotInheritable Class P8Data
         Return CInt(Scalar("SELECT account_id FROM tblDefAccountHeads WHERE field_name = @Name", New SqlParameter("@Name", strName)))
     End Function
 
-    ''' <summary>A shop of the test's own (ownership as given: 1 own shop, 2 franchise).</summary>
-    Friend Shared Function NewShop(Optional ByVal intOwnership As Integer = 1) As Integer
+    ''' <summary>A shop of the test's own (ownership as given: 2 company owned, 1 franchise).</summary>
+    Friend Shared Function NewShop(Optional ByVal intOwnership As Integer = 2) As Integer
         Return CInt(Scalar("INSERT INTO tblDefShops (shop_code, shop_name, shop_group_id, sort_order, ownership, shop_type, city_id, opening_date) " & _
                            "VALUES (@Code, @Name, 2, 99, @Ownership, 1, 1, '2024-01-01') SELECT SCOPE_IDENTITY()", _
                            New SqlParameter("@Code", Unique("P8")), New SqlParameter("@Name", Unique("P8 shop ")), New SqlParameter("@Ownership", intOwnership)))
