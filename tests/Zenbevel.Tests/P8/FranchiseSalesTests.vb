@@ -1,0 +1,41 @@
+Imports System.Windows.Forms
+
+' I-01 franchise sales report (rptFranchiseSalesReport): the shop list holds the franchise shops
+' (ownership 1) only; Generate lists the chosen franchise's sales lines with the sales less the
+' franchise's share (its commission sharing rate in force on the from date).
+Public Class FranchiseSalesTests
+
+    <Fact>
+    Public Sub FranchiseSalesAreListedLessTheFranchisesShare()
+        Dim intFranchise As Integer = P8Data.NewShop(1)
+        Dim intOwn As Integer = P8Data.NewShop(2)
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        Dim intSale As Integer = P8Data.AddSale(intFranchise, intItem, Date.Today.AddHours(10), 4, 100)
+        P8Data.Scalar("INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, discount_percentage, start_date) VALUES (" & intFranchise & ", 1, 20, '2024-01-01')")
+        P8Forms.SignIn(intFranchise)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptFranchiseSalesReport
+            frm.Show()
+            Dim lstShops As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            Dim lstIDs As New List(Of Integer)
+            For Each drv As DataRowView In CType(lstShops.ListItem.DataSource, DataView)
+                lstIDs.Add(CInt(drv("Shop ID")))
+            Next
+            Assert.Contains(intFranchise, lstIDs)
+            Assert.DoesNotContain(intOwn, lstIDs)
+            Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
+            CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
+            lstShops.ListItem.SelectedValue = intFranchise
+            P8Forms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Empty(P8Forms.Messages)
+            Dim dtRows As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Assert.Equal(1, dtRows.Rows.Count)
+            Assert.Equal(intSale, CInt(dtRows.Rows(0)("Inv. #")))
+            Assert.Equal(400D, CDec(dtRows.Rows(0)(9)))
+            Assert.Equal(320D, CDec(dtRows.Rows(0)(12)))
+        End Using
+    End Sub
+
+End Class
