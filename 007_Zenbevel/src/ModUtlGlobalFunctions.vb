@@ -417,7 +417,9 @@ Public Module ModUtlGlobalFunctions
     ''' product_code_datatype is 1, Numeric, else letters or digits), all required unless
     ''' variable_length_code (then up to variable_product_code_length, else product_code_length);
     ''' a product of a line item with size and colour always has the fixed product_code_length (the
-    ''' product box pads its code with zeros to that length).
+    ''' product box pads its code with zeros to that length). An item's code (without
+    ''' blnWithSizeColor) may go on with its size and colour codes, "-" and up to 3 characters each,
+    ''' as the SKU lists join them: those 8 places take any character and may stay empty.
     ''' </summary>
     Public Function GetProductCodeMask(Optional ByVal blnWithSizeColor As Boolean = False) As String
         Dim intLength As Integer = CInt(Val(GetSystemConfigurationValue("product_code_length")))
@@ -432,6 +434,7 @@ Public Module ModUtlGlobalFunctions
         Else
             strMask = New String(IIf(blnNumeric, "0"c, "A"c), intLength)
         End If
+        If Not blnWithSizeColor Then strMask &= New String("C"c, 8)
         Return strMask
     End Function
 

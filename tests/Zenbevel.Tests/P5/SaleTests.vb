@@ -84,4 +84,21 @@ Public Class SaleTests
         Assert.Equal(blnCreditSale, Not IsDBNull(P5Data.Row("SELECT isCreditSale FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
     End Sub
 
+    ''' <summary>
+    ''' The sale screen's product box (standard barcodes) takes an item's code as the SKU list joins it
+    ''' for a line item with sizes and colours (product number, size code, colour code), and a plain
+    ''' product number as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductBoxTakesTheCodeOfASizeAndColourItem()
+        P5Data.LoadConfiguration()
+        Dim ucCode As New Zenbevel.uiCtrlProductCode
+        ucCode.ScanningMode = Zenbevel.uiCtrlProductCode.BarCodeStyles.StandardBarCode
+        Dim txtCode As System.Windows.Forms.MaskedTextBox = TestHelpers.Ctl(Of System.Windows.Forms.MaskedTextBox)(ucCode, "txtProductCode")
+        txtCode.Text = "000123-007-001"
+        Assert.Equal("000123-007-001", txtCode.Text)
+        txtCode.Text = "000123"
+        Assert.Equal("000123", txtCode.Text)
+    End Sub
+
 End Class
