@@ -63,6 +63,36 @@ Public Class ReplicationTests
     End Sub
 
     ''' <summary>
+    ''' Data synchronisation of the shop with head office connected: the queues are sent and
+    ''' received through the publisher (the procedures take it as a bare word), ending with the
+    ''' completion message. The screen reads the one shop that a user is tied to, so the other
+    ''' users' shops are set aside meanwhile.
+    ''' </summary>
+    <Fact>
+    Public Sub DataSynchronisationSendsAndReceivesTheQueues()
+        P10Env.SignIn()
+        Dim intUser As Integer = CInt(P10Env.Scalar("SELECT MIN(user_id) FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0"))
+        Dim dtShops As DataTable = New DALReports().GetDataTable("SELECT user_id, shop_id FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        P10Env.Scalar("UPDATE tblSecurityUser SET shop_id = 0 WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        Try
+            WithPublisher("HEADOFFICE", Sub()
+                                            Using frm As New Zenbevel.frmSychData
+                                                frm.Show()
+                                                TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+                                                P10Env.Messages.Clear()
+                                                TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+                                                Assert.Equal({P10Env.Message("gMsgReplicationCompConfirm")}, P10Env.Messages.ToArray())
+                                                Assert.Equal("Status : " & P10Env.Message("gMsgStartMergReplInfo"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
+                                            End Using
+                                        End Sub)
+        Finally
+            For Each drShop As DataRow In dtShops.Rows
+                P10Env.Scalar("UPDATE tblSecurityUser SET shop_id = @Shop WHERE user_id = @User", New SqlParameter("@Shop", drShop("shop_id")), New SqlParameter("@User", drShop("user_id")))
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The data transfer report lists each merge agent's latest session from the distributor's
     ''' database.
     ''' </summary>
