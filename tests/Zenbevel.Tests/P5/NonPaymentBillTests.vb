@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports DAL
 Imports Model
 
@@ -46,6 +47,71 @@ Public Class NonPaymentBillTests
         Assert.True(NonPaymentTillDAL.MarkIsScanned(objBill.Shop.ShopID, objBill.SaleID))
         dtFound = NonPaymentTillDAL.SearchInvoices(objBill.Shop.ShopID, "", CStr(objBill.SaleID), New DateTime(1900, 1, 1), Date.Today.AddDays(1))
         Assert.Equal("True", dtFound.Rows(0)("IsScanned").ToString)
+    End Sub
+
+    ''' <summary>
+    ''' At the sale till a scanned bill (F3) fills the screen, and Ctrl+S saves it as the till's cash
+    ''' sale of the bill's items.
+    ''' </summary>
+    <Fact>
+    Public Sub ScannedBillIsSavedAtTheSaleTillWithCtrlS()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        Dim objItem As Product = P2Data.NewProduct(P2Data.NewLineItem(), 80)
+        Dim intItem As Integer = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        Dim objBill As New SaleAndReturn
+        With objBill
+            .Shop.ShopID = P5Data.ShopID()
+            .SaleDateTime = Date.Now
+            .Customer.MemberName = ""
+            .GrossTotal = 160
+            .NetTotal = 160
+            .CashAmount = 160
+            .UserInfo.UserID = 1
+            .UserInfo.POSCode = P5Data.NewPOSCode()
+            .TransactionType = Utility.Utility.EnumSaleTransactionType.Cash
+            .Comments = ""
+            .ActivityLog.LogGroup = "Shop Activities"
+            .ActivityLog.ScreenTitle = "Non Payment Till"
+            .ActivityLog.UserID = 1
+            .ActivityLog.ShopID = .Shop.ShopID
+            Dim objLine As New SaleAndReturnItems(0, intItem, 2, 80, 0)
+            objLine.ProductBatchNo = ""
+            .ListOfSaleItems.Add(objLine)
+        End With
+        Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
+
+        ' Signed in at the bill's shop on its till, with the lists the sign-in loads.
+        Zenbevel.ModUtlGlobalFunctions.AddMushroomCommonListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
+        Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
+        objUser.ShopInfo.ShopID = objBill.Shop.ShopID
+        objUser.POSCode = "POS1"
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objUser
+        Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
+        Zenbevel.ModUtlGlobalFunctions.AddComputerListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        MessageBoxes.Start()
+        Dim strTill As String = "shop_id = " & objBill.Shop.ShopID & " AND pos_code = 'POS1'"
+        Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
+        Using frm As New Zenbevel.frmSaleAndReturn
+            frm.Show()
+            ' As F3 leaves it once the scan dialog returned the bill's number.
+            Dim frmScan As New Zenbevel.frmCtrlScaneNonPaymentBill
+            frmScan._BillRefID = CStr(objBill.SaleID)
+            GetType(Zenbevel.frmSaleAndReturn).GetField("frmScaneBill", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, frmScan)
+            frm.GetAllRecords("SearchForNonPaymentTillBill")
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {New KeyEventArgs(Keys.Control Or Keys.S)})
+        End Using
+
+        Assert.Equal(intBefore + 1, CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
+        Dim drSale As DataRow = P5Data.Row("SELECT s.NT_amount, s.Cash_amt, l.qty, l.product_item_id FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.sale_id = (SELECT MAX(sale_id) FROM tblSales WHERE " & strTill & ") AND s.shop_id = " & objBill.Shop.ShopID)
+        Assert.Equal(160.0, CDbl(drSale("NT_amount")))
+        Assert.Equal(160.0, CDbl(drSale("Cash_amt")))
+        Assert.Equal(2.0, CDbl(drSale("qty")))
+        Assert.Equal(intItem, CInt(drSale("product_item_id")))
     End Sub
 
 End Class
