@@ -101,4 +101,29 @@ Public Class SaleTests
         Assert.Equal("000123", txtCode.Text)
     End Sub
 
+    ''' <summary>
+    ''' A credit sale to a customer is owed by that customer: the invoice names the customer and its shop
+    ''' (the customer ledger reads them), and the outstanding the sale screen shows grows by its total.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditSaleIsOwedByItsCustomer()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Customer", "Income")
+        Dim intShop As Integer = P5Data.ShopID()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
+        Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
+        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 175)), 2, 175)
+        objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
+        objSale.CashAmount = 0
+        objSale.Customer.MemberID = objCustomer.MemberID
+        objSale.Customer.MemberName = objCustomer.MemberName
+        objSale.CustomerShopID = intShop
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+
+        Dim drSale As DataRow = P5Data.Row("SELECT member_id, MemberShopID, isCreditSale FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)
+        Assert.Equal(objCustomer.MemberID, CInt(drSale("member_id")))
+        Assert.Equal(intShop, CInt(drSale("MemberShopID")))
+        Assert.Equal(lngBefore + 350, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
+    End Sub
+
 End Class
