@@ -24,7 +24,7 @@ Public Class P9StockAndTrendReportTests
 
     Private Shared Function NewStockedItem(ByVal intShopID As Integer, ByRef intLineItem As Integer, ByVal dtExpiry As Date) As Integer
         Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.Scalar("INSERT INTO tblProductionInventory (shop_id, Product_Item_ID, transfer_quantity, transaction_date, expiry_date, batch_type, batch_no) VALUES (@Shop, @Item, 20, @When, @Expiry, N'Purchase', 'B1')", _
+        P8Data.Scalar("INSERT INTO tblProductionInventory (shop_id, Product_Item_ID, transfer_quantity, transaction_date, expiry_date, batch_type, batch_no) VALUES (@Shop, @Item, 20, @When, @Expiry, N'Purchase', 7)", _
                       New SqlParameter("@Shop", intShopID), New SqlParameter("@Item", intItem), New SqlParameter("@When", Date.Today.AddDays(-30)), New SqlParameter("@Expiry", dtExpiry))
         Return intItem
     End Function
@@ -65,7 +65,7 @@ Public Class P9StockAndTrendReportTests
             Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopID, intLineItem)
             Assert.Empty(P8Forms.Messages)
             Assert.Equal(1, grd.RowCount)
-            Assert.Equal("B1", grd.GetRow(0).Cells("Batch No").Value.ToString)
+            Assert.Equal("7", grd.GetRow(0).Cells("Batch No").Value.ToString)
             Assert.Equal(15.0, CDbl(grd.GetRow(0).Cells("Quantity").Value))
         End Using
     End Sub
