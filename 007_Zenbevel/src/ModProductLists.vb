@@ -5,7 +5,7 @@ Imports Utility.Utility
 ''' The lists the product screens read back from the program's hash table that no other sign-in list
 ''' holds, under the names they use: acquire types, purchase types, manufacturers, purchase units,
 ''' designs, the price actions (the rows of EnumCboActions after a "select" row), the discount types
-''' and charge-to choices, the customer types, the user's shops for the barcode labels and the
+''' and charge-to choices (after a "select" row, which the discount screen resets to), the customer types, the user's shops for the barcode labels and the
 ''' configuration list the product search reads the publisher's name from. The combo lists start with a
 ''' placeholder row (gstrComboZeroIndexString, ID 0). Loaded at sign-in after the other lists.
 ''' </summary>
@@ -28,8 +28,8 @@ Public Module ModProductLists
         SetList(WithPlaceholder(objCBO.GetProductPriceActions(), "Action Name", "Action ID"), _
             EnumHashTableKeyConstants.ProdPriceActionList, EnumHashTableKeyConstants.Actions, EnumHashTableKeyConstants.ActionID, _
             EnumHashTableKeyConstants.DTActions, EnumHashTableKeyConstants.HTK_DEF_PROD_ACTIONS, EnumHashTableKeyConstants.SlabActions)
-        SetList(objCBO.AddChargeToList(), EnumHashTableKeyConstants.AddChargeToList, EnumHashTableKeyConstants.ChargeTo)
-        SetList(objCBO.AddDiscountTypeList(), EnumHashTableKeyConstants.DiscountTypeList, EnumHashTableKeyConstants.DiscountType, _
+        SetList(WithPlaceholder(objCBO.AddChargeToList(), "Charge To Name", "Charge To ID"), EnumHashTableKeyConstants.AddChargeToList, EnumHashTableKeyConstants.ChargeTo)
+        SetList(WithPlaceholder(objCBO.AddDiscountTypeList(), "Discount Type Name", "Discount Type ID"), EnumHashTableKeyConstants.DiscountTypeList, EnumHashTableKeyConstants.DiscountType, _
             EnumHashTableKeyConstants.RetDiscTypeCBO)
 
         SetList(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.GetCustomerTypeList.ToString), DataTable), EnumHashTableKeyConstants.DTCustomerTypes)
