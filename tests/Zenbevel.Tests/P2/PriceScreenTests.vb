@@ -1,0 +1,182 @@
+Imports DAL
+Imports Model
+Imports System.Windows.Forms
+
+' P2 jobs tried from the menu in session 3, through the program's own classes: assemblies sold
+' are booked by the auto assembly screen, touch-screen products are saved under their group, shop
+' and customer-type prices are kept (0 removes one), product information is updated from its grid,
+' the discount screen's lists start with their select row, and the POS dialogs for a user price and
+' an adjustment percentage give what was typed.
+Public Class PriceScreenTests
+
+    Private Shared Sub SignInWithLists()
+        P2Forms.SignIn()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        MessageBoxes.Start()
+    End Sub
+
+    Private Shared Function ItemOf(ByVal objProduct As Product) As Integer
+        Return CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
+    End Function
+
+    Private Shared Function Moves(ByVal intItem As Integer) As String()
+        Dim dt As DataTable = New DALReports().GetDataTable("SELECT batch_type, transfer_quantity FROM tblProductionInventory WHERE product_item_id = " & intItem & " ORDER BY production_inventory_id")
+        Return dt.Rows.Cast(Of DataRow).Select(Function(dr) dr(0).ToString & " " & CDbl(dr(1)).ToString).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SoldAssemblyIsBookedFromItsParts()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objAssembly As Product = P2Data.NewProduct(objLineItem, 100)
+        Dim intAssembly As Integer = ItemOf(objAssembly)
+        Dim intPart As Integer = ItemOf(P2Data.NewProduct(objLineItem, 20))
+        Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
+        ' An assembled product (basic_designed 2) sold 3 times today at the signed-in shop.
+        Dim strSale As String = "DECLARE @id int SELECT @id = ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = 1 " & _
+            "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (1, @id, GETDATE()) " & _
+            "INSERT INTO tblSalesLineItems (shop_id, sale_id, product_item_id, qty, is_return_item) VALUES (1, @id, " & intAssembly & ", 3, 0) " & _
+            "UPDATE tblDefProducts SET basic_designed = 2 WHERE product_id = " & objAssembly.ProductID
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, strSale, Nothing)
+        Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & TestHelpers.Unique("Assembler ") & "', '" & TestHelpers.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
+        Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
+        SignInWithLists()
+        Using mdi As New Zenbevel.MDIParent1
+            mdi.Show()
+            Dim frm As New Zenbevel.frmAutoAssemblyCreation
+            mdi.ShowForm(frm)
+            Application.DoEvents()
+            TestHelpers.Ctl(Of Button)(frm, "btnloaditems").PerformClick()
+            ' Only this test's assembly is booked; others sold today stay as they are.
+            Dim dtSold As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            For Each drSold As DataRow In dtSold.Select("Product_Item_ID <> " & intAssembly)
+                dtSold.Rows.Remove(drSold)
+            Next
+            Assert.Equal(1, dtSold.Rows.Count)
+            TestHelpers.Ctl(Of Button)(frm, "btnCreate").PerformClick()
+            frm.Close()
+        End Using
+        Assert.Equal(New String() {"Stock 3"}, Moves(intAssembly))
+        Assert.Equal(New String() {"Assembly -6"}, Moves(intPart))
+    End Sub
+
+    <Fact>
+    Public Sub TouchProductIsSavedUnderItsGroup()
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 30)
+        SignInWithLists()
+        Dim strGroup As String = TestHelpers.Unique("Touch ")
+        Using frm As New Zenbevel.frmTouchProduct
+            frm.Show()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtGroupName").Text = strGroup
+            TestHelpers.Ctl(Of TextBox)(frm, "txtGroupOrder").Text = "4"
+            frm.Save()
+            Dim intGroup As Integer = CInt(New DALReports().ReturnDataRow("SELECT Touch_Group_ID FROM tblDefTouchGroups WHERE Touch_Group_Name = '" & strGroup & "'")(0))
+            TestHelpers.Ctl(Of TabControl)(frm, "tabTouchGroupDefinition").SelectedIndex = 1
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboProductGroup").SelectedValue = intGroup
+            ' The product code box hands over the product it found, as after Enter.
+            Dim ucCode As Zenbevel.uiCtrlProductCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "uiCtrlProductCode")
+            ucCode.ProductItemID = ItemOf(objProduct)
+            ucCode.ProductCode = objProduct.ProductNumber
+            ucCode.ProductName = objProduct.ItemName
+            GetType(Zenbevel.frmTouchProduct).GetMethod("uiCtrlProductCode_GetProduct", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {ucCode})
+            frm.Save()
+            Dim dtSaved As DataTable = New TouchScreenDAL().GetAllTuochProducts(intGroup)
+            Assert.Equal(1, dtSaved.Rows.Count)
+            Assert.Equal(ItemOf(objProduct), CInt(dtSaved.Rows(0)("Product ItemId")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShopPriceIsKeptAndZeroRemovesIt()
+        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim strCount As String = "SELECT COUNT(*), MAX(Price) FROM tblDefProductPriceShopBased WHERE Shop_id = 1 AND Item_Id = " & intItem
+        For Each dblPrice As Double In New Double() {40, 45}
+            Dim objPrice As New ShopBasedProductPrice With {.ShopID = 1, .SKUItemID = intItem, .Price = dblPrice, .LastUpdate = Date.Now}
+            Assert.True(New ShopbasedPriceDAL().Add(New List(Of ShopBasedProductPrice) From {P2Data.Logged(objPrice, objPrice.ActivityLog)}))
+        Next
+        Dim drKept As DataRow = New DALReports().ReturnDataRow(strCount)
+        Assert.Equal(1, CInt(drKept(0)))
+        Assert.Equal(45.0, CDbl(drKept(1)))
+        Dim objZero As New ShopBasedProductPrice With {.ShopID = 1, .SKUItemID = intItem, .Price = 0, .LastUpdate = Date.Now}
+        Assert.True(New ShopbasedPriceDAL().Add(New List(Of ShopBasedProductPrice) From {P2Data.Logged(objZero, objZero.ActivityLog)}))
+        Assert.Equal(0, CInt(New DALReports().ReturnDataRow(strCount)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerTypePriceIsSaved()
+        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim objPrice As New CustomerBasedProductPrice With {.CustomerID = 1, .SKUItemID = intItem, .Price = 55, .LastUpdate = Date.Now}
+        Assert.True(New CustomerbasedPriceDAL().Add(New List(Of CustomerBasedProductPrice) From {P2Data.Logged(objPrice, objPrice.ActivityLog)}))
+        Assert.Equal(55.0, CDbl(New DALReports().ReturnDataRow("SELECT Price FROM tblDefProductPriceCustomerBased WHERE Customer_id = 1 AND Item_Id = " & intItem)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ProductNameIsUpdatedFromTheGrid()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 60)
+        SignInWithLists()
+        Dim strName As String = TestHelpers.Unique("Renamed ")
+        Using frm As New Zenbevel.frmUpdateProductInformation
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            Application.DoEvents()
+            Dim dtProducts As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GrdAllRecords").DataSource, DataTable)
+            dtProducts.Rows(0)("Product Name") = strName
+            frm.Update()
+        End Using
+        Assert.Equal(strName, New DALReports().ReturnDataRow("SELECT item_name FROM tblDefProducts WHERE product_id = " & objProduct.ProductID)(0).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub DiscountListsStartWithTheSelectRow()
+        SignInWithLists()
+        Using frm As New Zenbevel.frmDiscounts
+            frm.Show()
+            ' The screen resets both combos to row 0 and refuses a save until a real row is chosen.
+            For Each strCombo As String In New String() {"cboDiscountType", "cboChargeTo"}
+                Dim cbo As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, strCombo)
+                Assert.Equal(0, cbo.SelectedIndex)
+                Assert.Equal(0, CInt(cbo.SelectedValue))
+            Next
+            ' Charge-to values are the ones DiscountDAL stores: 1 product, 2 invoice.
+            Dim cboChargeTo As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeTo")
+            cboChargeTo.SelectedIndex = 2
+            Assert.Equal("Invoice", cboChargeTo.Text)
+            Assert.Equal(2, CInt(cboChargeTo.SelectedValue))
+        End Using
+    End Sub
+
+    ' Raises KeyDown on a form as a key press reaches it with KeyPreview on.
+    Private Shared Sub SendKeyDown(ByVal frm As Form, ByVal key As Keys)
+        Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        mi.Invoke(frm, New Object() {New KeyEventArgs(key)})
+    End Sub
+
+    <Fact>
+    Public Sub UserPriceDialogGivesPriceAndQuantity()
+        SignInWithLists()
+        ' As the sale screen opens it: a new dialog, shown, "price+qty" typed, Enter.
+        Using frm As New Zenbevel.frmUserPrice
+            frm.Show()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPriceAndQty").Text = "12.5+3"
+            SendKeyDown(frm, Keys.Enter)
+            Assert.Equal(12.5, frm.SalePrice)
+            Assert.Equal(3.0, frm.Qty)
+            Assert.False(frm.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdjustmentPercentageGivesANegativeAmount()
+        SignInWithLists()
+        Using frm As New Zenbevel.frmAdjustmentPercentage
+            frm.dblNetGrossTotal = 2000
+            frm.Show()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPercentage").Text = "5"
+            SendKeyDown(frm, Keys.Enter)
+            Assert.Equal(-100.0, frm.AdjustmentAmount)
+        End Using
+    End Sub
+
+End Class
