@@ -2,7 +2,9 @@ Imports System.Windows.Forms
 
 ' I-01 franchise sales report (rptFranchiseSalesReport): the shop list holds the franchise shops
 ' (ownership 1) only; Generate lists the chosen franchise's sales lines with the sales less the
-' franchise's share (its commission sharing rate in force on the from date).
+' franchise's share (its commission sharing rate in force on the from date). The special report splits
+' a sale without discount by the franchise's gross sales margin sharing into head office and shop
+' shares.
 Public Class FranchiseSalesTests
 
     <Fact>
@@ -35,6 +37,31 @@ Public Class FranchiseSalesTests
             Assert.Equal(intSale, CInt(dtRows.Rows(0)("Inv. #")))
             Assert.Equal(400D, CDec(dtRows.Rows(0)(9)))
             Assert.Equal(320D, CDec(dtRows.Rows(0)(12)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SpecialReportSplitsASaleByTheGrossSalesMarginSharing()
+        Dim intFranchise As Integer = P8Data.NewShop(1)
+        Dim intLineItem As Integer
+        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intFranchise, intItem, Date.Today.AddHours(10), 4, 100)
+        P8Data.Scalar("INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, discount_percentage, start_date) SELECT " & intFranchise & ", cboID, 20, '2024-01-01' FROM cboTableCollection WHERE cboTableName = 'cboDiscountSharing' AND ENGL_US = 'Gross Sales Margin'")
+        P8Forms.SignIn(intFranchise)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptFranchiseSalesReport_Special
+            frm.Show()
+            Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
+            CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
+            TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").ListItem.SelectedValue = intFranchise
+            Assert.Equal(80D, CDec(TestHelpers.Ctl(Of TextBox)(frm, "txtOldHO_Share").Text))
+            P8Forms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Empty(P8Forms.Messages)
+            Dim drSale As DataRow = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable).Rows(0)
+            Assert.Equal(400D, CDec(drSale("Retail Net Sales")))
+            Assert.Equal(320D, CDec(drSale("HO Share")))
+            Assert.Equal(80D, CDec(drSale("Shop Share")))
         End Using
     End Sub
 
