@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' P2 jobs tried from the menu in session 3, through the program's own classes: assemblies sold
 ' are booked by the auto assembly screen, touch-screen products are saved under their group, shop
 ' and customer-type prices are kept (0 removes one), product information is updated from its grid,
-' the discount screen's lists start with their select row, and the POS dialogs for a user price and
+' empty products are ticked and deleted, the discount screen's lists start with their select row, and the POS dialogs for a user price and
 ' an adjustment percentage give what was typed.
 Public Class PriceScreenTests
 
@@ -145,6 +145,23 @@ Public Class PriceScreenTests
             Assert.Equal("Invoice", cboChargeTo.Text)
             Assert.Equal(2, CInt(cboChargeTo.SelectedValue))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmptyProductIsTickedAndDeleted()
+        ' A product without items, as a failed load leaves one; the screen lists it in its ticked column.
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim strNumber As String = TestHelpers.Unique("E")
+        Dim intProduct As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefProducts (line_item_id, Product_number, Product_code, item_name, status) VALUES (" & objLineItem.LineItemID & ", '" & strNumber & "', '" & strNumber & "', '" & strNumber & "', 1) SELECT IDENT_CURRENT('tblDefProducts')", Nothing))
+        SignInWithLists()
+        Using frm As New Zenbevel.frmEmptyProducts
+            frm.Show()
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GridEX1")
+            Dim rowEmpty As Janus.Windows.GridEX.GridEXRow = grd.GetRows().First(Function(row) CInt(row.Cells(1).Value) = intProduct)
+            rowEmpty.IsChecked = True
+            TestHelpers.Ctl(Of Button)(frm, "Button1").PerformClick()
+        End Using
+        Assert.Equal(0, CInt(New DALReports().ReturnDataRow("SELECT COUNT(*) FROM tblDefProducts WHERE product_id = " & intProduct)(0)))
     End Sub
 
     ' Raises KeyDown on a form as a key press reaches it with KeyPreview on.
