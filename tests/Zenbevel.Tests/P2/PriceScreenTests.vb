@@ -139,7 +139,12 @@ Public Class PriceScreenTests
                 Assert.Equal(0, cbo.SelectedIndex)
                 Assert.Equal(0, CInt(cbo.SelectedValue))
             Next
-            ' Charge-to values are the ones DiscountDAL stores: 1 product, 2 invoice.
+            ' Discount types are the ids the sale screen prices by (3 percentage), named as the
+            ' discount screen's types; charge-to values are the ones DiscountDAL stores: 2 invoice.
+            Dim cboType As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboDiscountType")
+            cboType.SelectedIndex = 3
+            Assert.Equal("Percentage", cboType.Text)
+            Assert.Equal(3, CInt(cboType.SelectedValue))
             Dim cboChargeTo As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeTo")
             cboChargeTo.SelectedIndex = 2
             Assert.Equal("Invoice", cboChargeTo.Text)
