@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 ' Reports of the group whose faults were mended: the sales trend (C-61) keeps the sales or the
 ' returns as its option says; the expiry report (G-05) gives the closing stock of the batches that
 ' expire in the range; the order point report (D-06) shows each item's stock against its level;
-' the sale person report (C-12) lists the chosen shop's sale persons. Each test makes its own shop,
+' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows. Each test makes its own shop,
 ' items and rows (P8 helpers) and signs in for that shop.
 Public Class P9StockAndTrendReportTests
 
@@ -112,6 +112,9 @@ Public Class P9StockAndTrendReportTests
             lstShops.SelectItemsByIDs(intShopID.ToString)
             Dim lstSellers As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstSalePersonInfo")
             Assert.Equal(1, lstSellers.ListItem.Items.Count)
+            P8Forms.Messages.Clear()
+            TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").GetTotalRow()
+            Assert.Empty(P8Forms.Messages)
         End Using
     End Sub
 
