@@ -361,6 +361,10 @@ GO
 SET IDENTITY_INSERT cboSTRStatus OFF
 GO
 
+-- The wastage that STR receipts book their lines under (STRProcessDAL.proPhysicalInvWastageID, by name).
+INSERT INTO tblDefWastages (field_name, Field_Code) VALUES (N'STR Wastage', N'STR')
+GO
+
 SET IDENTITY_INSERT tblPaymentType ON
 GO
 INSERT INTO tblPaymentType (payment_type_id, payment_type) VALUES (1, N'Cash'), (2, N'Credit Card'), (3, N'Cheque')
