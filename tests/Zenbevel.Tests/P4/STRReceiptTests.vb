@@ -79,9 +79,8 @@ Public Class STRReceiptTests
             Ctl(Of DateTimePicker)(frmHelp, "dtpStart").Value = Date.Today.AddDays(-1)
             Ctl(Of Button)(frmHelp, "btnSearch").PerformClick()
             Dim dtFound As DataTable = CType(Ctl(Of Janus.Windows.GridEX.GridEX)(frmHelp, "grdHelp").DataSource, DataTable)
-            Dim drFound() As DataRow = dtFound.Select("[STR No] = '" & strNumber & "'")
-            Assert.Equal(1, drFound.Length)
-            Assert.Equal("Close", drFound(0)("STR Status").ToString)
+            ' STR numbers repeat across masters, so the STR is one of the rows of its number.
+            Assert.Contains("Close", dtFound.Select("[STR No] = '" & strNumber & "'").Select(Function(dr) dr("STR Status").ToString))
         End Using
     End Sub
 
@@ -95,7 +94,7 @@ Public Class STRReceiptTests
         objCheck.CheckDate = Date.Today.AddDays(1).AddSeconds(-1)
 
         Assert.False(New PhysicalAuditDAL().IsValidForImplementation(objCheck))
-        Assert.Equal(1, objCheck.STRsCollection.Select("str_number = '" & strNumber & "'").Length)
+        Assert.NotEmpty(objCheck.STRsCollection.Select("str_number = '" & strNumber & "' AND dispatch_status = 'Dispatched' AND str_status = 'Open'"))
 
         P2Forms.SignIn()
         Using frmPending As New Zenbevel.frmPendingSTRs
