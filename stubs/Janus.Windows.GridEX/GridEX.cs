@@ -1515,7 +1515,8 @@ namespace Janus.Windows.GridEX
                 e.Value = bt; e.FormattingApplied = true;
             }
             // styles: column, format conditions, row style, cell style
-            var styles = new List<GridEXFormatStyle>();
+            var styles = new List<GridEXFormatStyle> { c.CellStyle };
+            if (alternating && isRecord && e.RowIndex % 2 == 1) styles.Add(AlternatingRowFormatStyle);
             if (root != null && isRecord)
             {
                 var row = new GridEXRow(this, root, item, e.RowIndex, RowType.Record);
@@ -1524,14 +1525,18 @@ namespace Janus.Windows.GridEX
             }
             if (st?.RowStyle != null) styles.Add(st.RowStyle);
             if (st?.Styles != null && st.Styles.TryGetValue(c, out var cs)) styles.Add(cs);
+            bool fontSet = false;
             foreach (var s in styles)
             {
                 if (s == null) continue;
-                if (!s.BackColor.IsEmpty) e.CellStyle.BackColor = s.BackColor;
+                if (!s.BackColor.IsEmpty && s.BackColor.A > 0) e.CellStyle.BackColor = s.BackColor;
                 if (!s.ForeColor.IsEmpty) e.CellStyle.ForeColor = s.ForeColor;
-                if (s.HasFontChange) e.CellStyle.Font = s.MakeFont(e.CellStyle.Font ?? Grid.Font);
+                if (s.HasFontChange) { e.CellStyle.Font = s.MakeFont(e.CellStyle.Font ?? Grid.Font); fontSet = true; }
                 if (s.TextAlignment.HasValue) e.CellStyle.Alignment = Align(s.TextAlignment.Value);
             }
+            // a row grows to the tallest font its cells are given, so the text is not clipped away
+            if (fontSet && e.CellStyle.Font != null && Grid.Rows[e.RowIndex].Height < e.CellStyle.Font.Height + 6)
+                Grid.Rows[e.RowIndex].Height = e.CellStyle.Font.Height + 6;
         }
 
         internal void OnCellParsing(DataGridViewCellParsingEventArgs e)

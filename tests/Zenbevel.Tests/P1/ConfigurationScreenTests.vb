@@ -106,7 +106,7 @@ Public Class ConfigurationScreenTests
         End Try
     End Sub
 
-    Private Shared Sub SignIn()
+    Friend Shared Sub SignIn()
         LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New SecurityUserDAL().FindValidUser("admin", "admin")
@@ -120,7 +120,7 @@ Public Class ConfigurationScreenTests
         Return New DALReports().GetDataTable("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = '" & strName & "'").Rows(0)(0).ToString()
     End Function
 
-    Private Shared Sub Click(ByVal frm As Form, ByVal strHandler As String)
+    Friend Shared Sub Click(ByVal frm As Form, ByVal strHandler As String)
         frm.GetType().GetMethod(strHandler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
         Application.DoEvents()
     End Sub

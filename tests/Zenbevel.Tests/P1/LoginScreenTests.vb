@@ -44,6 +44,13 @@ Public Class LoginScreenTests
             Assert.True(frmMain.Visible)
             Assert.False(frmStart.Visible)
             Assert.False(Ctl(Of ToolStripMenuItem)(frmMain, "mnuReplication").Enabled)
+
+            ' A welcome shortcut opens its screen, which fills itself from the lists the login loaded.
+            Dim frmStartPage As Zenbevel.frmWelcome = frmMain.MdiChildren.OfType(Of Zenbevel.frmWelcome)().Single()
+            GetType(Zenbevel.frmWelcome).GetMethod("pnl_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmStartPage, New Object() {Ctl(Of Panel)(frmStartPage, "pnlProductBarcodes"), EventArgs.Empty})
+            Application.DoEvents()
+            Assert.Single(frmMain.MdiChildren.OfType(Of Zenbevel.frmProductBarcodes)())
+            Assert.Empty(MessageBoxes.Seen)
         Finally
             ' Closing the main window ends the program (Application.Exit), so it is put away unclosed.
             frmMain.Hide()
