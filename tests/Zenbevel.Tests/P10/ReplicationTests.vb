@@ -62,6 +62,59 @@ Public Class ReplicationTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Data synchronisation of the shop with head office connected: the queues are sent and
+    ''' received through the publisher (the procedures take it as a bare word), ending with the
+    ''' completion message. The screen reads the one shop that a user is tied to, so the other
+    ''' users' shops are set aside meanwhile.
+    ''' </summary>
+    <Fact>
+    Public Sub DataSynchronisationSendsAndReceivesTheQueues()
+        P10Env.SignIn()
+        Dim intUser As Integer = CInt(P10Env.Scalar("SELECT MIN(user_id) FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0"))
+        Dim dtShops As DataTable = New DALReports().GetDataTable("SELECT user_id, shop_id FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        P10Env.Scalar("UPDATE tblSecurityUser SET shop_id = 0 WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        Try
+            WithPublisher("HEADOFFICE", Sub()
+                                            Using frm As New Zenbevel.frmSychData
+                                                frm.Show()
+                                                TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+                                                P10Env.Messages.Clear()
+                                                TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+                                                Assert.Equal({P10Env.Message("gMsgReplicationCompConfirm")}, P10Env.Messages.ToArray())
+                                                Assert.Equal("Status : " & P10Env.Message("gMsgStartMergReplInfo"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
+                                            End Using
+                                        End Sub)
+        Finally
+            For Each drShop As DataRow In dtShops.Rows
+                P10Env.Scalar("UPDATE tblSecurityUser SET shop_id = @Shop WHERE user_id = @User", New SqlParameter("@Shop", drShop("shop_id")), New SqlParameter("@User", drShop("user_id")))
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The data transfer report lists each merge agent's latest session from the distributor's
+    ''' database.
+    ''' </summary>
+    <Fact>
+    Public Sub DataTransferReportShowsEachAgentsLatestSession()
+        P10Env.SignIn()
+        Dim strPublication As String = TestHelpers.Unique("P10 publication ")
+        Dim strDistribution As String = P10Env.ConnectionTo("distribution")
+        Dim intAgent As Integer = CInt(SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_agents (name, publication) VALUES (@Pub, @Pub) SELECT SCOPE_IDENTITY()", New SqlParameter() {New SqlParameter("@Pub", strPublication)}))
+        For intInserts As Integer = 1 To 2
+            SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_sessions (agent_id, start_time, upload_inserts) VALUES (@Agent, GETDATE(), @Inserts)", _
+                                    New SqlParameter() {New SqlParameter("@Agent", intAgent), New SqlParameter("@Inserts", intInserts)})
+        Next
+        Using frm As New Zenbevel.frmReplicationReport
+            frm.Show()
+            Dim dtReport As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Dim drRows() As DataRow = dtReport.Select("publication = '" & strPublication & "'")
+            Assert.Single(drRows)
+            Assert.Equal(2, CInt(drRows(0)("Upload_Inserts")))
+        End Using
+    End Sub
+
 End Class
 
 ' The replication reports: the service broker error log (rptReplicationErrorLog) and the shops'
