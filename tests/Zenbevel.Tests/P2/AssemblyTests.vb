@@ -8,9 +8,9 @@ Public Class AssemblyTests
     <Fact>
     Public Sub PartsAreAddedAndRemoved()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim intAssembly As Integer = ItemOf(P2Data.NewProduct(objLineItem, 100))
-        Dim intPart1 As Integer = ItemOf(P2Data.NewProduct(objLineItem, 20))
-        Dim intPart2 As Integer = ItemOf(P2Data.NewProduct(objLineItem, 30))
+        Dim intAssembly As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 30))
 
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
         Dim dtParts As DataTable = New ProductDAL().GetAssembly(intAssembly)
@@ -28,9 +28,9 @@ Public Class AssemblyTests
         ' frmChangeProductCostPrice: the new average cost of an item; an assembly that uses it is
         ' costed again as the sum of its parts' costs times their quantities.
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim intAssembly As Integer = ItemOf(P2Data.NewProduct(objLineItem, 100))
-        Dim intPart1 As Integer = ItemOf(P2Data.NewProduct(objLineItem, 20))
-        Dim intPart2 As Integer = ItemOf(P2Data.NewProduct(objLineItem, 30))
+        Dim intAssembly As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 30))
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
 
         Dim objItem As New ProductItem
@@ -41,10 +41,6 @@ Public Class AssemblyTests
         ' Part 2 keeps its cost of 15 (half its price): 2 x 7 + 3 x 15 = 59.
         Assert.Equal(59.0, CDbl(New DALReports().ReturnDataRow("SELECT Avg_Cost_Price FROM tblProductItem WHERE Product_Item_ID = " & intAssembly)(0)))
     End Sub
-
-    Private Function ItemOf(ByVal objProduct As Product) As Integer
-        Return CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
-    End Function
 
     Private Function Part(ByVal strState As String, ByVal intAssembly As Integer, ByVal intPart As Integer, ByVal dblQty As Double) As ProductAssembly
         Dim objPart As New ProductAssembly

@@ -25,4 +25,18 @@ Friend NotInheritable Class P2Forms
         MessageBoxes.Start()
     End Sub
 
+    ''' <summary>SignIn, then the rest of the sign-in: the variables set after login and every list it loads.</summary>
+    Friend Shared Sub SignInWithLists()
+        SignIn()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        MessageBoxes.Start()
+    End Sub
+
+    ''' <summary>A key pressed on a control (its OnKeyDown, as the keyboard raises it).</summary>
+    Friend Shared Sub SendKeyDown(ByVal ctl As Control, ByVal key As Keys)
+        Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        mi.Invoke(ctl, New Object() {New KeyEventArgs(key)})
+    End Sub
+
 End Class

@@ -60,17 +60,11 @@ Public Class P2ScreenTests
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
             Assert.Equal(1, grd.RowCount)
             grd.Row = 0
-            SendKeyDown(TestHelpers.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
+            P2Forms.SendKeyDown(TestHelpers.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
         End Using
         Assert.NotNull(rowChosen)
         Assert.Equal(objProduct.ProductID, CInt(rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductID).Value))
         Assert.Equal(objProduct.ItemName, rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductName).Text)
-    End Sub
-
-    ' Raises KeyDown on a text box as a key press would.
-    Private Shared Sub SendKeyDown(ByVal txt As TextBox, ByVal key As Keys)
-        Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        mi.Invoke(txt, New Object() {New KeyEventArgs(key)})
     End Sub
 
 End Class

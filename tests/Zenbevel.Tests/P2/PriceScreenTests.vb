@@ -9,17 +9,6 @@ Imports System.Windows.Forms
 ' an adjustment percentage give what was typed.
 Public Class PriceScreenTests
 
-    Private Shared Sub SignInWithLists()
-        P2Forms.SignIn()
-        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
-        MessageBoxes.Start()
-    End Sub
-
-    Private Shared Function ItemOf(ByVal objProduct As Product) As Integer
-        Return CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
-    End Function
-
     Private Shared Function Moves(ByVal intItem As Integer) As String()
         Dim dt As DataTable = New DALReports().GetDataTable("SELECT batch_type, transfer_quantity FROM tblProductionInventory WHERE product_item_id = " & intItem & " ORDER BY production_inventory_id")
         Return dt.Rows.Cast(Of DataRow).Select(Function(dr) dr(0).ToString & " " & CDbl(dr(1)).ToString).ToArray()
@@ -29,8 +18,8 @@ Public Class PriceScreenTests
     Public Sub SoldAssemblyIsBookedFromItsParts()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         Dim objAssembly As Product = P2Data.NewProduct(objLineItem, 100)
-        Dim intAssembly As Integer = ItemOf(objAssembly)
-        Dim intPart As Integer = ItemOf(P2Data.NewProduct(objLineItem, 20))
+        Dim intAssembly As Integer = P3Data.ProductItemID(objAssembly)
+        Dim intPart As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
         ' An assembled product (basic_designed 2) sold 3 times today at the signed-in shop.
@@ -41,7 +30,7 @@ Public Class PriceScreenTests
         SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, strSale, Nothing)
         Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & TestHelpers.Unique("Assembler ") & "', '" & TestHelpers.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
         Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
             Dim frm As New Zenbevel.frmAutoAssemblyCreation
@@ -64,7 +53,7 @@ Public Class PriceScreenTests
     <Fact>
     Public Sub TouchProductIsSavedUnderItsGroup()
         Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 30)
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Dim strGroup As String = TestHelpers.Unique("Touch ")
         Using frm As New Zenbevel.frmTouchProduct
             frm.Show()
@@ -76,20 +65,20 @@ Public Class PriceScreenTests
             TestHelpers.Ctl(Of ComboBox)(frm, "cboProductGroup").SelectedValue = intGroup
             ' The product code box hands over the product it found, as after Enter.
             Dim ucCode As Zenbevel.uiCtrlProductCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "uiCtrlProductCode")
-            ucCode.ProductItemID = ItemOf(objProduct)
+            ucCode.ProductItemID = P3Data.ProductItemID(objProduct)
             ucCode.ProductCode = objProduct.ProductNumber
             ucCode.ProductName = objProduct.ItemName
             GetType(Zenbevel.frmTouchProduct).GetMethod("uiCtrlProductCode_GetProduct", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {ucCode})
             frm.Save()
             Dim dtSaved As DataTable = New TouchScreenDAL().GetAllTuochProducts(intGroup)
             Assert.Equal(1, dtSaved.Rows.Count)
-            Assert.Equal(ItemOf(objProduct), CInt(dtSaved.Rows(0)("Product ItemId")))
+            Assert.Equal(P3Data.ProductItemID(objProduct), CInt(dtSaved.Rows(0)("Product ItemId")))
         End Using
     End Sub
 
     <Fact>
     Public Sub ShopPriceIsKeptAndZeroRemovesIt()
-        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
         Dim strCount As String = "SELECT COUNT(*), MAX(Price) FROM tblDefProductPriceShopBased WHERE Shop_id = 1 AND Item_Id = " & intItem
         For Each dblPrice As Double In New Double() {40, 45}
             Dim objPrice As New ShopBasedProductPrice With {.ShopID = 1, .SKUItemID = intItem, .Price = dblPrice, .LastUpdate = Date.Now}
@@ -105,7 +94,7 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub CustomerTypePriceIsSaved()
-        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
         Dim objPrice As New CustomerBasedProductPrice With {.CustomerID = 1, .SKUItemID = intItem, .Price = 55, .LastUpdate = Date.Now}
         Assert.True(New CustomerbasedPriceDAL().Add(New List(Of CustomerBasedProductPrice) From {P2Data.Logged(objPrice, objPrice.ActivityLog)}))
         Assert.Equal(55.0, CDbl(New DALReports().ReturnDataRow("SELECT Price FROM tblDefProductPriceCustomerBased WHERE Customer_id = 1 AND Item_Id = " & intItem)(0)))
@@ -115,7 +104,7 @@ Public Class PriceScreenTests
     Public Sub ProductNameIsUpdatedFromTheGrid()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         Dim objProduct As Product = P2Data.NewProduct(objLineItem, 60)
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Dim strName As String = TestHelpers.Unique("Renamed ")
         Using frm As New Zenbevel.frmUpdateProductInformation
             frm.Show()
@@ -130,7 +119,7 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub DiscountListsStartWithTheSelectRow()
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDiscounts
             frm.Show()
             ' The screen resets both combos to row 0 and refuses a save until a real row is chosen.
@@ -158,7 +147,7 @@ Public Class PriceScreenTests
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         Dim strNumber As String = TestHelpers.Unique("E")
         Dim intProduct As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefProducts (line_item_id, Product_number, Product_code, item_name, status) VALUES (" & objLineItem.LineItemID & ", '" & strNumber & "', '" & strNumber & "', '" & strNumber & "', 1) SELECT IDENT_CURRENT('tblDefProducts')", Nothing))
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmEmptyProducts
             frm.Show()
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GridEX1")
@@ -170,19 +159,14 @@ Public Class PriceScreenTests
     End Sub
 
     ' Raises KeyDown on a form as a key press reaches it with KeyPreview on.
-    Private Shared Sub SendKeyDown(ByVal frm As Form, ByVal key As Keys)
-        Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        mi.Invoke(frm, New Object() {New KeyEventArgs(key)})
-    End Sub
-
     <Fact>
     Public Sub UserPriceDialogGivesPriceAndQuantity()
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         ' As the sale screen opens it: a new dialog, shown, "price+qty" typed, Enter.
         Using frm As New Zenbevel.frmUserPrice
             frm.Show()
             TestHelpers.Ctl(Of TextBox)(frm, "txtPriceAndQty").Text = "12.5+3"
-            SendKeyDown(frm, Keys.Enter)
+            P2Forms.SendKeyDown(frm, Keys.Enter)
             Assert.Equal(12.5, frm.SalePrice)
             Assert.Equal(3.0, frm.Qty)
             Assert.False(frm.Visible)
@@ -191,12 +175,12 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub AdjustmentPercentageGivesANegativeAmount()
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmAdjustmentPercentage
             frm.dblNetGrossTotal = 2000
             frm.Show()
             TestHelpers.Ctl(Of TextBox)(frm, "txtPercentage").Text = "5"
-            SendKeyDown(frm, Keys.Enter)
+            P2Forms.SendKeyDown(frm, Keys.Enter)
             Assert.Equal(-100.0, frm.AdjustmentAmount)
         End Using
     End Sub

@@ -10,13 +10,6 @@ Imports System.Windows.Forms
 ' the screens' action positions, and the discount screen opens on the whole day.
 Public Class ScreenListTests
 
-    Private Shared Sub SignInWithLists()
-        P2Forms.SignIn()
-        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
-        MessageBoxes.Start()
-    End Sub
-
     ' A product typed into frmDefProduct as a user does: line item, New, code, name, price, Save.
     Private Shared Function SaveTypedProduct(ByVal objLineItem As LineItem, ByVal strCode As String) As String
         Dim strName As String = TestHelpers.Unique("Typed ")
@@ -55,7 +48,7 @@ Public Class ScreenListTests
     <Fact>
     Public Sub ProductTypedInTheDefinitionScreenIsSavedWithItsCode()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Dim strCode As String = RandomCode(6)
         Assert.Equal(strCode, SaveTypedProduct(objLineItem, strCode))
         Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
@@ -74,7 +67,7 @@ Public Class ScreenListTests
             .WithSizeAndColor = True
         End With
         Assert.True(New LineItemDAL().Add(P2Data.Logged(objLineItem, objLineItem.ActivityLog)))
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
         Dim strCode As String = RandomCode(intLength - 1)
         Assert.Equal(strCode.PadLeft(intLength, "0"c), SaveTypedProduct(objLineItem, strCode))
@@ -86,7 +79,7 @@ Public Class ScreenListTests
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         Dim objProduct As Product = P2Data.NewProduct(objLineItem, 40)
         Dim intItemID As Integer = CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Dim intShopID As Integer = gObjUserShopID()
         Using frm As New Zenbevel.frmBlockProducts
             frm.Show()
@@ -110,14 +103,14 @@ Public Class ScreenListTests
     <Fact>
     Public Sub AssemblyIsMadeFromItsPartsAndTakenApart()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim intAssembly As Integer = ItemOf(P2Data.NewProduct(objLineItem, 100))
-        Dim intPart As Integer = ItemOf(P2Data.NewProduct(objLineItem, 20))
+        Dim intAssembly As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 100))
+        Dim intPart As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
         ' The assembly's stock comes in as a GRN of the configured assembly supplier.
         Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & TestHelpers.Unique("Assembler ") & "', '" & TestHelpers.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
         Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
             For Each strAction As String In New String() {"btnCreate", "btnDismantle"}
@@ -138,13 +131,9 @@ Public Class ScreenListTests
         Assert.Equal(New String() {"AssemblyTransaction -2", "GoodsReceiveNote 2"}, dtPart.Rows.Cast(Of DataRow).Select(Function(dr) dr(0).ToString & " " & CDbl(dr(1)).ToString).ToArray())
     End Sub
 
-    Private Shared Function ItemOf(ByVal objProduct As Product) As Integer
-        Return CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
-    End Function
-
     <Fact>
     Public Sub PriceActionsStandAtTheScreensActionPositions()
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDefShopPrices
             frm.Show()
             Dim cboActions As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboActions")
@@ -164,7 +153,7 @@ Public Class ScreenListTests
 
     <Fact>
     Public Sub DiscountScreenOpensOnTheWholeDay()
-        SignInWithLists()
+        P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDiscounts
             frm.Show()
             ' "All times" is ticked on opening: the day from 12:00 AM to 11:59 PM.

@@ -30,15 +30,11 @@ Public Class SaleTests
         Return objSale
     End Function
 
-    Private Function ItemOf(ByVal objProduct As Product) As Integer
-        Return CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objProduct.ProductID)(0))
-    End Function
-
     <Fact>
     Public Sub CashSaleIsSavedAndIsTheTillsLastInvoice()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 250))
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 250))
         Dim strPOS As String = P5Data.NewPOSCode()
 
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, intItem, 2, 250)
@@ -72,7 +68,7 @@ Public Class SaleTests
         P5Data.EnsureAccountHead("Cash Sales", "Income")
         P5Data.EnsureAccountHead("Credit Card", "Income")
         P5Data.EnsureAccountHead("Customer", "Income")
-        Dim intItem As Integer = ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 150))
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 150))
         Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), intItem, 2, 150)
         objSale.TransactionType = enmType
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
@@ -112,7 +108,7 @@ Public Class SaleTests
         Dim intShop As Integer = P5Data.ShopID()
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
-        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), ItemOf(P2Data.NewProduct(P2Data.NewLineItem(), 175)), 2, 175)
+        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 175)), 2, 175)
         objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
         objSale.CashAmount = 0
         objSale.Customer.MemberID = objCustomer.MemberID
