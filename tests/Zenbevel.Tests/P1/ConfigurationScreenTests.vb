@@ -32,12 +32,6 @@ Public Class ConfigurationScreenTests
         SignIn()
         ' A key of the reference list (ZenbevelObjects\RCMSKeys.xml) that the program never reads.
         Dim strKey As String = "Customer_Display_Message"
-        ' The utility reads its lists from beside the program; here the program is the test runner.
-        Dim strObjects As String = IO.Path.Combine(Application.StartupPath, "ZenbevelObjects")
-        IO.Directory.CreateDirectory(strObjects)
-        For Each strFile As String In IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ConfigurationScreenTests).Assembly.Location), "ZenbevelObjects"))
-            IO.File.Copy(strFile, IO.Path.Combine(strObjects, IO.Path.GetFileName(strFile)), True)
-        Next
         Dim objDAL As New DALReports
         objDAL.GetDataTable("DELETE FROM tblRCMSConfiguration WHERE config_name = 'Customer_Display_Message'")
         Dim frmCheck As New Zenbevel.frmValidations

@@ -7,15 +7,6 @@ Public Class LoginScreenTests
 
     <Fact>
     Public Sub DemoLogsInAndTheMainWindowOpens()
-        ' The welcome screen reads its picture from Images beside the program; here the program is the
-        ' test runner, so the pictures copied beside the tests go beside it.
-        Dim strImages As String = IO.Path.Combine(Application.StartupPath, "Images")
-        If Not IO.File.Exists(IO.Path.Combine(strImages, "welcome.png")) Then
-            IO.Directory.CreateDirectory(strImages)
-            For Each strFile As String In IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(LoginScreenTests).Assembly.Location), "Images"))
-                IO.File.Copy(strFile, IO.Path.Combine(strImages, IO.Path.GetFileName(strFile)), True)
-            Next
-        End If
         MessageBoxes.Start()
         ' No licence is registered: the registration dialog opens and is left as the trial button leaves it.
         Dim tmrTrial As New Timer With {.Interval = 100}
