@@ -290,14 +290,14 @@ Public Module ModUtlGlobalFunctions
         SetList(New ToolBarCustomizationDAL().GetAllRecords(gObjUserInfo.GroupInfo.GroupID), EnumHashTableKeyConstants.GetToolBarCustomizationList)
     End Sub
 
-    ''' <summary>The product list of the product help (one row a product).</summary>
+    ''' <summary>The product list of the product help (one row a product); the GRN matrix (ProductType, and GRNDAL's CannedSummary) and the purchase return matrix (PendingInvoiceLineItems, and PurchaseReturnDAL's tblLookups) take a product's line item (column 0) and cost type (column 20) from it.</summary>
     Public Sub AddProductListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct, EnumHashTableKeyConstants.Product, EnumHashTableKeyConstants.ProductCode_DataSource, EnumHashTableKeyConstants.ProductNames, EnumHashTableKeyConstants.ProductList)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDown, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetProductList, EnumHashTableKeyConstants.tblAllProducts, EnumHashTableKeyConstants.DataTabelMasterProduct, EnumHashTableKeyConstants.Product, EnumHashTableKeyConstants.ProductCode_DataSource, EnumHashTableKeyConstants.ProductNames, EnumHashTableKeyConstants.ProductList, EnumHashTableKeyConstants.ProductType, EnumHashTableKeyConstants.CannedSummary, EnumHashTableKeyConstants.PendingInvoiceLineItems, EnumHashTableKeyConstants.tblLookups)
     End Sub
 
-    ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price); the goods receipt compares its prices with it when a note is saved (ProductItem) or edited (LocalCentralShopLevelInventory_DtID).</summary>
+    ''' <summary>The SKU list of the product help (one row a SKU, with today's retail price); the goods receipt compares its prices with it when a note is saved (ProductItem) or edited (LocalCentralShopLevelInventory_DtID); the GRN matrix (ItemsTable) and the purchase return matrix (ProctSizeSetReturn) find the SKU of a size cell in it by product, size code and colour; the purchase order takes a product's cost type (column 20) from it when a rate is typed (ProductPrice).</summary>
     Public Sub AddSKUListToHashTable()
-        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts, EnumHashTableKeyConstants.ProductItem, EnumHashTableKeyConstants.LocalCentralShopLevelInventory_DtID)
+        SetList(New ProductDAL().GetProductHelpList(EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, UserShopID(), UserGroupType()), EnumHashTableKeyConstants.GetSKUList, EnumHashTableKeyConstants.tblAllSKU, EnumHashTableKeyConstants.HashPriceSetup, EnumHashTableKeyConstants.mDtAllProducts, EnumHashTableKeyConstants.ProductItem, EnumHashTableKeyConstants.LocalCentralShopLevelInventory_DtID, EnumHashTableKeyConstants.ItemsTable, EnumHashTableKeyConstants.ProctSizeSetReturn, EnumHashTableKeyConstants.ProductPrice)
     End Sub
 
     ''' <summary>The attributes of every SKU and of every product that the reports group by.</summary>
