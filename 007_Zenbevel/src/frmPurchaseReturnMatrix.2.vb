@@ -401,7 +401,7 @@ Partial Public Class frmPurchaseReturnMatrix
                 ' The amount is stored as a negative figure, so "250.5" in the text box is saved
                 ' as -250.5.
                 .return_amount = .return_amount * -1
-                .batch_type = Utility.Utility.EnumTransactionType.PurchaseReturns.ToString
+                .batch_type = Utility.Utility.EnumTransactionType.Return.ToString
                 .comments = Trim(txtComments.Text)
 
                 If Mode = Utility.Utility.EnumDataMode.Edit And strDeletedIds <> "" Then

@@ -63,7 +63,7 @@ Public Class rptPurchaseAndReturn
                 .Add(DAL.SQLHelper.CreateParameter("@from_date", SqlDbType.DateTime, dtpFromDate.Value.Date))
                 .Add(DAL.SQLHelper.CreateParameter("@to_date", SqlDbType.DateTime, dtpToDate.Value.Date.AddDays(1)))
                 .Add(DAL.SQLHelper.CreateParameter("@supplier_id", SqlDbType.Int, CInt(Val("" & cboSupplier.SelectedValue))))
-                .Add(DAL.SQLHelper.CreateParameter("@return_type", SqlDbType.NVarChar, EnumTransactionType.ProductReturn.ToString()))
+                .Add(DAL.SQLHelper.CreateParameter("@return_type", SqlDbType.NVarChar, EnumTransactionType.Return.ToString()))
             End With
             mdtReport = New DataTable("PurchaseAndReturn")
             objAdapter.Fill(mdtReport)
