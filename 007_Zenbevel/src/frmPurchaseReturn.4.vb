@@ -31,10 +31,11 @@ Partial Public Class frmPurchaseReturn
             If grdAllRecords.GetRow.RowType = RowType.TotalRow Then grdAllRecords.Row = grdAllRecords.Row - 1
 
 
-            ' Columns of the list row: 0 key, 1 return no., 2 return date, 4 return amount, 6
-            ' batch no., 7 invoice no., 8 invoice date, 9 invoice batch no., 10 invoice
-            ' amount, 11 supplier, 12 comments.
+            ' Columns of the list row: 0 key, 1 return no., 2 return date, 4 return amount, 5
+            ' invoice id (the note the report prints), 6 batch no., 7 invoice no., 8 invoice
+            ' date, 9 invoice batch no., 10 invoice amount, 11 supplier, 12 comments.
             intPkId = IIf(IsDBNull(grdAllRecords.GetValue(0).ToString), 0, Convert.ToInt32(grdAllRecords.GetValue(0).ToString))
+            invoice_id = Val("" & grdAllRecords.GetValue(5))
             cboSupplier.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(11).ToString), "", grdAllRecords.GetValue(11))
             txtBatchNo.Text = IIf(IsDBNull(grdAllRecords.GetValue(6).ToString), "", grdAllRecords.GetValue(6).ToString)
             If IsDBNull(grdAllRecords.GetValue(8).ToString) = False Then
