@@ -386,7 +386,7 @@ Partial Public Class frmPurchaseReturnMatrix
                 .invoice_id = invoice_id
                 ' A new return takes the next batch number for this shop when the model is filled.
                 ' An edited return keeps the batch number shown on screen.
-                .return_batchno = IIf(Mode = Utility.Utility.EnumDataMode.[New], DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.Utility.EnumTransactionType.PurchaseReturns, Nothing), Trim(txtBatchNo.Text))
+                .return_batchno = IIf(Mode = Utility.Utility.EnumDataMode.[New], DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.Utility.EnumTransactionType.Return, Nothing), Trim(txtBatchNo.Text))
                 .return_no = Trim(txtPurchaseReturnNo.Text)
                 .return_date = Me.dtpReturnDate.Value.Date
                 ' For a new return the previous date equals the chosen date. Edits pass
