@@ -2,8 +2,8 @@ Imports DAL
 Imports Model
 
 ' What the P3 (purchasing) tests share: a supplier made as frmDefSupplier's FillModel makes it, a
-' product to buy (P2Data) and a goods receipt note built as frmGRN's FillModel and FillDetail build
-' it, for the first shop of the seed.
+' product to buy (P2Data), an order as frmPurchaseOrder builds it and a goods receipt note built as
+' frmGRN's FillModel and FillDetail build it, for the first shop of the seed.
 Friend Module P3Data
 
     Friend Const ShopID As Integer = 1
@@ -58,6 +58,44 @@ Friend Module P3Data
             "SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = @product_id", _
             New SqlClient.SqlParameter() {SQLHelper.CreateParameter("@product_id", SqlDbType.Int, objProduct.ProductID)})
         Return CInt(objValue)
+    End Function
+
+    ''' <summary>An open order of dblQty of one item at dblRate, as frmPurchaseOrder's FillNewModel builds it.</summary>
+    Friend Function NewOrder(ByVal objSupplier As Supplier, ByVal intItem As Integer, ByVal dblQty As Double, ByVal dblRate As Double) As PurchaseOrder
+        Dim objPO As New PurchaseOrder
+        With objPO
+            .UserType = "HO"
+            .po_no = PurchaseOrderDAL.GetPONo(.UserType, ShopID)
+            .po_date = Date.Today
+            .po_inv_level = "Min"
+            .supplier_id = objSupplier.SupplierID
+            .status = 1
+            .po_type = Utility.EnumTransactionType.Purchase.ToString
+            .Delivery_Date = Date.Today.AddDays(7)
+            .Destination_address = ""
+            .Payment_Terms = ""
+            .po_ref_no = ""
+            .comments = ""
+            .shop_id = ShopID
+            .ActivityLog.ShopID = ShopID
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.LogGroup = "Purchase"
+            .ActivityLog.UserID = 1
+            .PODetail = New PurchaseOrderDetail
+            .PODetail.UserType = .UserType
+            .PODetail.product_item_id = intItem
+            .PODetail.po_qty = dblQty
+            .PODetail.Comments = ""
+            .PODetail.Product_Unit_Price = dblRate
+            .PODetail.Purchase_Unit = "Pcs"
+            .PODetail.Purchase_factor = 1
+            .PODetail.Net_Unit_Rate = dblRate
+            .PODetail.Product_Retail_Price = 0
+            .PODetail.Supplier_Article_code = ""
+            .PODetail.shop_id = ShopID
+            .PurchaseOrderDetail.Add(.PODetail)
+        End With
+        Return objPO
     End Function
 
     ''' <summary>

@@ -5,48 +5,11 @@ Imports Model
 ' orders the goods receipt screen offers (frmGRN.FillPO reads GRNDAL.GetPO).
 Public Class PurchaseOrderTests
 
-    Private Function NewOrder(ByVal objSupplier As Supplier, ByVal intItem As Integer, ByVal dblQty As Double, ByVal dblRate As Double) As PurchaseOrder
-        Dim objPO As New PurchaseOrder
-        With objPO
-            .UserType = "HO"
-            .po_no = PurchaseOrderDAL.GetPONo(.UserType, P3Data.ShopID)
-            .po_date = Date.Today
-            .po_inv_level = "Min"
-            .supplier_id = objSupplier.SupplierID
-            .status = 1
-            .po_type = Utility.EnumTransactionType.Purchase.ToString
-            .Delivery_Date = Date.Today.AddDays(7)
-            .Destination_address = ""
-            .Payment_Terms = ""
-            .po_ref_no = ""
-            .comments = ""
-            .shop_id = P3Data.ShopID
-            .ActivityLog.ShopID = P3Data.ShopID
-            .ActivityLog.ScreenTitle = "P3 tests"
-            .ActivityLog.LogGroup = "Purchase"
-            .ActivityLog.UserID = 1
-            .PODetail = New PurchaseOrderDetail
-            .PODetail.UserType = .UserType
-            .PODetail.product_item_id = intItem
-            .PODetail.po_qty = dblQty
-            .PODetail.Comments = ""
-            .PODetail.Product_Unit_Price = dblRate
-            .PODetail.Purchase_Unit = "Pcs"
-            .PODetail.Purchase_factor = 1
-            .PODetail.Net_Unit_Rate = dblRate
-            .PODetail.Product_Retail_Price = 0
-            .PODetail.Supplier_Article_code = ""
-            .PODetail.shop_id = P3Data.ShopID
-            .PurchaseOrderDetail.Add(.PODetail)
-        End With
-        Return objPO
-    End Function
-
     <Fact>
     Public Sub SavedOrderIsOfferedToTheGoodsReceiptUntilClosed()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
         Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
-        Dim objPO As PurchaseOrder = NewOrder(objSupplier, intItem, 12, 30)
+        Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
         Call New PurchaseOrderDAL().IsValidateForSave(objPO)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
         ' The order screen's list shows it, open, for its supplier.
@@ -71,7 +34,7 @@ Public Class PurchaseOrderTests
         Dim objSupplier As Supplier = P3Data.NewSupplier()
         Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 50)
         Dim intItem As Integer = P3Data.ProductItemID(objProduct)
-        Dim objPO As PurchaseOrder = NewOrder(objSupplier, intItem, 12, 30)
+        Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
         Dim dvOpen As New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
         Dim intPOID As Integer = CInt(dvOpen(0)("po_id"))

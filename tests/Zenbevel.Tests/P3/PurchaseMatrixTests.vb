@@ -1,0 +1,74 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports DAL
+Imports Janus.Windows.GridEX
+Imports Janus.Windows.GridEX.EditControls
+Imports Model
+
+' The matrix screens of purchasing, driven as a user would after signing in: frmGRNMatrix receives
+' an order of the PO matrix, frmPurchaseReturnMatrix sends part of a note back. Both take a
+' product's line item and each size cell's SKU from the lists the sign-in loads.
+Public Class PurchaseMatrixTests
+
+    ''' <summary>The item's stock in the test shop.</summary>
+    Private Shared Function Stock(ByVal intItem As Integer) As Double
+        Return CDbl(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
+            "SELECT ISNULL(SUM(quantity), 0) FROM tblShopProductInventory WHERE shop_id = @shop_id AND Product_Item_ID = @item", _
+            New SqlClient.SqlParameter() {SQLHelper.CreateParameter("@shop_id", SqlDbType.Int, P3Data.ShopID), SQLHelper.CreateParameter("@item", SqlDbType.Int, intItem)}))
+    End Function
+
+    <Fact>
+    Public Sub MatrixNoteOfAnOrderRaisesTheStock()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        ' The GRN matrix offers the orders the PO matrix saves.
+        Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
+        objPO.po_type = "PurchaseSS"
+        Assert.True(New PurchaseOrderDAL().Add(objPO))
+        P2Forms.SignInWithLists()
+        Using frm As New Zenbevel.frmGRNMatrix
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboSupplier").SelectedValue = objSupplier.SupplierID
+            Dim cboPO As MultiColumnCombo = TestHelpers.Ctl(Of MultiColumnCombo)(frm, "cboPO")
+            ' The order's number typed in the order box; leaving the box brings its lines in.
+            cboPO.Text = objPO.po_no.ToString
+            GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cboPO, New Object() {EventArgs.Empty})
+            Dim grd As GridEX = TestHelpers.Ctl(Of GridEX)(frm, "grdDtlRecords")
+            Assert.Equal(1, grd.RowCount)
+            Assert.Equal(12.0, CDbl(grd.GetRow(0).Cells("Total Quantity").Value))
+            frm.Save()
+        End Using
+        Assert.Empty(P2Forms.Messages)
+        Assert.Equal(12.0, Stock(intItem))
+    End Sub
+
+    <Fact>
+    Public Sub MatrixReturnOfANoteLowersTheStockAndIsListed()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
+        Assert.True(New GRNDAL().Add(objSI))
+        P2Forms.SignInWithLists()
+        Using frm As New Zenbevel.frmPurchaseReturnMatrix
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboSupplier").SelectedValue = objSupplier.SupplierID
+            ' Choosing the note brings its line in, its quantity in the size's column.
+            TestHelpers.Ctl(Of MultiColumnCombo)(frm, "cboPurchaseInv").Value = objSI.invoice_id
+            Dim grd As GridEX = TestHelpers.Ctl(Of GridEX)(frm, "grdDtlRecords")
+            Assert.Equal(1, grd.RowCount)
+            ' 2 of the 5 go back, as editing the size cell leaves the line and the return amount.
+            Dim dtLines As DataTable = CType(grd.DataSource, DataTable)
+            dtLines.Rows(0)(dtLines.Columns("Total Quantity").Ordinal - 1) = 2
+            dtLines.Rows(0)("Total Quantity") = 2
+            dtLines.Rows(0)("Total Amount") = 40
+            TestHelpers.Ctl(Of TextBox)(frm, "txtReturnAmount").Text = "40"
+            frm.Save()
+            ' The Records tab lists the return.
+            Dim grdAll As GridEX = TestHelpers.Ctl(Of GridEX)(frm, "grdAllRecords")
+            Assert.Single(CType(grdAll.DataSource, DataTable).Select("invoice_id = " & objSI.invoice_id))
+        End Using
+        Assert.Empty(P2Forms.Messages)
+        Assert.Equal(3.0, Stock(intItem))
+    End Sub
+
+End Class
