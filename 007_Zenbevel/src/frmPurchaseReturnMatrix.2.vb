@@ -386,7 +386,7 @@ Partial Public Class frmPurchaseReturnMatrix
                 .invoice_id = invoice_id
                 ' A new return takes the next batch number for this shop when the model is filled.
                 ' An edited return keeps the batch number shown on screen.
-                .return_batchno = IIf(Mode = Utility.Utility.EnumDataMode.[New], DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.Utility.EnumTransactionType.PurchaseReturns, Nothing), Trim(txtBatchNo.Text))
+                .return_batchno = IIf(Mode = Utility.Utility.EnumDataMode.[New], DAL.CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.Utility.EnumTransactionType.Return, Nothing), Trim(txtBatchNo.Text))
                 .return_no = Trim(txtPurchaseReturnNo.Text)
                 .return_date = Me.dtpReturnDate.Value.Date
                 ' For a new return the previous date equals the chosen date. Edits pass
@@ -401,7 +401,7 @@ Partial Public Class frmPurchaseReturnMatrix
                 ' The amount is stored as a negative figure, so "250.5" in the text box is saved
                 ' as -250.5.
                 .return_amount = .return_amount * -1
-                .batch_type = Utility.Utility.EnumTransactionType.PurchaseReturns.ToString
+                .batch_type = Utility.Utility.EnumTransactionType.Return.ToString
                 .comments = Trim(txtComments.Text)
 
                 If Mode = Utility.Utility.EnumDataMode.Edit And strDeletedIds <> "" Then
