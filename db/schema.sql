@@ -2536,6 +2536,32 @@ WHERE 1 = 0
 GROUP BY tblDefProducts.Product_number, tblDefProducts.item_name, tblSalesLineItems.Unit_price
 GO
 
+-- C-65 Invoice Reports drops these two and creates them again for the dates, shops and customer it
+-- reports (DROP VIEW without a check), the same way.
+CREATE VIEW vewInvoiceDetails AS
+SELECT tblDefProducts.item_name, tblSalesLineItems.qty, tblSalesLineItems.Unit_price, tblSales.sale_id, tblSales.sale_date,
+       tblSales.shop_id, tblDefProductValueAdditionBy.Field_Name, tblMemberInfo.member_name, tblSales.member_id, tblSales.adjustment_comments
+FROM tblSales AS tblSales INNER JOIN
+     tblSalesLineItems AS tblSalesLineItems ON tblSales.shop_id = tblSalesLineItems.shop_id AND tblSales.sale_id = tblSalesLineItems.sale_id LEFT OUTER JOIN
+     tblMemberInfo AS tblMemberInfo ON tblSales.shop_id = tblMemberInfo.shop_id AND tblSales.member_id = tblMemberInfo.member_id AND tblSales.shop_id = tblMemberInfo.shop_id INNER JOIN
+     tblProductItem AS tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN
+     tblDefProducts AS tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id LEFT OUTER JOIN
+     tblDefProductValueAdditionBy AS tblDefProductValueAdditionBy ON tblDefProducts.Value_addition_by_ID = tblDefProductValueAdditionBy.Value_Addition_By_ID
+WHERE 1 = 0
+GO
+
+CREATE VIEW vewDeliveryChallan AS
+SELECT tblDefProducts.item_name, tblSalesLineItems.qty, tblSales.sale_id, tblSales.sale_date,
+       tblSales.shop_id, tblDefProductValueAdditionBy.Field_Name, tblMemberInfo.member_name, tblSales.member_id, tblSales.adjustment_comments
+FROM tblSales AS tblSales INNER JOIN
+     tblSalesLineItems AS tblSalesLineItems ON tblSales.shop_id = tblSalesLineItems.shop_id AND tblSales.sale_id = tblSalesLineItems.sale_id INNER JOIN
+     tblProductItem AS tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN
+     tblDefProducts AS tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id LEFT OUTER JOIN
+     tblMemberInfo AS tblMemberInfo ON tblSales.member_id = tblMemberInfo.member_id AND tblSales.shop_id = tblMemberInfo.shop_id LEFT OUTER JOIN
+     tblDefProductValueAdditionBy AS tblDefProductValueAdditionBy ON tblDefProducts.Value_addition_by_ID = tblDefProductValueAdditionBy.Value_Addition_By_ID
+WHERE 1 = 0
+GO
+
 -- SKUs whose product name is used by more than one product (the duplicate products screen).
 CREATE VIEW vw_tmpDuplicates AS
 SELECT tblProductItem.Product_Item_ID AS product_item_id, tblDefProducts.item_name, tblDefProducts.Product_number,
