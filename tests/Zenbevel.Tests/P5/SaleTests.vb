@@ -6,7 +6,7 @@ Imports Model
 Public Class SaleTests
 
     ''' <summary>A cash invoice of one line, as FillModel fills it from the grid and the totals.</summary>
-    Private Function CashInvoice(ByVal strPOS As String, ByVal intItemID As Integer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
+    Friend Shared Function CashInvoice(ByVal strPOS As String, ByVal intItemID As Integer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
         Dim objSale As New SaleAndReturn
         With objSale
             .Shop.ShopID = P5Data.ShopID()
