@@ -777,13 +777,15 @@ namespace Janus.Windows.GridEX
             {
                 if (!c.Visible && Grid.CurrentCellAddress.X == gc.Index)
                 {
-                    // move the current cell off the column before hiding it
+                    // move the current cell off the column before hiding it, without scrolling it into
+                    // view: Mono's scrolling counts the hidden columns, so hiding a row of columns one
+                    // by one left the grid scrolled past the columns shown again
                     int r = Grid.CurrentCellAddress.Y;
                     DataGridViewColumn other = null;
                     foreach (DataGridViewColumn o in Grid.Columns)
                         if (o != gc && o.Visible && (other == null || o.DisplayIndex < other.DisplayIndex)) other = o;
                     suppress++;
-                    try { Grid.CurrentCell = other != null && r >= 0 ? Grid.Rows[r].Cells[other.Index] : null; }
+                    try { if (other != null && r >= 0) Grid.MoveCurrentCellQuiet(other.Index, r); else Grid.CurrentCell = null; }
                     catch (InvalidOperationException) { }
                     finally { suppress--; }
                 }
@@ -2054,6 +2056,9 @@ namespace Janus.Windows.GridEX
             BorderStyle = System.Windows.Forms.BorderStyle.None;
             DefaultCellStyle.NullValue = "";
         }
+
+        /// <summary>Makes the cell current without scrolling it into view.</summary>
+        internal void MoveCurrentCellQuiet(int column, int row) => SetCurrentCellAddressCore(column, row, true, false, false);
 
         internal void CancelEditQuiet()
         {
