@@ -915,7 +915,7 @@ GO
 SET IDENTITY_INSERT tblSecurityForm OFF
 GO
 
--- Controls each form enables by right (the names the forms look up), all granted to the administrators.
+-- Controls each form enables by right (the names the forms look up), granted to the administrators below.
 INSERT INTO tblSecurityFormControl (FormID, ControlName, ControlCaption)
 SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'Form1', N'btnDelete', N'Delete'),
@@ -2289,7 +2289,8 @@ INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, 
 GO
 SET IDENTITY_INSERT tblSecurityGroup OFF
 GO
-INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 1, ControlID FROM tblSecurityFormControl
+-- All but HideAmountonSearch, a right that takes away: it hides the net total of Search Invoice.
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 1, ControlID FROM tblSecurityFormControl WHERE ControlName <> N'HideAmountonSearch'
 GO
 
 -- The shop staff group (group type 3: the user's own shop only), with the same rights, for the
@@ -2300,7 +2301,7 @@ INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, 
 GO
 SET IDENTITY_INSERT tblSecurityGroup OFF
 GO
-INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl WHERE ControlName <> N'HideAmountonSearch'
 GO
 
 -- Users: the administrator (login admin), the trial login that the login screen fills in (demo), and
