@@ -910,7 +910,8 @@ INSERT INTO tblSecurityForm (FORM_ID, FORM_NAME, Form_Name_New, FORM_LABEL, FORM
     (1207, N'frmDefProdcutVariable3', N'frmDefProdcutVariable3', N'Def Product Variable3', N'Inventory', 1, 398, 0),
     (1208, N'frmDefProductVariable4', N'frmDefProductVariable4', N'Def Product Variable4', N'Inventory', 1, 399, 0),
     (1209, N'frmRptGrnDateWiseReport', N'frmRptGrnDateWiseReport', N'Rpt Grn Date Wise Report', N'Reports', 1, 400, 0),
-    (1210, N'rptPurchaseAndReturn', N'rptPurchaseAndReturn', N'Purchase And Return', N'Reports', 1, 401, 0)
+    (1210, N'rptPurchaseAndReturn', N'rptPurchaseAndReturn', N'Purchase And Return', N'Reports', 1, 401, 0),
+    (1211, N'rptShopSalesReport', N'rptShopSalesReport', N'Shop Sales Report', N'Reports', 1, 402, 0)
 GO
 SET IDENTITY_INSERT tblSecurityForm OFF
 GO
@@ -2247,7 +2248,12 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'rptPurchaseAndReturn', N'btnExport', N'Export'),
     (N'rptPurchaseAndReturn', N'btnPrint', N'Print'),
     (N'rptPurchaseAndReturn', N'btnSave', N'Save'),
-    (N'rptPurchaseAndReturn', N'btnUpdate', N'Update')
+    (N'rptPurchaseAndReturn', N'btnUpdate', N'Update'),
+    (N'rptShopSalesReport', N'btnDelete', N'Delete'),
+    (N'rptShopSalesReport', N'btnExport', N'Export'),
+    (N'rptShopSalesReport', N'btnPrint', N'Print'),
+    (N'rptShopSalesReport', N'btnSave', N'Save'),
+    (N'rptShopSalesReport', N'btnUpdate', N'Update')
 ) AS v (FormName, ControlName, ControlCaption) INNER JOIN tblSecurityForm f ON f.Form_Name_New = v.FormName
 GO
 
