@@ -2745,7 +2745,10 @@ BEGIN
 END
 GO
 
--- Closing quantity by SKU and shop at the end of a day for a list of shops ('1,2,3'), with the SKU's product number, size code and colour.
+-- Closing stock by SKU at the end of a day for a list of shops ('1,2,3'), with the SKU's product, size code and
+-- colour, and its value at the SKU's current retail price: one row per SKU and shop (ShopID, and the shop's code
+-- as Shop_Name, as the sales and stock report names its shop columns), or with @ItemType 'AllShops' one row per
+-- SKU for the shops together (the sales analysis report's stock by size).
 CREATE PROCEDURE dbo.SP_Get_ItemClosingBalance_MultipleShops
     @ToDate datetime,
     @ShopIDs varchar(4000),
@@ -2756,15 +2759,22 @@ BEGIN
     SET NOCOUNT ON
     DECLARE @EndOfDay datetime
     SET @EndOfDay = DATEADD(ss, -1, DATEADD(dd, 1, CONVERT(datetime, CONVERT(varchar(10), @ToDate, 120), 120)))
-    SELECT Stock.Product_Item_ID, tblDefShops.shop_id AS ShopID, SUM(Stock.closingstock) AS ClosingQty,
+    SELECT Stock.Product_Item_ID, tblDefShops.shop_id AS ShopID, tblDefShops.shop_code AS Shop_Name, Stock.closingstock AS ClosingQty,
+        Stock.closingstock * ISNULL(tblDefProductPrice.product_price, 0) AS ClosingValue, tblProductItem.Product_ID,
         tblDefProducts.Product_number AS Product_Number, tblDefSizes.field_code AS Size, tblDefCombinitions.field_name AS Comb
+    INTO #Closing
     FROM tblDefShops CROSS APPLY dbo.Stock(@EndOfDay, tblDefShops.shop_id) AS Stock
     INNER JOIN tblProductItem ON tblProductItem.Product_Item_ID = Stock.Product_Item_ID
     INNER JOIN tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID
     INNER JOIN tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID
     INNER JOIN tblDefCombinitions ON tblDefCombinitions.combinition_id = tblProductItem.Combinition_ID
+    LEFT OUTER JOIN tblDefProductPrice ON tblDefProductPrice.product_item_id = Stock.Product_Item_ID AND tblDefProductPrice.end_date IS NULL
     WHERE ',' + REPLACE(@ShopIDs, ' ', '') + ',' LIKE '%,' + CONVERT(varchar(20), tblDefShops.shop_id) + ',%'
-    GROUP BY Stock.Product_Item_ID, tblDefShops.shop_id, tblDefProducts.Product_number, tblDefSizes.field_code, tblDefCombinitions.field_name
+    IF @ItemType = 'AllShops'
+        SELECT Product_Item_ID, SUM(ClosingQty) AS ClosingQty, SUM(ClosingValue) AS ClosingValue, Product_ID, Product_Number, Size, Comb
+        FROM #Closing GROUP BY Product_Item_ID, Product_ID, Product_Number, Size, Comb
+    ELSE
+        SELECT * FROM #Closing
 END
 GO
 
