@@ -1302,7 +1302,16 @@ Public Class frmConfigurationTransferUtility
             ' GetDataSources asks the network for SQL Server instances and returns ServerName,
             ' InstanceName, IsClustered and Version. Instances that do not answer are missing, and
             ' the combo still accepts a typed name. The call blocks the form while it waits.
-            Dim table As System.Data.DataTable = instance.GetDataSources()
+            ' Mono does not implement it: the list then holds the configured server (CON_STR's).
+            Dim table As System.Data.DataTable
+            Try
+                table = instance.GetDataSources()
+            Catch ex As NotImplementedException
+                table = New DataTable
+                table.Columns.Add("ServerName")
+                table.Columns.Add("InstanceName")
+                table.Rows.Add(New SqlClient.SqlConnectionStringBuilder(DAL.SQLHelper.CON_STR).DataSource, "")
+            End Try
 
             ' add table column for servers
             table.Columns.Add("Servers", GetType(String), _
