@@ -4,11 +4,12 @@ Imports System.Windows.Forms
 ' Reports of the group whose faults were mended: the sales trend (C-61) keeps the sales or the
 ' returns as its option says; the expiry report (G-05) gives the closing stock of the batches that
 ' expire in the range; the order point report (D-06) shows each item's stock against its level;
-' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows. Each test makes its own shop,
-' items and rows (P8 helpers) and signs in for that shop.
+' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
+' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together. Each test
+' makes its own shop, items and rows (P8 helpers) and signs in for that shop.
 Public Class P9StockAndTrendReportTests
 
-    Private Shared Function Generate(ByVal frm As Form, ByVal intShopID As Integer, ByVal intLineItem As Integer) As Janus.Windows.GridEX.GridEX
+    Private Shared Function Generate(ByVal frm As Form, ByVal strShopIDs As String, ByVal intLineItem As Integer) As Janus.Windows.GridEX.GridEX
         frm.Show()
         Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
         Dim lstLines As Zenbevel.uiListControl = CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl)
@@ -16,7 +17,7 @@ Public Class P9StockAndTrendReportTests
         lstLines.SelectItemsByIDs(intLineItem.ToString)
         Dim lstShops As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
         lstShops.DeSelect()
-        lstShops.SelectItemsByIDs(intShopID.ToString)
+        lstShops.SelectItemsByIDs(strShopIDs)
         P8Forms.Messages.Clear()
         TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
         Return TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
@@ -85,6 +86,38 @@ Public Class P9StockAndTrendReportTests
             Assert.Equal(1, grd.RowCount)
             Assert.Equal(12.0, CDbl(grd.GetRow(0).Cells("Quantity").Value))
             Assert.Equal(-8.0, CDbl(grd.GetRow(0).Cells("Diff").Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SalesReportsWithStockShowTheClosingStockOfEachShopAndOfTheShopsTogether()
+        Dim intShopA As Integer = P8Data.NewShop()
+        Dim intShopB As Integer = P8Data.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = NewStockedItem(intShopA, intLineItem, Date.Today.AddDays(90))
+        P8Data.Scalar("INSERT INTO tblProductionInventory (shop_id, Product_Item_ID, transfer_quantity, transaction_date) VALUES (" & intShopB & ", " & intItem & ", 8, @When)", New SqlParameter("@When", Date.Today.AddDays(-30)))
+        P8Data.AddSale(intShopB, intItem, Date.Today, 3, 100)
+        P8Forms.SignIn(intShopA)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using mdi As New Zenbevel.MDIParent1, frm As New Zenbevel.rptSalesAndStock
+            mdi.Show()
+            mdi.ShowForm(frm)
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkClosing").Checked = True
+            Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopA & "," & intShopB, intLineItem)
+            Assert.Empty(P8Forms.Messages)
+            Dim strShopA As String = P8Data.Scalar("SELECT shop_code FROM tblDefShops WHERE shop_id = " & intShopA).ToString
+            Dim strShopB As String = P8Data.Scalar("SELECT shop_code FROM tblDefShops WHERE shop_id = " & intShopB).ToString
+            Assert.Equal(20.0, CDbl(grd.GetRow(0).Cells(strShopA & "-ST Qty").Value))
+            Assert.Equal(5.0, CDbl(grd.GetRow(0).Cells(strShopB & "-ST Qty").Value))
+        End Using
+        Using mdi As New Zenbevel.MDIParent1, frm As New Zenbevel.frmSalesAnalysisReport
+            mdi.Show()
+            mdi.ShowForm(frm)
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkStock").Checked = True
+            Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopA & "," & intShopB, intLineItem)
+            Assert.Empty(P8Forms.Messages)
+            Assert.Equal(25.0, CDbl(grd.GetRow(0).Cells("M-ST Qty").Value))
+            Assert.Equal(2500.0, CDbl(grd.GetRow(0).Cells("M-ST Val").Value))
         End Using
     End Sub
 
