@@ -2303,8 +2303,20 @@ GO
 INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl
 GO
 
--- Users: the administrator (login admin), the trial login that the login screen fills in (demo), and
--- the shop staff of the warehouse (wh/wh) and of the shop (shop/shop).
+-- The head office staff group (group type 2: the shops given to the group, all while none are given),
+-- with the same rights: in this edition the physical audit is taken by neither the corporate (1) nor
+-- the shop (3) group types (frmPhysicalAudit's Load), so by this group.
+SET IDENTITY_INSERT tblSecurityGroup ON
+GO
+INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, SHOP_ID, GROUP_COMMENTS) VALUES (3, N'Head Office Staff', 2, 0, 1, N'')
+GO
+SET IDENTITY_INSERT tblSecurityGroup OFF
+GO
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 3, ControlID FROM tblSecurityFormControl
+GO
+
+-- Users: the administrator (login admin), the trial login that the login screen fills in (demo), the
+-- shop staff of the warehouse (wh/wh) and of the shop (shop/shop), and the head office staff (ho/ho).
 -- Passwords are stored as SymmetricEncryption.Encrypt(password, "f"), which FindValidUser decrypts.
 INSERT INTO TblSecurityUser (GROUP_ID, User_name, user_log_id, User_log_Password, USER_EMAIL, USER_COMMENTS, Shop_id, end_date,
     isCostUser, SystemLanguage, IsRightToLeft, IsWebUser, ApplyAdjustment, ApplyOpenAdjustment, RestrictPOSCustomerEntry,
@@ -2312,7 +2324,8 @@ INSERT INTO TblSecurityUser (GROUP_ID, User_name, user_log_id, User_log_Password
     (1, N'Administrator', N'admin', N'2D0FC9028C1BD4F4A79014C35C866492', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
     (1, N'Demo', N'demo', N'E5B6385A9C1B19E790327D78B92E95E7', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
     (2, N'Warehouse Staff', N'wh', N'2DB7746F2E329CD5C29E6F95CAB4DEE0', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
-    (2, N'Shop Staff', N'shop', N'BDF3E3D526B0F8E9F5D297C9AC542EF5', N'', N'', 2, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
+    (2, N'Shop Staff', N'shop', N'BDF3E3D526B0F8E9F5D297C9AC542EF5', N'', N'', 2, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1),
+    (3, N'Head Office Staff', N'ho', N'2CE96B447B101E21E3961F4503B9C57F', N'', N'', 1, NULL, 1, N'ENGL_US', 0, 0, 1, 1, 0, 0, 1, 1)
 GO
 
 -- This computer, registered as the head-office POS (the login looks its name up in tblComputerList).

@@ -31,6 +31,22 @@ Friend NotInheritable Class P7Data
         Assert.True(New GRNDAL().Add(objSI))
     End Sub
 
+    ''' <summary>
+    ''' Signs in as a seeded user working for the shop, with the lists the audit screen reads (its
+    ''' rights, the settings and the line items), saving without asking.
+    ''' </summary>
+    Friend Shared Sub SignIn(ByVal strLogin As String, ByVal intShopID As Integer)
+        P2Data.LoadConfiguration()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
+        Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser(strLogin, strLogin)
+        objUser.ShopInfo.ShopID = intShopID
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objUser
+        Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
+        Utility.ModUtlVariables.gblnShowSaveConfirmationMessages = False
+        MessageBoxes.Start()
+    End Sub
+
     ''' <summary>A line item with one product at dblPrice, and its item id.</summary>
     Friend Shared Function NewItem(ByRef objLineItem As LineItem, ByVal dblPrice As Double) As Integer
         If objLineItem Is Nothing Then objLineItem = P2Data.NewLineItem()

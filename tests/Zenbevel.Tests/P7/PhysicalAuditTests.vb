@@ -1,4 +1,6 @@
+Imports System.Windows.Forms
 Imports DAL
+Imports Janus.Windows.GridEX
 Imports Model
 
 ' The physical audit of frmPhysicalAudit: the count its grid saves (IsValidate hands the model to
@@ -32,6 +34,43 @@ Public Class PhysicalAuditTests
         Assert.Equal(1, dtWastage.Rows.Count)
         Assert.Equal(objShop.ItemA, CInt(dtWastage.Rows(0)("Product_Item_ID")))
         Assert.Equal(2.0, CDbl(dtWastage.Rows(0)("Qty")))
+    End Sub
+
+    ' The screen as the head office staff (ho, the group type that takes audits in this edition)
+    ' use it: the line item's stock loaded (Load Inv), the counts typed into the grid, Save, then
+    ' Implement Audit.
+    <Fact>
+    Public Sub HeadOfficeStaffSaveACountOnTheScreenAndImplementIt()
+        Dim objShop As New P7Shop
+        P7Data.SignIn("ho", objShop.ShopID)
+        Using frm As New Zenbevel.frmPhysicalAudit
+            frm.Show()
+            Dim btnSave As Button = Ctl(Of Button)(frm, "btnSave")
+            Assert.True(btnSave.Enabled)
+            For Each grdRow As GridEXRow In Ctl(Of GridEX)(frm, "grdLineItems").GetRows()
+                grdRow.IsChecked = (CInt(grdRow.Cells(1).Value) = objShop.LineItem.LineItemID)
+            Next
+            Ctl(Of Button)(frm, "btnFillAllProducts").PerformClick()
+            Dim grdCount As GridEX = Ctl(Of GridEX)(frm, "grdAllRecords")
+            Dim dgvCount As DataGridView = CType(grdCount.Controls(0), DataGridView)
+            Dim intQty As Integer = dgvCount.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = "Physical Qty").Index
+            For intRow As Integer = 0 To grdCount.RowCount - 1
+                grdCount.Row = intRow
+                Dim intItem As Integer = CInt(grdCount.GetValue("Product_Item_ID"))
+                dgvCount.CurrentCell = dgvCount.Rows(intRow).Cells(intQty)
+                dgvCount.BeginEdit(True)
+                dgvCount.EditingControl.Text = If(intItem = objShop.ItemA, "8", "5")
+                dgvCount.EndEdit()
+            Next
+            btnSave.PerformClick()
+            Assert.Equal("Open", objShop.Statuses())
+            Assert.Equal(10.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+
+            Ctl(Of Button)(frm, "btnImplementAudit").PerformClick()
+            Assert.Equal("Close", objShop.Statuses())
+            Assert.Equal(8.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+            Assert.Equal(5.0, P7Data.Stock(objShop.ShopID, objShop.ItemB))
+        End Using
     End Sub
 
     ' RevertLastPhysicalAudit updates tblShopProductInventory FROM an aliased reference to itself
