@@ -103,13 +103,15 @@ Public Class frmWelcome
     End Sub
 
     ''' <summary>
-    ''' Any resize forces the form back to maximized. The click panels have Anchor None and the
-    ''' background picture is centred, so the panels only line up with the picture at the size they
-    ''' were placed for. Once the form is maximized, setting the same state again changes nothing,
-    ''' so this does not loop.
+    ''' A resize while this is the active screen forces the form back to maximized. The click panels
+    ''' have Anchor None and the background picture is centred, so the panels only line up with the
+    ''' picture at the size they were placed for. Once the form is maximized, setting the same state
+    ''' again changes nothing, so this does not loop.
     ''' </summary>
     Private Sub frmWelcome_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-        Me.WindowState = FormWindowState.Maximized
+        ' Under Mono a screen opened over this one restores it; maximizing it then would make it the
+        ' active screen again, validating the new screen's focused box (Windows does neither).
+        If Me.MdiParent Is Nothing OrElse Me.MdiParent.ActiveMdiChild Is Nothing OrElse Me.MdiParent.ActiveMdiChild Is Me Then Me.WindowState = FormWindowState.Maximized
     End Sub
     ''' <summary>
     ''' Closes only the welcome form. pnlClose is not in the pnl_Click list, so it never opens a
