@@ -69,19 +69,19 @@ Partial Public Class frmDefProduct
                     strImageFileName = ""
                 End Try
                 ' In each combo, a blank column selects value 0.
-                ddlCategory.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(4).ToString) Or GrdAllRecords.GetValue(4).ToString = "", 0, GrdAllRecords.GetValue(4).ToString)
-                ddlSubCategory.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(6).ToString) Or GrdAllRecords.GetValue(6).ToString = "", 0, GrdAllRecords.GetValue(6).ToString)
-                ddlProductGroup.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(12).ToString) Or GrdAllRecords.GetValue(12).ToString = "", 0, GrdAllRecords.GetValue(12).ToString)
-                ddlProductVariable1.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(14).ToString) Or GrdAllRecords.GetValue(14).ToString = "", 0, GrdAllRecords.GetValue(14).ToString)
-                ddlProductVariable2.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(32).ToString) Or GrdAllRecords.GetValue(32).ToString = "", 0, GrdAllRecords.GetValue(32).ToString)
-                ddlCalSeason.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(10).ToString) Or GrdAllRecords.GetValue(10).ToString = "", 0, GrdAllRecords.GetValue(10).ToString)
-                ddlProductVariable4.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(8).ToString) Or GrdAllRecords.GetValue(8).ToString = "", 0, GrdAllRecords.GetValue(8).ToString)
-                ddlProductVariable5.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(34).ToString) Or GrdAllRecords.GetValue(34).ToString = "", 0, GrdAllRecords.GetValue(34).ToString)
-                ddlProductVariable3.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(22).ToString) Or GrdAllRecords.GetValue(22).ToString = "", 0, GrdAllRecords.GetValue(22).ToString)
-                ddlAcquireType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(28).ToString) Or GrdAllRecords.GetValue(28).ToString = "", 0, GrdAllRecords.GetValue(28).ToString)
-                ddlPurchaseType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(26).ToString) Or GrdAllRecords.GetValue(26).ToString = "", 0, GrdAllRecords.GetValue(26).ToString)
-                ddlSupplier.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(30).ToString) Or GrdAllRecords.GetValue(30).ToString = "", 0, GrdAllRecords.GetValue(30).ToString)
-                ddlManufacturer.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(24).ToString) Or GrdAllRecords.GetValue(24).ToString = "", 0, GrdAllRecords.GetValue(24).ToString)
+                ddlCategory.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(4).ToString) Or GrdAllRecords.GetValue(4).ToString = "", 0, GrdAllRecords.GetValue(4))
+                ddlSubCategory.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(6).ToString) Or GrdAllRecords.GetValue(6).ToString = "", 0, GrdAllRecords.GetValue(6))
+                ddlProductGroup.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(12).ToString) Or GrdAllRecords.GetValue(12).ToString = "", 0, GrdAllRecords.GetValue(12))
+                ddlProductVariable1.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(14).ToString) Or GrdAllRecords.GetValue(14).ToString = "", 0, GrdAllRecords.GetValue(14))
+                ddlProductVariable2.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(32).ToString) Or GrdAllRecords.GetValue(32).ToString = "", 0, GrdAllRecords.GetValue(32))
+                ddlCalSeason.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(10).ToString) Or GrdAllRecords.GetValue(10).ToString = "", 0, GrdAllRecords.GetValue(10))
+                ddlProductVariable4.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(8).ToString) Or GrdAllRecords.GetValue(8).ToString = "", 0, GrdAllRecords.GetValue(8))
+                ddlProductVariable5.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(34).ToString) Or GrdAllRecords.GetValue(34).ToString = "", 0, GrdAllRecords.GetValue(34))
+                ddlProductVariable3.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(22).ToString) Or GrdAllRecords.GetValue(22).ToString = "", 0, GrdAllRecords.GetValue(22))
+                ddlAcquireType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(28).ToString) Or GrdAllRecords.GetValue(28).ToString = "", 0, GrdAllRecords.GetValue(28))
+                ddlPurchaseType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(26).ToString) Or GrdAllRecords.GetValue(26).ToString = "", 0, GrdAllRecords.GetValue(26))
+                ddlSupplier.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(30).ToString) Or GrdAllRecords.GetValue(30).ToString = "", 0, GrdAllRecords.GetValue(30))
+                ddlManufacturer.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(24).ToString) Or GrdAllRecords.GetValue(24).ToString = "", 0, GrdAllRecords.GetValue(24))
 
                 ' "1" or "Basic" gives ProductType "B". "2", "0", "Assembly" or "Designed"
                 ' gives "A". Any other text leaves the option buttons and ProductType as they
