@@ -5,9 +5,10 @@ Imports System.Windows.Forms
 
 ' P2 screens opened after the sign-in has loaded its lists (FillApplicationHashTable), as the menu
 ' opens them: a product typed into the product definition screen is saved with its code (padded to
-' the fixed length for a line item with sizes and colours), an item is blocked from the block
-' screen, an assembly is made and taken apart on the assembly screen, the price actions line up with
-' the screens' action positions, and the discount screen opens on the whole day.
+' the fixed length for a line item with sizes and colours), a price is saved on its price tab for
+' the ticked size and colour, an item is blocked from the block screen, an assembly is made and
+' taken apart on the assembly screen, the price actions line up with the screens' action
+' positions, and the discount screen opens on the whole day.
 Public Class ScreenListTests
 
     ' A product typed into frmDefProduct as a user does: line item, New, code, name, price, Save.
@@ -40,6 +41,28 @@ Public Class ScreenListTests
         Assert.Equal(1, dtSaved.Rows.Count)
         Return CStr(dtSaved.Rows(0)(0))
     End Function
+
+    <Fact>
+    Public Sub PriceIsSavedOnThePriceTabForTheTickedSize()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
+        P2Forms.SignInWithLists()
+        Using frm As New Zenbevel.frmDefProduct
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
+            ' The price tab's New: the price entry is cleared for a new price.
+            frm.ReSetControls("")
+            For Each strGrid As String In New String() {"grdProductSizes", "grdProductCombinations"}
+                TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).GetRow(0).IsChecked = True
+            Next
+            TestHelpers.Ctl(Of TextBox)(frm, "txtProductPrice").Text = "1500"
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtPriceStartDate").Value = Date.Today.AddDays(1)
+            frm.Save("")
+        End Using
+        Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
+        Assert.Equal(1500.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
+    End Sub
 
     Private Shared Function RandomCode(ByVal intDigits As Integer) As String
         Return (CLng(New Random().Next(1, CInt(10 ^ intDigits - 1)))).ToString
