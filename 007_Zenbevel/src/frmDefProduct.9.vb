@@ -30,15 +30,16 @@ Partial Public Class frmDefProduct
                             ' The images folder and thumbnail are written only after the product
                             ' row was added. A failed add leaves no file behind.
                             If (New DAL.ProductDAL).Add(objProduct) = True Then
-                                If (Not System.IO.Directory.Exists(Application.StartupPath & "\images\Products")) Then
-                                    System.IO.Directory.CreateDirectory(Application.StartupPath & "\images\Products")
+                                If (Not System.IO.Directory.Exists(Application.StartupPath & "\Images\Products")) Then
+                                    System.IO.Directory.CreateDirectory(Application.StartupPath & "\Images\Products")
                                 End If
                                 If (strImageFileName.Trim.Length > 0) Then
                                     ' The stored image is named after the product code plus the
                                     ' source file's extension, e.g. code A100 and C:\pics\shoe.png
-                                    ' become images\Products\A100.png.
+                                    ' become Images\Products\A100.png; the path is joined with the
+                                    ' system's separator, as GDI+ under Mono maps no backslashes.
                                     Dim NewImageFileName As String = UiCtrlProductCode1.txtProductCode.Text & System.IO.Path.GetExtension(strImageFileName)
-                                    CreateThumbnail(300, strImageFileName, Application.StartupPath & "\images\Products\" & NewImageFileName)
+                                    CreateThumbnail(300, strImageFileName, IO.Path.Combine(Application.StartupPath, "Images", "Products", NewImageFileName))
                                 End If
                                 ' Lookup caches are rebuilt only when the configuration value is
                                 ' exactly the string "True".
@@ -208,8 +209,8 @@ Partial Public Class frmDefProduct
                         If MsgResult = DialogResult.Yes Then
                             Me.Cursor = Cursors.WaitCursor
 
-                            If (Not System.IO.Directory.Exists(Application.StartupPath & "\images\Products")) Then
-                                System.IO.Directory.CreateDirectory(Application.StartupPath & "\images\Products")
+                            If (Not System.IO.Directory.Exists(Application.StartupPath & "\Images\Products")) Then
+                                System.IO.Directory.CreateDirectory(Application.StartupPath & "\Images\Products")
                             End If
                             ' CheckDelePic marks that the picture is to be removed. Column 49 of
                             ' the selected product holds its stored file name under
@@ -239,7 +240,7 @@ Partial Public Class frmDefProduct
                                         ' Skips the write when the chosen file already is the
                                         ' stored image, so the file is not rebuilt onto itself.
                                         If strImageFileName <> Application.StartupPath & "\images\Products\" & NewImageFileName Then
-                                            CreateThumbnail(300, strImageFileName, Application.StartupPath & "\images\Products\" & NewImageFileName)
+                                            CreateThumbnail(300, strImageFileName, IO.Path.Combine(Application.StartupPath, "Images", "Products", NewImageFileName))
                                         End If
                                     End If
                                     ' Cleared after the update so a later update does not write
