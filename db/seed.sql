@@ -2277,9 +2277,11 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption, 0, v.SortOrder FROM (VALUES
 ) AS v (ControlName, ControlCaption, SortOrder) INNER JOIN tblSecurityForm f ON f.Form_Name_New = N'frmDefProduct'
 GO
 
--- The barcode label template the product and goods receipt screens print with (the active one).
+-- The barcode label template the product and goods receipt screens print with (the active one). It
+-- takes codes with their size and colour codes (with_size_color), as items of a line item with sizes
+-- and colours are coded.
 INSERT INTO tblTemplateProductBarcode (is_active, rpt_file_name, image_name, barcode_name, with_size_color, left_margin, top_margin, no_of_rows, max_product_code, default_left_margin, default_right_margin, no_of_columns)
-VALUES (1, N'rptBarcode.rpt', N'', N'Standard Label', 0, 0, 0, 10, 20, 0, 0, 3)
+VALUES (1, N'rptBarcode.rpt', N'', N'Standard Label', 1, 0, 0, 10, 20, 0, 0, 3)
 GO
 
 -- The administrators group (group type 1: all shops) and its rights.

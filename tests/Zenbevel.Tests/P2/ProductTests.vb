@@ -2,8 +2,8 @@ Imports DAL
 Imports Model
 
 ' Product definition (frmDefProduct): saving a product, the line item's default values that its
-' Set Default / Reset Default buttons keep, the code templates its F2 key numbers from, and the
-' product list its product help shows.
+' Set Default / Reset Default buttons keep, the code templates its F2 key numbers from, the
+' product list its product help shows, and the barcode labels of its items.
 Public Class ProductTests
 
     <Fact>
@@ -68,6 +68,21 @@ Public Class ProductTests
         Assert.Equal(objProduct.ProductNumber, drRows(0)(Utility.Utility.EnumProductHelp.ProductCode).ToString())
         Assert.Equal(objProduct.ItemName, drRows(0)(Utility.Utility.EnumProductHelp.ProductName).ToString())
         Assert.Equal(40.0, CDbl(drRows(0)(Utility.Utility.EnumProductHelp.Price)))
+    End Sub
+
+    <Fact>
+    Public Sub LabelsArePrintedForCodesWithSizeAndColour()
+        ' frmProductBarcodes: the template as its list reads it, the items its criteria add (the
+        ' product number with its size and colour codes), two labels asked for.
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 90, TestHelpers.Unique("L").Substring(0, intLength))
+        Dim dtTemplates As DataTable = New DALReports().GetDataTable("SELECT barcode_name, image_name, rpt_file_name, with_size_color, is_active, no_of_rows, no_of_columns,left_margin, top_margin, max_product_code, default_left_margin, default_right_margin From tblTemplateProductBarcode order by  is_active desc")
+        Dim objTemplate As ProductBarcode = New ProductDAL().GetProductBarcode(dtTemplates.DefaultView(0))
+        Dim dtItems As DataTable = New ProductBarcodesDAL().GetProductList(0, " WHERE tblDefProducts.product_id = " & objProduct.ProductID)
+        dtItems.Rows(0)("Qty") = 2
+        ProductBarcodesDAL.FillBarcodeData(dtItems, objTemplate)
+        Assert.Equal(2, CInt(New DALReports().ReturnDataRow("SELECT COUNT(*) FROM TmpLabels WHERE prod_code = '" & dtItems.Rows(0)("Product Code").ToString & "'")(0)))
     End Sub
 
 End Class
