@@ -1237,6 +1237,11 @@ namespace Janus.Windows.GridEX
 
         internal object PendingNewItem => pendingNew;
 
+        internal void CommitNewOnLeave()
+        {
+            if (onNewRow && pendingNew != null) UpdateData();
+        }
+
         internal object StartPendingNew()
         {
             if (pendingNew != null) return pendingNew;
@@ -2077,6 +2082,9 @@ namespace Janus.Windows.GridEX
         protected override void OnCellParsing(DataGridViewCellParsingEventArgs e) { owner.OnCellParsing(e); base.OnCellParsing(e); }
         protected override void OnCurrentCellChanged(EventArgs e) { base.OnCurrentCellChanged(e); Guard(owner.OnCurrentCellChanged); }
         protected override void OnCancelRowEdit(QuestionEventArgs e) { Guard(owner.OnCancelRowEdit); base.OnCancelRowEdit(e); }
+        // Focus leaving the grid adds the record typed into the new-record row, as GridEX does
+        // (UpdateOnLeave, on by default); the DataGridView would drop it.
+        protected override void OnLeave(EventArgs e) { owner.CommitNewOnLeave(); base.OnLeave(e); }
         protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e) { Guard(() => owner.OnCellBeginEdit(e)); base.OnCellBeginEdit(e); }
         protected override void OnCellEndEdit(DataGridViewCellEventArgs e) { base.OnCellEndEdit(e); Guard(() => owner.OnCellEndEdit(e)); }
         protected override void OnCurrentCellDirtyStateChanged(EventArgs e) { base.OnCurrentCellDirtyStateChanged(e); Guard(owner.OnCurrentCellDirty); }
