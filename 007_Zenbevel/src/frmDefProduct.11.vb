@@ -300,7 +300,7 @@ Partial Public Class frmDefProduct
                     Me.optPercentageCost.Enabled = False
                 End If
                 Me.UiCtrlProductCode1.IsNewRecord = True
-                ApplySecurity(EnumDataMode.Read, 0)
+                ApplySecurity(EnumDataMode.Delete, 0)
             ElseIf TabProduct.SelectedIndex = 1 Then
                 lblProductInfo1.Font = New Font(FontFamily.GenericSansSerif, 48.25, FontStyle.Bold, GraphicsUnit.Document)
 

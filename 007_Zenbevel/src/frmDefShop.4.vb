@@ -336,7 +336,7 @@ Partial Public Class frmDefShop
             If Me.TabShop.SelectedIndex = 0 Then
                 Dim enmResult As DialogResult
                 Try
-                    If IsValidate(Utility.Utility.EnumDataMode.[New], "") = True Then
+                    If IsValidate(Utility.Utility.EnumDataMode.Save, "") = True Then
                         ' With confirmations turned off, the save goes ahead as if Yes were
                         ' chosen.
                         enmResult = Windows.Forms.DialogResult.Yes
@@ -383,7 +383,7 @@ Partial Public Class frmDefShop
             ElseIf Me.TabShop.SelectedIndex = 1 Then
                 Dim enmResult As DialogResult
                 Try
-                    If IsValidate(Utility.Utility.EnumDataMode.[New], "") = True Then
+                    If IsValidate(Utility.Utility.EnumDataMode.Save, "") = True Then
                         enmResult = Windows.Forms.DialogResult.Yes
                         If gblnShowSaveConfirmationMessages = True Then
                             enmResult = ShowConfirmationMessage(GetMessageString("gstrMsgSave"), MessageBoxDefaultButton.Button1)

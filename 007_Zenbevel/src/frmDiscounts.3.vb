@@ -426,7 +426,7 @@ Partial Public Class frmDiscounts
                 txtDiscName.Focus()
                 PopulateDaysList()
                 poulateShopGrid()
-                ApplySecurity(EnumDataMode.Add, "")
+                ApplySecurity(EnumDataMode.Cancel, "")
                 PvtMODE = EnumDataMode.Add
 
                 grpProdCtrlContainer.Visible = False

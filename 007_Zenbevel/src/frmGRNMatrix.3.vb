@@ -75,16 +75,16 @@ Partial Public Class frmGRNMatrix
         Try
             LastMode = Mode
             ' Modes are compared by their enum names.
-            If Mode.ToString = Utility.EnumDataMode.New.ToString Then
+            If Mode.ToString = Utility.EnumDataMode.Disabled.ToString Then
                 btnNew.Enabled = False
                 btnSave.Enabled = False
                 btnUpdate.Enabled = False
                 btnDelete.Enabled = False
                 btnCancel.Enabled = False
-                ' In New mode the navigation buttons are set as for Browse.
+                ' In Disabled mode the navigation buttons are set as for Browse.
                 SetNavigationButtons(Utility.EnumDataMode.Browse, "")
                 grdAllRecords.Enabled = True
-            ElseIf Mode.ToString = Utility.EnumDataMode.Edit.ToString Then
+            ElseIf Mode.ToString = Utility.EnumDataMode.Add.ToString Then
                 cboSupplier.Enabled = True
                 UiCtrlAddSupplier1.Visible = True
                 btnNew.Enabled = False
@@ -116,7 +116,7 @@ Partial Public Class frmGRNMatrix
                 btnGenerateBarcode.Enabled = False
                 SetNavigationButtons(Mode, "")
                 grdAllRecords.Enabled = False
-            ElseIf Mode.ToString = Utility.EnumDataMode.Browse.ToString Then
+            ElseIf Mode.ToString = Utility.EnumDataMode.Update.ToString Then
 
                 cboSupplier.Enabled = False
                 UiCtrlAddSupplier1.Visible = False
@@ -353,13 +353,13 @@ Partial Public Class frmGRNMatrix
             End If
             mobjModel = New SupplierInvoice
             With mobjModel
-                If Mode = Utility.EnumDataMode.Edit Then .shop_id = gObjUserInfo.ShopInfo.ShopID
+                If Mode = Utility.EnumDataMode.Add Then .shop_id = gObjUserInfo.ShopInfo.ShopID
                 ' Formatting to "hh:mm:ss tt" and converting back keeps only the server's time of
                 ' day and drops its date.
                 .transaction_time = CDate(Format(CBOCollectionDAL.GetServerDateTime, "hh:mm:ss tt"))
-                ' In Edit mode a fresh invoice ID and batch number are taken from the server.
+                ' In Add mode a fresh invoice ID and batch number are taken from the server.
                 ' Otherwise the loaded intPkId and the batch number in txtBatchNo are reused.
-                .invoice_id = IIf(Mode = Utility.EnumDataMode.Edit, CommonDAL.GetInvoiceID(gObjUserInfo.ShopInfo.ShopID), intPkId)
+                .invoice_id = IIf(Mode = Utility.EnumDataMode.Add, CommonDAL.GetInvoiceID(gObjUserInfo.ShopInfo.ShopID), intPkId)
                 Try
                     ' A Tag that cannot be converted is ignored, and Supp_Account_id keeps its
                     ' default.
@@ -367,14 +367,14 @@ Partial Public Class frmGRNMatrix
                 Catch ex As Exception
 
                 End Try
-                .batch_no = IIf(Mode = Utility.EnumDataMode.Edit, CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing), Trim(txtBatchNo.Text))
+                .batch_no = IIf(Mode = Utility.EnumDataMode.Add, CommonDAL.GetNextBatchNo(gObjUserInfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing), Trim(txtBatchNo.Text))
                 .invoice_no = Trim(txtInvoiceNo.Text)
                 ' The date comes from the picker and the time from the server. Only the time part
                 ' of transaction_time is carried into the text.
                 .invoice_date = dtpDate.Value.Date & " " & .transaction_time
-                ' In Edit mode the previous date equals the new invoice date. Otherwise it is the
+                ' In Add mode the previous date equals the new invoice date. Otherwise it is the
                 ' date remembered in PrevInvDate.
-                .prev_invoice_date = IIf(Mode = Utility.EnumDataMode.Edit, .invoice_date, PrevInvDate)
+                .prev_invoice_date = IIf(Mode = Utility.EnumDataMode.Add, .invoice_date, PrevInvDate)
                 .shop_id = gObjUserInfo.ShopInfo.ShopID
                 .supplier_id = cboSupplier.SelectedValue
                 ' Val reads digits up to the first character it cannot parse and gives 0 for
@@ -398,10 +398,10 @@ Partial Public Class frmGRNMatrix
                 .OtherExp = Math.Round(Val(txtOtherExpense.Text), gintAmountRound)
                 .pos_code = gObjUserInfo.POSCode
                 dt = CType(grdDtlRecords.DataSource, DataTable)
-                ' In Edit mode every grid row is sent as new. Otherwise only modified and added
+                ' In Add mode every grid row is sent as new. Otherwise only modified and added
                 ' rows are sent. GetChanges returns Nothing when no rows are in that state, hence
                 ' the Nothing checks.
-                If Mode = Utility.EnumDataMode.Edit Then
+                If Mode = Utility.EnumDataMode.Add Then
                     FillDetail(mobjModel, dt, "New")
                 Else
                     If dt IsNot Nothing Then
@@ -412,9 +412,9 @@ Partial Public Class frmGRNMatrix
                     End If
                 End If
 
-                ' Deleted IDs are sent only in Browse mode. The first character is dropped, so a
+                ' Deleted IDs are sent only in Update mode. The first character is dropped, so a
                 ' list held as ",12,15" is sent as "12,15".
-                If Mode = Utility.EnumDataMode.Browse And strDeletedIds <> "" Then .DeletedIDs = strDeletedIds.Remove(0, 1)
+                If Mode = Utility.EnumDataMode.Update And strDeletedIds <> "" Then .DeletedIDs = strDeletedIds.Remove(0, 1)
                 .User = gObjUserInfo
                 .ActivityLog.ShopID = gObjUserInfo.ShopInfo.ShopID
                 .ActivityLog.ScreenTitle = TabPgPurchaseOrder.Text
