@@ -267,9 +267,9 @@ Partial Public Class frmAlteration
 
             GetDetail(intPKID, intSaleID, intShopID)
 
-            ' View security is applied first so that BalanceAct below can override it once a
+            ' Update security is applied first so that BalanceAct below can override it once a
             ' balance act exists for this order.
-            ApplySecurity(EnumDataMode.View, 0)
+            ApplySecurity(EnumDataMode.Update, 0)
             ListOfDeletedIDs = String.Empty
             ' When no closing payment option is set, default to cash and keep the closing pay-mode
             ' list disabled.

@@ -114,29 +114,29 @@ Partial Public Class frmPOSCashFlow
 
     Public Sub ApplySecurity(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.ApplySecurity
         Try
-            ' Shop and Manager users are forced into Edit mode unless the decrypted "Version"
+            ' Shop and Manager users are forced into View mode unless the decrypted "Version"
             ' configuration value equals 1. The Or evaluates both group checks.
             If (gObjUserInfo.GroupInfo.GroupType = EnumGroupType.Shop Or gObjUserInfo.GroupInfo.GroupType = EnumGroupType.Manager) AndAlso SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f") <> 1 Then
-                If Mode <> EnumDataMode.Edit Then
-                    ' The recursive call passes Edit, which fails the Mode <> Edit test, so it
+                If Mode <> EnumDataMode.View Then
+                    ' The recursive call passes View, which fails the Mode <> View test, so it
                     ' recurses only one level. Exit Sub stops the requested mode from being
                     ' applied afterwards.
-                    ApplySecurity(Utility.EnumDataMode.Edit)
+                    ApplySecurity(Utility.EnumDataMode.View)
                     Exit Sub
                 End If
             Else
-                ' All other users whose shop group ID is 1 are held in Edit mode the same way.
+                ' All other users whose shop group ID is 1 are held in View mode the same way.
                 If gObjUserInfo.ShopInfo.shopGroup.ShopGroupID = 1 Then
-                    If Mode <> EnumDataMode.Edit Then
-                        ApplySecurity(Utility.EnumDataMode.Edit)
+                    If Mode <> EnumDataMode.View Then
+                        ApplySecurity(Utility.EnumDataMode.View)
                         Exit Sub
                     End If
                 End If
             End If
 
-            ' Edit mode is browse-only here: every entry button is off, and the grid stays enabled
+            ' View mode is browse-only here: every entry button is off, and the grid stays enabled
             ' for picking records.
-            If Mode.ToString = EnumDataMode.Edit.ToString Then
+            If Mode.ToString = EnumDataMode.View.ToString Then
                 btnNew.Enabled = False
                 btnSave.Enabled = False
                 btnUpdate.Enabled = False
