@@ -74,6 +74,26 @@ Public Class ScreenListTests
         Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
     End Sub
 
+    ''' <summary>
+    ''' A product opened from its line item's list in the definition screen is edited: Update takes
+    ''' the new name.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductOpenedFromTheListIsUpdated()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 150)
+        P2Forms.SignInWithLists()
+        Dim strName As String = TestHelpers.Unique("Edited ")
+        Using frm As New Zenbevel.frmDefProduct
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            Application.DoEvents()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
+            TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+        End Using
+        Assert.Equal(strName, CStr(New DALReports().GetDataTable("SELECT item_name FROM tblDefProducts WHERE product_id = " & objProduct.ProductID).Rows(0)(0)))
+    End Sub
+
     <Fact>
     Public Sub ItemIsBlockedFromTheBlockScreen()
         Dim objLineItem As LineItem = P2Data.NewLineItem()

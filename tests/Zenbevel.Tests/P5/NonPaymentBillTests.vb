@@ -81,19 +81,7 @@ Public Class NonPaymentBillTests
         End With
         Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
 
-        ' Signed in at the bill's shop on its till, with the lists the sign-in loads.
-        Zenbevel.ModUtlGlobalFunctions.AddMushroomCommonListToHashTable()
-        Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
-        Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
-        objUser.ShopInfo.ShopID = objBill.Shop.ShopID
-        objUser.POSCode = "POS1"
-        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objUser
-        Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
-        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
-        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
-        Zenbevel.ModUtlGlobalFunctions.AddComputerListToHashTable()
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
-        MessageBoxes.Start()
+        P5Data.SignInAtTill(objBill.Shop.ShopID)
         Dim strTill As String = "shop_id = " & objBill.Shop.ShopID & " AND pos_code = 'POS1'"
         Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
         Using frm As New Zenbevel.frmSaleAndReturn

@@ -25,6 +25,22 @@ Friend NotInheritable Class P5Data
         Return New DALReports().GetDataTable(strSql)
     End Function
 
+    ''' <summary>Signed in at the shop on its till POS1, with the lists the sign-in loads.</summary>
+    Friend Shared Sub SignInAtTill(ByVal intShopID As Integer)
+        Zenbevel.ModUtlGlobalFunctions.AddMushroomCommonListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
+        Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
+        objUser.ShopInfo.ShopID = intShopID
+        objUser.POSCode = "POS1"
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objUser
+        Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
+        Zenbevel.ModUtlGlobalFunctions.AddComputerListToHashTable()
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        MessageBoxes.Start()
+    End Sub
+
     ''' <summary>
     ''' A system account head the DAL looks up by name, defined through AccountHeadDAL as the
     ''' account heads screen defines one when the database has none of that name.

@@ -122,4 +122,31 @@ Public Class SaleTests
         Assert.Equal(lngBefore + 350, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
     End Sub
 
+    ''' <summary>
+    ''' A cash bill whose cash falls short of its total is refused: a bill of 6000 scanned into the
+    ''' sale screen (F3), cash 5000, Ctrl+S shows the screen's message and saves no sale.
+    ''' </summary>
+    <Fact>
+    Public Sub ShortCashBillIsRefusedOnSave()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        Dim objBill As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 6000)), 1, 6000)
+        Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
+        P5Data.SignInAtTill(objBill.Shop.ShopID)
+        Dim strTill As String = "shop_id = " & objBill.Shop.ShopID & " AND pos_code = 'POS1'"
+        Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
+        Using frm As New Zenbevel.frmSaleAndReturn
+            frm.Show()
+            ' As F3 leaves it once the scan dialog returned the bill's number.
+            Dim frmScan As New Zenbevel.frmCtrlScaneNonPaymentBill
+            frmScan._BillRefID = CStr(objBill.SaleID)
+            GetType(Zenbevel.frmSaleAndReturn).GetField("frmScaneBill", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, frmScan)
+            frm.GetAllRecords("SearchForNonPaymentTillBill")
+            TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "5000"
+            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S)
+        End Using
+        Assert.Contains("Invoice amount less than total.", MessageBoxes.Seen)
+        Assert.Equal(intBefore, CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
+    End Sub
+
 End Class
