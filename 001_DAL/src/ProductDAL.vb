@@ -184,7 +184,7 @@ Partial Public Class ProductDAL
             Dim nCount As Integer
             strSQL = "SELECT COUNT(*) FROM tblDefProducts " & _
                         " WHERE item_name = N'" & objProduct.ItemName.Replace("'", "''") & "'"
-            If strMode = "Edit" Then
+            If strMode = Utility.Utility.EnumDataMode.Edit.ToString Then
                 strSQL = strSQL & _
                           " AND product_id <> " & objProduct.ProductID
             End If
@@ -204,7 +204,7 @@ Partial Public Class ProductDAL
             Dim nCount As Integer
             strSQL = "SELECT COUNT(*) FROM tblDefProducts " & _
                         " WHERE other_code = '" & Replace(objProduct.OtherCode, "'", "''") & "'"
-            If strMode = "Edit" Then
+            If strMode = Utility.Utility.EnumDataMode.Edit.ToString Then
                 strSQL = strSQL & _
                           " AND product_id <> " & objProduct.ProductID
             End If
