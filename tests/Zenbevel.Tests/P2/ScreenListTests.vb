@@ -50,6 +50,8 @@ Public Class ScreenListTests
         Using frm As New Zenbevel.frmDefProduct
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            ' The list's selection opens the product (mPKId), without which the price tab won't open.
+            Application.DoEvents()
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             ' The price tab's New: the price entry is cleared for a new price.
             frm.ReSetControls("")
