@@ -48,9 +48,11 @@ Public Class ScreenListTests
         Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
         P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
+            ' The screen opens (under Mono its code box is validated then), then a line item is picked:
+            ' the list's selection opens the product (mPKId), without which the price tab won't open.
             frm.Show()
+            Application.DoEvents()
             TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
-            ' The list's selection opens the product (mPKId), without which the price tab won't open.
             Application.DoEvents()
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             ' The price tab's New: the price entry is cleared for a new price.
