@@ -56,13 +56,13 @@ Public Class ScreenListTests
             Application.DoEvents()
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             ' The price tab's New: the price entry is cleared for a new price.
-            frm.ReSetControls("")
+            TestHelpers.Ctl(Of Button)(frm, "btnNew").PerformClick()
             For Each strGrid As String In New String() {"grdProductSizes", "grdProductCombinations"}
                 TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, strGrid).GetRow(0).IsChecked = True
             Next
             TestHelpers.Ctl(Of TextBox)(frm, "txtProductPrice").Text = "1500"
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtPriceStartDate").Value = Date.Today.AddDays(1)
-            frm.Save("")
+            TestHelpers.Ctl(Of Button)(frm, "btnSave").PerformClick()
         End Using
         Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
         Assert.Equal(1500.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
