@@ -343,7 +343,7 @@ Partial Public Class frmDefProduct
                         btnDelete.Enabled = True
                     End If
                     btnCancel.Enabled = False
-                    SetNavigationButtons(Mode)
+                    SetNavigationButtons(EnumDataMode.AddNew)
                     GrdAllRecords.Enabled = True
                     GrdAllRecords.Focus()
 
@@ -452,7 +452,7 @@ Partial Public Class frmDefProduct
                         btnDelete.Enabled = True
                     End If
                     btnCancel.Enabled = False
-                    SetNavigationButtons(Mode)
+                    SetNavigationButtons(EnumDataMode.AddNew)
                     grdProductPrice.Enabled = True
                     grdProductPrice.Focus()
                 ElseIf Mode.ToString = EnumDataMode.View.ToString Then

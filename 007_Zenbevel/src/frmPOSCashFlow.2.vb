@@ -176,7 +176,7 @@ Partial Public Class frmPOSCashFlow
                     btnDelete.Enabled = True
                 End If
                 btnCancel.Enabled = False
-                SetNavigationButtons(Mode)
+                SetNavigationButtons(EnumDataMode.Delete)
                 grdAllRecords.Enabled = True
             ElseIf Mode.ToString = EnumDataMode.Delete.ToString Then
                 btnNew.Enabled = True

@@ -207,7 +207,8 @@ Partial Public Class frmSTRProcess
             FillCombos("")
             Me.blnIsComboLoading = False
 
-            ApplySecurity(EnumDataMode.New, "")
+            ' The screen dispatches and receives STRs (Update, In Process); it makes none through Save.
+            ApplySecurity(EnumDataMode.Edit, "")
 
             SettingNewSTRGrid()
             optRetail.Checked = True

@@ -49,6 +49,17 @@ Public Class STRDispatchTests
         Assert.Equal(22.0, P4Data.Stock(P4Data.Warehouse, intItem))
     End Sub
 
+    ''' <summary>The warehouse user opens the screen ready to dispatch: Update (dispatch, receipt) answers.</summary>
+    <Fact>
+    Public Sub ScreenOpensWithTheDispatchButtonOn()
+        P7Data.SignIn("wh", P4Data.Warehouse)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.frmSTRProcess
+            frm.Show()
+            Assert.True(TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnUpdate").Enabled)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DispatchBeforeTheShopsLastClosedAuditIsRefusedUnlessAllowed()
         Dim intItem As Integer
