@@ -297,7 +297,7 @@ Partial Public Class frmNonPaymentTill
     Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
         Try
 
-            If IsValidate(EnumDataMode.Update, "BackEndUpdateValidation") = True Then
+            If IsValidate(EnumDataMode.Browse, "BackEndUpdateValidation") = True Then
 
                 If Condition = "" Then
 
@@ -330,12 +330,12 @@ Partial Public Class frmNonPaymentTill
 
                         End If
                     Else
-                        ApplySecurity(EnumDataMode.Update, "")
+                        ApplySecurity(EnumDataMode.Browse, "")
                     End If
                 End If
 
             Else
-                ApplySecurity(EnumDataMode.Update, "")
+                ApplySecurity(EnumDataMode.Browse, "")
             End If
 
         Catch ex As Exception
@@ -361,8 +361,8 @@ Partial Public Class frmNonPaymentTill
     Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Delete
         Try
 
-            ' Delete validates in Update mode with its own back-end condition.
-            If Me.IsValidate(EnumDataMode.Update, "BackEndDeleteValidation") = True Then
+            ' Delete validates in Browse mode with its own back-end condition.
+            If Me.IsValidate(EnumDataMode.Browse, "BackEndDeleteValidation") = True Then
 
                 If Condition = "" Then
 
@@ -397,11 +397,11 @@ Partial Public Class frmNonPaymentTill
                         End If
                     Else
 
-                        ApplySecurity(EnumDataMode.Update, "")
+                        ApplySecurity(EnumDataMode.Browse, "")
                     End If
                 End If
             Else
-                ApplySecurity(EnumDataMode.Update, "")
+                ApplySecurity(EnumDataMode.Browse, "")
             End If
 
         Catch ex As Exception

@@ -226,7 +226,7 @@ Partial Public Class frmNonPaymentTill
                 Call SetNavigationButtons((Utility.EnumDataMode.View), "")
             End If
 
-            ApplySecurity(EnumDataMode.Search, "")
+            ApplySecurity(EnumDataMode.ReadOnly, "")
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

@@ -369,10 +369,10 @@ Partial Public Class frmSaleAndReturn
                 End If
                 drSales = dtGrid.Rows.Find(GridEX1.GetRow.Cells(0).Text)
                 ShowSalesMasterInfo(drSales, "")
-                ' A sale with no External RefID opens in Save mode; otherwise it opens in Edit
-                ' mode with New still enabled.
+                ' A sale opens in Edit mode; one with an External RefID also has New enabled
+                ' after it.
                 If IsDBNull(drSales.Item("External RefID")) Then
-                    ApplySecurity(EnumDataMode.Save, "")
+                    ApplySecurity(EnumDataMode.Edit, "")
                 Else
 
                     ApplySecurity(EnumDataMode.Edit, "")

@@ -363,7 +363,7 @@ Partial Public Class frmSaleAndReturn
                 GetAllRecords("Search")
                 SetNavigationButtons(EnumDataMode.Navigate)
             End If
-            ApplySecurity(EnumDataMode.Search)
+            ApplySecurity(EnumDataMode.View)
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
