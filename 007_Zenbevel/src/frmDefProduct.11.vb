@@ -368,8 +368,8 @@ Partial Public Class frmDefProduct
                 grdBarcodeCombinitions.RootTable.Columns(2).Selectable = False
                 grdBarcodeCombinitions.TotalRow = InheritableBoolean.True
                 objc = Nothing
-                ' The barcode tab opens in List mode, not Read.
-                ApplySecurity(EnumDataMode.List, 0)
+                ' The barcode tab opens in the list's New_ mode, which turns navigation on.
+                ApplySecurity(EnumDataMode.New_, 0)
 
 
             ElseIf TabProduct.SelectedIndex = 4 Then
@@ -447,7 +447,7 @@ Partial Public Class frmDefProduct
                     grdAssembly.RetrieveStructure()
                     Me.uiCtrlProductCode.txtProductCode.Text = ""
                     ApplyGridSettings("Assembly")
-                    ApplySecurity(EnumDataMode.Read, "")
+                    ApplySecurity(EnumDataMode.Delete, "")
                     ' Accepting changes after the prices are filled keeps them from being
                     ' treated as user edits.
                     dtAssemblyItems.AcceptChanges()
@@ -455,9 +455,9 @@ Partial Public Class frmDefProduct
 
                     txtAssemblyProduct.LastKeyPressed = Keys.None
                 Else
-                    ' A product with no parts opens the assembly tab in New mode with an empty
-                    ' grid.
-                    ApplySecurity(EnumDataMode.[New], "")
+                    ' A product with no parts opens the assembly tab in Edit (entry) mode with an
+                    ' empty grid.
+                    ApplySecurity(EnumDataMode.Edit, "")
                     grdAssembly.DataSource = Nothing
                 End If
 
