@@ -52,10 +52,10 @@ Partial Public Class frmCustomerInfo
             End If
 
             If gObjUserInfo.GroupInfo.GroupType = 2 Or gObjUserInfo.GroupInfo.GroupType = 1 Then
-                ' When Version is not 1, groups 1 and 2 open in View mode and all other users in
-                ' New mode.
+                ' When Version is not 1, groups 1 and 2 open in Find (browse) mode and all other
+                ' users in New mode.
                 If CDbl(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f")) <> 1 Then
-                    ApplySecurity(Utility.EnumDataMode.View, "")
+                    ApplySecurity(Utility.EnumDataMode.Find, "")
                 Else
                     ApplySecurity(Utility.EnumDataMode.New, "")
                 End If
@@ -232,7 +232,7 @@ Partial Public Class frmCustomerInfo
             ReSetControls("")
 
             ' New mode is applied first; SetConfigurationBaseSetting below may then switch groups
-            ' 1 and 2 to View mode.
+            ' 1 and 2 to Find mode.
             ApplySecurity(Utility.EnumDataMode.New, "")
             SetConfigurationBaseSetting()
             ' Called directly so the fee fields match whichever card option is checked after the

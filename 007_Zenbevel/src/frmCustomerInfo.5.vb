@@ -149,7 +149,7 @@ Partial Public Class frmCustomerInfo
             dtpOpening.Value = CustomerDAL.GetOpeningDate(Me.intPKID, CInt(grdAllRecords.GetValue(6).ToString))
             strCustSecurityCode = IIf(IsDBNull(grdAllRecords.GetValue(34)), "", grdAllRecords.GetValue(34).ToString)
             ' Security is applied last so it works on the fully loaded record.
-            ApplySecurity(Utility.Utility.EnumDataMode.NotBlank, 0)
+            ApplySecurity(Utility.Utility.EnumDataMode.Edit, 0)
 
 
         Catch ex As Exception

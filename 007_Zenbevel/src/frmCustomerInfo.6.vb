@@ -339,7 +339,7 @@ Partial Public Class frmCustomerInfo
         Try
             ' The list tab applies view security. Returning to the definition tab clears the form.
             If e.TabPageIndex = EnumTabPages.pgCustomerView Then
-                ApplySecurity(EnumDataMode.ViewRecord, "")
+                ApplySecurity(EnumDataMode.Find, "")
             Else
                 ReSetControls("")
             End If

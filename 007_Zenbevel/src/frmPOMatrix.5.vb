@@ -175,7 +175,7 @@ Partial Public Class frmPOMatrix
             If strDeptType.ToUpper = grdAll.GetRow.Cells(16).Value.ToString.ToUpper OrElse grdAll.GetRow.Cells(16).Value.ToString = String.Empty Then
                 ApplySecurity(EnumDataMode.Edit, "")
             Else
-                ApplySecurity(EnumDataMode.View, "")
+                ApplySecurity(EnumDataMode.None, "")
             End If
         Catch ex As Exception
             Throw ex

@@ -83,7 +83,7 @@ Partial Public Class frmPurchaseOrder
                 If (Type.ToUpper = grdAllRecords.GetRow.Cells(14).Value.ToString.ToUpper) = False AndAlso grdAllRecords.GetRow.Cells(14).Value.ToString <> String.Empty Then
                     Call ApplySecurity(EnumDataMode.NavigationDisable, "")
                 Else
-                    Call ApplySecurity(EnumDataMode.Show, "")
+                    Call ApplySecurity(EnumDataMode.Edit, "")
                 End If
             End If
 

@@ -335,7 +335,7 @@ Partial Public Class frmShopDailyPOSClosing
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.ApplySecurity(EnumDataMode.Browse, "")
+        Me.ApplySecurity(EnumDataMode.Edit, "")
         UilstShop_SelectedIndexChaned(Nothing, Nothing)
         ' When the list is empty there is nothing to delete.
         If Me.grdAllRecords.RowCount <= 0 Then
@@ -413,7 +413,7 @@ Partial Public Class frmShopDailyPOSClosing
             If IsDBNull(Me.grdAllRecords.GetRow.Cells(11).Value()) = False Then
                 Me.txtSystemCash.Text = Format(Me.grdAllRecords.GetRow.Cells(11).Value(), IIf(Utility.Utility.gintAmountRound = 0, "0", "0." & New String("0", Utility.Utility.gintAmountRound)))
             End If
-            Me.ApplySecurity(EnumDataMode.Browse, "")
+            Me.ApplySecurity(EnumDataMode.Edit, "")
         End If
     End Sub
 
