@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ' P2 screens opened after the sign-in has loaded its lists (FillApplicationHashTable), as the menu
 ' opens them: a product typed into the product definition screen is saved with its code (padded to
 ' the fixed length for a line item with sizes and colours), a price is saved on its price tab for
-' the ticked size and colour, an item is blocked from the block screen, an assembly is made and
+' the ticked size and colour and a chosen one updated there, an item is blocked from the block screen, an assembly is made and
 ' taken apart on the assembly screen, the price actions line up with the screens' action
 ' positions, and the discount screen opens on the whole day.
 Public Class ScreenListTests
@@ -64,6 +64,23 @@ Public Class ScreenListTests
         End Using
         Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
         Assert.Equal(1500.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
+    End Sub
+
+    ''' <summary>The price chosen on the price tab is changed and updated (the Update button).</summary>
+    <Fact>
+    Public Sub PriceChosenOnThePriceTabIsUpdated()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
+        P2Forms.SignInWithLists()
+        Using frm As New Zenbevel.frmDefProduct
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            Application.DoEvents()
+            TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
+            TestHelpers.Ctl(Of TextBox)(frm, "txtProductPrice").Text = "120"
+            TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+        End Using
+        Assert.Equal(120.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
     End Sub
 
     Private Shared Function RandomCode(ByVal intDigits As Integer) As String

@@ -2,7 +2,8 @@ Imports DAL
 Imports Model
 
 ' Sales and returns at the till (frmSaleAndReturn): the invoice its FillModel builds, saved through
-' SaleAndReturnDAL.Add, and the last invoice (Ctrl+L) read back through MaxInvoices.
+' SaleAndReturnDAL.Add, and the last invoice (Ctrl+L) read back through MaxInvoices and updated
+' (Ctrl+U).
 Public Class SaleTests
 
     ''' <summary>A cash invoice of one line, as FillModel fills it from the grid and the totals.</summary>
@@ -147,6 +148,26 @@ Public Class SaleTests
         End Using
         Assert.Contains("Invoice amount less than total.", MessageBoxes.Seen)
         Assert.Equal(intBefore, CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
+    End Sub
+
+    ''' <summary>
+    ''' The till's last invoice (Ctrl+L) opens as a saved sale that can be edited: its cash changed,
+    ''' Ctrl+U updates the sale.
+    ''' </summary>
+    <Fact>
+    Public Sub LastInvoiceIsUpdatedWithCtrlU()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        Dim objSale As SaleAndReturn = CashInvoice("POS1", P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 200)), 1, 200)
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        P5Data.SignInAtTill(objSale.Shop.ShopID)
+        Using frm As New Zenbevel.frmSaleAndReturn
+            frm.Show()
+            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L)
+            TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "500"
+            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.U)
+        End Using
+        Assert.Equal(500.0, CDbl(P5Data.Row("SELECT cust_cash FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
     End Sub
 
 End Class
