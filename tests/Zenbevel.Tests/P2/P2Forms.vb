@@ -33,6 +33,18 @@ Friend NotInheritable Class P2Forms
         MessageBoxes.Start()
     End Sub
 
+    ''' <summary>
+    ''' The product definition screen opened on a line item: the screen opens (under Mono its code box
+    ''' is validated then), then the line item is picked and its list's selection opens the first
+    ''' product (mPKId), without which the price tab won't open.
+    ''' </summary>
+    Friend Shared Sub OpenLineItem(ByVal frm As Zenbevel.frmDefProduct, ByVal objLineItem As Model.LineItem)
+        frm.Show()
+        Application.DoEvents()
+        TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>A key pressed on a control (its OnKeyDown, as the keyboard raises it).</summary>
     Friend Shared Sub SendKeyDown(ByVal ctl As Control, ByVal key As Keys)
         Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

@@ -48,12 +48,7 @@ Public Class ScreenListTests
         Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
         P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
-            ' The screen opens (under Mono its code box is validated then), then a line item is picked:
-            ' the list's selection opens the product (mPKId), without which the price tab won't open.
-            frm.Show()
-            Application.DoEvents()
-            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
-            Application.DoEvents()
+            P2Forms.OpenLineItem(frm, objLineItem)
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             ' The price tab's New: the price entry is cleared for a new price.
             TestHelpers.Ctl(Of Button)(frm, "btnNew").PerformClick()
@@ -75,9 +70,7 @@ Public Class ScreenListTests
         Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
         P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
-            frm.Show()
-            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
-            Application.DoEvents()
+            P2Forms.OpenLineItem(frm, objLineItem)
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             TestHelpers.Ctl(Of TextBox)(frm, "txtProductPrice").Text = "120"
             TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
@@ -129,9 +122,7 @@ Public Class ScreenListTests
         P2Forms.SignInWithLists()
         Dim strName As String = TestHelpers.Unique("Edited ")
         Using frm As New Zenbevel.frmDefProduct
-            frm.Show()
-            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
-            Application.DoEvents()
+            P2Forms.OpenLineItem(frm, objLineItem)
             TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
             TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
         End Using

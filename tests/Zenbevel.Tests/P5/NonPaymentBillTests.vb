@@ -86,11 +86,7 @@ Public Class NonPaymentBillTests
         Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
-            ' As F3 leaves it once the scan dialog returned the bill's number.
-            Dim frmScan As New Zenbevel.frmCtrlScaneNonPaymentBill
-            frmScan._BillRefID = CStr(objBill.SaleID)
-            GetType(Zenbevel.frmSaleAndReturn).GetField("frmScaneBill", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, frmScan)
-            frm.GetAllRecords("SearchForNonPaymentTillBill")
+            P5Data.ScanBill(frm, objBill.SaleID)
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {New KeyEventArgs(Keys.Control Or Keys.S)})
         End Using
 

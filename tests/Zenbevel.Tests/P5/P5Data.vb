@@ -25,6 +25,14 @@ Friend NotInheritable Class P5Data
         Return New DALReports().GetDataTable(strSql)
     End Function
 
+    ''' <summary>A non-payment bill loaded into the open sale screen, as F3 leaves it once the scan dialog returned the bill's number.</summary>
+    Friend Shared Sub ScanBill(ByVal frm As Zenbevel.frmSaleAndReturn, ByVal intSaleID As Integer)
+        Dim frmScan As New Zenbevel.frmCtrlScaneNonPaymentBill
+        frmScan._BillRefID = CStr(intSaleID)
+        GetType(Zenbevel.frmSaleAndReturn).GetField("frmScaneBill", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, frmScan)
+        frm.GetAllRecords("SearchForNonPaymentTillBill")
+    End Sub
+
     ''' <summary>Signed in at the shop on its till POS1, with the lists the sign-in loads.</summary>
     Friend Shared Sub SignInAtTill(ByVal intShopID As Integer)
         Zenbevel.ModUtlGlobalFunctions.AddMushroomCommonListToHashTable()

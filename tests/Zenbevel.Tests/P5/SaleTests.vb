@@ -138,11 +138,7 @@ Public Class SaleTests
         Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
-            ' As F3 leaves it once the scan dialog returned the bill's number.
-            Dim frmScan As New Zenbevel.frmCtrlScaneNonPaymentBill
-            frmScan._BillRefID = CStr(objBill.SaleID)
-            GetType(Zenbevel.frmSaleAndReturn).GetField("frmScaneBill", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, frmScan)
-            frm.GetAllRecords("SearchForNonPaymentTillBill")
+            P5Data.ScanBill(frm, objBill.SaleID)
             TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "5000"
             P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S)
         End Using
