@@ -229,6 +229,7 @@ INSERT INTO cboTableCollection (cboID, cboTableName, ENGL_US, sortorder, comment
     (1, N'cboCostType', N'Average Cost', 1, N'', N'ReadOnly'),
     (2, N'cboCostType', N'Last Purchase Cost', 2, N'', N'ReadOnly'),
     (1, N'cboDesign', N'Standard', 1, N'', N'ReadOnly'),
+    (2, N'cboDesign', N'Assembly', 2, N'', N'ReadOnly'),
     (1, N'cboDeliveryMedia', N'By Hand', 1, N'', N'ReadOnly'),
     (2, N'cboDeliveryMedia', N'Courier', 2, N'', N'ReadOnly'),
     (3, N'cboDeliveryMedia', N'Vehicle', 3, N'', N'ReadOnly'),

@@ -62,7 +62,7 @@ Public Class ProductTests
         Dim dtList As DataTable = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Date.Today, 0, "1")
         ' uiCtrlProductCode reads the chosen row by position: 0 line item, 1 item, 2 product,
         ' 6 code, 7 name, 13 price.
-        Dim drRows() As DataRow = dtList.Select("[Product ID] = " & objProduct.ProductID)
+        Dim drRows() As DataRow = dtList.Select("product_id = " & objProduct.ProductID)
         Assert.Single(drRows)
         Assert.Equal(objProduct.LineItemID, CInt(drRows(0)(Utility.Utility.EnumProductHelp.LineItemID)))
         Assert.Equal(objProduct.ProductNumber, drRows(0)(Utility.Utility.EnumProductHelp.ProductCode).ToString())
@@ -83,6 +83,19 @@ Public Class ProductTests
         dtItems.Rows(0)("Qty") = 2
         ProductBarcodesDAL.FillBarcodeData(dtItems, objTemplate)
         Assert.Equal(2, CInt(New DALReports().ReturnDataRow("SELECT COUNT(*) FROM TmpLabels WHERE prod_code = '" & dtItems.Rows(0)("Product Code").ToString & "'")(0)))
+    End Sub
+
+    ''' <summary>
+    ''' A product saved as an assembly (the definition screen's Assembly option stores design 2) stays in
+    ''' the list the screen shows for its line item.
+    ''' </summary>
+    <Fact>
+    Public Sub AssemblyProductIsListedForItsLineItem()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 90)
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProducts SET Basic_designed = 2 WHERE product_id = " & objProduct.ProductID)
+        Dim dtList As DataTable = New ProductDAL().GetAll(objLineItem.LineItemID.ToString)
+        Assert.Equal(1, dtList.Select("product_id = " & objProduct.ProductID).Length)
     End Sub
 
 End Class
