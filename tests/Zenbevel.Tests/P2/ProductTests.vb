@@ -62,7 +62,7 @@ Public Class ProductTests
         Dim dtList As DataTable = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Date.Today, 0, "1")
         ' uiCtrlProductCode reads the chosen row by position: 0 line item, 1 item, 2 product,
         ' 6 code, 7 name, 13 price.
-        Dim drRows() As DataRow = dtList.Select("product_id = " & objProduct.ProductID)
+        Dim drRows() As DataRow = dtList.Select("[Product ID] = " & objProduct.ProductID)
         Assert.Single(drRows)
         Assert.Equal(objProduct.LineItemID, CInt(drRows(0)(Utility.Utility.EnumProductHelp.LineItemID)))
         Assert.Equal(objProduct.ProductNumber, drRows(0)(Utility.Utility.EnumProductHelp.ProductCode).ToString())
