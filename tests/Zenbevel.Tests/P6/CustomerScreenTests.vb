@@ -13,12 +13,16 @@ Public Class CustomerScreenTests
         P6Data.LoadConfiguration()
         Dim intShopID As Integer = P6Data.NewShop()
         Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 1000)
+        ' A typed short code is looked up in every shop (the last match is taken), so this
+        ' customer's number is made one that no other shop's customer holds.
+        Dim intNo As Integer = CInt(P6Data.Scalar("UPDATE tblMemberInfo SET member_no = (SELECT MAX(member_no) + 1 FROM tblMemberInfo) WHERE member_id = " & objCustomer.MemberID & _
+                                                  " SELECT member_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID))
         P6Data.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerReceipt
             frm.Show()
             Dim ctlCode As Zenbevel.uiCtrlCustomerCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "txtCustomerCode")
             Dim txtCode As MaskedTextBox = TestHelpers.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
-            txtCode.Text = "000001-01"
+            txtCode.Text = intNo.ToString("000000") & "-01"
             ctlCode.txtCustomerCode_Validating(txtCode, New System.ComponentModel.CancelEventArgs)
             Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
             Assert.Equal("1000", TestHelpers.Ctl(Of TextBox)(frm, "txtReceivable").Text)
