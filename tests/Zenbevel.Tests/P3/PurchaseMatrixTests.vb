@@ -10,13 +10,6 @@ Imports Model
 ' product's line item and each size cell's SKU from the lists the sign-in loads.
 Public Class PurchaseMatrixTests
 
-    ''' <summary>The item's stock in the test shop.</summary>
-    Private Shared Function Stock(ByVal intItem As Integer) As Double
-        Return CDbl(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
-            "SELECT ISNULL(SUM(quantity), 0) FROM tblShopProductInventory WHERE shop_id = @shop_id AND Product_Item_ID = @item", _
-            New SqlClient.SqlParameter() {SQLHelper.CreateParameter("@shop_id", SqlDbType.Int, P3Data.ShopID), SQLHelper.CreateParameter("@item", SqlDbType.Int, intItem)}))
-    End Function
-
     <Fact>
     Public Sub MatrixNoteOfAnOrderRaisesTheStock()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
@@ -39,7 +32,7 @@ Public Class PurchaseMatrixTests
             frm.Save()
         End Using
         Assert.Empty(P2Forms.Messages)
-        Assert.Equal(12.0, Stock(intItem))
+        Assert.Equal(12.0, P7Data.Stock(P3Data.ShopID, intItem))
     End Sub
 
     <Fact>
@@ -68,7 +61,7 @@ Public Class PurchaseMatrixTests
             Assert.Single(CType(grdAll.DataSource, DataTable).Select("invoice_id = " & objSI.invoice_id))
         End Using
         Assert.Empty(P2Forms.Messages)
-        Assert.Equal(3.0, Stock(intItem))
+        Assert.Equal(3.0, P7Data.Stock(P3Data.ShopID, intItem))
     End Sub
 
 End Class
