@@ -45,7 +45,7 @@ Public Class ScreenListTests
     <Fact>
     Public Sub PriceIsSavedOnThePriceTabForTheTickedSize()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
+        Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 100)
         P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
             P2Forms.OpenLineItem(frm, objLineItem)
@@ -67,7 +67,7 @@ Public Class ScreenListTests
     <Fact>
     Public Sub PriceChosenOnThePriceTabIsUpdated()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
+        Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 100)
         P2Forms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
             P2Forms.OpenLineItem(frm, objLineItem)
@@ -77,6 +77,16 @@ Public Class ScreenListTests
         End Using
         Assert.Equal(120.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
     End Sub
+
+    ''' <summary>
+    ''' A product of the line item with a code the screen's code box holds: digits, as long as the
+    ''' configured code. Its numeric mask cuts letters out, and leaving the box then looks the cut
+    ''' code up, finds no product and clears the one opened.
+    ''' </summary>
+    Private Shared Function NewProductWithDigitCode(ByVal objLineItem As LineItem, ByVal dblPrice As Double) As Product
+        Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
+        Return P2Data.NewProduct(objLineItem, dblPrice, objLineItem.LineItemID.ToString.PadLeft(intLength, "0"c))
+    End Function
 
     Private Shared Function RandomCode(ByVal intDigits As Integer) As String
         Return (CLng(New Random().Next(1, CInt(10 ^ intDigits - 1)))).ToString
@@ -118,7 +128,7 @@ Public Class ScreenListTests
     <Fact>
     Public Sub ProductOpenedFromTheListIsUpdated()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 150)
+        Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 150)
         P2Forms.SignInWithLists()
         Dim strName As String = TestHelpers.Unique("Edited ")
         Using frm As New Zenbevel.frmDefProduct
