@@ -29,6 +29,7 @@ Friend NotInheritable Class P2Forms
     Friend Shared Sub SignInWithLists()
         SignIn()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         MessageBoxes.Start()
     End Sub

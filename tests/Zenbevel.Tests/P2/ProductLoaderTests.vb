@@ -12,10 +12,7 @@ Public Class ProductLoaderTests
     <Fact>
     Public Sub WorkbookProductsAreLoadedIntoTheLineItem()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
-        P2Forms.SignIn()
-        Zenbevel.ModUtlGlobalFunctions.SetVariablesAfterLogin()
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
-        MessageBoxes.Start()
+        P2Forms.SignInWithLists()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p2loader") & ".xlsx")
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ProductLoaderTests).Assembly.Location), "..", "..", "P2", "ProductLoader.xlsx"), strFile, True)
         Using mdi As New Zenbevel.MDIParent1
