@@ -19,8 +19,9 @@ Public Module ModPosSettings
     ''' their type's discount (the sale and claims screens), the SKUs with their cost (the claims
     ''' screen), the credit cards (the sale screen's with the placeholder row first, as its index 0
     ''' means no card; the alteration screen's without), the language texts (BasicSettingForms), the
-    ''' order statuses the alteration search offers and the customer discount of each customer type
-    ''' on each line item. Loaded at sign-in after the lists they are taken from.
+    ''' order statuses the alteration search offers, the customer discount of each customer type
+    ''' on each line item and the cut-piece discount ranges (CutPieceDistAmt, CutPieceDiscount: the
+    ''' discounts the Cut-Piece box gives). Loaded at sign-in after the lists they are taken from.
     ''' </summary>
     Public Sub AddPointOfSaleListsToHashTable()
         SetList(HashList(EnumHashTableKeyConstants.GetUserShopList), EnumHashTableKeyConstants.ShopInfo)
@@ -55,6 +56,7 @@ Public Module ModPosSettings
             Next
         Next
         SetList(dtDiscount, EnumHashTableKeyConstants.CustomerDiscountValue)
+        SetList(New DAL.CBOCollectionDAL().GetCutPieceDiscount(), EnumHashTableKeyConstants.CutPieceDistAmt, EnumHashTableKeyConstants.CutPieceDiscount)
     End Sub
 
     Private Function HashList(ByVal Key As EnumHashTableKeyConstants) As DataTable
