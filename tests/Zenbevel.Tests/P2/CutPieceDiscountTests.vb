@@ -16,4 +16,35 @@ Public Class CutPieceDiscountTests
         Assert.Equal(1, New CutPieceDiscountDAL().GetAll().Rows.Count)
     End Sub
 
+    ''' <summary>
+    ''' The sale screen's Cut-Piece box gives a line the discount of the slab its quantity falls in
+    ''' (the slabs as the sign-in loads them) and a line outside every slab none; the sale is saved so.
+    ''' </summary>
+    <Fact>
+    Public Sub SaleScreenGivesTheDiscountOfTheSlab()
+        Assert.True(New CutPieceDiscountDAL().Update("1,0,2,10|2,2.01,5,20", -1, 1))
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        Dim intInSlab As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
+        Dim intOutside As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 200))
+        Dim objBill As Model.SaleAndReturn = SaleTests.CashInvoice(P5Data.NewPOSCode(), intInSlab, 3, 100)
+        Dim objLine As New Model.SaleAndReturnItems(0, intOutside, 6, 200, 200)
+        objLine.ProductBatchNo = ""
+        objBill.ListOfSaleItems.Add(objLine)
+        Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
+        P5Data.SignInAtTill(objBill.Shop.ShopID)
+        Using frm As New Zenbevel.frmSaleAndReturn
+            frm.Show()
+            P5Data.ScanBill(frm, objBill.SaleID)
+            TestHelpers.Ctl(Of System.Windows.Forms.CheckBox)(frm, "chkCPDiscount").Checked = True
+            TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "1440"
+            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S)
+        End Using
+        Dim dtLines As DataTable = P5Data.Rows("SELECT l.product_discount_amount, s.NT_amount FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.shop_id = " & objBill.Shop.ShopID & " AND s.pos_code = 'POS1' AND l.product_item_id IN (" & intInSlab & ", " & intOutside & ") ORDER BY l.product_item_id")
+        Assert.Equal(2, dtLines.Rows.Count)
+        Assert.Equal(20.0, CDbl(dtLines.Rows(0)("product_discount_amount")))
+        Assert.Equal(0.0, CDbl(dtLines.Rows(1)("product_discount_amount")))
+        Assert.Equal(1440.0, CDbl(dtLines.Rows(0)("NT_amount")))
+    End Sub
+
 End Class
