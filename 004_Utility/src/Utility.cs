@@ -22,22 +22,27 @@ namespace Utility {
 		public static int gintFirstWareHouseShopID = 0;
 		public static object gstrDisplayDateFormat;
 		public static object gstrInsertionDateFormat = "yyyy-MM-dd";
+		// Save, Update and Delete are the actions. The other names the screens and the DAL use
+		// share the value of the action they stand for: a new sale or hold (AddNew, NewAction, Add,
+		// Ins = Save), a saved one changed (eUpdate, Edit, Upd = Update) or removed (eDelete, and
+		// Refresh, which drops a hold, = Delete). Added, Updated and Deleted, which nothing uses,
+		// keep values of their own.
 		public enum EnumActions {
 			Save = 1,
 			Update = 2,
 			Delete = 3,
-			eUpdate,
-			eDelete,
-			Edit,
-			AddNew,
-			Refresh,
-			NewAction,
-			Added,
+			eUpdate = Update,
+			eDelete = Delete,
+			Edit = Update,
+			AddNew = Save,
+			Refresh = Delete,
+			NewAction = Save,
+			Added = 4,
 			Updated,
 			Deleted,
-			Add,
-			Ins,
-			Upd
+			Add = Save,
+			Ins = Save,
+			Upd = Update
 		}
 
 		public enum EnumHashTableKeyConstants {

@@ -166,4 +166,27 @@ Public Class SaleTests
         Assert.Equal(500.0, CDbl(P5Data.Row("SELECT cust_cash FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
     End Sub
 
+    ''' <summary>
+    ''' A sale updated on the sale screen (Ctrl+U) keeps its cash record at its new total, so POS Cash
+    ''' Flow's system cash agrees with the sales; deleted (Ctrl+D), its cash record goes with it.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdatedSaleRewritesItsCashRecordAndDeletedSaleRemovesIt()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 1200))
+        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim objSale As SaleAndReturn = CashInvoice(strPOS, intItem, 5, 1200)
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        Dim strRecord As String = "SELECT amount FROM tblAccountTransactions WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID
+
+        Dim objUpdated As SaleAndReturn = CashInvoice(strPOS, intItem, 6, 1200)
+        objUpdated.SaleID = objSale.SaleID
+        Assert.True(New SaleAndReturnDAL().Add(objUpdated, Utility.Utility.EnumActions.Update, ""))
+        Assert.Equal(7200.0, CDbl(P5Data.Row(strRecord)(0)))
+
+        Assert.True(New SaleAndReturnDAL().Add(objUpdated, Utility.Utility.EnumActions.Delete, ""))
+        Assert.Null(P5Data.Row(strRecord))
+    End Sub
+
 End Class
