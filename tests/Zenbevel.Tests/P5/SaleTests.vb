@@ -189,4 +189,32 @@ Public Class SaleTests
         Assert.Null(P5Data.Row(strRecord))
     End Sub
 
+    ''' <summary>
+    ''' A credit sale loaded again (Ctrl+L) is found with its customer in the customer code box, and
+    ''' updated (Ctrl+U) stays hers: the invoice keeps her and she still owes its total.
+    ''' </summary>
+    <Fact>
+    Public Sub LastCreditInvoiceKeepsItsCustomerWhenUpdated()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Customer", "Income")
+        Dim intShop As Integer = P5Data.ShopID()
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
+        Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
+        Dim objSale As SaleAndReturn = CashInvoice("POS1", P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 400)), 1, 400)
+        objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
+        objSale.CashAmount = 0
+        objSale.Customer.MemberID = objCustomer.MemberID
+        objSale.Customer.MemberName = objCustomer.MemberName
+        objSale.CustomerShopID = intShop
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        P5Data.SignInAtTill(intShop)
+        Using frm As New Zenbevel.frmSaleAndReturn
+            frm.Show()
+            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L)
+            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.U)
+        End Using
+        Assert.Equal(objCustomer.MemberID, CInt(P5Data.Row("SELECT member_id FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)(0)))
+        Assert.Equal(lngBefore + 400, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
+    End Sub
+
 End Class
