@@ -17,17 +17,20 @@ Partial Public Class SaleAndReturnDAL
 
             ' The right outer join keeps holdings with no matching member, so Customer Name falls
             ' back to Cust_name. Customer Code pads the shop code to 3, the member number to 6 and
-            ' the duplicate number to 2, then appends the security code. For example, shop "7",
-            ' member 45 and duplicate 1 give "007-000045-01" plus the code. With no member,
+            ' the duplicate number to 2, in the form of the list the customer code box looks it up
+            ' in: with IsMembershipSecurity on, shop "7", member 45 and duplicate 1 give
+            ' "007-000045-01" plus the security code; off, the member type's percentage code comes
+            ' before the duplicate number ("007-000045-5-01"). With no member,
             ' Customer Code is NULL under the default null-concatenation setting. Line items are
             ' filtered by shop first and summed only for Customer Discount, which is
             ' mem_discount_amount times qty (2.50 on 4 units adds 10.00). That SUM is what forces
             ' the GROUP BY. Every non-aggregated select expression must appear there word for
             ' word, so edit both lists together. A sale with no held lines gets a NULL Customer
             ' Discount.
+            Dim strCardCode As String = IIf(GetSystemConfigurationValue("IsMembershipSecurity") = "True", "RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2) + tblMemberInfo.Member_Security_Code", "CONVERT(varchar(2), tblDefMemberTypes.percentage_code) + '-' + RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2)")
             strSQL = " SELECT   tblSalesHolding.sale_id AS [Invoice #], tblSalesHolding.shop_id, tblMemberInfo.member_id AS [Customer ID], " _
-                & "RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-' + RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2) + " _
-                & " tblMemberInfo.Member_Security_Code AS [Customer Code], " _
+                & "RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-' + " & strCardCode _
+                & " AS [Customer Code], " _
                 & " isnull(tblMemberInfo.member_name,tblSalesHolding.Cust_name) AS [Customer Name], tblDefShopEmployees.shop_employee_id AS [Sale Person ID], " _
                 & "tblDefShopEmployees.field_Code AS [Sale Person Code], tblDefShopEmployees.field_name AS [Sale Person Name], tblSalesHolding.sale_date AS [Sale Date], " _
                 & "tblSalesHolding.invoice_no AS [Invoice No], CONVERT(numeric(12, 2), ROUND(tblSalesHolding.GT_amount, 2)) AS [Gross Total], " _
@@ -49,8 +52,8 @@ Partial Public Class SaleAndReturnDAL
                 & "tblDefShopEmployees.shop_employee_id, tblDefShopEmployees.field_Code, tblDefShopEmployees.field_name, tblSalesHolding.sale_date, " _
                 & "tblSalesHolding.invoice_no, tblSalesHolding.GT_amount, tblSalesHolding.Mark_Discount, tblSalesHolding.adjustment_amount, " _
                 & "tblSalesHolding.NT_amount, tblSalesHolding.adjustment_comments,  CONVERT(numeric(12, 2), ROUND(tblSalesHolding.vat, 2)), " _
-                & " tblSalesHolding.isCreditSale, tblSalesHolding.credit_card_id,RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-' + RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2) + " _
-                   & "tblMemberInfo.Member_Security_Code, tblSalesHolding.memberShopID, tblSalesHolding.invoice_Type,isnull(tblMemberInfo.member_name,tblSalesHolding.Cust_name)  " _
+                & " tblSalesHolding.isCreditSale, tblSalesHolding.credit_card_id,RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-' + " & strCardCode _
+                   & ", tblSalesHolding.memberShopID, tblSalesHolding.invoice_Type,isnull(tblMemberInfo.member_name,tblSalesHolding.Cust_name)  " _
                    & " ORDER BY [Invoice #] DESC"
 
             dtData = New DataTable("SaleHoldingMasterInfo")
