@@ -139,6 +139,34 @@ Public Class ScreenListTests
         Assert.Equal(strName, CStr(New DALReports().GetDataTable("SELECT item_name FROM tblDefProducts WHERE product_id = " & objProduct.ProductID).Rows(0)(0)))
     End Sub
 
+    ''' <summary>
+    ''' A product saved before the sign-in loaded its lists, typed by its code while the screen shows
+    ''' another line item, opens with its own line item and category selected.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductTypedByItsCodeOpensWithItsLists()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objOther As LineItem = P2Data.NewLineItem()
+        Dim objCategory As New Category With {.LineItemID = objLineItem.LineItemID, .CategoryName = TestHelpers.Unique("Cat "), .CategoryCode = TestHelpers.Unique("C"), .Comments = ""}
+        Assert.True(New CategoryDAL().Add(P2Data.Logged(objCategory, objCategory.ActivityLog)))
+        Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 100)
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProducts SET category_id = " & objCategory.CategoryID & " WHERE product_id = " & objProduct.ProductID, Nothing)
+        P2Forms.SignInWithLists()
+        Using frm As New Zenbevel.frmDefProduct
+            P2Forms.OpenLineItem(frm, objOther)
+            Dim ucCode As Zenbevel.uiCtrlProductCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
+            Dim txtCode As MaskedTextBox = CType(ucCode.GetType().GetProperty("txtProductCode", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(ucCode, Nothing), MaskedTextBox)
+            txtCode.Focus()
+            txtCode.Text = objProduct.ProductNumber
+            TestHelpers.Ctl(Of TextBox)(frm, "txtName").Focus()
+            Application.DoEvents()
+            Assert.Equal(objLineItem.LineItemID, CInt(TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue))
+            Assert.Equal(objCategory.CategoryID, CInt(TestHelpers.Ctl(Of ComboBox)(frm, "ddlCategory").SelectedValue))
+            Assert.Equal(objProduct.ItemName, TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text)
+        End Using
+        Assert.Empty(P2Forms.Messages)
+    End Sub
+
     <Fact>
     Public Sub ItemIsBlockedFromTheBlockScreen()
         Dim objLineItem As LineItem = P2Data.NewLineItem()
