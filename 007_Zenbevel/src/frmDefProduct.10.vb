@@ -190,7 +190,7 @@ Partial Public Class frmDefProduct
                 ' then left unchanged.
                 If Not IsNothing(frmTmpFilterByCombo.Tag) Then
                     ' The first cell of the picked GridEXRow is used as the category value.
-                    ddlCategory.SelectedValue = CType(frmTmpFilterByCombo.Tag, GridEXRow).Cells(0).Text
+                    ddlCategory.SelectedValue = CInt(CType(frmTmpFilterByCombo.Tag, GridEXRow).Cells(0).Text)
                 End If
             ElseIf e.KeyValue = Keys.F2 Then
                 ' F2 opens the same add-category action as btnAddCategory.

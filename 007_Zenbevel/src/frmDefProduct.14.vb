@@ -21,7 +21,7 @@ Partial Public Class frmDefProduct
                     ' The help dialog puts the chosen GridEXRow in its Tag. Tag stays Nothing when
                     ' the dialog closes without a choice, so the current selection is kept. Cell 0
                     ' of that row must hold the value the combo binds to.
-                    ddlProductVariable5.SelectedValue = CType(frmProdVar.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text
+                    ddlProductVariable5.SelectedValue = CInt(CType(frmProdVar.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text)
                 End If
             ElseIf e.KeyValue = Keys.F2 Then
                 ' F2 runs the same quick-add path as clicking the add button, which is passed in
@@ -41,7 +41,7 @@ Partial Public Class frmDefProduct
                 frmProdCalSeason.ProdCombo = PC.CalendarSeason
                 frmProdCalSeason.ShowDialog()
                 If Not IsNothing(frmProdCalSeason.Tag) Then
-                    ddlCalSeason.SelectedValue = CType(frmProdCalSeason.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text
+                    ddlCalSeason.SelectedValue = CInt(CType(frmProdCalSeason.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text)
                 End If
             ElseIf e.KeyValue = Keys.F2 Then
                 AddConfigValue(btnAddCalSeason, Nothing)
@@ -58,7 +58,7 @@ Partial Public Class frmDefProduct
                 frmProdSupplier.ProdCombo = PC.Supplier
                 frmProdSupplier.ShowDialog()
                 If Not IsNothing(frmProdSupplier.Tag) Then
-                    ddlSupplier.SelectedValue = CType(frmProdSupplier.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text
+                    ddlSupplier.SelectedValue = CInt(CType(frmProdSupplier.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text)
                 End If
             End If
         Catch ex As Exception
@@ -103,7 +103,7 @@ Partial Public Class frmDefProduct
                 frmProdCombo.ProdCombo = intProdCombo
                 frmProdCombo.ShowDialog()
                 If Not IsNothing(frmProdCombo.Tag) Then
-                    ddlCombo.SelectedValue = CType(frmProdCombo.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text
+                    ddlCombo.SelectedValue = CInt(CType(frmProdCombo.Tag, Janus.Windows.GridEX.GridEXRow).Cells(0).Text)
                 End If
             ElseIf e.KeyValue = Keys.F2 Then
                 AddConfigValue(btnAdd, Nothing)

@@ -68,22 +68,22 @@ Partial Public Class frmDefProduct
                         If ((CType(ddlCategory.Items(0), System.Data.DataRowView)).Item(2) = ModUtlVariables.gstrComboZeroIndexString) Then
                             ' Val turns an empty or null column into 0, so a missing default
                             ' selects the item with value 0.
-                            ddlCategory.SelectedValue = Val(drProductDefault("Category ID").ToString)
+                            ddlCategory.SelectedValue = CInt(Val(drProductDefault("Category ID").ToString))
                         End If
                     End If
-                    ddlSubCategory.SelectedValue = Val(drProductDefault("Sub Category Id").ToString)
-                    ddlProductGroup.SelectedValue = Val(drProductDefault("Product Group Id").ToString)
-                    ddlProductVariable1.SelectedValue = Val(drProductDefault("Age Group Id").ToString)
-                    ddlProductVariable2.SelectedValue = Val(drProductDefault("Packaging Code Id").ToString)
-                    ddlCalSeason.SelectedValue = Val(drProductDefault("Calendar Season Id").ToString)
-                    ddlProductVariable4.SelectedValue = Val(drProductDefault("Gender").ToString)
-                    ddlProductVariable5.SelectedValue = Val(drProductDefault("Value Addition By Id").ToString)
-                    ddlProductVariable3.SelectedValue = Val(drProductDefault("Product Life Type").ToString)
+                    ddlSubCategory.SelectedValue = CInt(Val(drProductDefault("Sub Category Id").ToString))
+                    ddlProductGroup.SelectedValue = CInt(Val(drProductDefault("Product Group Id").ToString))
+                    ddlProductVariable1.SelectedValue = CInt(Val(drProductDefault("Age Group Id").ToString))
+                    ddlProductVariable2.SelectedValue = CInt(Val(drProductDefault("Packaging Code Id").ToString))
+                    ddlCalSeason.SelectedValue = CInt(Val(drProductDefault("Calendar Season Id").ToString))
+                    ddlProductVariable4.SelectedValue = CInt(Val(drProductDefault("Gender").ToString))
+                    ddlProductVariable5.SelectedValue = CInt(Val(drProductDefault("Value Addition By Id").ToString))
+                    ddlProductVariable3.SelectedValue = CInt(Val(drProductDefault("Product Life Type").ToString))
 
-                    ddlAcquireType.SelectedValue = Val(drProductDefault("Acquire Type").ToString)
-                    ddlPurchaseType.SelectedValue = Val(drProductDefault("Purchase Type").ToString)
-                    ddlSupplier.SelectedValue = Val(drProductDefault("Supplier Id").ToString)
-                    ddlManufacturer.SelectedValue = Val(drProductDefault("Manufacture Type").ToString)
+                    ddlAcquireType.SelectedValue = CInt(Val(drProductDefault("Acquire Type").ToString))
+                    ddlPurchaseType.SelectedValue = CInt(Val(drProductDefault("Purchase Type").ToString))
+                    ddlSupplier.SelectedValue = CInt(Val(drProductDefault("Supplier Id").ToString))
+                    ddlManufacturer.SelectedValue = CInt(Val(drProductDefault("Manufacture Type").ToString))
 
                     ' Both the numeric code and the text form are accepted. Any other value leaves
                     ' both options as they were.
