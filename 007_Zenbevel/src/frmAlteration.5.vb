@@ -203,7 +203,7 @@ Partial Public Class frmAlteration
             If IsDBNull(grdAllRecords.GetValue(17)) Then
                 cboCreditCard.SelectedValue = 0
             Else
-                cboCreditCard.SelectedValue = CType(grdAllRecords.GetValue(17).ToString(), String)
+                cboCreditCard.SelectedValue = CInt(grdAllRecords.GetValue(17))
             End If
             txtTotal.Text = grdAllRecords.GetValue(10).ToString
             txtAdvance.Text = grdAllRecords.GetValue(11).ToString
@@ -225,7 +225,7 @@ Partial Public Class frmAlteration
             ' final.
             If (optCreditCard.Checked = True) Then
                 cboCreditCard.Enabled = True
-                cboCreditCard.SelectedValue = grdAllRecords.GetValue(17).ToString
+                cboCreditCard.SelectedValue = CInt(grdAllRecords.GetValue(17))
             End If
 
             optClosingCash.Checked = IIf(CStr(grdAllRecords.GetValue(18).ToString) = "Cash", True, False)
@@ -233,7 +233,7 @@ Partial Public Class frmAlteration
             If IsDBNull(grdAllRecords.GetValue(19)) Then
                 ddlClosingPayMode.SelectedValue = 0
             Else
-                ddlClosingPayMode.SelectedValue = CType(grdAllRecords.GetValue(19).ToString(), String)
+                ddlClosingPayMode.SelectedValue = CInt(grdAllRecords.GetValue(19))
             End If
             btnBalanceUpdate.Enabled = False
 
