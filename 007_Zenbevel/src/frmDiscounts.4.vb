@@ -549,7 +549,7 @@ Partial Public Class frmDiscounts
             ' Set around this assignment so SetDiscounTypeINProductGrid returns early instead of
             ' overwriting product discount types.
             blnIsControlReset = True
-            cboDiscountType.SelectedValue = IIf(IsDBNull((grdAllRecords.GetValue(DiscountEnum.ActionType)).ToString), gstrComboZeroIndexString, (grdAllRecords.GetValue(DiscountEnum.ActionType)).ToString)
+            cboDiscountType.SelectedValue = IIf(IsDBNull((grdAllRecords.GetValue(DiscountEnum.ActionType)).ToString), gstrComboZeroIndexString, CInt((grdAllRecords.GetValue(DiscountEnum.ActionType)).ToString))
             blnIsControlReset = False
             ' A stored "Product" maps to item 1 of the combo and any other text to item 2.
             cboChargeTo.SelectedValue = IIf(IsDBNull((grdAllRecords.GetValue(DiscountEnum.ChargedTo)).ToString), gstrComboZeroIndexString, IIf((grdAllRecords.GetValue(DiscountEnum.ChargedTo)).ToString = "Product", 1, 2))
