@@ -473,7 +473,7 @@ Public Class frmDispatchManagment
                 txtGatePassNO.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.GatePassNO).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.GatePassNO).ToString())
                 txtQuantity.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.Quantity).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.Quantity).ToString())
                 DateTimePicker1.Value = CDate(IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.DisDate).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.DisDate).ToString()))
-                ddlTransType.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.TransType).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.TransType).ToString())
+                ddlTransType.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.TransType).ToString()), " ", CInt(grdAllRecords.GetValue(EnumGridDispatchManagement.TransType)))
                 txtRemarks.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridDispatchManagement.Remarks).ToString()), " ", grdAllRecords.GetValue(EnumGridDispatchManagement.Remarks).ToString())
 
                 ' Once a saved row is loaded, the form switches to Update mode so Update and
