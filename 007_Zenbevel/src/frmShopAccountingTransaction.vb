@@ -621,7 +621,7 @@ Public Class frmShopAccountingTransaction
             If IsDBNull(CType(grdAllRecords.GetRow, Janus.Windows.GridEX.GridEXRow).Cells(EnumGridAccountTransaction.SaleID).Value) = True Then
 
                 Me.dtTransactionDate.Value = CDate(IIf(IsDBNull(grdAllRecords.GetValue(EnumGridAccountTransaction.Dated).ToString), Date.Today, grdAllRecords.GetValue(EnumGridAccountTransaction.Dated).ToString))
-                Me.cboChargeToAccount.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridAccountTransaction.ChargeToID).ToString), 0, grdAllRecords.GetValue(EnumGridAccountTransaction.ChargeToID).ToString)
+                Me.cboChargeToAccount.SelectedValue = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridAccountTransaction.ChargeToID).ToString), 0, CInt(grdAllRecords.GetValue(EnumGridAccountTransaction.ChargeToID)))
                 Me.txtAmount.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridAccountTransaction.Amount).ToString), "", grdAllRecords.GetValue(EnumGridAccountTransaction.Amount).ToString)
                 Me.txtComments.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridAccountTransaction.Comments).ToString), "", grdAllRecords.GetValue(EnumGridAccountTransaction.Comments).ToString)
                 Me.lblQty.Text = New DAL.ShopAccountTransactionDAL().GetDailyQuantity(dtTransactionDate.Value, gObjUserInfo.ShopInfo.ShopID)
