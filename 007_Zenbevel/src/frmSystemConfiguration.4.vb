@@ -48,7 +48,7 @@ Partial Public Class frmSystemConfiguration
         ' in that state.
         chkVariableLength_CheckedChanged(chkVariableLength, Nothing)
         ' Val turns an empty or non-numeric value into 0 before it is used as the selected value.
-        ddlProductCodeDataType.SelectedValue = Val(Utility.GetSystemConfigurationValue("product_code_datatype"))
+        ddlProductCodeDataType.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("product_code_datatype")))
         chkDispPrdName.Checked = IIf(Utility.GetSystemConfigurationValue("Product_Detail") = "False", 0, 1)
         chkEnableBatch.Checked = IIf(Utility.GetSystemConfigurationValue("EnableBatchOnSale") = "False", 0, 1)
         chkEnableWarehouse.Checked = IIf(Utility.GetSystemConfigurationValue("EnableWarehouseManagement") = "False", 0, 1)
@@ -115,10 +115,10 @@ Partial Public Class frmSystemConfiguration
         txtSaleMessage.Text = Utility.GetSystemConfigurationValue("Sale_Message")
         chkSalesPersonRequire.Checked = IIf(Utility.GetSystemConfigurationValue("SalesPersonRequire").ToString = "True", 1, 0)
         chkRestrictCostSales.Checked = IIf(Utility.GetSystemConfigurationValue("RestrictBelowCostSales").ToString = "True", 1, 0)
-        ddlSTRPrint.SelectedValue = Val(Utility.GetSystemConfigurationValue("STR_Print_Option"))
+        ddlSTRPrint.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("STR_Print_Option")))
         chkAllowNewSTR.Checked = IIf(Utility.GetSystemConfigurationValue("AllowNewSTRInAdjustment") = "False", 0, 1)
         chkShowDispatch.Checked = IIf(Utility.GetSystemConfigurationValue("IsEnableDispatchdetails") = "False", 0, 1)
-        ddlProductHelp.SelectedValue = Val(Utility.GetSystemConfigurationValue("Product_Help_Option"))
+        ddlProductHelp.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("Product_Help_Option")))
 
         chkPrinterFriendly.Checked = IIf(Utility.GetSystemConfigurationValue("PrinterFriendlyGrid") = "False", 0, 1)
         chkDuplicateEntry.Checked = IIf(Utility.GetSystemConfigurationValue("IsShowMessageonduplicateEntry") = "False", 0, 1)
@@ -127,7 +127,7 @@ Partial Public Class frmSystemConfiguration
         ' An empty value unchecks the box. Any other text goes through Boolean conversion.
         chkSTRAutoDispatch.Checked = IIf(Utility.GetSystemConfigurationValue("STR_Auto_Dispatch") = "", 0, Utility.GetSystemConfigurationValue("STR_Auto_Dispatch"))
 
-        cmbSupplier.SelectedValue = Val(Utility.GetSystemConfigurationValue("AssemblySupplierID"))
+        cmbSupplier.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("AssemblySupplierID")))
         cmbDefaultLanguage.Text = Utility.GetSystemConfigurationValue("SystemLanguage")
 
         cmbDateDisplay.SelectedValue = Utility.GetSystemConfigurationValue("DisplayDateFormat")
@@ -142,7 +142,7 @@ Partial Public Class frmSystemConfiguration
         ' An empty limit is shown as 0.
         txtAdjustmentLimit.Text = IIf(Utility.GetSystemConfigurationValue("AdjustmentLimit") = String.Empty, 0, Utility.GetSystemConfigurationValue("AdjustmentLimit"))
         chkShowInvInPhysical.Checked = IIf(Utility.GetSystemConfigurationValue("isShowSystemInv") = "False", 0, 1)
-        cmbRetailPriceMethodology.SelectedValue = Val(Utility.GetSystemConfigurationValue("RetailPriceMethodology"))
+        cmbRetailPriceMethodology.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("RetailPriceMethodology")))
         txtWghtBarcodePattern.Text = IIf(Utility.GetSystemConfigurationValue("weight_barcode_pattern") = String.Empty, "", Utility.GetSystemConfigurationValue("weight_barcode_pattern"))
         txtDefaultBackupPath.Text = IIf(Utility.GetSystemConfigurationValue("default_backup_location") = String.Empty, "", Utility.GetSystemConfigurationValue("default_backup_location"))
         ' Val shows non-numeric or empty text as "0".
@@ -188,7 +188,7 @@ Partial Public Class frmSystemConfiguration
         chkWeightedPrice.Checked = IIf(Utility.GetSystemConfigurationValue("Is_Weighted_Price") = "False", 0, 1)
         chkRetailPrice.Checked = IIf(Utility.GetSystemConfigurationValue("Is_Editable_Price") = "False", 0, 1)
 
-        ddlEntrySeq.SelectedValue = Val(Utility.GetSystemConfigurationValue("IsEnableQty"))
+        ddlEntrySeq.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("IsEnableQty")))
         ' An empty value is treated as False here, because CBool would throw on "".
         If Utility.GetSystemConfigurationValue("Is_SalePriceEditable_onSaleAndReturn") = "" Then
             chkEditablePrice.Checked = False
@@ -253,8 +253,8 @@ Partial Public Class frmSystemConfiguration
         ddlCashDrawerPort.SelectedIndex = ddlCashDrawerPort.FindStringExact(Utility.GetSystemConfigurationValue("CashDrawerPort"))
         chkMobileSMS.Checked = IIf(Utility.GetSystemConfigurationValue("IsEnableMobileSMS") = "False", 0, 1)
         ddlMobileSMS.SelectedIndex = ddlMobileSMS.FindStringExact(Utility.GetSystemConfigurationValue("MobilePort"))
-        ddlDefaultScanningMode.SelectedValue = Val(Utility.GetSystemConfigurationValue("Defualt_Scanning_Mode"))
-        dllPertroleumLineItems.SelectedValue = Val(Utility.GetSystemConfigurationValue("PetroleumProductLineItem"))
+        ddlDefaultScanningMode.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("Defualt_Scanning_Mode")))
+        dllPertroleumLineItems.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("PetroleumProductLineItem")))
         chkDefultSaleUnit.SelectedIndex = Val(Utility.GetSystemConfigurationValue("DefultSaleUnit"))
         chkDefualtFocus.SelectedIndex = Val(Utility.GetSystemConfigurationValue("FocusOnScreenLoad"))
         Dim getSKUID As SystemConfigurationDAL = New SystemConfigurationDAL
@@ -280,7 +280,7 @@ Partial Public Class frmSystemConfiguration
             mtxtCustAlterationSKU.Text = getSKUID.getProduct_Code(IntCustAlterationSKUID)
 
         End If
-        ddlOrderLineItem.SelectedValue = Val(Utility.GetSystemConfigurationValue("OrderAlterationLineItem"))
+        ddlOrderLineItem.SelectedValue = CInt(Val(Utility.GetSystemConfigurationValue("OrderAlterationLineItem")))
         ' The signature is shown only when the column holds bytes.
         If Not IsDBNull(DtSysConfig.Rows(0).Item("Member Ship Signature")) Then
 
@@ -423,7 +423,7 @@ Partial Public Class frmSystemConfiguration
 
         ' An error while selecting the opening-stock supplier is ignored.
         Try
-            cmbOpeningSupplier.SelectedValue = Utility.GetSystemConfigurationValue("OpeningStockSupplier")
+            cmbOpeningSupplier.SelectedValue = CInt(Utility.GetSystemConfigurationValue("OpeningStockSupplier"))
         Catch ex As Exception
 
         End Try
