@@ -1275,7 +1275,7 @@ Public Class rptShopDayWiseMovement
                 ' The template table is searched by its primary key using the combo's control
                 ' name. If the table has no such row, Find returns Nothing and the indexing lands
                 ' in the catch, which shows the message.
-                cmbShop.SelectedValue = tbl.Rows.Find(cmbShop.Name)("Key_Values")
+                cmbShop.SelectedValue = CInt(tbl.Rows.Find(cmbShop.Name)("Key_Values"))
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

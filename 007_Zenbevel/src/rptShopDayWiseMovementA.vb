@@ -1016,7 +1016,7 @@ Public Class rptShopDayWiseMovementA
 
                 Exit Sub
             End If
-            cmbShop.SelectedValue = tbl.Rows.Find(cmbShop.Name)("Key_Values")
+            cmbShop.SelectedValue = CInt(tbl.Rows.Find(cmbShop.Name)("Key_Values"))
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -155,7 +155,7 @@ Public Class rptShopIncomeStatement
                 ' Saved template rows are found by control name. Find needs a primary key on tbl,
                 ' and a missing row returns Nothing, so .Item then throws and the error is shown
                 ' as a message.
-                cboShop.SelectedValue = tbl.Rows.Find(cboShop.Name).Item("Key_Values")
+                cboShop.SelectedValue = CInt(tbl.Rows.Find(cboShop.Name).Item("Key_Values"))
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -872,7 +872,7 @@ Public Class rptSupplierLedger
             Else
                 ' Rows.Find needs a primary key on tbl, keyed by control name. If the lookup finds
                 ' no row, the indexer throws, and the error is shown as a message.
-                cboSupplier.SelectedValue = tbl.Rows.Find(Me.cboSupplier.Name)("Key_Values")
+                cboSupplier.SelectedValue = CInt(tbl.Rows.Find(Me.cboSupplier.Name)("Key_Values"))
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
