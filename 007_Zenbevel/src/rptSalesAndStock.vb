@@ -1573,6 +1573,7 @@ Public Class rptSalesAndStock
 
         Dim intCol As Integer
         Dim colstart As Integer
+        If Val(txtValueWidth.Text) <= 0 Then Exit Sub
         If cmbViewOption.SelectedItem.ToString = "Don't Sum" Then
             colstart = grdAllRecords.RootTable.Columns("Product_Item_ID").Index + 1
         Else
