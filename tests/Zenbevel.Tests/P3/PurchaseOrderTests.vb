@@ -55,4 +55,38 @@ Public Class PurchaseOrderTests
         Assert.Equal(5.0, CDbl(dtTransit.Rows(0)("Receive Qty")))
     End Sub
 
+    ''' <summary>
+    ''' The order screen's second print layout (btnPrintPONew, crptPurchaseOrderNew): the order
+    ''' chosen in the list shows its lines, as proPOPrint writes them into tblTempPO for the till.
+    ''' </summary>
+    <Fact>
+    Public Sub NewLayoutPrintShowsTheChosenOrdersLines()
+        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 50)
+        Assert.True(New PurchaseOrderDAL().Add(P3Data.NewOrder(objSupplier, P3Data.ProductItemID(objProduct), 12, 30)))
+        P2Forms.SignInWithLists()
+        Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
+        Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
+
+        Dim strText As String
+        Try
+            Using frm As New Zenbevel.frmPurchaseOrder
+                frm.Show()
+                ' The order is picked in the list and opened, as a double-click on it does.
+                Dim grdOrders As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+                grdOrders.MoveTo(grdOrders.GetRows().First(Function(row) CInt(row.Cells(5).Value) = objSupplier.SupplierID))
+                GetType(Zenbevel.frmPurchaseOrder).GetMethod("grdAllRecords_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {grdOrders, EventArgs.Empty})
+                TestHelpers.Ctl(Of Windows.Forms.Button)(frm, "btnPrintPONew").PerformClick()
+                strText = TestHelpers.ShownReportText()
+            End Using
+        Finally
+            Utility.ModUtlVariables.gstrReportPath = strReportPath
+        End Try
+
+        Assert.Empty(P2Forms.Messages)
+        Assert.Contains("[Table Purchase Order] 1 rows", strText)
+        Assert.Contains("," & objSupplier.SupplierName & ",", strText)
+        Assert.Contains(",12.00,Null,0.00,", strText)
+    End Sub
+
 End Class

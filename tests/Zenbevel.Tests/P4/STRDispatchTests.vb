@@ -3,6 +3,7 @@ Imports DAL
 ' The dispatch job of the STR process screen (frmSTRProcess.UpdateSTRByLogedUser): the dispatch
 ' shop's quantities of an STR go to STRProcessDAL.DispatchUpdate in "Dispatch" mode, which marks the
 ' STR dispatched and takes the quantities out of the shop's stock.
+' Its print of an STR with discounts shows the STR's items.
 Public Class STRDispatchTests
 
     ''' <summary>The dispatch rows of an STR as the screen builds them: every line at dblQty.</summary>
@@ -76,6 +77,38 @@ Public Class STRDispatchTests
         End Try
         Assert.Equal("Awaited", P4Data.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
         Assert.Equal(30.0, P4Data.Stock(P4Data.Warehouse, intItem))
+    End Sub
+
+    ''' <summary>
+    ''' The STR print with discounts (btnSTRDiscount, crptStDiscount): the STR chosen in the list
+    ''' shows its items, as Print_Report writes them into tblTempSTRInvoice.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountPrintShowsTheChosenSTRsItems()
+        Dim intItem As Integer
+        Dim intSTR As Integer = NewSTR(intItem)
+        Dim strNumber As String = P4Data.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
+        P7Data.SignIn("wh", P4Data.Warehouse)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
+        Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
+
+        Dim strText As String
+        Try
+            Using frm As New Zenbevel.frmSTRProcess
+                frm.Show()
+                Dim grdSTRs As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+                grdSTRs.MoveTo(grdSTRs.GetRows().First(Function(row) CInt(row.Cells(0).Value) = intSTR))
+                TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnSTRDiscount").PerformClick()
+                strText = TestHelpers.ShownReportText()
+            End Using
+        Finally
+            Utility.ModUtlVariables.gstrReportPath = strReportPath
+        End Try
+
+        ' The STR's one item: its 10 ordered in the first size, 10 in all.
+        Assert.Contains("[Table STR Invoice] 1 rows", strText)
+        Assert.Matches("(?m)^" & strNumber & ",[^,]*,[^,]*,[^,]*,10,(,0,){15}10,", strText)
     End Sub
 
 End Class

@@ -13,4 +13,15 @@ Friend Module TestHelpers
         Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
 
+    ''' <summary>
+    ''' The text of the report the newest report window shows (the stand-in's print text: its
+    ''' parameters and the rows of each table); the window is closed.
+    ''' </summary>
+    Friend Function ShownReportText() As String
+        Using frmViewer As Form = Application.OpenForms.OfType(Of Zenbevel.rptViewer)().Last()
+            Dim objDocument As Object = Ctl(Of Object)(frmViewer, "CR").ReportDocument
+            Return CStr(objDocument.GetType().Assembly.GetType("CrystalDecisions.ReportText").GetMethod("ToText").Invoke(Nothing, New Object() {objDocument}))
+        End Using
+    End Function
+
 End Module
