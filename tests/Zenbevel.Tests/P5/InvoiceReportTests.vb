@@ -38,10 +38,7 @@ Public Class InvoiceReportTests
     ''' <summary>The text of the report window the button opens.</summary>
     Private Function ReportText(ByVal frm As Form, ByVal strButton As String) As String
         TestHelpers.Ctl(Of Button)(frm, strButton).PerformClick()
-        Using frmViewer As Form = Application.OpenForms.OfType(Of Zenbevel.rptViewer)().Last()
-            Dim objDocument As Object = TestHelpers.Ctl(Of Object)(frmViewer, "CR").ReportDocument
-            Return CStr(objDocument.GetType().Assembly.GetType("CrystalDecisions.ReportText").GetMethod("ToText").Invoke(Nothing, New Object() {objDocument}))
-        End Using
+        Return TestHelpers.ShownReportText()
     End Function
 
 End Class

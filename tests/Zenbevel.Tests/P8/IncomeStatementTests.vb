@@ -35,10 +35,7 @@ Public Class IncomeStatementTests
                 TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
                 TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
                 Assert.Empty(P8Forms.Messages)
-                Using frmViewer As Form = Application.OpenForms.OfType(Of Zenbevel.rptViewer)().Last()
-                    Dim objDocument As Object = TestHelpers.Ctl(Of Object)(frmViewer, "CR").ReportDocument
-                    strText = CStr(objDocument.GetType().Assembly.GetType("CrystalDecisions.ReportText").GetMethod("ToText").Invoke(Nothing, New Object() {objDocument}))
-                End Using
+                strText = TestHelpers.ShownReportText()
             End Using
         Finally
             Utility.ModUtlVariables.gstrReportPath = strReportPath
