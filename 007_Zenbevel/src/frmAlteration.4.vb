@@ -76,7 +76,7 @@ Partial Public Class frmAlteration
 
     Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         Try
-            If IsValidate() = True Then
+            If IsValidate(Utility.EnumDataMode.Save) = True Then
                 Dim SKUID As Integer
                 Dim Result As DialogResult = DialogResult.Yes
                 If gblnShowSaveConfirmationMessages = True Then

@@ -1,4 +1,6 @@
+Imports System.Windows.Forms
 Imports DAL
+Imports Janus.Windows.GridEX
 Imports Model
 
 ' Customer orders and alterations (frmAlteration): the order its Save hands to
@@ -48,6 +50,43 @@ Public Class AlterationTests
         Assert.Equal(1, dtLines.Rows.Count)
         Assert.Equal("Trouser hem", dtLines.Rows(0)("Item Name").ToString)
         Assert.Equal(900.0, CDbl(dtLines.Rows(0)("Total Price")))
+    End Sub
+
+    ' The screen as the shop staff use it, at a shop with no orders yet (it opens on a new order):
+    ' Save refuses an empty order with the screen's own message, then saves a customer and phone
+    ' with two lines and an advance.
+    <Fact>
+    Public Sub ShopStaffSaveAnOrderOnTheScreenButNotAnEmptyOne()
+        P7Data.SignIn("shop", P7Data.NewShop())
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
+        Dim strName As String = TestHelpers.Unique("P5 ")
+        Using frm As New Zenbevel.frmAlteration
+            frm.Show()
+            Dim btnSave As Button = Ctl(Of Button)(frm, "btnSave")
+            Assert.True(btnSave.Enabled)
+            btnSave.PerformClick()
+            Assert.Contains(Zenbevel.ModUtlGlobalFunctions.GetMessageString("gstrMsgNameRequired"), MessageBoxes.Seen)
+
+            Ctl(Of TextBox)(frm, "txtCustomer").Text = strName
+            Ctl(Of TextBox)(frm, "txtPhone").Text = "0300 1234567"
+            Dim dtLines As DataTable = CType(Ctl(Of GridEX)(frm, "grdDetailEntry").DataSource, DataTable)
+            For Each objLine As Object() In {New Object() {"Trouser hem", 2, 60}, New Object() {"Shirt stitching", 1, 300}}
+                Dim drLine As DataRow = dtLines.NewRow()
+                drLine("Item Name") = objLine(0)
+                drLine("Qty") = objLine(1)
+                drLine("Unit Price") = objLine(2)
+                drLine("Total Price") = objLine(1) * objLine(2)
+                dtLines.Rows.Add(drLine)
+            Next
+            Ctl(Of TextBox)(frm, "txtAdvance").Text = "100"
+            btnSave.PerformClick()
+        End Using
+
+        Dim drOrder As DataRow = P5Data.Row("SELECT order_altration_id, total_amount, advance_received FROM tblShopOrderAlteration WHERE customer_name LIKE '%" & strName & "'")
+        Assert.Equal(420.0, CDbl(drOrder("total_amount")))
+        Assert.Equal(100.0, CDbl(drOrder("advance_received")))
+        Assert.Equal(2, P5Data.Rows("SELECT item_name FROM tblShopOrderDetail WHERE order_altration_id = " & drOrder("order_altration_id")).Rows.Count)
     End Sub
 
 End Class
