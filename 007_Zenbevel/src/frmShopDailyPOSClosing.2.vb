@@ -119,7 +119,7 @@ Partial Public Class frmShopDailyPOSClosing
                         btnDelete.Enabled = True
                     End If
                     btnCancel.Enabled = False
-                    SetNavigationButtons(Mode)
+                    SetNavigationButtons(EnumDataMode.Browse)
                     grdAllRecords.Enabled = True
                     grdAllRecords.Focus()
 

@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports DAL
 Imports Model
 
@@ -37,6 +38,38 @@ Public Class DailyPosClosingTests
         Assert.Equal(2350.0, CDbl(drBalance("System_Cash")))
         Assert.Equal(400.0, CDbl(drBalance("closing_balance")))
         Assert.Equal(50.0, CDbl(drBalance("cash_difference")))
+    End Sub
+
+    ' Shop staff leave the new closing with Cancel and move through the shop's saved closings
+    ' (newest first) with the record buttons.
+    <Fact>
+    Public Sub ShopStaffMoveThroughClosingsWithTheRecordButtons()
+        P7Data.SignIn("shop", P4Data.Shop)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim strMessages As New List(Of String)
+        For intHour As Integer = 2 To 1 Step -1
+            Dim objClosing As New ModelPOSClosing
+            With objClosing
+                .Shop.ShopID = P4Data.Shop
+                .SDRDate = Date.Now.AddHours(-intHour)
+                .UpdatedOn = .SDRDate
+                .TransactionDate = .SDRDate
+                .Message = TestHelpers.Unique("P5 closing ")
+                .ShiftName = "00001"
+                .ActivityLog.UserID = 1
+            End With
+            Call New ShopDailyPOSClosing().InsertData(objClosing)
+            strMessages.Add(objClosing.Message)
+        Next
+        Using frm As New Zenbevel.frmShopDailyPOSClosing
+            frm.Show()
+            Ctl(Of Button)(frm, "btnCancel").PerformClick()
+            Dim txtMessage As TextBox = Ctl(Of TextBox)(frm, "txtMessage")
+            Ctl(Of Button)(frm, "btnFirst").PerformClick()
+            Assert.Equal(strMessages(1), txtMessage.Text)
+            Ctl(Of Button)(frm, "btnNext").PerformClick()
+            Assert.Equal(strMessages(0), txtMessage.Text)
+        End Using
     End Sub
 
 End Class
