@@ -285,7 +285,7 @@ Partial Public Class frmCustomerInfo
         ' gets an empty string.
         If strWhereCondition.Trim.Length > 0 Then strWhereCondition = " where " & strWhereCondition
         GetAllRecords(strWhereCondition)
-        ApplySecurity(Utility.Utility.EnumDataMode.Add, "")
+        ApplySecurity(Utility.Utility.EnumDataMode.Find, "")
     End Sub
     Private Sub optRenewCard_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optRenewCard.CheckedChanged
         If optRenewCard.Checked Then
