@@ -43,7 +43,10 @@ Public Class PurchaseOrderDAL
             Dim Date1 As Date
             str = "Select max(Check_Date) as Check_Date from " & DB_OWNER & "tblPhysicalInventoryChecks WHERE Shop_ID = " & objPO.shop_id & " AND Status = '2'"
 
-            Date1 = SQLHelper.ExecuteScaler(Connection.BeginTransaction, CommandType.Text, str, Nothing)
+            ' A shop with no closed audit has no date (NULL): nothing to compare, as the delete check
+            ' takes it (isNull(..., 0)).
+            Dim objCheckDate As Object = SQLHelper.ExecuteScaler(Connection.BeginTransaction, CommandType.Text, str, Nothing)
+            If Not IsDBNull(objCheckDate) Then Date1 = objCheckDate
             If Date1 >= objPO.po_date Then
                 Throw New Exception("Can't delete last closing date")
             End If
