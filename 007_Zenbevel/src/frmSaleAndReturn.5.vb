@@ -510,7 +510,7 @@ Partial Public Class frmSaleAndReturn
     Public Sub SetNavigationButtons(ByVal mode As EnumDataMode, Optional ByVal Condition As String = "") Implements IGeneral.SetNavigationButtons
         Try
             ' And evaluates both sides, so GridEX1.RowCount is read in every mode.
-            If mode = EnumDataMode.Navigate And GridEX1.RowCount > 0 Then   ' If form is in View Mode
+            If (mode = EnumDataMode.Navigate Or mode = EnumDataMode.Edit) And GridEX1.RowCount > 0 Then   ' If form is in View Mode
                 btnFirst.Enabled = True
                 btnPrevious.Enabled = True
                 btnNext.Enabled = True
