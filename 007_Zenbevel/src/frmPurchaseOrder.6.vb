@@ -278,7 +278,7 @@ Partial Public Class frmPurchaseOrder
                     strQry = strQry & " (Po_Number, PO_date, Delivery_date, Destination_address,Supplier_Code, Supplier_Name, Supplier_NTN, Contact_Person, Supplier_address,Contact_No, Design, Article_Code,"
                     strQry = strQry & " Color_Name, Article_FP, Article_BP, s1_Name, S1, S2_Name, S2, S3_Name, S3, S4_Name, S4, S5_Name, S5, S6_Name, S6, S7_Name, S7, S8_Name,"
                     strQry = strQry & " S8, S9_Name, S9, S10_Name, S10, S11_Name, S11, S12_Name, S12, S13_Name, S13, S14_Name, S14, S15_Name ,S15 , QtyTotal, Payment_Terms,Supplier_Article,Product_Retail_Price,IsShowPrice,po_ref_no,pos_Code)"
-                    strQry = strQry & " VALUES     (@PONo, @PODate, @DeliveryDate, @Address, @FieldCode, @SupplierName, @ContactPerson, @SupplierNTN, @SupplierAddress, @Mobile, @DesignCount,"
+                    strQry = strQry & " VALUES     (@PONo, @PODate, @DeliveryDate, @Address, @FieldCode, @SupplierName, @SupplierNTN, @ContactPerson, @SupplierAddress, @Mobile, @DesignCount,"
                     strQry = strQry & " @Design, @Article, @FPPrice, @BPPrice"
                     For intCount = 0 To 14
                         strQry = strQry & ", @S" & (intCount + 1) & "_Name, @S" & (intCount + 1)
@@ -346,7 +346,7 @@ Partial Public Class frmPurchaseOrder
                 strQry = strQry & " (Po_Number, PO_date, Delivery_date, Destination_address,Supplier_Code, Supplier_Name, Supplier_NTN, Contact_Person, Supplier_address,Contact_No, Design, Article_Code,"
                 strQry = strQry & " Color_Name, Article_FP, Article_BP, s1_Name, S1, S2_Name, S2, S3_Name, S3, S4_Name, S4, S5_Name, S5, S6_Name, S6, S7_Name, S7, S8_Name,"
                 strQry = strQry & " S8, S9_Name, S9, S10_Name, S10, S11_Name, S11, S12_Name, S12, S13_Name, S13, S14_Name, S14, S15_Name ,S15 , QtyTotal, Payment_Terms,Supplier_Article,Product_Retail_Price,IsShowPrice,po_ref_no,pos_Code)"
-                strQry = strQry & " VALUES     (@PONo, @PODate, @DeliveryDate, @Address, @FieldCode, @SupplierName, @ContactPerson, @SupplierNTN, @SupplierAddress, @Mobile, @DesignCount,"
+                strQry = strQry & " VALUES     (@PONo, @PODate, @DeliveryDate, @Address, @FieldCode, @SupplierName, @SupplierNTN, @ContactPerson, @SupplierAddress, @Mobile, @DesignCount,"
                 strQry = strQry & " @Design, @Article, @FPPrice, @BPPrice"
                 For intCount = 0 To 14
                     strQry = strQry & ", @S" & (intCount + 1) & "_Name, @S" & (intCount + 1)

@@ -61,7 +61,9 @@ Public Class PurchaseOrderTests
     ''' </summary>
     <Fact>
     Public Sub NewLayoutPrintShowsTheChosenOrdersLines()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim objSupplier As Supplier = P3Data.NewSupplierModel()
+        objSupplier.ContactPerson = "Contact " & objSupplier.SupplierCode
+        Assert.True(New SupplierDAL().Add(objSupplier))
         Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 50)
         Assert.True(New PurchaseOrderDAL().Add(P3Data.NewOrder(objSupplier, P3Data.ProductItemID(objProduct), 12, 30)))
         P2Forms.SignInWithLists()
@@ -86,6 +88,8 @@ Public Class PurchaseOrderTests
         Assert.Empty(P2Forms.Messages)
         Assert.Contains("[Table Purchase Order] 1 rows", strText)
         Assert.Contains("," & objSupplier.SupplierName & ",", strText)
+        ' The supplier's contact person stands in Contact_Person, after its (empty) tax number.
+        Assert.Contains("," & objSupplier.SupplierName & ",," & objSupplier.ContactPerson & ",", strText)
         Assert.Contains(",12.00,Null,0.00,", strText)
     End Sub
 
