@@ -488,7 +488,7 @@ Partial Public Class frmDefProduct
                 btnUpdate.Enabled = False
                 btnDelete.Enabled = False
                 btnCancel.Enabled = False
-                SetNavigationButtons(Mode)
+                SetNavigationButtons(EnumDataMode.AddNew)
                 GrdAllRecords.Enabled = True
             ElseIf TabProduct.SelectedIndex = 3 Then
                 ' The tab at index 3 changes buttons only in Delete and Edit modes. Cancel and

@@ -140,6 +140,27 @@ Public Class ScreenListTests
     End Sub
 
     ''' <summary>
+    ''' On the All Product List tab Next moves to the line item's second product, which the Product
+    ''' tab then shows.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductsAreSteppedThroughOnTheListTab()
+        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        NewProductWithDigitCode(objLineItem, 100)
+        P2Data.NewProduct(objLineItem, 120, CStr(900000 + objLineItem.LineItemID Mod 100000))
+        P2Forms.SignInWithLists()
+        Using frm As New Zenbevel.frmDefProduct
+            P2Forms.OpenLineItem(frm, objLineItem)
+            Dim tabProduct As TabControl = TestHelpers.Ctl(Of TabControl)(frm, "TabProduct")
+            tabProduct.SelectedIndex = 5
+            TestHelpers.Ctl(Of Button)(frm, "btnNext").PerformClick()
+            tabProduct.SelectedIndex = 0
+            Dim grdProducts As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GrdAllRecords")
+            Assert.Equal(grdProducts.GetRow(1).Cells(3).Text, TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A product saved before the sign-in loaded its lists, typed by its code while the screen shows
     ''' another line item, opens with its own line item and category selected.
     ''' </summary>
