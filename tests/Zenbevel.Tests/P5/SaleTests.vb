@@ -109,13 +109,7 @@ Public Class SaleTests
         Dim intShop As Integer = P5Data.ShopID()
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
-        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 175)), 2, 175)
-        objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
-        objSale.CashAmount = 0
-        objSale.Customer.MemberID = objCustomer.MemberID
-        objSale.Customer.MemberName = objCustomer.MemberName
-        objSale.CustomerShopID = intShop
-        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        Dim objSale As SaleAndReturn = SaveCreditSale(P5Data.NewPOSCode(), objCustomer, 2, 175)
 
         Dim drSale As DataRow = P5Data.Row("SELECT member_id, MemberShopID, isCreditSale FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)
         Assert.Equal(objCustomer.MemberID, CInt(drSale("member_id")))
@@ -200,13 +194,7 @@ Public Class SaleTests
         Dim intShop As Integer = P5Data.ShopID()
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
-        Dim objSale As SaleAndReturn = CashInvoice("POS1", P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 400)), 1, 400)
-        objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
-        objSale.CashAmount = 0
-        objSale.Customer.MemberID = objCustomer.MemberID
-        objSale.Customer.MemberName = objCustomer.MemberName
-        objSale.CustomerShopID = intShop
-        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        Dim objSale As SaleAndReturn = SaveCreditSale("POS1", objCustomer, 1, 400)
         P5Data.SignInAtTill(intShop)
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
@@ -216,5 +204,17 @@ Public Class SaleTests
         Assert.Equal(objCustomer.MemberID, CInt(P5Data.Row("SELECT member_id FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)(0)))
         Assert.Equal(lngBefore + 400, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
     End Sub
+
+    ''' <summary>Saves a credit sale of a new product to the customer at the test shop's till.</summary>
+    Private Shared Function SaveCreditSale(ByVal strPOS As String, ByVal objCustomer As Customer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
+        Dim objSale As SaleAndReturn = CashInvoice(strPOS, P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), dblRate)), dblQty, dblRate)
+        objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
+        objSale.CashAmount = 0
+        objSale.Customer.MemberID = objCustomer.MemberID
+        objSale.Customer.MemberName = objCustomer.MemberName
+        objSale.CustomerShopID = objSale.Shop.ShopID
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        Return objSale
+    End Function
 
 End Class
