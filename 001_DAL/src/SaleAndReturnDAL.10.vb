@@ -27,7 +27,7 @@ Partial Public Class SaleAndReturnDAL
             ' the GROUP BY. Every non-aggregated select expression must appear there word for
             ' word, so edit both lists together. A sale with no held lines gets a NULL Customer
             ' Discount.
-            Dim strCardCode As String = IIf(GetSystemConfigurationValue("IsMembershipSecurity") = "True", "RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2) + tblMemberInfo.Member_Security_Code", "CONVERT(varchar(2), tblDefMemberTypes.percentage_code) + '-' + RIGHT('0' + CONVERT(varchar(2), tblMemberInfo.card_duplicate_no), 2)")
+            Dim strCardCode As String = CustomerCardCodeSQL()
             strSQL = " SELECT   tblSalesHolding.sale_id AS [Invoice #], tblSalesHolding.shop_id, tblMemberInfo.member_id AS [Customer ID], " _
                 & "RIGHT('000' + tblDefShops.ShopMembershipCode, 3) + '-' + RIGHT('000000' + CONVERT(varchar(6), tblMemberInfo.member_no), 6) + '-' + " & strCardCode _
                 & " AS [Customer Code], " _
