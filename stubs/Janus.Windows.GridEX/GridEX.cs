@@ -386,7 +386,7 @@ namespace Janus.Windows.GridEX
             if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < list.Count)
             {
                 object it = list[e.NewIndex];
-                if (states.TryGetValue(it, out var st)) st.ResetLook();
+                if (states.TryGetValue(KeyOf(it), out var st)) st.ResetLook();
                 int p = IndexOfItem(it);
                 InvalidateTotals();
                 if (p >= 0 && p < Grid.RowCount && suppress == 0) Grid.InvalidateRow(p);
