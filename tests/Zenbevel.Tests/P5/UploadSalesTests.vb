@@ -1,0 +1,68 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports DAL
+Imports Model
+
+' Upload sales to other database (TransferInvoices): the sales listed by Search from the local
+' database, ticked in the grid's check column, are copied with their lines to a second database made
+' from db/ as the README says (tools/services), and noted in the local transfer history.
+Public Class UploadSalesTests
+
+    ''' <summary>
+    ''' Of a till's three sales (quantities 1, 2 and 3), the first and third are ticked and
+    ''' transferred: the second database holds them with their lines, their rows say so, and a new
+    ''' Search lists only the second.
+    ''' </summary>
+    <Fact>
+    Public Sub TickedSalesAreUploadedWithTheirLines()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        Dim strCopy As String = "ZenbevelTestCopy"
+        Dim objStart As New ProcessStartInfo(IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "tools", "services")), "--fresh " & strCopy)
+        objStart.UseShellExecute = False
+        Using objServices As Process = Process.Start(objStart)
+            objServices.WaitForExit(120000)
+        End Using
+        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
+        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim lstSales As New List(Of SaleAndReturn)
+        For dblQty As Double = 1 To 3
+            lstSales.Add(SaleTests.CashInvoice(strPOS, intItem, dblQty, 100))
+            Assert.True(New SaleAndReturnDAL().Add(lstSales.Last, Utility.Utility.EnumActions.Save, ""))
+        Next
+        P5Data.SignInAtTill(lstSales(0).Shop.ShopID)
+        Dim objSource As New SqlConnectionStringBuilder(SQLHelper.CON_STR)
+
+        Using frm As New Zenbevel.TransferInvoices
+            frm.Show()
+            Dim grdSales As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail")
+            Dim cboPOS As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "ComboBox1")
+            TestHelpers.Ctl(Of Button)(frm, "btnUseLocalSrc").PerformClick()
+            cboPOS.SelectedIndex = cboPOS.FindStringExact(strPOS)
+            TestHelpers.Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Assert.Equal(3, grdSales.RowCount)
+            Dim colTick As Janus.Windows.GridEX.GridEXColumn = grdSales.RootTable.Columns.First(Function(col) col.ActAsSelector)
+            grdSales.GetRow(0).Cells(colTick).Value = True
+            grdSales.GetRow(2).Cells(colTick).Value = True
+            TestHelpers.Ctl(Of TextBox)(frm, "txtServerName").Text = objSource.DataSource
+            TestHelpers.Ctl(Of TextBox)(frm, "txtUser").Text = objSource.UserID
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPassword").Text = objSource.Password
+            TestHelpers.Ctl(Of TextBox)(frm, "txtDbName").Text = strCopy
+            TestHelpers.Ctl(Of Button)(frm, "btnTest").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
+            Assert.Equal("Transfered successfully", grdSales.GetRow(0).Cells("Transfer Status").Text)
+            Assert.Equal("Transfered successfully", grdSales.GetRow(2).Cells("Transfer Status").Text)
+
+            TestHelpers.Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Assert.Equal(1, grdSales.RowCount)
+            Assert.Equal(lstSales(1).SaleID, CInt(grdSales.GetRow(0).Cells(0).Value))
+        End Using
+
+        Dim strLines As String = "SELECT {0} FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.pos_code = '" & strPOS & "'"
+        Assert.Equal(2, CInt(P10Env.ScalarIn(strCopy, String.Format(strLines, "COUNT(*)"))))
+        Assert.Equal(4.0, CDbl(P10Env.ScalarIn(strCopy, String.Format(strLines, "SUM(l.qty)"))))
+        Dim dtHistory As DataTable = P5Data.Rows("SELECT SalesId FROM tblSalesTransferHistory WHERE ShopId = " & lstSales(0).Shop.ShopID & " AND SalesId IN (" & String.Join(",", lstSales.Select(Function(objSale) objSale.SaleID)) & ") ORDER BY SalesId")
+        Assert.Equal({lstSales(0).SaleID, lstSales(2).SaleID}, dtHistory.Rows.Cast(Of DataRow).Select(Function(dr) CInt(dr(0))))
+    End Sub
+
+End Class
