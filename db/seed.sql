@@ -1277,6 +1277,7 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmDefLineItem', N'btnPrint', N'Print'),
     (N'frmDefLineItem', N'btnSave', N'Save'),
     (N'frmDefLineItem', N'btnUpdate', N'Update'),
+    (N'frmDefMembershipCard', N'btnCancel', N'Cancel'),
     (N'frmDefMembershipCard', N'btnDelete', N'Delete'),
     (N'frmDefMembershipCard', N'btnExport', N'Export'),
     (N'frmDefMembershipCard', N'btnPrint', N'Print'),
@@ -1774,6 +1775,7 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmSTRBeforeGeneration', N'btnPrint', N'Print'),
     (N'frmSTRBeforeGeneration', N'btnSave', N'Save'),
     (N'frmSTRBeforeGeneration', N'btnUpdate', N'Update'),
+    (N'frmSTRBeforeGeneration', N'chkIgnore', N'Ignore for -ve Source Qty'),
     (N'frmSTRByInvLevel', N'btnDelete', N'Delete'),
     (N'frmSTRByInvLevel', N'btnExport', N'Export'),
     (N'frmSTRByInvLevel', N'btnPrint', N'Print'),
@@ -1793,10 +1795,12 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmSTRProcess', N'btnComments', N'Comments'),
     (N'frmSTRProcess', N'btnDelete', N'Delete'),
     (N'frmSTRProcess', N'btnExport', N'Export'),
+    (N'frmSTRProcess', N'btnInProcess', N'In Process'),
     (N'frmSTRProcess', N'btnPrint', N'Print'),
     (N'frmSTRProcess', N'btnSave', N'Save'),
     (N'frmSTRProcess', N'btnUpdate', N'Update'),
     (N'frmSTRProcess', N'btnUpdateDates', N'Update Dates'),
+    (N'frmSTRProcess', N'rgtDisallowDispatch', N'Disallow Dispatch'),
     (N'frmSTRSeasonEnd', N'btnDelete', N'Delete'),
     (N'frmSTRSeasonEnd', N'btnExport', N'Export'),
     (N'frmSTRSeasonEnd', N'btnPrint', N'Print'),
@@ -1807,7 +1811,9 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'frmSTRTemplate', N'btnPrint', N'Print'),
     (N'frmSTRTemplate', N'btnSave', N'Save'),
     (N'frmSTRTemplate', N'btnUpdate', N'Update'),
+    (N'frmSaleAndReturn', N'BelowCostSales', N'Below Cost Sales'),
     (N'frmSaleAndReturn', N'CheckBox1', N'All POS'),
+    (N'frmSaleAndReturn', N'EnforceCreditLimit', N'Enforce Credit Limit'),
     (N'frmSaleAndReturn', N'HideAmountonSearch', N'Hide Amounton Search'),
     (N'frmSaleAndReturn', N'NpRescaning', N'Non Payment Bill Rescanning'),
     (N'frmSaleAndReturn', N'btnDelete', N'Delete'),
@@ -2128,6 +2134,7 @@ SELECT f.FORM_ID, v.ControlName, v.ControlCaption FROM (VALUES
     (N'rptProductRetailPriceReport', N'btnPrint', N'Print'),
     (N'rptProductRetailPriceReport', N'btnSave', N'Save'),
     (N'rptProductRetailPriceReport', N'btnUpdate', N'Update'),
+    (N'rptProductSpecificationsReport', N'btnCrystalPrint', N'Crystal Print'),
     (N'rptProductSpecificationsReport', N'btnDelete', N'Delete'),
     (N'rptProductSpecificationsReport', N'btnExport', N'Export'),
     (N'rptProductSpecificationsReport', N'btnPrint', N'Print'),
@@ -2301,8 +2308,10 @@ INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, 
 GO
 SET IDENTITY_INSERT tblSecurityGroup OFF
 GO
--- All but HideAmountonSearch, a right that takes away: it hides the net total of Search Invoice.
-INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 1, ControlID FROM tblSecurityFormControl WHERE ControlName <> N'HideAmountonSearch'
+-- All but the rights that take away: HideAmountonSearch hides the net total of Search Invoice,
+-- rgtDisallowDispatch locks an STR's dispatch quantities, BelowCostSales and EnforceCreditLimit stop
+-- a sale below cost or over the customer's credit limit. An administrator grants them in Group Rights.
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 1, ControlID FROM tblSecurityFormControl WHERE ControlName NOT IN (N'HideAmountonSearch', N'rgtDisallowDispatch', N'BelowCostSales', N'EnforceCreditLimit')
 GO
 
 -- The shop staff group (group type 3: the user's own shop only), with the same rights, for the
@@ -2313,7 +2322,7 @@ INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, 
 GO
 SET IDENTITY_INSERT tblSecurityGroup OFF
 GO
-INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl WHERE ControlName <> N'HideAmountonSearch'
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 2, ControlID FROM tblSecurityFormControl WHERE ControlName NOT IN (N'HideAmountonSearch', N'rgtDisallowDispatch', N'BelowCostSales', N'EnforceCreditLimit')
 GO
 
 -- The head office staff group (group type 2: the shops given to the group, all while none are given),
@@ -2325,7 +2334,7 @@ INSERT INTO tblSecurityGroup (GROUP_ID, group_name, GROUP_TYPE, IsSelectedShop, 
 GO
 SET IDENTITY_INSERT tblSecurityGroup OFF
 GO
-INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 3, ControlID FROM tblSecurityFormControl
+INSERT INTO tblSecurityControlRight (GroupID, ControlID) SELECT 3, ControlID FROM tblSecurityFormControl WHERE ControlName NOT IN (N'rgtDisallowDispatch', N'BelowCostSales', N'EnforceCreditLimit')
 GO
 
 -- Users: the administrator (login admin), the trial login that the login screen fills in (demo), the
