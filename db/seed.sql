@@ -425,8 +425,8 @@ GO
 INSERT INTO tblDefShops (shop_id, shop_code, shop_name, shop_group_id, sort_order, ShopMembershipCode, address, phone1, city_id,
     ownership, shop_type, shop_priority, IsReplecatedShop, STApplicable, Print_STN, print_NTN, STPercentage, ITPercentage,
     opening_date, last_membership_no, last_Invoice, isWholeSales, IsMembershipSecurity, isInvoiceHolding, comments) VALUES
-    (1, N'WH', N'Main Warehouse', 1, 1, N'01', N'', N'', 1, 2, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 1, 0, 0, 0, 0, N''),
-    (2, N'SH01', N'Main Shop', 2, 2, N'02', N'', N'', 1, 2, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 1, 0, 0, 0, 0, N'')
+    (1, N'WH', N'Main Warehouse', 1, 1, N'001', N'', N'', 1, 2, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 1, 0, 0, 0, 0, N''),
+    (2, N'SH01', N'Main Shop', 2, 2, N'002', N'', N'', 1, 2, 1, 1, 0, 0, 0, 0, 0, 0, '2024-01-01', 1, 0, 0, 0, 0, N'')
 GO
 SET IDENTITY_INSERT tblDefShops OFF
 GO
