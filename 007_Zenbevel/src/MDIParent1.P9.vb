@@ -26,6 +26,12 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuReports, "frmAtsShopInventoryExceeding", "D-06 Shop based order point report", Function() New frmAtsShopInventoryExceeding)
         AddFormMenuItem(mnuReports, "frmAtsShopInventory", "D-07 Shop Inventory Report", Function() New frmAtsShopInventory)
         AddFormMenuItem(mnuReports, "frmAtsInventorySnapshot", "D-26 Inventory Snapshot Report", Function() New frmAtsInventorySnapshot)
+        AddFormMenuItem(mnuReports, "frmAtsInventorySnapshot", "D-26 Inventory Snapshot Report(For Receipt Printer)", _
+            Function()
+                Dim frmSnapshot As New frmAtsInventorySnapshot
+                frmSnapshot.Label2.Text = "D-26 Inventory Snapshot Report(For Receipt Printer)"
+                Return frmSnapshot
+            End Function)
         AddFormMenuItem(mnuReports, "rptShopDayWiseMovement", "E-06 Shop Day Wise Movement Report", Function() New rptShopDayWiseMovement)
         AddFormMenuItem(mnuReports, "rptShopDayWiseMovementA", "Shop Day Wise Movement - A", Function() New rptShopDayWiseMovementA)
         AddFormMenuItem(mnuReports, "frmArticleMovementReportMultipleShop", "E-17 Article Movement Report", Function() New frmArticleMovementReportMultipleShop)
