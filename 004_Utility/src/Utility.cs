@@ -757,11 +757,13 @@ namespace Utility {
 			SuppPayment
 		}
 
+		// A customer's membership fee is paid in cash (cashPayment) or by card (CreditPayment);
+		// CASH and CREDIT_CARD, the names the customer screens use, share their values.
 		public enum EnumPaymentMode {
 			cashPayment = 1,
 			CreditPayment = 2,
-			CASH,
-			CREDIT_CARD
+			CASH = cashPayment,
+			CREDIT_CARD = CreditPayment
 		}
 
 		public enum EnumLanguagConstants {

@@ -4,7 +4,7 @@ Imports Model
 ' Customers (frmCustomerInfo, CustomerDAL): a credit customer is saved with the opening balance as
 ' its first closing and the shop's next number taken; the card number the customer lists carry is
 ' the one a typed code is looked up by; per line item discounts of a customer type are read from its
-' comments.
+' comments; a new customer's membership fee is booked to the account of its payment.
 Public Class CustomerTests
 
     <Fact>
@@ -63,6 +63,20 @@ Public Class CustomerTests
         Finally
             P6Data.LoadConfiguration()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A new customer's membership fee, paid as the customer screen passes its payment option (CASH or
+    ''' CREDIT_CARD), is booked to Membership Cash or to the card account.
+    ''' </summary>
+    <Theory>
+    <InlineData(Utility.Utility.EnumPaymentMode.CASH, "Membership Cash")>
+    <InlineData(Utility.Utility.EnumPaymentMode.CREDIT_CARD, "Credit Card")>
+    Public Sub MembershipFeeIsBookedToTheAccountOfItsPayment(ByVal enmPayment As Utility.Utility.EnumPaymentMode, ByVal strAccount As String)
+        P6Data.LoadConfiguration()
+        Dim intShopID As Integer = P6Data.NewShop()
+        P6Data.NewCustomer(intShopID, False, 0, enmPayment)
+        Assert.Equal(strAccount, P6Data.Row("SELECT h.field_name FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & intShopID)(0))
     End Sub
 
 End Class

@@ -37,8 +37,8 @@ Friend NotInheritable Class P6Data
                            New SqlParameter("@Name", Unique("P6 type ")), New SqlParameter("@Discount", dblDiscount)))
     End Function
 
-    ''' <summary>A customer saved through CustomerDAL.Add as the customer screen fills it (credit ones with their opening balance, dated the day before).</summary>
-    Friend Shared Function NewCustomer(ByVal intShopID As Integer, ByVal blnCredit As Boolean, Optional ByVal dblOpening As Double = 0) As Customer
+    ''' <summary>A customer saved through CustomerDAL.Add as the customer screen fills it (credit ones with their opening balance, dated the day before; the fee paid as intPaymentMode says).</summary>
+    Friend Shared Function NewCustomer(ByVal intShopID As Integer, ByVal blnCredit As Boolean, Optional ByVal dblOpening As Double = 0, Optional ByVal intPaymentMode As Integer = 0) As Customer
         Dim objCustomer As New Customer
         With objCustomer
             .Shop.ShopID = intShopID
@@ -60,6 +60,7 @@ Friend NotInheritable Class P6Data
             .CreditLimit = 50000
             .OpeningBalance = dblOpening
             .OpeningDate = Date.Today.AddDays(-1).AddHours(23).AddMinutes(59)
+            .PaymentMode = intPaymentMode
             .ActivityLog.ShopID = intShopID
             .ActivityLog.UserID = 1
             .ActivityLog.ScreenTitle = "P6 tests"
