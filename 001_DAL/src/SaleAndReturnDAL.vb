@@ -11,7 +11,7 @@ Partial Public Class SaleAndReturnDAL
             ' The customer-closing rule applies only to cash sales where the customer belongs to
             ' the selling shop. A sale dated on or before the customer's last closing is rejected.
             ' Only the date part is compared, so the time of day plays no part.
-            If ObjSaleAndReturn.TransactionType = Utility.Utility.EnumSaleTransactionType.Cash_Sale Then
+            If ObjSaleAndReturn.TransactionType = Utility.Utility.EnumSaleTransactionType.Cash Then
 
                 If ObjSaleAndReturn.CustomerShopID = ObjSaleAndReturn.Shop.ShopID Then
                     If ObjSaleAndReturn.SaleDateTime.Date <= (New CustomerReceiptDAL).GetLastClosing(ObjSaleAndReturn.Customer.MemberID, ObjSaleAndReturn.CustomerShopID) Then
@@ -43,7 +43,7 @@ Partial Public Class SaleAndReturnDAL
             ObjSaleAndReturn.SaleDateTime = _tmpSaleTime
             objDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
             objDAL = Nothing
-            If ObjSaleAndReturn.TransactionType = Utility.Utility.EnumSaleTransactionType.Cash_Sale Then
+            If ObjSaleAndReturn.TransactionType = Utility.Utility.EnumSaleTransactionType.Cash Then
 
                 If ObjSaleAndReturn.CustomerShopID = ObjSaleAndReturn.Shop.ShopID Then
                     If ObjSaleAndReturn.SaleDateTime.Date <= (New CustomerReceiptDAL).GetLastClosing(ObjSaleAndReturn.Customer.MemberID, ObjSaleAndReturn.CustomerShopID) Then
@@ -70,7 +70,7 @@ Partial Public Class SaleAndReturnDAL
                 Dim objDAL As New CommonDAL
                 objDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
                 objDAL = Nothing
-                If ObjSaleAndReturn.TransactionType = Utility.Utility.EnumSaleTransactionType.Cash_Sale Then
+                If ObjSaleAndReturn.TransactionType = Utility.Utility.EnumSaleTransactionType.Cash Then
 
                     If ObjSaleAndReturn.CustomerShopID = ObjSaleAndReturn.Shop.ShopID Then
                         If ObjSaleAndReturn.SaleDateTime.Date <= (New CustomerReceiptDAL).GetLastClosing(ObjSaleAndReturn.Customer.MemberID, ObjSaleAndReturn.CustomerShopID) Then

@@ -774,6 +774,12 @@ namespace Utility {
 			English
 		}
 
+		// How a sale is paid: Cash, CreditCard, Credit (owed by the customer) or Mixed (cash and
+		// card). CashCredit, the sale screen's mixed sale, and CashAndCC, the upload's, share Mixed's
+		// value. Cash_Sale, CashSales and CreditSales are not made aliases of Cash and Credit: an
+		// alias changes the name Cash.ToString and Credit.ToString give, which are compared with
+		// stored payment_mode text, so their callers name Cash and Credit. The others keep values
+		// of their own.
 		public enum EnumSaleTransactionType {
 			Cash = 1,
 			CreditCard = 2,
@@ -795,14 +801,14 @@ namespace Utility {
 			Cash_Sale,
 			CashSales,
 			CreditSales,
-			CashAndCC,
-			Regular,
+			CashAndCC = Mixed,
+			Regular = 22,
 			CreditBank,
 			CR,
 			CS,
 			Purchase,
-			CashCredit,
-			SaleAdjustment
+			CashCredit = Mixed,
+			SaleAdjustment = 28
 		}
 
 		public enum EnumProductHelpCallOn {

@@ -313,11 +313,11 @@ Public Class TransferInvoices
                 ' The text must match the MOP names in GetAllRecords. Anything else, including
                 ' 'Cash and CC', becomes CashAndCC.
                 If TransType = "Cash Sales" Then
-                    .TransactionType = Utility.Utility.EnumSaleTransactionType.CashSales
+                    .TransactionType = Utility.Utility.EnumSaleTransactionType.Cash
                 ElseIf TransType = "Credit Card" Then
                     .TransactionType = Utility.Utility.EnumSaleTransactionType.CreditCard
                 ElseIf TransType = "Credit Sales" Then
-                    .TransactionType = Utility.Utility.EnumSaleTransactionType.CreditSales
+                    .TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
                 Else
                     .TransactionType = Utility.Utility.EnumSaleTransactionType.CashAndCC
                 End If

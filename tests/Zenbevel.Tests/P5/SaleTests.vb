@@ -205,6 +205,25 @@ Public Class SaleTests
         Assert.Equal(lngBefore + 400, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
     End Sub
 
+    ''' <summary>
+    ''' A cash sale, as the sale screen sets it (Cash), to a customer of the selling shop dated on or before
+    ''' her last closing is refused by the screen's save check with the closing message.
+    ''' </summary>
+    <Fact>
+    Public Sub CashSaleDatedOnItsCustomersClosingIsRefused()
+        P5Data.LoadConfiguration()
+        Dim intShop As Integer = P6Data.NewShop()
+        ' A credit customer's opening balance is her first closing, dated yesterday.
+        Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
+        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100)), 1, 100)
+        objSale.Shop.ShopID = intShop
+        objSale.Customer.MemberID = objCustomer.MemberID
+        objSale.CustomerShopID = intShop
+        objSale.SaleDateTime = Date.Today.AddDays(-1).AddHours(10)
+        Dim ex As Exception = Assert.Throws(Of Exception)(Function() New SaleAndReturnDAL().IsValidateForSave(objSale))
+        Assert.Equal("Transaction Failed! Cusomer closing exists after the transaction date.", ex.Message)
+    End Sub
+
     ''' <summary>Saves a credit sale of a new product to the customer at the test shop's till.</summary>
     Private Shared Function SaveCreditSale(ByVal strPOS As String, ByVal objCustomer As Customer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), dblRate)), dblQty, dblRate)
