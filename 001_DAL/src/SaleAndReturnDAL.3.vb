@@ -14,9 +14,10 @@ Partial Public Class SaleAndReturnDAL
     End Function
 
     ''' <summary>
-    ''' Posts the accounting entries for one sale or return. Writes go through Trans; the lookups
-    ''' before them use SQLHelper.CON_STR. It throws if the sale is not later than the shop's last
-    ''' closing. It returns True after posting. The early exits return without setting a value, so
+    ''' Posts the accounting entries for one sale or return. Writes go through Trans, and so does the
+    ''' lookup of the sale's existing account rows (in the database the sale is written to); the
+    ''' other lookups before them use SQLHelper.CON_STR. It throws if the sale is not later than the
+    ''' shop's last closing. It returns True after posting. The early exits return without setting a value, so
     ''' the result is Nothing there.
     ''' </summary>
     Public Function SaveSnRAcEffect(ByRef Trans As SqlTransaction, ByVal objSaleAndReturn As Model.SaleAndReturn, Optional ByVal MyAction As EnumActions = 1)
@@ -132,16 +133,13 @@ Partial Public Class SaleAndReturnDAL
             strSQL = "select sale_id from tblAccountTransactions " & _
             " where sale_id ='" & ToSqlLiteralText(objSaleAndReturn.SaleID) & "' " & _
             "and shop_id ='" & CSng(objSaleAndReturn.Shop.ShopID) & "'"
-            Dim RecAc As SqlDataReader
-            RecAc = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL)
-            Using RecAc
+            Dim blnHasRows As Boolean = SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQL) IsNot Nothing
                 ' Existing rows for the sale decide the path. With rows present they are updated
                 ' or deleted; with none, new rows are inserted.
-                If RecAc.HasRows = True Then
+                If blnHasRows Then
                     ' With rows present, eUpdate rewrites them in place and eDelete removes them.
                     ' Any other action leaves them as they are.
                     If MyAction = EnumActions.eUpdate Then
-                        RecAc.Read()
                         If objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash Then
                             strSQL = "update tblAccountTransactions set " & _
                             " shop_id = '" & CSng(objSaleAndReturn.Shop.ShopID) & "' , account_id='" & CashSalesAccountID & "' , " & _
@@ -332,7 +330,6 @@ Partial Public Class SaleAndReturnDAL
                         Exit Function
                     End If
                 End If
-            End Using
         Else
             ' Reached only for CashCredit. No check for existing rows is made here, so every
             ' action other than eDelete inserts a new set of rows.
