@@ -535,7 +535,7 @@ Partial Public Class frmPOSCashFlow
 
     Private Sub grdAllRecords_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdAllRecords.SelectionChanged
         Try
-            If blnLoad OrElse mobjControlList Is Nothing Then Exit Sub
+            If blnLoad OrElse mobjControlList Is Nothing OrElse btnSave.Enabled Then Exit Sub
             If grdAllRecords.Row >= 0 AndAlso grdAllRecords.Row <= grdAllRecords.RowCount - 1 Then fillObjects()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -1,8 +1,9 @@
+Imports System.Windows.Forms
 Imports DAL
 Imports Model
 
-' POS cash flow (frmPOSCashFlow): the shift closing its Save hands to POSCashFlowManagementDAL, and
-' the Delete of the latest shift.
+' POS cash flow (frmPOSCashFlow): the shift closing its Save hands to POSCashFlowManagementDAL, the
+' Delete of the latest shift, and a new shift entered on the screen for another date.
 Public Class PosCashFlowTests
 
     ''' <summary>A shift as frmPOSCashFlow.Save fills it from the note counts and the cash submitted.</summary>
@@ -74,6 +75,32 @@ Public Class PosCashFlowTests
         Assert.Equal(0, P5Data.Rows("SELECT SDR_ID FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'").Rows.Count)
         Assert.Null(Balance(strPOS, objShift.SDRID))
         Assert.Equal(0, P5Data.Rows("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "'").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A new shift entered for another date keeps that date when the date box is left (its list is
+    ''' refreshed for the date) and is saved with it.
+    ''' </summary>
+    <Fact>
+    Public Sub NewShiftForAnotherDateIsSavedWithThatDate()
+        P5Data.LoadConfiguration()
+        P5Data.EnsureAccountHead("Head Office", "Liability")
+        P5Data.SignInAtTill(P5Data.ShopID())
+        Dim strPOS As String = P5Data.NewPOSCode()
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.POSCode = strPOS
+        ' A saved shift of the till, listed, which the list refreshed for the new date would show.
+        Assert.True(New POSCashFlowManagementDAL().InsertData(Shift(strPOS, Date.Today.AddDays(-2).AddHours(9), 1, 0, 0, 0)))
+        Dim dtOther As Date = Date.Today.AddDays(-1).AddHours(18)
+        Using frm As New Zenbevel.frmPOSCashFlow
+            frm.Show()
+            TestHelpers.Ctl(Of Button)(frm, "btnNew").PerformClick()
+            Dim dtpDate As DateTimePicker = TestHelpers.Ctl(Of DateTimePicker)(frm, "dtSDRDate")
+            dtpDate.Value = dtOther
+            GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dtpDate, New Object() {EventArgs.Empty})
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPhysicalCashOthher").Text = "50"
+            TestHelpers.Ctl(Of Button)(frm, "btnSave").PerformClick()
+        End Using
+        Assert.Equal(dtOther, CDate(P5Data.Row("SELECT MAX(SDR_Date) FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'")(0)))
     End Sub
 
 End Class
