@@ -28,4 +28,14 @@ Friend NotInheritable Class P8Forms
         MessageBoxes.Start()
     End Sub
 
+    ''' <summary>Signs in at a new shop where a new item (of a new line item) sold 3 at 100 today; returns the shop.</summary>
+    Friend Shared Function SignInAtShopWithASale(ByRef intLineItem As Integer, ByRef intItem As Integer) As Integer
+        Dim intShopID As Integer = P8Data.NewShop()
+        intItem = P8Data.NewItem(intLineItem)
+        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Return intShopID
+    End Function
+
 End Class

@@ -6,12 +6,8 @@ Public Class P9ControlDrugReportTests
 
     <Fact>
     Public Sub ControlDrugReportRunsForTheSignedInShop()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
-        P8Forms.SignIn(intShopID)
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim intLineItem, intItem As Integer
+        Dim intShopID As Integer = P8Forms.SignInAtShopWithASale(intLineItem, intItem)
         Using frm As New Zenbevel.rptControlDrugReport
             frm.Show()
             Zenbevel.rptControlDrugReport.product_item_id = intItem

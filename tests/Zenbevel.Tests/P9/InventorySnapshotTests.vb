@@ -19,12 +19,8 @@ Public Class P9InventorySnapshotTests
 
     <Fact>
     Public Sub SnapshotShowsTheShopsClosingStockInTheGridsColumns()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
-        P8Forms.SignIn(intShopID)
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim intLineItem, intItem As Integer
+        Dim intShopID As Integer = P8Forms.SignInAtShopWithASale(intLineItem, intItem)
         Using frm As New Zenbevel.frmAtsInventorySnapshot
             frm.Show()
             Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopID, intLineItem)
@@ -38,12 +34,8 @@ Public Class P9InventorySnapshotTests
 
     <Fact>
     Public Sub ReceiptPrinterItemPrintsTheSnapshotsRows()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
-        P8Forms.SignIn(intShopID)
-        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim intLineItem, intItem As Integer
+        Dim intShopID As Integer = P8Forms.SignInAtShopWithASale(intLineItem, intItem)
         Dim strText As String
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
