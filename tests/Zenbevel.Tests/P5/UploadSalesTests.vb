@@ -26,10 +26,16 @@ Public Class UploadSalesTests
         Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
         Dim strPOS As String = P5Data.NewPOSCode()
         Dim lstSales As New List(Of SaleAndReturn)
+        ' The screen reads a listed sale by its id alone, as in a shop's own database, where an id
+        ' names one sale. Here other shops number their sales too, so these three are numbered
+        ' under an invoice year code that no other sale has.
+        Dim dtConfig As DataTable = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString), DataTable)
+        dtConfig.Select("[Configuration Name] = 'InvoiceYearCode'")(0)("Configuration Value") = "77"
         For dblQty As Double = 1 To 3
             lstSales.Add(SaleTests.CashInvoice(strPOS, intItem, dblQty, 100))
             Assert.True(New SaleAndReturnDAL().Add(lstSales.Last, Utility.Utility.EnumActions.Save, ""))
         Next
+        P5Data.LoadConfiguration()
         P5Data.SignInAtTill(lstSales(0).Shop.ShopID)
         Dim objSource As New SqlConnectionStringBuilder(SQLHelper.CON_STR)
 
