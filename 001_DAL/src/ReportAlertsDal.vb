@@ -278,9 +278,10 @@ Public Class ReportAlertsDal
         Dim strLogID As String = String.Empty
         Try
             ' Reads the mail settings from the application configuration on every call, so a
-            ' changed SmtpServer or MailSender applies on the next send.
+            ' changed SmtpServer, MailSender or PopPassword applies on the next send.
             Utility.Utility.SmtpServer = System.Configuration.ConfigurationManager.AppSettings("SmtpServer")
             Utility.Utility.MailSender = System.Configuration.ConfigurationManager.AppSettings("MailSender")
+            Utility.Utility.PopPassword = System.Configuration.ConfigurationManager.AppSettings("PopPassword")
 
             ' With no argument this reads the MobilePort value, not a date; it becomes the SMS
             ' port name, e.g. a value of 3 gives "COM3".

@@ -1044,7 +1044,7 @@ namespace Utility {
 		public static string SmtpServer = "mail.vendor.example";
 		public static string MailSender = "sender@vendor.example";
 		public static string PopUserName = "sender@vendor.example";
-		public static string PopPassword = "<SMTP_PASSWORD>";
+		public static string PopPassword = string.Empty;
 		public static bool PopSSL = false;
 		public static bool IsTrialVersion = false;
 		public static bool IsGLTrialVersion = false;
@@ -1093,34 +1093,34 @@ namespace Utility {
 		private static string[] astrEncryptionKey = new string[132];
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptAcquireContextA", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptAcquireContext(ref long phProv, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pszContainer, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pszProvider, long dwProvType, long dwFlags);
+		private static extern int CryptAcquireContext(ref long phProv, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pszContainer, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pszProvider, int dwProvType, int dwFlags);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptGetProvParam", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptGetProvParam(long hProv, long dwParam, ref VariantType pbData, ref long pdwDataLen, long dwFlags);
+		private static extern int CryptGetProvParam(UIntPtr hProv, int dwParam, byte[] pbData, ref long pdwDataLen, int dwFlags);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptCreateHash", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptCreateHash(long hProv, long Algid, long hKey, long dwFlags, ref long phHash);
+		private static extern int CryptCreateHash(UIntPtr hProv, int Algid, UIntPtr hKey, int dwFlags, ref long phHash);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptHashData", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptHashData(long hHash, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pbData, long dwDataLen, long dwFlags);
+		private static extern int CryptHashData(UIntPtr hHash, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pbData, int dwDataLen, int dwFlags);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptDeriveKey", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptDeriveKey(long hProv, long Algid, long hBaseData, long dwFlags, ref long phKey);
+		private static extern int CryptDeriveKey(UIntPtr hProv, int Algid, UIntPtr hBaseData, int dwFlags, ref long phKey);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptDestroyHash", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptDestroyHash(long hHash);
+		private static extern int CryptDestroyHash(UIntPtr hHash);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptEncrypt", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptEncrypt(long hKey, long hHash, long Final, long dwFlags, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pbData, ref long pdwDataLen, long dwBufLen);
+		private static extern int CryptEncrypt(UIntPtr hKey, UIntPtr hHash, int Final, int dwFlags, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pbData, ref long pdwDataLen, int dwBufLen);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptDestroyKey", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptDestroyKey(long hKey);
+		private static extern int CryptDestroyKey(UIntPtr hKey);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptReleaseContext", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptReleaseContext(long hProv, long dwFlags);
+		private static extern int CryptReleaseContext(UIntPtr hProv, int dwFlags);
 
 		[DllImport("advapi32.dll", EntryPoint = "CryptDecrypt", ExactSpelling = true, CharSet = CharSet.Ansi, SetLastError = true)]
-		private static extern long CryptDecrypt(long hKey, long hHash, long Final, long dwFlags, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pbData, ref long pdwDataLen);
+		private static extern int CryptDecrypt(UIntPtr hKey, UIntPtr hHash, int Final, int dwFlags, [MarshalAs(UnmanagedType.VBByRefStr)] ref string pbData, ref long pdwDataLen);
 
 		public static byte[] ConvertImageToBinary(Image image) {
 			try {
@@ -1559,7 +1559,6 @@ namespace Utility {
 			byte[] bytData = null;
 			string returnValue = default(string);
 			long lngDataLength = 0;
-			VariantType vtData;
 			long lngResult = 0;
 			if ((EncryptionCSPConnect())) {
 				if ((lngCryptProvider == 0)) {
@@ -1568,9 +1567,7 @@ namespace Utility {
 					lngDataLength = 1000;
 					bytData = new byte[Convert.ToInt32(lngDataLength) + 1];
 					//CryptGetProvParam return False if error occured
-					vtData = (VariantType)bytData[0];
-					lngResult = CryptGetProvParam(lngCryptProvider, PP_NAME, ref vtData, ref lngDataLength, 0);
-					bytData[0] = checked((byte)(int)vtData);
+					lngResult = CryptGetProvParam(new UIntPtr((ulong)lngCryptProvider), (int)PP_NAME, bytData, ref lngDataLength, 0);
 					if ((lngResult != 0)) {
 						returnValue = "Cryptographic Service Provider name: " + ByteToString(ref bytData, lngDataLength);
 					}
@@ -1578,9 +1575,7 @@ namespace Utility {
 					lngDataLength = 1000;
 					bytData = new byte[Convert.ToInt32(lngDataLength) + 1];
 					//CryptGetProvParam return False if error occured
-					vtData = (VariantType)bytData[0];
-					lngResult = CryptGetProvParam(lngCryptProvider, PP_CONTAINER, ref vtData, ref lngDataLength, 0);
-					bytData[0] = checked((byte)(int)vtData);
+					lngResult = CryptGetProvParam(new UIntPtr((ulong)lngCryptProvider), (int)PP_CONTAINER, bytData, ref lngDataLength, 0);
 					if ((lngResult != 0)) {
 						returnValue = returnValue + "\r\nKey Container name: " + ByteToString(ref bytData, lngDataLength);
 					}
@@ -1611,15 +1606,15 @@ namespace Utility {
 			if ((lngCryptProvider == 0)) {
 				Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Not connected to CSP");
 			} else {
-				if ((CryptCreateHash(lngCryptProvider, CALG_MD5, 0, 0, ref hashKey) == 0)) {
+				if ((CryptCreateHash(new UIntPtr((ulong)lngCryptProvider), (int)CALG_MD5, UIntPtr.Zero, 0, ref hashKey) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptCreateHash.");
 				}
 
-				if ((CryptHashData(hashKey, ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
+				if ((CryptHashData(new UIntPtr((ulong)hashKey), ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptHashData.");
 				}
 
-				if ((CryptDeriveKey(lngCryptProvider, ENCRYPT_ALGORITHM, hashKey, System.Convert.ToInt64(0), ref cryptCryptRun) == 0)) {
+				if ((CryptDeriveKey(new UIntPtr((ulong)lngCryptProvider), (int)ENCRYPT_ALGORITHM, new UIntPtr((ulong)hashKey), 0, ref cryptCryptRun) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDeriveKey!");
 				}
 
@@ -1628,10 +1623,10 @@ namespace Utility {
 				//Determine size of source
 				cryptCryptedRun = Strings.Len(strData);
 				if ((Encrypt)) {
-					if ((CryptEncrypt(cryptCryptRun, 0, 1, 0, ref cryptCryptedText, ref cryptCryptedRun, cryptCryptedRun) == 0)) {
+					if ((CryptEncrypt(new UIntPtr((ulong)cryptCryptRun), UIntPtr.Zero, 1, 0, ref cryptCryptedText, ref cryptCryptedRun, (int)cryptCryptedRun) == 0)) {
 						Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptEncrypt.");
 					}
-				} else if ((CryptDecrypt(cryptCryptRun, 0, 1, 0, ref cryptCryptedText, ref cryptCryptedRun) == 0)) {
+				} else if ((CryptDecrypt(new UIntPtr((ulong)cryptCryptRun), UIntPtr.Zero, 1, 0, ref cryptCryptedText, ref cryptCryptedRun) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDecrypt.");
 				}
 				//Copy result
@@ -1639,11 +1634,11 @@ namespace Utility {
 
 				//Destroy key
 				if (cryptCryptRun != 0) {
-					CryptDestroyKey(cryptCryptRun);
+					CryptDestroyKey(new UIntPtr((ulong)cryptCryptRun));
 				}
 				//Destroy Hash
 				if (hashKey != 0) {
-					CryptDestroyHash(hashKey);
+					CryptDestroyHash(new UIntPtr((ulong)hashKey));
 				}
 			}
 			//No error occured, return encrypted string
@@ -1659,10 +1654,10 @@ namespace Utility {
 
 			string strProvider = SERVICE_PROVIDER;
 			//First attempt to create a new key container
-			if ((CryptAcquireContext(ref lngCryptProvider, ref strKeyContainer, ref strProvider, PROV_RSA_FULL, CRYPT_NEWKEYSET) == 0)) {
+			if ((CryptAcquireContext(ref lngCryptProvider, ref strKeyContainer, ref strProvider, (int)PROV_RSA_FULL, (int)CRYPT_NEWKEYSET) == 0)) {
 				//Didn't work, so now attempt to open the existing container. No flags.
 				strProvider = SERVICE_PROVIDER;
-				if ((CryptAcquireContext(ref lngCryptProvider, ref strKeyContainer, ref strProvider, PROV_RSA_FULL, 0) == 0)) {
+				if ((CryptAcquireContext(ref lngCryptProvider, ref strKeyContainer, ref strProvider, (int)PROV_RSA_FULL, 0) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptionCSPConnect", "Error during CryptAcquireContext for a new key container.\r\nA container with this name probably already exists.");
 					return false;
 				}
@@ -1686,7 +1681,7 @@ namespace Utility {
 		// Disconnect encryption provider
 		private static void EncryptionCSPDisconnect() {
 			if (lngCryptProvider != 0) {
-				CryptReleaseContext(lngCryptProvider, 0);
+				CryptReleaseContext(new UIntPtr((ulong)lngCryptProvider), 0);
 			}
 		}
 

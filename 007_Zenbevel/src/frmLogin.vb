@@ -138,6 +138,7 @@ Public Class frmLogin
             Dim strCompServerName As String = ConfigurationManager.AppSettings("StrDBServerName")
             SmtpServer = ConfigurationManager.AppSettings("SmtpServer")
             MailSender = ConfigurationManager.AppSettings("MailSender")
+            PopPassword = ConfigurationManager.AppSettings("PopPassword")
 
 
             'Start test if replication is done  
