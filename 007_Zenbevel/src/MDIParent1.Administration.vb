@@ -6,7 +6,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP10()
+    Private Sub AddMenuAdministration()
         AddFormMenuItem(mnuDatabase, "frmAutoBackup", "Auto backup and replication configuration", Function() New frmAutoBackup)
         AddFormMenuItem(mnuDatabase, "frmDeleteTransactions", "Data Deletion Utility", Function() New frmDeleteTransactions)
         AddFormMenuItem(mnuDatabase, "frmSetIdentityValue", "Set Identity Value", Function() New frmSetIdentityValue)

@@ -5,7 +5,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP1()
+    Private Sub AddMenuConfiguration()
         AddFormMenuItem(mnuConfiguration, "frmSystemConfiguration", "System Configuration", Function() New frmSystemConfiguration)
         AddFormMenuItem(mnuConfiguration, "frmDefShop", "Shop Definition", Function() New frmDefShop)
         AddFormMenuItem(mnuConfiguration, "frmShopDeviceConfig", "Shop Device Configuration", Function() New frmShopDeviceConfig)

@@ -5,7 +5,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP6()
+    Private Sub AddMenuCustomers()
         AddFormMenuItem(mnuCustomers, "frmCustomerInfo", "Customer Defination", Function() New frmCustomerInfo)
         AddFormMenuItem(mnuCustomers, "frmCustomerType", "Customer Types", Function() New frmCustomerType)
         AddFormMenuItem(mnuCustomers, "frmCustomerSKUCode", "Customer Barcodes", Function() New frmCustomerSKUCode)

@@ -4,7 +4,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP5()
+    Private Sub AddMenuPointOfSale()
         AddFormMenuItem(mnuPointOfSale, "frmSaleAndReturn", "Sales And Return", Function() New frmSaleAndReturn)
         AddFormMenuItem(mnuPointOfSale, "frmNonPaymentTill", "Non Payment Till (POS)", Function() New frmNonPaymentTill)
         AddFormMenuItem(mnuPointOfSale, "NPaymentTill", "NPaymentTill", Function() New NPaymentTill)

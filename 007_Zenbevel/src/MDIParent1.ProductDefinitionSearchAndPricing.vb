@@ -4,19 +4,19 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP2ProductDefinition()
+    Private Sub AddMenuProductDefinition()
         AddFormMenuItem(mnuInventoryMgmt, "frmDefProduct", "Product Definition", Function() New frmDefProduct)
     End Sub
 
-    Private Sub AddMenuP2SearchProduct()
+    Private Sub AddMenuSearchProduct()
         AddFormMenuItem(mnuInventoryMgmt, "frmSearchProduct", "Search Product", Function() New frmSearchProduct)
     End Sub
 
-    Private Sub AddMenuP2CostPriceList()
+    Private Sub AddMenuCostPriceList()
         AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductCostPrice", "Change Product Cost Price (Product List)", Function() New frmChangeProductCostPrice11)
     End Sub
 
-    Private Sub AddMenuP2Discounts()
+    Private Sub AddMenuDiscounts()
         AddFormMenuItem(mnuInventoryMgmt, "frmDiscounts", "Discount", Function() New frmDiscounts)
     End Sub
 

@@ -5,8 +5,8 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP2()
-        AddMenuP2ProductDefinition()
+    Private Sub AddMenuProducts()
+        AddMenuProductDefinition()
         AddMenuSeparator(mnuInventoryMgmt)
         AddFormMenuItem(mnuInventoryMgmt, "frmDefLineItem", "Line Item", Function() New frmDefLineItem)
         AddFormMenuItem(mnuInventoryMgmt, "frmDefCategory", "Category", Function() New frmDefCategory)
@@ -23,12 +23,12 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuInventoryMgmt, "frmDefTemplate", "Product Template", Function() New frmDefTemplate)
         AddMenuSeparator(mnuInventoryMgmt)
         AddFormMenuItem(mnuInventoryMgmt, "frmProductBarcodes", "Product Barcodes", Function() New frmProductBarcodes)
-        AddMenuP2SearchProduct()
+        AddMenuSearchProduct()
         AddFormMenuItem(mnuInventoryMgmt, "frmTouchProduct", "Touch Screen", Function() New frmTouchProduct)
         AddMenuSeparator(mnuInventoryMgmt)
         AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductNo", "Change Product No", Function() New frmChangeProductNo)
         AddFormMenuItem(mnuInventoryMgmt, "frmChangeProductCostPrice", "Change Product Cost Price", Function() New frmChangeProductCostPrice)
-        AddMenuP2CostPriceList()
+        AddMenuCostPriceList()
         AddFormMenuItem(mnuInventoryMgmt, "frmSetProductStatus", "Set Product Status", Function() New frmSetProductStatus)
         AddFormMenuItem(mnuInventoryMgmt, "frmSetItemAverageCostPrice", "Set Item Average Cost Price", Function() New frmSetItemAverageCostPrice)
         AddFormMenuItem(mnuInventoryMgmt, "frmProductRetailPriceChange", "Set Product Retail Price", Function() New frmProductRetailPriceChange)
@@ -52,21 +52,21 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuInventoryMgmt, "frmDefShopPrices", "Defination of Shop based prices", Function() New frmDefShopPrices)
         AddFormMenuItem(mnuInventoryMgmt, "frmDefCustomerPrices", "Customer's Types Based Product Prices", Function() New frmDefCustomerPrices)
         AddFormMenuItem(mnuInventoryMgmt, "frmCutPieceDiscount", "Cut Piece Discount", Function() New frmCutPieceDiscount)
-        AddMenuP2Discounts()
+        AddMenuDiscounts()
     End Sub
 
     ' The items of the screens that don't build yet are added by MDIParent1.P2.Pending.vb, which
     ' comes into the build with them; until then these calls are dropped.
-    Partial Private Sub AddMenuP2ProductDefinition()
+    Partial Private Sub AddMenuProductDefinition()
     End Sub
 
-    Partial Private Sub AddMenuP2SearchProduct()
+    Partial Private Sub AddMenuSearchProduct()
     End Sub
 
-    Partial Private Sub AddMenuP2CostPriceList()
+    Partial Private Sub AddMenuCostPriceList()
     End Sub
 
-    Partial Private Sub AddMenuP2Discounts()
+    Partial Private Sub AddMenuDiscounts()
     End Sub
 
 End Class

@@ -4,7 +4,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP3()
+    Private Sub AddMenuPurchasing()
         AddFormMenuItem(mnuSupplier, "frmDefSupplier", "Suppliers", Function() New frmDefSupplier)
         AddMenuSeparator(mnuSupplier)
         AddFormMenuItem(mnuSupplier, "frmPurchaseOrder", "Purchase Order", Function() New frmPurchaseOrder)

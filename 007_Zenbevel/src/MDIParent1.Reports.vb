@@ -4,7 +4,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP9()
+    Private Sub AddMenuReports()
         AddFormMenuItem(mnuReports, "frmrptGMROI", "C-01 GMROI Report", Function() New frmrptGMROI)
         AddFormMenuItem(mnuReports, "rptShopSalesReport", "C-11 Shop Sales Report", Function() New rptShopSalesReport)
         AddFormMenuItem(mnuReports, "rptSalePersonWiseSaleReport", "C-12 Sale Person Wise Sale Report", Function() New rptSalePersonWiseSaleReport)

@@ -3,7 +3,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP4STRProcess()
+    Private Sub AddMenuSTRProcess()
         AddFormMenuItem(mnuStockTransfers, "frmSTRProcess", "Process STR", Function() New frmSTRProcess)
     End Sub
 

@@ -4,7 +4,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP8()
+    Private Sub AddMenuShopAccounts()
         AddFormMenuItem(mnuAccounts, "frmDefAccountHeads", "Account Heads", Function() New frmDefAccountHeads)
         AddFormMenuItem(mnuAccounts, "frmShopAccountingTransaction", "Shop Accounting Transaction", Function() New frmShopAccountingTransaction)
         AddFormMenuItem(mnuAccounts, "frmShopAccountClosing", "Shop Account Closing", Function() New frmShopAccountClosing)

@@ -5,7 +5,7 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP7()
+    Private Sub AddMenuStockAudit()
         AddFormMenuItem(mnuStockAudit, "frmPhysicalAudit", "Physical Audit", Function() New frmPhysicalAudit)
         AddFormMenuItem(mnuStockAudit, "frmPhysicalAuditReversal", "Physical Audit Reversal", Function() New frmPhysicalAuditReversal)
         AddFormMenuItem(mnuStockAudit, "frmShopStockAudit", "Shop Stock Audit", Function() New frmShopStockAudit)

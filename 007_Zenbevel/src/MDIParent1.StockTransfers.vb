@@ -5,8 +5,8 @@
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP4()
-        AddMenuP4STRProcess()
+    Private Sub AddMenuStockTransfers()
+        AddMenuSTRProcess()
         AddFormMenuItem(mnuStockTransfers, "frmSTROneToMany", "Single Source - Multiple Destination", Function() New frmSTROneToMany)
         AddFormMenuItem(mnuStockTransfers, "frmMasterSTROneToOne", "STR Single Source - Single Destination", Function() New frmMasterSTROneToOne)
         AddFormMenuItem(mnuStockTransfers, "frmSTRByInvLevel", "STR By Shp Inventory Level", Function() New frmSTRByInvLevel)
@@ -29,7 +29,7 @@ Partial Public Class MDIParent1
 
     ' The Process STR item is added by MDIParent1.P4.Pending.vb, which comes into the build with
     ' that screen; until then this call is dropped.
-    Partial Private Sub AddMenuP4STRProcess()
+    Partial Private Sub AddMenuSTRProcess()
     End Sub
 
 End Class

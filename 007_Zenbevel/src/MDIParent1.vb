@@ -38,43 +38,43 @@ Public Class MDIParent1
     ' empty top menu is hidden.
 
     ''' <summary>P1, MDIParent1.P1.vb: mnuConfiguration and mnuSecurityToolStrip.</summary>
-    Partial Private Sub AddMenuP1()
+    Partial Private Sub AddMenuConfiguration()
     End Sub
 
     ''' <summary>P2, MDIParent1.P2.vb: mnuInventoryMgmt (products, prices and discounts).</summary>
-    Partial Private Sub AddMenuP2()
+    Partial Private Sub AddMenuProducts()
     End Sub
 
     ''' <summary>P3, MDIParent1.P3.vb: mnuSupplier (purchasing and suppliers).</summary>
-    Partial Private Sub AddMenuP3()
+    Partial Private Sub AddMenuPurchasing()
     End Sub
 
     ''' <summary>P4, MDIParent1.P4.vb: mnuStockTransfers (stock transfers, warehouse and orders).</summary>
-    Partial Private Sub AddMenuP4()
+    Partial Private Sub AddMenuStockTransfers()
     End Sub
 
     ''' <summary>P5, MDIParent1.P5.vb: mnuPointOfSale.</summary>
-    Partial Private Sub AddMenuP5()
+    Partial Private Sub AddMenuPointOfSale()
     End Sub
 
     ''' <summary>P6, MDIParent1.P6.vb: mnuCustomers (customers and membership).</summary>
-    Partial Private Sub AddMenuP6()
+    Partial Private Sub AddMenuCustomers()
     End Sub
 
     ''' <summary>P7, MDIParent1.P7.vb: mnuStockAudit (stock audit and inventory).</summary>
-    Partial Private Sub AddMenuP7()
+    Partial Private Sub AddMenuStockAudit()
     End Sub
 
     ''' <summary>P8, MDIParent1.P8.vb: mnuAccounts (shop accounts and cash).</summary>
-    Partial Private Sub AddMenuP8()
+    Partial Private Sub AddMenuShopAccounts()
     End Sub
 
     ''' <summary>P9, MDIParent1.P9.vb: mnuReports (sales and stock reports).</summary>
-    Partial Private Sub AddMenuP9()
+    Partial Private Sub AddMenuReports()
     End Sub
 
     ''' <summary>P10, MDIParent1.P10.vb: mnuDatabase and its mnuReplication submenu.</summary>
-    Partial Private Sub AddMenuP10()
+    Partial Private Sub AddMenuAdministration()
     End Sub
 
     ''' <summary>MDIParent1.P1.vb: opens frmShopMessages for ShopMessagesToolStripMenuItem.</summary>
@@ -100,16 +100,16 @@ Public Class MDIParent1
 
         ' Only menu items are built here. No data is read, because other screens also create this
         ' form (My.Forms.MDIParent1.Name, frmLangScript reading the menu) without showing it.
-        AddMenuP1()
-        AddMenuP2()
-        AddMenuP3()
-        AddMenuP4()
-        AddMenuP5()
-        AddMenuP6()
-        AddMenuP7()
-        AddMenuP8()
-        AddMenuP9()
-        AddMenuP10()
+        AddMenuConfiguration()
+        AddMenuProducts()
+        AddMenuPurchasing()
+        AddMenuStockTransfers()
+        AddMenuPointOfSale()
+        AddMenuCustomers()
+        AddMenuStockAudit()
+        AddMenuShopAccounts()
+        AddMenuReports()
+        AddMenuAdministration()
         AddMenuWelcome()
         HideEmptyMenus()
 
