@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P10 (database administration, releases and replication): the items of mnuDatabase
+''' The database administration, releases and replication screen group: the items of mnuDatabase
 ''' and its mnuReplication submenu. Each opens its screen as a child of the main window through
 ''' ShowForm. Screens that another screen opens have no item here. The shop release update
 ''' (ModShopReleaseUpdate.funShopVersionUpdate), which nothing else calls, has its item too.

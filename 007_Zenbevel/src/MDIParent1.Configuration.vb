@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P1 (start, main window and configuration): the items of the Configuration and
+''' The start, main window and configuration screen group: the items of the Configuration and
 ''' Security menus. Item texts are the screens' captions, which frmLangScript matches to find an
 ''' item's name.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P6 (customers and membership): the items of mnuCustomers. Each opens its screen as
+''' The customers and membership screen group: the items of mnuCustomers. Each opens its screen as
 ''' a child of the main window through ShowForm. Screens that another screen opens have no item
 ''' here.
 ''' </summary>

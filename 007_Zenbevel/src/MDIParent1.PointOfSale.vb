@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P5 (point of sale): the items of mnuPointOfSale. Each opens its screen as a child
+''' The point of sale screen group: the items of mnuPointOfSale. Each opens its screen as a child
 ''' of the main window through ShowForm. Screens that another screen opens have no item here.
 ''' </summary>
 Partial Public Class MDIParent1

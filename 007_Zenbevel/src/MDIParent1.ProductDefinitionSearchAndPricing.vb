@@ -1,6 +1,6 @@
 ''' <summary>
-''' Screen group P2: the menu items of the product definition, product search, cost price list and
-''' discount screens (see MDIParent1.P2.vb).
+''' The menu items of the product definition, product search, cost price list and discount screens
+''' (see MDIParent1.Products.vb).
 ''' </summary>
 Partial Public Class MDIParent1
 

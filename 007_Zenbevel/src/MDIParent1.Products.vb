@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P2 (products, prices and discounts): the items of mnuInventoryMgmt. Each opens its
+''' The products, prices and discounts screen group: the items of mnuInventoryMgmt. Each opens its
 ''' screen as a child of the main window through ShowForm. Screens that another screen opens have no
 ''' item here.
 ''' </summary>
@@ -55,8 +55,8 @@ Partial Public Class MDIParent1
         AddMenuDiscounts()
     End Sub
 
-    ' The items of the screens that don't build yet are added by MDIParent1.P2.Pending.vb, which
-    ' comes into the build with them; until then these calls are dropped.
+    ' The items of these four screens are added by MDIParent1.ProductDefinitionSearchAndPricing.vb;
+    ' without that file in the build these calls are dropped.
     Partial Private Sub AddMenuProductDefinition()
     End Sub
 

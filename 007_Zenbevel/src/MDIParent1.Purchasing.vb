@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P3 (purchasing and suppliers): the items of mnuSupplier. Each opens its screen as a
+''' The purchasing and suppliers screen group: the items of mnuSupplier. Each opens its screen as a
 ''' child of the main window through ShowForm. Screens that another screen opens have no item here.
 ''' </summary>
 Partial Public Class MDIParent1

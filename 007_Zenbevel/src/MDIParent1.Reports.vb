@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P9 (sales and stock reports): the items of mnuReports. Each opens its screen as a
+''' The sales and stock reports screen group: the items of mnuReports. Each opens its screen as a
 ''' child of the main window through ShowForm. Screens that another screen opens have no item here.
 ''' </summary>
 Partial Public Class MDIParent1

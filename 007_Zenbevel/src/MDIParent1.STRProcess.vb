@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P4: the menu item of the STR process screen (see MDIParent1.P4.vb).
+''' The menu item of the STR process screen (see MDIParent1.StockTransfers.vb).
 ''' </summary>
 Partial Public Class MDIParent1
 

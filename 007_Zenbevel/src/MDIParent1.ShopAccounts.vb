@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P8 (shop accounts and cash): the items of mnuAccounts. Each opens its screen as a
+''' The shop accounts and cash screen group: the items of mnuAccounts. Each opens its screen as a
 ''' child of the main window through ShowForm. Screens that another screen opens have no item here.
 ''' </summary>
 Partial Public Class MDIParent1

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P7 (stock audit and inventory): the items of mnuStockAudit. Each opens its screen
+''' The stock audit and inventory screen group: the items of mnuStockAudit. Each opens its screen
 ''' as a child of the main window through ShowForm. Screens that another screen opens have no item
 ''' here.
 ''' </summary>

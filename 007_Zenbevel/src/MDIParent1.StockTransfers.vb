@@ -1,5 +1,5 @@
 ''' <summary>
-''' Screen group P4 (stock transfers, warehouse and orders): the items of mnuStockTransfers. Each
+''' The stock transfers, warehouse and orders screen group: the items of mnuStockTransfers. Each
 ''' opens its screen as a child of the main window through ShowForm. Screens that another screen
 ''' opens have no item here.
 ''' </summary>
@@ -27,8 +27,8 @@ Partial Public Class MDIParent1
         AddFormMenuItem(mnuStockTransfers, "frmRptInTransitStock", "D-01 In Transit Stock", Function() New frmRptInTransitStock)
     End Sub
 
-    ' The Process STR item is added by MDIParent1.P4.Pending.vb, which comes into the build with
-    ' that screen; until then this call is dropped.
+    ' The Process STR item is added by MDIParent1.STRProcess.vb; without that file in the build
+    ' this call is dropped.
     Partial Private Sub AddMenuSTRProcess()
     End Sub
 

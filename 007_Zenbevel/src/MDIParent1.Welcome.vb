@@ -1,6 +1,6 @@
 ''' <summary>
-''' The welcome screen of group P1. It is kept apart from MDIParent1.P1.vb because frmWelcome's
-''' shortcuts name screens of every group, so it builds only once they are all in.
+''' The welcome screen of the start group. It is kept apart from MDIParent1.Configuration.vb
+''' because frmWelcome's shortcuts name screens of every group, so it builds only with all of them.
 ''' </summary>
 Partial Public Class MDIParent1
 

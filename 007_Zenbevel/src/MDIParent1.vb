@@ -11,8 +11,8 @@ Imports Utility.Utility
 ''' The main window. frmLogin builds it after a good login, calls SetMenusAsPerVersion, applies the
 ''' replication rules to its menus and shows it. Every screen opens inside it through ShowForm.
 ''' The menu has one top menu per screen group; each group's items are added at construction by
-''' that group's part file (MDIParent1.P1.vb ... MDIParent1.P10.vb), so this frame names none of
-''' the group screens.
+''' that group's part file (MDIParent1.Configuration.vb ... MDIParent1.Administration.vb), so this
+''' frame names none of the group screens.
 ''' </summary>
 Public Class MDIParent1
 
@@ -37,47 +37,47 @@ Public Class MDIParent1
     ' its top menu. A hook whose part file is not in the build is dropped by the compiler, and its
     ' empty top menu is hidden.
 
-    ''' <summary>P1, MDIParent1.P1.vb: mnuConfiguration and mnuSecurityToolStrip.</summary>
+    ''' <summary>MDIParent1.Configuration.vb: mnuConfiguration and mnuSecurityToolStrip.</summary>
     Partial Private Sub AddMenuConfiguration()
     End Sub
 
-    ''' <summary>P2, MDIParent1.P2.vb: mnuInventoryMgmt (products, prices and discounts).</summary>
+    ''' <summary>MDIParent1.Products.vb: mnuInventoryMgmt (products, prices and discounts).</summary>
     Partial Private Sub AddMenuProducts()
     End Sub
 
-    ''' <summary>P3, MDIParent1.P3.vb: mnuSupplier (purchasing and suppliers).</summary>
+    ''' <summary>MDIParent1.Purchasing.vb: mnuSupplier (purchasing and suppliers).</summary>
     Partial Private Sub AddMenuPurchasing()
     End Sub
 
-    ''' <summary>P4, MDIParent1.P4.vb: mnuStockTransfers (stock transfers, warehouse and orders).</summary>
+    ''' <summary>MDIParent1.StockTransfers.vb: mnuStockTransfers (stock transfers, warehouse and orders).</summary>
     Partial Private Sub AddMenuStockTransfers()
     End Sub
 
-    ''' <summary>P5, MDIParent1.P5.vb: mnuPointOfSale.</summary>
+    ''' <summary>MDIParent1.PointOfSale.vb: mnuPointOfSale.</summary>
     Partial Private Sub AddMenuPointOfSale()
     End Sub
 
-    ''' <summary>P6, MDIParent1.P6.vb: mnuCustomers (customers and membership).</summary>
+    ''' <summary>MDIParent1.Customers.vb: mnuCustomers (customers and membership).</summary>
     Partial Private Sub AddMenuCustomers()
     End Sub
 
-    ''' <summary>P7, MDIParent1.P7.vb: mnuStockAudit (stock audit and inventory).</summary>
+    ''' <summary>MDIParent1.StockAudit.vb: mnuStockAudit (stock audit and inventory).</summary>
     Partial Private Sub AddMenuStockAudit()
     End Sub
 
-    ''' <summary>P8, MDIParent1.P8.vb: mnuAccounts (shop accounts and cash).</summary>
+    ''' <summary>MDIParent1.ShopAccounts.vb: mnuAccounts (shop accounts and cash).</summary>
     Partial Private Sub AddMenuShopAccounts()
     End Sub
 
-    ''' <summary>P9, MDIParent1.P9.vb: mnuReports (sales and stock reports).</summary>
+    ''' <summary>MDIParent1.Reports.vb: mnuReports (sales and stock reports).</summary>
     Partial Private Sub AddMenuReports()
     End Sub
 
-    ''' <summary>P10, MDIParent1.P10.vb: mnuDatabase and its mnuReplication submenu.</summary>
+    ''' <summary>MDIParent1.Administration.vb: mnuDatabase and its mnuReplication submenu.</summary>
     Partial Private Sub AddMenuAdministration()
     End Sub
 
-    ''' <summary>MDIParent1.P1.vb: opens frmShopMessages for ShopMessagesToolStripMenuItem.</summary>
+    ''' <summary>MDIParent1.Configuration.vb: opens frmShopMessages for ShopMessagesToolStripMenuItem.</summary>
     Partial Private Sub OpenShopMessages()
     End Sub
 
