@@ -1,11 +1,11 @@
 ''' <summary>
-''' Screen group P7 (stock audit and inventory): the items of mnuStockAudit. Each opens its screen
+''' The stock audit and inventory screen group: the items of mnuStockAudit. Each opens its screen
 ''' as a child of the main window through ShowForm. Screens that another screen opens have no item
 ''' here.
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP7()
+    Private Sub AddMenuStockAudit()
         AddFormMenuItem(mnuStockAudit, "frmPhysicalAudit", "Physical Audit", Function() New frmPhysicalAudit)
         AddFormMenuItem(mnuStockAudit, "frmPhysicalAuditReversal", "Physical Audit Reversal", Function() New frmPhysicalAuditReversal)
         AddFormMenuItem(mnuStockAudit, "frmShopStockAudit", "Shop Stock Audit", Function() New frmShopStockAudit)

@@ -1,10 +1,10 @@
 ''' <summary>
-''' Screen group P9 (sales and stock reports): the items of mnuReports. Each opens its screen as a
+''' The sales and stock reports screen group: the items of mnuReports. Each opens its screen as a
 ''' child of the main window through ShowForm. Screens that another screen opens have no item here.
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP9()
+    Private Sub AddMenuReports()
         AddFormMenuItem(mnuReports, "frmrptGMROI", "C-01 GMROI Report", Function() New frmrptGMROI)
         AddFormMenuItem(mnuReports, "rptShopSalesReport", "C-11 Shop Sales Report", Function() New rptShopSalesReport)
         AddFormMenuItem(mnuReports, "rptSalePersonWiseSaleReport", "C-12 Sale Person Wise Sale Report", Function() New rptSalePersonWiseSaleReport)

@@ -1,11 +1,11 @@
 ''' <summary>
-''' Screen group P6 (customers and membership): the items of mnuCustomers. Each opens its screen as
+''' The customers and membership screen group: the items of mnuCustomers. Each opens its screen as
 ''' a child of the main window through ShowForm. Screens that another screen opens have no item
 ''' here.
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP6()
+    Private Sub AddMenuCustomers()
         AddFormMenuItem(mnuCustomers, "frmCustomerInfo", "Customer Defination", Function() New frmCustomerInfo)
         AddFormMenuItem(mnuCustomers, "frmCustomerType", "Customer Types", Function() New frmCustomerType)
         AddFormMenuItem(mnuCustomers, "frmCustomerSKUCode", "Customer Barcodes", Function() New frmCustomerSKUCode)

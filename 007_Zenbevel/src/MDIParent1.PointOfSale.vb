@@ -1,10 +1,10 @@
 ''' <summary>
-''' Screen group P5 (point of sale): the items of mnuPointOfSale. Each opens its screen as a child
+''' The point of sale screen group: the items of mnuPointOfSale. Each opens its screen as a child
 ''' of the main window through ShowForm. Screens that another screen opens have no item here.
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP5()
+    Private Sub AddMenuPointOfSale()
         AddFormMenuItem(mnuPointOfSale, "frmSaleAndReturn", "Sales And Return", Function() New frmSaleAndReturn)
         AddFormMenuItem(mnuPointOfSale, "frmNonPaymentTill", "Non Payment Till (POS)", Function() New frmNonPaymentTill)
         AddFormMenuItem(mnuPointOfSale, "NPaymentTill", "NPaymentTill", Function() New NPaymentTill)

@@ -1,11 +1,11 @@
 ''' <summary>
-''' Screen group P1 (start, main window and configuration): the items of the Configuration and
+''' The start, main window and configuration screen group: the items of the Configuration and
 ''' Security menus. Item texts are the screens' captions, which frmLangScript matches to find an
 ''' item's name.
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP1()
+    Private Sub AddMenuConfiguration()
         AddFormMenuItem(mnuConfiguration, "frmSystemConfiguration", "System Configuration", Function() New frmSystemConfiguration)
         AddFormMenuItem(mnuConfiguration, "frmDefShop", "Shop Definition", Function() New frmDefShop)
         AddFormMenuItem(mnuConfiguration, "frmShopDeviceConfig", "Shop Device Configuration", Function() New frmShopDeviceConfig)

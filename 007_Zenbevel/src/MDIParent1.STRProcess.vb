@@ -1,9 +1,9 @@
 ''' <summary>
-''' Screen group P4: the menu item of the STR process screen (see MDIParent1.P4.vb).
+''' The menu item of the STR process screen (see MDIParent1.StockTransfers.vb).
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP4STRProcess()
+    Private Sub AddMenuSTRProcess()
         AddFormMenuItem(mnuStockTransfers, "frmSTRProcess", "Process STR", Function() New frmSTRProcess)
     End Sub
 

@@ -1,12 +1,12 @@
 ''' <summary>
-''' Screen group P10 (database administration, releases and replication): the items of mnuDatabase
+''' The database administration, releases and replication screen group: the items of mnuDatabase
 ''' and its mnuReplication submenu. Each opens its screen as a child of the main window through
 ''' ShowForm. Screens that another screen opens have no item here. The shop release update
 ''' (ModShopReleaseUpdate.funShopVersionUpdate), which nothing else calls, has its item too.
 ''' </summary>
 Partial Public Class MDIParent1
 
-    Private Sub AddMenuP10()
+    Private Sub AddMenuAdministration()
         AddFormMenuItem(mnuDatabase, "frmAutoBackup", "Auto backup and replication configuration", Function() New frmAutoBackup)
         AddFormMenuItem(mnuDatabase, "frmDeleteTransactions", "Data Deletion Utility", Function() New frmDeleteTransactions)
         AddFormMenuItem(mnuDatabase, "frmSetIdentityValue", "Set Identity Value", Function() New frmSetIdentityValue)
