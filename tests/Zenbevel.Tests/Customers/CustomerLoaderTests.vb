@@ -13,7 +13,7 @@ Public Class CustomerLoaderTests
     Private Shared Function Workbook() As String
         ' The loader cuts the file name at its first dot, so the workbook is copied to a dotless folder.
         Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p6loader") & ".xls")
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(CustomerLoaderTests).Assembly.Location), "..", "..", "P6", "CustomerLoader.xls"), strFile, True)
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(CustomerLoaderTests).Assembly.Location), "..", "..", "Customers", "CustomerLoader.xls"), strFile, True)
         Return strFile
     End Function
 

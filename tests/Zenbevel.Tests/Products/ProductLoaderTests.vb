@@ -14,7 +14,7 @@ Public Class ProductLoaderTests
         Dim objLineItem As LineItem = P2Data.NewLineItem()
         P2Forms.SignInWithLists()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p2loader") & ".xlsx")
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ProductLoaderTests).Assembly.Location), "..", "..", "P2", "ProductLoader.xlsx"), strFile, True)
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ProductLoaderTests).Assembly.Location), "..", "..", "Products", "ProductLoader.xlsx"), strFile, True)
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
             Dim frm As New Zenbevel.frmProductLoader
