@@ -4,7 +4,7 @@ Imports Model
 ' What the P1 tests share: the configuration list the DAL reads (the login loads it into the
 ' application's hash table), unique names so runs don't collide, and the activity log the
 ' configuration screens fill.
-Friend Module P1Data
+Friend Module ConfigurationData
 
     Friend Sub LoadConfiguration()
         ' The signed-in user's language (set at login), whose column the lists read their texts from.

@@ -7,9 +7,9 @@ Imports Model
 ' its grid.
 Friend NotInheritable Class P7Data
 
-    ''' <summary>A new shop, saved as the shop screen saves one (P1Data's shop).</summary>
+    ''' <summary>A new shop, saved as the shop screen saves one (ConfigurationData's shop).</summary>
     Friend Shared Function NewShop() As Integer
-        Dim objShop As Shop = P1Data.NewShop()
+        Dim objShop As Shop = ConfigurationData.NewShop()
         Assert.True(New ShopDAL().Add(objShop))
         Return objShop.ShopID
     End Function
