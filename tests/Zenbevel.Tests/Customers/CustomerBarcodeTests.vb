@@ -7,9 +7,9 @@ Public Class CustomerBarcodeTests
 
     <Fact>
     Public Sub CustomerBarcodesTypedAgainstTheItemsAreKept()
-        P2Data.LoadConfiguration()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        P2Data.NewProduct(objLineItem, 80)
+        ProductData.LoadConfiguration()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        ProductData.NewProduct(objLineItem, 80)
         Dim strCriteria As String = "tblDefLineItems.line_item_id IN (" & objLineItem.LineItemID & ") AND tblDefProductPrice.end_date IS NULL"
         Dim dtSKUs As DataTable = New CustomerSKUCodeDAL().GetSKUs(strCriteria)
         Assert.NotEmpty(dtSKUs.Rows)

@@ -13,7 +13,7 @@ Public Class CustomerClaimTests
         objClaim.ShopIDs = CStr(P5Data.ShopID())
         Dim intERF As Integer = CInt(objDAL.GetLatestERFNo(objClaim).Rows(0)("NewERF"))
 
-        Dim objItem As Product = P2Data.NewProduct(P2Data.NewLineItem(), 80)
+        Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
         Dim objClaimed As New Product
         objClaimed.ProductID = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
         objClaimed.Comments = "Seam open"

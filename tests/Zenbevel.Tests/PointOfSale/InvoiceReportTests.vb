@@ -11,7 +11,7 @@ Public Class InvoiceReportTests
     Public Sub InvoiceAndChallanShowTheSaleMade()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 300)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 300)
         Dim objSale As SaleAndReturn = SaleTests.CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(objProduct), 2, 300)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
         P8Forms.SignIn(objSale.Shop.ShopID)

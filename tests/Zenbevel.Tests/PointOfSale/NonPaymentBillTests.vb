@@ -11,7 +11,7 @@ Public Class NonPaymentBillTests
     Public Sub BillIsFoundUnscannedThenMarkedScanned()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim objItem As Product = P2Data.NewProduct(P2Data.NewLineItem(), 120)
+        Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 120)
         Dim intItem As Integer = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
 
         Dim objBill As New SaleAndReturn
@@ -57,7 +57,7 @@ Public Class NonPaymentBillTests
     Public Sub ScannedBillIsSavedAtTheSaleTillWithCtrlS()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim objItem As Product = P2Data.NewProduct(P2Data.NewLineItem(), 80)
+        Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
         Dim intItem As Integer = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
         Dim objBill As New SaleAndReturn
         With objBill

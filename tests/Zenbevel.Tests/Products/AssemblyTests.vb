@@ -7,10 +7,10 @@ Public Class AssemblyTests
 
     <Fact>
     Public Sub PartsAreAddedAndRemoved()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim intAssembly As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 100))
-        Dim intPart1 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
-        Dim intPart2 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 30))
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim intAssembly As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 30))
 
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
         Dim dtParts As DataTable = New ProductDAL().GetAssembly(intAssembly)
@@ -27,16 +27,16 @@ Public Class AssemblyTests
     Public Sub NewPartCostRecostsTheAssembly()
         ' frmChangeProductCostPrice: the new average cost of an item; an assembly that uses it is
         ' costed again as the sum of its parts' costs times their quantities.
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim intAssembly As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 100))
-        Dim intPart1 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
-        Dim intPart2 As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 30))
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim intAssembly As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 30))
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
 
         Dim objItem As New ProductItem
         objItem.ProductItemID = intPart1
         objItem.AvgCostPrice = 7
-        P2Data.Logged(objItem, objItem.ActivityLog)
+        ProductData.Logged(objItem, objItem.ActivityLog)
         Assert.True(New ChangeProductCostPriceDAL().Update(New List(Of ProductItem) From {objItem}))
         ' Part 2 keeps its cost of 15 (half its price): 2 x 7 + 3 x 15 = 59.
         Assert.Equal(59.0, CDbl(New DALReports().ReturnDataRow("SELECT Avg_Cost_Price FROM tblProductItem WHERE Product_Item_ID = " & intAssembly)(0)))
@@ -49,7 +49,7 @@ Public Class AssemblyTests
         objPart.Product = New Product
         objPart.Product.ProductID = intPart
         objPart.Quantity = dblQty
-        Return P2Data.Logged(objPart, objPart.ActivityLog)
+        Return ProductData.Logged(objPart, objPart.ActivityLog)
     End Function
 
 End Class

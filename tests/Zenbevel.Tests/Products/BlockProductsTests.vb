@@ -7,7 +7,7 @@ Public Class BlockProductsTests
 
     <Fact>
     Public Sub ItemIsBlockedOnceAndUnblocked()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 30)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 30)
         Dim intItemID As Integer = CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
         Dim intShopID As Integer = CInt(New DiscountDAL().GetShopList().Rows(0)(1))
 
@@ -30,7 +30,7 @@ Public Class BlockProductsTests
             .CommaSeparatedItems = CStr(intItemID)
             .CommasSeparatedShops = CStr(intShopID)
         End With
-        Return P2Data.Logged(objBlock, objBlock.ActivityLog)
+        Return ProductData.Logged(objBlock, objBlock.ActivityLog)
     End Function
 
     Private Function BlockedCount(ByVal intItemID As Integer, ByVal intShopID As Integer) As Integer

@@ -25,8 +25,8 @@ Public Class CutPieceDiscountTests
         Assert.True(New CutPieceDiscountDAL().Update("1,0,2,10|2,2.01,5,20", -1, 1))
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim intInSlab As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
-        Dim intOutside As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 200))
+        Dim intInSlab As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim intOutside As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 200))
         Dim objBill As Model.SaleAndReturn = SaleTests.CashInvoice(P5Data.NewPOSCode(), intInSlab, 3, 100)
         Dim objLine As New Model.SaleAndReturnItems(0, intOutside, 6, 200, 200)
         objLine.ProductBatchNo = ""
@@ -38,7 +38,7 @@ Public Class CutPieceDiscountTests
             P5Data.ScanBill(frm, objBill.SaleID)
             TestHelpers.Ctl(Of System.Windows.Forms.CheckBox)(frm, "chkCPDiscount").Checked = True
             TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "1440"
-            P2Forms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S)
+            ProductForms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S)
         End Using
         Dim dtLines As DataTable = P5Data.Rows("SELECT l.product_discount_amount, s.NT_amount FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.shop_id = " & objBill.Shop.ShopID & " AND s.pos_code = 'POS1' AND l.product_item_id IN (" & intInSlab & ", " & intOutside & ") ORDER BY l.product_item_id")
         Assert.Equal(2, dtLines.Rows.Count)

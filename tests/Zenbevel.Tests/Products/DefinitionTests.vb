@@ -7,7 +7,7 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub LineItemIsSavedWithItsDefaultSizeAndColour()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim dtSizes As DataTable = New SizeDAL().GetAll()
         Dim dtColours As DataTable = New CombinationDAL().GetAll()
         ' frmDefProduct takes a product of a line item without size and colour to its READONLY
@@ -18,7 +18,7 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub CategoryIsSavedUnderItsLineItem()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim objCategory As Category = NewCategory(objLineItem.LineItemID, TestHelpers.Unique("Cat "))
         Assert.True(New CategoryDAL().Add(objCategory))
         Dim drRows() As DataRow = New CategoryDAL().GetAll().Select("[Category ID] = " & objCategory.CategoryID)
@@ -29,16 +29,16 @@ Public Class DefinitionTests
 
     <Fact>
     Public Sub CategoryNameIsUniqueWithinItsLineItemOnly()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim strName As String = TestHelpers.Unique("Cat ")
         Assert.True(New CategoryDAL().Add(NewCategory(objLineItem.LineItemID, strName)))
         Assert.ThrowsAny(Of Exception)(Function() New CategoryDAL().IsValidateForSave(NewCategory(objLineItem.LineItemID, strName)))
-        Assert.True(New CategoryDAL().IsValidateForSave(NewCategory(P2Data.NewLineItem().LineItemID, strName)))
+        Assert.True(New CategoryDAL().IsValidateForSave(NewCategory(ProductData.NewLineItem().LineItemID, strName)))
     End Sub
 
     <Fact>
     Public Sub CategoryWithSubCategoriesCannotBeDeleted()
-        Dim objCategory As Category = NewCategory(P2Data.NewLineItem().LineItemID, TestHelpers.Unique("Cat "))
+        Dim objCategory As Category = NewCategory(ProductData.NewLineItem().LineItemID, TestHelpers.Unique("Cat "))
         Assert.True(New CategoryDAL().Add(objCategory))
         Assert.True(New CategoryDAL().IsValidateForDelete(objCategory))
 
@@ -49,13 +49,13 @@ Public Class DefinitionTests
             .Field_Code = TestHelpers.Unique("S")
             .Comments = ""
         End With
-        Assert.True(New SubCategoryDAL().Add(P2Data.Logged(objSubCategory, objSubCategory.ActivityLog)))
+        Assert.True(New SubCategoryDAL().Add(ProductData.Logged(objSubCategory, objSubCategory.ActivityLog)))
         Assert.ThrowsAny(Of Exception)(Function() New CategoryDAL().IsValidateForDelete(objCategory))
     End Sub
 
     <Fact>
     Public Sub LifeTypeCodeIsUnique()
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Dim objLifeType As ProductVariable3 = NewLifeType(TestHelpers.Unique("Life "), TestHelpers.Unique("LT"))
         Assert.True(New ProductVariable3DAL().Add(objLifeType))
         Assert.ThrowsAny(Of Exception)(Function() New ProductVariable3DAL().IsValidateForSave(NewLifeType(TestHelpers.Unique("Life "), objLifeType.Field_Code)))
@@ -70,7 +70,7 @@ Public Class DefinitionTests
             .CategoryCode = TestHelpers.Unique("C")
             .Comments = ""
         End With
-        Return P2Data.Logged(objCategory, objCategory.ActivityLog)
+        Return ProductData.Logged(objCategory, objCategory.ActivityLog)
     End Function
 
     Private Function NewLifeType(ByVal strName As String, ByVal strCode As String) As ProductVariable3
@@ -80,7 +80,7 @@ Public Class DefinitionTests
             .Field_Code = strCode
             .Comments = ""
         End With
-        Return P2Data.Logged(objLifeType, objLifeType.ActivityLog)
+        Return ProductData.Logged(objLifeType, objLifeType.ActivityLog)
     End Function
 
 End Class

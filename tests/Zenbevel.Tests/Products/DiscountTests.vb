@@ -7,7 +7,7 @@ Public Class DiscountTests
 
     <Fact>
     Public Sub DiscountIsSavedWithTheShopsTicked()
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Dim dtShops As DataTable = New DiscountDAL().GetShopList()
         For Each drShop As DataRow In dtShops.Rows
             drShop(0) = (drShop Is dtShops.Rows(0))
@@ -33,7 +33,7 @@ Public Class DiscountTests
             .SelectedDaysIDs = "Monday,Tuesday,Wednesday,Thursday,Friday,Saturday,Sunday"
             .DtShops = dtShops
         End With
-        P2Data.Logged(objDiscount, objDiscount.ActivityLog)
+        ProductData.Logged(objDiscount, objDiscount.ActivityLog)
         Assert.True(New DiscountDAL().Add(objDiscount))
 
         Dim drRows() As DataRow = New DiscountDAL().GetAll().Select("[Discount Code] = '" & objDiscount.DiscountCode & "'")

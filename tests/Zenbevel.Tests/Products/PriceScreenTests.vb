@@ -16,12 +16,12 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub SoldAssemblyIsBookedFromItsParts()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objAssembly As Product = P2Data.NewProduct(objLineItem, 100)
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objAssembly As Product = ProductData.NewProduct(objLineItem, 100)
         Dim intAssembly As Integer = P3Data.ProductItemID(objAssembly)
-        Dim intPart As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
+        Dim intPart As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
-        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {ProductData.Logged(objPart, objPart.ActivityLog)}))
         ' An assembled product (basic_designed 2) sold 3 times today at the signed-in shop.
         Dim strSale As String = "DECLARE @id int SELECT @id = ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = 1 " & _
             "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (1, @id, GETDATE()) " & _
@@ -30,7 +30,7 @@ Public Class PriceScreenTests
         SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, strSale, Nothing)
         Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & TestHelpers.Unique("Assembler ") & "', '" & TestHelpers.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
         Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
             Dim frm As New Zenbevel.frmAutoAssemblyCreation
@@ -52,8 +52,8 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub TouchProductIsSavedUnderItsGroup()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 30)
-        P2Forms.SignInWithLists()
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 30)
+        ProductForms.SignInWithLists()
         Dim strGroup As String = TestHelpers.Unique("Touch ")
         Using frm As New Zenbevel.frmTouchProduct
             frm.Show()
@@ -78,33 +78,33 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub ShopPriceIsKeptAndZeroRemovesIt()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim strCount As String = "SELECT COUNT(*), MAX(Price) FROM tblDefProductPriceShopBased WHERE Shop_id = 1 AND Item_Id = " & intItem
         For Each dblPrice As Double In New Double() {40, 45}
             Dim objPrice As New ShopBasedProductPrice With {.ShopID = 1, .SKUItemID = intItem, .Price = dblPrice, .LastUpdate = Date.Now}
-            Assert.True(New ShopbasedPriceDAL().Add(New List(Of ShopBasedProductPrice) From {P2Data.Logged(objPrice, objPrice.ActivityLog)}))
+            Assert.True(New ShopbasedPriceDAL().Add(New List(Of ShopBasedProductPrice) From {ProductData.Logged(objPrice, objPrice.ActivityLog)}))
         Next
         Dim drKept As DataRow = New DALReports().ReturnDataRow(strCount)
         Assert.Equal(1, CInt(drKept(0)))
         Assert.Equal(45.0, CDbl(drKept(1)))
         Dim objZero As New ShopBasedProductPrice With {.ShopID = 1, .SKUItemID = intItem, .Price = 0, .LastUpdate = Date.Now}
-        Assert.True(New ShopbasedPriceDAL().Add(New List(Of ShopBasedProductPrice) From {P2Data.Logged(objZero, objZero.ActivityLog)}))
+        Assert.True(New ShopbasedPriceDAL().Add(New List(Of ShopBasedProductPrice) From {ProductData.Logged(objZero, objZero.ActivityLog)}))
         Assert.Equal(0, CInt(New DALReports().ReturnDataRow(strCount)(0)))
     End Sub
 
     <Fact>
     Public Sub CustomerTypePriceIsSaved()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objPrice As New CustomerBasedProductPrice With {.CustomerID = 1, .SKUItemID = intItem, .Price = 55, .LastUpdate = Date.Now}
-        Assert.True(New CustomerbasedPriceDAL().Add(New List(Of CustomerBasedProductPrice) From {P2Data.Logged(objPrice, objPrice.ActivityLog)}))
+        Assert.True(New CustomerbasedPriceDAL().Add(New List(Of CustomerBasedProductPrice) From {ProductData.Logged(objPrice, objPrice.ActivityLog)}))
         Assert.Equal(55.0, CDbl(New DALReports().ReturnDataRow("SELECT Price FROM tblDefProductPriceCustomerBased WHERE Customer_id = 1 AND Item_Id = " & intItem)(0)))
     End Sub
 
     <Fact>
     Public Sub ProductNameIsUpdatedFromTheGrid()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 60)
-        P2Forms.SignInWithLists()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 60)
+        ProductForms.SignInWithLists()
         Dim strName As String = TestHelpers.Unique("Renamed ")
         Using frm As New Zenbevel.frmUpdateProductInformation
             frm.Show()
@@ -119,7 +119,7 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub DiscountListsStartWithTheSelectRow()
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDiscounts
             frm.Show()
             ' The screen resets both combos to row 0 and refuses a save until a real row is chosen.
@@ -144,10 +144,10 @@ Public Class PriceScreenTests
     <Fact>
     Public Sub EmptyProductIsTickedAndDeleted()
         ' A product without items, as a failed load leaves one; the screen lists it in its ticked column.
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim strNumber As String = TestHelpers.Unique("E")
         Dim intProduct As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefProducts (line_item_id, Product_number, Product_code, item_name, status) VALUES (" & objLineItem.LineItemID & ", '" & strNumber & "', '" & strNumber & "', '" & strNumber & "', 1) SELECT IDENT_CURRENT('tblDefProducts')", Nothing))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmEmptyProducts
             frm.Show()
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GridEX1")
@@ -161,12 +161,12 @@ Public Class PriceScreenTests
     ' Raises KeyDown on a form as a key press reaches it with KeyPreview on.
     <Fact>
     Public Sub UserPriceDialogGivesPriceAndQuantity()
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         ' As the sale screen opens it: a new dialog, shown, "price+qty" typed, Enter.
         Using frm As New Zenbevel.frmUserPrice
             frm.Show()
             TestHelpers.Ctl(Of TextBox)(frm, "txtPriceAndQty").Text = "12.5+3"
-            P2Forms.SendKeyDown(frm, Keys.Enter)
+            ProductForms.SendKeyDown(frm, Keys.Enter)
             Assert.Equal(12.5, frm.SalePrice)
             Assert.Equal(3.0, frm.Qty)
             Assert.False(frm.Visible)
@@ -175,12 +175,12 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub AdjustmentPercentageGivesANegativeAmount()
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmAdjustmentPercentage
             frm.dblNetGrossTotal = 2000
             frm.Show()
             TestHelpers.Ctl(Of TextBox)(frm, "txtPercentage").Text = "5"
-            P2Forms.SendKeyDown(frm, Keys.Enter)
+            ProductForms.SendKeyDown(frm, Keys.Enter)
             Assert.Equal(-100.0, frm.AdjustmentAmount)
         End Using
     End Sub

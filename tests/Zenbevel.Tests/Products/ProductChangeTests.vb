@@ -7,14 +7,14 @@ Public Class ProductChangeTests
 
     <Fact>
     Public Sub SingleProductNumberIsChanged()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 20)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 20)
         Dim objChange As New ChangeProductNo
         With objChange
             .ChangeType = "Single"
             .OldProductIdFrom = objProduct.ProductNumber
             .NewProductIdFrom = TestHelpers.Unique("N")
         End With
-        P2Data.Logged(objChange, objChange.ActivityLog)
+        ProductData.Logged(objChange, objChange.ActivityLog)
         Assert.True(New ChangePorductNoDal().IsValidateForSave(objChange))
         Assert.True(New ChangePorductNoDal().Update(objChange))
         Dim drProduct As DataRow = New DALReports().ReturnDataRow("SELECT Product_number, Product_code FROM tblDefProducts WHERE product_id = " & objProduct.ProductID)
@@ -24,9 +24,9 @@ Public Class ProductChangeTests
 
     <Fact>
     Public Sub NumberInUseOrMissingIsRefused()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objFirst As Product = P2Data.NewProduct(objLineItem, 20)
-        Dim objSecond As Product = P2Data.NewProduct(objLineItem, 20)
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objFirst As Product = ProductData.NewProduct(objLineItem, 20)
+        Dim objSecond As Product = ProductData.NewProduct(objLineItem, 20)
         Dim objChange As New ChangeProductNo
         objChange.ChangeType = "Single"
         objChange.OldProductIdFrom = objFirst.ProductNumber
@@ -40,7 +40,7 @@ Public Class ProductChangeTests
 
     <Fact>
     Public Sub NewRetailPriceClosesTheCurrentOne()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 100)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 100)
         Dim drPrice As DataRow = New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)
         Dim objPrice As New SetProductRetailPrice
         With objPrice
@@ -50,7 +50,7 @@ Public Class ProductChangeTests
             .StartDate = Date.Today.AddDays(10)
             .ActivityLog = New ActivityLog
         End With
-        P2Data.Logged(objPrice, objPrice.ActivityLog)
+        ProductData.Logged(objPrice, objPrice.ActivityLog)
         Assert.True(New SetProduceRetailPriceDAL().Add(New List(Of SetProductRetailPrice) From {objPrice}))
 
         Dim dtCurrent As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, False)

@@ -4,7 +4,7 @@ Imports Model
 ' What the P2 tests share: the configuration list the DAL reads (the login loads it into the
 ' application's hash table) and a fresh line item, made as frmDefLineItem makes it, to define
 ' categories, templates and products under. Names carry a unique suffix so runs don't collide.
-Friend NotInheritable Class P2Data
+Friend NotInheritable Class ProductData
 
     Friend Shared Sub LoadConfiguration()
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()

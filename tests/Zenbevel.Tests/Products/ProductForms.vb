@@ -4,7 +4,7 @@ Imports DAL
 
 ' What the P2 screen tests share: the signed-in administrator with the lists the sign-in loads, the
 ' screens' controls (Friend to the program) and the messages a screen shows, answered and kept.
-Friend NotInheritable Class P2Forms
+Friend NotInheritable Class ProductForms
 
     ''' <summary>The texts of the message boxes shown since SignIn (noted and answered Yes by MessageBoxes).</summary>
     Friend Shared ReadOnly Property Messages As List(Of String)
@@ -14,7 +14,7 @@ Friend NotInheritable Class P2Forms
     End Property
 
     Friend Shared Sub SignIn()
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New SecurityUserDAL().FindValidUser("admin", "admin")
         Zenbevel.ModUtlGlobalFunctions.AddUserFormListToHashTable()

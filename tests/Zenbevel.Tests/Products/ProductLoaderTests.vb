@@ -11,8 +11,8 @@ Public Class ProductLoaderTests
 
     <Fact>
     Public Sub WorkbookProductsAreLoadedIntoTheLineItem()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        P2Forms.SignInWithLists()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        ProductForms.SignInWithLists()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("p2loader") & ".xlsx")
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ProductLoaderTests).Assembly.Location), "..", "..", "Products", "ProductLoader.xlsx"), strFile, True)
         Using mdi As New Zenbevel.MDIParent1

@@ -7,9 +7,9 @@ Public Class ProductMaintenanceTests
 
     <Fact>
     Public Sub ShiftedProductTakesTheTargetLineAndItsDefaultSizeAndColour()
-        Dim objSource As LineItem = P2Data.NewLineItem()
-        Dim objTarget As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objSource, 30)
+        Dim objSource As LineItem = ProductData.NewLineItem()
+        Dim objTarget As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objSource, 30)
         Assert.True(New ProductShiftingDAL().Update(CStr(objProduct.ProductID), objSource.LineItemID, objTarget.LineItemID))
 
         Dim drItem As DataRow = New DALReports().ReturnDataRow("SELECT p.line_item_id, i.Size_ID, s.line_item_id AS size_line, c.line_item_id AS colour_line FROM tblDefProducts p INNER JOIN tblProductItem i ON i.Product_ID = p.product_id INNER JOIN tblDefSizes s ON s.size_id = i.Size_ID INNER JOIN tblDefCombinitions c ON c.combinition_id = i.Combinition_id WHERE p.product_id = " & objProduct.ProductID)
@@ -20,15 +20,15 @@ Public Class ProductMaintenanceTests
 
     <Fact>
     Public Sub ShiftIgnoresProductsOfOtherLines()
-        Dim objSource As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 30)
-        Assert.True(New ProductShiftingDAL().Update(CStr(objProduct.ProductID), objSource.LineItemID, P2Data.NewLineItem().LineItemID))
+        Dim objSource As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 30)
+        Assert.True(New ProductShiftingDAL().Update(CStr(objProduct.ProductID), objSource.LineItemID, ProductData.NewLineItem().LineItemID))
         Assert.Equal(objProduct.LineItemID, CInt(New DALReports().ReturnDataRow("SELECT line_item_id FROM tblDefProducts WHERE product_id = " & objProduct.ProductID)(0)))
     End Sub
 
     <Fact>
     Public Sub ItemWithoutPriceIsListedAsUndefined()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 30)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 30)
         Assert.Empty(New UndefinedPriceDAL().GetUndefinedPrice().Select("[Product Number] = '" & objProduct.ProductNumber & "'"))
         Call New DALReports().ExecuteQuery("DELETE FROM tblDefProductPrice WHERE product_item_id IN (SELECT Product_Item_ID FROM tblProductItem WHERE Product_ID = " & objProduct.ProductID & ")")
         Assert.Single(New UndefinedPriceDAL().GetUndefinedPrice().Select("[Product Number] = '" & objProduct.ProductNumber & "'"))

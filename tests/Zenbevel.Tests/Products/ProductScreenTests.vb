@@ -8,8 +8,8 @@ Public Class P2ScreenTests
 
     <Fact>
     Public Sub CategoryIsSavedFromItsScreen()
-        P2Forms.SignIn()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        ProductForms.SignIn()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
         Dim strName As String = TestHelpers.Unique("Cat ")
         Using frm As New Zenbevel.frmDefCategory
@@ -20,14 +20,14 @@ Public Class P2ScreenTests
             Assert.True(frm.Save())
             Assert.Equal(1, TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
         Assert.Single(New CategoryDAL().GetAll().Select("[Category Name] = '" & strName & "' AND [Line Item ID] = " & objLineItem.LineItemID))
     End Sub
 
     <Fact>
     Public Sub CategoryNameTakenInTheLineItemIsRefused()
-        P2Forms.SignIn()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        ProductForms.SignIn()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Zenbevel.ModUtlGlobalFunctions.AddLineItemListToHashTable()
         Dim strName As String = TestHelpers.Unique("Cat ")
         Using frm As New Zenbevel.frmDefCategory
@@ -39,14 +39,14 @@ Public Class P2ScreenTests
                 frm.Save()
             Next
         End Using
-        Assert.Equal(New String() {Utility.Utility.gstrMsgDuplicateName}, P2Forms.Messages.ToArray())
+        Assert.Equal(New String() {Utility.Utility.gstrMsgDuplicateName}, ProductForms.Messages.ToArray())
         Assert.Single(New CategoryDAL().GetAll().Select("[Category Name] = '" & strName & "'"))
     End Sub
 
     <Fact>
     Public Sub ProductPickListChoosesTheTypedProduct()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 45)
-        P2Forms.SignIn()
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 45)
+        ProductForms.SignIn()
         Dim rowChosen As Janus.Windows.GridEX.GridEXRow = Nothing
         Using frm As New Zenbevel.frmProductCodeHelp
             frm.ProductHelpKey = Keys.F1
@@ -60,7 +60,7 @@ Public Class P2ScreenTests
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdProducts")
             Assert.Equal(1, grd.RowCount)
             grd.Row = 0
-            P2Forms.SendKeyDown(TestHelpers.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
+            ProductForms.SendKeyDown(TestHelpers.Ctl(Of TextBox)(frm, "txtProductName"), Keys.Enter)
         End Using
         Assert.NotNull(rowChosen)
         Assert.Equal(objProduct.ProductID, CInt(rowChosen.Cells(Utility.Utility.EnumProductHelp.ProductID).Value))

@@ -8,8 +8,8 @@ Public Class ProductTests
 
     <Fact>
     Public Sub ProductIsSavedWithItsItemAndPrice()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 250)
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 250)
         Assert.Single(New ProductDAL().GetAll(CStr(objLineItem.LineItemID)).Select("product_id = " & objProduct.ProductID))
         Dim dtPrices As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, False)
         Assert.Equal(1, dtPrices.Rows.Count)
@@ -18,8 +18,8 @@ Public Class ProductTests
 
     <Fact>
     Public Sub DefaultValuesAreKeptOncePerLineItemAndReset()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 100)
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 100)
         objProduct.CategoryID = 5
         Assert.True(New ProductDAL().SaveProductDefaultValues(objProduct))
         objProduct.CategoryID = 7
@@ -36,7 +36,7 @@ Public Class ProductTests
 
     <Fact>
     Public Sub TemplateNumbersFollowTheProductsAlreadyDefined()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim objRandom As New Random()
         Dim strCode As String = "Q" & ChrW(65 + objRandom.Next(26)) & ChrW(65 + objRandom.Next(26))
         Dim objTemplate As New Template
@@ -45,20 +45,20 @@ Public Class ProductTests
             .Field_Name = TestHelpers.Unique("Template ")
             .Field_Code = strCode
         End With
-        Assert.True(New TemplateDAL().Add(P2Data.Logged(objTemplate, objTemplate.ActivityLog)))
+        Assert.True(New TemplateDAL().Add(ProductData.Logged(objTemplate, objTemplate.ActivityLog)))
         Assert.Equal(1, New ProductDAL().GetProductCodeTemplateCount(objLineItem.LineItemID))
         Assert.Equal(strCode, New ProductDAL().GetProductCodeTemplateCode(objLineItem.LineItemID))
 
         ' variable_length_code is on with a length of 6: the template code, zeros, the number.
         Assert.Equal(strCode & "001", New ProductDAL().GetNextProductNo(strCode))
-        P2Data.NewProduct(objLineItem, 10, strCode & "001")
+        ProductData.NewProduct(objLineItem, 10, strCode & "001")
         Assert.Equal(strCode & "002", New ProductDAL().GetNextProductNo(strCode))
     End Sub
 
     <Fact>
     Public Sub ProductHelpListHasTheColumnsTheProductBoxReads()
-        P2Data.LoadConfiguration()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 40)
+        ProductData.LoadConfiguration()
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 40)
         Dim dtList As DataTable = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Date.Today, 0, "1")
         ' uiCtrlProductCode reads the chosen row by position: 0 line item, 1 item, 2 product,
         ' 6 code, 7 name, 13 price.
@@ -74,9 +74,9 @@ Public Class ProductTests
     Public Sub LabelsArePrintedForCodesWithSizeAndColour()
         ' frmProductBarcodes: the template as its list reads it, the items its criteria add (the
         ' product number with its size and colour codes), two labels asked for.
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 90, TestHelpers.Unique("L").Substring(0, intLength))
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 90, TestHelpers.Unique("L").Substring(0, intLength))
         Dim dtTemplates As DataTable = New DALReports().GetDataTable("SELECT barcode_name, image_name, rpt_file_name, with_size_color, is_active, no_of_rows, no_of_columns,left_margin, top_margin, max_product_code, default_left_margin, default_right_margin From tblTemplateProductBarcode order by  is_active desc")
         Dim objTemplate As ProductBarcode = New ProductDAL().GetProductBarcode(dtTemplates.DefaultView(0))
         Dim dtItems As DataTable = New ProductBarcodesDAL().GetProductList(0, " WHERE tblDefProducts.product_id = " & objProduct.ProductID)
@@ -91,8 +91,8 @@ Public Class ProductTests
     ''' </summary>
     <Fact>
     Public Sub AssemblyProductIsListedForItsLineItem()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 90)
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 90)
         SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProducts SET Basic_designed = 2 WHERE product_id = " & objProduct.ProductID)
         Dim dtList As DataTable = New ProductDAL().GetAll(objLineItem.LineItemID.ToString)
         Assert.Equal(1, dtList.Select("product_id = " & objProduct.ProductID).Length)

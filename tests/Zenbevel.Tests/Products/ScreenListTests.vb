@@ -44,11 +44,11 @@ Public Class ScreenListTests
 
     <Fact>
     Public Sub PriceIsSavedOnThePriceTabForTheTickedSize()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 100)
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
-            P2Forms.OpenLineItem(frm, objLineItem)
+            ProductForms.OpenLineItem(frm, objLineItem)
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             ' The price tab's New: the price entry is cleared for a new price.
             TestHelpers.Ctl(Of Button)(frm, "btnNew").PerformClick()
@@ -59,18 +59,18 @@ Public Class ScreenListTests
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtPriceStartDate").Value = Date.Today.AddDays(1)
             TestHelpers.Ctl(Of Button)(frm, "btnSave").PerformClick()
         End Using
-        Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
+        Assert.Equal(New String() {"Record saved successfully"}, ProductForms.Messages.ToArray())
         Assert.Equal(1500.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
     End Sub
 
     ''' <summary>The price chosen on the price tab is changed and updated (the Update button).</summary>
     <Fact>
     Public Sub PriceChosenOnThePriceTabIsUpdated()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 100)
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
-            P2Forms.OpenLineItem(frm, objLineItem)
+            ProductForms.OpenLineItem(frm, objLineItem)
             TestHelpers.Ctl(Of TabControl)(frm, "TabProduct").SelectedIndex = 1
             TestHelpers.Ctl(Of TextBox)(frm, "txtProductPrice").Text = "120"
             TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
@@ -85,7 +85,7 @@ Public Class ScreenListTests
     ''' </summary>
     Private Shared Function NewProductWithDigitCode(ByVal objLineItem As LineItem, ByVal dblPrice As Double) As Product
         Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
-        Return P2Data.NewProduct(objLineItem, dblPrice, objLineItem.LineItemID.ToString.PadLeft(intLength, "0"c))
+        Return ProductData.NewProduct(objLineItem, dblPrice, objLineItem.LineItemID.ToString.PadLeft(intLength, "0"c))
     End Function
 
     Private Shared Function RandomCode(ByVal intDigits As Integer) As String
@@ -94,16 +94,16 @@ Public Class ScreenListTests
 
     <Fact>
     Public Sub ProductTypedInTheDefinitionScreenIsSavedWithItsCode()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        P2Forms.SignInWithLists()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        ProductForms.SignInWithLists()
         Dim strCode As String = RandomCode(6)
         Assert.Equal(strCode, SaveTypedProduct(objLineItem, strCode))
-        Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
+        Assert.Equal(New String() {"Record saved successfully"}, ProductForms.Messages.ToArray())
     End Sub
 
     <Fact>
     Public Sub SizeAndColourProductCodeIsPaddedToTheFixedLength()
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Dim objLineItem As New LineItem
         With objLineItem
             .LineItemName = TestHelpers.Unique("Sized ")
@@ -113,12 +113,12 @@ Public Class ScreenListTests
             .SortOrder = 1
             .WithSizeAndColor = True
         End With
-        Assert.True(New LineItemDAL().Add(P2Data.Logged(objLineItem, objLineItem.ActivityLog)))
-        P2Forms.SignInWithLists()
+        Assert.True(New LineItemDAL().Add(ProductData.Logged(objLineItem, objLineItem.ActivityLog)))
+        ProductForms.SignInWithLists()
         Dim intLength As Integer = CInt(Utility.Utility.GetSystemConfigurationValue("product_code_length"))
         Dim strCode As String = RandomCode(intLength - 1)
         Assert.Equal(strCode.PadLeft(intLength, "0"c), SaveTypedProduct(objLineItem, strCode))
-        Assert.Equal(New String() {"Record saved successfully"}, P2Forms.Messages.ToArray())
+        Assert.Equal(New String() {"Record saved successfully"}, ProductForms.Messages.ToArray())
     End Sub
 
     ''' <summary>
@@ -127,12 +127,12 @@ Public Class ScreenListTests
     ''' </summary>
     <Fact>
     Public Sub ProductOpenedFromTheListIsUpdated()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 150)
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Dim strName As String = TestHelpers.Unique("Edited ")
         Using frm As New Zenbevel.frmDefProduct
-            P2Forms.OpenLineItem(frm, objLineItem)
+            ProductForms.OpenLineItem(frm, objLineItem)
             TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text = strName
             TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
         End Using
@@ -145,12 +145,12 @@ Public Class ScreenListTests
     ''' </summary>
     <Fact>
     Public Sub ProductsAreSteppedThroughOnTheListTab()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
         NewProductWithDigitCode(objLineItem, 100)
-        P2Data.NewProduct(objLineItem, 120, CStr(900000 + objLineItem.LineItemID Mod 100000))
-        P2Forms.SignInWithLists()
+        ProductData.NewProduct(objLineItem, 120, CStr(900000 + objLineItem.LineItemID Mod 100000))
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
-            P2Forms.OpenLineItem(frm, objLineItem)
+            ProductForms.OpenLineItem(frm, objLineItem)
             Dim tabProduct As TabControl = TestHelpers.Ctl(Of TabControl)(frm, "TabProduct")
             tabProduct.SelectedIndex = 5
             TestHelpers.Ctl(Of Button)(frm, "btnNext").PerformClick()
@@ -166,15 +166,15 @@ Public Class ScreenListTests
     ''' </summary>
     <Fact>
     Public Sub ProductTypedByItsCodeOpensWithItsLists()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objOther As LineItem = P2Data.NewLineItem()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objOther As LineItem = ProductData.NewLineItem()
         Dim objCategory As New Category With {.LineItemID = objLineItem.LineItemID, .CategoryName = TestHelpers.Unique("Cat "), .CategoryCode = TestHelpers.Unique("C"), .Comments = ""}
-        Assert.True(New CategoryDAL().Add(P2Data.Logged(objCategory, objCategory.ActivityLog)))
+        Assert.True(New CategoryDAL().Add(ProductData.Logged(objCategory, objCategory.ActivityLog)))
         Dim objProduct As Product = NewProductWithDigitCode(objLineItem, 100)
         SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProducts SET category_id = " & objCategory.CategoryID & " WHERE product_id = " & objProduct.ProductID, Nothing)
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDefProduct
-            P2Forms.OpenLineItem(frm, objOther)
+            ProductForms.OpenLineItem(frm, objOther)
             Dim ucCode As Zenbevel.uiCtrlProductCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "UiCtrlProductCode1")
             Dim txtCode As MaskedTextBox = CType(ucCode.GetType().GetProperty("txtProductCode", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(ucCode, Nothing), MaskedTextBox)
             txtCode.Focus()
@@ -185,19 +185,19 @@ Public Class ScreenListTests
             Assert.Equal(objCategory.CategoryID, CInt(TestHelpers.Ctl(Of ComboBox)(frm, "ddlCategory").SelectedValue))
             Assert.Equal(objProduct.ItemName, TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text)
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
     End Sub
 
     <Fact>
     Public Sub ItemIsBlockedFromTheBlockScreen()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim objProduct As Product = P2Data.NewProduct(objLineItem, 40)
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 40)
         Dim intItemID As Integer = CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product_Item_ID"))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Dim intShopID As Integer = gObjUserShopID()
         Using frm As New Zenbevel.frmBlockProducts
             frm.Show()
-            Assert.Empty(P2Forms.Messages)
+            Assert.Empty(ProductForms.Messages)
             TestHelpers.Ctl(Of ListBox)(frm, "lstLineItems").SelectedValue = objLineItem.LineItemID
             TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstCodes").SelectItemsByIDs(CStr(objProduct.ProductID))
             TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstSizes").SelectAll()
@@ -206,7 +206,7 @@ Public Class ScreenListTests
             TestHelpers.Ctl(Of CheckBox)(frm, "chkBlock").Checked = True
             frm.Save("")
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
         Assert.Equal(1, New DALReports().GetDataTable("SELECT * FROM tblProductsBlocked WHERE Product_Item_ID = " & intItemID & " AND Shop_ID = " & intShopID).Rows.Count)
     End Sub
 
@@ -216,15 +216,15 @@ Public Class ScreenListTests
 
     <Fact>
     Public Sub AssemblyIsMadeFromItsPartsAndTakenApart()
-        Dim objLineItem As LineItem = P2Data.NewLineItem()
-        Dim intAssembly As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 100))
-        Dim intPart As Integer = P3Data.ProductItemID(P2Data.NewProduct(objLineItem, 20))
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim intAssembly As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 100))
+        Dim intPart As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
-        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {P2Data.Logged(objPart, objPart.ActivityLog)}))
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {ProductData.Logged(objPart, objPart.ActivityLog)}))
         ' The assembly's stock comes in as a GRN of the configured assembly supplier.
         Dim intSupplier As Integer = CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefSuppliers (field_name, field_code) VALUES ('" & TestHelpers.Unique("Assembler ") & "', '" & TestHelpers.Unique("A") & "') SELECT IDENT_CURRENT('tblDefSuppliers')", Nothing))
         Assert.True(New SystemConfigurationDAL().UpdateRCMSKey("AssemblySupplierID", CStr(intSupplier)))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
             For Each strAction As String In New String() {"btnCreate", "btnDismantle"}
@@ -247,7 +247,7 @@ Public Class ScreenListTests
 
     <Fact>
     Public Sub PriceActionsStandAtTheScreensActionPositions()
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDefShopPrices
             frm.Show()
             Dim cboActions As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboActions")
@@ -262,12 +262,12 @@ Public Class ScreenListTests
             frm.Show()
             Assert.Equal(CInt(Zenbevel.frmChangeProductCostPrice11.EnumCboActions.Flate_Decreament) + 1, TestHelpers.Ctl(Of ComboBox)(frm, "cboActions").Items.Count)
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
     End Sub
 
     <Fact>
     Public Sub DiscountScreenOpensOnTheWholeDay()
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmDiscounts
             frm.Show()
             ' "All times" is ticked on opening: the day from 12:00 AM to 11:59 PM.
@@ -275,7 +275,7 @@ Public Class ScreenListTests
             Assert.Equal(TimeSpan.Zero, TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpStartTime").Value.TimeOfDay)
             Assert.Equal(New TimeSpan(23, 59, 0), TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpEndTime").Value.TimeOfDay)
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
     End Sub
 
 End Class

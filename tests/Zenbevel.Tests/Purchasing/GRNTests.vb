@@ -9,7 +9,7 @@ Public Class GRNTests
     <Fact>
     Public Sub CashNoteIsSavedWithItsLineAndListed()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Dim objGRNDAL As New GRNDAL
         Assert.True(objGRNDAL.IsValidateForSave(objSI))
@@ -42,7 +42,7 @@ Public Class GRNRuleTests
     <Fact>
     Public Sub InvoiceNumberCannotRepeatForTheSameSupplier()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objFirst As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 1, 10, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objFirst))
         Dim objSecond As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 2, 10, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1), objFirst.invoice_no)
@@ -56,7 +56,7 @@ Public Class GRNRuleTests
     <Fact>
     Public Sub NoteCannotBeDatedOnOrBeforeTheSupplierOpening()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 1, 10, Utility.EnumSaleTransactionType.Cash.ToString, objSupplier.OpeningDate.Date)
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New GRNDAL().IsValidateForSave(objSI))
         Assert.Equal("Invoice date can't be less than or equal to supplier last closing date", ex.Message)
@@ -65,7 +65,7 @@ Public Class GRNRuleTests
     <Fact>
     Public Sub SavedNoteCanBeDeletedAndLeavesTheList()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 3, 10, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Dim objGRNDAL As New GRNDAL
         Assert.True(objGRNDAL.Add(objSI))

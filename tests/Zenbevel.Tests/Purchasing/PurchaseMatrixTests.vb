@@ -13,12 +13,12 @@ Public Class PurchaseMatrixTests
     <Fact>
     Public Sub MatrixNoteOfAnOrderRaisesTheStock()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         ' The GRN matrix offers the orders the PO matrix saves.
         Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
         objPO.po_type = "PurchaseSS"
         Assert.True(New PurchaseOrderDAL().Add(objPO))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmGRNMatrix
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboSupplier").SelectedValue = objSupplier.SupplierID
@@ -31,17 +31,17 @@ Public Class PurchaseMatrixTests
             Assert.Equal(12.0, CDbl(grd.GetRow(0).Cells("Total Quantity").Value))
             frm.Save()
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
         Assert.Equal(12.0, P7Data.Stock(P3Data.ShopID, intItem))
     End Sub
 
     <Fact>
     Public Sub MatrixReturnOfANoteLowersTheStockAndIsListed()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objSI))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmPurchaseReturnMatrix
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboSupplier").SelectedValue = objSupplier.SupplierID
@@ -60,7 +60,7 @@ Public Class PurchaseMatrixTests
             Dim grdAll As GridEX = TestHelpers.Ctl(Of GridEX)(frm, "grdAllRecords")
             Assert.Single(CType(grdAll.DataSource, DataTable).Select("invoice_id = " & objSI.invoice_id))
         End Using
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
         Assert.Equal(3.0, P7Data.Stock(P3Data.ShopID, intItem))
     End Sub
 

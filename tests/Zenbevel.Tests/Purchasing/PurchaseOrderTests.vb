@@ -8,7 +8,7 @@ Public Class PurchaseOrderTests
     <Fact>
     Public Sub SavedOrderIsOfferedToTheGoodsReceiptUntilClosed()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
         Call New PurchaseOrderDAL().IsValidateForSave(objPO)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
@@ -32,7 +32,7 @@ Public Class PurchaseOrderTests
     <Fact>
     Public Sub OpenOrderIsInTransitUntilReceived()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 50)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 50)
         Dim intItem As Integer = P3Data.ProductItemID(objProduct)
         Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
@@ -64,9 +64,9 @@ Public Class PurchaseOrderTests
         Dim objSupplier As Supplier = P3Data.NewSupplierModel()
         objSupplier.ContactPerson = "Contact " & objSupplier.SupplierCode
         Assert.True(New SupplierDAL().Add(objSupplier))
-        Dim objProduct As Product = P2Data.NewProduct(P2Data.NewLineItem(), 50)
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 50)
         Assert.True(New PurchaseOrderDAL().Add(P3Data.NewOrder(objSupplier, P3Data.ProductItemID(objProduct), 12, 30)))
-        P2Forms.SignInWithLists()
+        ProductForms.SignInWithLists()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
 
@@ -85,7 +85,7 @@ Public Class PurchaseOrderTests
             Utility.ModUtlVariables.gstrReportPath = strReportPath
         End Try
 
-        Assert.Empty(P2Forms.Messages)
+        Assert.Empty(ProductForms.Messages)
         Assert.Contains("[Table Purchase Order] 1 rows", strText)
         Assert.Contains("," & objSupplier.SupplierName & ",", strText)
         ' The supplier's contact person stands in Contact_Person, after its (empty) tax number.

@@ -2,7 +2,7 @@ Imports DAL
 Imports Model
 
 ' What the P3 (purchasing) tests share: a supplier made as frmDefSupplier's FillModel makes it, a
-' product to buy (P2Data), an order as frmPurchaseOrder builds it and a goods receipt note built as
+' product to buy (ProductData), an order as frmPurchaseOrder builds it and a goods receipt note built as
 ' frmGRN's FillModel and FillDetail build it, for the first shop of the seed.
 Friend Module P3Data
 
@@ -10,7 +10,7 @@ Friend Module P3Data
 
     ''' <summary>The lists the purchasing DAL reads that the sign-in loads: settings and shops.</summary>
     Friend Sub LoadLists()
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         If String.IsNullOrEmpty(Utility.Utility.gstrSystemLanguage) Then Utility.Utility.gstrSystemLanguage = Utility.Utility.EnumLanguagConstants.ENGL_US.ToString
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetShopList.ToString) = New ShopDAL().GetAll()
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.ProductItem.ToString) = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, ShopID, "1")
@@ -52,7 +52,7 @@ Friend Module P3Data
         Return objSupplier
     End Function
 
-    ''' <summary>The product item (its only size and colour) of a product made by P2Data.</summary>
+    ''' <summary>The product item (its only size and colour) of a product made by ProductData.</summary>
     Friend Function ProductItemID(ByVal objProduct As Product) As Integer
         Dim objValue As Object = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
             "SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = @product_id", _

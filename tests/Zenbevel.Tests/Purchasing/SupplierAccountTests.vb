@@ -26,7 +26,7 @@ Public Class SupplierAccountTests
     Public Sub EditedCreditNoteCarriesItsNewTotalToTheLedger()
         Dim objUser As SecurityUser = SignedIn()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
         objSI.User = objUser
         Assert.True(New GRNDAL().Add(objSI))
@@ -91,7 +91,7 @@ Public Class SupplierAccountTests
     Public Sub PurchaseReturnIsCountedByThePaymentSummary()
         SignedIn()
         Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 50))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 10, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objSI))
 

@@ -36,7 +36,7 @@ Friend NotInheritable Class P7Data
     ''' rights, the settings and the line items), saving without asking.
     ''' </summary>
     Friend Shared Sub SignIn(ByVal strLogin As String, ByVal intShopID As Integer)
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
         Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser(strLogin, strLogin)
         objUser.ShopInfo.ShopID = intShopID
@@ -49,8 +49,8 @@ Friend NotInheritable Class P7Data
 
     ''' <summary>A line item with one product at dblPrice, and its item id.</summary>
     Friend Shared Function NewItem(ByRef objLineItem As LineItem, ByVal dblPrice As Double) As Integer
-        If objLineItem Is Nothing Then objLineItem = P2Data.NewLineItem()
-        Return P3Data.ProductItemID(P2Data.NewProduct(objLineItem, dblPrice))
+        If objLineItem Is Nothing Then objLineItem = ProductData.NewLineItem()
+        Return P3Data.ProductItemID(ProductData.NewProduct(objLineItem, dblPrice))
     End Function
 
     ''' <summary>The shop's stock of an item (tblShopProductInventory).</summary>
@@ -64,7 +64,7 @@ Friend NotInheritable Class P7Data
     ''' (the end of dtDate).
     ''' </summary>
     Friend Shared Function Count(ByVal intShopID As Integer, ByVal objLineItem As LineItem, ByVal dtDate As Date, ByVal objCounted As Dictionary(Of Integer, Double), Optional ByVal blnImplement As Boolean = False) As PhysicalInventoryChecks
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Dim dtGrid As DataTable = New PhysicalAuditDAL().GetAllProducts(objLineItem.LineItemID.ToString, intShopID)
         Dim objModel As New PhysicalInventoryChecks
         With objModel

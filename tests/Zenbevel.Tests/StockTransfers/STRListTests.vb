@@ -6,9 +6,9 @@ Public Class STRListTests
 
     <Fact>
     Public Sub ShopAndLineItemListsStartWithThePlaceholder()
-        P2Data.LoadConfiguration()
+        ProductData.LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
-        P2Data.NewLineItem()
+        ProductData.NewLineItem()
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New SecurityUserDAL().FindValidUser("admin", "admin")
         Zenbevel.ModUtlGlobalFunctions.AddSKUListToHashTable()
         Zenbevel.ModUtlGlobalFunctions.AddCategoryListToHashTable()

@@ -71,7 +71,7 @@ Public Class STRReceiptTests
         Assert.Equal(0, CInt(P4Data.Scalar("SELECT COUNT(*) FROM tblStrItemAdjustment a INNER JOIN tblStrItems i ON i.str_item_id = a.str_item_id WHERE i.str_id = " & intSTR)))
         Dim strNumber As String = P4Data.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
 
-        P2Forms.SignIn()
+        ProductForms.SignIn()
         Using frmHelp As New Zenbevel.frmSTRHelp
             frmHelp.ShopID = P4Data.Shop
             frmHelp.Show()
@@ -96,7 +96,7 @@ Public Class STRReceiptTests
         Assert.False(New PhysicalAuditDAL().IsValidForImplementation(objCheck))
         Assert.NotEmpty(objCheck.STRsCollection.Select("str_number = '" & strNumber & "' AND dispatch_status = 'Dispatched' AND str_status = 'Open'"))
 
-        P2Forms.SignIn()
+        ProductForms.SignIn()
         Using frmPending As New Zenbevel.frmPendingSTRs
             frmPending.STRsCollection = objCheck.STRsCollection
             frmPending.Show()

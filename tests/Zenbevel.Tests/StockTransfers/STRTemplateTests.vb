@@ -6,7 +6,7 @@ Public Class STRTemplateTests
 
     <Fact>
     Public Sub TemplateIsSavedAndListedForItsLineItem()
-        Dim objLineItem As Model.LineItem = P2Data.NewLineItem()
+        Dim objLineItem As Model.LineItem = ProductData.NewLineItem()
         Dim intSize As Integer = CInt(New SizeDAL().GetAll().Select("[Line Item ID] = " & objLineItem.LineItemID)(0)("Size ID"))
         Dim objTemplate As New Model.STRTemplate
         With objTemplate

@@ -13,7 +13,7 @@ Friend NotInheritable Class P4Data
 
     ''' <summary>A new product's item, dblQty of it received at the warehouse; the note's batch in strBatchNo.</summary>
     Friend Shared Function ReceivedItem(ByVal dblQty As Double, ByRef strBatchNo As String) As Integer
-        Dim intItem As Integer = P3Data.ProductItemID(P2Data.NewProduct(P2Data.NewLineItem(), 100))
+        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
         Dim objSI As SupplierInvoice = P3Data.NewGRN(P3Data.NewSupplier(), intItem, dblQty, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objSI))
         strBatchNo = objSI.batch_no
