@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 
 ' P2 screens driven as a user would: a category saved from the category screen, and the product
 ' pick list of the product code box choosing a product.
-Public Class P2ScreenTests
+Public Class ProductScreenTests
 
     <Fact>
     Public Sub CategoryIsSavedFromItsScreen()
