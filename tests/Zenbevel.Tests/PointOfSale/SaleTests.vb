@@ -35,7 +35,7 @@ Public Class SaleTests
     Public Sub CashSaleIsSavedAndIsTheTillsLastInvoice()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 250))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 250))
         Dim strPOS As String = P5Data.NewPOSCode()
 
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, intItem, 2, 250)
@@ -69,7 +69,7 @@ Public Class SaleTests
         P5Data.EnsureAccountHead("Cash Sales", "Income")
         P5Data.EnsureAccountHead("Credit Card", "Income")
         P5Data.EnsureAccountHead("Customer", "Income")
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 150))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 150))
         Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), intItem, 2, 150)
         objSale.TransactionType = enmType
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
@@ -125,7 +125,7 @@ Public Class SaleTests
     Public Sub ShortCashBillIsRefusedOnSave()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim objBill As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 6000)), 1, 6000)
+        Dim objBill As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 6000)), 1, 6000)
         Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
         P5Data.SignInAtTill(objBill.Shop.ShopID)
         Dim strTill As String = "shop_id = " & objBill.Shop.ShopID & " AND pos_code = 'POS1'"
@@ -148,7 +148,7 @@ Public Class SaleTests
     Public Sub LastInvoiceIsUpdatedWithCtrlU()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim objSale As SaleAndReturn = CashInvoice("POS1", P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 200)), 1, 200)
+        Dim objSale As SaleAndReturn = CashInvoice("POS1", PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 200)), 1, 200)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
         P5Data.SignInAtTill(objSale.Shop.ShopID)
         Using frm As New Zenbevel.frmSaleAndReturn
@@ -168,7 +168,7 @@ Public Class SaleTests
     Public Sub UpdatedSaleRewritesItsCashRecordAndDeletedSaleRemovesIt()
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 1200))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 1200))
         Dim strPOS As String = P5Data.NewPOSCode()
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, intItem, 5, 1200)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
@@ -215,7 +215,7 @@ Public Class SaleTests
         Dim intShop As Integer = P6Data.NewShop()
         ' A credit customer's opening balance is her first closing, dated yesterday.
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
-        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100)), 1, 100)
+        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100)), 1, 100)
         objSale.Shop.ShopID = intShop
         objSale.Customer.MemberID = objCustomer.MemberID
         objSale.CustomerShopID = intShop
@@ -226,7 +226,7 @@ Public Class SaleTests
 
     ''' <summary>Saves a credit sale of a new product to the customer at the test shop's till.</summary>
     Private Shared Function SaveCreditSale(ByVal strPOS As String, ByVal objCustomer As Customer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
-        Dim objSale As SaleAndReturn = CashInvoice(strPOS, P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), dblRate)), dblQty, dblRate)
+        Dim objSale As SaleAndReturn = CashInvoice(strPOS, PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), dblRate)), dblQty, dblRate)
         objSale.TransactionType = Utility.Utility.EnumSaleTransactionType.Credit
         objSale.CashAmount = 0
         objSale.Customer.MemberID = objCustomer.MemberID

@@ -23,7 +23,7 @@ Public Class UploadSalesTests
         Using objServices As Process = Process.Start(objStart)
             objServices.WaitForExit(120000)
         End Using
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
         Dim strPOS As String = P5Data.NewPOSCode()
         Dim lstSales As New List(Of SaleAndReturn)
         ' The screen reads a listed sale by its id alone, as in a shop's own database, where an id

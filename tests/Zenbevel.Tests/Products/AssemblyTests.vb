@@ -8,9 +8,9 @@ Public Class AssemblyTests
     <Fact>
     Public Sub PartsAreAddedAndRemoved()
         Dim objLineItem As LineItem = ProductData.NewLineItem()
-        Dim intAssembly As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 100))
-        Dim intPart1 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
-        Dim intPart2 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 30))
+        Dim intAssembly As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 30))
 
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
         Dim dtParts As DataTable = New ProductDAL().GetAssembly(intAssembly)
@@ -28,9 +28,9 @@ Public Class AssemblyTests
         ' frmChangeProductCostPrice: the new average cost of an item; an assembly that uses it is
         ' costed again as the sum of its parts' costs times their quantities.
         Dim objLineItem As LineItem = ProductData.NewLineItem()
-        Dim intAssembly As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 100))
-        Dim intPart1 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
-        Dim intPart2 As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 30))
+        Dim intAssembly As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 100))
+        Dim intPart1 As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim intPart2 As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 30))
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {Part("Add", intAssembly, intPart1, 2), Part("Add", intAssembly, intPart2, 3)}))
 
         Dim objItem As New ProductItem

@@ -25,8 +25,8 @@ Public Class CutPieceDiscountTests
         Assert.True(New CutPieceDiscountDAL().Update("1,0,2,10|2,2.01,5,20", -1, 1))
         P5Data.LoadConfiguration()
         P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim intInSlab As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
-        Dim intOutside As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 200))
+        Dim intInSlab As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim intOutside As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 200))
         Dim objBill As Model.SaleAndReturn = SaleTests.CashInvoice(P5Data.NewPOSCode(), intInSlab, 3, 100)
         Dim objLine As New Model.SaleAndReturnItems(0, intOutside, 6, 200, 200)
         objLine.ProductBatchNo = ""

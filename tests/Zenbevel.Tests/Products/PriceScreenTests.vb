@@ -18,8 +18,8 @@ Public Class PriceScreenTests
     Public Sub SoldAssemblyIsBookedFromItsParts()
         Dim objLineItem As LineItem = ProductData.NewLineItem()
         Dim objAssembly As Product = ProductData.NewProduct(objLineItem, 100)
-        Dim intAssembly As Integer = P3Data.ProductItemID(objAssembly)
-        Dim intPart As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim intAssembly As Integer = PurchasingData.ProductItemID(objAssembly)
+        Dim intPart As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 20))
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {ProductData.Logged(objPart, objPart.ActivityLog)}))
         ' An assembled product (basic_designed 2) sold 3 times today at the signed-in shop.
@@ -65,20 +65,20 @@ Public Class PriceScreenTests
             TestHelpers.Ctl(Of ComboBox)(frm, "cboProductGroup").SelectedValue = intGroup
             ' The product code box hands over the product it found, as after Enter.
             Dim ucCode As Zenbevel.uiCtrlProductCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlProductCode)(frm, "uiCtrlProductCode")
-            ucCode.ProductItemID = P3Data.ProductItemID(objProduct)
+            ucCode.ProductItemID = PurchasingData.ProductItemID(objProduct)
             ucCode.ProductCode = objProduct.ProductNumber
             ucCode.ProductName = objProduct.ItemName
             GetType(Zenbevel.frmTouchProduct).GetMethod("uiCtrlProductCode_GetProduct", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {ucCode})
             frm.Save()
             Dim dtSaved As DataTable = New TouchScreenDAL().GetAllTuochProducts(intGroup)
             Assert.Equal(1, dtSaved.Rows.Count)
-            Assert.Equal(P3Data.ProductItemID(objProduct), CInt(dtSaved.Rows(0)("Product ItemId")))
+            Assert.Equal(PurchasingData.ProductItemID(objProduct), CInt(dtSaved.Rows(0)("Product ItemId")))
         End Using
     End Sub
 
     <Fact>
     Public Sub ShopPriceIsKeptAndZeroRemovesIt()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim strCount As String = "SELECT COUNT(*), MAX(Price) FROM tblDefProductPriceShopBased WHERE Shop_id = 1 AND Item_Id = " & intItem
         For Each dblPrice As Double In New Double() {40, 45}
             Dim objPrice As New ShopBasedProductPrice With {.ShopID = 1, .SKUItemID = intItem, .Price = dblPrice, .LastUpdate = Date.Now}
@@ -94,7 +94,7 @@ Public Class PriceScreenTests
 
     <Fact>
     Public Sub CustomerTypePriceIsSaved()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         Dim objPrice As New CustomerBasedProductPrice With {.CustomerID = 1, .SKUItemID = intItem, .Price = 55, .LastUpdate = Date.Now}
         Assert.True(New CustomerbasedPriceDAL().Add(New List(Of CustomerBasedProductPrice) From {ProductData.Logged(objPrice, objPrice.ActivityLog)}))
         Assert.Equal(55.0, CDbl(New DALReports().ReturnDataRow("SELECT Price FROM tblDefProductPriceCustomerBased WHERE Customer_id = 1 AND Item_Id = " & intItem)(0)))

@@ -217,8 +217,8 @@ Public Class ScreenListTests
     <Fact>
     Public Sub AssemblyIsMadeFromItsPartsAndTakenApart()
         Dim objLineItem As LineItem = ProductData.NewLineItem()
-        Dim intAssembly As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 100))
-        Dim intPart As Integer = P3Data.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim intAssembly As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 100))
+        Dim intPart As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 20))
         Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
         Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {ProductData.Logged(objPart, objPart.ActivityLog)}))
         ' The assembly's stock comes in as a GRN of the configured assembly supplier.

@@ -12,10 +12,10 @@ Public Class PurchaseMatrixTests
 
     <Fact>
     Public Sub MatrixNoteOfAnOrderRaisesTheStock()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
         ' The GRN matrix offers the orders the PO matrix saves.
-        Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
+        Dim objPO As PurchaseOrder = PurchasingData.NewOrder(objSupplier, intItem, 12, 30)
         objPO.po_type = "PurchaseSS"
         Assert.True(New PurchaseOrderDAL().Add(objPO))
         ProductForms.SignInWithLists()
@@ -32,14 +32,14 @@ Public Class PurchaseMatrixTests
             frm.Save()
         End Using
         Assert.Empty(ProductForms.Messages)
-        Assert.Equal(12.0, P7Data.Stock(P3Data.ShopID, intItem))
+        Assert.Equal(12.0, P7Data.Stock(PurchasingData.ShopID, intItem))
     End Sub
 
     <Fact>
     Public Sub MatrixReturnOfANoteLowersTheStockAndIsListed()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
-        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim objSI As SupplierInvoice = PurchasingData.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objSI))
         ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmPurchaseReturnMatrix
@@ -61,7 +61,7 @@ Public Class PurchaseMatrixTests
             Assert.Single(CType(grdAll.DataSource, DataTable).Select("invoice_id = " & objSI.invoice_id))
         End Using
         Assert.Empty(ProductForms.Messages)
-        Assert.Equal(3.0, P7Data.Stock(P3Data.ShopID, intItem))
+        Assert.Equal(3.0, P7Data.Stock(PurchasingData.ShopID, intItem))
     End Sub
 
 End Class

@@ -7,9 +7,9 @@ Public Class PurchaseOrderTests
 
     <Fact>
     Public Sub SavedOrderIsOfferedToTheGoodsReceiptUntilClosed()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
-        Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim objPO As PurchaseOrder = PurchasingData.NewOrder(objSupplier, intItem, 12, 30)
         Call New PurchaseOrderDAL().IsValidateForSave(objPO)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
         ' The order screen's list shows it, open, for its supplier.
@@ -21,9 +21,9 @@ Public Class PurchaseOrderTests
         Assert.Equal(1, dvOpen.Count)
         Dim intPOID As Integer = CInt(dvOpen(0)("po_id"))
         ' The note made from the order brings its line, all of it still to receive.
-        Assert.Equal(1, New GRNDAL().GetNoOfSKUs(P3Data.ShopID, objSupplier.SupplierID, intPOID))
+        Assert.Equal(1, New GRNDAL().GetNoOfSKUs(PurchasingData.ShopID, objSupplier.SupplierID, intPOID))
 
-        Assert.True(New PurchaseOrderDAL().ChangePOStatus(intPOID, "2", P3Data.ShopID))
+        Assert.True(New PurchaseOrderDAL().ChangePOStatus(intPOID, "2", PurchasingData.ShopID))
         dvOpen = New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
         Assert.Equal(0, dvOpen.Count)
     End Sub
@@ -31,26 +31,26 @@ Public Class PurchaseOrderTests
     ''' <summary>The in-transit report (frmPoIntransit through PoIntransitDal): what an open order still awaits.</summary>
     <Fact>
     Public Sub OpenOrderIsInTransitUntilReceived()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
         Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 50)
-        Dim intItem As Integer = P3Data.ProductItemID(objProduct)
-        Dim objPO As PurchaseOrder = P3Data.NewOrder(objSupplier, intItem, 12, 30)
+        Dim intItem As Integer = PurchasingData.ProductItemID(objProduct)
+        Dim objPO As PurchaseOrder = PurchasingData.NewOrder(objSupplier, intItem, 12, 30)
         Assert.True(New PurchaseOrderDAL().Add(objPO))
         Dim dvOpen As New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
         Dim intPOID As Integer = CInt(dvOpen(0)("po_id"))
         ' The criteria the report control builds: the products chosen, at their current price.
         Dim strCriteria As String = " tblDefProducts.product_id = " & objProduct.ProductID & " AND tblDefProductPrice.end_date Is Null"
 
-        Dim dtTransit As DataTable = New PoIntransitDal().GetRecords("No", P3Data.ShopID, strCriteria)
+        Dim dtTransit As DataTable = New PoIntransitDal().GetRecords("No", PurchasingData.ShopID, strCriteria)
         Assert.Equal(1, dtTransit.Rows.Count)
         Assert.Equal(12.0, CDbl(dtTransit.Rows(0)("Po InTransit")))
         Assert.Equal(360.0, CDbl(dtTransit.Rows(0)("Amount")))
 
         ' A note made from the order receives 5 of the 12; the order stays open with 7 to come.
-        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 30, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
+        Dim objSI As SupplierInvoice = PurchasingData.NewGRN(objSupplier, intItem, 5, 30, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         objSI.po_id = intPOID
         Assert.True(New GRNDAL().Add(objSI))
-        dtTransit = New PoIntransitDal().GetRecords("No", P3Data.ShopID, strCriteria)
+        dtTransit = New PoIntransitDal().GetRecords("No", PurchasingData.ShopID, strCriteria)
         Assert.Equal(7.0, CDbl(dtTransit.Rows(0)("Po InTransit")))
         Assert.Equal(5.0, CDbl(dtTransit.Rows(0)("Receive Qty")))
     End Sub
@@ -61,11 +61,11 @@ Public Class PurchaseOrderTests
     ''' </summary>
     <Fact>
     Public Sub NewLayoutPrintShowsTheChosenOrdersLines()
-        Dim objSupplier As Supplier = P3Data.NewSupplierModel()
+        Dim objSupplier As Supplier = PurchasingData.NewSupplierModel()
         objSupplier.ContactPerson = "Contact " & objSupplier.SupplierCode
         Assert.True(New SupplierDAL().Add(objSupplier))
         Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 50)
-        Assert.True(New PurchaseOrderDAL().Add(P3Data.NewOrder(objSupplier, P3Data.ProductItemID(objProduct), 12, 30)))
+        Assert.True(New PurchaseOrderDAL().Add(PurchasingData.NewOrder(objSupplier, PurchasingData.ProductItemID(objProduct), 12, 30)))
         ProductForms.SignInWithLists()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"

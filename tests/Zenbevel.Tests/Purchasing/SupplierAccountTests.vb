@@ -7,7 +7,7 @@ Imports Model
 Public Class SupplierAccountTests
 
     Private Shared Function SignedIn() As SecurityUser
-        P3Data.LoadLists()
+        PurchasingData.LoadLists()
         Dim objUser As SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objUser
         ' The lists the sign-in loads that the note's edit reads: the prices of the SKUs and the
@@ -25,9 +25,9 @@ Public Class SupplierAccountTests
     <Fact>
     Public Sub EditedCreditNoteCarriesItsNewTotalToTheLedger()
         Dim objUser As SecurityUser = SignedIn()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
-        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim objSI As SupplierInvoice = PurchasingData.NewGRN(objSupplier, intItem, 5, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
         objSI.User = objUser
         Assert.True(New GRNDAL().Add(objSI))
         Assert.Equal(100.0, CDbl(LedgerAmount(objSI.invoice_id, "Purchase")))
@@ -49,7 +49,7 @@ Public Class SupplierAccountTests
     <Fact>
     Public Sub PaymentIsReadBackByTheSummaryAndTheList()
         Dim objUser As SecurityUser = SignedIn()
-        Dim objSupplier As Supplier = P3Data.NewSupplier(2000)
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier(2000)
         Dim objPayment As New SupplierPayments
         With objPayment
             .Supplier = objSupplier
@@ -60,7 +60,7 @@ Public Class SupplierAccountTests
             .PaymentMode.Name = "Cash"
             .Invoice = New Invoice
             .Shop = New Shop
-            .Shop.ShopID = P3Data.ShopID
+            .Shop.ShopID = PurchasingData.ShopID
             .User = objUser
             .ActivityLog = New ActivityLog
             .ActivityLog.LogGroup = "Purchase"
@@ -90,18 +90,18 @@ Public Class SupplierAccountTests
     <Fact>
     Public Sub PurchaseReturnIsCountedByThePaymentSummary()
         SignedIn()
-        Dim objSupplier As Supplier = P3Data.NewSupplier()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
-        Dim objSI As SupplierInvoice = P3Data.NewGRN(objSupplier, intItem, 10, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 50))
+        Dim objSI As SupplierInvoice = PurchasingData.NewGRN(objSupplier, intItem, 10, 20, Utility.EnumSaleTransactionType.Credit.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objSI))
 
         ' 3 of the note's 10 go back, as frmPurchaseReturn's FillModel and FillDetail build a new return.
         Dim objReturn As New SuppPurchaseReturn
         With objReturn
-            .shop_id = P3Data.ShopID
+            .shop_id = PurchasingData.ShopID
             .return_id = 0
             .invoice_id = objSI.invoice_id
-            .return_batchno = CommonDAL.GetNextBatchNo(P3Data.ShopID, Utility.EnumTransactionType.Return, Nothing)
+            .return_batchno = CommonDAL.GetNextBatchNo(PurchasingData.ShopID, Utility.EnumTransactionType.Return, Nothing)
             .return_no = TestHelpers.Unique("R")
             .return_date = Now
             .prev_return_date = Date.Today
@@ -109,13 +109,13 @@ Public Class SupplierAccountTests
             .supplier_id = objSupplier.SupplierID
             .batch_type = Utility.EnumTransactionType.Return.ToString
             .comments = ""
-            .ActivityLog.ShopID = P3Data.ShopID
+            .ActivityLog.ShopID = PurchasingData.ShopID
             .ActivityLog.ScreenTitle = "P3 tests"
             .ActivityLog.LogGroup = "Purchase"
             .ActivityLog.UserID = 1
             .ProInv = New ProductionInventory
             .ProInv.transaction_date = .return_date
-            .ProInv.shop_id = P3Data.ShopID
+            .ProInv.shop_id = PurchasingData.ShopID
             .ProInv.Product_Item_ID = intItem
             .ProInv.transfer_quantity = -3
             .ProInv.comments = ""

@@ -3,7 +3,7 @@ Imports Model
 
 ' What the P7 (stock audit) tests share: a shop of their own (an implemented audit closes a shop's
 ' stock up to its date, so the seeded shops stay untouched), stock received there by a goods
-' receipt note as P3Data builds one, and the audit model frmPhysicalAudit's FillModel builds from
+' receipt note as PurchasingData builds one, and the audit model frmPhysicalAudit's FillModel builds from
 ' its grid.
 Friend NotInheritable Class P7Data
 
@@ -19,9 +19,9 @@ Friend NotInheritable Class P7Data
     ''' kept at dblRetail (the note sets the item's retail price).
     ''' </summary>
     Friend Shared Sub Receive(ByVal intShopID As Integer, ByVal intItem As Integer, ByVal dblQty As Double, ByVal dblRate As Double, ByVal dblRetail As Double, ByVal dtDate As Date)
-        P3Data.LoadLists()
+        PurchasingData.LoadLists()
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.ProductItem.ToString) = New ProductDAL().GetProductHelpList(Utility.Utility.EnumProductHelpFor.ProductsDropDownWithRetailPrice, Nothing, intShopID, "1")
-        Dim objSI As SupplierInvoice = P3Data.NewGRN(P3Data.NewSupplier(), intItem, dblQty, dblRate, Utility.EnumSaleTransactionType.Cash.ToString, dtDate)
+        Dim objSI As SupplierInvoice = PurchasingData.NewGRN(PurchasingData.NewSupplier(), intItem, dblQty, dblRate, Utility.EnumSaleTransactionType.Cash.ToString, dtDate)
         objSI.shop_id = intShopID
         objSI.ActivityLog.ShopID = intShopID
         objSI.ProInv.shop_id = intShopID
@@ -50,7 +50,7 @@ Friend NotInheritable Class P7Data
     ''' <summary>A line item with one product at dblPrice, and its item id.</summary>
     Friend Shared Function NewItem(ByRef objLineItem As LineItem, ByVal dblPrice As Double) As Integer
         If objLineItem Is Nothing Then objLineItem = ProductData.NewLineItem()
-        Return P3Data.ProductItemID(ProductData.NewProduct(objLineItem, dblPrice))
+        Return PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, dblPrice))
     End Function
 
     ''' <summary>The shop's stock of an item (tblShopProductInventory).</summary>

@@ -12,7 +12,7 @@ Public Class STRSourceTests
     <Fact>
     Public Sub GRNLoaderListsTheShopsGRNAndItsItems()
         Dim intShop As Integer = P7Data.NewShop()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
         P7Data.Receive(intShop, intItem, 12, 20, 100, Date.Today.AddDays(-1))
         Dim strBatch As String = P4Data.Scalar("SELECT MAX(batch_no) FROM tblProductionInventory WHERE shop_id = " & intShop).ToString
         Dim objDAL As New STROneToOneDAL

@@ -2,7 +2,7 @@ Imports DAL
 Imports Model
 
 ' What the P4 (stock transfer) tests share: the seeded warehouse (shop 1, WH) and shop (shop 2,
-' SH01), a product of its own received at the warehouse through a goods receipt note (P3Data), and
+' SH01), a product of its own received at the warehouse through a goods receipt note (PurchasingData), and
 ' the STR working table the generation screen (frmSTRBeforeGeneration) hands to
 ' strBeforeGeneration.Add.
 Friend NotInheritable Class P4Data
@@ -13,8 +13,8 @@ Friend NotInheritable Class P4Data
 
     ''' <summary>A new product's item, dblQty of it received at the warehouse; the note's batch in strBatchNo.</summary>
     Friend Shared Function ReceivedItem(ByVal dblQty As Double, ByRef strBatchNo As String) As Integer
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
-        Dim objSI As SupplierInvoice = P3Data.NewGRN(P3Data.NewSupplier(), intItem, dblQty, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim objSI As SupplierInvoice = PurchasingData.NewGRN(PurchasingData.NewSupplier(), intItem, dblQty, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))
         Assert.True(New GRNDAL().Add(objSI))
         strBatchNo = objSI.batch_no
         Return intItem

@@ -15,7 +15,7 @@ Public Class WarehouseTransferTests
 
     <Fact>
     Public Sub ReceivedStockIsTheWarehouseQuantityAndATransferMovesItToTheShop()
-        Dim intItem As Integer = P3Data.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
         P7Data.Receive(intShop, intItem, 40, 20, 100, Date.Today.AddDays(-1))
         Dim drLine As DataRow = Line(intItem)
         Assert.Equal(40.0, CDbl(drLine("WH Qty")))
