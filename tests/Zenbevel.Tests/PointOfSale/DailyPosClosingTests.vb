@@ -44,13 +44,13 @@ Public Class DailyPosClosingTests
     ' (newest first) with the record buttons.
     <Fact>
     Public Sub ShopStaffMoveThroughClosingsWithTheRecordButtons()
-        P7Data.SignIn("shop", P4Data.Shop)
+        P7Data.SignIn("shop", StockTransferData.Shop)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strMessages As New List(Of String)
         For intHour As Integer = 2 To 1 Step -1
             Dim objClosing As New ModelPOSClosing
             With objClosing
-                .Shop.ShopID = P4Data.Shop
+                .Shop.ShopID = StockTransferData.Shop
                 .SDRDate = Date.Now.AddHours(-intHour)
                 .UpdatedOn = .SDRDate
                 .TransactionDate = .SDRDate

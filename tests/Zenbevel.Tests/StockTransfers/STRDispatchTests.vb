@@ -9,15 +9,15 @@ Public Class STRDispatchTests
     ''' <summary>The dispatch rows of an STR as the screen builds them: every line at dblQty.</summary>
     Private Shared Function DispatchRows(ByVal intSTR As Integer, ByVal dblQty As Double) As List(Of Model.STRProcess)
         Dim lstSTR As New List(Of Model.STRProcess)
-        For Each drItem As DataRow In P4Data.Rows("SELECT str_item_id, product_item_id FROM tblStrItems WHERE str_id = " & intSTR).Rows
+        For Each drItem As DataRow In StockTransferData.Rows("SELECT str_item_id, product_item_id FROM tblStrItems WHERE str_id = " & intSTR).Rows
             Dim objRow As New Model.STRProcess
             With objRow
                 .ProductItemId = drItem("product_item_id").ToString
                 .STRID = drItem("str_item_id").ToString
                 .CartoonNumber = ""
                 .DispatchQty = dblQty
-                .DispatchShopId = P4Data.Warehouse.ToString
-                .ReceiveShopId = P4Data.Shop.ToString
+                .DispatchShopId = StockTransferData.Warehouse.ToString
+                .ReceiveShopId = StockTransferData.Shop.ToString
                 .CurrentUserID = 1
                 .StrMasterID = intSTR.ToString
                 .DispatchedDate = Date.Today
@@ -32,28 +32,28 @@ Public Class STRDispatchTests
 
     Private Shared Function NewSTR(ByRef intItem As Integer) As Integer
         Dim strBatch As String = ""
-        intItem = P4Data.ReceivedItem(30, strBatch)
-        Assert.True(New strBeforeGeneration().Add(P4Data.OneToMany(New Integer() {intItem}, New Double() {10})))
-        Return CInt(P4Data.Scalar("SELECT str_id FROM tblStrs WHERE str_master_id = " & P4Data.LastMasterSTR()))
+        intItem = StockTransferData.ReceivedItem(30, strBatch)
+        Assert.True(New strBeforeGeneration().Add(StockTransferData.OneToMany(New Integer() {intItem}, New Double() {10})))
+        Return CInt(StockTransferData.Scalar("SELECT str_id FROM tblStrs WHERE str_master_id = " & StockTransferData.LastMasterSTR()))
     End Function
 
     <Fact>
     Public Sub DispatchMarksTheSTRAndTakesTheStockOut()
         Dim intItem As Integer
         Dim intSTR As Integer = NewSTR(intItem)
-        Assert.Equal(30.0, P4Data.Stock(P4Data.Warehouse, intItem))
+        Assert.Equal(30.0, StockTransferData.Stock(StockTransferData.Warehouse, intItem))
 
-        Call New STRProcessDAL().DispatchUpdate(DispatchRows(intSTR, 8), "Dispatch", P4Data.Warehouse, Date.Today)
+        Call New STRProcessDAL().DispatchUpdate(DispatchRows(intSTR, 8), "Dispatch", StockTransferData.Warehouse, Date.Today)
 
-        Assert.Equal("Dispatched", P4Data.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
-        Assert.Equal(8.0, CDbl(P4Data.Scalar("SELECT dispatch_quantity FROM tblStrItems WHERE str_id = " & intSTR)))
-        Assert.Equal(22.0, P4Data.Stock(P4Data.Warehouse, intItem))
+        Assert.Equal("Dispatched", StockTransferData.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
+        Assert.Equal(8.0, CDbl(StockTransferData.Scalar("SELECT dispatch_quantity FROM tblStrItems WHERE str_id = " & intSTR)))
+        Assert.Equal(22.0, StockTransferData.Stock(StockTransferData.Warehouse, intItem))
     End Sub
 
     ''' <summary>The warehouse user opens the screen ready to dispatch: Update (dispatch, receipt) answers.</summary>
     <Fact>
     Public Sub ScreenOpensWithTheDispatchButtonOn()
-        P7Data.SignIn("wh", P4Data.Warehouse)
+        P7Data.SignIn("wh", StockTransferData.Warehouse)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.frmSTRProcess
             frm.Show()
@@ -66,17 +66,17 @@ Public Class STRDispatchTests
         Dim intItem As Integer
         Dim intSTR As Integer = NewSTR(intItem)
         ' An audit closed tomorrow, with the setting AllowTransBeforePhysical off for this test.
-        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (" & P4Data.Warehouse & ", '" & Date.Today.AddDays(1).ToString("yyyy-MM-dd") & "', 'Close', 1)")
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (" & StockTransferData.Warehouse & ", '" & Date.Today.AddDays(1).ToString("yyyy-MM-dd") & "', 'Close', 1)")
         SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblRCMSConfiguration SET config_value = 'False' WHERE config_name = 'AllowTransBeforePhysical'")
         Try
-            Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New STRProcessDAL().DispatchUpdate(DispatchRows(intSTR, 8), "Dispatch", P4Data.Warehouse, Date.Today))
+            Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New STRProcessDAL().DispatchUpdate(DispatchRows(intSTR, 8), "Dispatch", StockTransferData.Warehouse, Date.Today))
             Assert.Equal("Transaction before the Physical Audit date is not allowed", ex.Message)
         Finally
             SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblRCMSConfiguration SET config_value = 'True' WHERE config_name = 'AllowTransBeforePhysical'")
-            SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "DELETE FROM tblPhysicalInventoryChecks WHERE shop_id = " & P4Data.Warehouse & " AND check_date > '" & Date.Today.ToString("yyyy-MM-dd") & "'")
+            SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "DELETE FROM tblPhysicalInventoryChecks WHERE shop_id = " & StockTransferData.Warehouse & " AND check_date > '" & Date.Today.ToString("yyyy-MM-dd") & "'")
         End Try
-        Assert.Equal("Awaited", P4Data.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
-        Assert.Equal(30.0, P4Data.Stock(P4Data.Warehouse, intItem))
+        Assert.Equal("Awaited", StockTransferData.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
+        Assert.Equal(30.0, StockTransferData.Stock(StockTransferData.Warehouse, intItem))
     End Sub
 
     ''' <summary>
@@ -87,8 +87,8 @@ Public Class STRDispatchTests
     Public Sub DiscountPrintShowsTheChosenSTRsItems()
         Dim intItem As Integer
         Dim intSTR As Integer = NewSTR(intItem)
-        Dim strNumber As String = P4Data.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
-        P7Data.SignIn("wh", P4Data.Warehouse)
+        Dim strNumber As String = StockTransferData.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
+        P7Data.SignIn("wh", StockTransferData.Warehouse)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"

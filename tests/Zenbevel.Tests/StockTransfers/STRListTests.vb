@@ -20,7 +20,7 @@ Public Class STRListTests
         Dim dtShops As DataTable = Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.ShopNameTable_HashTable.ToString)
         Assert.Equal(Utility.ModUtlVariables.gstrComboZeroIndexString, dtShops.Rows(0)("Shop").ToString)
         Assert.Equal(0, CInt(dtShops.Rows(0)("Shop ID")))
-        Dim drWarehouse() As DataRow = dtShops.Select("[Shop ID] = " & P4Data.Warehouse)
+        Dim drWarehouse() As DataRow = dtShops.Select("[Shop ID] = " & StockTransferData.Warehouse)
         Assert.Equal("[WH]   Main Warehouse", drWarehouse(0)("Shop").ToString)
         Assert.Equal("WH", drWarehouse(0)("Shop Code").ToString)
 

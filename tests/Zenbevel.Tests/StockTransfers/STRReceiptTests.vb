@@ -10,17 +10,17 @@ Public Class STRReceiptTests
     ''' <summary>A new STR of 10 from the warehouse to the shop, dispatched at 8; its str_id.</summary>
     Private Shared Function DispatchedSTR(ByRef intItem As Integer) As Integer
         Dim strBatch As String = ""
-        intItem = P4Data.ReceivedItem(30, strBatch)
-        Assert.True(New strBeforeGeneration().Add(P4Data.OneToMany(New Integer() {intItem}, New Double() {10})))
-        Dim intSTR As Integer = CInt(P4Data.Scalar("SELECT str_id FROM tblStrs WHERE str_master_id = " & P4Data.LastMasterSTR()))
-        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Dispatched", 0), "Dispatch", P4Data.Warehouse, Date.Today)
+        intItem = StockTransferData.ReceivedItem(30, strBatch)
+        Assert.True(New strBeforeGeneration().Add(StockTransferData.OneToMany(New Integer() {intItem}, New Double() {10})))
+        Dim intSTR As Integer = CInt(StockTransferData.Scalar("SELECT str_id FROM tblStrs WHERE str_master_id = " & StockTransferData.LastMasterSTR()))
+        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Dispatched", 0), "Dispatch", StockTransferData.Warehouse, Date.Today)
         Return intSTR
     End Function
 
     ''' <summary>The STR's lines as the screen hands them over: dispatched 8, received dblReceived.</summary>
     Private Shared Function Rows(ByVal intSTR As Integer, ByVal strStatus As String, ByVal dblReceived As Double) As List(Of Model.STRProcess)
         Dim lstSTR As New List(Of Model.STRProcess)
-        For Each drItem As DataRow In P4Data.Rows("SELECT str_item_id, product_item_id FROM tblStrItems WHERE str_id = " & intSTR).Rows
+        For Each drItem As DataRow In StockTransferData.Rows("SELECT str_item_id, product_item_id FROM tblStrItems WHERE str_id = " & intSTR).Rows
             Dim objRow As New Model.STRProcess
             With objRow
                 .ProductItemId = drItem("product_item_id").ToString
@@ -28,8 +28,8 @@ Public Class STRReceiptTests
                 .CartoonNumber = ""
                 .DispatchQty = 8
                 .ReceiveQty = dblReceived
-                .DispatchShopId = P4Data.Warehouse.ToString
-                .ReceiveShopId = P4Data.Shop.ToString
+                .DispatchShopId = StockTransferData.Warehouse.ToString
+                .ReceiveShopId = StockTransferData.Shop.ToString
                 .CurrentUserID = 1
                 .StrMasterID = intSTR.ToString
                 .DispatchedDate = Date.Today
@@ -49,31 +49,31 @@ Public Class STRReceiptTests
         Dim intItem As Integer
         Dim intSTR As Integer = DispatchedSTR(intItem)
 
-        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Received", 6), "Receive", P4Data.Shop, Date.Today)
+        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Received", 6), "Receive", StockTransferData.Shop, Date.Today)
 
-        Assert.Equal(6.0, P4Data.Stock(P4Data.Shop, intItem))
-        Assert.Equal(22.0, P4Data.Stock(P4Data.Warehouse, intItem))
-        Assert.Equal("Received|Adjustment", P4Data.Scalar("SELECT receive_status + '|' + str_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
-        Dim intLine As Integer = CInt(P4Data.Scalar("SELECT str_item_id FROM tblStrItems WHERE str_id = " & intSTR))
-        Assert.Equal(6.0, CDbl(P4Data.Scalar("SELECT receive_quantity FROM tblStrItems WHERE str_item_id = " & intLine)))
-        Dim dtAdjustment As DataTable = P4Data.Rows("SELECT dispatch_shop_id, receive_shop_id FROM tblStrItemAdjustment WHERE str_item_id = " & intLine)
+        Assert.Equal(6.0, StockTransferData.Stock(StockTransferData.Shop, intItem))
+        Assert.Equal(22.0, StockTransferData.Stock(StockTransferData.Warehouse, intItem))
+        Assert.Equal("Received|Adjustment", StockTransferData.Scalar("SELECT receive_status + '|' + str_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
+        Dim intLine As Integer = CInt(StockTransferData.Scalar("SELECT str_item_id FROM tblStrItems WHERE str_id = " & intSTR))
+        Assert.Equal(6.0, CDbl(StockTransferData.Scalar("SELECT receive_quantity FROM tblStrItems WHERE str_item_id = " & intLine)))
+        Dim dtAdjustment As DataTable = StockTransferData.Rows("SELECT dispatch_shop_id, receive_shop_id FROM tblStrItemAdjustment WHERE str_item_id = " & intLine)
         Assert.Equal(1, dtAdjustment.Rows.Count)
-        Assert.Equal(P4Data.Warehouse, CInt(dtAdjustment.Rows(0)("dispatch_shop_id")))
-        Assert.Equal(P4Data.Shop, CInt(dtAdjustment.Rows(0)("receive_shop_id")))
+        Assert.Equal(StockTransferData.Warehouse, CInt(dtAdjustment.Rows(0)("dispatch_shop_id")))
+        Assert.Equal(StockTransferData.Shop, CInt(dtAdjustment.Rows(0)("receive_shop_id")))
     End Sub
 
     <Fact>
     Public Sub STRHelpListsTheTransfersTheShopReceived()
         Dim intItem As Integer
         Dim intSTR As Integer = DispatchedSTR(intItem)
-        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Received", 8), "Receive", P4Data.Shop, Date.Today)
-        Assert.Equal("Close", P4Data.Scalar("SELECT str_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
-        Assert.Equal(0, CInt(P4Data.Scalar("SELECT COUNT(*) FROM tblStrItemAdjustment a INNER JOIN tblStrItems i ON i.str_item_id = a.str_item_id WHERE i.str_id = " & intSTR)))
-        Dim strNumber As String = P4Data.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
+        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Received", 8), "Receive", StockTransferData.Shop, Date.Today)
+        Assert.Equal("Close", StockTransferData.Scalar("SELECT str_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
+        Assert.Equal(0, CInt(StockTransferData.Scalar("SELECT COUNT(*) FROM tblStrItemAdjustment a INNER JOIN tblStrItems i ON i.str_item_id = a.str_item_id WHERE i.str_id = " & intSTR)))
+        Dim strNumber As String = StockTransferData.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
 
         ProductForms.SignIn()
         Using frmHelp As New Zenbevel.frmSTRHelp
-            frmHelp.ShopID = P4Data.Shop
+            frmHelp.ShopID = StockTransferData.Shop
             frmHelp.Show()
             ' Receipts are dated at midnight and the pickers start at the current time.
             Ctl(Of DateTimePicker)(frmHelp, "dtpStart").Value = Date.Today.AddDays(-1)
@@ -88,9 +88,9 @@ Public Class STRReceiptTests
     Public Sub AuditOfTheDispatchShopListsItsOpenSTRsAsPending()
         Dim intItem As Integer
         Dim intSTR As Integer = DispatchedSTR(intItem)
-        Dim strNumber As String = P4Data.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
+        Dim strNumber As String = StockTransferData.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
         Dim objCheck As New Model.PhysicalInventoryChecks
-        objCheck.ShopID = P4Data.Warehouse
+        objCheck.ShopID = StockTransferData.Warehouse
         objCheck.CheckDate = Date.Today.AddDays(1).AddSeconds(-1)
 
         Assert.False(New PhysicalAuditDAL().IsValidForImplementation(objCheck))

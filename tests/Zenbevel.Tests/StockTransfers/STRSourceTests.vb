@@ -14,7 +14,7 @@ Public Class STRSourceTests
         Dim intShop As Integer = P7Data.NewShop()
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
         P7Data.Receive(intShop, intItem, 12, 20, 100, Date.Today.AddDays(-1))
-        Dim strBatch As String = P4Data.Scalar("SELECT MAX(batch_no) FROM tblProductionInventory WHERE shop_id = " & intShop).ToString
+        Dim strBatch As String = StockTransferData.Scalar("SELECT MAX(batch_no) FROM tblProductionInventory WHERE shop_id = " & intShop).ToString
         Dim objDAL As New STROneToOneDAL
 
         Dim drGRN() As DataRow = objDAL.GetGRNList(intShop, Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'")
@@ -33,9 +33,9 @@ Public Class STRSourceTests
     <Fact>
     Public Sub SendAllKeepsNoInventoryLevelBack()
         Dim strBatch As String = ""
-        Dim intItem As Integer = P4Data.ReceivedItem(9, strBatch)
+        Dim intItem As Integer = StockTransferData.ReceivedItem(9, strBatch)
         Dim objModel As New Model.STROneToOne
-        objModel.FromShopID = P4Data.Warehouse
+        objModel.FromShopID = StockTransferData.Warehouse
         objModel.InvLevel_ColName = "0"
         Dim drStock() As DataRow = New STROneToOneDAL().GetShopProductQtyCrnt_invLevel(objModel).Select("Product_Item_ID = " & intItem)
         Assert.Equal(1, drStock.Length)

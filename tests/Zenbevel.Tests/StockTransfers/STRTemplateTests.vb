@@ -17,7 +17,7 @@ Public Class STRTemplateTests
             .ActivityLog.ScreenTitle = "P4 tests"
             .ActivityLog.UserID = 1
             Dim objDetail As New Model.STRTemplateDetail
-            objDetail.ShopID = P4Data.Shop
+            objDetail.ShopID = StockTransferData.Shop
             objDetail.SizeID = intSize
             objDetail.Qty = 7
             .ListofTemplate.Add(objDetail)
@@ -32,7 +32,7 @@ Public Class STRTemplateTests
         Assert.Equal(0, CInt(dtTemplates.Rows(0)("Template ID")))
         Assert.Equal(objTemplate.FieldName, dtTemplates.Rows(1)("Template Name").ToString)
         Dim dtDetail As DataTable = objDAL.GetExistingTemplateDetail(CInt(dtTemplates.Rows(1)("Template ID")))
-        Assert.Equal(7.0, CDbl(dtDetail.Select("[Shop ID] = " & P4Data.Shop)(0)("Quantity")))
+        Assert.Equal(7.0, CDbl(dtDetail.Select("[Shop ID] = " & StockTransferData.Shop)(0)("Quantity")))
     End Sub
 
 End Class

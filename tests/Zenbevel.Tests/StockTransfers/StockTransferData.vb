@@ -5,7 +5,7 @@ Imports Model
 ' SH01), a product of its own received at the warehouse through a goods receipt note (PurchasingData), and
 ' the STR working table the generation screen (frmSTRBeforeGeneration) hands to
 ' strBeforeGeneration.Add.
-Friend NotInheritable Class P4Data
+Friend NotInheritable Class StockTransferData
 
     Friend Const Warehouse As Integer = 1
     Friend Const Shop As Integer = 2
