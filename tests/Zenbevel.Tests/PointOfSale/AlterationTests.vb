@@ -9,9 +9,9 @@ Public Class AlterationTests
 
     <Fact>
     Public Sub OrderTakesTheNextReferenceAndKeepsItsLines()
-        P5Data.LoadConfiguration()
+        PointOfSaleData.LoadConfiguration()
         Dim objDAL As New CustomerAlterationDAL
-        Dim intShop As Integer = P5Data.ShopID()
+        Dim intShop As Integer = PointOfSaleData.ShopID()
         Dim intRefNo As Integer = objDAL.GetNextRefNo(intShop)
 
         Dim objOrder As New CustomerAlteration
@@ -83,10 +83,10 @@ Public Class AlterationTests
             btnSave.PerformClick()
         End Using
 
-        Dim drOrder As DataRow = P5Data.Row("SELECT order_altration_id, total_amount, advance_received FROM tblShopOrderAlteration WHERE customer_name LIKE '%" & strName & "'")
+        Dim drOrder As DataRow = PointOfSaleData.Row("SELECT order_altration_id, total_amount, advance_received FROM tblShopOrderAlteration WHERE customer_name LIKE '%" & strName & "'")
         Assert.Equal(420.0, CDbl(drOrder("total_amount")))
         Assert.Equal(100.0, CDbl(drOrder("advance_received")))
-        Assert.Equal(2, P5Data.Rows("SELECT item_name FROM tblShopOrderDetail WHERE order_altration_id = " & drOrder("order_altration_id")).Rows.Count)
+        Assert.Equal(2, PointOfSaleData.Rows("SELECT item_name FROM tblShopOrderDetail WHERE order_altration_id = " & drOrder("order_altration_id")).Rows.Count)
     End Sub
 
 End Class

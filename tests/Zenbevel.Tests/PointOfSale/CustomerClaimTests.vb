@@ -7,15 +7,15 @@ Public Class CustomerClaimTests
 
     <Fact>
     Public Sub ClaimIsNumberedAndDispatchedToHeadOffice()
-        P5Data.LoadConfiguration()
+        PointOfSaleData.LoadConfiguration()
         Dim objDAL As New CustomerClaimsDAL
         Dim objClaim As New CustomerClaimsModel
-        objClaim.ShopIDs = CStr(P5Data.ShopID())
+        objClaim.ShopIDs = CStr(PointOfSaleData.ShopID())
         Dim intERF As Integer = CInt(objDAL.GetLatestERFNo(objClaim).Rows(0)("NewERF"))
 
         Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
         Dim objClaimed As New Product
-        objClaimed.ProductID = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        objClaimed.ProductID = CInt(PointOfSaleData.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
         objClaimed.Comments = "Seam open"
         With objClaim
             .ERFNO = CStr(intERF)
@@ -27,7 +27,7 @@ Public Class CustomerClaimTests
         Assert.True(objDAL.AddRcords(objClaim))
         Assert.Equal(intERF + 1, CInt(objDAL.GetLatestERFNo(objClaim).Rows(0)("NewERF")))
 
-        objClaim.Erf_Item_ID = CInt(P5Data.Row("SELECT i.erf_item_id FROM tblExchangeRequestItems i INNER JOIN tblExchangeRequests r ON r.erf_id = i.erf_id WHERE r.shop_id = " & objClaim.ShopIDs & " AND r.erf_no = '" & objClaim.ERFNO & "'")(0))
+        objClaim.Erf_Item_ID = CInt(PointOfSaleData.Row("SELECT i.erf_item_id FROM tblExchangeRequestItems i INNER JOIN tblExchangeRequests r ON r.erf_id = i.erf_id WHERE r.shop_id = " & objClaim.ShopIDs & " AND r.erf_no = '" & objClaim.ERFNO & "'")(0))
         objClaim.ERFID = objClaim.Erf_Item_ID
         objClaim.ToDate = Date.Today
         Assert.True(objDAL.UpdateStatus_DispatchToHO(objClaim))

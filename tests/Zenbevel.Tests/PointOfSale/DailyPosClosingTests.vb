@@ -9,11 +9,11 @@ Public Class DailyPosClosingTests
 
     <Fact>
     Public Sub ClosingStoresItsBalancesInTheirColumns()
-        P5Data.LoadConfiguration()
+        PointOfSaleData.LoadConfiguration()
         Dim dtClosing As Date = New Date(2025, 3, 1, 22, 0, 0)
         Dim objClosing As New ModelPOSClosing
         With objClosing
-            .Shop.ShopID = P5Data.ShopID()
+            .Shop.ShopID = PointOfSaleData.ShopID()
             .SDRDate = dtClosing
             .UpdatedOn = dtClosing
             .TransactionDate = dtClosing
@@ -31,7 +31,7 @@ Public Class DailyPosClosingTests
         End With
         Call New ShopDailyPOSClosing().InsertData(objClosing)
 
-        Dim drBalance As DataRow = P5Data.Row("SELECT b.opening_balance, b.Physical_Cash, b.Cash_Submitted, b.System_Cash, b.closing_balance, b.cash_difference FROM tblDefShopOpenBalance b INNER JOIN tblShopDailyReport r ON r.SDR_ID = b.sdr_ref_id AND r.Shop_ID = b.shop_id WHERE r.Franchise_Msg = '" & objClosing.Message & "'")
+        Dim drBalance As DataRow = PointOfSaleData.Row("SELECT b.opening_balance, b.Physical_Cash, b.Cash_Submitted, b.System_Cash, b.closing_balance, b.cash_difference FROM tblDefShopOpenBalance b INNER JOIN tblShopDailyReport r ON r.SDR_ID = b.sdr_ref_id AND r.Shop_ID = b.shop_id WHERE r.Franchise_Msg = '" & objClosing.Message & "'")
         Assert.Equal(150.0, CDbl(drBalance("opening_balance")))
         Assert.Equal(2400.0, CDbl(drBalance("Physical_Cash")))
         Assert.Equal(2000.0, CDbl(drBalance("Cash_Submitted")))

@@ -9,10 +9,10 @@ Public Class InvoiceReportTests
 
     <Fact>
     Public Sub InvoiceAndChallanShowTheSaleMade()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 300)
-        Dim objSale As SaleAndReturn = SaleTests.CashInvoice(P5Data.NewPOSCode(), PurchasingData.ProductItemID(objProduct), 2, 300)
+        Dim objSale As SaleAndReturn = SaleTests.CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(objProduct), 2, 300)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
         P8Forms.SignIn(objSale.Shop.ShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()

@@ -9,21 +9,21 @@ Public Class NonPaymentBillTests
 
     <Fact>
     Public Sub BillIsFoundUnscannedThenMarkedScanned()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 120)
-        Dim intItem As Integer = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        Dim intItem As Integer = CInt(PointOfSaleData.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
 
         Dim objBill As New SaleAndReturn
         With objBill
-            .Shop.ShopID = P5Data.ShopID()
+            .Shop.ShopID = PointOfSaleData.ShopID()
             .SaleDateTime = Date.Now
             .Customer.MemberName = ""
             .GrossTotal = 360
             .NetTotal = 360
             .CashAmount = 360
             .UserInfo.UserID = 1
-            .UserInfo.POSCode = P5Data.NewPOSCode()
+            .UserInfo.POSCode = PointOfSaleData.NewPOSCode()
             .TransactionType = Utility.Utility.EnumSaleTransactionType.Cash
             .Comments = ""
             .ActivityLog.LogGroup = "Shop Activities"
@@ -37,7 +37,7 @@ Public Class NonPaymentBillTests
         Dim strMsg As String = ""
         Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, strMsg))
         ' The till's bills are cash bills: their whole total is the cash amount.
-        Assert.Equal(360.0, CDbl(P5Data.Row("SELECT Cash_amt FROM tblSalesNPTill WHERE shop_id = " & objBill.Shop.ShopID & " AND sale_id = " & objBill.SaleID)(0)))
+        Assert.Equal(360.0, CDbl(PointOfSaleData.Row("SELECT Cash_amt FROM tblSalesNPTill WHERE shop_id = " & objBill.Shop.ShopID & " AND sale_id = " & objBill.SaleID)(0)))
 
         Dim dtFound As DataTable = NonPaymentTillDAL.SearchInvoices(objBill.Shop.ShopID, "", CStr(objBill.SaleID), New DateTime(1900, 1, 1), Date.Today.AddDays(1))
         Assert.Equal(1, dtFound.Rows.Count)
@@ -55,20 +55,20 @@ Public Class NonPaymentBillTests
     ''' </summary>
     <Fact>
     Public Sub ScannedBillIsSavedAtTheSaleTillWithCtrlS()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
-        Dim intItem As Integer = CInt(P5Data.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        Dim intItem As Integer = CInt(PointOfSaleData.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
         Dim objBill As New SaleAndReturn
         With objBill
-            .Shop.ShopID = P5Data.ShopID()
+            .Shop.ShopID = PointOfSaleData.ShopID()
             .SaleDateTime = Date.Now
             .Customer.MemberName = ""
             .GrossTotal = 160
             .NetTotal = 160
             .CashAmount = 160
             .UserInfo.UserID = 1
-            .UserInfo.POSCode = P5Data.NewPOSCode()
+            .UserInfo.POSCode = PointOfSaleData.NewPOSCode()
             .TransactionType = Utility.Utility.EnumSaleTransactionType.Cash
             .Comments = ""
             .ActivityLog.LogGroup = "Shop Activities"
@@ -81,17 +81,17 @@ Public Class NonPaymentBillTests
         End With
         Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
 
-        P5Data.SignInAtTill(objBill.Shop.ShopID)
+        PointOfSaleData.SignInAtTill(objBill.Shop.ShopID)
         Dim strTill As String = "shop_id = " & objBill.Shop.ShopID & " AND pos_code = 'POS1'"
-        Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
+        Dim intBefore As Integer = CInt(PointOfSaleData.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
-            P5Data.ScanBill(frm, objBill.SaleID)
+            PointOfSaleData.ScanBill(frm, objBill.SaleID)
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {New KeyEventArgs(Keys.Control Or Keys.S)})
         End Using
 
-        Assert.Equal(intBefore + 1, CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
-        Dim drSale As DataRow = P5Data.Row("SELECT s.NT_amount, s.Cash_amt, l.qty, l.product_item_id FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.sale_id = (SELECT MAX(sale_id) FROM tblSales WHERE " & strTill & ") AND s.shop_id = " & objBill.Shop.ShopID)
+        Assert.Equal(intBefore + 1, CInt(PointOfSaleData.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
+        Dim drSale As DataRow = PointOfSaleData.Row("SELECT s.NT_amount, s.Cash_amt, l.qty, l.product_item_id FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.sale_id = (SELECT MAX(sale_id) FROM tblSales WHERE " & strTill & ") AND s.shop_id = " & objBill.Shop.ShopID)
         Assert.Equal(160.0, CDbl(drSale("NT_amount")))
         Assert.Equal(160.0, CDbl(drSale("Cash_amt")))
         Assert.Equal(2.0, CDbl(drSale("qty")))

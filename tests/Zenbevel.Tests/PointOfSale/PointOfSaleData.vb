@@ -3,7 +3,7 @@ Imports Model
 
 ' What the P5 (point of sale) tests share: the configuration the DAL reads, the seeded shop, a
 ' till (POS) code of their own so runs don't meet, and reads of what a job wrote.
-Friend NotInheritable Class P5Data
+Friend NotInheritable Class PointOfSaleData
 
     Friend Shared Sub LoadConfiguration()
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()

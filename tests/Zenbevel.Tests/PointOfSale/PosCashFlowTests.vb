@@ -10,7 +10,7 @@ Public Class PosCashFlowTests
     Private Function Shift(ByVal strPOS As String, ByVal dtDate As Date, ByVal int1000 As Integer, ByVal int100 As Integer, ByVal dblOther As Double, ByVal dblSubmitted As Double) As ModelDailyCashFlow
         Dim objModel As New ModelDailyCashFlow
         With objModel
-            .Shop.ShopID = P5Data.ShopID()
+            .Shop.ShopID = PointOfSaleData.ShopID()
             .PosMsg = "P5 test"
             .PhysicalCash1000 = int1000
             .PhysicalCash100 = int100
@@ -20,7 +20,7 @@ Public Class PosCashFlowTests
             .SDRDate = dtDate
             .POSCode = strPOS
             ' As funGetPOSCode: the till's highest shift id plus one, 1 for its first shift.
-            Dim objNext As Object = P5Data.Row("SELECT MAX(SDR_ID) + 1 FROM tblPosCashFlowReport WHERE Shop_id = " & .Shop.ShopID & " AND Pos_Name = '" & strPOS & "'")(0)
+            Dim objNext As Object = PointOfSaleData.Row("SELECT MAX(SDR_ID) + 1 FROM tblPosCashFlowReport WHERE Shop_id = " & .Shop.ShopID & " AND Pos_Name = '" & strPOS & "'")(0)
             .SDRID = If(IsDBNull(objNext), "1", Format(objNext, "00000"))
             .ShiftName = .SDRID & "_" & strPOS
             .SumbittedCash = dblSubmitted
@@ -32,14 +32,14 @@ Public Class PosCashFlowTests
     End Function
 
     Private Function Balance(ByVal strPOS As String, ByVal strSDRID As String) As DataRow
-        Return P5Data.Row("SELECT Opening_Balance, System_cash, Physical_Cash, Cash_Difference, closing_balance FROM tblPosOpeningBalance WHERE Pos_name = '" & strPOS & "' AND Pos_Ref_no = '" & strSDRID & "'")
+        Return PointOfSaleData.Row("SELECT Opening_Balance, System_cash, Physical_Cash, Cash_Difference, closing_balance FROM tblPosOpeningBalance WHERE Pos_name = '" & strPOS & "' AND Pos_Ref_no = '" & strSDRID & "'")
     End Function
 
     <Fact>
     Public Sub ShiftClosingKeepsCountedCashAndCarriesTheBalanceOn()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Head Office", "Liability")
-        Dim strPOS As String = P5Data.NewPOSCode()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Head Office", "Liability")
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
         Dim dtFirst As Date = Date.Today.AddHours(9)
         Dim objFirst As ModelDailyCashFlow = Shift(strPOS, dtFirst, 2, 3, 45, 2000)
         Assert.True(New POSCashFlowManagementDAL().InsertData(objFirst))
@@ -50,7 +50,7 @@ Public Class PosCashFlowTests
         Assert.Equal(2345.0, CDbl(drFirst("Physical_Cash")))
         Assert.Equal(2345.0, CDbl(drFirst("Cash_Difference")))
         Assert.Equal(345.0, CDbl(drFirst("closing_balance")))
-        Assert.Equal(-2000.0, CDbl(P5Data.Row("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "' AND credit_for = 'POS CASH'")(0)))
+        Assert.Equal(-2000.0, CDbl(PointOfSaleData.Row("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "' AND credit_for = 'POS CASH'")(0)))
 
         ' The next shift opens with the 345 left, so that is its system cash.
         Dim objSecond As ModelDailyCashFlow = Shift(strPOS, dtFirst.AddHours(4), 0, 3, 0, 0)
@@ -64,17 +64,17 @@ Public Class PosCashFlowTests
 
     <Fact>
     Public Sub DeletingAShiftRemovesItsBalanceAndSubmittedCash()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Head Office", "Liability")
-        Dim strPOS As String = P5Data.NewPOSCode()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Head Office", "Liability")
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
         Dim objShift As ModelDailyCashFlow = Shift(strPOS, Date.Today.AddHours(10), 1, 0, 0, 500)
         Assert.True(New POSCashFlowManagementDAL().InsertData(objShift))
 
         Call New POSCashFlowManagementDAL().DeleteData(objShift)
 
-        Assert.Equal(0, P5Data.Rows("SELECT SDR_ID FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'").Rows.Count)
+        Assert.Equal(0, PointOfSaleData.Rows("SELECT SDR_ID FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'").Rows.Count)
         Assert.Null(Balance(strPOS, objShift.SDRID))
-        Assert.Equal(0, P5Data.Rows("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "'").Rows.Count)
+        Assert.Equal(0, PointOfSaleData.Rows("SELECT amount FROM tblAccountTransactions WHERE pos_code = '" & strPOS & "'").Rows.Count)
     End Sub
 
     ''' <summary>
@@ -83,10 +83,10 @@ Public Class PosCashFlowTests
     ''' </summary>
     <Fact>
     Public Sub NewShiftForAnotherDateIsSavedWithThatDate()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Head Office", "Liability")
-        P5Data.SignInAtTill(P5Data.ShopID())
-        Dim strPOS As String = P5Data.NewPOSCode()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Head Office", "Liability")
+        PointOfSaleData.SignInAtTill(PointOfSaleData.ShopID())
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.POSCode = strPOS
         ' A saved shift of the till, listed, which the list refreshed for the new date would show.
         Assert.True(New POSCashFlowManagementDAL().InsertData(Shift(strPOS, Date.Today.AddDays(-2).AddHours(9), 1, 0, 0, 0)))
@@ -100,7 +100,7 @@ Public Class PosCashFlowTests
             TestHelpers.Ctl(Of TextBox)(frm, "txtPhysicalCashOthher").Text = "50"
             TestHelpers.Ctl(Of Button)(frm, "btnSave").PerformClick()
         End Using
-        Assert.Equal(dtOther, CDate(P5Data.Row("SELECT MAX(SDR_Date) FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'")(0)))
+        Assert.Equal(dtOther, CDate(PointOfSaleData.Row("SELECT MAX(SDR_Date) FROM tblPosCashFlowReport WHERE POS_name = '" & strPOS & "'")(0)))
     End Sub
 
 End Class

@@ -10,7 +10,7 @@ Public Class SaleTests
     Friend Shared Function CashInvoice(ByVal strPOS As String, ByVal intItemID As Integer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
         Dim objSale As New SaleAndReturn
         With objSale
-            .Shop.ShopID = P5Data.ShopID()
+            .Shop.ShopID = PointOfSaleData.ShopID()
             .SaleDateTime = Date.Now
             .Customer.MemberName = ""
             .GrossTotal = dblQty * dblRate
@@ -33,19 +33,19 @@ Public Class SaleTests
 
     <Fact>
     Public Sub CashSaleIsSavedAndIsTheTillsLastInvoice()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 250))
-        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
 
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, intItem, 2, 250)
         Dim strMsg As String = ""
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, strMsg))
 
-        Dim drSale As DataRow = P5Data.Row("SELECT NT_amount, Cash_amt, pos_code FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)
+        Dim drSale As DataRow = PointOfSaleData.Row("SELECT NT_amount, Cash_amt, pos_code FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)
         Assert.Equal(500.0, CDbl(drSale("NT_amount")))
         Assert.Equal(500.0, CDbl(drSale("Cash_amt")))
-        Dim drLine As DataRow = P5Data.Row("SELECT qty, unit_price, is_return_item FROM tblSalesLineItems WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)
+        Dim drLine As DataRow = PointOfSaleData.Row("SELECT qty, unit_price, is_return_item FROM tblSalesLineItems WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)
         Assert.Equal(2.0, CDbl(drLine("qty")))
         Assert.Equal(250.0, CDbl(drLine("unit_price")))
 
@@ -65,20 +65,20 @@ Public Class SaleTests
     <InlineData(Utility.Utility.EnumSaleTransactionType.CreditCard, "Credit Card", 300.0, False)>
     <InlineData(Utility.Utility.EnumSaleTransactionType.Credit, "Customer", -300.0, True)>
     Public Sub SaleIsPostedToTheAccountOfItsPayment(ByVal enmType As Utility.Utility.EnumSaleTransactionType, ByVal strAccount As String, ByVal dblAmount As Double, ByVal blnCreditSale As Boolean)
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
-        P5Data.EnsureAccountHead("Credit Card", "Income")
-        P5Data.EnsureAccountHead("Customer", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.EnsureAccountHead("Credit Card", "Income")
+        PointOfSaleData.EnsureAccountHead("Customer", "Income")
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 150))
-        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), intItem, 2, 150)
+        Dim objSale As SaleAndReturn = CashInvoice(PointOfSaleData.NewPOSCode(), intItem, 2, 150)
         objSale.TransactionType = enmType
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
 
-        Dim dtPosted As DataTable = P5Data.Rows("SELECT h.field_name, t.amount FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & objSale.Shop.ShopID & " AND t.sale_id = " & objSale.SaleID & " AND t.pos_code = '" & objSale.UserInfo.POSCode & "'")
+        Dim dtPosted As DataTable = PointOfSaleData.Rows("SELECT h.field_name, t.amount FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & objSale.Shop.ShopID & " AND t.sale_id = " & objSale.SaleID & " AND t.pos_code = '" & objSale.UserInfo.POSCode & "'")
         Assert.Equal(1, dtPosted.Rows.Count)
         Assert.Equal(strAccount, dtPosted.Rows(0)("field_name"))
         Assert.Equal(dblAmount, CDbl(dtPosted.Rows(0)("amount")))
-        Assert.Equal(blnCreditSale, Not IsDBNull(P5Data.Row("SELECT isCreditSale FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
+        Assert.Equal(blnCreditSale, Not IsDBNull(PointOfSaleData.Row("SELECT isCreditSale FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
     End Sub
 
     ''' <summary>
@@ -88,7 +88,7 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub ProductBoxTakesTheCodeOfASizeAndColourItem()
-        P5Data.LoadConfiguration()
+        PointOfSaleData.LoadConfiguration()
         Dim ucCode As New Zenbevel.uiCtrlProductCode
         ucCode.ScanningMode = Zenbevel.uiCtrlProductCode.BarCodeStyles.StandardBarCode
         Dim txtCode As System.Windows.Forms.MaskedTextBox = TestHelpers.Ctl(Of System.Windows.Forms.MaskedTextBox)(ucCode, "txtProductCode")
@@ -104,14 +104,14 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub CreditSaleIsOwedByItsCustomer()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Customer", "Income")
-        Dim intShop As Integer = P5Data.ShopID()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Customer", "Income")
+        Dim intShop As Integer = PointOfSaleData.ShopID()
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
-        Dim objSale As SaleAndReturn = SaveCreditSale(P5Data.NewPOSCode(), objCustomer, 2, 175)
+        Dim objSale As SaleAndReturn = SaveCreditSale(PointOfSaleData.NewPOSCode(), objCustomer, 2, 175)
 
-        Dim drSale As DataRow = P5Data.Row("SELECT member_id, MemberShopID, isCreditSale FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)
+        Dim drSale As DataRow = PointOfSaleData.Row("SELECT member_id, MemberShopID, isCreditSale FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)
         Assert.Equal(objCustomer.MemberID, CInt(drSale("member_id")))
         Assert.Equal(intShop, CInt(drSale("MemberShopID")))
         Assert.Equal(lngBefore + 350, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
@@ -123,21 +123,21 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub ShortCashBillIsRefusedOnSave()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
-        Dim objBill As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 6000)), 1, 6000)
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
+        Dim objBill As SaleAndReturn = CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 6000)), 1, 6000)
         Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
-        P5Data.SignInAtTill(objBill.Shop.ShopID)
+        PointOfSaleData.SignInAtTill(objBill.Shop.ShopID)
         Dim strTill As String = "shop_id = " & objBill.Shop.ShopID & " AND pos_code = 'POS1'"
-        Dim intBefore As Integer = CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
+        Dim intBefore As Integer = CInt(PointOfSaleData.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0))
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
-            P5Data.ScanBill(frm, objBill.SaleID)
+            PointOfSaleData.ScanBill(frm, objBill.SaleID)
             TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "5000"
             ProductForms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S)
         End Using
         Assert.Contains("Invoice amount less than total.", MessageBoxes.Seen)
-        Assert.Equal(intBefore, CInt(P5Data.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
+        Assert.Equal(intBefore, CInt(PointOfSaleData.Row("SELECT COUNT(*) FROM tblSales WHERE " & strTill)(0)))
     End Sub
 
     ''' <summary>
@@ -146,18 +146,18 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub LastInvoiceIsUpdatedWithCtrlU()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim objSale As SaleAndReturn = CashInvoice("POS1", PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 200)), 1, 200)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
-        P5Data.SignInAtTill(objSale.Shop.ShopID)
+        PointOfSaleData.SignInAtTill(objSale.Shop.ShopID)
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
             ProductForms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L)
             TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtCash").Text = "500"
             ProductForms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.U)
         End Using
-        Assert.Equal(500.0, CDbl(P5Data.Row("SELECT cust_cash FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
+        Assert.Equal(500.0, CDbl(PointOfSaleData.Row("SELECT cust_cash FROM tblSales WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID)(0)))
     End Sub
 
     ''' <summary>
@@ -166,10 +166,10 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub UpdatedSaleRewritesItsCashRecordAndDeletedSaleRemovesIt()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 1200))
-        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, intItem, 5, 1200)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
         Dim strRecord As String = "SELECT amount FROM tblAccountTransactions WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.SaleID
@@ -177,10 +177,10 @@ Public Class SaleTests
         Dim objUpdated As SaleAndReturn = CashInvoice(strPOS, intItem, 6, 1200)
         objUpdated.SaleID = objSale.SaleID
         Assert.True(New SaleAndReturnDAL().Add(objUpdated, Utility.Utility.EnumActions.Update, ""))
-        Assert.Equal(7200.0, CDbl(P5Data.Row(strRecord)(0)))
+        Assert.Equal(7200.0, CDbl(PointOfSaleData.Row(strRecord)(0)))
 
         Assert.True(New SaleAndReturnDAL().Add(objUpdated, Utility.Utility.EnumActions.Delete, ""))
-        Assert.Null(P5Data.Row(strRecord))
+        Assert.Null(PointOfSaleData.Row(strRecord))
     End Sub
 
     ''' <summary>
@@ -189,19 +189,19 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub LastCreditInvoiceKeepsItsCustomerWhenUpdated()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Customer", "Income")
-        Dim intShop As Integer = P5Data.ShopID()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Customer", "Income")
+        Dim intShop As Integer = PointOfSaleData.ShopID()
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
         Dim objSale As SaleAndReturn = SaveCreditSale("POS1", objCustomer, 1, 400)
-        P5Data.SignInAtTill(intShop)
+        PointOfSaleData.SignInAtTill(intShop)
         Using frm As New Zenbevel.frmSaleAndReturn
             frm.Show()
             ProductForms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L)
             ProductForms.SendKeyDown(frm, System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.U)
         End Using
-        Assert.Equal(objCustomer.MemberID, CInt(P5Data.Row("SELECT member_id FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)(0)))
+        Assert.Equal(objCustomer.MemberID, CInt(PointOfSaleData.Row("SELECT member_id FROM tblSales WHERE shop_id = " & intShop & " AND sale_id = " & objSale.SaleID)(0)))
         Assert.Equal(lngBefore + 400, SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID))
     End Sub
 
@@ -211,11 +211,11 @@ Public Class SaleTests
     ''' </summary>
     <Fact>
     Public Sub CashSaleDatedOnItsCustomersClosingIsRefused()
-        P5Data.LoadConfiguration()
+        PointOfSaleData.LoadConfiguration()
         Dim intShop As Integer = P6Data.NewShop()
         ' A credit customer's opening balance is her first closing, dated yesterday.
         Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
-        Dim objSale As SaleAndReturn = CashInvoice(P5Data.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100)), 1, 100)
+        Dim objSale As SaleAndReturn = CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100)), 1, 100)
         objSale.Shop.ShopID = intShop
         objSale.Customer.MemberID = objCustomer.MemberID
         objSale.CustomerShopID = intShop

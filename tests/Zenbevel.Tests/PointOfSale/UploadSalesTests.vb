@@ -15,8 +15,8 @@ Public Class UploadSalesTests
     ''' </summary>
     <Fact>
     Public Sub TickedSalesAreUploadedWithTheirLines()
-        P5Data.LoadConfiguration()
-        P5Data.EnsureAccountHead("Cash Sales", "Income")
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
         Dim strCopy As String = "ZenbevelTestCopy"
         Dim objStart As New ProcessStartInfo(IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "tools", "services")), "--fresh " & strCopy)
         objStart.UseShellExecute = False
@@ -24,7 +24,7 @@ Public Class UploadSalesTests
             objServices.WaitForExit(120000)
         End Using
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
-        Dim strPOS As String = P5Data.NewPOSCode()
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
         Dim lstSales As New List(Of SaleAndReturn)
         ' The screen reads a listed sale by its id alone, as in a shop's own database, where an id
         ' names one sale. Here other shops number their sales too, so these three are numbered
@@ -35,8 +35,8 @@ Public Class UploadSalesTests
             lstSales.Add(SaleTests.CashInvoice(strPOS, intItem, dblQty, 100))
             Assert.True(New SaleAndReturnDAL().Add(lstSales.Last, Utility.Utility.EnumActions.Save, ""))
         Next
-        P5Data.LoadConfiguration()
-        P5Data.SignInAtTill(lstSales(0).Shop.ShopID)
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.SignInAtTill(lstSales(0).Shop.ShopID)
         Dim objSource As New SqlConnectionStringBuilder(SQLHelper.CON_STR)
 
         Using frm As New Zenbevel.TransferInvoices
@@ -67,7 +67,7 @@ Public Class UploadSalesTests
         Dim strLines As String = "SELECT {0} FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.pos_code = '" & strPOS & "'"
         Assert.Equal(2, CInt(P10Env.ScalarIn(strCopy, String.Format(strLines, "COUNT(*)"))))
         Assert.Equal(4.0, CDbl(P10Env.ScalarIn(strCopy, String.Format(strLines, "SUM(l.qty)"))))
-        Dim dtHistory As DataTable = P5Data.Rows("SELECT SalesId FROM tblSalesTransferHistory WHERE ShopId = " & lstSales(0).Shop.ShopID & " AND SalesId IN (" & String.Join(",", lstSales.Select(Function(objSale) objSale.SaleID)) & ") ORDER BY SalesId")
+        Dim dtHistory As DataTable = PointOfSaleData.Rows("SELECT SalesId FROM tblSalesTransferHistory WHERE ShopId = " & lstSales(0).Shop.ShopID & " AND SalesId IN (" & String.Join(",", lstSales.Select(Function(objSale) objSale.SaleID)) & ") ORDER BY SalesId")
         Assert.Equal({lstSales(0).SaleID, lstSales(2).SaleID}, dtHistory.Rows.Cast(Of DataRow).Select(Function(dr) CInt(dr(0))))
     End Sub
 
