@@ -7,7 +7,7 @@ Imports Model
 ' What the P6 (customers and membership) tests share: the settings the DAL reads, a shop of their
 ' own (so customer numbers and balances hold whatever other tests wrote), a customer type, customers
 ' saved as the customer screen saves them, and the signed-in shop user the screens read.
-Friend NotInheritable Class P6Data
+Friend NotInheritable Class CustomerData
 
     Friend Shared Sub LoadConfiguration()
         Utility.Utility.gstrSystemLanguage = "ENGL_US"

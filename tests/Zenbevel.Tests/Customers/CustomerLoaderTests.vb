@@ -19,9 +19,9 @@ Public Class CustomerLoaderTests
 
     <Fact>
     Public Sub LoadedCustomersAreSavedInTheShop()
-        Dim intShopID As Integer = P6Data.NewShop()
+        Dim intShopID As Integer = CustomerData.NewShop()
         Dim strType As String = TestHelpers.Unique("Loaded ")
-        P6Data.SignIn(intShopID)
+        CustomerData.SignIn(intShopID)
         Using frmMain As New Zenbevel.MDIParent1, frm As New Zenbevel.frmCustomerLoader
             frm.MdiParent = frmMain
             frm.Show()
@@ -35,7 +35,7 @@ Public Class CustomerLoaderTests
             CType(grd.DataSource, DataTable).Rows(0)(1) = strType
             Assert.True(frm.Save())
         End Using
-        Dim drCustomer As DataRow = P6Data.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, t.percentage_code, t.comments, c.field_name AS city_name, g.field_name AS group_name " & _
+        Dim drCustomer As DataRow = CustomerData.Row("SELECT m.member_id, m.credit_limit, m.gender, m.phone_mobile, t.field_name AS type_name, t.percentage_code, t.comments, c.field_name AS city_name, g.field_name AS group_name " & _
                                                "FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id JOIN tblDefCities c ON c.city_id = m.city_id " & _
                                                "JOIN tblDefMembershipGroups g ON g.group_id = m.group_id " & _
                                                "WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Bilal Khan'")
@@ -46,14 +46,14 @@ Public Class CustomerLoaderTests
         Assert.Equal("Lahore", drCustomer("city_name"))
         Assert.Equal("General Public", drCustomer("group_name"))
         Assert.Equal("03001111111", drCustomer("phone_mobile"))
-        Assert.Equal(250D, CDec(P6Data.Scalar("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & drCustomer("member_id"))))
+        Assert.Equal(250D, CDec(CustomerData.Scalar("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & drCustomer("member_id"))))
         ' A row without a type gets the Ordinary type.
-        Assert.Equal("Ordinary", P6Data.Scalar("SELECT t.field_name FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Sana Iqbal'"))
+        Assert.Equal("Ordinary", CustomerData.Scalar("SELECT t.field_name FROM tblMemberInfo m JOIN tblDefMemberTypes t ON t.member_type_id = m.member_type_id WHERE m.shop_id = " & intShopID & " AND m.member_name = 'Sana Iqbal'"))
     End Sub
 
     <Fact>
     Public Sub HeadOfficeGroupLoadsNothingInThisEdition()
-        P6Data.SignIn(P6Data.NewShop())
+        CustomerData.SignIn(CustomerData.NewShop())
         Using frm As New Zenbevel.frmCustomerLoader
             frm.Show()
             Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnLoadFile").Enabled)

@@ -10,16 +10,16 @@ Public Class CustomerReceiptTests
 
     <Fact>
     Public Sub ReceiptLowersWhatTheCustomerOwes()
-        P6Data.LoadConfiguration()
-        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
-        Dim objReceipt As CustomerReceipt = P6Data.NewReceipt(objCustomer, 300)
+        CustomerData.LoadConfiguration()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(CustomerData.NewShop(), True, 1000)
+        Dim objReceipt As CustomerReceipt = CustomerData.NewReceipt(objCustomer, 300)
 
-        Dim drReceipt As DataRow = P6Data.Row("SELECT transaction_type, amount FROM tblMemberReceipts WHERE member_receipt_id = " & objReceipt.CustomerReceiptID)
+        Dim drReceipt As DataRow = CustomerData.Row("SELECT transaction_type, amount FROM tblMemberReceipts WHERE member_receipt_id = " & objReceipt.CustomerReceiptID)
         Assert.Equal("CustReceipt", drReceipt("transaction_type"))
         Assert.Equal(300D, CDec(drReceipt("amount")))
-        Assert.Equal(300D, CDec(P6Data.Row("SELECT amount FROM tblAccountTransactions WHERE credit_for = 'Customer Sales' AND entity_id = " & objReceipt.CustomerReceiptID)(0)))
+        Assert.Equal(300D, CDec(CustomerData.Row("SELECT amount FROM tblAccountTransactions WHERE credit_for = 'Customer Sales' AND entity_id = " & objReceipt.CustomerReceiptID)(0)))
 
-        Dim objAccount As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 0)
+        Dim objAccount As CustomerReceipt = CustomerData.ReceiptModel(objCustomer, 0)
         Assert.True(New CustomerReceiptDAL().CalculateSalesAgainstCustomer(objAccount))
         Assert.Equal(1000, objAccount.LastClosingAmount)
         Assert.Equal(300, objAccount.ReceiveAmount)
@@ -28,12 +28,12 @@ Public Class CustomerReceiptTests
 
     <Fact>
     Public Sub PaymentToTheCustomerRaisesWhatIsOwed()
-        P6Data.LoadConfiguration()
-        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
-        Dim objPayment As CustomerPayment = P6Data.NewPayment(objCustomer, 120)
-        Assert.Equal("CustPayment", P6Data.Row("SELECT transaction_type FROM tblMemberReceipts WHERE member_receipt_id = " & objPayment.CustomerPaymentID)(0))
+        CustomerData.LoadConfiguration()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(CustomerData.NewShop(), True, 1000)
+        Dim objPayment As CustomerPayment = CustomerData.NewPayment(objCustomer, 120)
+        Assert.Equal("CustPayment", CustomerData.Row("SELECT transaction_type FROM tblMemberReceipts WHERE member_receipt_id = " & objPayment.CustomerPaymentID)(0))
 
-        Dim objAccount As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 0)
+        Dim objAccount As CustomerReceipt = CustomerData.ReceiptModel(objCustomer, 0)
         Assert.True(New CustomerReceiptDAL().CalculateSalesAgainstCustomer(objAccount))
         Assert.Equal(120, objAccount.PaidAmount)
         Assert.Equal(0, objAccount.ReceiveAmount)
@@ -41,40 +41,40 @@ Public Class CustomerReceiptTests
 
     <Fact>
     Public Sub TillShowsWhatTheCustomerOwesAfterReceiptsAndPayments()
-        P6Data.LoadConfiguration()
-        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
-        P6Data.NewReceipt(objCustomer, 300)
+        CustomerData.LoadConfiguration()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(CustomerData.NewShop(), True, 1000)
+        CustomerData.NewReceipt(objCustomer, 300)
         Assert.Equal(700L, SaleAndReturnDAL.GetCustomerCurrentOutStanding(objCustomer.Shop.ShopID, objCustomer.MemberID))
-        P6Data.NewPayment(objCustomer, 50)
+        CustomerData.NewPayment(objCustomer, 50)
         Assert.Equal(750L, SaleAndReturnDAL.GetCustomerCurrentOutStanding(objCustomer.Shop.ShopID, objCustomer.MemberID))
     End Sub
 
     <Fact>
     Public Sub CustomerWithoutOpeningBalanceIsRefused()
-        P6Data.LoadConfiguration()
-        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), False)
-        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(P6Data.ReceiptModel(objCustomer, 100), objCustomer.Shop.ShopID))
+        CustomerData.LoadConfiguration()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(CustomerData.NewShop(), False)
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(CustomerData.ReceiptModel(objCustomer, 100), objCustomer.Shop.ShopID))
         Assert.Equal("Define Customer Opening Balance First", ex.Message)
     End Sub
 
     <Fact>
     Public Sub ReceiptNumberUsedTwiceInTheShopIsRefused()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objFirst As Customer = P6Data.NewCustomer(intShopID, True, 500)
-        P6Data.NewReceipt(objFirst, 100, "R-1")
-        Dim objSecond As Customer = P6Data.NewCustomer(intShopID, True, 500)
-        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(P6Data.ReceiptModel(objSecond, 50, "R-1"), intShopID))
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objFirst As Customer = CustomerData.NewCustomer(intShopID, True, 500)
+        CustomerData.NewReceipt(objFirst, 100, "R-1")
+        Dim objSecond As Customer = CustomerData.NewCustomer(intShopID, True, 500)
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(CustomerData.ReceiptModel(objSecond, 50, "R-1"), intShopID))
         Assert.Equal("Receipt No already exists against Customer", ex.Message)
         ' Another shop may use the same number.
-        P6Data.NewReceipt(P6Data.NewCustomer(P6Data.NewShop(), True, 500), 50, "R-1")
+        CustomerData.NewReceipt(CustomerData.NewCustomer(CustomerData.NewShop(), True, 500), 50, "R-1")
     End Sub
 
     <Fact>
     Public Sub ReceiptOnOrBeforeTheLastClosingIsRefused()
-        P6Data.LoadConfiguration()
-        Dim objCustomer As Customer = P6Data.NewCustomer(P6Data.NewShop(), True, 1000)
-        Dim objReceipt As CustomerReceipt = P6Data.ReceiptModel(objCustomer, 100)
+        CustomerData.LoadConfiguration()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(CustomerData.NewShop(), True, 1000)
+        Dim objReceipt As CustomerReceipt = CustomerData.ReceiptModel(objCustomer, 100)
         objReceipt.TransactionDate = objCustomer.OpeningDate.AddHours(-1)
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New CustomerReceiptDAL().IsValidateForSave(objReceipt, objCustomer.Shop.ShopID))
         Assert.StartsWith("Receipt date must be greater than Last Closing of Customer", ex.Message)

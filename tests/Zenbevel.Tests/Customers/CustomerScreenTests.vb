@@ -10,14 +10,14 @@ Public Class CustomerScreenTests
 
     <Fact>
     Public Sub ReceiptScreenTakesAReceiptForTheTypedCardNumber()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 1000)
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 1000)
         ' A typed short code is looked up in every shop (the last match is taken), so this
         ' customer's number is made one that no other shop's customer holds.
-        Dim intNo As Integer = CInt(P6Data.Scalar("UPDATE tblMemberInfo SET member_no = (SELECT MAX(member_no) + 1 FROM tblMemberInfo) WHERE member_id = " & objCustomer.MemberID & _
+        Dim intNo As Integer = CInt(CustomerData.Scalar("UPDATE tblMemberInfo SET member_no = (SELECT MAX(member_no) + 1 FROM tblMemberInfo) WHERE member_id = " & objCustomer.MemberID & _
                                                   " SELECT member_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID))
-        P6Data.SignIn(intShopID)
+        CustomerData.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerReceipt
             frm.Show()
             Dim ctlCode As Zenbevel.uiCtrlCustomerCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "txtCustomerCode")
@@ -32,17 +32,17 @@ Public Class CustomerScreenTests
             Assert.True(frm.Save())
             Assert.Equal("750", TestHelpers.Ctl(Of TextBox)(frm, "txtReceivable").Text)
         End Using
-        Assert.Equal(250D, CDec(P6Data.Row("SELECT amount FROM tblMemberReceipts WHERE receipt_no = 'R-100' AND member_id = " & objCustomer.MemberID)(0)))
+        Assert.Equal(250D, CDec(CustomerData.Row("SELECT amount FROM tblMemberReceipts WHERE receipt_no = 'R-100' AND member_id = " & objCustomer.MemberID)(0)))
     End Sub
 
     <Fact>
     Public Sub AccountClosingScreenCarriesSalesAndPaymentsLessReceipts()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 1000)
-        P6Data.NewReceipt(objCustomer, 300)
-        P6Data.Scalar("INSERT INTO tblSales (shop_id, member_id, MemberShopid, sale_date, NT_amount, isCreditSale) VALUES (" & intShopID & ", " & objCustomer.MemberID & ", " & intShopID & ", GETDATE(), 400, 1) SELECT 1")
-        P6Data.SignIn(intShopID)
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 1000)
+        CustomerData.NewReceipt(objCustomer, 300)
+        CustomerData.Scalar("INSERT INTO tblSales (shop_id, member_id, MemberShopid, sale_date, NT_amount, isCreditSale) VALUES (" & intShopID & ", " & objCustomer.MemberID & ", " & intShopID & ", GETDATE(), 400, 1) SELECT 1")
+        CustomerData.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerAccountClosing
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cmbMember").SelectedValue = objCustomer.MemberID
@@ -52,11 +52,11 @@ Public Class CustomerScreenTests
 
     <Fact>
     Public Sub MessagesGoToTheTickedCustomersOnly()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objTicked As Customer = P6Data.NewCustomer(intShopID, False)
-        Dim objLeft As Customer = P6Data.NewCustomer(intShopID, False)
-        P6Data.SignIn(intShopID)
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objTicked As Customer = CustomerData.NewCustomer(intShopID, False)
+        Dim objLeft As Customer = CustomerData.NewCustomer(intShopID, False)
+        CustomerData.SignIn(intShopID)
         Using frm As New Zenbevel.frmCustomerMesseging
             frm.Show()
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdHelp")

@@ -9,28 +9,28 @@ Public Class CustomerTests
 
     <Fact>
     Public Sub CreditCustomerIsSavedWithItsOpeningBalanceAndTheNextNumber()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 750)
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 750)
         Assert.Equal(1, objCustomer.MemberNo)
         Assert.Equal(2, New CustomerDAL().GetNextNo(intShopID))
 
-        Dim drCustomer As DataRow = P6Data.Row("SELECT member_name, allow_credit, gender, card_duplicate_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID)
+        Dim drCustomer As DataRow = CustomerData.Row("SELECT member_name, allow_credit, gender, card_duplicate_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID)
         Assert.Equal(objCustomer.MemberName, drCustomer("member_name"))
         Assert.True(CBool(drCustomer("allow_credit")))
         Assert.Equal("Male", drCustomer("gender"))
-        Assert.Equal(750D, CDec(P6Data.Row("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & objCustomer.MemberID)(0)))
+        Assert.Equal(750D, CDec(CustomerData.Row("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & objCustomer.MemberID)(0)))
         ' A cash customer has no opening closing.
-        Dim objCash As Customer = P6Data.NewCustomer(intShopID, False)
-        Assert.Null(P6Data.Row("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & objCash.MemberID))
+        Dim objCash As Customer = CustomerData.NewCustomer(intShopID, False)
+        Assert.Null(CustomerData.Row("SELECT closing_balance FROM tblMemberClosing WHERE member_id = " & objCash.MemberID))
     End Sub
 
     <Fact>
     Public Sub CustomerListCarriesTheCardNumberTypedCodesAreLookedUpBy()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, True, 100)
-        Dim strShopCode As String = CStr(P6Data.Row("SELECT ShopMembershipCode FROM tblDefShops WHERE shop_id = " & intShopID)(0))
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 100)
+        Dim strShopCode As String = CStr(CustomerData.Row("SELECT ShopMembershipCode FROM tblDefShops WHERE shop_id = " & intShopID)(0))
         Dim strExpected As String = Right("000" & strShopCode, 3) & "-000001-1-01"
 
         Dim drListed() As DataRow = New CustomerDAL().GetCustomerHelpList().Select("[Customer ID] = " & objCustomer.MemberID)
@@ -42,7 +42,7 @@ Public Class CustomerTests
 
     <Fact>
     Public Sub LineItemDiscountsKeptInTheTypesCommentsAreSplitPerLineItem()
-        P6Data.LoadConfiguration()
+        CustomerData.LoadConfiguration()
         Dim dtConfig As DataTable = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString), DataTable)
         Dim drSetting() As DataRow = dtConfig.Select("[Configuration Name] = 'Multiple_Customer_Disc'")
         If drSetting.Length = 0 Then
@@ -52,8 +52,8 @@ Public Class CustomerTests
         End If
         drSetting(0)("Configuration Value") = "True"
         Try
-            Dim intTypeID As Integer = P6Data.NewType(0)
-            P6Data.Scalar("UPDATE tblDefMemberTypes SET comments = '3,10|7,5.5' WHERE member_type_id = " & intTypeID & " SELECT 1")
+            Dim intTypeID As Integer = CustomerData.NewType(0)
+            CustomerData.Scalar("UPDATE tblDefMemberTypes SET comments = '3,10|7,5.5' WHERE member_type_id = " & intTypeID & " SELECT 1")
             Dim drDiscounts() As DataRow = New CustomerTypeDAL().GetLineItemDiscount().Select("[Customer Type ID] = " & intTypeID, "[Line Item Id]")
             Assert.Equal(2, drDiscounts.Length)
             Assert.Equal(3, CInt(drDiscounts(0)("Line Item Id")))
@@ -61,7 +61,7 @@ Public Class CustomerTests
             Assert.Equal(7, CInt(drDiscounts(1)("Line Item Id")))
             Assert.Equal(5.5D, CDec(drDiscounts(1)("Discount Percentage")))
         Finally
-            P6Data.LoadConfiguration()
+            CustomerData.LoadConfiguration()
         End Try
     End Sub
 
@@ -73,10 +73,10 @@ Public Class CustomerTests
     <InlineData(Utility.Utility.EnumPaymentMode.CASH, "Membership Cash")>
     <InlineData(Utility.Utility.EnumPaymentMode.CREDIT_CARD, "Credit Card")>
     Public Sub MembershipFeeIsBookedToTheAccountOfItsPayment(ByVal enmPayment As Utility.Utility.EnumPaymentMode, ByVal strAccount As String)
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        P6Data.NewCustomer(intShopID, False, 0, enmPayment)
-        Assert.Equal(strAccount, P6Data.Row("SELECT h.field_name FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & intShopID)(0))
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        CustomerData.NewCustomer(intShopID, False, 0, enmPayment)
+        Assert.Equal(strAccount, CustomerData.Row("SELECT h.field_name FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & intShopID)(0))
     End Sub
 
 End Class

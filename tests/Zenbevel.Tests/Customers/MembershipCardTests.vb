@@ -8,10 +8,10 @@ Public Class MembershipCardTests
 
     <Fact>
     Public Sub BulkCardsGoOnAfterTheShopsCustomers()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShopID, False)
-        P6Data.SignIn(intShopID)
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, False)
+        CustomerData.SignIn(intShopID)
         Using frm As New Zenbevel.frmDefMembershipCard
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboShop").SelectedValue = intShopID
@@ -20,7 +20,7 @@ Public Class MembershipCardTests
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateMemberCards").PerformClick()
             frm.Save()
         End Using
-        Dim drCard As DataRow = P6Data.Row("SELECT member_no, member_type_id, status FROM tblMemberInfo WHERE shop_id = " & intShopID & " AND member_id <> " & objCustomer.MemberID)
+        Dim drCard As DataRow = CustomerData.Row("SELECT member_no, member_type_id, status FROM tblMemberInfo WHERE shop_id = " & intShopID & " AND member_id <> " & objCustomer.MemberID)
         Assert.Equal(objCustomer.MemberNo + 1, CInt(drCard("member_no")))
         Assert.Equal(objCustomer.MemberTypeID, CInt(drCard("member_type_id")))
         Assert.Equal("Applied", drCard("status"))

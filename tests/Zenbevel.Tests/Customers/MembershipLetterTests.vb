@@ -8,12 +8,12 @@ Public Class MembershipLetterTests
 
     <Fact>
     Public Sub LabelsListTheShopsMembersOrOnlyTheTickedOnes()
-        P6Data.LoadConfiguration()
-        Dim intShopID As Integer = P6Data.NewShop()
-        Dim objFirst As Customer = P6Data.NewCustomer(intShopID, False)
-        Dim objSecond As Customer = P6Data.NewCustomer(intShopID, False)
-        Dim objBlocked As Customer = P6Data.NewCustomer(intShopID, False)
-        P6Data.Scalar("UPDATE tblMemberInfo SET mailing_status = 0 WHERE member_id = " & objBlocked.MemberID & " SELECT 1")
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objFirst As Customer = CustomerData.NewCustomer(intShopID, False)
+        Dim objSecond As Customer = CustomerData.NewCustomer(intShopID, False)
+        Dim objBlocked As Customer = CustomerData.NewCustomer(intShopID, False)
+        CustomerData.Scalar("UPDATE tblMemberInfo SET mailing_status = 0 WHERE member_id = " & objBlocked.MemberID & " SELECT 1")
         Dim objDAL As New DALReports
         objDAL.ExecuteQuery("DELETE FROM tblTempSelection")
         Try

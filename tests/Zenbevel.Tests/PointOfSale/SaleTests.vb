@@ -107,7 +107,7 @@ Public Class SaleTests
         PointOfSaleData.LoadConfiguration()
         PointOfSaleData.EnsureAccountHead("Customer", "Income")
         Dim intShop As Integer = PointOfSaleData.ShopID()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
         Dim objSale As SaleAndReturn = SaveCreditSale(PointOfSaleData.NewPOSCode(), objCustomer, 2, 175)
 
@@ -192,7 +192,7 @@ Public Class SaleTests
         PointOfSaleData.LoadConfiguration()
         PointOfSaleData.EnsureAccountHead("Customer", "Income")
         Dim intShop As Integer = PointOfSaleData.ShopID()
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShop, True)
         Dim lngBefore As Long = SaleAndReturnDAL.GetCustomerCurrentOutStanding(intShop, objCustomer.MemberID)
         Dim objSale As SaleAndReturn = SaveCreditSale("POS1", objCustomer, 1, 400)
         PointOfSaleData.SignInAtTill(intShop)
@@ -212,9 +212,9 @@ Public Class SaleTests
     <Fact>
     Public Sub CashSaleDatedOnItsCustomersClosingIsRefused()
         PointOfSaleData.LoadConfiguration()
-        Dim intShop As Integer = P6Data.NewShop()
+        Dim intShop As Integer = CustomerData.NewShop()
         ' A credit customer's opening balance is her first closing, dated yesterday.
-        Dim objCustomer As Customer = P6Data.NewCustomer(intShop, True)
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShop, True)
         Dim objSale As SaleAndReturn = CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100)), 1, 100)
         objSale.Shop.ShopID = intShop
         objSale.Customer.MemberID = objCustomer.MemberID
