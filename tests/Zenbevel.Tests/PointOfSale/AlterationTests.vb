@@ -57,7 +57,7 @@ Public Class AlterationTests
     ' with two lines and an advance.
     <Fact>
     Public Sub ShopStaffSaveAnOrderOnTheScreenButNotAnEmptyOne()
-        P7Data.SignIn("shop", P7Data.NewShop())
+        StockAuditData.SignIn("shop", StockAuditData.NewShop())
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
         Dim strName As String = TestHelpers.Unique("P5 ")

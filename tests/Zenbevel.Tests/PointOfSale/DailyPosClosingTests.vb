@@ -44,7 +44,7 @@ Public Class DailyPosClosingTests
     ' (newest first) with the record buttons.
     <Fact>
     Public Sub ShopStaffMoveThroughClosingsWithTheRecordButtons()
-        P7Data.SignIn("shop", StockTransferData.Shop)
+        StockAuditData.SignIn("shop", StockTransferData.Shop)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strMessages As New List(Of String)
         For intHour As Integer = 2 To 1 Step -1

@@ -32,7 +32,7 @@ Public Class PurchaseMatrixTests
             frm.Save()
         End Using
         Assert.Empty(ProductForms.Messages)
-        Assert.Equal(12.0, P7Data.Stock(PurchasingData.ShopID, intItem))
+        Assert.Equal(12.0, StockAuditData.Stock(PurchasingData.ShopID, intItem))
     End Sub
 
     <Fact>
@@ -61,7 +61,7 @@ Public Class PurchaseMatrixTests
             Assert.Single(CType(grdAll.DataSource, DataTable).Select("invoice_id = " & objSI.invoice_id))
         End Using
         Assert.Empty(ProductForms.Messages)
-        Assert.Equal(3.0, P7Data.Stock(PurchasingData.ShopID, intItem))
+        Assert.Equal(3.0, StockAuditData.Stock(PurchasingData.ShopID, intItem))
     End Sub
 
 End Class

@@ -10,7 +10,7 @@ Public Class ReconciliationTests
     <Fact>
     Public Sub ShopDayGivesOpeningAndClosingStockInTheScreensColumns()
         ' Received two days ago: 10 of A (retail 100) and 5 of B (retail 60).
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         Dim dt As DataTable = New ATSDailyWiseReconciliationDal().GetRecords(Date.Today.AddHours(23).AddMinutes(59), objShop.ShopID.ToString, " tblDefProducts.line_item_id = " & objShop.LineItem.LineItemID & " ")
 
         Assert.Equal(1, dt.Rows.Count)

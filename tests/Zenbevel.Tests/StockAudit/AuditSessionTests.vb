@@ -21,7 +21,7 @@ Public Class AuditSessionTests
 
     <Fact>
     Public Sub SessionsOfAnOpenCountAreListedMergedAndOpenedAgain()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(0, 0)
         Dim intPCheckID As Integer = CInt(New PhysicalAuditDAL().GetExistingPhysicalInventory(objShop.ShopID, Date.Today).Rows(0)("pcheck_id"))
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "\PhysicalSession")
@@ -50,7 +50,7 @@ Public Class AuditSessionTests
 
     <Fact>
     Public Sub SessionsOfAnImplementedCountAreNotListed()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(10, 5)
         Dim intPCheckID As Integer = CInt(New PhysicalAuditDAL().GetExistingPhysicalInventory(objShop.ShopID, Date.Today).Rows(0)("pcheck_id"))
         objShop.Implement()
@@ -63,7 +63,7 @@ Public Class AuditSessionTests
 
     <Fact>
     Public Sub StockedProductsOutsideTheOpenCountAreLoadedAsASession()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "_Not_In_Physical_Audit_O.rtf")
         Dim objDAL As New PhysicalAuditSessionsDAL
         Dim dtBefore As DataTable = objDAL.GetProductsNotIncludedInPhyAudit(objShop.ShopID, strFile)

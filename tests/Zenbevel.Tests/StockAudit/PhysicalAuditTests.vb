@@ -11,7 +11,7 @@ Public Class PhysicalAuditTests
 
     <Fact>
     Public Sub CountIsSavedOpenThenImplementedIntoShopStock()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(8, 5)
         Assert.Equal("Open", objShop.Statuses())
 
@@ -23,12 +23,12 @@ Public Class PhysicalAuditTests
         Assert.Equal(-2.0, CDbl(drA("Qty Difference")))
         Assert.Equal(-200.0, CDbl(drA("Amount")))
         ' A saved count does not touch the stock.
-        Assert.Equal(10.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal(10.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
 
         objShop.Implement()
         Assert.Equal("Close", objShop.Statuses())
-        Assert.Equal(8.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
-        Assert.Equal(5.0, P7Data.Stock(objShop.ShopID, objShop.ItemB))
+        Assert.Equal(8.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal(5.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemB))
         ' The shortage is booked as physical audit wastage of the shop.
         Dim dtWastage As DataTable = New DALReports().GetDataTable("SELECT d.Product_Item_ID, d.Qty FROM tblShopWastageDetails d INNER JOIN tblDefWastages w ON w.wastage_id = d.wastage_id WHERE w.field_name = 'PhyInv Wastage' AND d.Shop_ID = " & objShop.ShopID, Nothing, CommandType.Text)
         Assert.Equal(1, dtWastage.Rows.Count)
@@ -41,8 +41,8 @@ Public Class PhysicalAuditTests
     ' Implement Audit.
     <Fact>
     Public Sub HeadOfficeStaffSaveACountOnTheScreenAndImplementIt()
-        Dim objShop As New P7Shop
-        P7Data.SignIn("ho", objShop.ShopID)
+        Dim objShop As New StockAuditShop
+        StockAuditData.SignIn("ho", objShop.ShopID)
         Using frm As New Zenbevel.frmPhysicalAudit
             frm.Show()
             Dim btnSave As Button = Ctl(Of Button)(frm, "btnSave")
@@ -64,12 +64,12 @@ Public Class PhysicalAuditTests
             Next
             btnSave.PerformClick()
             Assert.Equal("Open", objShop.Statuses())
-            Assert.Equal(10.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+            Assert.Equal(10.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
 
             Ctl(Of Button)(frm, "btnImplementAudit").PerformClick()
             Assert.Equal("Close", objShop.Statuses())
-            Assert.Equal(8.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
-            Assert.Equal(5.0, P7Data.Stock(objShop.ShopID, objShop.ItemB))
+            Assert.Equal(8.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+            Assert.Equal(5.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemB))
         End Using
     End Sub
 
@@ -79,7 +79,7 @@ Public Class PhysicalAuditTests
     ' rewrites every shop's stock, so this waits for the stand-in.
     <Fact>
     Public Sub ReversalPutsTheStockBackAndReopensTheCount()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(8, 5)
         ' Nothing to reverse while a count is open.
         Assert.False(New PhysicalAuditReversalDAL().IsValidForReversal(objShop.ShopID))
@@ -90,17 +90,17 @@ Public Class PhysicalAuditTests
         Assert.True(New PhysicalAuditReversalDAL().IsValidForReversal(objShop.ShopID))
         Assert.True(New PhysicalAuditReversalDAL().RevertLastPhysicalAudit(objShop.ShopID, CDate(dtAudits.Rows(0)(0))))
 
-        Assert.Equal(10.0, P7Data.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal(10.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
         Assert.Equal("Open", objShop.Statuses())
         Assert.Equal(0, New DALReports().GetDataTable("SELECT * FROM tblShopWastageDetails WHERE Shop_ID = " & objShop.ShopID, Nothing, CommandType.Text).Rows.Count)
     End Sub
 
     <Fact>
     Public Sub NoCountOnOrBeforeTheLastImplementedOne()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(8, 5)
         objShop.Implement()
-        Dim objNext As PhysicalInventoryChecks = P7Data.Count(objShop.ShopID, objShop.LineItem, Date.Today, New Dictionary(Of Integer, Double))
+        Dim objNext As PhysicalInventoryChecks = StockAuditData.Count(objShop.ShopID, objShop.LineItem, Date.Today, New Dictionary(Of Integer, Double))
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New PhysicalAuditDAL().IsValidateForSave(objNext))
         Assert.StartsWith("Physical Audit  Date must be greater than last physical date", ex.Message)
         ' The next day is allowed.

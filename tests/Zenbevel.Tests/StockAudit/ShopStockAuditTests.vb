@@ -32,7 +32,7 @@ Public Class ShopStockAuditTests
 
     <Fact>
     Public Sub CountedAuditIsSavedWithItsLines()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         Dim objAudit As ShopStockAudit = NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)
         Assert.True(New ShopStockAuditDAL().AuditValidation(objAudit))
         Assert.True(New ShopStockAuditDAL().IsValidateForInsert(objAudit))
@@ -51,7 +51,7 @@ Public Class ShopStockAuditTests
 
     <Fact>
     Public Sub AuditMustComeAfterTheLastImplementedPhysicalAudit()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(8, 5)
         objShop.Implement()
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New ShopStockAuditDAL().AuditValidation(NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)))

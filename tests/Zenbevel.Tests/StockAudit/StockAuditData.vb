@@ -5,7 +5,7 @@ Imports Model
 ' stock up to its date, so the seeded shops stay untouched), stock received there by a goods
 ' receipt note as PurchasingData builds one, and the audit model frmPhysicalAudit's FillModel builds from
 ' its grid.
-Friend NotInheritable Class P7Data
+Friend NotInheritable Class StockAuditData
 
     ''' <summary>A new shop, saved as the shop screen saves one (ConfigurationData's shop).</summary>
     Friend Shared Function NewShop() As Integer
@@ -105,17 +105,17 @@ End Class
 
 ' The count of a shop with two products (A at 100, B at 60) received two days ago: 10 of A and 5
 ' of B.
-Friend Class P7Shop
-    Friend ReadOnly ShopID As Integer = P7Data.NewShop()
+Friend Class StockAuditShop
+    Friend ReadOnly ShopID As Integer = StockAuditData.NewShop()
     Friend LineItem As LineItem
     Friend ReadOnly ItemA As Integer
     Friend ReadOnly ItemB As Integer
 
     Friend Sub New()
-        ItemA = P7Data.NewItem(LineItem, 100)
-        ItemB = P7Data.NewItem(LineItem, 60)
-        P7Data.Receive(ShopID, ItemA, 10, 50, 100, Date.Today.AddDays(-2))
-        P7Data.Receive(ShopID, ItemB, 5, 30, 60, Date.Today.AddDays(-2))
+        ItemA = StockAuditData.NewItem(LineItem, 100)
+        ItemB = StockAuditData.NewItem(LineItem, 60)
+        StockAuditData.Receive(ShopID, ItemA, 10, 50, 100, Date.Today.AddDays(-2))
+        StockAuditData.Receive(ShopID, ItemB, 5, 30, 60, Date.Today.AddDays(-2))
     End Sub
 
     ''' <summary>frmPhysicalAudit's Save of today's count: A and B as counted.</summary>
@@ -123,7 +123,7 @@ Friend Class P7Shop
         Dim objCounted As New Dictionary(Of Integer, Double)
         objCounted(ItemA) = dblA
         objCounted(ItemB) = dblB
-        Dim objModel As PhysicalInventoryChecks = P7Data.Count(ShopID, LineItem, Date.Today, objCounted)
+        Dim objModel As PhysicalInventoryChecks = StockAuditData.Count(ShopID, LineItem, Date.Today, objCounted)
         Assert.True(New PhysicalAuditDAL().IsValidateForSave(objModel))
         Assert.True(New PhysicalAuditDAL().Add(objModel))
         Return objModel
@@ -134,7 +134,7 @@ Friend Class P7Shop
     ''' (GetExistingPhysicalInventory), with no row changed since it was saved.
     ''' </summary>
     Friend Sub Implement()
-        Dim objModel As PhysicalInventoryChecks = P7Data.Count(ShopID, LineItem, Date.Today, New Dictionary(Of Integer, Double), True)
+        Dim objModel As PhysicalInventoryChecks = StockAuditData.Count(ShopID, LineItem, Date.Today, New Dictionary(Of Integer, Double), True)
         objModel.DetailTable = New PhysicalAuditDAL().GetExistingPhysicalInventory(ShopID, Date.Today)
         objModel.PhysicalInvItemsList.Clear()
         Assert.True(New PhysicalAuditDAL().IsValidForImplementation(objModel))

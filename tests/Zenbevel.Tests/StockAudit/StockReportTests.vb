@@ -8,7 +8,7 @@ Public Class StockReportTests
 
     <Fact>
     Public Sub ClosingStockAfterACountIsTheCountedQuantity()
-        Dim objShop As New P7Shop
+        Dim objShop As New StockAuditShop
         objShop.SaveCount(8, 5)
         objShop.Implement()
 

@@ -53,7 +53,7 @@ Public Class STRDispatchTests
     ''' <summary>The warehouse user opens the screen ready to dispatch: Update (dispatch, receipt) answers.</summary>
     <Fact>
     Public Sub ScreenOpensWithTheDispatchButtonOn()
-        P7Data.SignIn("wh", StockTransferData.Warehouse)
+        StockAuditData.SignIn("wh", StockTransferData.Warehouse)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.frmSTRProcess
             frm.Show()
@@ -88,7 +88,7 @@ Public Class STRDispatchTests
         Dim intItem As Integer
         Dim intSTR As Integer = NewSTR(intItem)
         Dim strNumber As String = StockTransferData.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
-        P7Data.SignIn("wh", StockTransferData.Warehouse)
+        StockAuditData.SignIn("wh", StockTransferData.Warehouse)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"

@@ -6,21 +6,21 @@ Imports DAL
 Public Class STRSourceTests
 
     ''' <summary>
-    ''' The notes are received at a shop of its own (P7Data), as the loader matches a shop's supplier
+    ''' The notes are received at a shop of its own (StockAuditData), as the loader matches a shop's supplier
     ''' invoices to its stock lines by batch number.
     ''' </summary>
     <Fact>
     Public Sub GRNLoaderListsTheShopsGRNAndItsItems()
-        Dim intShop As Integer = P7Data.NewShop()
+        Dim intShop As Integer = StockAuditData.NewShop()
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
-        P7Data.Receive(intShop, intItem, 12, 20, 100, Date.Today.AddDays(-1))
+        StockAuditData.Receive(intShop, intItem, 12, 20, 100, Date.Today.AddDays(-1))
         Dim strBatch As String = StockTransferData.Scalar("SELECT MAX(batch_no) FROM tblProductionInventory WHERE shop_id = " & intShop).ToString
         Dim objDAL As New STROneToOneDAL
 
         Dim drGRN() As DataRow = objDAL.GetGRNList(intShop, Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'")
         Assert.Equal(1, drGRN.Length)
         Assert.Equal(12.0, CDbl(drGRN(0)("Quantity")))
-        Assert.Empty(objDAL.GetGRNList(P7Data.NewShop(), Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'"))
+        Assert.Empty(objDAL.GetGRNList(StockAuditData.NewShop(), Date.Today.AddDays(-3), Date.Today).Select("[Batch No] = '" & strBatch & "'"))
         ' The date range is whole days: a GRN of yesterday is not in today's list.
         Assert.Empty(objDAL.GetGRNList(intShop, Date.Today, Date.Today).Select("[Batch No] = '" & strBatch & "'"))
 

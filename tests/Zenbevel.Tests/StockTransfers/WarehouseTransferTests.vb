@@ -3,11 +3,11 @@ Imports Model
 
 ' Warehouse transfers (frmWarehouseTransfer): a product line shows the stock received at the shop
 ' by goods receipt notes as its warehouse quantity, and a saved transfer moves that quantity on to
-' the shop's own quantity. The shop is one of its own (P7Data), as the notes are matched to the
+' the shop's own quantity. The shop is one of its own (StockAuditData), as the notes are matched to the
 ' shop's supplier invoices by batch number.
 Public Class WarehouseTransferTests
 
-    Private ReadOnly intShop As Integer = P7Data.NewShop()
+    Private ReadOnly intShop As Integer = StockAuditData.NewShop()
 
     Private Function Line(ByVal intItem As Integer) As DataRow
         Return New WarehouseTransferDAL().GetDetail(intShop, intItem).Rows(0)
@@ -16,7 +16,7 @@ Public Class WarehouseTransferTests
     <Fact>
     Public Sub ReceivedStockIsTheWarehouseQuantityAndATransferMovesItToTheShop()
         Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
-        P7Data.Receive(intShop, intItem, 40, 20, 100, Date.Today.AddDays(-1))
+        StockAuditData.Receive(intShop, intItem, 40, 20, 100, Date.Today.AddDays(-1))
         Dim drLine As DataRow = Line(intItem)
         Assert.Equal(40.0, CDbl(drLine("WH Qty")))
         Assert.Equal(0.0, CDbl(drLine("Shop Qty")))
