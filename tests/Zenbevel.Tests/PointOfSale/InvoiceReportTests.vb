@@ -14,7 +14,7 @@ Public Class InvoiceReportTests
         Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 300)
         Dim objSale As SaleAndReturn = SaleTests.CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(objProduct), 2, 300)
         Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
-        P8Forms.SignIn(objSale.Shop.ShopID)
+        ShopAccountForms.SignIn(objSale.Shop.ShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
@@ -30,7 +30,7 @@ Public Class InvoiceReportTests
             Utility.ModUtlVariables.gstrReportPath = strReportPath
         End Try
 
-        Assert.Empty(P8Forms.Messages)
+        Assert.Empty(ShopAccountForms.Messages)
         Assert.Contains(objProduct.ItemName & ",2.00,300.00," & objSale.SaleID & ",", strInvoice)
         Assert.Contains(objProduct.ItemName & ",2.00," & objSale.SaleID & ",", strChallan)
     End Sub

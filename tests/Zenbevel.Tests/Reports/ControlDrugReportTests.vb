@@ -7,16 +7,16 @@ Public Class P9ControlDrugReportTests
     <Fact>
     Public Sub ControlDrugReportRunsForTheSignedInShop()
         Dim intLineItem, intItem As Integer
-        Dim intShopID As Integer = P8Forms.SignInAtShopWithASale(intLineItem, intItem)
+        Dim intShopID As Integer = ShopAccountForms.SignInAtShopWithASale(intLineItem, intItem)
         Using frm As New Zenbevel.rptControlDrugReport
             frm.Show()
             Zenbevel.rptControlDrugReport.product_item_id = intItem
             Zenbevel.rptControlDrugReport.product_code = "CD" & intItem
             TestHelpers.Ctl(Of TextBox)(frm, "txtProduct").Text = "CD" & intItem
-            P8Forms.Messages.Clear()
+            ShopAccountForms.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-            Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
-            Assert.Equal(3D, CDec(P8Data.Scalar("select sum(Qty) from tblRptControlDrugs where [Invoice Type] = 'Sale'")))
+            Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
+            Assert.Equal(3D, CDec(ShopAccountData.Scalar("select sum(Qty) from tblRptControlDrugs where [Invoice Type] = 'Sale'")))
         End Using
     End Sub
 

@@ -11,16 +11,16 @@ Public Class P9InventorySnapshotTests
         Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
         CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
         TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").ListItem.SelectedValue = intShopID
-        P8Forms.Messages.Clear()
+        ShopAccountForms.Messages.Clear()
         TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-        Assert.Empty(P8Forms.Messages)
+        Assert.Empty(ShopAccountForms.Messages)
         Return TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
     End Function
 
     <Fact>
     Public Sub SnapshotShowsTheShopsClosingStockInTheGridsColumns()
         Dim intLineItem, intItem As Integer
-        Dim intShopID As Integer = P8Forms.SignInAtShopWithASale(intLineItem, intItem)
+        Dim intShopID As Integer = ShopAccountForms.SignInAtShopWithASale(intLineItem, intItem)
         Using frm As New Zenbevel.frmAtsInventorySnapshot
             frm.Show()
             Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopID, intLineItem)
@@ -35,7 +35,7 @@ Public Class P9InventorySnapshotTests
     <Fact>
     Public Sub ReceiptPrinterItemPrintsTheSnapshotsRows()
         Dim intLineItem, intItem As Integer
-        Dim intShopID As Integer = P8Forms.SignInAtShopWithASale(intLineItem, intItem)
+        Dim intShopID As Integer = ShopAccountForms.SignInAtShopWithASale(intLineItem, intItem)
         Dim strText As String
         Using mdi As New Zenbevel.MDIParent1
             mdi.Show()
@@ -45,7 +45,7 @@ Public Class P9InventorySnapshotTests
             TestHelpers.Ctl(Of Button)(frm, "btnprint").PerformClick()
             strText = TestHelpers.ShownReportText()
         End Using
-        Dim strCode As String = P8Data.Scalar("SELECT Product_number FROM tblDefProducts INNER JOIN tblProductItem ON tblProductItem.Product_ID = tblDefProducts.Product_ID WHERE Product_Item_ID = " & intItem).ToString
+        Dim strCode As String = ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts INNER JOIN tblProductItem ON tblProductItem.Product_ID = tblDefProducts.Product_ID WHERE Product_Item_ID = " & intItem).ToString
         Assert.Contains("] 1 rows", strText)
         Assert.Contains(strCode & "-M-RD,P8 product,Medium,Red,-3.00,100.00,-300", strText)
     End Sub

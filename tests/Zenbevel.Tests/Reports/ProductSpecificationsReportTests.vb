@@ -8,9 +8,9 @@ Public Class P9ProductSpecificationsReportTests
     <Fact>
     Public Sub PrintShowsTheProductOfTheChosenRow()
         Dim intLineA, intLineB As Integer
-        P8Data.NewItem(intLineA)
-        P8Data.NewItem(intLineB)
-        P8Forms.SignIn(P8Data.NewShop())
+        ShopAccountData.NewItem(intLineA)
+        ShopAccountData.NewItem(intLineB)
+        ShopAccountForms.SignIn(ShopAccountData.NewShop())
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
@@ -34,8 +34,8 @@ Public Class P9ProductSpecificationsReportTests
         End Try
 
         Assert.Contains("[Table Product] 1 rows", strText)
-        Assert.Contains("," & P8Data.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intChosen).ToString & ",P8 product,", strText)
-        Assert.DoesNotContain(P8Data.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intOther).ToString, strText)
+        Assert.Contains("," & ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intChosen).ToString & ",P8 product,", strText)
+        Assert.DoesNotContain(ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intOther).ToString, strText)
     End Sub
 
 End Class

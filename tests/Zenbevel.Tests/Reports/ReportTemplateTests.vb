@@ -34,7 +34,7 @@ Public Class P9ReportTemplateTests
 
     <Fact>
     Public Sub DialogSavesTheTemplateWithTheScreensValuesAndRefusesTheSameNameTwice()
-        P8Forms.SignIn(P8Data.NewShop())
+        ShopAccountForms.SignIn(ShopAccountData.NewShop())
         Dim bar As Zenbevel.uiCtrlReportTemplate = Nothing, dtpFrom As DateTimePicker = Nothing, dtpTo As DateTimePicker = Nothing
         Using frm As Form = HostForm(bar, dtpFrom, dtpTo)
             ' What the bar's manage button gathers before it opens the dialog.
@@ -44,21 +44,21 @@ Public Class P9ReportTemplateTests
             bar.HashTable = New Hashtable From {{"chkDetail", True}}
 
             Assert.Equal(DialogResult.OK, SaveFromDialog(bar, "Weekly"))
-            Dim dtMain As DataTable = P8Data.Rows("SELECT TEMPLATE_MAIN_ID, TEMPLATE_NAME FROM tblReportTemplateMain WHERE REPORT_REFERENCE = '" & frm.Name & "'")
+            Dim dtMain As DataTable = ShopAccountData.Rows("SELECT TEMPLATE_MAIN_ID, TEMPLATE_NAME FROM tblReportTemplateMain WHERE REPORT_REFERENCE = '" & frm.Name & "'")
             Assert.Equal(1, dtMain.Rows.Count)
             Assert.Equal("Weekly", dtMain.Rows(0)("TEMPLATE_NAME"))
-            Assert.Equal("True", P8Data.Row("SELECT KEY_VALUES FROM tblReportTemplateDetail WHERE KEY_NAME = 'chkDetail' AND TEMPLATE_MAIN_ID = " & dtMain.Rows(0)("TEMPLATE_MAIN_ID").ToString)(0))
+            Assert.Equal("True", ShopAccountData.Row("SELECT KEY_VALUES FROM tblReportTemplateDetail WHERE KEY_NAME = 'chkDetail' AND TEMPLATE_MAIN_ID = " & dtMain.Rows(0)("TEMPLATE_MAIN_ID").ToString)(0))
 
-            P8Forms.Messages.Clear()
+            ShopAccountForms.Messages.Clear()
             Assert.NotEqual(DialogResult.OK, SaveFromDialog(bar, "Weekly"))
-            Assert.Single(P8Forms.Messages)
-            Assert.Equal(1, P8Data.Rows("SELECT TEMPLATE_MAIN_ID FROM tblReportTemplateMain WHERE REPORT_REFERENCE = '" & frm.Name & "'").Rows.Count)
+            Assert.Single(ShopAccountForms.Messages)
+            Assert.Equal(1, ShopAccountData.Rows("SELECT TEMPLATE_MAIN_ID FROM tblReportTemplateMain WHERE REPORT_REFERENCE = '" & frm.Name & "'").Rows.Count)
         End Using
     End Sub
 
     <Fact>
     Public Sub DefaultTemplateSetsTheDatesCountedFromToday()
-        P8Forms.SignIn(P8Data.NewShop())
+        ShopAccountForms.SignIn(ShopAccountData.NewShop())
         Dim strName As String = TestHelpers.Unique("P9Report")
         Dim objTemplate As New Model.ReportTemplate With {.ReportReference = strName, .TemplateName = "Last week", .DefaultFlag = 1, _
             .DateTypeRangeFlagFrom = 1, .RelativeDaysFrom = -7, .DateTypeRangeFlagTo = 1, .RelativeDaysTo = 0, .HashTable = New Hashtable}
@@ -77,7 +77,7 @@ Public Class P9ReportTemplateTests
             Assert.Equal(Date.Today.AddDays(-7), dtpFrom.Value.Date)
             Assert.Equal(Date.Today, dtpTo.Value.Date)
         End Using
-        Assert.Empty(P8Forms.Messages)
+        Assert.Empty(ShopAccountForms.Messages)
     End Sub
 
 End Class

@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 Public Class P9SalesReportScreenTests
 
     Private Function OpenDayWiseReport(ByVal intShopID As Integer, ByVal dtFrom As Date, ByVal dtTo As Date) As Zenbevel.rptDayWiseSaleReport
-        P8Forms.SignIn(intShopID)
+        ShopAccountForms.SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim frm As New Zenbevel.rptDayWiseSaleReport
         frm.Show()
@@ -16,21 +16,21 @@ Public Class P9SalesReportScreenTests
         lst.SelectItemsByIDs(intShopID.ToString)
         TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = dtFrom
         TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = dtTo
-        P8Forms.Messages.Clear()
+        ShopAccountForms.Messages.Clear()
         TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
         Return frm
     End Function
 
     <Fact>
     Public Sub DayWiseSalesReportShowsTheShopsSalesOfTheDayLessReturns()
-        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
         Using frm As Zenbevel.rptDayWiseSaleReport = OpenDayWiseReport(intShopID, Date.Today, Date.Today)
-            Assert.Empty(P8Forms.Messages)
+            Assert.Empty(ShopAccountForms.Messages)
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(1, grd.RowCount)
             Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
@@ -40,21 +40,21 @@ Public Class P9SalesReportScreenTests
 
     <Fact>
     Public Sub DayWiseSalesReportRefusesFromDateAfterToDate()
-        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Using frm As Zenbevel.rptDayWiseSaleReport = OpenDayWiseReport(intShopID, Date.Today, Date.Today.AddDays(-1))
-            Assert.Equal(New String() {Utility.GetMessageString("gMsgFrmDtMustLesThnToDt")}, P8Forms.Messages.ToArray())
+            Assert.Equal(New String() {Utility.GetMessageString("gMsgFrmDtMustLesThnToDt")}, ShopAccountForms.Messages.ToArray())
         End Using
     End Sub
 
     <Fact>
     Public Sub ShopSalesReportListsTheItemsTheShopSoldInTheRange()
-        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
-        P8Forms.SignIn(intShopID)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
+        ShopAccountForms.SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.rptShopSalesReport
             frm.Show()
@@ -63,9 +63,9 @@ Public Class P9SalesReportScreenTests
             lst.SelectItemsByIDs(intShopID.ToString)
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
-            P8Forms.Messages.Clear()
+            ShopAccountForms.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-            Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
+            Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
             Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
             Assert.Equal(1, grd.RowCount)
             Assert.Equal("M", grd.GetRow(0).Cells("Size").Value.ToString)

@@ -7,8 +7,8 @@ Public Class AccountHeadTests
 
     <Fact>
     Public Sub HeadIsSavedAndListedWithItsType()
-        P8Data.LoadConfiguration()
-        Dim objHead As AccountHead = P8Data.HeadModel(TestHelpers.Unique("P8 head "), "Expense")
+        ShopAccountData.LoadConfiguration()
+        Dim objHead As AccountHead = ShopAccountData.HeadModel(TestHelpers.Unique("P8 head "), "Expense")
         Assert.True(New AccountHeadDAL().IsValidateForSave(objHead))
         Assert.True(New AccountHeadDAL().Add(objHead))
 
@@ -20,13 +20,13 @@ Public Class AccountHeadTests
 
     <Fact>
     Public Sub SecondHeadOfTheSameNameOrCodeIsRefused()
-        Dim objHead As AccountHead = P8Data.NewHead("Income", P8Data.NewShop())
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Income", ShopAccountData.NewShop())
 
-        Dim objSameName As AccountHead = P8Data.HeadModel(objHead.AccountName, "Income")
+        Dim objSameName As AccountHead = ShopAccountData.HeadModel(objHead.AccountName, "Income")
         objSameName.AccountCode = TestHelpers.Unique("C")
         Assert.Equal(Utility.Utility.gstrMsgDuplicateName, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameName)).Message)
 
-        Dim objSameCode As AccountHead = P8Data.HeadModel(TestHelpers.Unique("P8 head "), "Income")
+        Dim objSameCode As AccountHead = ShopAccountData.HeadModel(TestHelpers.Unique("P8 head "), "Income")
         objSameCode.AccountCode = objHead.AccountCode
         Assert.Equal(Utility.Utility.gstrMsgDuplicateCode, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameCode)).Message)
 
@@ -36,17 +36,17 @@ Public Class AccountHeadTests
 
     <Fact>
     Public Sub HeadWithEntriesIsKeptAndOneWithoutGoesWithItsShopLinks()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objUsed As AccountHead = P8Data.NewHead("Expense", intShopID)
-        P8Data.AddEntry(intShopID, objUsed.AccountID, -40)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objUsed As AccountHead = ShopAccountData.NewHead("Expense", intShopID)
+        ShopAccountData.AddEntry(intShopID, objUsed.AccountID, -40)
         Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForDelete(objUsed))
 
-        Dim objUnused As AccountHead = P8Data.NewHead("Expense", intShopID)
+        Dim objUnused As AccountHead = ShopAccountData.NewHead("Expense", intShopID)
         objUnused.ShopID = -1
         Assert.True(New AccountHeadDAL().IsValidateForDelete(objUnused))
         Assert.True(New AccountHeadDAL().Deleted(objUnused))
-        Assert.Null(P8Data.Row("SELECT account_id FROM tblDefAccountHeads WHERE account_id = " & objUnused.AccountID))
-        Assert.Null(P8Data.Row("SELECT account_id FROM tblAccountShopBAB WHERE account_id = " & objUnused.AccountID))
+        Assert.Null(ShopAccountData.Row("SELECT account_id FROM tblDefAccountHeads WHERE account_id = " & objUnused.AccountID))
+        Assert.Null(ShopAccountData.Row("SELECT account_id FROM tblAccountShopBAB WHERE account_id = " & objUnused.AccountID))
     End Sub
 
     <Fact>

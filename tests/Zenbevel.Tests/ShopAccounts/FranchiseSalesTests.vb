@@ -9,13 +9,13 @@ Public Class FranchiseSalesTests
 
     <Fact>
     Public Sub FranchiseSalesAreListedLessTheFranchisesShare()
-        Dim intFranchise As Integer = P8Data.NewShop(1)
-        Dim intOwn As Integer = P8Data.NewShop(2)
+        Dim intFranchise As Integer = ShopAccountData.NewShop(1)
+        Dim intOwn As Integer = ShopAccountData.NewShop(2)
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        Dim intSale As Integer = P8Data.AddSale(intFranchise, intItem, Date.Today.AddHours(10), 4, 100)
-        P8Data.Scalar("INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, discount_percentage, start_date) VALUES (" & intFranchise & ", 1, 20, '2024-01-01')")
-        P8Forms.SignIn(intFranchise)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        Dim intSale As Integer = ShopAccountData.AddSale(intFranchise, intItem, Date.Today.AddHours(10), 4, 100)
+        ShopAccountData.Scalar("INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, discount_percentage, start_date) VALUES (" & intFranchise & ", 1, 20, '2024-01-01')")
+        ShopAccountForms.SignIn(intFranchise)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.rptFranchiseSalesReport
             frm.Show()
@@ -29,9 +29,9 @@ Public Class FranchiseSalesTests
             Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
             CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
             lstShops.ListItem.SelectedValue = intFranchise
-            P8Forms.Messages.Clear()
+            ShopAccountForms.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-            Assert.Empty(P8Forms.Messages)
+            Assert.Empty(ShopAccountForms.Messages)
             Dim dtRows As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
             Assert.Equal(1, dtRows.Rows.Count)
             Assert.Equal(intSale, CInt(dtRows.Rows(0)("Inv. #")))
@@ -42,12 +42,12 @@ Public Class FranchiseSalesTests
 
     <Fact>
     Public Sub SpecialReportSplitsASaleByTheGrossSalesMarginSharing()
-        Dim intFranchise As Integer = P8Data.NewShop(1)
+        Dim intFranchise As Integer = ShopAccountData.NewShop(1)
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intFranchise, intItem, Date.Today.AddHours(10), 4, 100)
-        P8Data.Scalar("INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, discount_percentage, start_date) SELECT " & intFranchise & ", cboID, 20, '2024-01-01' FROM cboTableCollection WHERE cboTableName = 'cboDiscountSharing' AND ENGL_US = 'Gross Sales Margin'")
-        P8Forms.SignIn(intFranchise)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intFranchise, intItem, Date.Today.AddHours(10), 4, 100)
+        ShopAccountData.Scalar("INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, discount_percentage, start_date) SELECT " & intFranchise & ", cboID, 20, '2024-01-01' FROM cboTableCollection WHERE cboTableName = 'cboDiscountSharing' AND ENGL_US = 'Gross Sales Margin'")
+        ShopAccountForms.SignIn(intFranchise)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Using frm As New Zenbevel.rptFranchiseSalesReport_Special
             frm.Show()
@@ -55,9 +55,9 @@ Public Class FranchiseSalesTests
             CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
             TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").ListItem.SelectedValue = intFranchise
             Assert.Equal(80D, CDec(TestHelpers.Ctl(Of TextBox)(frm, "txtOldHO_Share").Text))
-            P8Forms.Messages.Clear()
+            ShopAccountForms.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-            Assert.Empty(P8Forms.Messages)
+            Assert.Empty(ShopAccountForms.Messages)
             Dim drSale As DataRow = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable).Rows(0)
             Assert.Equal(400D, CDec(drSale("Retail Net Sales")))
             Assert.Equal(320D, CDec(drSale("HO Share")))

@@ -6,11 +6,11 @@ Imports Model
 Public Class GLAccountsConfigTests
 
     Private Function NewSupplier() As Integer
-        Return CInt(P8Data.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & TestHelpers.Unique("P8 supplier ") & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
+        Return CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & TestHelpers.Unique("P8 supplier ") & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
     End Function
 
     Private Function NewGLAccount(ByVal strCode As String) As Integer
-        Return CInt(P8Data.Scalar("INSERT INTO tblGlCOAMainSubSubDetail (detail_code, detail_title, main_sub_sub_id) VALUES ('" & strCode & "', 'P8 GL account', 1) SELECT SCOPE_IDENTITY()"))
+        Return CInt(ShopAccountData.Scalar("INSERT INTO tblGlCOAMainSubSubDetail (detail_code, detail_title, main_sub_sub_id) VALUES ('" & strCode & "', 'P8 GL account', 1) SELECT SCOPE_IDENTITY()"))
     End Function
 
     ''' <summary>The supplier grid's changed row as FillModel collects it.</summary>
@@ -19,15 +19,15 @@ Public Class GLAccountsConfigTests
         Dim objRow As New SuppAcList
         objRow.SuppZenbevelID = intSupplierID
         objRow.SuppGLID = intGLID
-        P8Data.Logged(objRow.ActivityLog, -1)
+        ShopAccountData.Logged(objRow.ActivityLog, -1)
         objSupplier.SuppList.Add(objRow)
-        P8Data.Logged(objSupplier.ActivityLog, -1)
+        ShopAccountData.Logged(objSupplier.ActivityLog, -1)
         Return objSupplier
     End Function
 
     ''' <summary>Runs with the setting integrated_with_gl as given (the program's own encryption).</summary>
     Private Sub WithGLIntegration(ByVal strValue As String, ByVal objAction As Action)
-        P8Data.LoadConfiguration()
+        ShopAccountData.LoadConfiguration()
         Dim dtConfig As DataTable = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString), DataTable)
         For Each drConfig As DataRow In dtConfig.Rows
             If drConfig("Configuration Name").ToString = "integrated_with_gl" Then drConfig("Configuration Value") = Utility.Utility.SymmetricEncryption.Encrypt(strValue, "f")
@@ -35,7 +35,7 @@ Public Class GLAccountsConfigTests
         Try
             objAction()
         Finally
-            P8Data.LoadConfiguration()
+            ShopAccountData.LoadConfiguration()
         End Try
     End Sub
 
@@ -60,7 +60,7 @@ Public Class GLAccountsConfigTests
         Dim intSupplierID As Integer = NewSupplier()
         Dim intGLID As Integer = NewGLAccount(TestHelpers.Unique("GL"))
         WithGLIntegration("0", Sub() Assert.True(New GLAccountsConfigDAL().SaveSuppMapping(Mapping(intSupplierID, intGLID))))
-        Assert.True(IsDBNull(P8Data.Row("SELECT gl_acc_supplier FROM tblDefSuppliers WHERE supplier_id = " & intSupplierID)(0)))
+        Assert.True(IsDBNull(ShopAccountData.Row("SELECT gl_acc_supplier FROM tblDefSuppliers WHERE supplier_id = " & intSupplierID)(0)))
     End Sub
 
 End Class

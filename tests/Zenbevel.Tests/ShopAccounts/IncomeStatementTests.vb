@@ -8,20 +8,20 @@ Public Class IncomeStatementTests
 
     <Fact>
     Public Sub StatementShowsTheShopsSalesIncomeCostAndExpensesOfTheDays()
-        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        Dim intSale As Integer = P8Data.AddSale(intShopID, intItem, Date.Now, 2, 100)
-        P8Data.Scalar("UPDATE tblSalesLineItems SET avg_Cost = 30 WHERE shop_id = " & intShopID & " AND sale_id = " & intSale)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-40), 1, 999)
-        Dim objIncome As AccountHead = P8Data.NewHead("Income", intShopID)
-        Dim objExpense As AccountHead = P8Data.NewHead("Expense", intShopID)
-        P8Data.AddEntry(intShopID, objIncome.AccountID, 75)
-        P8Data.AddEntry(intShopID, objExpense.AccountID, -40)
-        P8Data.AddEntry(intShopID, objExpense.AccountID, -60)
-        P8Data.AddEntry(intShopID, objExpense.AccountID, -500, Date.Today.AddDays(-40))
-        P8Data.AddEntry(intShopID, P8Data.HeadID("Cash Sales"), 200)
-        P8Forms.SignIn(intShopID)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        Dim intSale As Integer = ShopAccountData.AddSale(intShopID, intItem, Date.Now, 2, 100)
+        ShopAccountData.Scalar("UPDATE tblSalesLineItems SET avg_Cost = 30 WHERE shop_id = " & intShopID & " AND sale_id = " & intSale)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-40), 1, 999)
+        Dim objIncome As AccountHead = ShopAccountData.NewHead("Income", intShopID)
+        Dim objExpense As AccountHead = ShopAccountData.NewHead("Expense", intShopID)
+        ShopAccountData.AddEntry(intShopID, objIncome.AccountID, 75)
+        ShopAccountData.AddEntry(intShopID, objExpense.AccountID, -40)
+        ShopAccountData.AddEntry(intShopID, objExpense.AccountID, -60)
+        ShopAccountData.AddEntry(intShopID, objExpense.AccountID, -500, Date.Today.AddDays(-40))
+        ShopAccountData.AddEntry(intShopID, ShopAccountData.HeadID("Cash Sales"), 200)
+        ShopAccountForms.SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
         Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
@@ -34,7 +34,7 @@ Public Class IncomeStatementTests
                 TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
                 TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
                 TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
-                Assert.Empty(P8Forms.Messages)
+                Assert.Empty(ShopAccountForms.Messages)
                 strText = TestHelpers.ShownReportText()
             End Using
         Finally

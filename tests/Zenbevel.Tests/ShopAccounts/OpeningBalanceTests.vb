@@ -9,8 +9,8 @@ Public Class OpeningBalanceTests
 
     ''' <summary>A daily report of the shop with its closing (as the daily POS closing leaves them).</summary>
     Private Function DailyReport(ByVal intShopID As Integer, ByVal dtWhen As Date) As Integer
-        Dim intSDR As Integer = CInt(P8Data.Scalar("INSERT INTO tblShopDailyReport (Shop_ID, SDR_Date, Updated_On, Physical_Cash_5) VALUES (" & intShopID & ", '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', 0) SELECT SCOPE_IDENTITY()"))
-        P8Data.Scalar("INSERT INTO tblDefShopOpenBalance (shop_id, dated, transaction_time, closing_balance, sdr_ref_id, Frenchise_Closing_PayableTo_HO) VALUES (" & intShopID & ", '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', 0, " & intSDR & ", 0)")
+        Dim intSDR As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblShopDailyReport (Shop_ID, SDR_Date, Updated_On, Physical_Cash_5) VALUES (" & intShopID & ", '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', 0) SELECT SCOPE_IDENTITY()"))
+        ShopAccountData.Scalar("INSERT INTO tblDefShopOpenBalance (shop_id, dated, transaction_time, closing_balance, sdr_ref_id, Frenchise_Closing_PayableTo_HO) VALUES (" & intShopID & ", '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', '" & Format(dtWhen, "yyyy-MM-dd HH:mm:ss") & "', 0, " & intSDR & ", 0)")
         Return intSDR
     End Function
 
@@ -21,34 +21,34 @@ Public Class OpeningBalanceTests
         objModel.OwnerShop = strOwnership
         objModel.CreditCard = dblCard
         objModel.Frenchise = dblFranchise
-        P8Data.Logged(objModel.ActivityLog, intShopID)
+        ShopAccountData.Logged(objModel.ActivityLog, intShopID)
         Return objModel
     End Function
 
     <Fact>
     Public Sub AmountsGoOnTheShopsLatestDailyReport()
-        Dim intShopID As Integer = P8Data.NewShop(1)
+        Dim intShopID As Integer = ShopAccountData.NewShop(1)
         Dim intOld As Integer = DailyReport(intShopID, Date.Today.AddDays(-2))
         Dim intLatest As Integer = DailyReport(intShopID, Date.Today.AddDays(-1))
 
         Assert.True(New ShopCreditCardFranchiseOpenningDAL().Add(New List(Of ShopCreditCardFranchiseOpenning) From {Opening(intShopID, "1", 1500, 250)}))
 
-        Assert.Equal(1500D, CDec(P8Data.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intLatest)(0)))
-        Assert.Equal(250D, CDec(P8Data.Row("SELECT Frenchise_Closing_PayableTo_HO FROM tblDefShopOpenBalance WHERE sdr_ref_id = " & intLatest)(0)))
-        Assert.Equal(0D, CDec(P8Data.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intOld)(0)))
+        Assert.Equal(1500D, CDec(ShopAccountData.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intLatest)(0)))
+        Assert.Equal(250D, CDec(ShopAccountData.Row("SELECT Frenchise_Closing_PayableTo_HO FROM tblDefShopOpenBalance WHERE sdr_ref_id = " & intLatest)(0)))
+        Assert.Equal(0D, CDec(ShopAccountData.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intOld)(0)))
     End Sub
 
     <Fact>
     Public Sub CompanyOwnedShopGetsNoFranchisePayableAndShopWithoutReportIsSkipped()
-        Dim intOwn As Integer = P8Data.NewShop(2)
+        Dim intOwn As Integer = ShopAccountData.NewShop(2)
         Dim intSDR As Integer = DailyReport(intOwn, Date.Today.AddDays(-1))
-        Dim intNoReport As Integer = P8Data.NewShop(1)
+        Dim intNoReport As Integer = ShopAccountData.NewShop(1)
 
         Assert.True(New ShopCreditCardFranchiseOpenningDAL().Add(New List(Of ShopCreditCardFranchiseOpenning) From {Opening(intOwn, "2", 700, 90), Opening(intNoReport, "1", 5, 5)}))
 
-        Assert.Equal(700D, CDec(P8Data.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intSDR)(0)))
-        Assert.Equal(0D, CDec(P8Data.Row("SELECT Frenchise_Closing_PayableTo_HO FROM tblDefShopOpenBalance WHERE sdr_ref_id = " & intSDR)(0)))
-        Assert.Null(P8Data.Row("SELECT SDR_ID FROM tblShopDailyReport WHERE Shop_ID = " & intNoReport))
+        Assert.Equal(700D, CDec(ShopAccountData.Row("SELECT Physical_Cash_5 FROM tblShopDailyReport WHERE SDR_ID = " & intSDR)(0)))
+        Assert.Equal(0D, CDec(ShopAccountData.Row("SELECT Frenchise_Closing_PayableTo_HO FROM tblDefShopOpenBalance WHERE sdr_ref_id = " & intSDR)(0)))
+        Assert.Null(ShopAccountData.Row("SELECT SDR_ID FROM tblShopDailyReport WHERE Shop_ID = " & intNoReport))
     End Sub
 
 End Class

@@ -6,15 +6,15 @@ Public Class P8ReceivablePayableShopUserTests
 
     <Fact>
     Public Sub ShopUserGetsTheOwnShopOnly()
-        Dim intShopID As Integer = P8Data.NewShop()
-        P8Forms.SignIn(intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        ShopAccountForms.SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.GroupInfo.GroupType = 3
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
-        P8Forms.Messages.Clear()
+        ShopAccountForms.Messages.Clear()
         Try
             Using frm As New Zenbevel.rptReceivableandPayable
                 frm.Show()
-                Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
+                Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
                 Dim ddl As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "ddlShop")
                 Assert.Equal(1, ddl.Items.Count)
                 Assert.Equal(intShopID, CInt(ddl.SelectedValue))
@@ -27,15 +27,15 @@ Public Class P8ReceivablePayableShopUserTests
 
     <Fact>
     Public Sub GroupOfTypeTwoGetsEveryShop()
-        Dim intShopID As Integer = P8Data.NewShop()
-        P8Forms.SignIn(intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        ShopAccountForms.SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.GroupInfo.GroupType = 2
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
-        P8Forms.Messages.Clear()
+        ShopAccountForms.Messages.Clear()
         Try
             Using frm As New Zenbevel.rptReceivableandPayable
                 frm.Show()
-                Assert.Equal(New String() {}, P8Forms.Messages.ToArray())
+                Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
                 Dim ddl As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "ddlShop")
                 Assert.Equal(CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.ShopList.ToString), DataTable).Rows.Count, ddl.Items.Count)
             End Using

@@ -15,11 +15,11 @@ Public Class SalesReportTests
 
     <Fact>
     Public Sub SalesTaxReportTotalsSalesReturnsAndTaxByDayAndByInvoice()
-        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100, 5)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100, 5)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100, 5)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100, 5)
 
         Dim dtDays As DataTable = New ShopSalesTaxReportDAL().DisplayReport(TaxCriteria(intLineItem, intShopID), "Day-wise")
         Assert.Equal(2, dtDays.Rows.Count)
@@ -34,12 +34,12 @@ Public Class SalesReportTests
 
     <Fact>
     Public Sub PeriodicSalesReportListsEachSaleWithTheShopsTaxRates()
-        Dim intShopID As Integer = P8Data.NewShop()
-        P8Data.Scalar("UPDATE tblDefShops SET STPercentage = 16, ITPercentage = 1 WHERE shop_id = " & intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        ShopAccountData.Scalar("UPDATE tblDefShops SET STPercentage = 16, ITPercentage = 1 WHERE shop_id = " & intShopID)
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 2, 250)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(-3), 1, 250)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 2, 250)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-3), 1, 250)
 
         Dim dtReport As DataTable = New PeriodicSalesReportWithSalesTaxDAL().DisplayReport(intShopID.ToString, "tblDefLineItems.line_item_id IN (" & intLineItem & ")", Date.Today, Date.Today)
         Assert.Equal(1, dtReport.Rows.Count)
@@ -49,13 +49,13 @@ Public Class SalesReportTests
 
     <Fact>
     Public Sub DaySummaryListsTheItemsSoldInTheShop()
-        P8Data.LoadConfiguration()
-        Dim intShopID As Integer = P8Data.NewShop()
+        ShopAccountData.LoadConfiguration()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
         ' The summary lists the items the shop keeps in stock.
-        P8Data.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 6)")
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 4, 100)
+        ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 6)")
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 4, 100)
 
         Dim dtReport As DataTable = New DaySummaryReportDAL().DisplaySearch(intShopID, Date.Today, Date.Today.AddDays(1))
         Dim drItem() As DataRow = dtReport.Select("Product_Item_ID = " & intItem)
@@ -65,14 +65,14 @@ Public Class SalesReportTests
 
     <Fact>
     Public Sub PostDatedEntriesAreTheShopsTransactionsAfterTheDay()
-        Dim intShopID As Integer = P8Data.NewShop()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim intLineItem As Integer
-        Dim intItem As Integer = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 1, 100)
-        Dim intLater As Integer = P8Data.AddSale(intShopID, intItem, Date.Today.AddDays(2).AddHours(10), 1, 100)
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 1, 100)
+        Dim intLater As Integer = ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(2).AddHours(10), 1, 100)
 
         ' As the screen calls it: the shop and the from date.
-        Dim dtEntries As DataTable = P8Data.Rows("Exec spFutureDateTransactions " & intShopID & " , '" & Date.Today.ToString("yyyy-MM-dd hh:mm:ss tt") & "' ")
+        Dim dtEntries As DataTable = ShopAccountData.Rows("Exec spFutureDateTransactions " & intShopID & " , '" & Date.Today.ToString("yyyy-MM-dd hh:mm:ss tt") & "' ")
         Assert.Equal(1, dtEntries.Rows.Count)
         Assert.Equal("Sale", dtEntries.Rows(0)("Transaction"))
         Assert.Equal(intLater.ToString, dtEntries.Rows(0)("Reference").ToString)

@@ -10,9 +10,9 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub ExpenseIsSavedAsMoneyOutWhateverSignIsTyped()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objExpense As AccountHead = P8Data.NewHead("Expense", intShopID)
-        P8Forms.SignIn(intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objExpense As AccountHead = ShopAccountData.NewHead("Expense", intShopID)
+        ShopAccountForms.SignIn(intShopID)
         Using frm As New Zenbevel.frmShopAccountingTransaction
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
@@ -20,29 +20,29 @@ Public Class ScreenTests
             TestHelpers.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
             frm.Save()
         End Using
-        Assert.Empty(P8Forms.Messages)
-        Assert.Equal(-250D, CDec(P8Data.Row("SELECT amount FROM tblAccountTransactions WHERE shop_id = " & intShopID & " AND account_id = " & objExpense.AccountID)(0)))
+        Assert.Empty(ShopAccountForms.Messages)
+        Assert.Equal(-250D, CDec(ShopAccountData.Row("SELECT amount FROM tblAccountTransactions WHERE shop_id = " & intShopID & " AND account_id = " & objExpense.AccountID)(0)))
     End Sub
 
     <Fact>
     Public Sub NegativeIncomeEntryIsRefused()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objIncome As AccountHead = P8Data.NewHead("Income", intShopID)
-        P8Forms.SignIn(intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objIncome As AccountHead = ShopAccountData.NewHead("Income", intShopID)
+        ShopAccountForms.SignIn(intShopID)
         Using frm As New Zenbevel.frmShopAccountingTransaction
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objIncome.AccountID
             TestHelpers.Ctl(Of TextBox)(frm, "txtAmount").Text = "-80"
             frm.Save()
         End Using
-        Assert.Equal(New String() {Utility.GetMessageString("MsgIncomeAcctAmtValidation")}, P8Forms.Messages.ToArray())
-        Assert.Null(P8Data.Row("SELECT amount FROM tblAccountTransactions WHERE shop_id = " & intShopID))
+        Assert.Equal(New String() {Utility.GetMessageString("MsgIncomeAcctAmtValidation")}, ShopAccountForms.Messages.ToArray())
+        Assert.Null(ShopAccountData.Row("SELECT amount FROM tblAccountTransactions WHERE shop_id = " & intShopID))
     End Sub
 
     <Fact>
     Public Sub HeadSavedFromTheScreenAndSystemHeadsReadOnly()
-        Dim intShopID As Integer = P8Data.NewShop()
-        P8Forms.SignIn(intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        ShopAccountForms.SignIn(intShopID)
         Dim strName As String = TestHelpers.Unique("P8 screen head ")
         Using frm As New Zenbevel.frmDefAccountHeads
             frm.Show()
@@ -65,24 +65,24 @@ Public Class ScreenTests
             Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnUpdate").Enabled)
             Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnDelete").Enabled)
         End Using
-        Assert.Empty(P8Forms.Messages)
+        Assert.Empty(ShopAccountForms.Messages)
     End Sub
 
     <Fact>
     Public Sub LedgerShowsOpeningEntriesOfTheRangeAndClosing()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objHead As AccountHead = P8Data.NewHead("Income", intShopID)
-        P8Data.AddEntry(intShopID, objHead.AccountID, 1000, Date.Today.AddDays(-10))
-        P8Data.AddEntry(intShopID, objHead.AccountID, 500, Date.Today.AddHours(9))
-        P8Data.AddEntry(intShopID, objHead.AccountID, -200, Date.Today.AddHours(10))
-        P8Forms.SignIn(intShopID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Income", intShopID)
+        ShopAccountData.AddEntry(intShopID, objHead.AccountID, 1000, Date.Today.AddDays(-10))
+        ShopAccountData.AddEntry(intShopID, objHead.AccountID, 500, Date.Today.AddHours(9))
+        ShopAccountData.AddEntry(intShopID, objHead.AccountID, -200, Date.Today.AddHours(10))
+        ShopAccountForms.SignIn(intShopID)
         Using frm As New Zenbevel.frmAccountLedger
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
-            Assert.Empty(P8Forms.Messages)
+            Assert.Empty(ShopAccountForms.Messages)
             Assert.Equal("1000", TestHelpers.Ctl(Of TextBox)(frm, "txtOpening").Text)
             Assert.Equal(2, TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
             Assert.Equal("1300", TestHelpers.Ctl(Of TextBox)(frm, "txtClosing").Text)

@@ -17,19 +17,19 @@ Public Class ShopAccountClosingTests
             .Comments = "P8 closing"
             .FranchiseClosingPayableToHO = New ShopAccountClosingDAL().OpeningPayableToHO
         End With
-        P8Data.Logged(objClosing.ActivityLog, intShopID)
+        ShopAccountData.Logged(objClosing.ActivityLog, intShopID)
         Return objClosing
     End Function
 
     <Fact>
     Public Sub NewClosingIsLastBalancePlusEntriesSinceLessCardTakings()
-        P8Data.LoadConfiguration()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objIncome As AccountHead = P8Data.NewHead("Income", intShopID)
+        ShopAccountData.LoadConfiguration()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objIncome As AccountHead = ShopAccountData.NewHead("Income", intShopID)
         Assert.True(New ShopAccountClosingDAL().Add(Closing(intShopID, Date.Today.AddDays(-1).AddHours(18), 1000, -25)))
-        P8Data.AddEntry(intShopID, objIncome.AccountID, 500, Date.Now.AddMinutes(-3))
-        P8Data.AddEntry(intShopID, P8Data.HeadID("Head Office"), -200, Date.Now.AddMinutes(-2))
-        P8Data.AddEntry(intShopID, P8Data.HeadID("Credit Card"), 300, Date.Now.AddMinutes(-1))
+        ShopAccountData.AddEntry(intShopID, objIncome.AccountID, 500, Date.Now.AddMinutes(-3))
+        ShopAccountData.AddEntry(intShopID, ShopAccountData.HeadID("Head Office"), -200, Date.Now.AddMinutes(-2))
+        ShopAccountData.AddEntry(intShopID, ShopAccountData.HeadID("Credit Card"), 300, Date.Now.AddMinutes(-1))
 
         Dim dtNow As Date = Date.Now
         Dim objDAL As New ShopAccountClosingDAL
@@ -45,8 +45,8 @@ Public Class ShopAccountClosingTests
 
     <Fact>
     Public Sub ClosingsAreListedNewestFirstAndDeleteTakesBackTheLatest()
-        P8Data.LoadConfiguration()
-        Dim intShopID As Integer = P8Data.NewShop()
+        ShopAccountData.LoadConfiguration()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim objDAL As New ShopAccountClosingDAL
         Assert.True(objDAL.Add(Closing(intShopID, Date.Today.AddDays(-2).AddHours(18), 100, 0)))
         Assert.True(objDAL.Add(Closing(intShopID, Date.Today.AddDays(-1).AddHours(18), 250, 0)))
@@ -57,7 +57,7 @@ Public Class ShopAccountClosingTests
 
         Dim objDelete As New ShopOpeningBalance
         objDelete.ShopID = intShopID
-        P8Data.Logged(objDelete.ActivityLog, intShopID)
+        ShopAccountData.Logged(objDelete.ActivityLog, intShopID)
         Assert.True(objDAL.Deleted(objDelete))
         dtClosings = objDAL.GetAll(intShopID.ToString)
         Assert.Equal(1, dtClosings.Rows.Count)

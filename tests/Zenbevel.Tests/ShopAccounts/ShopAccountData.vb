@@ -6,7 +6,7 @@ Imports Model
 ' (so the sums they check hold whatever other tests wrote), account heads defined as the account
 ' heads screen defines them and linked to that shop, and entries as the shop accounting
 ' transaction screen saves them.
-Friend NotInheritable Class P8Data
+Friend NotInheritable Class ShopAccountData
 
     Friend Shared Sub LoadConfiguration()
         Utility.Utility.gstrSystemLanguage = "ENGL_US"

@@ -5,7 +5,7 @@ Imports DAL
 ' What the P8 screen tests share: the signed-in user as the login screen leaves it (working for the
 ' test's own shop), the screen's controls (Friend to the program) and the messages a screen shows,
 ' answered Yes and kept so a test can read them.
-Friend NotInheritable Class P8Forms
+Friend NotInheritable Class ShopAccountForms
 
     ''' <summary>The texts of the message boxes shown since SignIn (noted and answered Yes by MessageBoxes).</summary>
     Friend Shared ReadOnly Property Messages As List(Of String)
@@ -16,7 +16,7 @@ Friend NotInheritable Class P8Forms
 
     ''' <summary>Signs in as the administrator for the shop, with the lists the sign-in loads.</summary>
     Friend Shared Sub SignIn(ByVal intShopID As Integer)
-        P8Data.LoadConfiguration()
+        ShopAccountData.LoadConfiguration()
         Zenbevel.ModUtlGlobalFunctions.SetVariablesBeforeLogin()
         Dim objUser As Model.SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
         objUser.ShopInfo.ShopID = intShopID
@@ -30,9 +30,9 @@ Friend NotInheritable Class P8Forms
 
     ''' <summary>Signs in at a new shop where a new item (of a new line item) sold 3 at 100 today; returns the shop.</summary>
     Friend Shared Function SignInAtShopWithASale(ByRef intLineItem As Integer, ByRef intItem As Integer) As Integer
-        Dim intShopID As Integer = P8Data.NewShop()
-        intItem = P8Data.NewItem(intLineItem)
-        P8Data.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        intItem = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
         SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Return intShopID

@@ -8,9 +8,9 @@ Public Class ShopAccountTransactionTests
 
     <Fact>
     Public Sub EntryIsListedInTheShopsCashDetails()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objHead As AccountHead = P8Data.NewHead("Income", intShopID)
-        Dim objEntry As ShopAccountTransaction = P8Data.AddEntry(intShopID, objHead.AccountID, 275, Date.Now, "P8 entry")
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Income", intShopID)
+        Dim objEntry As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, 275, Date.Now, "P8 entry")
 
         Dim dtDetails As DataTable = New ShopAccountTransactionDAL().GetCashTransDetails(Date.Now, intShopID, False, "POS1")
         Dim drEntry() As DataRow = dtDetails.Select("account_record_id = " & objEntry.AccountRecordID)
@@ -22,10 +22,10 @@ Public Class ShopAccountTransactionTests
 
     <Fact>
     Public Sub ScreenOffersTheShopsHeadsButNotTheSalesOnes()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objHead As AccountHead = P8Data.NewHead("Expense", intShopID)
-        P8Data.Link(intShopID, P8Data.HeadID("Head Office"))
-        P8Data.Link(intShopID, P8Data.HeadID("Cash Sales"))
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Expense", intShopID)
+        ShopAccountData.Link(intShopID, ShopAccountData.HeadID("Head Office"))
+        ShopAccountData.Link(intShopID, ShopAccountData.HeadID("Cash Sales"))
 
         Dim dtAccounts As DataTable = New ShopAccountTransactionDAL().GetShopAccounts(intShopID)
         Assert.Single(dtAccounts.Select("account_id = " & objHead.AccountID))
@@ -36,13 +36,13 @@ Public Class ShopAccountTransactionTests
 
     <Fact>
     Public Sub EntryMadeBySaleOrClaimCannotBeDeleted()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objHead As AccountHead = P8Data.NewHead("Income", intShopID)
-        Dim objPlain As ShopAccountTransaction = P8Data.AddEntry(intShopID, objHead.AccountID, 10)
-        Dim objClaim As ShopAccountTransaction = P8Data.AddEntry(intShopID, objHead.AccountID, 20)
-        Dim objSale As ShopAccountTransaction = P8Data.AddEntry(intShopID, objHead.AccountID, 30)
-        P8Data.Scalar("UPDATE tblAccountTransactions SET erf_id = 7 WHERE account_record_id = " & objClaim.AccountRecordID)
-        P8Data.Scalar("UPDATE tblAccountTransactions SET sale_id = 9 WHERE account_record_id = " & objSale.AccountRecordID)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Income", intShopID)
+        Dim objPlain As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, 10)
+        Dim objClaim As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, 20)
+        Dim objSale As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, 30)
+        ShopAccountData.Scalar("UPDATE tblAccountTransactions SET erf_id = 7 WHERE account_record_id = " & objClaim.AccountRecordID)
+        ShopAccountData.Scalar("UPDATE tblAccountTransactions SET sale_id = 9 WHERE account_record_id = " & objSale.AccountRecordID)
 
         Assert.True(New ShopAccountTransactionDAL().IsValidForDeletion(objPlain.AccountRecordID))
         Assert.False(New ShopAccountTransactionDAL().IsValidForDeletion(objClaim.AccountRecordID))
@@ -51,21 +51,21 @@ Public Class ShopAccountTransactionTests
 
     <Fact>
     Public Sub UpdateAndDeleteActOnTheChosenEntryOfTheShop()
-        Dim intShopID As Integer = P8Data.NewShop()
-        Dim objHead As AccountHead = P8Data.NewHead("Expense", intShopID)
-        Dim objEntry As ShopAccountTransaction = P8Data.AddEntry(intShopID, objHead.AccountID, -60)
-        Dim objOther As ShopAccountTransaction = P8Data.AddEntry(intShopID, objHead.AccountID, -5)
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Expense", intShopID)
+        Dim objEntry As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, -60)
+        Dim objOther As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, -5)
 
         objEntry.Amount = -75
         objEntry.Comments = "corrected"
         Assert.True(New ShopAccountTransactionDAL().Update(objEntry))
-        Dim drEntry As DataRow = P8Data.Row("SELECT amount, comments FROM tblAccountTransactions WHERE account_record_id = " & objEntry.AccountRecordID)
+        Dim drEntry As DataRow = ShopAccountData.Row("SELECT amount, comments FROM tblAccountTransactions WHERE account_record_id = " & objEntry.AccountRecordID)
         Assert.Equal(-75D, CDec(drEntry("amount")))
         Assert.Equal("corrected", drEntry("comments"))
 
         Assert.True(New ShopAccountTransactionDAL().Deleted(objEntry))
-        Assert.Null(P8Data.Row("SELECT account_record_id FROM tblAccountTransactions WHERE account_record_id = " & objEntry.AccountRecordID))
-        Assert.NotNull(P8Data.Row("SELECT account_record_id FROM tblAccountTransactions WHERE account_record_id = " & objOther.AccountRecordID))
+        Assert.Null(ShopAccountData.Row("SELECT account_record_id FROM tblAccountTransactions WHERE account_record_id = " & objEntry.AccountRecordID))
+        Assert.NotNull(ShopAccountData.Row("SELECT account_record_id FROM tblAccountTransactions WHERE account_record_id = " & objOther.AccountRecordID))
     End Sub
 
 End Class
