@@ -6,7 +6,7 @@ Imports DAL
 ' What the P10 (database administration) tests share: the signed-in administrator, the screens'
 ' controls (Friend to the program), the message boxes a screen shows (noted and answered Yes), and
 ' reads and writes of the test database or of another database on the same server.
-Friend NotInheritable Class P10Env
+Friend NotInheritable Class AdministrationEnv
 
     ''' <summary>The texts of the message boxes shown since SignIn (noted and answered Yes by MessageBoxes).</summary>
     Friend Shared ReadOnly Property Messages As List(Of String)

@@ -10,12 +10,12 @@ Imports DAL
 Public Class AdministrationTests
 
     Private Shared Function Setting(ByVal strName As String) As String
-        Return Convert.ToString(P10Env.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = @Name", New SqlParameter("@Name", strName)))
+        Return Convert.ToString(AdministrationEnv.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = @Name", New SqlParameter("@Name", strName)))
     End Function
 
     <Fact>
     Public Sub AutoBackupStoresItsTimesAndInterval()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strKeys() As String = {"BackupTime1", "BackupTime2", "BackupTime3", "ReplicationInterval"}
         Dim colOld As New Dictionary(Of String, String)
         For Each strKey As String In strKeys
@@ -58,29 +58,29 @@ Public Class AdministrationTests
         Using frm As New Zenbevel.frmSetIdentityValue
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboTables").SelectedValue = strTable
-            P10Env.Messages.Clear()
+            AdministrationEnv.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "btnSetIdentity").PerformClick()
         End Using
     End Sub
 
     <Fact>
     Public Sub SetIdentityMovesTheCounterPastTheHighestRow()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         ' A row written with its own identity value leaves the table's counter behind it.
-        Dim intHigh As Integer = CInt(P10Env.Scalar("SELECT ISNULL(MAX(Message_Log_ID), 0) + 50 FROM tblAlertMessages"))
-        P10Env.Scalar("SET IDENTITY_INSERT tblAlertMessages ON INSERT INTO tblAlertMessages (Message_Log_ID, Message_Title) VALUES (@ID, 'P10 identity') SET IDENTITY_INSERT tblAlertMessages OFF", New SqlParameter("@ID", intHigh))
+        Dim intHigh As Integer = CInt(AdministrationEnv.Scalar("SELECT ISNULL(MAX(Message_Log_ID), 0) + 50 FROM tblAlertMessages"))
+        AdministrationEnv.Scalar("SET IDENTITY_INSERT tblAlertMessages ON INSERT INTO tblAlertMessages (Message_Log_ID, Message_Title) VALUES (@ID, 'P10 identity') SET IDENTITY_INSERT tblAlertMessages OFF", New SqlParameter("@ID", intHigh))
         SetIdentity("tblAlertMessages")
-        Assert.Equal({"Identity column reseed completed successfully."}, P10Env.Messages.ToArray())
+        Assert.Equal({"Identity column reseed completed successfully."}, AdministrationEnv.Messages.ToArray())
         ' The counter is set to the highest value + 1, so the next row comes one after that.
-        Dim intNext As Integer = CInt(P10Env.Scalar("INSERT INTO tblAlertMessages (Message_Title) VALUES ('P10 identity') SELECT SCOPE_IDENTITY()"))
+        Dim intNext As Integer = CInt(AdministrationEnv.Scalar("INSERT INTO tblAlertMessages (Message_Title) VALUES ('P10 identity') SELECT SCOPE_IDENTITY()"))
         Assert.Equal(intHigh + 2, intNext)
     End Sub
 
     <Fact>
     Public Sub SetIdentityOfATableWithoutIdentitySaysSo()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         SetIdentity("tblSSB_ErrorLog")
-        Assert.Equal({"No Identity column is defined in selected table."}, P10Env.Messages.ToArray())
+        Assert.Equal({"No Identity column is defined in selected table."}, AdministrationEnv.Messages.ToArray())
     End Sub
 
     ''' <summary>
@@ -109,7 +109,7 @@ Public Class AdministrationTests
             Using frm As New Zenbevel.frmWebstoreDeployment
                 frm.Show()
                 TestHelpers.Ctl(Of TextBox)(frm, "TextBox1").Text = strFolder
-                P10Env.Messages.Clear()
+                AdministrationEnv.Messages.Clear()
                 TestHelpers.Ctl(Of Button)(frm, "btnUpdate").PerformClick()
                 Dim dsList As DataSet = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdEmail").DataSource, DataSet)
                 Return dsList.Tables("File")
@@ -122,39 +122,39 @@ Public Class AdministrationTests
 
     <Fact>
     Public Sub WebstoreDeploymentRunsItsScriptsInOrder()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strMark As String = TestHelpers.Unique("P10 webstore ")
         Dim colScripts As New Dictionary(Of String, String)
         colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
         colScripts("2_log.sql") = "UPDATE tblSSB_ErrorLog SET MessageBody = MessageBody + '2' WHERE ErrMsg = '" & strMark & "'"
         Dim dtList As DataTable = Deploy({"1_log.sql", "2_log.sql"}, colScripts)
-        Assert.Equal({"Database updated successfully."}, P10Env.Messages.ToArray())
-        Assert.Equal("12", CStr(P10Env.Scalar("SELECT MessageBody FROM tblSSB_ErrorLog WHERE ErrMsg = @Mark", New SqlParameter("@Mark", strMark))))
+        Assert.Equal({"Database updated successfully."}, AdministrationEnv.Messages.ToArray())
+        Assert.Equal("12", CStr(AdministrationEnv.Scalar("SELECT MessageBody FROM tblSSB_ErrorLog WHERE ErrMsg = @Mark", New SqlParameter("@Mark", strMark))))
         Assert.Equal({"Complete", "Complete"}, dtList.Rows.Cast(Of DataRow).Select(Function(dr) CStr(dr("Status"))).ToArray())
     End Sub
 
     <Fact>
     Public Sub WebstoreDeploymentRunsNothingWhenAScriptIsMissing()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strMark As String = TestHelpers.Unique("P10 webstore ")
         Dim colScripts As New Dictionary(Of String, String)
         colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
         Dim dtList As DataTable = Deploy({"1_log.sql", "2_missing.sql"}, colScripts)
-        Assert.Equal({"Some files not found please make sure the availability."}, P10Env.Messages.ToArray())
-        Assert.Equal(0, CInt(P10Env.Scalar("SELECT COUNT(*) FROM tblSSB_ErrorLog WHERE ErrMsg = @Mark", New SqlParameter("@Mark", strMark))))
+        Assert.Equal({"Some files not found please make sure the availability."}, AdministrationEnv.Messages.ToArray())
+        Assert.Equal(0, CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM tblSSB_ErrorLog WHERE ErrMsg = @Mark", New SqlParameter("@Mark", strMark))))
         Assert.Equal("Not Found.", CStr(dtList.Rows(1)("Checked")))
     End Sub
 
     <Fact>
     Public Sub ShopReleaseUpdateGoesThroughReleasesWithoutTheirFiles()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strLog As String = Path.Combine(Application.StartupPath, "UpdateLog", "6015.log")
         Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
-        P10Env.Messages.Clear()
+        AdministrationEnv.Messages.Clear()
         Using frmMain As New Zenbevel.MDIParent1
             TestHelpers.Ctl(Of ToolStripMenuItem)(frmMain, "mnuDatabase").DropDownItems("mnuShopReleaseUpdate").PerformClick()
         End Using
-        Assert.Equal({P10Env.Message("gMsgSuccessfullyCompleted")}, P10Env.Messages.ToArray())
+        Assert.Equal({AdministrationEnv.Message("gMsgSuccessfullyCompleted")}, AdministrationEnv.Messages.ToArray())
         Assert.Contains("Not found: Release\6015_5_sp_Stock.sql", File.ReadAllLines(strLog).Skip(intLines))
     End Sub
 

@@ -14,9 +14,9 @@ Public Class DeleteTransactionsTests
             TestHelpers.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
             TestHelpers.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
-            P10Env.Messages.Clear()
+            AdministrationEnv.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "BtnGetTransaction").PerformClick()
-            Assert.Empty(P10Env.Messages)
+            Assert.Empty(AdministrationEnv.Messages)
             blnDeleteEnabled = TestHelpers.Ctl(Of Button)(frm, "btnDeleteTransactions").Enabled
             Dim dtCounts As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
             Assert.Equal(1, dtCounts.Rows.Count)
@@ -26,13 +26,13 @@ Public Class DeleteTransactionsTests
 
     <Fact>
     Public Sub GetTransactionsCountsTheShopsAccountsBeforeItsLastAudit()
-        P10Env.SignIn()
-        Dim intShop As Integer = CInt(P10Env.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
-        P10Env.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (@Shop, '2000-06-15', 'Close', 1)", New SqlParameter("@Shop", intShop))
+        AdministrationEnv.SignIn()
+        Dim intShop As Integer = CInt(AdministrationEnv.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+        AdministrationEnv.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (@Shop, '2000-06-15', 'Close', 1)", New SqlParameter("@Shop", intShop))
         Dim blnDeleteEnabled As Boolean
         Dim dblBefore As Double = CDbl(Preview(intShop, blnDeleteEnabled)("Account"))
         For Each strDate As String In New String() {"2000-01-10", "2000-06-15"}
-            P10Env.Scalar("INSERT INTO tblAccountTransactions (shop_id, account_id, amount, transaction_date) VALUES (@Shop, 1, 10, @When)", New SqlParameter("@Shop", intShop), New SqlParameter("@When", Date.Parse(strDate)))
+            AdministrationEnv.Scalar("INSERT INTO tblAccountTransactions (shop_id, account_id, amount, transaction_date) VALUES (@Shop, 1, 10, @When)", New SqlParameter("@Shop", intShop), New SqlParameter("@When", Date.Parse(strDate)))
         Next
         ' Only the transaction before the audit day counts.
         Assert.Equal(dblBefore + 1, CDbl(Preview(intShop, blnDeleteEnabled)("Account")))

@@ -20,22 +20,22 @@ Public Class PartialSchemaTests
         Public ReadOnly LatestLog As New List(Of Integer)
 
         Public Sub New()
-            P10Env.SignIn()
-            ShopID = CInt(P10Env.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
-            OtherShopID = CInt(P10Env.Scalar("SELECT MAX(shop_id) + 1000 FROM tblDefShops"))
+            AdministrationEnv.SignIn()
+            ShopID = CInt(AdministrationEnv.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+            OtherShopID = CInt(AdministrationEnv.Scalar("SELECT MAX(shop_id) + 1000 FROM tblDefShops"))
             SaleIn = AddSale(ShopID, New Date(2031, 5, 11, 10, 0, 0))
             SaleAfter = AddSale(ShopID, New Date(2031, 5, 13, 9, 0, 0))
             SaleOther = AddSale(OtherShopID, New Date(2031, 5, 11, 10, 0, 0))
-            P10Env.Scalar("INSERT INTO tblPurchaseOrders (shop_id, po_date, po_no) VALUES (@Shop, '2031-05-11', 1)", New SqlParameter("@Shop", ShopID))
+            AdministrationEnv.Scalar("INSERT INTO tblPurchaseOrders (shop_id, po_date, po_no) VALUES (@Shop, '2031-05-11', 1)", New SqlParameter("@Shop", ShopID))
             For intLog As Integer = 1 To 4
-                P10Env.Scalar("INSERT INTO tblSQLLog (time_stamp, sql_type, table_name, sql_statement, shop_id, user_id) VALUES (GETDATE(), 'INSERT', 'tblP10', @Sql, @Shop, 1)", _
+                AdministrationEnv.Scalar("INSERT INTO tblSQLLog (time_stamp, sql_type, table_name, sql_statement, shop_id, user_id) VALUES (GETDATE(), 'INSERT', 'tblP10', @Sql, @Shop, 1)", _
                               New SqlParameter("@Sql", TestHelpers.Unique("P10 log ")), New SqlParameter("@Shop", ShopID))
             Next
             For Each strTable As String In New String() {"tblDefShops", "tblSecurityForm", "tblRCMSConfiguration", "tblPurchaseOrders"}
-                Counts(strTable) = CInt(P10Env.Scalar("SELECT COUNT(*) FROM " & strTable))
+                Counts(strTable) = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM " & strTable))
             Next
-            Counts("procedures") = CInt(P10Env.Scalar("SELECT COUNT(*) FROM sysobjects WHERE xtype = 'P'"))
-            Counts("sale lines") = CInt(P10Env.Scalar("SELECT COUNT(*) FROM tblSalesLineItems WHERE shop_id = @Shop AND sale_id = @Sale", New SqlParameter("@Shop", ShopID), New SqlParameter("@Sale", SaleIn)))
+            Counts("procedures") = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM sysobjects WHERE xtype = 'P'"))
+            Counts("sale lines") = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM tblSalesLineItems WHERE shop_id = @Shop AND sale_id = @Sale", New SqlParameter("@Shop", ShopID), New SqlParameter("@Sale", SaleIn)))
             Dim dtLog As DataTable = New DALReports().GetDataTable("SELECT TOP 3 pk_id FROM tblSQLLog ORDER BY pk_id DESC")
             For Each drLog As DataRow In dtLog.Rows
                 LatestLog.Add(CInt(drLog(0)))
@@ -51,25 +51,25 @@ Public Class PartialSchemaTests
                 dtpTo.Value = New Date(2031, 5, 12) : dtpTo.Checked = True
                 TestHelpers.Ctl(Of CheckBox)(frm, "chkSQLLog").Checked = True
                 TestHelpers.Ctl(Of TextBox)(frm, "txtSQLLog").Text = "3"
-                P10Env.Messages.Clear()
+                AdministrationEnv.Messages.Clear()
                 TestHelpers.Ctl(Of Button)(frm, "btnCreate").PerformClick()
-                Messages.AddRange(P10Env.Messages)
+                Messages.AddRange(AdministrationEnv.Messages)
             End Using
             Dim strMessage As String = Messages.LastOrDefault()
             If strMessage IsNot Nothing AndAlso strMessage.Contains("'") Then DatabaseName = strMessage.Split("'"c)(1)
         End Sub
 
         Private Shared Function AddSale(ByVal intShopID As Integer, ByVal dtWhen As Date) As Integer
-            Dim intSaleID As Integer = CInt(P10Env.Scalar("SELECT ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = @Shop", New SqlParameter("@Shop", intShopID)))
-            P10Env.Scalar("INSERT INTO tblSales (shop_id, sale_id, sale_date, pos_code, NT_amount) VALUES (@Shop, @Sale, @When, 'P10', 100)", _
+            Dim intSaleID As Integer = CInt(AdministrationEnv.Scalar("SELECT ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = @Shop", New SqlParameter("@Shop", intShopID)))
+            AdministrationEnv.Scalar("INSERT INTO tblSales (shop_id, sale_id, sale_date, pos_code, NT_amount) VALUES (@Shop, @Sale, @When, 'P10', 100)", _
                           New SqlParameter("@Shop", intShopID), New SqlParameter("@Sale", intSaleID), New SqlParameter("@When", dtWhen))
-            P10Env.Scalar("INSERT INTO tblSalesLineItems (qty, shop_id, Product_Item_ID, sale_id, Unit_price) VALUES (1, @Shop, 1, @Sale, 100)", _
+            AdministrationEnv.Scalar("INSERT INTO tblSalesLineItems (qty, shop_id, Product_Item_ID, sale_id, Unit_price) VALUES (1, @Shop, 1, @Sale, 100)", _
                           New SqlParameter("@Shop", intShopID), New SqlParameter("@Sale", intSaleID))
             Return intSaleID
         End Function
 
         Public Function Count(ByVal strSql As String) As Integer
-            Return CInt(P10Env.ScalarIn(DatabaseName, strSql))
+            Return CInt(AdministrationEnv.ScalarIn(DatabaseName, strSql))
         End Function
 
         ''' <summary>The snapshot database is dropped again (through PostgreSQL's client, when it is there).</summary>
@@ -120,7 +120,7 @@ Public Class PartialSchemaTests
     <Fact>
     Public Sub SqlLogKeepsItsLatestTransactions()
         Dim dtLog As New DataTable
-        Using sdaLog As New SqlDataAdapter("SELECT pk_id FROM tblSQLLog ORDER BY pk_id DESC", P10Env.ConnectionTo(mobjSnapshot.DatabaseName))
+        Using sdaLog As New SqlDataAdapter("SELECT pk_id FROM tblSQLLog ORDER BY pk_id DESC", AdministrationEnv.ConnectionTo(mobjSnapshot.DatabaseName))
             sdaLog.Fill(dtLog)
         End Using
         Assert.Equal(mobjSnapshot.LatestLog, dtLog.Rows.Cast(Of DataRow).Select(Function(dr) CInt(dr(0))).ToList())
@@ -129,7 +129,7 @@ Public Class PartialSchemaTests
     <Fact>
     Public Sub IdentityGoesOnAfterTheCopiedRows()
         Dim intHighest As Integer = mobjSnapshot.Count("SELECT MAX(invoice_no) FROM tblSales")
-        Dim intNew As Integer = CInt(P10Env.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (" & (mobjSnapshot.OtherShopID + 1) & ", 1, GETDATE()) SELECT SCOPE_IDENTITY()"))
+        Dim intNew As Integer = CInt(AdministrationEnv.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (" & (mobjSnapshot.OtherShopID + 1) & ", 1, GETDATE()) SELECT SCOPE_IDENTITY()"))
         Assert.Equal(intHighest + 1, intNew)
     End Sub
 
@@ -149,25 +149,25 @@ Public Class PartialSchemaTests
     Public Sub ConfigurationTransferCopiesFromTheOtherDatabase()
         Dim strSource As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
         Dim strOnlyHere As String = TestHelpers.Unique("P10 gender ")
-        P10Env.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'P10', 99)")
-        Dim intGenders As Integer = CInt(P10Env.Scalar("SELECT COUNT(*) FROM cboProductGender"))
+        AdministrationEnv.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'P10', 99)")
+        Dim intGenders As Integer = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM cboProductGender"))
         Dim strConStr As String = SQLHelper.CON_STR
-        SQLHelper.CON_STR = P10Env.ConnectionTo(mobjSnapshot.DatabaseName)
+        SQLHelper.CON_STR = AdministrationEnv.ConnectionTo(mobjSnapshot.DatabaseName)
         Try
             Using frm As New Zenbevel.frmConfigurationTransferUtility
                 frm.Show()
                 TestHelpers.Ctl(Of ComboBox)(frm, "cmbServer").Text = New SqlConnectionStringBuilder(SQLHelper.CON_STR).DataSource
                 TestHelpers.Ctl(Of ComboBox)(frm, "cmbDataBases").Text = strSource
-                P10Env.Messages.Clear()
+                AdministrationEnv.Messages.Clear()
                 TestHelpers.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
             End Using
         Finally
             SQLHelper.CON_STR = strConStr
         End Try
-        Assert.Equal("Configuration has been tranfered successfully", P10Env.Messages.Last())
+        Assert.Equal("Configuration has been tranfered successfully", AdministrationEnv.Messages.Last())
         Assert.Equal(intGenders, mobjSnapshot.Count("SELECT COUNT(*) FROM cboProductGender"))
         Assert.Equal(0, mobjSnapshot.Count("SELECT COUNT(*) FROM cboProductGender WHERE field_name = '" & strOnlyHere & "'"))
-        Assert.Equal(CInt(P10Env.Scalar("SELECT COUNT(*) FROM tblDefProducts")), mobjSnapshot.Count("SELECT COUNT(*) FROM tblDefProducts"))
+        Assert.Equal(CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM tblDefProducts")), mobjSnapshot.Count("SELECT COUNT(*) FROM tblDefProducts"))
     End Sub
 
 End Class
@@ -177,18 +177,18 @@ Public Class PartialSchemaValidationTests
 
     <Fact>
     Public Sub NoShopSelectedMakesNoDatabase()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strSnapshots As String = "SELECT COUNT(*) FROM master..sysdatabases WHERE LOWER(name) LIKE LOWER(@Name) + '_snapshot_%'"
         Dim strDatabase As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
-        Dim intSnapshots As Integer = CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase)))
+        Dim intSnapshots As Integer = CInt(AdministrationEnv.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase)))
         Using frm As New Zenbevel.frmPartialSchema
             frm.Show()
             TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShops").DeSelect()
-            P10Env.Messages.Clear()
+            AdministrationEnv.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "btnCreate").PerformClick()
         End Using
-        Assert.Equal({P10Env.Message("gMsgShopSelectionValidation")}, P10Env.Messages.ToArray())
-        Assert.Equal(intSnapshots, CInt(P10Env.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase))))
+        Assert.Equal({AdministrationEnv.Message("gMsgShopSelectionValidation")}, AdministrationEnv.Messages.ToArray())
+        Assert.Equal(intSnapshots, CInt(AdministrationEnv.Scalar(strSnapshots, New SqlParameter("@Name", strDatabase))))
     End Sub
 
 End Class

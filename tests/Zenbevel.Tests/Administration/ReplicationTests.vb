@@ -9,25 +9,25 @@ Public Class ReplicationTests
 
     ''' <summary>Runs strAction with the PublisherName setting the screens read, removed again after.</summary>
     Private Shared Sub WithPublisher(ByVal strPublisher As String, ByVal objAction As Action)
-        P10Env.Scalar("INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) SELECT MAX(config_no) + 1, 'PublisherName', @Value FROM tblRCMSConfiguration", New SqlParameter("@Value", strPublisher))
+        AdministrationEnv.Scalar("INSERT INTO tblRCMSConfiguration (config_no, config_name, config_value) SELECT MAX(config_no) + 1, 'PublisherName', @Value FROM tblRCMSConfiguration", New SqlParameter("@Value", strPublisher))
         Try
             objAction()
         Finally
-            P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
+            AdministrationEnv.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
         End Try
     End Sub
 
     <Fact>
     Public Sub DataTransferRunsTheMergeAgentToItsEnd()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         WithPublisher("HEADOFFICE", Sub()
                                         Using frm As New Zenbevel.frmReplication
                                             frm.Show()
                                             Assert.Equal("HEADOFFICE", TestHelpers.Ctl(Of TextBox)(frm, "txtPublisher").Text)
                                             TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
-                                            P10Env.Messages.Clear()
+                                            AdministrationEnv.Messages.Clear()
                                             TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
-                                            Assert.Equal({P10Env.Message("gMsgReplicationCompConfirm")}, P10Env.Messages.ToArray())
+                                            Assert.Equal({AdministrationEnv.Message("gMsgReplicationCompConfirm")}, AdministrationEnv.Messages.ToArray())
                                             Assert.Equal("Status : Merge process terminated", TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
                                             Assert.True(TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").Enabled)
                                         End Using
@@ -36,29 +36,29 @@ Public Class ReplicationTests
 
     <Fact>
     Public Sub DataTransferWithoutPublisherAsksForIt()
-        P10Env.SignIn()
-        P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
+        AdministrationEnv.SignIn()
+        AdministrationEnv.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
         Using frm As New Zenbevel.frmReplication
             frm.Show()
             TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
-            P10Env.Messages.Clear()
+            AdministrationEnv.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
-            Assert.Empty(P10Env.Messages)
-            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
+            Assert.Empty(AdministrationEnv.Messages)
+            Assert.Equal("Status : " & AdministrationEnv.Message("gMsgPublisherNameValidation"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
         End Using
     End Sub
 
     <Fact>
     Public Sub DataSynchronisationWithoutPublisherAsksForIt()
-        P10Env.SignIn()
-        P10Env.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
+        AdministrationEnv.SignIn()
+        AdministrationEnv.Scalar("DELETE FROM tblRCMSConfiguration WHERE config_name = 'PublisherName'")
         Using frm As New Zenbevel.frmSychData
             frm.Show()
             TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
-            P10Env.Messages.Clear()
+            AdministrationEnv.Messages.Clear()
             TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
-            Assert.Empty(P10Env.Messages)
-            Assert.Equal("Status : " & P10Env.Message("gMsgPublisherNameValidation"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
+            Assert.Empty(AdministrationEnv.Messages)
+            Assert.Equal("Status : " & AdministrationEnv.Message("gMsgPublisherNameValidation"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
         End Using
     End Sub
 
@@ -70,24 +70,24 @@ Public Class ReplicationTests
     ''' </summary>
     <Fact>
     Public Sub DataSynchronisationSendsAndReceivesTheQueues()
-        P10Env.SignIn()
-        Dim intUser As Integer = CInt(P10Env.Scalar("SELECT MIN(user_id) FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0"))
+        AdministrationEnv.SignIn()
+        Dim intUser As Integer = CInt(AdministrationEnv.Scalar("SELECT MIN(user_id) FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0"))
         Dim dtShops As DataTable = New DALReports().GetDataTable("SELECT user_id, shop_id FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
-        P10Env.Scalar("UPDATE tblSecurityUser SET shop_id = 0 WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        AdministrationEnv.Scalar("UPDATE tblSecurityUser SET shop_id = 0 WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
         Try
             WithPublisher("HEADOFFICE", Sub()
                                             Using frm As New Zenbevel.frmSychData
                                                 frm.Show()
                                                 TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
-                                                P10Env.Messages.Clear()
+                                                AdministrationEnv.Messages.Clear()
                                                 TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
-                                                Assert.Equal({P10Env.Message("gMsgReplicationCompConfirm")}, P10Env.Messages.ToArray())
-                                                Assert.Equal("Status : " & P10Env.Message("gMsgStartMergReplInfo"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
+                                                Assert.Equal({AdministrationEnv.Message("gMsgReplicationCompConfirm")}, AdministrationEnv.Messages.ToArray())
+                                                Assert.Equal("Status : " & AdministrationEnv.Message("gMsgStartMergReplInfo"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
                                             End Using
                                         End Sub)
         Finally
             For Each drShop As DataRow In dtShops.Rows
-                P10Env.Scalar("UPDATE tblSecurityUser SET shop_id = @Shop WHERE user_id = @User", New SqlParameter("@Shop", drShop("shop_id")), New SqlParameter("@User", drShop("user_id")))
+                AdministrationEnv.Scalar("UPDATE tblSecurityUser SET shop_id = @Shop WHERE user_id = @User", New SqlParameter("@Shop", drShop("shop_id")), New SqlParameter("@User", drShop("user_id")))
             Next
         End Try
     End Sub
@@ -98,9 +98,9 @@ Public Class ReplicationTests
     ''' </summary>
     <Fact>
     Public Sub DataTransferReportShowsEachAgentsLatestSession()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strPublication As String = TestHelpers.Unique("P10 publication ")
-        Dim strDistribution As String = P10Env.ConnectionTo("distribution")
+        Dim strDistribution As String = AdministrationEnv.ConnectionTo("distribution")
         Dim intAgent As Integer = CInt(SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_agents (name, publication) VALUES (@Pub, @Pub) SELECT SCOPE_IDENTITY()", New SqlParameter() {New SqlParameter("@Pub", strPublication)}))
         For intInserts As Integer = 1 To 2
             SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_sessions (agent_id, start_time, upload_inserts) VALUES (@Agent, GETDATE(), @Inserts)", _
@@ -123,9 +123,9 @@ Public Class ReplicationReportTests
 
     <Fact>
     Public Sub ErrorLogListsTheLoggedErrors()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim strError As String = TestHelpers.Unique("P10 broker error ")
-        P10Env.Scalar("INSERT INTO tblSSB_ErrorLog (ErrMsg, TimeStamp, MessageBody, ConversationHandler) VALUES (@Msg, GETDATE(), 'body', 'handler')", New SqlParameter("@Msg", strError))
+        AdministrationEnv.Scalar("INSERT INTO tblSSB_ErrorLog (ErrMsg, TimeStamp, MessageBody, ConversationHandler) VALUES (@Msg, GETDATE(), 'body', 'handler')", New SqlParameter("@Msg", strError))
         Using frm As New Zenbevel.rptReplicationErrorLog
             frm.Show()
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
@@ -140,13 +140,13 @@ Public Class ReplicationReportTests
     ''' synchronisation (11 May 2031) stored; the shop's rows are put back after.
     ''' </summary>
     Private Shared Function ShopStatusReport(ByVal intStatusIndex As Integer, ByRef dtResult As DataTable) As List(Of String)
-        P10Env.SignIn()
-        Dim intShop As Integer = CInt(P10Env.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+        AdministrationEnv.SignIn()
+        Dim intShop As Integer = CInt(AdministrationEnv.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
         Dim objShop As New SqlParameter("@Shop", intShop)
-        Dim blnReplicated As Object = P10Env.Scalar("SELECT IsReplecatedShop FROM tblDefShops WHERE shop_id = " & intShop)
-        P10Env.Scalar("UPDATE tblDefShops SET IsReplecatedShop = 1 WHERE shop_id = " & intShop)
-        P10Env.Scalar("INSERT INTO tblShopConfiguration (Config_Name, Config_Value, shop_id) VALUES ('SSB_Status', 'Ok', " & intShop & ")")
-        P10Env.Scalar("INSERT INTO tblShopConfiguration (Config_Name, Config_Value, shop_id) VALUES ('LastSyncDateTime', '2031-05-11 10:00:00', " & intShop & ")")
+        Dim blnReplicated As Object = AdministrationEnv.Scalar("SELECT IsReplecatedShop FROM tblDefShops WHERE shop_id = " & intShop)
+        AdministrationEnv.Scalar("UPDATE tblDefShops SET IsReplecatedShop = 1 WHERE shop_id = " & intShop)
+        AdministrationEnv.Scalar("INSERT INTO tblShopConfiguration (Config_Name, Config_Value, shop_id) VALUES ('SSB_Status', 'Ok', " & intShop & ")")
+        AdministrationEnv.Scalar("INSERT INTO tblShopConfiguration (Config_Name, Config_Value, shop_id) VALUES ('LastSyncDateTime', '2031-05-11 10:00:00', " & intShop & ")")
         Try
             Using frm As New Zenbevel.rptShopReplicationStatus
                 frm.Show()
@@ -154,14 +154,14 @@ Public Class ReplicationReportTests
                 TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = New Date(2031, 5, 10)
                 TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = New Date(2031, 5, 11)
                 TestHelpers.Ctl(Of ComboBox)(frm, "cboStatus").SelectedIndex = intStatusIndex
-                P10Env.Messages.Clear()
+                AdministrationEnv.Messages.Clear()
                 TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
                 dtResult = TryCast(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
-                Return New List(Of String)(P10Env.Messages)
+                Return New List(Of String)(AdministrationEnv.Messages)
             End Using
         Finally
-            P10Env.Scalar("DELETE FROM tblShopConfiguration WHERE shop_id = " & intShop & " AND Config_Name IN ('SSB_Status', 'LastSyncDateTime')")
-            P10Env.Scalar("UPDATE tblDefShops SET IsReplecatedShop = @Flag WHERE shop_id = " & intShop, New SqlParameter("@Flag", If(blnReplicated, CObj(DBNull.Value))))
+            AdministrationEnv.Scalar("DELETE FROM tblShopConfiguration WHERE shop_id = " & intShop & " AND Config_Name IN ('SSB_Status', 'LastSyncDateTime')")
+            AdministrationEnv.Scalar("UPDATE tblDefShops SET IsReplecatedShop = @Flag WHERE shop_id = " & intShop, New SqlParameter("@Flag", If(blnReplicated, CObj(DBNull.Value))))
         End Try
     End Function
 
@@ -178,7 +178,7 @@ Public Class ReplicationReportTests
     Public Sub ShopStatusOfAnotherStatusFindsNothing()
         Dim dtResult As DataTable = Nothing
         ' Status "Blocked" (index 1) while the shop's status is Ok.
-        Assert.Equal({P10Env.Message("gMsgRecordNoFoundValidatin")}, ShopStatusReport(1, dtResult).ToArray())
+        Assert.Equal({AdministrationEnv.Message("gMsgRecordNoFoundValidatin")}, ShopStatusReport(1, dtResult).ToArray())
     End Sub
 
 End Class

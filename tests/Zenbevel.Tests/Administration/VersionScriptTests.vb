@@ -29,14 +29,14 @@ Public Class VersionScriptTests
 
     <Fact>
     Public Sub SchemaOlderThanTheFirstReleaseIsRefused()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() Run("GetVersionsDelta", 6005.0, 6121.0))
-        Assert.Equal(P10Env.Message("gMsgSchemaVerMsg"), ex.Message)
+        Assert.Equal(AdministrationEnv.Message("gMsgSchemaVerMsg"), ex.Message)
     End Sub
 
     <Fact>
     Public Sub ReleaseWithoutItsScriptsGoesOnAndLogsThem()
-        P10Env.SignIn()
+        AdministrationEnv.SignIn()
         ' Not replicated, as the database's common settings row says.
         Dim dtDatabase As New DataTable
         dtDatabase.Columns.Add("replication status", GetType(Boolean))
@@ -44,16 +44,16 @@ Public Class VersionScriptTests
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.DBHashTable.ToString) = dtDatabase
         Dim strLog As String = Path.Combine(Application.StartupPath, "UpdateLog", "6120.log")
         Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
-        Dim strSchema As String = CStr(P10Env.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = 'Schema_Version'"))
-        P10Env.Messages.Clear()
+        Dim strSchema As String = CStr(AdministrationEnv.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = 'Schema_Version'"))
+        AdministrationEnv.Messages.Clear()
         Try
             Assert.True(CBool(Run("funVersionUpdate", 6120.0)))
             ' The release is in, so the schema is of its version.
-            Assert.Equal("6120", CStr(P10Env.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = 'Schema_Version'")))
+            Assert.Equal("6120", CStr(AdministrationEnv.Scalar("SELECT config_value FROM tblRCMSConfiguration WHERE config_name = 'Schema_Version'")))
         Finally
-            P10Env.Scalar("UPDATE tblRCMSConfiguration SET config_value = @Schema WHERE config_name = 'Schema_Version'", New Data.SqlClient.SqlParameter("@Schema", strSchema))
+            AdministrationEnv.Scalar("UPDATE tblRCMSConfiguration SET config_value = @Schema WHERE config_name = 'Schema_Version'", New Data.SqlClient.SqlParameter("@Schema", strSchema))
         End Try
-        Assert.Empty(P10Env.Messages)
+        Assert.Empty(AdministrationEnv.Messages)
         Assert.Contains("Not found: Release\6120_AAS_2_2808_MsgBoxScripts.sql", File.ReadAllLines(strLog).Skip(intLines))
     End Sub
 

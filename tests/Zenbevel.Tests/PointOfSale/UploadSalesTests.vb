@@ -65,8 +65,8 @@ Public Class UploadSalesTests
         End Using
 
         Dim strLines As String = "SELECT {0} FROM tblSales s INNER JOIN tblSalesLineItems l ON l.shop_id = s.shop_id AND l.sale_id = s.sale_id WHERE s.pos_code = '" & strPOS & "'"
-        Assert.Equal(2, CInt(P10Env.ScalarIn(strCopy, String.Format(strLines, "COUNT(*)"))))
-        Assert.Equal(4.0, CDbl(P10Env.ScalarIn(strCopy, String.Format(strLines, "SUM(l.qty)"))))
+        Assert.Equal(2, CInt(AdministrationEnv.ScalarIn(strCopy, String.Format(strLines, "COUNT(*)"))))
+        Assert.Equal(4.0, CDbl(AdministrationEnv.ScalarIn(strCopy, String.Format(strLines, "SUM(l.qty)"))))
         Dim dtHistory As DataTable = PointOfSaleData.Rows("SELECT SalesId FROM tblSalesTransferHistory WHERE ShopId = " & lstSales(0).Shop.ShopID & " AND SalesId IN (" & String.Join(",", lstSales.Select(Function(objSale) objSale.SaleID)) & ") ORDER BY SalesId")
         Assert.Equal({lstSales(0).SaleID, lstSales(2).SaleID}, dtHistory.Rows.Cast(Of DataRow).Select(Function(dr) CInt(dr(0))))
     End Sub
