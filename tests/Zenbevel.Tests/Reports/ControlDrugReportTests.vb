@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 ' E-25 control drug report through its screen: the shop list is hidden, so the report runs for the
 ' signed-in shop (the shop's sales of the item in the range land in tblRptControlDrugs).
-Public Class P9ControlDrugReportTests
+Public Class ControlDrugReportTests
 
     <Fact>
     Public Sub ControlDrugReportRunsForTheSignedInShop()

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 ' chosen line items at the end of the snapshot date, from sp_stock, in the columns its grid reads
 ' by position (code, name, size, colour, stock, rate, amount, the attributes, cost rate and value).
 ' Opened from its receipt-printer menu item, the screen prints the rows it shows.
-Public Class P9InventorySnapshotTests
+Public Class InventorySnapshotTests
 
     ''' <summary>Generates the snapshot of the line item's stock at the shop; returns the grid.</summary>
     Private Shared Function Generate(ByVal frm As Zenbevel.frmAtsInventorySnapshot, ByVal intShopID As Integer, ByVal intLineItem As Integer) As Janus.Windows.GridEX.GridEX

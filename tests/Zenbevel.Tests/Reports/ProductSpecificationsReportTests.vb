@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 ' The product specifications report (rptProductSpecificationsReport, G-03): the products of the
 ' chosen line items in its grid; its print (btnCrystalPrint, a right of the screen) shows the
 ' product of the grid's current row.
-Public Class P9ProductSpecificationsReportTests
+Public Class ProductSpecificationsReportTests
 
     <Fact>
     Public Sub PrintShowsTheProductOfTheChosenRow()

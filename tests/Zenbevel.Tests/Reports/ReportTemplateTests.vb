@@ -6,7 +6,7 @@ Imports DAL
 ' control values, a second template of the same name refused, and a default template with dates
 ' counted from the current day setting the screen's dates when the screen opens. Each test hosts
 ' the bar on a form of its own name, so other screens' templates don't meet it.
-Public Class P9ReportTemplateTests
+Public Class ReportTemplateTests
 
     Private Function HostForm(ByRef bar As Zenbevel.uiCtrlReportTemplate, ByRef dtpFrom As DateTimePicker, ByRef dtpTo As DateTimePicker) As Form
         Dim frm As New Form With {.Name = TestHelpers.Unique("P9Report")}

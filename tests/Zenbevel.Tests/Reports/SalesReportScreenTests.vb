@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 ' shop's sales of each day, returns taken off; a from date after the to date refused) and the shop
 ' sales report (each item the chosen shop sold in the range, with its net sales). The tests
 ' use the P8 helpers for a shop of their own, an item, its sales and the signed-in user.
-Public Class P9SalesReportScreenTests
+Public Class SalesReportScreenTests
 
     Private Function OpenDayWiseReport(ByVal intShopID As Integer, ByVal dtFrom As Date, ByVal dtTo As Date) As Zenbevel.rptDayWiseSaleReport
         ShopAccountForms.SignIn(intShopID)

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 ' A-05 payable and receivable: for a shop user (group type 3) the shop combo holds the user's own
 ' shop only, and it is selected; a group of type 2 gets every shop.
-Public Class P8ReceivablePayableShopUserTests
+Public Class ReceivablePayableShopUserTests
 
     <Fact>
     Public Sub ShopUserGetsTheOwnShopOnly()
