@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports DAL
 
-' What the P10 (database administration) tests share: the signed-in administrator, the screens'
+' What the database administration tests share: the signed-in administrator, the screens'
 ' controls (Friend to the program), the message boxes a screen shows (noted and answered Yes), and
 ' reads and writes of the test database or of another database on the same server.
 Friend NotInheritable Class AdministrationEnv

@@ -1,7 +1,7 @@
 Imports DAL
 Imports Model
 
-' What the P1 tests share: the configuration list the DAL reads (the login loads it into the
+' What the configuration tests share: the configuration list the DAL reads (the login loads it into the
 ' application's hash table), unique names so runs don't collide, and the activity log the
 ' configuration screens fill.
 Friend Module ConfigurationData

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports DAL
 Imports Model
 
-' What the P6 (customers and membership) tests share: the settings the DAL reads, a shop of their
+' What the customer and membership tests share: the settings the DAL reads, a shop of their
 ' own (so customer numbers and balances hold whatever other tests wrote), a customer type, customers
 ' saved as the customer screen saves them, and the signed-in shop user the screens read.
 Friend NotInheritable Class CustomerData

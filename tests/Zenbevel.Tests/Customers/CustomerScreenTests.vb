@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports DAL
 Imports Model
 
-' The P6 screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
+' The customer screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
 ' for a typed card number, the account closing screen's balance (carried balance + credit sales +
 ' payments - receipts) and the messaging screen's recipients (the ticked rows only).
 Public Class CustomerScreenTests

@@ -1,7 +1,7 @@
 Imports DAL
 Imports Model
 
-' What the P5 (point of sale) tests share: the configuration the DAL reads, the seeded shop, a
+' What the point of sale tests share: the configuration the DAL reads, the seeded shop, a
 ' till (POS) code of their own so runs don't meet, and reads of what a job wrote.
 Friend NotInheritable Class PointOfSaleData
 

@@ -2,7 +2,7 @@ Imports DAL
 Imports Model
 Imports System.Windows.Forms
 
-' P2 jobs tried from the menu in session 3, through the program's own classes: assemblies sold
+' Product, price and discount jobs tried from the menu, through the program's own classes: assemblies sold
 ' are booked by the auto assembly screen, touch-screen products are saved under their group, shop
 ' and customer-type prices are kept (0 removes one), product information is updated from its grid,
 ' empty products are ticked and deleted, the discount screen's lists start with their select row, and the POS dialogs for a user price and

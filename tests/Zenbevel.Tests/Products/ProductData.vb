@@ -1,7 +1,7 @@
 Imports DAL
 Imports Model
 
-' What the P2 tests share: the configuration list the DAL reads (the login loads it into the
+' What the product tests share: the configuration list the DAL reads (the login loads it into the
 ' application's hash table) and a fresh line item, made as frmDefLineItem makes it, to define
 ' categories, templates and products under. Names carry a unique suffix so runs don't collide.
 Friend NotInheritable Class ProductData

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports DAL
 
-' What the P2 screen tests share: the signed-in administrator with the lists the sign-in loads, the
+' What the product screen tests share: the signed-in administrator with the lists the sign-in loads, the
 ' screens' controls (Friend to the program) and the messages a screen shows, answered and kept.
 Friend NotInheritable Class ProductForms
 

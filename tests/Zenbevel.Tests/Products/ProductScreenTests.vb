@@ -2,7 +2,7 @@ Imports DAL
 Imports Model
 Imports System.Windows.Forms
 
-' P2 screens driven as a user would: a category saved from the category screen, and the product
+' Product screens driven as a user would: a category saved from the category screen, and the product
 ' pick list of the product code box choosing a product.
 Public Class ProductScreenTests
 

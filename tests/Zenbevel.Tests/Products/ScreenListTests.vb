@@ -3,7 +3,7 @@ Imports Model
 Imports System.Reflection
 Imports System.Windows.Forms
 
-' P2 screens opened after the sign-in has loaded its lists (FillApplicationHashTable), as the menu
+' Product screens opened after the sign-in has loaded its lists (FillApplicationHashTable), as the menu
 ' opens them: a product typed into the product definition screen is saved with its code (padded to
 ' the fixed length for a line item with sizes and colours), a price is saved on its price tab for
 ' the ticked size and colour and a chosen one updated there, an item is blocked from the block screen, an assembly is made and

@@ -1,7 +1,7 @@
 Imports DAL
 Imports Model
 
-' What the P3 (purchasing) tests share: a supplier made as frmDefSupplier's FillModel makes it, a
+' What the purchasing tests share: a supplier made as frmDefSupplier's FillModel makes it, a
 ' product to buy (ProductData), an order as frmPurchaseOrder builds it and a goods receipt note built as
 ' frmGRN's FillModel and FillDetail build it, for the first shop of the seed.
 Friend Module PurchasingData

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 ' The sales reports of the group through their screens: the day wise sales report (the chosen
 ' shop's sales of each day, returns taken off; a from date after the to date refused) and the shop
 ' sales report (each item the chosen shop sold in the range, with its net sales). The tests
-' use the P8 helpers for a shop of their own, an item, its sales and the signed-in user.
+' use ShopAccountData and ShopAccountForms for a shop of their own, an item, its sales and the signed-in user.
 Public Class SalesReportScreenTests
 
     Private Function OpenDayWiseReport(ByVal intShopID As Integer, ByVal dtFrom As Date, ByVal dtTo As Date) As Zenbevel.rptDayWiseSaleReport

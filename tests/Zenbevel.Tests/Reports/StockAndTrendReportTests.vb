@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ' expire in the range; the order point report (D-06) shows each item's stock against its level;
 ' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
 ' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together. Each test
-' makes its own shop, items and rows (P8 helpers) and signs in for that shop.
+' makes its own shop, items and rows (ShopAccountData, ShopAccountForms) and signs in for that shop.
 Public Class StockAndTrendReportTests
 
     Private Shared Function Generate(ByVal frm As Form, ByVal strShopIDs As String, ByVal intLineItem As Integer) As Janus.Windows.GridEX.GridEX

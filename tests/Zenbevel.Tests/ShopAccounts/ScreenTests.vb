@@ -2,7 +2,7 @@ Imports DAL
 Imports Model
 Imports System.Windows.Forms
 
-' The P8 screens whose rules live in the screen itself: the shop accounting transaction screen
+' The shop account screens whose rules live in the screen itself: the shop accounting transaction screen
 ' (an expense is saved as money going out, an income entry may not be negative) and the account
 ' heads screen (a head saved from the screen, the system heads read only) and the account ledger
 ' (opening balance, the entries of the range and the closing balance).

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports DAL
 Imports Model
 
-' What the P8 (shop accounts and cash) tests share: the settings the DAL reads, a shop of their own
+' What the shop account and cash tests share: the settings the DAL reads, a shop of their own
 ' (so the sums they check hold whatever other tests wrote), account heads defined as the account
 ' heads screen defines them and linked to that shop, and entries as the shop accounting
 ' transaction screen saves them.

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports DAL
 
-' What the P8 screen tests share: the signed-in user as the login screen leaves it (working for the
+' What the shop account screen tests share: the signed-in user as the login screen leaves it (working for the
 ' test's own shop), the screen's controls (Friend to the program) and the messages a screen shows,
 ' answered Yes and kept so a test can read them.
 Friend NotInheritable Class ShopAccountForms

@@ -1,7 +1,7 @@
 Imports DAL
 Imports Model
 
-' What the P7 (stock audit) tests share: a shop of their own (an implemented audit closes a shop's
+' What the stock audit tests share: a shop of their own (an implemented audit closes a shop's
 ' stock up to its date, so the seeded shops stay untouched), stock received there by a goods
 ' receipt note as PurchasingData builds one, and the audit model frmPhysicalAudit's FillModel builds from
 ' its grid.

@@ -1,7 +1,7 @@
 Imports DAL
 Imports Model
 
-' What the P4 (stock transfer) tests share: the seeded warehouse (shop 1, WH) and shop (shop 2,
+' What the stock transfer tests share: the seeded warehouse (shop 1, WH) and shop (shop 2,
 ' SH01), a product of its own received at the warehouse through a goods receipt note (PurchasingData), and
 ' the STR working table the generation screen (frmSTRBeforeGeneration) hands to
 ' strBeforeGeneration.Add.
