@@ -1,0 +1,77 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports DAL
+Imports Model
+
+' The customer screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
+' for a typed card number, the account closing screen's balance (carried balance + credit sales +
+' payments - receipts) and the messaging screen's recipients (the ticked rows only).
+Public Class CustomerScreenTests
+
+    <Fact>
+    Public Sub ReceiptScreenTakesAReceiptForTheTypedCardNumber()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 1000)
+        ' A typed short code is looked up in every shop (the last match is taken), so this
+        ' customer's number is made one that no other shop's customer holds.
+        Dim intNo As Integer = CInt(CustomerData.Scalar("UPDATE tblMemberInfo SET member_no = (SELECT MAX(member_no) + 1 FROM tblMemberInfo) WHERE member_id = " & objCustomer.MemberID & _
+                                                  " SELECT member_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID))
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCustomerReceipt
+            frm.Show()
+            Dim ctlCode As Zenbevel.uiCtrlCustomerCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "txtCustomerCode")
+            Dim txtCode As MaskedTextBox = TestHelpers.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
+            txtCode.Text = intNo.ToString("000000") & "-01"
+            ctlCode.txtCustomerCode_Validating(txtCode, New System.ComponentModel.CancelEventArgs)
+            Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
+            Assert.Equal("1000", TestHelpers.Ctl(Of TextBox)(frm, "txtReceivable").Text)
+
+            TestHelpers.Ctl(Of TextBox)(frm, "txtReceiptNo").Text = "R-100"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
+            Assert.True(frm.Save())
+            Assert.Equal("750", TestHelpers.Ctl(Of TextBox)(frm, "txtReceivable").Text)
+        End Using
+        Assert.Equal(250D, CDec(CustomerData.Row("SELECT amount FROM tblMemberReceipts WHERE receipt_no = 'R-100' AND member_id = " & objCustomer.MemberID)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub AccountClosingScreenCarriesSalesAndPaymentsLessReceipts()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 1000)
+        CustomerData.NewReceipt(objCustomer, 300)
+        CustomerData.Scalar("INSERT INTO tblSales (shop_id, member_id, MemberShopid, sale_date, NT_amount, isCreditSale) VALUES (" & intShopID & ", " & objCustomer.MemberID & ", " & intShopID & ", GETDATE(), 400, 1) SELECT 1")
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCustomerAccountClosing
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cmbMember").SelectedValue = objCustomer.MemberID
+            Assert.Equal("1100", TestHelpers.Ctl(Of TextBox)(frm, "txtClosingBalance").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MessagesGoToTheTickedCustomersOnly()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objTicked As Customer = CustomerData.NewCustomer(intShopID, False)
+        Dim objLeft As Customer = CustomerData.NewCustomer(intShopID, False)
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCustomerMesseging
+            frm.Show()
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdHelp")
+            Dim blnFound As Boolean = False
+            For intRow As Integer = 0 To grd.RowCount - 1
+                If CStr(grd.GetRow(intRow).Cells(Zenbevel.frmCustomerMesseging.EnumGridHelp.CustomerName).Value) = objTicked.MemberName Then
+                    grd.GetRow(intRow).IsChecked = True
+                    blnFound = True
+                End If
+            Next
+            Assert.True(blnFound)
+            frm.BuildMobile()
+            Dim strMobiles As String = CStr(GetType(Zenbevel.frmCustomerMesseging).GetField("StrMobile", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm))
+            Assert.Equal(objTicked.PhoneMobile & "; ", strMobiles)
+        End Using
+    End Sub
+
+End Class

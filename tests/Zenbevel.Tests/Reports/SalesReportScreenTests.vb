@@ -1,0 +1,77 @@
+Imports System.Windows.Forms
+
+' The sales reports of the group through their screens: the day wise sales report (the chosen
+' shop's sales of each day, returns taken off; a from date after the to date refused) and the shop
+' sales report (each item the chosen shop sold in the range, with its net sales). The tests
+' use ShopAccountData and ShopAccountForms for a shop of their own, an item, its sales and the signed-in user.
+Public Class SalesReportScreenTests
+
+    Private Function OpenDayWiseReport(ByVal intShopID As Integer, ByVal dtFrom As Date, ByVal dtTo As Date) As Zenbevel.rptDayWiseSaleReport
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim frm As New Zenbevel.rptDayWiseSaleReport
+        frm.Show()
+        Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+        lst.DeSelect()
+        lst.SelectItemsByIDs(intShopID.ToString)
+        TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = dtFrom
+        TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = dtTo
+        ShopAccountForms.Messages.Clear()
+        TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub DayWiseSalesReportShowsTheShopsSalesOfTheDayLessReturns()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
+        Using frm As Zenbevel.rptDayWiseSaleReport = OpenDayWiseReport(intShopID, Date.Today, Date.Today)
+            Assert.Empty(ShopAccountForms.Messages)
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Assert.Equal(1, grd.RowCount)
+            Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
+            Assert.Equal(200D, CDec(grd.GetRow(0).Cells("Retail Value").Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DayWiseSalesReportRefusesFromDateAfterToDate()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Using frm As Zenbevel.rptDayWiseSaleReport = OpenDayWiseReport(intShopID, Date.Today, Date.Today.AddDays(-1))
+            Assert.Equal(New String() {Utility.GetMessageString("gMsgFrmDtMustLesThnToDt")}, ShopAccountForms.Messages.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShopSalesReportListsTheItemsTheShopSoldInTheRange()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(11), -1, 100)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-2).AddHours(10), 5, 100)
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptShopSalesReport
+            frm.Show()
+            Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            lst.DeSelect()
+            lst.SelectItemsByIDs(intShopID.ToString)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            ShopAccountForms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Assert.Equal(1, grd.RowCount)
+            Assert.Equal("M", grd.GetRow(0).Cells("Size").Value.ToString)
+            Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
+            Assert.Equal(200D, CDec(grd.GetRow(0).Cells("Net Sales").Value))
+        End Using
+    End Sub
+
+End Class
