@@ -1602,43 +1602,43 @@ namespace Utility {
 		// Pass same function the string to encrypt/decrypt and the cryptokey, Encrypt bool is true to encrypt, false to decrypt
 		private static string EncryptDecrypt(string strData, string strCryptKey, bool Encrypt) {
 			string returnValue = default(string);
-			long cryptCryptedRun = 0, cryptCryptRun = 0, hashKey = default(long);
+			long dataLength = 0, keyHandle = 0, hashHandle = default(long);
 			if ((lngCryptProvider == 0)) {
 				Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Not connected to CSP");
 			} else {
-				if ((CryptCreateHash(new UIntPtr((ulong)lngCryptProvider), (int)CALG_MD5, UIntPtr.Zero, 0, ref hashKey) == 0)) {
+				if ((CryptCreateHash(new UIntPtr((ulong)lngCryptProvider), (int)CALG_MD5, UIntPtr.Zero, 0, ref hashHandle) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptCreateHash.");
 				}
 
-				if ((CryptHashData(new UIntPtr((ulong)hashKey), ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
+				if ((CryptHashData(new UIntPtr((ulong)hashHandle), ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptHashData.");
 				}
 
-				if ((CryptDeriveKey(new UIntPtr((ulong)lngCryptProvider), (int)ENCRYPT_ALGORITHM, new UIntPtr((ulong)hashKey), 0, ref cryptCryptRun) == 0)) {
+				if ((CryptDeriveKey(new UIntPtr((ulong)lngCryptProvider), (int)ENCRYPT_ALGORITHM, new UIntPtr((ulong)hashHandle), 0, ref keyHandle) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDeriveKey!");
 				}
 
 				//Copy string to RC4 encryption source & result
-				string cryptCryptedText = strData;
+				string buffer = strData;
 				//Determine size of source
-				cryptCryptedRun = Strings.Len(strData);
+				dataLength = Strings.Len(strData);
 				if ((Encrypt)) {
-					if ((CryptEncrypt(new UIntPtr((ulong)cryptCryptRun), UIntPtr.Zero, 1, 0, ref cryptCryptedText, ref cryptCryptedRun, (int)cryptCryptedRun) == 0)) {
+					if ((CryptEncrypt(new UIntPtr((ulong)keyHandle), UIntPtr.Zero, 1, 0, ref buffer, ref dataLength, (int)dataLength) == 0)) {
 						Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptEncrypt.");
 					}
-				} else if ((CryptDecrypt(new UIntPtr((ulong)cryptCryptRun), UIntPtr.Zero, 1, 0, ref cryptCryptedText, ref cryptCryptedRun) == 0)) {
+				} else if ((CryptDecrypt(new UIntPtr((ulong)keyHandle), UIntPtr.Zero, 1, 0, ref buffer, ref dataLength) == 0)) {
 					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDecrypt.");
 				}
 				//Copy result
-				returnValue = Strings.Mid(cryptCryptedText, 1, Convert.ToInt32(cryptCryptedRun));
+				returnValue = Strings.Mid(buffer, 1, Convert.ToInt32(dataLength));
 
 				//Destroy key
-				if (cryptCryptRun != 0) {
-					CryptDestroyKey(new UIntPtr((ulong)cryptCryptRun));
+				if (keyHandle != 0) {
+					CryptDestroyKey(new UIntPtr((ulong)keyHandle));
 				}
 				//Destroy Hash
-				if (hashKey != 0) {
-					CryptDestroyHash(new UIntPtr((ulong)hashKey));
+				if (hashHandle != 0) {
+					CryptDestroyHash(new UIntPtr((ulong)hashHandle));
 				}
 			}
 			//No error occured, return encrypted string
