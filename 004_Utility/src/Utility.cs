@@ -1125,10 +1125,10 @@ namespace Utility {
 		public static byte[] ConvertImageToBinary(Image image) {
 			try {
 				if (!(image == null)) {
-					MemoryStream writeStram = new MemoryStream();
-					image.Save(writeStram, ImageFormat.Jpeg);
+					MemoryStream writeStream = new MemoryStream();
+					image.Save(writeStream, ImageFormat.Jpeg);
 
-					byte[] imageData = writeStram.GetBuffer();
+					byte[] imageData = writeStream.GetBuffer();
 
 					return imageData;
 
@@ -1244,13 +1244,12 @@ namespace Utility {
 
 		public static string RemoveMultipleSpaces(string value) {
 
-			// lngRet = Result
-			string lngRet;
+			string strResult;
 			string strValue = new string(Conversions.ToCharArrayRankOne(value));
-			lngRet = TrimOn(ref strValue);
+			strResult = TrimOn(ref strValue);
 
 			//Checking Whether Length of the result is null or not
-			return Conversions.ToString(Interaction.IIf(Strings.Len(lngRet) == 0, value, lngRet));
+			return Conversions.ToString(Interaction.IIf(Strings.Len(strResult) == 0, value, strResult));
 		}
 
 		// Recursive Function 
@@ -1747,19 +1746,19 @@ namespace Utility {
 		private static double PerformTranslation(string strData) {
 			double returnValue = 0;
 			long lngCharValue = 0;
-			long strI = 0;
+			long lngI = 0;
 			long lngTemp = 0;
 			long lngTimes = 0;
 			long lngBase = 0;
-			double lngValue = 0;
+			double dblValue = 0;
 			string strPadArray = null;
 			strData = Strings.Right(strData, 8);
 			// Pad left characters to 8 length
 			strPadArray = new string('0', 8 - Strings.Len(strData)) + strData;
 			strData = "";
 			// Get the arrays binary representation as a string
-			for (strI = 1; strI <= 8; strI++) {
-				lngCharValue = Convert.ToInt64(Math.Round(Conversion.Val("&H" + Strings.Mid(strPadArray, Convert.ToInt32(strI), 1))));
+			for (lngI = 1; lngI <= 8; lngI++) {
+				lngCharValue = Convert.ToInt64(Math.Round(Conversion.Val("&H" + Strings.Mid(strPadArray, Convert.ToInt32(lngI), 1))));
 				for (lngTemp = 3; lngTemp >= 0; lngTemp += -1) {
 					if ((lngCharValue & Convert.ToInt64(Math.Round(Math.Pow(2, (int)lngTemp)))) != 0) {
 						strData = strData + "1";
@@ -1773,7 +1772,7 @@ namespace Utility {
 			// Perform algorithm to determine this 8 characters equivalent integer value
 			for (lngTemp = Strings.Len(strData); lngTemp >= 1; lngTemp += -1) {
 				if (Strings.Mid(strData, Convert.ToInt32(lngTemp), 1) == "1") {
-					lngValue = 1;
+					dblValue = 1;
 					lngTimes = Strings.Len(strData) - lngTemp;
 					lngBase = 2;
 					while (lngTimes > 0) {
@@ -1781,10 +1780,10 @@ namespace Utility {
 							lngBase = (lngBase * lngBase) % 255;
 							lngTimes = Convert.ToInt64(Math.Round(lngTimes / 2.0));
 						}
-						lngValue = (lngBase * lngValue) % 255;
+						dblValue = (lngBase * dblValue) % 255;
 						lngTimes = lngTimes - 1;
 					}
-					returnValue = returnValue + lngValue;
+					returnValue = returnValue + dblValue;
 				}
 			}
 			return returnValue;
