@@ -1535,7 +1535,7 @@ namespace Utility {
 						if (!((Strings.InStr(1, encryptedText, Constants.vbCr, Constants.vbBinaryCompare) > 0 | Strings.InStr(1, encryptedText, Constants.vbLf, Constants.vbBinaryCompare) > 0 | Strings.InStr(1, encryptedText, Constants.vbNullChar, Constants.vbBinaryCompare) > 0 | Strings.InStr(1, encryptedText, Constants.vbTab, Constants.vbBinaryCompare) > 0)))
 							break;
 						if ((lngNumber == 99999999)) {
-							Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptWithCSP", "This Data cannot be successfully encrypted");
+							Information.Err().Raise(-2147220505, "EncryptWithCSP", "This Data cannot be successfully encrypted");
 							return "";
 						}
 					} while (true);
@@ -1603,18 +1603,18 @@ namespace Utility {
 			string returnValue = default(string);
 			long dataLength = 0, keyHandle = 0, hashHandle = default(long);
 			if ((lngCryptProvider == 0)) {
-				Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Not connected to CSP");
+				Information.Err().Raise(-2147220505, "EncryptDecrypt", "Not connected to CSP");
 			} else {
 				if ((CryptCreateHash(new UIntPtr((ulong)lngCryptProvider), (int)CALG_MD5, UIntPtr.Zero, 0, ref hashHandle) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptCreateHash.");
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptCreateHash.");
 				}
 
 				if ((CryptHashData(new UIntPtr((ulong)hashHandle), ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptHashData.");
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptHashData.");
 				}
 
 				if ((CryptDeriveKey(new UIntPtr((ulong)lngCryptProvider), (int)ENCRYPT_ALGORITHM, new UIntPtr((ulong)hashHandle), 0, ref keyHandle) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDeriveKey!");
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptDeriveKey!");
 				}
 
 				//Copy string to RC4 encryption source & result
@@ -1623,10 +1623,10 @@ namespace Utility {
 				dataLength = Strings.Len(strData);
 				if ((Encrypt)) {
 					if ((CryptEncrypt(new UIntPtr((ulong)keyHandle), UIntPtr.Zero, 1, 0, ref buffer, ref dataLength, (int)dataLength) == 0)) {
-						Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptEncrypt.");
+						Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptEncrypt.");
 					}
 				} else if ((CryptDecrypt(new UIntPtr((ulong)keyHandle), UIntPtr.Zero, 1, 0, ref buffer, ref dataLength) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDecrypt.");
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptDecrypt.");
 				}
 				//Copy result
 				returnValue = Strings.Mid(buffer, 1, Convert.ToInt32(dataLength));
@@ -1657,7 +1657,7 @@ namespace Utility {
 				//Didn't work, so now attempt to open the existing container. No flags.
 				strProvider = SERVICE_PROVIDER;
 				if ((CryptAcquireContext(ref lngCryptProvider, ref strKeyContainer, ref strProvider, (int)PROV_RSA_FULL, 0) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptionCSPConnect", "Error during CryptAcquireContext for a new key container.\r\nA container with this name probably already exists.");
+					Information.Err().Raise(-2147220505, "EncryptionCSPConnect", "Error during CryptAcquireContext for a new key container.\r\nA container with this name probably already exists.");
 					return false;
 				}
 			}
@@ -1704,13 +1704,13 @@ namespace Utility {
 			string[] bytBytes = new string[7];
 			bytBytes[5] = Strings.Mid(strData, 1, 2);
 			bytBytes[6] = Strings.Mid(strData, 3, 2);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngDecryptPointer + 3])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngDecryptPointer + 3]))))];
 			bytBytes[4] = PerformXOR(strSeed, bytBytes[6]);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngDecryptPointer + 2])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngDecryptPointer + 2]))))];
 			bytBytes[3] = PerformXOR(strSeed, bytBytes[5]);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngDecryptPointer + 1])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngDecryptPointer + 1]))))];
 			bytBytes[2] = PerformXOR(strSeed, bytBytes[4]);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngDecryptPointer])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngDecryptPointer]))))];
 			bytBytes[1] = PerformXOR(strSeed, bytBytes[3]);
 
 			returnValue = bytBytes[1] + bytBytes[2];
@@ -1727,13 +1727,13 @@ namespace Utility {
 			string[] bytBytes = new string[7];
 			bytBytes[1] = Strings.Mid(strData, 1, 2);
 			bytBytes[2] = Strings.Mid(strData, 3, 2);
-			bytBytes[3] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngSeedLevel])))))];
+			bytBytes[3] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngSeedLevel]))))];
 			bytBytes[3] = PerformXOR(bytBytes[3], bytBytes[1]);
-			bytBytes[4] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngSeedLevel + 1])))))];
+			bytBytes[4] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngSeedLevel + 1]))))];
 			bytBytes[4] = PerformXOR(bytBytes[4], bytBytes[2]);
-			bytBytes[5] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngSeedLevel + 2])))))];
+			bytBytes[5] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngSeedLevel + 2]))))];
 			bytBytes[5] = PerformXOR(bytBytes[5], bytBytes[3]);
-			bytBytes[6] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngSeedLevel + 3])))))];
+			bytBytes[6] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngSeedLevel + 3]))))];
 			bytBytes[6] = PerformXOR(bytBytes[6], bytBytes[4]);
 
 			returnValue = bytBytes[5] + bytBytes[6];
@@ -1821,19 +1821,19 @@ namespace Utility {
 			for (int intI = 0; intI <= 130; intI += 10) {
 				if ((intI == 130)) {
 					// intI increments by 10 but the array is 132 long so only two entries are set in the last iteration
-					astrEncryptionKey[(int)(intI + 0)] = Strings.Mid(strEncryptionKey, 1, 2);
-					astrEncryptionKey[(int)(intI + 1)] = Strings.Mid(strEncryptionKey, 3, 2);
+					astrEncryptionKey[intI + 0] = Strings.Mid(strEncryptionKey, 1, 2);
+					astrEncryptionKey[intI + 1] = Strings.Mid(strEncryptionKey, 3, 2);
 				} else {
-					astrEncryptionKey[(int)(intI + 0)] = Strings.Mid(strEncryptionKey, 1, 2);
-					astrEncryptionKey[(int)(intI + 1)] = Strings.Mid(strEncryptionKey, 3, 2);
-					astrEncryptionKey[(int)(intI + 2)] = Strings.Mid(strEncryptionKey, 5, 2);
-					astrEncryptionKey[(int)(intI + 3)] = Strings.Mid(strEncryptionKey, 7, 2);
-					astrEncryptionKey[(int)(intI + 4)] = Strings.Mid(strEncryptionKey, 9, 2);
-					astrEncryptionKey[(int)(intI + 5)] = Strings.Mid(strEncryptionKey, 11, 2);
-					astrEncryptionKey[(int)(intI + 6)] = Strings.Mid(strEncryptionKey, 13, 2);
-					astrEncryptionKey[(int)(intI + 7)] = Strings.Mid(strEncryptionKey, 15, 2);
-					astrEncryptionKey[(int)(intI + 8)] = Strings.Mid(strEncryptionKey, 17, 2);
-					astrEncryptionKey[(int)(intI + 9)] = Strings.Mid(strEncryptionKey, 19, 2);
+					astrEncryptionKey[intI + 0] = Strings.Mid(strEncryptionKey, 1, 2);
+					astrEncryptionKey[intI + 1] = Strings.Mid(strEncryptionKey, 3, 2);
+					astrEncryptionKey[intI + 2] = Strings.Mid(strEncryptionKey, 5, 2);
+					astrEncryptionKey[intI + 3] = Strings.Mid(strEncryptionKey, 7, 2);
+					astrEncryptionKey[intI + 4] = Strings.Mid(strEncryptionKey, 9, 2);
+					astrEncryptionKey[intI + 5] = Strings.Mid(strEncryptionKey, 11, 2);
+					astrEncryptionKey[intI + 6] = Strings.Mid(strEncryptionKey, 13, 2);
+					astrEncryptionKey[intI + 7] = Strings.Mid(strEncryptionKey, 15, 2);
+					astrEncryptionKey[intI + 8] = Strings.Mid(strEncryptionKey, 17, 2);
+					astrEncryptionKey[intI + 9] = Strings.Mid(strEncryptionKey, 19, 2);
 				}
 			}
 		}
