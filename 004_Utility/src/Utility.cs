@@ -1492,7 +1492,6 @@ namespace Utility {
 
 		// Returns encrypted string
 		public static string EncryptWithClipper(string strData, string strCryptKey) {
-			string returnValue = default(string);
 			string strCurrent = default(string);
 			if (Strings.Len(strData) > 0) {
 				InitCrypt(ref strCryptKey);
@@ -1513,8 +1512,7 @@ namespace Utility {
 
 				}
 			}
-			returnValue = strCurrent;
-			return returnValue;
+			return strCurrent;
 		}
 
 		// Returns encrypted String
@@ -1668,7 +1666,7 @@ namespace Utility {
 		// Returns encrypted number
 		private static string EncryptNumber(long lngData) {
 			string returnValue = default(string);
-			long bytepointer = 0, idx = 0;
+			long bytepointer = 0;
 			string strData = Strings.Format(lngData, "00000000");
 			for (bytepointer = 1; (bytepointer <= 8); bytepointer++) {
 				returnValue = returnValue + Conversions.ToString(Strings.Chr((int)Math.Round(Strings.Asc(Strings.Mid(ENCRYPT_NUMBERKEY, (int)bytepointer, 1)) + Conversion.Val(Strings.Mid(strData, Convert.ToInt32(bytepointer), 1)))));
@@ -1698,7 +1696,6 @@ namespace Utility {
 		// strData is the chunk to be decrypted - must be 4 characters
 		// strEncryptionKey is the key generated from the seed
 		private static string PerformClipperDecryptionChunk(string strData, ref string[] strEncryptionKey) {
-			string returnValue = default(string);
 			string strSeed = default(string);
 			string[] astrSeedValues = (string[])avarSeedValues;
 			string[] bytBytes = new string[7];
@@ -1713,16 +1710,13 @@ namespace Utility {
 			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngDecryptPointer]))))];
 			bytBytes[1] = PerformXOR(strSeed, bytBytes[3]);
 
-			returnValue = bytBytes[1] + bytBytes[2];
-
-			return returnValue;
+			return bytBytes[1] + bytBytes[2];
 		}
 
 		// Returns a 4 character encrypted chunk
 		// strData is the chunk to be encrypted - must be 4 characters
 		// strEncryptionKey is the key generated from the seed
 		private static string PerformClipperEncryptionChunk(string strData, ref string[] strEncryptionKey) {
-			string returnValue = default(string);
 			string[] astrSeedValues = (string[])avarSeedValues;
 			string[] bytBytes = new string[7];
 			bytBytes[1] = Strings.Mid(strData, 1, 2);
@@ -1736,9 +1730,7 @@ namespace Utility {
 			bytBytes[6] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngSeedLevel + 3]))))];
 			bytBytes[6] = PerformXOR(bytBytes[6], bytBytes[4]);
 
-			returnValue = bytBytes[5] + bytBytes[6];
-
-			return returnValue;
+			return bytBytes[5] + bytBytes[6];
 		}
 
 		// Returns translated value from string input byte value
@@ -1868,26 +1860,22 @@ namespace Utility {
 
 		// Returns string
 		private static string HexToString(string strData) {
-			string returnValue = default(string);
 			string returnString = "";
 			while (Strings.Len(strData) >= 2) {
 				returnString = returnString + Conversions.ToString(Strings.Chr((int)Conversions.ToLong("&H" + Strings.Left(strData, 2))));
 				strData = Strings.Right(strData, strData.Length - 2);
 			}
-			returnValue = returnString;
-			return returnValue;
+			return returnString;
 		}
 
 		// Returns string
 		private static string StringToHex(string strData) {
-			string returnValue = default(string);
 			string returnString = "";
 			while (Strings.Len(strData) != 0) {
 				returnString = returnString + Strings.Right(new string('0', 2) + Conversion.Hex(Strings.Asc(Strings.Left(strData, 1))), 2);
 				strData = Strings.Right(strData, strData.Length - 1);
 			}
-			returnValue = returnString;
-			return returnValue;
+			return returnString;
 		}
 
 		// Returns string
