@@ -8,9 +8,9 @@ Public Class CustomerANDVendorAccounts
     Private _NetTotal As Double = 0
     Private _TransactionDate As Date
     Private _TransactionComments As String = String.Empty
-    Private _Action As Integer = 1
+    Private _Action As Integer = Utility.Utility.DatabaseAction.Save
     Private _TransactionEntity As String = String.Empty
-    Private _TransactionMode As Integer = 1
+    Private _TransactionMode As Integer = Utility.Utility.EnumModeOfPayment.Cash
 
     Public Property TransactionMode() As Integer
         Get
