@@ -10,7 +10,7 @@ Public Class ProductAssembly
     Private _startDate As Date
     Private _productIDAssembly As Integer
     Private _productIDPart As Integer
-    Private _productIDs As Product
+    Private _product As Product
     Private _RowState As String
     Private _ActivityLog As New ActivityLog()
 
@@ -77,10 +77,10 @@ Public Class ProductAssembly
     ''' </summary>
     Public Property Product() As Product
         Get
-            Return _productIDs
+            Return _product
         End Get
         Set(ByVal value As Product)
-            _productIDs = value
+            _product = value
         End Set
     End Property
 

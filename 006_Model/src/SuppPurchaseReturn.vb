@@ -230,14 +230,14 @@ Public Class SuppPurchaseReturn
         If lstProInventory Is Nothing Then Return 0
         If lstProInventory.Count = 0 Then Return 0
 
-        Dim InvoiceTotalAmount As Double = 0
+        Dim ReturnTotalAmount As Double = 0
         ' Uses Product_Unit_Price, while the invoice total uses Gross_Unit_Price. For example, 4 ×
         ' 7.25 = 29.
         For Each tmpProInv As ProductionInventory In lstProInventory
-            InvoiceTotalAmount += tmpProInv.transfer_quantity * tmpProInv.Product_Unit_Price
+            ReturnTotalAmount += tmpProInv.transfer_quantity * tmpProInv.Product_Unit_Price
 
         Next
         ' Only returns the sum and never sets return_amount.
-        Return InvoiceTotalAmount
+        Return ReturnTotalAmount
     End Function
 End Class
