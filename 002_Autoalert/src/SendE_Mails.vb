@@ -212,7 +212,7 @@ Public Class SendE_Mails
     ''' list(1); otherwise the timer stays stopped until Button1 or the report timer's Finally block
     ''' restarts it.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerSendMessages.Tick
+    Private Sub timerSendMessages_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerSendMessages.Tick
         timerSendMessages.Enabled = False
         timerSendMessages.Stop()
 
