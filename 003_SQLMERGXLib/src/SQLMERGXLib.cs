@@ -23,8 +23,7 @@ namespace SQLMERGXLib {
 
             // With no delegate attached the answer is SUCCESS, the zero value, so the merge goes
             // on; only an attached handler can answer CANCEL.
-            STATUS_RETURN_CODE result = default;
-            return result;
+            return STATUS_RETURN_CODE.SUCCESS;
         }
 
         internal _SQLMergeEvents_SinkHelper() {
