@@ -1125,10 +1125,10 @@ namespace Utility {
 		public static byte[] ConvertImageToBinary(Image image) {
 			try {
 				if (!(image == null)) {
-					MemoryStream writeStram = new MemoryStream();
-					image.Save(writeStram, ImageFormat.Jpeg);
+					MemoryStream writeStream = new MemoryStream();
+					image.Save(writeStream, ImageFormat.Jpeg);
 
-					byte[] imageData = writeStram.GetBuffer();
+					byte[] imageData = writeStream.GetBuffer();
 
 					return imageData;
 
@@ -1244,13 +1244,12 @@ namespace Utility {
 
 		public static string RemoveMultipleSpaces(string value) {
 
-			// lngRet = Result
-			string lngRet;
+			string strResult;
 			string strValue = new string(Conversions.ToCharArrayRankOne(value));
-			lngRet = TrimOn(ref strValue);
+			strResult = TrimOn(ref strValue);
 
 			//Checking Whether Length of the result is null or not
-			return Conversions.ToString(Interaction.IIf(Strings.Len(lngRet) == 0, value, lngRet));
+			return Conversions.ToString(Interaction.IIf(Strings.Len(strResult) == 0, value, strResult));
 		}
 
 		// Recursive Function 
@@ -1493,7 +1492,6 @@ namespace Utility {
 
 		// Returns encrypted string
 		public static string EncryptWithClipper(string strData, string strCryptKey) {
-			string returnValue = default(string);
 			string strCurrent = default(string);
 			if (Strings.Len(strData) > 0) {
 				InitCrypt(ref strCryptKey);
@@ -1514,8 +1512,7 @@ namespace Utility {
 
 				}
 			}
-			returnValue = strCurrent;
-			return returnValue;
+			return strCurrent;
 		}
 
 		// Returns encrypted String
@@ -1536,7 +1533,7 @@ namespace Utility {
 						if (!((Strings.InStr(1, encryptedText, Constants.vbCr, Constants.vbBinaryCompare) > 0 | Strings.InStr(1, encryptedText, Constants.vbLf, Constants.vbBinaryCompare) > 0 | Strings.InStr(1, encryptedText, Constants.vbNullChar, Constants.vbBinaryCompare) > 0 | Strings.InStr(1, encryptedText, Constants.vbTab, Constants.vbBinaryCompare) > 0)))
 							break;
 						if ((lngNumber == 99999999)) {
-							Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptWithCSP", "This Data cannot be successfully encrypted");
+							Information.Err().Raise(-2147220505, "EncryptWithCSP", "This Data cannot be successfully encrypted");
 							return "";
 						}
 					} while (true);
@@ -1602,43 +1599,43 @@ namespace Utility {
 		// Pass same function the string to encrypt/decrypt and the cryptokey, Encrypt bool is true to encrypt, false to decrypt
 		private static string EncryptDecrypt(string strData, string strCryptKey, bool Encrypt) {
 			string returnValue = default(string);
-			long cryptCryptedRun = 0, cryptCryptRun = 0, hashKey = default(long);
+			long dataLength = 0, keyHandle = 0, hashHandle = default(long);
 			if ((lngCryptProvider == 0)) {
-				Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Not connected to CSP");
+				Information.Err().Raise(-2147220505, "EncryptDecrypt", "Not connected to CSP");
 			} else {
-				if ((CryptCreateHash(new UIntPtr((ulong)lngCryptProvider), (int)CALG_MD5, UIntPtr.Zero, 0, ref hashKey) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptCreateHash.");
+				if ((CryptCreateHash(new UIntPtr((ulong)lngCryptProvider), (int)CALG_MD5, UIntPtr.Zero, 0, ref hashHandle) == 0)) {
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptCreateHash.");
 				}
 
-				if ((CryptHashData(new UIntPtr((ulong)hashKey), ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptHashData.");
+				if ((CryptHashData(new UIntPtr((ulong)hashHandle), ref strCryptKey, Strings.Len(strCryptKey), 0) == 0)) {
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptHashData.");
 				}
 
-				if ((CryptDeriveKey(new UIntPtr((ulong)lngCryptProvider), (int)ENCRYPT_ALGORITHM, new UIntPtr((ulong)hashKey), 0, ref cryptCryptRun) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDeriveKey!");
+				if ((CryptDeriveKey(new UIntPtr((ulong)lngCryptProvider), (int)ENCRYPT_ALGORITHM, new UIntPtr((ulong)hashHandle), 0, ref keyHandle) == 0)) {
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptDeriveKey!");
 				}
 
 				//Copy string to RC4 encryption source & result
-				string cryptCryptedText = strData;
+				string buffer = strData;
 				//Determine size of source
-				cryptCryptedRun = Strings.Len(strData);
+				dataLength = Strings.Len(strData);
 				if ((Encrypt)) {
-					if ((CryptEncrypt(new UIntPtr((ulong)cryptCryptRun), UIntPtr.Zero, 1, 0, ref cryptCryptedText, ref cryptCryptedRun, (int)cryptCryptedRun) == 0)) {
-						Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptEncrypt.");
+					if ((CryptEncrypt(new UIntPtr((ulong)keyHandle), UIntPtr.Zero, 1, 0, ref buffer, ref dataLength, (int)dataLength) == 0)) {
+						Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptEncrypt.");
 					}
-				} else if ((CryptDecrypt(new UIntPtr((ulong)cryptCryptRun), UIntPtr.Zero, 1, 0, ref cryptCryptedText, ref cryptCryptedRun) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptDecrypt", "Error during CryptDecrypt.");
+				} else if ((CryptDecrypt(new UIntPtr((ulong)keyHandle), UIntPtr.Zero, 1, 0, ref buffer, ref dataLength) == 0)) {
+					Information.Err().Raise(-2147220505, "EncryptDecrypt", "Error during CryptDecrypt.");
 				}
 				//Copy result
-				returnValue = Strings.Mid(cryptCryptedText, 1, Convert.ToInt32(cryptCryptedRun));
+				returnValue = Strings.Mid(buffer, 1, Convert.ToInt32(dataLength));
 
 				//Destroy key
-				if (cryptCryptRun != 0) {
-					CryptDestroyKey(new UIntPtr((ulong)cryptCryptRun));
+				if (keyHandle != 0) {
+					CryptDestroyKey(new UIntPtr((ulong)keyHandle));
 				}
 				//Destroy Hash
-				if (hashKey != 0) {
-					CryptDestroyHash(new UIntPtr((ulong)hashKey));
+				if (hashHandle != 0) {
+					CryptDestroyHash(new UIntPtr((ulong)hashHandle));
 				}
 			}
 			//No error occured, return encrypted string
@@ -1658,7 +1655,7 @@ namespace Utility {
 				//Didn't work, so now attempt to open the existing container. No flags.
 				strProvider = SERVICE_PROVIDER;
 				if ((CryptAcquireContext(ref lngCryptProvider, ref strKeyContainer, ref strProvider, (int)PROV_RSA_FULL, 0) == 0)) {
-					Information.Err().Raise(Convert.ToInt32(-2147220505), "EncryptionCSPConnect", "Error during CryptAcquireContext for a new key container.\r\nA container with this name probably already exists.");
+					Information.Err().Raise(-2147220505, "EncryptionCSPConnect", "Error during CryptAcquireContext for a new key container.\r\nA container with this name probably already exists.");
 					return false;
 				}
 			}
@@ -1669,7 +1666,7 @@ namespace Utility {
 		// Returns encrypted number
 		private static string EncryptNumber(long lngData) {
 			string returnValue = default(string);
-			long bytepointer = 0, idx = 0;
+			long bytepointer = 0;
 			string strData = Strings.Format(lngData, "00000000");
 			for (bytepointer = 1; (bytepointer <= 8); bytepointer++) {
 				returnValue = returnValue + Conversions.ToString(Strings.Chr((int)Math.Round(Strings.Asc(Strings.Mid(ENCRYPT_NUMBERKEY, (int)bytepointer, 1)) + Conversion.Val(Strings.Mid(strData, Convert.ToInt32(bytepointer), 1)))));
@@ -1699,47 +1696,41 @@ namespace Utility {
 		// strData is the chunk to be decrypted - must be 4 characters
 		// strEncryptionKey is the key generated from the seed
 		private static string PerformClipperDecryptionChunk(string strData, ref string[] strEncryptionKey) {
-			string returnValue = default(string);
 			string strSeed = default(string);
 			string[] astrSeedValues = (string[])avarSeedValues;
 			string[] bytBytes = new string[7];
 			bytBytes[5] = Strings.Mid(strData, 1, 2);
 			bytBytes[6] = Strings.Mid(strData, 3, 2);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngDecryptPointer + 3])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngDecryptPointer + 3]))))];
 			bytBytes[4] = PerformXOR(strSeed, bytBytes[6]);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngDecryptPointer + 2])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngDecryptPointer + 2]))))];
 			bytBytes[3] = PerformXOR(strSeed, bytBytes[5]);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngDecryptPointer + 1])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngDecryptPointer + 1]))))];
 			bytBytes[2] = PerformXOR(strSeed, bytBytes[4]);
-			strSeed = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngDecryptPointer])))))];
+			strSeed = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngDecryptPointer]))))];
 			bytBytes[1] = PerformXOR(strSeed, bytBytes[3]);
 
-			returnValue = bytBytes[1] + bytBytes[2];
-
-			return returnValue;
+			return bytBytes[1] + bytBytes[2];
 		}
 
 		// Returns a 4 character encrypted chunk
 		// strData is the chunk to be encrypted - must be 4 characters
 		// strEncryptionKey is the key generated from the seed
 		private static string PerformClipperEncryptionChunk(string strData, ref string[] strEncryptionKey) {
-			string returnValue = default(string);
 			string[] astrSeedValues = (string[])avarSeedValues;
 			string[] bytBytes = new string[7];
 			bytBytes[1] = Strings.Mid(strData, 1, 2);
 			bytBytes[2] = Strings.Mid(strData, 3, 2);
-			bytBytes[3] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngSeedLevel])))))];
+			bytBytes[3] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[2], strEncryptionKey[4 * (int)lngSeedLevel]))))];
 			bytBytes[3] = PerformXOR(bytBytes[3], bytBytes[1]);
-			bytBytes[4] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngSeedLevel + 1])))))];
+			bytBytes[4] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[3], strEncryptionKey[4 * (int)lngSeedLevel + 1]))))];
 			bytBytes[4] = PerformXOR(bytBytes[4], bytBytes[2]);
-			bytBytes[5] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngSeedLevel + 2])))))];
+			bytBytes[5] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[4], strEncryptionKey[4 * (int)lngSeedLevel + 2]))))];
 			bytBytes[5] = PerformXOR(bytBytes[5], bytBytes[3]);
-			bytBytes[6] = astrSeedValues[Convert.ToInt32(checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngSeedLevel + 3])))))];
+			bytBytes[6] = astrSeedValues[checked((byte)Math.Round(PerformTranslation(PerformXOR(bytBytes[5], strEncryptionKey[4 * (int)lngSeedLevel + 3]))))];
 			bytBytes[6] = PerformXOR(bytBytes[6], bytBytes[4]);
 
-			returnValue = bytBytes[5] + bytBytes[6];
-
-			return returnValue;
+			return bytBytes[5] + bytBytes[6];
 		}
 
 		// Returns translated value from string input byte value
@@ -1747,19 +1738,19 @@ namespace Utility {
 		private static double PerformTranslation(string strData) {
 			double returnValue = 0;
 			long lngCharValue = 0;
-			long strI = 0;
+			long lngI = 0;
 			long lngTemp = 0;
 			long lngTimes = 0;
 			long lngBase = 0;
-			double lngValue = 0;
+			double dblValue = 0;
 			string strPadArray = null;
 			strData = Strings.Right(strData, 8);
 			// Pad left characters to 8 length
 			strPadArray = new string('0', 8 - Strings.Len(strData)) + strData;
 			strData = "";
 			// Get the arrays binary representation as a string
-			for (strI = 1; strI <= 8; strI++) {
-				lngCharValue = Convert.ToInt64(Math.Round(Conversion.Val("&H" + Strings.Mid(strPadArray, Convert.ToInt32(strI), 1))));
+			for (lngI = 1; lngI <= 8; lngI++) {
+				lngCharValue = Convert.ToInt64(Math.Round(Conversion.Val("&H" + Strings.Mid(strPadArray, Convert.ToInt32(lngI), 1))));
 				for (lngTemp = 3; lngTemp >= 0; lngTemp += -1) {
 					if ((lngCharValue & Convert.ToInt64(Math.Round(Math.Pow(2, (int)lngTemp)))) != 0) {
 						strData = strData + "1";
@@ -1773,7 +1764,7 @@ namespace Utility {
 			// Perform algorithm to determine this 8 characters equivalent integer value
 			for (lngTemp = Strings.Len(strData); lngTemp >= 1; lngTemp += -1) {
 				if (Strings.Mid(strData, Convert.ToInt32(lngTemp), 1) == "1") {
-					lngValue = 1;
+					dblValue = 1;
 					lngTimes = Strings.Len(strData) - lngTemp;
 					lngBase = 2;
 					while (lngTimes > 0) {
@@ -1781,10 +1772,10 @@ namespace Utility {
 							lngBase = (lngBase * lngBase) % 255;
 							lngTimes = Convert.ToInt64(Math.Round(lngTimes / 2.0));
 						}
-						lngValue = (lngBase * lngValue) % 255;
+						dblValue = (lngBase * dblValue) % 255;
 						lngTimes = lngTimes - 1;
 					}
-					returnValue = returnValue + lngValue;
+					returnValue = returnValue + dblValue;
 				}
 			}
 			return returnValue;
@@ -1822,19 +1813,19 @@ namespace Utility {
 			for (int intI = 0; intI <= 130; intI += 10) {
 				if ((intI == 130)) {
 					// intI increments by 10 but the array is 132 long so only two entries are set in the last iteration
-					astrEncryptionKey[(int)(intI + 0)] = Strings.Mid(strEncryptionKey, 1, 2);
-					astrEncryptionKey[(int)(intI + 1)] = Strings.Mid(strEncryptionKey, 3, 2);
+					astrEncryptionKey[intI + 0] = Strings.Mid(strEncryptionKey, 1, 2);
+					astrEncryptionKey[intI + 1] = Strings.Mid(strEncryptionKey, 3, 2);
 				} else {
-					astrEncryptionKey[(int)(intI + 0)] = Strings.Mid(strEncryptionKey, 1, 2);
-					astrEncryptionKey[(int)(intI + 1)] = Strings.Mid(strEncryptionKey, 3, 2);
-					astrEncryptionKey[(int)(intI + 2)] = Strings.Mid(strEncryptionKey, 5, 2);
-					astrEncryptionKey[(int)(intI + 3)] = Strings.Mid(strEncryptionKey, 7, 2);
-					astrEncryptionKey[(int)(intI + 4)] = Strings.Mid(strEncryptionKey, 9, 2);
-					astrEncryptionKey[(int)(intI + 5)] = Strings.Mid(strEncryptionKey, 11, 2);
-					astrEncryptionKey[(int)(intI + 6)] = Strings.Mid(strEncryptionKey, 13, 2);
-					astrEncryptionKey[(int)(intI + 7)] = Strings.Mid(strEncryptionKey, 15, 2);
-					astrEncryptionKey[(int)(intI + 8)] = Strings.Mid(strEncryptionKey, 17, 2);
-					astrEncryptionKey[(int)(intI + 9)] = Strings.Mid(strEncryptionKey, 19, 2);
+					astrEncryptionKey[intI + 0] = Strings.Mid(strEncryptionKey, 1, 2);
+					astrEncryptionKey[intI + 1] = Strings.Mid(strEncryptionKey, 3, 2);
+					astrEncryptionKey[intI + 2] = Strings.Mid(strEncryptionKey, 5, 2);
+					astrEncryptionKey[intI + 3] = Strings.Mid(strEncryptionKey, 7, 2);
+					astrEncryptionKey[intI + 4] = Strings.Mid(strEncryptionKey, 9, 2);
+					astrEncryptionKey[intI + 5] = Strings.Mid(strEncryptionKey, 11, 2);
+					astrEncryptionKey[intI + 6] = Strings.Mid(strEncryptionKey, 13, 2);
+					astrEncryptionKey[intI + 7] = Strings.Mid(strEncryptionKey, 15, 2);
+					astrEncryptionKey[intI + 8] = Strings.Mid(strEncryptionKey, 17, 2);
+					astrEncryptionKey[intI + 9] = Strings.Mid(strEncryptionKey, 19, 2);
 				}
 			}
 		}
@@ -1869,26 +1860,22 @@ namespace Utility {
 
 		// Returns string
 		private static string HexToString(string strData) {
-			string returnValue = default(string);
 			string returnString = "";
 			while (Strings.Len(strData) >= 2) {
 				returnString = returnString + Conversions.ToString(Strings.Chr((int)Conversions.ToLong("&H" + Strings.Left(strData, 2))));
 				strData = Strings.Right(strData, strData.Length - 2);
 			}
-			returnValue = returnString;
-			return returnValue;
+			return returnString;
 		}
 
 		// Returns string
 		private static string StringToHex(string strData) {
-			string returnValue = default(string);
 			string returnString = "";
 			while (Strings.Len(strData) != 0) {
 				returnString = returnString + Strings.Right(new string('0', 2) + Conversion.Hex(Strings.Asc(Strings.Left(strData, 1))), 2);
 				strData = Strings.Right(strData, strData.Length - 1);
 			}
-			returnValue = returnString;
-			return returnValue;
+			return returnString;
 		}
 
 		// Returns string
