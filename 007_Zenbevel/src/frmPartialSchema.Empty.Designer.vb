@@ -1,4 +1,0 @@
-Partial Class frmPartialSchema
-    Inherits System.Windows.Forms.Form
-
-End Class
