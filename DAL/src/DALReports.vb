@@ -284,7 +284,7 @@ Public Class DALReports
         Return objDT
     End Function
 
-    ' Sales with stock: the size columns come from objdtSize, the stock per size from objSTDT (kept from the copy of this class in 007_Zenbevel/src, which stays out of the build).
+    ' Sales with stock: the size columns come from objdtSize, the stock per size from objSTDT (kept from the copy of this class in Zenbevel/src, which stays out of the build).
     'functiion makes size as columnwise instead  of row
     Public Function MakeSizeAsColumn(ByVal objSTDT As DataTable, ByVal objDT As DataTable, _
                                         ByVal Size_ColName As String, ByVal Size_ColPosition As Integer, _
