@@ -92,7 +92,7 @@ Public Class AccountHeadDAL
                 "', '" & Replace(objAccountHead.AccountType, "'", "''") & "', '" & _
                 objAccountHead.SortOrder & "', N'" & _
                 objAccountHead.Comments.Trim().Replace("'", "''") & "') " & _
-                " Select Ident_Current('tblDefAccountHeads')"
+                " Select SCOPE_IDENTITY()"
             ' AccountID must be set here because the shop link and the activity log's LogRef both
             ' read it.
             objAccountHead.AccountID = CType(SqlHelper.ExecuteScaler(trans, CommandType.Text, strSQL), Int32)
@@ -282,7 +282,7 @@ Public Class AccountHeadDAL
             strSQL = "INSERT INTO tblAccountShopBAB(shop_id, account_id) VALUES(" & objAccountHead.ShopID & ", " & objAccountHead.AccountID & ")"
             SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Function
 #End Region
