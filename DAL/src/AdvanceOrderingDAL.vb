@@ -9,7 +9,7 @@ Public Class AdvanceOrderingDAL
 #Region "Advance Order Declaration"
     Private Function Add(ByVal objOrder As Model.AdvanceOrdering, ByVal trans As SqlTransaction) As Boolean
         Try
-            Dim strSQL As String = "INSERT INTO tblAdvanceOrder (order_no,order_date,shop_id,member_id,order_ref_no,due_date,order_Comment,transaction_time,order_status) VALUES (" + CType(objOrder.OrderNo, String) + ",'" + Format(objOrder.OrderDate, "yyyy-MM-dd") + " " & Format(objOrder.OrderDate, "hh:mm:ss tt") & "'," + CType(objOrder.ShopID, String) + "," + CType(objOrder.MemberID, String) + ",N'" + objOrder.RefNo.Trim.Replace("'", "''") + "','" + Format(objOrder.DueDate, "yyyy-MM-dd") + "',N'" + objOrder.Comments.Trim.Replace("'", "''") + "','" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "',0)  Select Ident_Current('tblAdvanceOrder')"
+            Dim strSQL As String = "INSERT INTO tblAdvanceOrder (order_no,order_date,shop_id,member_id,order_ref_no,due_date,order_Comment,transaction_time,order_status) VALUES (" + CType(objOrder.OrderNo, String) + ",'" + Format(objOrder.OrderDate, "yyyy-MM-dd") + " " & Format(objOrder.OrderDate, "hh:mm:ss tt") & "'," + CType(objOrder.ShopID, String) + "," + CType(objOrder.MemberID, String) + ",N'" + objOrder.RefNo.Trim.Replace("'", "''") + "','" + Format(objOrder.DueDate, "yyyy-MM-dd") + "',N'" + objOrder.Comments.Trim.Replace("'", "''") + "','" & Format(Now, "yyyy-MM-dd hh:mm:ss tt") & "',0)  Select SCOPE_IDENTITY()"
             objOrder.OrderID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
 
             objOrder.ActivityLog.SQLType = "INSERT"
@@ -34,7 +34,7 @@ Public Class AdvanceOrderingDAL
     Private Function AddDetail(ByVal objOrder As Model.AdvanceOrdering, ByVal trans As SqlTransaction) As Boolean
         Try
             For Each OrderItem As Model.AdvanceOrderingDetail In objOrder.AdvanceOrderDetail
-                Dim strSQL As String = "INSERT INTO tblAdvanceOrderDetail (shop_id,order_id,product_Item_ID,unit_price,qty) Values (" + CType(objOrder.ShopID, String) + "," + CType(objOrder.OrderID, String) + "," + CType(OrderItem.Product_Item_ID, String) + "" + "," & OrderItem.Product_Unit_Price & "," & OrderItem.order_Qty & ")"
+                Dim strSQL As String = "INSERT INTO tblAdvanceOrderDetail (shop_id,order_id,product_Item_ID,unit_price,qty) Values (" + CType(objOrder.ShopID, String) + "," + CType(objOrder.OrderID, String) + "," + CType(OrderItem.Product_Item_ID, String) + "" + "," & Convert.ToString(OrderItem.Product_Unit_Price, CultureInfo.InvariantCulture) & "," & Convert.ToString(OrderItem.order_Qty, CultureInfo.InvariantCulture) & ")"
                 SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
 
                 OrderItem.ActivityLog.SQLType = "INSERT"
@@ -52,11 +52,11 @@ Public Class AdvanceOrderingDAL
             Dim id As Integer
             For Each Detail As Model.AdvanceOrderingDetail In objOrder.AdvanceOrderDetail
                 If Detail.Order_Detail_ID = 0 Then
-                    strSQL = "INSERT INTO tblAdvanceOrderDetail (shop_id,order_id,product_Item_ID,unit_price,qty) Values (" + CType(objOrder.ShopID, String) + "," + CType(objOrder.OrderID, String) + "," + CType(Detail.Product_Item_ID, String) + "" + "," & Detail.Product_Unit_Price & "," & Detail.order_Qty & ") Select Ident_Current('tblAdvanceOrderDetail')"
+                    strSQL = "INSERT INTO tblAdvanceOrderDetail (shop_id,order_id,product_Item_ID,unit_price,qty) Values (" + CType(objOrder.ShopID, String) + "," + CType(objOrder.OrderID, String) + "," + CType(Detail.Product_Item_ID, String) + "" + "," & Convert.ToString(Detail.Product_Unit_Price, CultureInfo.InvariantCulture) & "," & Convert.ToString(Detail.order_Qty, CultureInfo.InvariantCulture) & ") Select Ident_Current('tblAdvanceOrderDetail')"
                     id = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
                     objOrder.ActivityLog.SQLType = "INSERT"
                 Else
-                    strSQL = "Update tblAdvanceOrderDetail set qty=" + CType(Detail.order_Qty, String) + ",unit_price=" + CType(Detail.Product_Unit_Price, String) + " Where order_detail_id=" + CType(Detail.Order_Detail_ID, String) + " And order_id=" + CType(objOrder.OrderID, String) + " And shop_id=" + CType(objOrder.ShopID, String)
+                    strSQL = "Update tblAdvanceOrderDetail set qty=" + Convert.ToString(Detail.order_Qty, CultureInfo.InvariantCulture) + ",unit_price=" + Convert.ToString(Detail.Product_Unit_Price, CultureInfo.InvariantCulture) + " Where order_detail_id=" + CType(Detail.Order_Detail_ID, String) + " And order_id=" + CType(objOrder.OrderID, String) + " And shop_id=" + CType(objOrder.ShopID, String)
                     SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
                     objOrder.ActivityLog.SQLType = "UPDATE"
                 End If
@@ -197,6 +197,8 @@ Public Class AdvanceOrderingDAL
             End Using
         Catch ex As Exception
             Throw (ex)
+        Finally
+            dbConnection.Close()
         End Try
     End Function
     Public Function IsValidateForDeleteItem(ByVal orderID As Double, ByVal ShopID As Integer, ByVal ProductID As Double) As Boolean
@@ -221,6 +223,8 @@ Public Class AdvanceOrderingDAL
             End Using
         Catch ex As Exception
             Throw (ex)
+        Finally
+            dbConnection.Close()
         End Try
     End Function
     Public Function GetDetail(ByVal ShopID As Integer, ByVal Product_Item_ID As Integer, Optional ByVal strCondition As String = "") As Data.DataTable
