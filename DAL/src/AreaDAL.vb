@@ -92,7 +92,7 @@ Public Class AreaDAL
                "', '" & objArea.SortOrder & "', N'" & _
                objArea.Comments.Trim.Replace("'", "''") & "', '" & _
                IIf(objArea.IsReadOnly = True, "ReadOnly", "") & "') " & _
-               " Select Ident_Current('TblDefCityAreas')"
+               " Select SCOPE_IDENTITY()"
             objArea.CityAreaID = CType(SqlHelper.ExecuteScaler(trans, CommandType.Text, strSQL), Int32)
             With objArea.ActivityLog
                 .SQLType = "INSERT"
