@@ -183,7 +183,7 @@ Public Class ArticleMovementSingleShopDAL
 
         If dr("Shops").ToString.IndexOf(",") > 0 Then
             ArrShops = Split(dr("Shops"), ",")
-            getRecords = ShowResult(dtFromDate, dr("Shops").ToString, UBound(ArrShops), dtToDate, dr("Advance_Query").ToString)
+            getRecords = ShowResult(dtFromDate, dr("Shops").ToString, UBound(ArrShops) + 1, dtToDate, dr("Advance_Query").ToString)
         Else
             getRecords = ShowResult(dtFromDate, dr("Shops").ToString, 1, dtToDate, dr("Advance_Query").ToString)
         End If
@@ -249,7 +249,7 @@ Public Class ArticleMovementSingleShopDAL
 
             ObjResult.Rows(counter).Item("ClosingStock") = Rsl
             ObjResult.Rows(counter).Item("OpeningAmt") = Rsl * ObjResult.Rows(counter).Item("product_price")
-            ObjResult.Rows(counter).Item("OpeningBAmt") = Rsl * ObjResult.Rows(counter).Item("OpRate")
+            ObjResult.Rows(counter).Item("OpeningBAmt") = Rsl * ObjResult.Rows(counter).Item("OpRate1")
 
             If IsDBNull(ObjResult.Rows(counter).Item("SI")) Then ObjResult.Rows(counter).Item("SI") = 0
             If IsDBNull(ObjResult.Rows(counter).Item("Retn")) Then ObjResult.Rows(counter).Item("Retn") = 0
