@@ -130,13 +130,22 @@ Public Class AtsInventorySnapshotDal
         Dim sqlCmd As SqlDataAdapter
         Try
             Dim Sql As String
+            Dim Ids() As String = CategoryIDs.Split(","c)
+            Dim ParamNames(Ids.Length - 1) As String
+            Dim cmCategory As New SqlCommand()
+            For i As Integer = 0 To Ids.Length - 1
+                ParamNames(i) = "@id" & i
+                cmCategory.Parameters.Add(ParamNames(i), SqlDbType.Int).Value = Integer.Parse(Ids(i).Trim())
+            Next
             Sql = " SELECT     '(' + tblDefLineItems.product_code + ')   ' + tblDefCategory.field_name AS [Category Name], tblDefCategory.category_id as [Category ID] " _
                 & "FROM         tblDefCategory INNER JOIN " _
                 & "     tblDefLineItems ON tblDefCategory.line_item_id = tblDefLineItems.line_item_id " _
-                & "WHERE     (tblDefCategory.line_item_id IN  (" & CategoryIDs & ")) " _
+                & "WHERE     (tblDefCategory.line_item_id IN  (" & String.Join(", ", ParamNames) & ")) " _
                 & "ORDER BY tblDefLineItems.sort_order, tblDefCategory.sort_order, tblDefCategory.field_name"
 
-            sqlCmd = New SqlDataAdapter(Sql, SQLHelper.CON_STR)
+            cmCategory.CommandText = Sql
+            cmCategory.Connection = New SqlConnection(SQLHelper.CON_STR)
+            sqlCmd = New SqlDataAdapter(cmCategory)
             Dim dt As New DataTable(EnumHashTableKeyConstants.Categories.ToString)
             sqlCmd.Fill(dt)
             Return dt
