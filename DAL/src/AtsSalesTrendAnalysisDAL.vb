@@ -66,10 +66,14 @@ Public Class AtsSalesTrendAnalysisDAL
 
             If strCurrYear.Trim.Length > 0 Then
                 AddDataRow(dt, strCurrYear)
+            Else
+                AddDataRow(dt, "")
             End If
 
             If strLastYear.Trim.Length > 0 Then
                 AddDataRow(dt, strLastYear)
+            Else
+                AddDataRow(dt, "")
             End If
 
             If strSecondLastYear.Trim.Length > 0 Then
@@ -196,6 +200,9 @@ Public Class AtsSalesTrendAnalysisDAL
 
 
             Next
+            For i As Integer = dt.Rows.Count - 1 To 0 Step -1
+                If dt.Rows(i)("Year").ToString.Length = 0 Then dt.Rows.RemoveAt(i)
+            Next
             Return dt
 
         Catch eX As Exception
@@ -282,6 +289,8 @@ Public Class AtsSalesTrendAnalysisDAL
         Catch eX As Exception
             SQLTran.Rollback()
             Throw eX
+        Finally
+            CON.Dispose()
         End Try
     End Sub
 
