@@ -82,13 +82,21 @@ Public Class AtsShopInventoryExceedingDal
         Dim sqlCmd As SqlDataAdapter
         Try
             Dim Sql As String
+            Dim ids() As String = CategoryIDs.Split(","c)
+            Dim paramNames(ids.Length - 1) As String
+            For i As Integer = 0 To ids.Length - 1
+                paramNames(i) = "@id" & i.ToString()
+            Next
             Sql = " SELECT     '(' + tblDefLineItems.product_code + ')   ' + tblDefCategory.field_name AS [Category Name], tblDefCategory.category_id as [Category ID] " _
                 & "FROM         tblDefCategory INNER JOIN " _
                 & "     tblDefLineItems ON tblDefCategory.line_item_id = tblDefLineItems.line_item_id " _
-                & "WHERE     (tblDefCategory.line_item_id IN  (" & CategoryIDs & ")) " _
+                & "WHERE     (tblDefCategory.line_item_id IN  (" & String.Join(",", paramNames) & ")) " _
                 & "ORDER BY tblDefLineItems.sort_order, tblDefCategory.sort_order, tblDefCategory.field_name"
 
             sqlCmd = New SqlDataAdapter(Sql, SQLHelper.CON_STR)
+            For i As Integer = 0 To ids.Length - 1
+                sqlCmd.SelectCommand.Parameters.AddWithValue(paramNames(i), ids(i).Trim())
+            Next
             Dim dt As New DataTable(EnumHashTableKeyConstants.Categories.ToString)
             sqlCmd.Fill(dt)
             Return dt
