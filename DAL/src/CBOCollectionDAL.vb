@@ -176,7 +176,7 @@ Public Class CBOCollectionDAL
         Try
             Dim strSQL As String
             strSQL = " SELECT cboID AS [Discount Type ID], " & Global.Utility.Utility.gstrInputLanguage & "  AS [Discount Type Name], sortorder AS [Sort Order], comments AS Comments, readonly AS [Read Only]  FROM         cboTableCollection " & _
-                    " where cboTableName = 'cboPOStatus' ORDER BY [Sort Order] , [Discount Type Name]"
+                    " where cboTableName = 'cboDiscountType' ORDER BY [Sort Order] , [Discount Type Name]"
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
@@ -208,7 +208,7 @@ Public Class CBOCollectionDAL
         Try
             Dim strSQL As String
             strSQL = " SELECT cboID AS [Charge To ID], " & Global.Utility.Utility.gstrInputLanguage & "  AS [Charge To Name], sortorder AS [Sort Order], comments AS Comments, readonly AS [Read Only]  FROM         cboTableCollection " & _
-                    " where cboTableName = 'cboPOStatus' ORDER BY [Sort Order] , [Charge To Name]"
+                    " where cboTableName = 'CboDiscountChargeTo' ORDER BY [Sort Order] , [Charge To Name]"
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
@@ -813,14 +813,14 @@ Public Class CBOCollectionDAL
                     ' product_code receives the same value as field_code, which is why
                     ' ValidateConfigurationCodeValue checks Product_code for this table.
                     ' IsAssortmentEnabled starts at 0.
-                    strSQL = "INSERT INTO " & strTableName & "(" & "field_name, field_code,product_code,IsAssortmentEnabled)  VALUES(@field_name,@field_code,@field_code,0) Select Ident_Current('tblDefLineItems')"
+                    strSQL = "INSERT INTO " & strTableName & "(" & "field_name, field_code,product_code,IsAssortmentEnabled)  VALUES(@field_name,@field_code,@field_code,0) Select SCOPE_IDENTITY()"
                 Else
-                    strSQL = "INSERT INTO " & strTableName & "(" & "field_name, field_code)  VALUES(@field_name, @field_code)  select Ident_Current('" & strTableName & "')"
+                    strSQL = "INSERT INTO " & strTableName & "(" & "field_name, field_code)  VALUES(@field_name, @field_code)  select SCOPE_IDENTITY()"
                 End If
             Else 'work out only  in case of collection where Record go line wise (like sizes, combinations, etc)
                 ' intLineItemID ties the new row to its parent line item. Tables reached by this
                 ' branch must have a line_item_id column.
-                strSQL = "INSERT INTO " & strTableName & "(" & "line_item_id, field_name, field_code)  VALUES(" & intLineItemID & ", @field_name, @field_code) select Ident_Current('" & strTableName & "')"
+                strSQL = "INSERT INTO " & strTableName & "(" & "line_item_id, field_name, field_code)  VALUES(" & intLineItemID & ", @field_name, @field_code) select SCOPE_IDENTITY()"
             End If
 
 
@@ -843,7 +843,7 @@ Public Class CBOCollectionDAL
                 UtilityDAL.BuildSQLLog(objActivitylog, transAC)
 
                 'default Size Entry
-                strSQL = "Insert Into tblDefSizes (line_item_id,field_name,field_code,sort_order,comments,readonly)VALUES(" & intLineId & ",'Default','999','999','','READONLY') Select Ident_Current('tblDefSizes')"
+                strSQL = "Insert Into tblDefSizes (line_item_id,field_name,field_code,sort_order,comments,readonly)VALUES(" & intLineId & ",'Default','999','999','','READONLY') Select SCOPE_IDENTITY()"
                 ' Every new line item gets a read-only 'Default' size with code and sort order
                 ' '999'. It is inserted in the same transaction, so a failure here also removes
                 ' the line item.
@@ -855,7 +855,7 @@ Public Class CBOCollectionDAL
                 objActivitylog.SQL = strSQL
                 UtilityDAL.BuildSQLLog(objActivitylog, transAC)
                 'default Combination Entry
-                strSQL = "INSERT INTO tblDefCombinitions(line_item_id, field_name, field_code, sort_order, comments, readonly)VALUES(" & intLineId & ", 'Default', '999', '999', '', 'READONLY') select Ident_Current('tblDefCombinitions')"
+                strSQL = "INSERT INTO tblDefCombinitions(line_item_id, field_name, field_code, sort_order, comments, readonly)VALUES(" & intLineId & ", 'Default', '999', '999', '', 'READONLY') select SCOPE_IDENTITY()"
                 ' The default combination follows the same rule as the default size. Its key is
                 ' logged explicitly in the next statement, just as for the size.
                 Dim DefaultComb As Int16 = Convert.ToInt16(SQLHelper.ExecuteScaler(transAC, CommandType.Text, strSQL))
@@ -867,7 +867,7 @@ Public Class CBOCollectionDAL
                 UtilityDAL.BuildSQLLog(objActivitylog, transAC)
 
             Else
-                ' Runs the insert together with the Ident_Current select and keeps the returned
+                ' Runs the insert together with the identity select and keeps the returned
                 ' key. Convert.ToInt16 throws for keys above 32767; the catch below then rolls
                 ' back and the method returns False.
                 Dim intId As Int16 = Convert.ToInt16(SQLHelper.ExecuteScaler(transAC, CommandType.Text, strSQL, arrParams))
@@ -899,6 +899,9 @@ Public Class CBOCollectionDAL
             ' sees False.
             transAC.Rollback()
             Return False
+        Finally
+            transAC.Dispose()
+            con.Close()
         End Try
 
     End Function
@@ -1032,7 +1035,7 @@ Public Class CBOCollectionDAL
         Catch ex As Exception
             Throw ex
         Finally
-
+            If Not IsNothing(dr) Then dr.Close()
         End Try
     End Function
     Public Function GetRetailPriceMethodologyList(Optional ByVal strCondition As String = "") As DataTable
