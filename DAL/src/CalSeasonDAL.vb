@@ -61,7 +61,7 @@ Public Class CalSeasonDAL
             objCalSeason.SortOrder & ",  " & _
             "N'" & objCalSeason.Comments.Trim.Replace("'", "''") & "' ,  " & _
             "'" & IIf(objCalSeason.IsReadOnly = True, "ReadOnly", "") & "') " & _
-            " Select Ident_Current('tblDefCalendarSeasons')"
+            " Select SCOPE_IDENTITY()"
             objCalSeason.CalSeasonID = Convert.ToInt32(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSQL, Nothing))
             'VB-26
             objCalSeason.ActivityLog.SQLType = "INSERT"
