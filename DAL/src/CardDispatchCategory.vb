@@ -51,6 +51,7 @@ Public Class CardDispatchCategory
                 conn.Close()
             End Try
         Catch ex As Exception
+            Throw
 
         End Try
     End Function
@@ -66,7 +67,7 @@ Public Class CardDispatchCategory
         Try
             strSQL = "UPDATE tblCardDispatchCategory SET " & _
                          " Name = '" & Replace(objMbrcardDispatch.Name, "'", "''") & "', " & _
-                        " Remarks = '" & Replace(objMbrcardDispatch.Remarks, "'", "''") & "'  WHERE id = '" & CStr(objMbrcardDispatch.CardDispatchID) & "'"
+                        " Remarks = N'" & Replace(objMbrcardDispatch.Remarks, "'", "''") & "'  WHERE id = '" & CStr(objMbrcardDispatch.CardDispatchID) & "'"
 
             Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing))
 
