@@ -66,7 +66,7 @@ Public Class CategoryDAL
                               "'" & CStr(objCategory.SortOrder).Replace("'", "''") & "', " & _
                               "N'" & objCategory.Comments.Trim.Replace("'", "''") & "', " & _
                               "'" & IIf(objCategory.IsReadOnly = True, "ReadOnly", "") & "') " & _
-                     " Select Ident_Current('tblDefCategory')"
+                     " Select SCOPE_IDENTITY()"
             objCategory.CategoryID = Convert.ToInt32(SQLHelper.ExecuteScaler(tmpTrans, CommandType.Text, strSQL))
 
             strSQL = "INSERT INTO tblDefCategory (category_id, line_item_id, field_name, field_code, sort_order, comments, readonly)  " & _
