@@ -163,7 +163,7 @@ Public Class ChangeProductCostPriceDAL
                  & " INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_id = tblDefCombinitions.combinition_id " _
                  & " INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " _
                  & " INNER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id " _
-                 & " WHERE (tblDefProducts.Cost_Type = 1 OR tblDefProducts.Cost_Type IS NULL) " & IIf(strSelectedProductIds.Length > 0, " " + strSelectedLineItemIds, "") & " AND (tblDefProducts.status = 1) " + " And (dbo.tblDefProductPrice.end_date IS  NULL) " _
+                 & " WHERE (tblDefProducts.Cost_Type = 1 OR tblDefProducts.Cost_Type IS NULL) " & IIf(strSelectedLineItemIds.Length > 0, " " + strSelectedLineItemIds, "") & " AND (tblDefProducts.status = 1) " + " And (dbo.tblDefProductPrice.end_date IS  NULL) " _
                  & " ORDER BY Product, tblDefCombinitions.sort_order, Color DESC"
 
                 Else
@@ -174,7 +174,7 @@ Public Class ChangeProductCostPriceDAL
                   & " INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_id = tblDefCombinitions.combinition_id " _
                   & " INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " _
                   & " INNER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id " _
-                  & " WHERE     (tblDefProducts.Cost_Type = 1 OR tblDefProducts.Cost_Type IS NULL) " & IIf(strSelectedProductIds.Length > 0, " " + strSelectedLineItemIds, "") & " AND (tblDefProducts.status = 1) " + " And (dbo.tblDefProductPrice.end_date IS NULL) " _
+                  & " WHERE     (tblDefProducts.Cost_Type = 1 OR tblDefProducts.Cost_Type IS NULL) " & IIf(strSelectedLineItemIds.Length > 0, " " + strSelectedLineItemIds, "") & " AND (tblDefProducts.status = 1) " + " And (dbo.tblDefProductPrice.end_date IS NULL) " _
                   & " ORDER BY tblDefProducts.Product_code, tblDefCombinitions.sort_order, Color DESC"
 
                 End If
@@ -243,6 +243,7 @@ Public Class ChangeProductCostPriceDAL
                 Dim intId As Integer
                 If Integer.TryParse(strId.Trim(), intId) Then lstIds.Add(intId.ToString())
             Next
+            If lstIds.Count = 0 Then lstIds.Add("NULL")
             Dim strSQLQuery As String = "SELECT DISTINCT tblDefProducts.product_id ,  '(' + tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name " _
                                   & "AS Product_number " _
                                   & " FROM tblDefProducts INNER JOIN tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id" _

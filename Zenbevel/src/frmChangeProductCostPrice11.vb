@@ -474,7 +474,7 @@ Public Class frmChangeProductCostPrice11
             If UiCtrlProductCode1.Text.Trim.Length > 0 Then
                 dt = New ChangeProductCostPriceDAL().GenerateReport(UiCtrlProductCode1.LineItemID, UiCtrlProductCode1.ProductID)
             Else
-                dt = New ChangeProductCostPriceDAL().GenerateReport(lstLineItems.SelectedIDs, lstProducts.SelectedIDs)
+                dt = New ChangeProductCostPriceDAL().GenerateReport(IIf(lstLineItems.SelectedIDs = "", "", " AND tblDefProducts.line_item_id IN (" & lstLineItems.SelectedIDs & ")") & IIf(lstProducts.SelectedIDs = "", "", " AND tblDefProducts.product_id IN (" & lstProducts.SelectedIDs & ")"), lstProducts.SelectedIDs)
             End If
 
             grdAllRecords.DataSource = dt
