@@ -167,7 +167,7 @@ Public Class CombinationDAL
         Try
             Dim strSQL As String
 
-            'Get Ident_Current for Activity Log / Activity Detail Log
+            'Get Scope_Identity for Activity Log / Activity Detail Log
             strSQL = "INSERT INTO tblDefCombinitions " & _
                      "(line_item_id, field_name, field_code, " & _
                      "sort_order, comments, readonly)  " & _
@@ -177,7 +177,7 @@ Public Class CombinationDAL
                      "', '" & Convert.ToString(objCombinations.SortOrder).Replace("'", "''") & _
                      "', N'" & objCombinations.Comments.Trim.Replace("'", "''") & _
                      "', '" & IIf(objCombinations.IsReadOnly, "ReadOnly", "") & "') " & _
-                     " Select Ident_Current('tblDefCombinitions')"
+                     " Select Scope_Identity()"
 
             objCombinations.CombinationID = Convert.ToInt32(SQLHelper.ExecuteScaler(tr, _
                                     CommandType.Text, _
