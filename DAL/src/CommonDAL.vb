@@ -47,14 +47,14 @@ Public Class CommonDAL
                 strSQL = "insert into tblSupplierAccounts ( shop_id, supplier_id, amount, " & _
                    " transaction_id, transaction_type, tranaction_date,cheque_bounce_status) " & _
         " values ('" & Replace(objSupplierLedger.Shop.ShopID, "'", "''") & "','" & Replace(objSupplierLedger.Supplier.SupplierID, "'", "''") & "'," & objSupplierLedger.Amount & _
-                   ",'" & Replace(objSupplierLedger.TransactionID, "'", "''") & "','" & objSupplierLedger.TransactionType.ToString & "','" & Format(objSupplierLedger.TransactionDate, "yyyy-MM-dd hh:m:ss tt") & "'," & IIf(objSupplierLedger.ChequeBounce, 1, 0) & ") Select Ident_Current('tblSupplierAccounts') "
+                   ",'" & Replace(objSupplierLedger.TransactionID, "'", "''") & "','" & objSupplierLedger.TransactionType.ToString & "','" & Format(objSupplierLedger.TransactionDate, "yyyy-MM-dd hh:m:ss tt") & "'," & IIf(objSupplierLedger.ChequeBounce, 1, 0) & ") Select Scope_Identity() "
             Else
                 strSQL = "insert into tblSupplierAccounts ( shop_id, supplier_id, amount, " & _
                   " transaction_id, transaction_type, tranaction_date) " & _
        "values ('" & Replace(objSupplierLedger.Shop.ShopID, "'", "''") & "','" & Replace(objSupplierLedger.Supplier.SupplierID, "'", "''") & "'," & objSupplierLedger.Amount & _
-                  ",'" & Replace(objSupplierLedger.TransactionID, "'", "''") & "','" & objSupplierLedger.TransactionType.ToString & "','" & Format(objSupplierLedger.TransactionDate, "yyyy-MM-dd hh:m:ss tt") & "') Select Ident_Current('tblSupplierAccounts') "
+                  ",'" & Replace(objSupplierLedger.TransactionID, "'", "''") & "','" & objSupplierLedger.TransactionType.ToString & "','" & Format(objSupplierLedger.TransactionDate, "yyyy-MM-dd hh:m:ss tt") & "') Select Scope_Identity() "
             End If
-            ' The command inserts and then selects the table's identity in one batch, and the
+            ' The command inserts and then selects the identity made in this scope in one batch, and the
             ' scalar result becomes the new SupplierAccountID.
             objSupplierLedger.SupplierAccountID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing))
 
@@ -185,6 +185,11 @@ Public Class CommonDAL
 
                 If RowAffected = 0 Then
                     objModel.Action = Utility.DatabaseAction.Save
+                Else
+                    objModel.ActivityLog.SQLType = "UPDATE"
+                    objModel.ActivityLog.TableName = "tblAccountTransactions"
+                    objModel.ActivityLog.SQL = strSQL
+                    UtilityDAL.BuildSQLLog(objModel.ActivityLog, trans)
                 End If
 
             End If
@@ -379,6 +384,8 @@ Public Class CommonDAL
             Dim dt As Date = SQLHelper.ExecuteScaler(conn.BeginTransaction, CommandType.Text, strSQL, Nothing)
             Return dt
         Catch ex As Exception
+        Finally
+            conn.Close()
         End Try
     End Function
     ''checks that a purchase return already exists for the invoice or not
@@ -398,6 +405,8 @@ Public Class CommonDAL
             Return False
 
         Catch ex As Exception
+        Finally
+            conn.Close()
         End Try
 
     End Function
@@ -415,6 +424,8 @@ Public Class CommonDAL
             End Using
             Return False
         Catch ex As Exception
+        Finally
+            conn.Close()
         End Try
     End Function
 
@@ -434,6 +445,9 @@ Public Class CommonDAL
             Return False
 
         Catch ex As Exception
+            Throw ex
+        Finally
+            conn.Close()
         End Try
     End Function
 
@@ -443,7 +457,8 @@ Public Class CommonDAL
         conn.Open()
         Try
             Dim strSQL As String = "SELECT max(closing_date) as LastClosing From tblSupplierClosingBalance Where (Supplier_id =  " & Supplier_ID & ")"
-            Dim dt As Date = SQLHelper.ExecuteScaler(conn.BeginTransaction, CommandType.Text, strSQL, Nothing)
+            Dim objLastClosing As Object = SQLHelper.ExecuteScaler(conn.BeginTransaction, CommandType.Text, strSQL, Nothing)
+            Dim dt As Date = IIf(IsDBNull(objLastClosing), Nothing, objLastClosing)
             ' A Date equal to Nothing is Date.MinValue and maps to 1 January 1900. The text is
             ' converted back to a DateTime on return, so it keeps only what
             ' gstrInsertionDateFormat keeps.
@@ -453,6 +468,8 @@ Public Class CommonDAL
                 Return dt.ToString(Utility.gstrInsertionDateFormat)
             End If
         Catch ex As Exception
+        Finally
+            conn.Close()
         End Try
     End Function
     Public Shared Function LastClosingShop(ByVal shop_id As Integer) As DateTime
@@ -467,6 +484,8 @@ Public Class CommonDAL
             Dim dt As Date = SQLHelper.ExecuteScaler(conn.BeginTransaction, CommandType.Text, strSQL, Nothing)
             Return dt
         Catch ex As Exception
+        Finally
+            conn.Close()
         End Try
     End Function
     Public Shared Function GetInvoiceID(ByVal ShopID As Double) As Double
@@ -633,7 +652,7 @@ Public Class CommonDAL
             count = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
             If count = 0 Then
                 strSQL = "insert into tblShopProductInventory (shop_id, product_Item_id, quantity ) " & _
-           " values (" & ProInv.shop_id & "," & ProInv.Product_Item_ID & "," & ProInv.transfer_quantity & ")"
+           " values (" & ProInv.shop_id & "," & ProInv.Product_Item_ID & "," & quantity & ")"
                 SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing)
                 ProInv.ActivityLog.SQLType = "INSERT"
             Else
@@ -643,7 +662,7 @@ Public Class CommonDAL
             ProInv.ActivityLog.SQL = strSQL
             UtilityDAL.BuildSQLLog(ProInv.ActivityLog, trans)
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Function
     Public Shared Sub UpdateCostPrice(ByVal ProInv As ProductionInventory, ByVal trans As SqlTransaction)
