@@ -83,7 +83,7 @@ Public Class CreditCardDAL
 
             Dim strSQL As String = "INSERT INTO TblDefCreditCards ( field_name, field_code, sort_order, comments, readonly) " & _
                     " VALUES ( N'" & objCreditCard.CreditCardName.Trim.Replace("'", "''") & "', N'" & objCreditCard.CreditCardCode.Trim.Replace("'", "''") & "', '" & objCreditCard.SortOrder & "', N'" & objCreditCard.Comments.Trim().Replace("'", "''") & "', '" & IIf(objCreditCard.ISReadonly IsNot Nothing, "ReadOnly", "") & "') " & _
-                    " Select Ident_Current('TblDefCreditCards')"
+                    " Select Scope_Identity()"
 
 
             objCreditCard.CreditCardID = Convert.ToInt32((SQLHelper.ExecuteScaler(sqlTran, CommandType.Text, strSQL)))
