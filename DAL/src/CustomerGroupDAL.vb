@@ -10,6 +10,7 @@ Public Class CustomerGroupDAL
             ' SQL Server lets ORDER BY use the bracketed column alias.
             strSQLString = " SELECT     group_id AS [Customer Group ID], field_name AS [Customer Group Name], field_code AS [Customer Group Code], sort_order AS [Sort Order], comments AS Comments, readonly AS [Read Only], group_discount AS [Group Discount]  " & _
                             " FROM         tblDefMembershipGroups " & _
+                            If(String.IsNullOrEmpty(strCondition), "", " WHERE " & strCondition & " ") & _
                             " ORDER BY [Customer Group Name] "
             ' The adapter creates its own connection from the connection string, and Fill
             ' opens and closes it, so nothing here needs disposing.
