@@ -121,13 +121,13 @@ Public Class CustomerTypeDAL
             End If
             Dim strSQL As String
             If Retval = True Then
-                ' The trailing Ident_Current select makes ExecuteScaler return the identity of
-                ' tblDefMemberTypes, which becomes customer_type_id for the campaign rows and the
-                ' log reference.
+                ' The trailing SCOPE_IDENTITY select makes ExecuteScaler return the identity of
+                ' this insert into tblDefMemberTypes, which becomes customer_type_id for the
+                ' campaign rows and the log reference.
                 strSQL = "INSERT INTO tblDefMemberTypes ( field_name, field_code, discount_percentage, percentage_code, comments, " & _
                                " sort_order, default_type, EarningPointsPercentage,IsActive,TypeCategoryID )  VALUES ( N'" & objCustomerType.customer_type_name.Trim.Replace("'", "''") & "', N'" & objCustomerType.customer_type_code.Trim.Replace("'", "''") & _
                             "', " & objCustomerType.discount_percentage & ", '" & (objCustomerType.percentage_code.Trim).Replace("'", "''") & "', N'" & objCustomerType.comments.Trim.Replace("'", "''") & "'," & objCustomerType.sort_order & _
-                            ", " & objCustomerType.default_type & ", " & objCustomerType.EarningPointsPercentage & ", " & IIf(objCustomerType.IsActive = True, 1, 0) & "," & objCustomerType.TypeCategoryID & ") " & " Select Ident_Current('tblDefMemberTypes')"
+                            ", " & objCustomerType.default_type & ", " & objCustomerType.EarningPointsPercentage & ", " & IIf(objCustomerType.IsActive = True, 1, 0) & "," & objCustomerType.TypeCategoryID & ") " & " Select SCOPE_IDENTITY()"
 
                 objCustomerType.customer_type_id = Convert.ToInt32(SQLHelper.ExecuteScaler(myTrans, CommandType.Text, strSQL, Nothing))
 
@@ -142,12 +142,13 @@ Public Class CustomerTypeDAL
                     For Each row As DataRow In dt.Rows
                         ' Each DataRow must hold member_id in column 0 and shop_id in column 1;
                         ' Date is always stored as NULL.
-                        strSQL = "INSERT INTO tblCampaignMembers (member_type_id,member_id,Date,shop_id,Creation_date,Modification_date)" & _
-                                 "Values (" & objCustomerType.customer_type_id & ",@member_id,NULL,@shop_id, '" & System.DateTime.Now & "','" & System.DateTime.Now & "' )"
+                        Dim strCampaignSQL As String = "INSERT INTO tblCampaignMembers (member_type_id,member_id,Date,shop_id,Creation_date,Modification_date)" & _
+                                 "Values (" & objCustomerType.customer_type_id & ",@member_id,NULL,@shop_id, @creation_date, @creation_date )"
 
-                        Using cmd As New SqlClient.SqlCommand(strSQL, myConnection, myTrans)
+                        Using cmd As New SqlClient.SqlCommand(strCampaignSQL, myConnection, myTrans)
                             cmd.Parameters.AddWithValue("@member_id", row.Item(0))
                             cmd.Parameters.AddWithValue("@shop_id", row.Item(1))
+                            cmd.Parameters.AddWithValue("@creation_date", System.DateTime.Now)
                             cmd.ExecuteNonQuery()
                         End Using
                     Next
@@ -160,7 +161,7 @@ Public Class CustomerTypeDAL
                 strSQL = "INSERT INTO tblDefMemberTypes ( field_name, field_code, discount_percentage, percentage_code, comments, " & _
                                 " sort_order, default_type, EarningPointsPercentage )  VALUES ( N'" & objCustomerType.customer_type_name.Trim.Replace("'", "''") & "', N'" & objCustomerType.customer_type_code.Trim.Replace("'", "''") & _
                              "', " & objCustomerType.discount_percentage & ", '" & (objCustomerType.percentage_code.Trim).Replace("'", "''") & "', N'" & objCustomerType.comments.Trim.Replace("'", "''") & "'," & objCustomerType.sort_order & _
-                             ", " & objCustomerType.default_type & ", " & objCustomerType.EarningPointsPercentage & ")  Select Ident_Current('tblDefMemberTypes')"
+                             ", " & objCustomerType.default_type & ", " & objCustomerType.EarningPointsPercentage & ")  Select SCOPE_IDENTITY()"
 
                 objCustomerType.customer_type_id = Convert.ToInt32(SQLHelper.ExecuteScaler(myTrans, CommandType.Text, strSQL, Nothing))
 
@@ -238,21 +239,22 @@ Public Class CustomerTypeDAL
                 ' stored are not removed first.
                 If Not dt Is Nothing Then
                     For Each row As DataRow In dt.Rows
-                        strSQL = "INSERT INTO tblCampaignMembers (member_type_id,member_id,Date,shop_id,Creation_date,Modification_date)" & _
-                                 "Values (" & objCustomerType.customer_type_id & ",@member_id,NULL,@shop_id, '" & System.DateTime.Now & "','" & System.DateTime.Now & "' )"
+                        Dim strCampaignSQL As String = "INSERT INTO tblCampaignMembers (member_type_id,member_id,Date,shop_id,Creation_date,Modification_date)" & _
+                                 "Values (" & objCustomerType.customer_type_id & ",@member_id,NULL,@shop_id, @creation_date, @creation_date )"
 
-                        Using cmd As New SqlClient.SqlCommand(strSQL, myConnection, myTrans)
+                        Using cmd As New SqlClient.SqlCommand(strCampaignSQL, myConnection, myTrans)
                             cmd.Parameters.AddWithValue("@member_id", row.Item(0))
                             cmd.Parameters.AddWithValue("@shop_id", row.Item(1))
+                            cmd.Parameters.AddWithValue("@creation_date", System.DateTime.Now)
                             cmd.ExecuteNonQuery()
                         End Using
 
                     Next
                 Else
                     ' With no DataTable passed, every campaign member of this type is removed.
-                    strSQL = "DELETE from tblCampaignMembers where member_type_id = " & objCustomerType.customer_type_id & ""
+                    Dim strCampaignSQL As String = "DELETE from tblCampaignMembers where member_type_id = " & objCustomerType.customer_type_id & ""
 
-                    SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
+                    SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strCampaignSQL, Nothing, 0)
 
                 End If
             Else
@@ -323,8 +325,8 @@ Public Class CustomerTypeDAL
                 strSQL = "DELETE FROM tblDefMemberTypes  WHERE member_type_id = " & objCustomerType.customer_type_id
                 Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
 
-                strSQL = "DELETE From tblCampaignMembers WHERE member_type_id = " & objCustomerType.customer_type_id
-                intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+                Dim strCampaignSQL As String = "DELETE From tblCampaignMembers WHERE member_type_id = " & objCustomerType.customer_type_id
+                intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strCampaignSQL, Nothing, 0))
 
             Else
                 strSQL = "DELETE FROM tblDefMemberTypes  WHERE member_type_id = " & objCustomerType.customer_type_id
