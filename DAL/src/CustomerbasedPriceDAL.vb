@@ -196,7 +196,7 @@ Public Class CustomerbasedPriceDAL
                                 " dbo.tblProductItem.Combinition_id = dbo.tblDefCombinitions.combinition_id INNER JOIN dbo.tblDefProductPrice " & _
                                 " ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id LEFT OUTER JOIN " & _
                                 " dbo.tblDefProductPriceCustomerBased ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPriceCustomerBased.Item_id  " & _
-                                " WHERE     (dbo.tblDefProducts.status = 1) and " & strCondition & " And dbo.tblDefProductPriceCustomerBased.Customer_id IS NULL " & _
+                                " WHERE     (dbo.tblDefProducts.status = 1) " & If(strCondition = "", "", "and " & strCondition) & " And dbo.tblDefProductPriceCustomerBased.Customer_id IS NULL " & _
                                 " ORDER BY  item_name "
 
         Try
