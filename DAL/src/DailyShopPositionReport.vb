@@ -3,6 +3,7 @@ Imports Utility
 Imports Utility.Utility
 Imports Model
 Imports System.Transactions
+Imports System.Collections.Generic
 
 
 Public Class DailyShopPositionReport
@@ -16,6 +17,7 @@ Public Class DailyShopPositionReport
         Dim tran As SqlTransaction = objCon.BeginTransaction
 
         Try
+            strShopIDs = SafeShopIDList(strShopIDs)
             Dim strSQL As String = ""
             strSQL = " SELECT TOP 100 PERCENT '[  ' + dbo.tblDefShops.shop_code + ' ] ' + dbo.tblDefShops.shop_name AS Shop, " & _
                     "ISNULL(LC.closing_balance, 0) + ISNULL(B.Amount, 0) AS LC, " & _
@@ -96,11 +98,28 @@ Public Class DailyShopPositionReport
             Return tds
         Catch ex As SqlException
             tran.Rollback()
+            Throw
         Finally
             tdap = Nothing
             objCon.Close()
             objCon = Nothing
             tran = Nothing
         End Try
+    End Function
+
+    Private Function SafeShopIDList(ByVal strShopIDs As String) As String
+        Dim parts As New List(Of String)
+        For Each strPart As String In strShopIDs.Split(","c)
+            Dim strID As String = strPart.Trim()
+            Dim lngID As Long
+            If Long.TryParse(strID, lngID) Then
+                parts.Add(lngID.ToString())
+            ElseIf strID.Length >= 2 AndAlso strID.StartsWith("'") AndAlso strID.IndexOf("'"c, 1) = strID.Length - 1 Then
+                parts.Add(strID)
+            Else
+                Throw New ArgumentException("Invalid shop ID list.", "strShopIDs")
+            End If
+        Next
+        Return String.Join(",", parts.ToArray())
     End Function
 End Class
