@@ -274,16 +274,16 @@ Public Class DaySummaryReportDAL
                           "tblProductItem ON tblStrItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN tblDefSizes ON " & _
                           "tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN tblDefProductPrice ON tblDefProductPrice.product_item_id = tblProductItem.product_item_id INNER JOIN tblDefCombinitions ON " & _
                           "tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN " & _
-                          "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  WHERE  (tblStrs.receive_shop_id = @ShopId) AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  @StartDate and @EndDate )  AND (tblDefProductPrice.end_date IS NULL)  GROUP BY tblStrItems.Product_Item_ID" & _
+                          "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  WHERE  (tblStrs.receive_shop_id = @ShopId) AND (tblStrs.receive_status = 'Received') AND (LEFT(CONVERT(varchar, tblStrs.receive_date, 120), 10) between  @StartDate and @EndDate )  AND (tblDefProductPrice.end_date IS NULL)  GROUP BY tblStrItems.Product_Item_ID" & _
                           " ORDER BY  tblStrItems.Product_Item_ID"
 
             Dim dtStockIn As New DataTable
             Dim da As New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
             da.SelectCommand.Parameters.AddWithValue("@ShopId", intShopId)
-            ' The dates go to SQL Server as strings produced by CStr, so the server must parse the
-            ' current culture's date format.
-            da.SelectCommand.Parameters.AddWithValue("@StartDate", CStr(dtStartDate))
-            da.SelectCommand.Parameters.AddWithValue("@EndDate", CStr(dtEndDate))
+            ' The dates go to SQL Server as yyyy-MM-dd strings and are compared by calendar day,
+            ' like the sales and production filters.
+            da.SelectCommand.Parameters.AddWithValue("@StartDate", Format(dtStartDate, "yyyy-MM-dd"))
+            da.SelectCommand.Parameters.AddWithValue("@EndDate", Format(dtEndDate, "yyyy-MM-dd"))
             da.Fill(dtStockIn)
             Return dtStockIn
         Catch ex As Exception
