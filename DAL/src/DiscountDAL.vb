@@ -29,7 +29,7 @@ Public Class DiscountDAL
             Replace(ObjDiscount.WhichProducts, "'", "''") & "', '" & _
             Replace(ObjDiscount.WhichShops, "'", "''") & "' ,'" & _
             Replace(ObjDiscount.MktApplicableFor, "'", "''") & "','" & Format(ObjDiscount.DiscountStartTime, "dd/MMM/yyyy hh:mm tt") & "','" & Format(ObjDiscount.DiscountEndTime, "dd/MMM/yyyy hh:mm tt") & "'," & IIf(ObjDiscount.IsAllTime = True, 1, 0) & " ," & IIf(ObjDiscount.IsAllDays = True, 1, 0) & ",'" & Replace(ObjDiscount.SelectedDaysIDs, "'", "''") & "' ," & ObjDiscount.DiscountDuration & ")" & _
-            " Select Ident_Current('tblDefDiscounts')"
+            " Select SCOPE_IDENTITY()"
 
             intNewDiscountID = Convert.ToInt32(SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSql, Nothing))
 
@@ -817,7 +817,7 @@ Public Class DiscountDAL
                 End If
                 For intCounter As Long = 0 To dtblProducts.Rows.Count - 1
                     dr = objdiscount.DtProducts.Rows.Find(dtblProducts.Rows(intCounter)("Product_Item_ID").ToString)
-                    If Not IsNothing(dr) Then
+                    If Not IsNothing(dr) AndAlso dr("SelectMe").ToString = "True" Then
                         Return True
                     End If
                 Next
@@ -830,7 +830,7 @@ Public Class DiscountDAL
 
                 For intCounter As Long = 0 To objdiscount.DtProducts.Rows.Count - 1
                     dr = dtblProducts.Rows.Find(objdiscount.DtProducts.Rows(intCounter)("Product Item Id").ToString)
-                    If Not IsNothing(dr) Then
+                    If Not IsNothing(dr) AndAlso objdiscount.DtProducts.Rows(intCounter)("SelectMe").ToString = "True" Then
                         Return True
                     End If
                 Next
