@@ -7,7 +7,7 @@ Public Class DispatchAdvanceOrderDAL
     Private Function Add(ByVal objDispatch As Model.DispatchAdvanceOrder, ByVal trans As SqlClient.SqlTransaction) As Boolean
         Try
             With objDispatch
-                Dim strSql As String = "INSERT INTO tblDispatchOrder (dispatch_no,dispatch_date,shop_id,member_id,order_id,dispatch_ref_no,dispatch_Comment,dispatch_status) Values (" & .DispatchNo & ",'" & Format(.DispatchDate, "yyyy-MM-dd hh:mm:ss tt") & "'," & .ShopID & "," & .MemberID & "," & .orderID & ",N'" & .RefNo.Trim.Replace("'", "''") & "',N'" & .Comments.Trim.Replace("'", "''") & "'," & IIf(.Status = True, 1, 0) & ") Select Ident_Current('tblDispatchOrder')"
+                Dim strSql As String = "INSERT INTO tblDispatchOrder (dispatch_no,dispatch_date,shop_id,member_id,order_id,dispatch_ref_no,dispatch_Comment,dispatch_status) Values (" & .DispatchNo & ",'" & Format(.DispatchDate, "yyyy-MM-dd hh:mm:ss tt") & "'," & .ShopID & "," & .MemberID & "," & .orderID & ",N'" & .RefNo.Trim.Replace("'", "''") & "',N'" & .Comments.Trim.Replace("'", "''") & "'," & IIf(.Status = True, 1, 0) & ") Select SCOPE_IDENTITY()"
 
                 objDispatch.DispatchID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql))
 
@@ -48,7 +48,7 @@ Public Class DispatchAdvanceOrderDAL
     Private Function AddDetail(ByVal objDispatch As Model.DispatchAdvanceOrder, ByVal trans As SqlClient.SqlTransaction) As Boolean
         Try
             For Each ObjDispatchDetail As Model.DispatchAdvanceOrderDetail In objDispatch.DispatchAdvanceOrderDetail
-                Dim strSql As String = "INSERT INTO tblDispatchOrderDetail (shop_id,dispatch_id,product_Item_ID,unit_price,qty) Values (" & objDispatch.ShopID & "," & objDispatch.DispatchID & "," & ObjDispatchDetail.Product_Item_ID & "," & ObjDispatchDetail.Price & "," & ObjDispatchDetail.Qty & ")"
+                Dim strSql As String = "INSERT INTO tblDispatchOrderDetail (shop_id,dispatch_id,product_Item_ID,unit_price,qty) Values (" & objDispatch.ShopID & "," & objDispatch.DispatchID & "," & ObjDispatchDetail.Product_Item_ID & "," & Convert.ToString(ObjDispatchDetail.Price, System.Globalization.CultureInfo.InvariantCulture) & "," & ObjDispatchDetail.Qty & ")"
                 SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
                 ObjDispatchDetail.ActivityLog.SQLType = "INSERT"
                 ObjDispatchDetail.ActivityLog.TableName = "tblDispatchOrderDetail"
@@ -66,11 +66,11 @@ Public Class DispatchAdvanceOrderDAL
 
             For Each ObjDispatchDetail As Model.DispatchAdvanceOrderDetail In objDispatch.DispatchAdvanceOrderDetail
                 If ObjDispatchDetail.Dispatch_Detail_ID = 0 Then
-                    strSql = "INSERT INTO tblDispatchOrderDetail (shop_id,dispatch_id,product_Item_ID,unit_price,qty) Values (" & objDispatch.ShopID & "," & objDispatch.DispatchID & "," & ObjDispatchDetail.Product_Item_ID & "," & ObjDispatchDetail.Price & "," & ObjDispatchDetail.Qty & ") Select Ident_Current('tblDispatchOrderDetail')"
+                    strSql = "INSERT INTO tblDispatchOrderDetail (shop_id,dispatch_id,product_Item_ID,unit_price,qty) Values (" & objDispatch.ShopID & "," & objDispatch.DispatchID & "," & ObjDispatchDetail.Product_Item_ID & "," & Convert.ToString(ObjDispatchDetail.Price, System.Globalization.CultureInfo.InvariantCulture) & "," & ObjDispatchDetail.Qty & ") Select Ident_Current('tblDispatchOrderDetail')"
                     Dim DispatchDetailID As Integer = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql))
                     objDispatch.ActivityLog.SQLType = "INSERT"
                 Else
-                    strSql = "UPDATE tblDispatchOrderDetail Set Qty=" & ObjDispatchDetail.Qty & ",unit_price=" & ObjDispatchDetail.Price & " Where dispatch_detail_id=" & ObjDispatchDetail.Dispatch_Detail_ID & " And dispatch_id=" & objDispatch.DispatchID & " And shop_id=" & objDispatch.ShopID
+                    strSql = "UPDATE tblDispatchOrderDetail Set Qty=" & ObjDispatchDetail.Qty & ",unit_price=" & Convert.ToString(ObjDispatchDetail.Price, System.Globalization.CultureInfo.InvariantCulture) & " Where dispatch_detail_id=" & ObjDispatchDetail.Dispatch_Detail_ID & " And dispatch_id=" & objDispatch.DispatchID & " And shop_id=" & objDispatch.ShopID
                     SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
                     objDispatch.ActivityLog.SQLType = "UPDATE"
                 End If
@@ -150,7 +150,7 @@ Public Class DispatchAdvanceOrderDAL
             End If
 
             strSQL = "SELECT 0 DispatchDetailID,dbo.tblProductItem.Product_Item_ID, dbo.tblDefproducts.product_id, " & StrPriceCol & " AS [Product],  dbo.tblDefProducts.item_name AS [Product Name], dbo.tblDefSizes.field_code AS [Size], dbo.tblDefCombinitions.field_name AS [Color], " & _
-                     "  dbo.tblDefProductPrice.product_price AS [R Price]," & NoOfOrderSKU & " AS [Order Qty]," & DispatchQty & " AS [Dispatch Qty]," & BalanceQty & " AS [Balance Qty],Convert(Numeric(18, 2), " & BalanceQty & ") AS [Qty],convert( Numeric(18, " & Utility.gintAmountRound & ")," & TotalAmount & ") AS [Total Amount],'Delete' AS [Delete] FROM dbo.tblProductItem INNER JOIN dbo.tblDefProducts ON dbo.tblProductItem.Product_ID = dbo.tblDefProducts.product_id " & _
+                     "  dbo.tblDefProductPrice.product_price AS [R Price]," & NoOfOrderSKU & " AS [Order Qty]," & DispatchQty & " AS [Dispatch Qty]," & BalanceQty & " AS [Balance Qty],Convert(Numeric(18, 2), " & BalanceQty & ") AS [Qty],convert( Numeric(18, " & Utility.gintAmountRound & ")," & Convert.ToString(TotalAmount, System.Globalization.CultureInfo.InvariantCulture) & ") AS [Total Amount],'Delete' AS [Delete] FROM dbo.tblProductItem INNER JOIN dbo.tblDefProducts ON dbo.tblProductItem.Product_ID = dbo.tblDefProducts.product_id " & _
                      " INNER JOIN dbo.tblDefCombinitions ON dbo.tblProductItem.Combinition_id = dbo.tblDefCombinitions.combinition_id INNER JOIN  dbo.tblDefSizes ON dbo.tblProductItem.Size_ID = dbo.tblDefSizes.size_id INNER JOIN  dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
                      " WHERE dbo.tblProductItem.Product_Item_Id = " & Product_Item_ID & " AND dbo.tblDefProducts.status = 1 And (dbo.tblDefProductPrice.end_date IS NULL)"
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
@@ -304,7 +304,7 @@ Public Class DispatchAdvanceOrderDAL
 
             objDispatch.ActivityLog.FormAction = "Delete"
             objDispatch.ActivityLog.RefType = "Dispatch No."
-            objDispatch.ActivityLog.LogRef = objDispatch.DispatchID
+            objDispatch.ActivityLog.LogRef = objDispatch.DispatchNo
             UtilityDAL.BuildActivityLog(objDispatch.ActivityLog, trans)
 
             If objDispatch.orderID <> 0 Then
@@ -383,8 +383,9 @@ Public Class DispatchAdvanceOrderDAL
 
     Public Function GetDetail(ByVal shop_id As Integer, ByVal NoOfSKU As Integer, ByVal order_ID As Integer, Optional ByVal strCondition As String = "") As DataTable
         Dim dtSO As New DataTable(), dtRowRecords As New DataTable(), dtTemp As New DataTable(), Product_Item_ID As Integer
+        Dim objSPI As Utility.frmProgressBar_Dynamic = Nothing
         Try
-            Dim i As Integer, da As SqlDataAdapter, strSql As String, tmpRowRecords As DataRow, objSPI As Utility.frmProgressBar_Dynamic
+            Dim i As Integer, da As SqlDataAdapter, strSql As String, tmpRowRecords As DataRow
 
             strSql = "SELECT Product_item_id FROM tblAdvanceOrderDetail Where order_id=" & order_ID & " And shop_id=" & shop_id
             da = New SqlDataAdapter(strSql, SQLHelper.CON_STR)
@@ -401,8 +402,8 @@ Public Class DispatchAdvanceOrderDAL
                 dtTemp = GetResultRow(Product_Item_ID, order_ID, shop_id)
 
                 If dtTemp.Rows.Count = 0 Then
-                    objSPI.Dispose()
-                    Return dtTemp
+                    If dtRowRecords.Columns.Count = 0 Then dtRowRecords = dtTemp.Clone()
+                    Continue For
                 End If
 
                 If dtRowRecords.Rows.Count = 0 Then
@@ -418,14 +419,13 @@ Public Class DispatchAdvanceOrderDAL
                 End If
 
             Next
-            objSPI.Dispose()
             Return dtRowRecords
         Catch Exp As SqlClient.SqlException
             Throw Exp
         Catch Exp As Exception
             Throw Exp
         Finally
-
+            If objSPI IsNot Nothing Then objSPI.Dispose()
         End Try
     End Function
 
@@ -441,7 +441,8 @@ Public Class DispatchAdvanceOrderDAL
             For j = 0 To (NoOfSKU - 1)
                 dtTemp = GetResultRow(dtSO.Rows(j)!product_item_id, dtSO.Rows(j)!order_id, shop_id)
                 If dtTemp.Rows.Count = 0 Then
-                    Return dtTemp
+                    If dtRowRecords.Columns.Count = 0 Then dtRowRecords = dtTemp.Clone()
+                    Continue For
                 End If
 
                 If dtRowRecords.Rows.Count = 0 Then
