@@ -62,7 +62,7 @@ Public Class EmployeeAttendenceDAL
                       objModel.Employee.ShopEmployeeID & ", '" & _
                       objModel.AttendenceDate.ToString(gstrInsertionDateFormat) & "', " & _
                       "" & strTimeIn & ", " & strTimeOut & " , '" & Replace(objModel.Status, "'", "''") & "',N'" & objModel.Comments.Trim.Replace("'", "''") & "') " & _
-                      " Select Ident_Current('tblEmployeeAttendance')"
+                      " Select SCOPE_IDENTITY()"
             objModel.ID = Convert.ToInt32(ExecuteScaler(sqltrans, CommandType.Text, strSql))
 
 
