@@ -59,7 +59,7 @@ Public Class EmployeeTypeDAL
                 "( field_name, field_code, sort_order, comments, readonly) " & _
                 " VALUES ( N'" & objEmployeeType.EmployeeTypeName.Trim.Replace("'", "''") & "', N'" & objEmployeeType.EmployeeTypeCode.Trim.Replace("'", "''") & "', '" & objEmployeeType.SortOrder & "', N'" & _
                 objEmployeeType.Comments.Trim.Replace("'", "''") & "', '" & IIf(objEmployeeType.Isreadonly, "ReadOnly", "") & "') " & _
-                " Select Ident_Current('tblDefEmployeeType')"
+                " Select SCOPE_IDENTITY()"
 
             objEmployeeType.EmployeeTypeID = Convert.ToInt32(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSql, Nothing))
 
