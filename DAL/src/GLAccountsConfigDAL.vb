@@ -89,7 +89,6 @@ Public Class GLAccountsConfigDAL
                     item.ActivityLog.SQL = strSql
                     UtilityDAL.BuildSQLLog(item.ActivityLog, transaction)
                 Next
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, strSql, Nothing, 0))
 
                 'logs
                 objSupp.ActivityLog.SQLType = "UPDATE"
@@ -127,16 +126,14 @@ Public Class GLAccountsConfigDAL
 
                     'logs
                     item.ActivityLog.SQLType = "UPDATE"
-                    item.ActivityLog.TableName = "tblDefSuppliers"
+                    item.ActivityLog.TableName = "tblMemberinfo"
                     item.ActivityLog.SQL = strSql
                     UtilityDAL.BuildSQLLog(item.ActivityLog, transaction)
                 Next
 
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, strSql, Nothing, 0))
-
                 'logs
                 objCust.ActivityLog.SQLType = "UPDATE"
-                objCust.ActivityLog.TableName = "tblDefSuppliers"
+                objCust.ActivityLog.TableName = "tblMemberinfo"
                 objCust.ActivityLog.SQL = strSql
                 UtilityDAL.BuildSQLLog(objCust.ActivityLog, transaction)
             End If
