@@ -109,6 +109,8 @@ Partial Public Class GRNDAL
         Catch ex As Exception
             trans.Rollback()
             Throw ex
+        Finally
+            Conn.Dispose()
         End Try
     End Sub
 
