@@ -463,14 +463,12 @@ Partial Public Class GRNDAL
             Dim dt As DataTable
             Dim dtrow As DataRow
             Dim dtServerDate As DateTime
-            ' A dtp whose text has no AM/PM marker, or whose time is exactly midnight, gets the
-            ' server's current time of day appended before the comparison.
+            ' A dtp whose time is midnight (hour and minute 0) takes the server's current time of
+            ' day before the comparison.
             If dtp <> Nothing Then
                 dtServerDate = CBOCollectionDAL.GetServerDateTime()
-                If dtp.ToString.Contains("PM") = False And dtp.ToString.Contains("AM") = False Then
-                    dtp = dtp & " " & Format(dtServerDate, "hh:mm:ss tt")
-                ElseIf dtp.Hour = 0 And dtp.Minute = 0 Then
-                    dtp = dtp & " " & Format(dtServerDate, "hh:mm:ss tt")
+                If dtp.Hour = 0 And dtp.Minute = 0 Then
+                    dtp = dtp.Date.Add(dtServerDate.TimeOfDay)
                 End If
             End If
             If ForSave = False Then
@@ -481,10 +479,10 @@ Partial Public Class GRNDAL
                 Dim objRpt As New DALReports
                 dtrow = objRpt.ReturnDataRow(strSql)
 
-                ' The date is passed as text in the current culture's format for SQL Server to
-                ' convert.
-                strSql = "Select Posting_Date from tblGRNPosting Where  '" & dtrow.Item(0).ToString & "' < =   Posting_date "
+                ' The date is passed as a typed parameter for SQL Server to compare.
+                strSql = "Select Posting_Date from tblGRNPosting Where  @InvoiceDate < =   Posting_date "
                 da = New SqlDataAdapter(strSql, SQLHelper.CON_STR)
+                da.SelectCommand.Parameters.AddWithValue("@InvoiceDate", dtrow.Item(0))
                 dt = New DataTable
                 da.Fill(dt)
                 If dt.Rows.Count > 0 Then
@@ -493,8 +491,9 @@ Partial Public Class GRNDAL
                     Return False
                 End If
             Else
-                strSql = "Select Posting_Date from tblGRNPosting Where  '" & dtp & "' < =  Posting_date "
+                strSql = "Select Posting_Date from tblGRNPosting Where  @ReceiptDate < =  Posting_date "
                 da = New SqlDataAdapter(strSql, SQLHelper.CON_STR)
+                da.SelectCommand.Parameters.AddWithValue("@ReceiptDate", dtp)
                 dt = New DataTable
                 da.Fill(dt)
                 If dt.Rows.Count > 0 Then
