@@ -98,7 +98,7 @@ Partial Public Class GRNDAL
 
                                 strSQL = "SELECT     Max(transaction_date) as LatestDate,  WeightedAvgCost as LatestCost FROM  tblProductionInventory  " &
                                          "WHERE   Product_Item_ID = " & objPI.Product_Item_ID & " AND (rtrim(ltrim(str(shop_id))) + '-' + rtrim(ltrim(str(Batch_no))) <> '" & objSI.shop_id & "-" & objSI.batch_no & "') " & _
-                                          "  AND Batch_Type ='" & objPI.batch_type.ToString & "' Group by WeightedAvgCost "
+                                          "  AND Batch_Type ='" & objPI.batch_type.ToString & "' Group by WeightedAvgCost ORDER BY Max(transaction_date) DESC "
 
                                 maxTransactionDate = objPI.transaction_date
                                 LatestCost = 0
@@ -245,6 +245,7 @@ Partial Public Class GRNDAL
 
                         intProductInventory_ID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
 
+                        objPI.ActivityLog.SQLType = "UPDATE"
                         If intProductInventory_ID = 0 Then
 
                             If objPI.transfer_quantity + IIf(objPI.product_ref_no = "", 0, Val(objPI.product_ref_no)) > 0 Then
@@ -338,6 +339,7 @@ Partial Public Class GRNDAL
             System.Windows.Forms.Application.DoEvents()
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
+            If c_Progress IsNot Nothing Then c_Progress.Dispose()
             Throw ex
         End Try
     End Function
