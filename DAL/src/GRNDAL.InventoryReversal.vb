@@ -215,7 +215,7 @@ Partial Public Class GRNDAL
                     Next
                 End If
             Next
-
+            Return True
         Catch ex As Exception
             Throw ex
         Finally
