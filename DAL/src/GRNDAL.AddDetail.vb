@@ -21,6 +21,8 @@ Partial Public Class GRNDAL
         Dim QtyRecevied As Double = 0
         Dim PuchasePrice As Double = 0
         Dim dtQTYOnHand As DataTable = Nothing
+        Dim frmPBGrn As Utility.frmProgressBar_Dynamic = Nothing
+        Dim frmPB As Utility.frmProgressBar_Dynamic = Nothing
         Try
             Dim UpdateStockBalance As String
             ' A blank setting is treated the same as "False".
@@ -29,7 +31,7 @@ Partial Public Class GRNDAL
                     ' This stock snapshot is read once, before any line is saved. A product listed
                     ' twice in the note is averaged against the pre-note quantity both times.
                     UpdateStockBalance = "Select product_item_id, isnull(sum(quantity),0) as AvailableQty  from tblshopproductinventory group by product_item_id order by product_item_id"
-                    Dim frmPBGrn As Utility.frmProgressBar_Dynamic = Utility.Utility.ShowProgressBar_Dynamic("frmGRN", 10, "Executing SP for Stock")
+                    frmPBGrn = Utility.Utility.ShowProgressBar_Dynamic("frmGRN", 10, "Executing SP for Stock")
                     Application.DoEvents()
                     Application.DoEvents()
                     frmPBGrn.PB.Value += 5
@@ -46,7 +48,7 @@ Partial Public Class GRNDAL
             End If
 
             ' The progress bar is sized to all lines but only advances for lines that are saved.
-            Dim frmPB As Utility.frmProgressBar_Dynamic = Utility.Utility.ShowProgressBar_Dynamic("frmGRN", objSI.lstProInventory.Count, "Saving GRN")
+            frmPB = Utility.Utility.ShowProgressBar_Dynamic("frmGRN", objSI.lstProInventory.Count, "Saving GRN")
             Dim dtProductInventoryTrace As DataTable = Nothing
             If CDbl(SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("Version"), "f")) = 1 Or Utility.Utility.IsNonReplicatedShop(objSI.shop_id) = True Then
                 ' Copied so the constraint changes below do not touch the shared cached table.
@@ -292,7 +294,10 @@ Partial Public Class GRNDAL
             frmPB.Dispose()
             Application.DoEvents()
             Application.DoEvents()
+            Return True
         Catch ex As Exception
+            If frmPBGrn IsNot Nothing Then frmPBGrn.Dispose()
+            If frmPB IsNot Nothing Then frmPB.Dispose()
             Throw ex
         End Try
 
