@@ -123,7 +123,6 @@ Partial Public Class GRNDAL
             ' updating the Account transactions 
             If Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("integrated_with_gl"), "f") = "1" Then
                 If Not funUpdateGLEntry(objSI, trans, strPreviousMode) Then
-                    trans.Rollback()
                     Throw New Exception("Transaction Failed")
                 End If
             End If
@@ -172,7 +171,7 @@ Partial Public Class GRNDAL
 
             ' updating the Account transactions 
             If Utility.Utility.SymmetricEncryption.Decrypt(Utility.Utility.GetSystemConfigurationValue("integrated_with_gl"), "f") = "1" Then
-                If funDelGLEntry(trans, objSI.invoice_id, objSI.shop_id) = False Then trans.Rollback() : Throw New Exception("Transaction Failed")
+                If funDelGLEntry(trans, objSI.invoice_id, objSI.shop_id) = False Then Throw New Exception("Transaction Failed")
             End If
 
             Dim strSQL As String
@@ -232,9 +231,10 @@ Partial Public Class GRNDAL
     End Function
 
     Public Function DeleteDetail(ByVal objSI As SupplierInvoice, ByVal trans As SqlTransaction) As Boolean
+        Dim frmProgress As frmProgressBar_Dynamic = Nothing
         Try
 
-            Dim frmProgress As frmProgressBar_Dynamic = Utility.ShowProgressBar_Dynamic("frmGRN", objSI.lstProInventory.Count, "Deleting GRN")
+            frmProgress = Utility.ShowProgressBar_Dynamic("frmGRN", objSI.lstProInventory.Count, "Deleting GRN")
             For Each proInv As ProductionInventory In objSI.lstProInventory
 
                 Application.DoEvents()
@@ -257,6 +257,7 @@ Partial Public Class GRNDAL
             Application.DoEvents()
             Application.DoEvents()
         Catch ex As Exception
+            If frmProgress IsNot Nothing Then frmProgress.Dispose()
             Throw ex
         End Try
     End Function
@@ -365,7 +366,10 @@ Partial Public Class GRNDAL
                     Product_Item_ID = dtDetail.Rows(i).Item("product_item_id")
                 End If
                 dtReturn = GetResultRow(Product_Item_ID, dtDate, PO_ID, shop_id, "GRN")
-                If dtReturn.Rows.Count = 0 Then Return dtReturn
+                If dtReturn.Rows.Count = 0 Then
+                    If dt.Columns.Count = 0 Then dt = dtReturn.Clone
+                    Continue For
+                End If
 
                 If dt.Rows.Count = 0 Then
                     dt = dtReturn.Clone
