@@ -2,6 +2,7 @@ Imports Utility.Utility
 Imports SMS.Model
 Imports SmsResources
 Imports System.Data.SqlClient
+Imports System.Globalization
 
 Partial Public Class GRNDAL
     Public Function GetDetail(ByVal LineItemID As Integer, ByVal Product_Item_ID As Integer, ByVal dtDate As Date, ByVal No_Of_Sku As Integer, ByVal shop_id As Integer, Optional ByVal PO_ID As Integer = 0, Optional ByVal strCondition As String = "", Optional ByVal Qty As Double = 0) As DataTable
@@ -28,7 +29,7 @@ Partial Public Class GRNDAL
                 ' "Matrix" makes Product the bare product number, which lets sizes of one product
                 ' and colour merge into one row.
                 dtResultRow = GetResultRow(Product_Item_ID, dtDate, PO_ID, shop_id, "Matrix")
-                If PO_ID <> 0 Then
+                If PO_ID <> 0 AndAlso dtResultRow.Rows.Count <> 0 Then
                     ' LineItemID is replaced by the first column of the cached summary match for
                     ' this product. With no match, the previous value is used.
                     Dim dtResult As DataView = GetFilterDataFromDataTable(gObjMyAppHashTable(EnumHashTableKeyConstants.CannedSummary.ToString), "[Product ID] = " & dtResultRow.Rows(0).Item("product_id"), "")
@@ -42,11 +43,11 @@ Partial Public Class GRNDAL
                 Dim dtSize As DataTable
                 Dim DALObj As New DALReports
                 dtSize = DALObj.GetDataTable(str, Nothing, CommandType.Text)
+                strSize = ""
                 For Each drSize As DataRow In dtSize.Rows
 
                     If dtResultRow.Rows.Count <> 0 Then
-                        ' When no size matches, strSize keeps the value from the previous item,
-                        ' starting as "".
+                        ' When no size matches, strSize stays "" and no size cell is filled.
                         If dtResultRow.Rows(0).Item("Size") = drSize.Item("Size") Then
                             strSize = drSize.Item("Size")
                         End If
@@ -64,16 +65,16 @@ Partial Public Class GRNDAL
                 dtResultRow.Columns.Add("Total Quantity", GetType(System.Double))
                 dtResultRow.Columns.Add("Total Amount", GetType(System.Double))
 
-                ' An item with no active price row ends the whole call, returning this empty table
-                ' instead of the rows gathered so far.
+                ' An item with no active price row is skipped; the rows gathered so far stay.
                 If dtResultRow.Rows.Count = 0 Then
-                    Return dtResultRow
+                    If MyTable.Columns.Count = 0 Then MyTable = dtResultRow.Clone
+                    Continue For
                 End If
 
                 If PO_ID = 0 Then
                     ' Direct purchase fills only the matched size cell, using Qty or 1 when Qty is
                     ' zero or negative.
-                    dtResultRow.Rows(0).Item(strSize) = IIf(Qty > 0, Qty, 1)
+                    If strSize <> "" Then dtResultRow.Rows(0).Item(strSize) = IIf(Qty > 0, Qty, 1)
                     dtResultRow.Rows(0).Item("Total Quantity") = IIf(Qty > 0, Qty, 1)
                     dtResultRow.Rows(0).Item("Total Amount") = dtResultRow.Rows(0).Item("Rate")
                     ' Stops the Balance Qty fill below from overwriting Qty.
@@ -93,7 +94,7 @@ Partial Public Class GRNDAL
                         ' 100, Total Quantity 4, new balance 3 gives 7 and 700.
                         row = MyTable.Rows.Find(values)
                         If Not row Is Nothing Then
-                            row.Item(strSize) = dtResultRow.Rows(0).Item("Balance Qty")
+                            If strSize <> "" Then row.Item(strSize) = dtResultRow.Rows(0).Item("Balance Qty")
                             row.Item("Total Quantity") += (dtResultRow.Rows(0).Item("Balance Qty"))
                             row.Item("Total Amount") = row.Item("Rate") * row.Item("Total Quantity")
                             row.Item("Balance Qty") += dtResultRow.Rows(0).Item("Balance Qty")
@@ -109,7 +110,7 @@ Partial Public Class GRNDAL
                 End If
 
                 If RowFound = False Then
-                    dtResultRow.Rows(0).Item(strSize) = dtResultRow.Rows(0).Item("Balance Qty")
+                    If strSize <> "" Then dtResultRow.Rows(0).Item(strSize) = dtResultRow.Rows(0).Item("Balance Qty")
                     dtResultRow.Rows(0).Item("Total Quantity") = (dtResultRow.Rows(0).Item("Balance Qty"))
                     dtResultRow.Rows(0).Item("Total Amount") = dtResultRow.Rows(0).Item("Rate") * dtResultRow.Rows(0).Item("Total Quantity")
                 End If
@@ -272,17 +273,17 @@ Partial Public Class GRNDAL
             strSQL = " SELECT '" & dtTransactionDate & "' AS Transaction_Date, dbo.tblProductItem.Product_Item_ID, dbo.tblDefproducts.product_id, " & _
                         strProduct & " AS [Product],  " & _
                             "  dbo.tblDefProducts.item_name AS [Product Name], dbo.tblDefSizes.field_code AS [Size], dbo.tblDefCombinitions.field_name AS [Color], " & _
-                    "    ISNULL(dbo.cboDiscountTypes.field_name, 'Pcs') AS Unit, dbo.tblDefProductPrice.product_price AS [R Price], " & dblQtyPerUnit & " AS [Qty/Unit], " & dblRP & " AS [RP Unit], " & _
-                     "   Convert(Numeric(12, 2), " & dblRate & ") AS Rate, " & _
-                     "  Convert(Numeric(12, 2), " & dblDiscountPercent & " ) AS [Disc%], " & _
-                      "        Convert(Numeric(12, 2), " & dblDiscountAmount & ") AS [Disc Amt], " & _
+                    "    ISNULL(dbo.cboDiscountTypes.field_name, 'Pcs') AS Unit, dbo.tblDefProductPrice.product_price AS [R Price], " & dblQtyPerUnit.ToString(CultureInfo.InvariantCulture) & " AS [Qty/Unit], " & dblRP.ToString(CultureInfo.InvariantCulture) & " AS [RP Unit], " & _
+                     "   Convert(Numeric(12, 2), " & dblRate.ToString(CultureInfo.InvariantCulture) & ") AS Rate, " & _
+                     "  Convert(Numeric(12, 2), " & dblDiscountPercent.ToString(CultureInfo.InvariantCulture) & " ) AS [Disc%], " & _
+                      "        Convert(Numeric(12, 2), " & dblDiscountAmount.ToString(CultureInfo.InvariantCulture) & ") AS [Disc Amt], " & _
                        "        Convert(Numeric(12, 2), ISNULL(dbo.tblDefProducts.Sale_Tax, 0)) AS [ST%], " & _
-                        "        Convert(Numeric(12, 2), " & dblSTAmount & ") AS [ST Amt], " & _
-                         "      Convert(Numeric(12, 2), " & dblNetRate & ") AS [N Rate], " & _
-             "   " & dblOtherCost & " as [Other Cost], " & dblNetCostPerUnit & " as [Net Cost PU], " & _
-                         "    " & dblOrderQty & " AS [Order Qty], " & dblReceivedQty & " AS [Received Qty], " & dblBalanceQty & " AS [Balance Qty], Convert(Numeric(12, 2), " & dblPacKQty & ") AS [Pack Qty], " & _
-                         "convert(Numeric(20, " & gintAmountRound & ")," & dblTotalAmount & ") AS [Total Amt], Convert(Numeric(12, 2), 0) AS Sampling, Convert(Numeric(12, 2), 0) AS Scheme, " & _
-                         "    Convert(Numeric(12, 2), " & dblFOC & ") AS FOC, Convert(Numeric(12, 2), " & dblTotalQty & ") AS [Total Qty], Convert(Numeric(12, 2), " & dblCostPrice & ") AS [Cost Price], Convert(Numeric(12, 2), " & dblUnitQty & ") AS [Unit Qty], '' AS [Product Batch No], '' AS [Expiry Date], '' AS Comments, 'Delete' AS [Delete],   " & _
+                        "        Convert(Numeric(12, 2), " & dblSTAmount.ToString(CultureInfo.InvariantCulture) & ") AS [ST Amt], " & _
+                         "      Convert(Numeric(12, 2), " & dblNetRate.ToString(CultureInfo.InvariantCulture) & ") AS [N Rate], " & _
+             "   " & dblOtherCost.ToString(CultureInfo.InvariantCulture) & " as [Other Cost], " & dblNetCostPerUnit.ToString(CultureInfo.InvariantCulture) & " as [Net Cost PU], " & _
+                         "    " & dblOrderQty.ToString(CultureInfo.InvariantCulture) & " AS [Order Qty], " & dblReceivedQty.ToString(CultureInfo.InvariantCulture) & " AS [Received Qty], " & dblBalanceQty.ToString(CultureInfo.InvariantCulture) & " AS [Balance Qty], Convert(Numeric(12, 2), " & dblPacKQty.ToString(CultureInfo.InvariantCulture) & ") AS [Pack Qty], " & _
+                         "convert(Numeric(20, " & gintAmountRound & ")," & dblTotalAmount.ToString(CultureInfo.InvariantCulture) & ") AS [Total Amt], Convert(Numeric(12, 2), 0) AS Sampling, Convert(Numeric(12, 2), 0) AS Scheme, " & _
+                         "    Convert(Numeric(12, 2), " & dblFOC.ToString(CultureInfo.InvariantCulture) & ") AS FOC, Convert(Numeric(12, 2), " & dblTotalQty.ToString(CultureInfo.InvariantCulture) & ") AS [Total Qty], Convert(Numeric(12, 2), " & dblCostPrice.ToString(CultureInfo.InvariantCulture) & ") AS [Cost Price], Convert(Numeric(12, 2), " & dblUnitQty.ToString(CultureInfo.InvariantCulture) & ") AS [Unit Qty], '' AS [Product Batch No], '' AS [Expiry Date], '' AS Comments, 'Delete' AS [Delete],   " & _
                          " 0 AS [FOC Qty],  " & _
                          " tblDefProducts.Cost_Type AS [Product Cost Type], tblDefProducts.Tax_At_Retail_Price AS [Tax At Retail Price], 0 AS [Count]  " & _
         "   FROM dbo.tblProductItem INNER JOIN  " & _
