@@ -28,16 +28,18 @@ Public Class GRNPostingDAL
         Return DataTable
     End Function
     Public Function Save(ByVal mobjModel As Model.GRNPosting) As Boolean
+        Dim mcnnConnection As New SqlConnection(CON_STR)
+        Dim trans As SqlTransaction = Nothing
         Try
-            Dim mcnnConnection As New SqlConnection(CON_STR)
             Dim mSQL As String
             Dim Last_GRN_CostPosting_ID As Int64
             mcnnConnection.Open()
-            Dim trans As SqlTransaction = mcnnConnection.BeginTransaction
+            trans = mcnnConnection.BeginTransaction
             ' Costs are posted before the posting header is written. PostGRN either returns True
             ' or throws, so the header is only inserted after all cost updates succeed in this
             ' transaction.
             If PostGRN(mobjModel, trans) = False Then
+                trans.Rollback()
                 Return False
             End If
             mSQL = "INSERT INTO tblGRNPosting (Posting_Timestamp, UserName,Posting_Date) Values ( '" & mobjModel.Posting_TimeStamp & "', '" & Replace(mobjModel.UserName, "'", "''") & "', '" & mobjModel.Posting_Date & " ')  Select Ident_Current('tblGRNPosting')"
@@ -58,9 +60,13 @@ Public Class GRNPostingDAL
             trans.Commit()
             Return True
         Catch ex As SqlException
+            If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then trans.Rollback()
             Throw ex
         Catch ex As Exception
+            If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then trans.Rollback()
             Throw ex
+        Finally
+            mcnnConnection.Close()
         End Try
     End Function
 
@@ -231,7 +237,7 @@ Public Class GRNPostingDAL
                             ' Returns purchases strictly after this line's transaction date and
                             ' strictly before the posting date. These are subtracted so that only
                             ' stock existing before this invoice is weighted.
-                            TransactionAmount = GetGRNQtySum(dtPrevStock.Rows(Sup_Loop)("Shop_ID").ToString(), Convert.ToDateTime(dtDetail.Rows(Lin_Loop)("transaction_date")).ToString("dd-MMM-yyyy"), Convert.ToDateTime(mobjModel.Posting_Date).ToString("dd-MMM-yyyy"), dtDetail.Rows(Lin_Loop)("Product Name"), trans)
+                            TransactionAmount = GetGRNQtySum(dtPrevStock.Rows(Sup_Loop)("Shop_ID").ToString(), Convert.ToDateTime(dtDetail.Rows(Lin_Loop)("transaction_date")), Convert.ToDateTime(mobjModel.Posting_Date).ToString("dd-MMM-yyyy"), dtDetail.Rows(Lin_Loop)("Product Name"), trans)
 
                             'Get last average cost
                             strSQL = "Select Avg_Cost_Price from tblProductITem  WHERE (Product_Item_ID = " & dtDetail.Rows(Lin_Loop)("Product_Item_ID") & ") "
@@ -242,12 +248,14 @@ Public Class GRNPostingDAL
                             ' on invoices being handled in date order. Concatenating with "" makes
                             ' a NULL cost read as 0.
                             OldRate = Val("" & DataTable.Rows(0)("Avg_Cost_Price"))
-                            ' Only products present in the day's stock snapshot update the
-                            ' available quantity.
+                            ' A product absent from the day's stock snapshot has no available
+                            ' quantity.
                             oRowPrev = dtStockForGRN.Rows.Find(dtDetail.Rows(Lin_Loop)("Product_Item_ID"))
 
                             If (oRowPrev IsNot Nothing) Then
                                 oldAUPQty = CType(oRowPrev("AvailableQty").ToString(), Double)
+                            Else
+                                oldAUPQty = 0
                             End If
                             OIQ = CType(dtDetail.Rows(Lin_Loop)("Total Qty"), Double)
                             NewRate = Math.Round(dtDetail.Rows(Lin_Loop)("Rate"), Utility.Utility.gintAmountRound)
@@ -434,7 +442,7 @@ Public Class GRNPostingDAL
 "     tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id " & _
 " Where 1=1 and (dbo.tblDefProducts.status = 1) and dbo.tblDefProducts.item_name = '" & Replace(productName, "'", "''") & "' AND (dbo.tblProductionInventory.shop_id = '" & Shop_ID & "') " & _
 " AND   (dbo.tblDefProductPrice.end_date IS NULL) and tblproductioninventory.Batch_Type = 'Purchase' and tblProductionInventory.Transaction_date " & _
-" > '" & transDate & "' and   tblProductionInventory.Transaction_date < '" & postingDate & "' "
+" > '" & transDate.ToString("yyyy-MM-ddTHH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' and   tblProductionInventory.Transaction_date < '" & postingDate.ToString("yyyy-MM-ddTHH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' "
             Dim objDB As New DALReports()
             Dim dt As DataTable = objDB.GetDataTable(strSQL, trans)
             Dim Qty As Double = 0
