@@ -256,7 +256,7 @@ Public Class GenerateReportAlertsDal
                     CSVExport(AdalInvsnapshot.GetDayWiseShopSalesReportData(.Rows(0)("from_date").ToString(), .Rows(0)("to_date").ToString(), .Rows(0)("Shops").ToString(), .Rows(0)("advance_query").ToString()), ReportPath)
                 ElseIf .Rows(0)("REPORT_REFERENCE").ToString() = FormsEnum.frmRptGrnReport.ToString() Then
                     Dim AdalInvsnapshot As RptGRNReportDal = New RptGRNReportDal()
-                    Dim msgid As Integer = AddMessageLog(getUsersList(userIds, "E-Mail"), Sequence & " Day Wise Sales Report", Sequence & " Day Wise Sales Report as on " & Date.Now, path, "E-Mail")
+                    Dim msgid As Integer = AddMessageLog(getUsersList(userIds, "E-Mail"), Sequence & " GRN Report", Sequence & " GRN Report as on " & Date.Now, path, "E-Mail")
                     ReportPath = path & "\" & msgid & ".csv"
                     Dim rptGrn As Model.RptGrnReport = New Model.RptGrnReport()
                     rptGrn.ItemWise = 255
@@ -268,12 +268,12 @@ Public Class GenerateReportAlertsDal
                     CSVExport(AdalInvsnapshot.GetRecords(rptGrn), ReportPath)
                 ElseIf .Rows(0)("REPORT_REFERENCE").ToString() = FormsEnum.rptShopWiseSalesReport.ToString() Then
                     Dim AdalInvsnapshot As rptShopWiseSalesReportDal = New rptShopWiseSalesReportDal()
-                    Dim msgid As Integer = AddMessageLog(getUsersList(userIds, "E-Mail"), Sequence & " Day Wise Sales Report", Sequence & " Day Wise Sales Report as on " & Date.Now, path, "E-Mail")
+                    Dim msgid As Integer = AddMessageLog(getUsersList(userIds, "E-Mail"), Sequence & " Shop Wise Sales Report", Sequence & " Shop Wise Sales Report as on " & Date.Now, path, "E-Mail")
                     ReportPath = path & "\" & msgid & ".csv"
                     CSVExport(AdalInvsnapshot.GetRecords(.Rows(0)("from_date").ToString(), .Rows(0)("to_date").ToString(), .Rows(0)("Shops").ToString(), .Rows(0)("advance_query").ToString()), ReportPath)
                 ElseIf .Rows(0)("REPORT_REFERENCE").ToString() = FormsEnum.frmArticleMovementReportMultipleShop.ToString() Then
                     Dim ArticleMovement As ArticleMovementSingleShopDAL = New ArticleMovementSingleShopDAL()
-                    Dim msgid As Integer = AddMessageLog(getUsersList(userIds, "E-Mail"), Sequence & " Article Movement Report ", Sequence & " Day Wise Sales Report as on " & Date.Now, path, "E-Mail")
+                    Dim msgid As Integer = AddMessageLog(getUsersList(userIds, "E-Mail"), Sequence & " Article Movement Report ", Sequence & " Article Movement Report as on " & Date.Now, path, "E-Mail")
                     ReportPath = path & "\" & msgid & ".csv"
                     ' This report is loaded by template id rather than by the template's dates and
                     ' shops.
@@ -307,6 +307,9 @@ Public Class GenerateReportAlertsDal
                     End If
                 Next
             End If
+            If idList.Count = 0 Then
+                Return UserEmailList
+            End If
             mydt = spDAl.GetDataTable("select * from TblSecurityUser where user_id in (" & String.Join(",", idList) & ")", Nothing, CommandType.Text)
             For Each myr As DataRow In mydt.Rows
                 If System.Text.RegularExpressions.Regex.IsMatch(myr("user_email").ToString(), "^([\w-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([\w-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$") Then
@@ -331,7 +334,7 @@ Public Class GenerateReportAlertsDal
             StrQuery = "INSERT INTO tblAlertMessages " & _
                        " (Message_To, Message_Title, Message_Body, Message_Type) " & _
                        " VALUES(@MessageTo, @MessageTitle, @MessageBody " & _
-                       " , @MessageType ) Select Ident_Current('tblAlertMessages')"
+                       " , @MessageType ) Select Scope_Identity()"
             Dim messageParams As SqlParameter() = New SqlParameter() { _
                 New SqlParameter("@MessageTo", If(MessageTo, String.Empty)), _
                 New SqlParameter("@MessageTitle", If(MessageTitle, String.Empty)), _

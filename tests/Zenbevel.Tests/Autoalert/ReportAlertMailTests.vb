@@ -57,7 +57,7 @@ Public Class ReportAlertMailTests
                 If File.ReadAllText(strFile).Contains(strEmail) Then strMail = File.ReadAllText(strFile)
             Next
             Assert.NotNull(strMail)
-            Assert.Contains("Daily Day Wise Sales Report", strMail)
+            Assert.Contains("Daily Shop Wise Sales Report", strMail)
             Assert.Contains("content-disposition: attachment; filename=" & intMessage & ".csv", strMail.ToLower())
         Finally
             Call New ReportAlertsDal().Deleted(objAlert)
