@@ -301,14 +301,14 @@ Public Class IntegrationDAL
                 Case "Save"
                     ' A master_dtlCode of 0 stores NULL in coa_detail_id. The voucher is inserted
                     ' with post = 1, and @shop_code fills both Source and shop_code. The trailing
-                    ' Ident_Current select returns the new id in the same batch.
+                    ' Scope_Identity select returns the id of this insert in the same batch.
                     strSQL = "INSERT INTO tblGlVoucher (location_id, voucher_code, finiancial_year_id, voucher_type_id, voucher_month, voucher_no, " _
                                 & " voucher_date, paid_to, coa_detail_id, cheque_no, cheque_date, due_date, post, other_voucher,Source, shop_id , shop_code) VALUES (" _
                                 & GL_LocID & ", @voucher_code, " & GL_FyearID & ", " & v_type_id & ", '" & Format(VoucherDate, "MMM") _
                                 & "', '" & vNo & "', " _
                                 & " '" & Format(VoucherDate, "yyyy-MM-dd") & "', @paid_to, " & IIf(master_dtlCode = 0, strNull, master_dtlCode) & ", " & strNull & ", " & strNull & ", '" _
                                 & IIf(IsDBNull(DueDate), Format(VoucherDate, "yyyy-MM-dd"), Format(DueDate, "yyyy-MM-dd")) & "', 1,0,@shop_code," & ShopId & ", @shop_code)" _
-                                & " Select Ident_Current('tblGlVoucher')"
+                                & " Select Scope_Identity()"
 
                     'Execute the insert command & get voucher id
                     Dim insCmd As New SqlCommand(strSQL, trans.Connection, trans)
@@ -463,7 +463,7 @@ Public Class IntegrationDAL
             Select Case Mode
                 Case "Save"
                     strSQL = "INSERT INTO tblGlVoucherDetail  (voucher_id, location_id, coa_detail_id, comments, debit_amount, credit_amount, cost_center_id, sp_refrence, direction, shop_id)    VALUES     (" & voucher_id & "," & GL_LocID & ", " & dtlCode _
-                             & ",@comments," & dr_Amount & "," & cr_Amount & ", " & strNull & ", " & strNull & ", " & strNull & ", " & ShopId & ") Select Ident_Current('tblGlVoucherDetail')"
+                             & ",@comments," & dr_Amount & "," & cr_Amount & ", " & strNull & ", " & strNull & ", " & strNull & ", " & ShopId & ") Select Scope_Identity()"
                     actLog.SQLType = "INSERT"
                     Dim insCmd As New SqlCommand(strSQL, trans.Connection, trans)
                     insCmd.Parameters.AddWithValue("@comments", If(Comments, ""))
@@ -602,7 +602,7 @@ Public Class IntegrationDAL
 
             Dim actLog As New ActivityLog
             actLog.SQLType = "DELETE"
-            actLog.TableName = "TblGlVoucherDetail"
+            actLog.TableName = "TblGlVoucher"
             actLog.SQL = strSQL
             BuildSQLLog(actLog, trans)
 
@@ -722,15 +722,15 @@ Public Class IntegrationDAL
     ''' </summary>
     Public Function funGLShopClosingEntry(ByVal trans As SqlTransaction, ByVal shop_id As Integer) As Boolean
         Try
-            ' Must come first: it sets date1, date2 and VoucherDate, which every query and the
+            ' ShopId has to be set first, because proSettingDates and funGetShopConfigValue filter
+            ' on it.
+            ShopId = shop_id
+            ' Must come next: it sets date1, date2 and VoucherDate, which every query and the
             ' fiscal-year lookup depend on. It shows its own error and returns nothing, so if it
             ' fails the run goes on with whatever dates the instance already held.
             proSettingDates(trans)
 
             Mode = "Save"
-            ' ShopId has to be set before the configuration reads below, because
-            ' funGetShopConfigValue filters on it.
-            ShopId = shop_id
             GLShopCode = funGetShopConfigValue("gl_shop_code")
             ' Cleared so that only vouchers created by this run end up in voucher_list_new.
             vid_List = ""
@@ -1314,7 +1314,7 @@ Public Class IntegrationDAL
                     dtlCode = CStr(dt.Rows(ii)("gl_acc_LineItem"))
                     cr_Amount = CDbl(dt.Rows(ii)("amt"))
                     dr_Amount = 0.0
-                    tmpDetailAmt = cr_Amount
+                    tmpDetailAmt += cr_Amount
 
                     If Not funSaveVoucherDetail(trans) Then
                         Return False
@@ -2003,7 +2003,7 @@ Public Class IntegrationDAL
     ''' <summary>
     ''' Returns the names of credit members who have credit sales from the latest open balance up to
     ''' TransDate and no GL account, as "[Name1,Name2]" followed by a line break; returns Nothing
-    ''' when all are mapped. The window starts at the most recent open-balance time over all shops,
+    ''' when all are mapped. The window starts at the shop's most recent open-balance time,
     ''' unlike proSettingDates, which uses the second most recent. It falls back to
     ''' BUSINESS_START_DATE when no open balance exists.
     ''' </summary>
@@ -2016,7 +2016,7 @@ Public Class IntegrationDAL
         cn.Open()
         Try
             Dim strSQL As String
-            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance order by transaction_time desc"
+            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance where shop_id = " & shopid & " order by transaction_time desc"
             cmd.CommandText = strSQL
             cmd.Connection = cn
             Dim da As New SqlDataAdapter(cmd)
@@ -2074,7 +2074,7 @@ Public Class IntegrationDAL
         cn.Open()
         Try
             Dim strSQL As String
-            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance order by transaction_time desc"
+            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance where shop_id = " & shopid & " order by transaction_time desc"
             cmd.CommandText = strSQL
             cmd.Connection = cn
             Dim da As New SqlDataAdapter(cmd)
@@ -2129,7 +2129,7 @@ Public Class IntegrationDAL
         cn.Open()
         Try
             Dim strSQL As String
-            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance order by transaction_time desc"
+            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance where shop_id = " & shopid & " order by transaction_time desc"
             cmd.CommandText = strSQL
             cmd.Connection = cn
             Dim da As New SqlDataAdapter(cmd)
@@ -2175,7 +2175,7 @@ Public Class IntegrationDAL
     End Function
 
     ''' <summary>
-    ''' Sets the posting window from the two latest open-balance times over all shops: date2 is the
+    ''' Sets the posting window from the two latest open-balance times of ShopId: date2 is the
     ''' latest and date1 the one before. With a single row, date1 is a fixed early date, so every
     ''' earlier sale falls in the window. With no rows Rows(0) throws, a message is shown and the
     ''' dates keep their earlier values.
@@ -2187,7 +2187,7 @@ Public Class IntegrationDAL
         Dim dt As New DataTable
         Try
             Dim strSQL As String
-            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance order by transaction_time desc"
+            strSQL = "select top 2 transaction_time from tblDefShopOpenBalance where shop_id = " & ShopId & " order by transaction_time desc"
             cmd.CommandText = strSQL
 
             cmd.Connection = trans.Connection
@@ -2423,12 +2423,13 @@ Public Class IntegrationDAL
                 & " where Convert(char(8),start_date, 112) <= '" & Format(vdate, "yyyyMMdd") & "'" _
                 & " and Convert(char(8), end_date, 112) >='" & Format(vdate, "yyyyMMdd") & "' and tblGlDefFinancialYearStatus.location_id = " & GL_LocID & " and tblGlDefFinancialYearStatus.status = 'Open'"
 
-            Dim datareader As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL)
-            If datareader.HasRows Then
-                datareader.Read()
-                GL_FyearID = CInt(datareader("financial_year_id"))
-                Return True
-            End If
+            Using datareader As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL)
+                If datareader.HasRows Then
+                    datareader.Read()
+                    GL_FyearID = CInt(datareader("financial_year_id"))
+                    Return True
+                End If
+            End Using
             MsgBox("GL Financial Year either closed or doest not exist.", MsgBoxStyle.Critical)
             Return False
         Catch ex As Exception
