@@ -191,8 +191,8 @@ Public Class LineItemDAL
             ' The integration flag is stored encrypted. Only a decrypted value of "1" counts
             ' as on, and only then is gl_acc_lineitem written.
             If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("integrated_with_gl"), "f") = "1" Then
-                ' IDENT_CURRENT reports the last identity value issued for the table, in any
-                ' session or scope. Its result becomes the key for every row inserted after
+                ' SCOPE_IDENTITY reports the identity value issued by this insert in this
+                ' session and scope. Its result becomes the key for every row inserted after
                 ' this one.
                 strSQL = "INSERT INTO TblDefLineItems ( " & _
                                            "field_name, field_code, product_code, sort_order, comments, readonly, gl_acc_lineitem, isAssortmentEnabled) " & _
@@ -201,7 +201,7 @@ Public Class LineItemDAL
                                            objLineItem.ProductCode.Trim.Replace("'", "''") & "', '" & _
                                            objLineItem.SortOrder & "', N'" & _
                                            objLineItem.Comments.Trim.Replace("'", "''") & "', '" & _
-                                           IIf(objLineItem.IsReadOnly IsNot Nothing, "ReadOnly", "") & "'," & objLineItem.GLAccountID & "," & IIf(objLineItem.WithSizeAndColor, 1, 0) & ")  Select Ident_Current('TblDefLineItems')"
+                                           IIf(objLineItem.IsReadOnly IsNot Nothing, "ReadOnly", "") & "'," & objLineItem.GLAccountID & "," & IIf(objLineItem.WithSizeAndColor, 1, 0) & ")  Select SCOPE_IDENTITY()"
             Else
                 ' readonly stores "ReadOnly" whenever IsReadOnly is not Nothing, whatever its
                 ' value. isAssortmentEnabled gets 1 or 0 from WithSizeAndColor.
@@ -212,7 +212,7 @@ Public Class LineItemDAL
                                             objLineItem.ProductCode.Trim.Replace("'", "''") & "', '" & _
                                             objLineItem.SortOrder & "', N'" & _
                                             objLineItem.Comments.Trim.Replace("'", "''") & "', '" & _
-                                            IIf(objLineItem.IsReadOnly IsNot Nothing, "ReadOnly", "") & "'," & IIf(objLineItem.WithSizeAndColor, 1, 0) & ") Select Ident_Current('TblDefLineItems')"
+                                            IIf(objLineItem.IsReadOnly IsNot Nothing, "ReadOnly", "") & "'," & IIf(objLineItem.WithSizeAndColor, 1, 0) & ") Select SCOPE_IDENTITY()"
             End If
 
             ' LineItemID is set here, before the child rows and logs use it. The object keeps
@@ -449,14 +449,14 @@ Public Class LineItemDAL
     ''' Walks every line item with a server-side cursor and collects the ids whose comments
     ''' contain ",&lt;computer id&gt;,". For computer id 7, items 3 (",2,7,") and 5 (",7,") give
     ''' "3,5". ",17," does not match 7 because the commas must enclose the id. No match gives an
-    ''' empty string. The list is held in varchar(500).
+    ''' empty string. The list is held in varchar(max).
     ''' </summary>
     Private Function GetPOSBaseLineItemIDs() As String
 
         Dim strsql As String = ""
 
         strsql = " Declare @POSID varchar(10)"
-        strsql = strsql & " declare @LineItemIDs varchar(500) "
+        strsql = strsql & " declare @LineItemIDs varchar(max) "
         strsql = strsql & " Declare @comments varchar(500) "
         strsql = strsql & " declare @lineitemid numeric(10,0) "
         strsql = strsql & " declare @idx numeric(10,0) "
