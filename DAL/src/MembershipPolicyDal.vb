@@ -38,23 +38,23 @@ Public Class MembershipPolicyDal
         Dim Tr As SqlClient.SqlTransaction = Cn.BeginTransaction
 
         Try
-            ' Every numeric field is sent as text through CStr and converted by SQL Server to the
+            ' Every numeric field is sent as text and converted by SQL Server to the
             ' column type. A value that will not convert raises a SqlException and rolls back.
             Dim strSQL As String = "INSERT INTO tblDefGroupPolicy " & _
                                   "(member_type_id , Policy_Name, Cash_Discount, Points, SwitchTo, Switch_after_points,One_point_equal,Min_pointOf_Redemption,Nearto_Expire) " & _
                                   " VALUES ( @member_type_id, @Policy_Name, @Cash_Discount, @Points, @SwitchTo, @Switch_after_points, @One_point_equal, @Min_pointOf_Redemption, @Nearto_Expire) "
-            ' CStr formats with the current culture, so 2.5 becomes "2,5" where the comma is the
-            ' decimal separator.
+            ' Fractional values are formatted with the invariant culture, so 2.5 is always sent
+            ' as "2.5" whatever the decimal separator of the current culture.
             Dim params As SqlParameter() = { _
                 New SqlParameter("@member_type_id", CStr(objMbrshppolicy.membertypeid)), _
                 New SqlParameter("@Policy_Name", If(objMbrshppolicy.policyName, "")), _
-                New SqlParameter("@Cash_Discount", CStr(objMbrshppolicy.cashDisc)), _
-                New SqlParameter("@Points", CStr(objMbrshppolicy.points)), _
+                New SqlParameter("@Cash_Discount", Convert.ToString(objMbrshppolicy.cashDisc, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Points", Convert.ToString(objMbrshppolicy.points, System.Globalization.CultureInfo.InvariantCulture)), _
                 New SqlParameter("@SwitchTo", CStr(objMbrshppolicy.validSwitchTo)), _
-                New SqlParameter("@Switch_after_points", CStr(objMbrshppolicy.switchAfterPoints)), _
-                New SqlParameter("@One_point_equal", CStr(objMbrshppolicy.onePointEqual)), _
-                New SqlParameter("@Min_pointOf_Redemption", CStr(objMbrshppolicy.minPointredemtion)), _
-                New SqlParameter("@Nearto_Expire", CStr(objMbrshppolicy.nearToExpire))}
+                New SqlParameter("@Switch_after_points", Convert.ToString(objMbrshppolicy.switchAfterPoints, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@One_point_equal", Convert.ToString(objMbrshppolicy.onePointEqual, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Min_pointOf_Redemption", Convert.ToString(objMbrshppolicy.minPointredemtion, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Nearto_Expire", Convert.ToString(objMbrshppolicy.nearToExpire, System.Globalization.CultureInfo.InvariantCulture))}
 
             SQLHelper.ExecuteNonQuery(Tr, CommandType.Text, strSQL, params)
 
@@ -143,12 +143,12 @@ Public Class MembershipPolicyDal
                 New SqlParameter("@member_type_id", CStr(objMbrshpPolicy.membertypeid)), _
                 New SqlParameter("@Policy_Name", If(objMbrshpPolicy.policyName, "")), _
                 New SqlParameter("@SwitchTo", CStr(objMbrshpPolicy.validSwitchTo)), _
-                New SqlParameter("@Switch_after_points", CStr(objMbrshpPolicy.switchAfterPoints)), _
-                New SqlParameter("@Cash_Discount", CStr(objMbrshpPolicy.cashDisc)), _
-                New SqlParameter("@Points", CStr(objMbrshpPolicy.points)), _
-                New SqlParameter("@One_point_equal", CStr(objMbrshpPolicy.onePointEqual)), _
-                New SqlParameter("@Min_pointOf_Redemption", CStr(objMbrshpPolicy.minPointredemtion)), _
-                New SqlParameter("@Nearto_Expire", CStr(objMbrshpPolicy.nearToExpire)), _
+                New SqlParameter("@Switch_after_points", Convert.ToString(objMbrshpPolicy.switchAfterPoints, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Cash_Discount", Convert.ToString(objMbrshpPolicy.cashDisc, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Points", Convert.ToString(objMbrshpPolicy.points, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@One_point_equal", Convert.ToString(objMbrshpPolicy.onePointEqual, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Min_pointOf_Redemption", Convert.ToString(objMbrshpPolicy.minPointredemtion, System.Globalization.CultureInfo.InvariantCulture)), _
+                New SqlParameter("@Nearto_Expire", Convert.ToString(objMbrshpPolicy.nearToExpire, System.Globalization.CultureInfo.InvariantCulture)), _
                 New SqlParameter("@Group_policyID", CStr(objMbrshpPolicy.policyID))}
 
             ' If no row matches policyID, nothing changes and the method still commits and returns
