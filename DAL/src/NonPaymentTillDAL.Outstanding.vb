@@ -15,7 +15,7 @@ Partial Public Class NonPaymentTillDAL
 
         Try
 
-            Strsql = "SELECT SUM(NT_amount) AS totalSales From tblSales"
+            Strsql = "SELECT SUM(NT_amount) AS totalSales From tblSalesNPTill"
             ' Sales count only after 11:59:59 PM on the closing date, leaving that day to the
             ' closing balance, and run to the end of CurrentDate.
             Strsql = Strsql & " WHERE (tblSalesNPTill.sale_date  BETWEEN  '" & Format(CustLastClosing, "yyyy/MM/dd") & " 11:59:59 PM' AND  '" & Format(CurrentDate, "yyyy/MM/dd") & " 11:59:59 PM') AND"
@@ -26,12 +26,12 @@ Partial Public Class NonPaymentTillDAL
             Strsql = "SELECT     SUM(amount) AS total_receipts"
             Strsql = Strsql & " From tblMemberReceipts"
             Strsql = Strsql & " WHERE  (transaction_type = '" & Utility.Utility.EnumTransactionType.CustReceipt.ToString() & "') AND (member_id = " & CustomerId & ")"
-            Strsql = Strsql & " AND (transaction_date >= '" & CustLastClosing & "') and shop_id =" & ShopId & ""
+            Strsql = Strsql & " AND (transaction_date >= '" & CustLastClosing.ToString("yyyy-MM-dd'T'HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "') and shop_id =" & ShopId & ""
             Total_Receipts = Val("" & SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, Strsql, Nothing))
             Strsql = "SELECT     SUM(amount) AS total_payments"
             Strsql = Strsql & " From tblMemberReceipts"
             Strsql = Strsql & " WHERE  (transaction_type = '" & Utility.Utility.EnumTransactionType.CustPayment.ToString() & "') AND (member_id = " & CustomerId & ")"
-            Strsql = Strsql & " AND (transaction_date  >= '" & CustLastClosing & "')and shop_id =" & ShopId & " "
+            Strsql = Strsql & " AND (transaction_date  >= '" & CustLastClosing.ToString("yyyy-MM-dd'T'HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "')and shop_id =" & ShopId & " "
             Total_Payments = Val("" & SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, Strsql, Nothing))
 
             ' With closing 1000, sales 500, receipts 300 and payments 100, Credit gives 1300
