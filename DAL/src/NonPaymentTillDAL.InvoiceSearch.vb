@@ -63,7 +63,7 @@ Partial Public Class NonPaymentTillDAL
             & "product_mkt_Discount * qty AS MarketingDiscount, pro_vat * qty AS VAT FROM tblSalesLineItemsNPTill AS tblSalesLineItemsNPTill_1 WHERE      (shop_id = '" & ShopID & "')) AS tblSalesLineItemsNPTill  " _
             & " ON tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND  tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id LEFT OUTER JOIN " _
             & "tblDefCreditCards ON tblSalesNPTill.credit_card_id = tblDefCreditCards.credit_card_id " _
-            & " WHERE    sale_date between '" & Format(CDate(FromDate.Date & " 00:00:01"), "yyyy/MM/dd hh:mm:ss tt") & "' and  '" & Format(CDate(ToDate.Date & " 23:59:59"), "yyyy/MM/dd hh:mm:ss tt") & "'   " _
+            & " WHERE    sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & Format(ToDate.Date.AddDays(1), "yyyyMMdd") & "'   " _
             & IIf(POSCode.Trim = "", "", _
             " and pos_code = '" & Replace(POSCode, "'", "''") & "'") _
             & IIf(SaleID.Trim = "", "", " and tblSalesNPTill.Sale_ID = '" & Replace(SaleID, "'", "''") & "'") _
@@ -141,10 +141,10 @@ Partial Public Class NonPaymentTillDAL
              & "tblSalesNPTill.member_id = tblMemberInfo.member_id AND tblSalesNPTill.memberShopID = tblMemberInfo.shop_id LEFT OUTER JOIN " _
             & "tblDefShopEmployees ON tblSalesNPTill.employee_id = tblDefShopEmployees.shop_employee_id LEFT OUTER JOIN " _
             & " " & vbTab & "(SELECT     sale_id, shop_id, mem_discount_amount * qty AS CustomerDiscount, qty, product_adj_Discount AS Adjustment,  " _
-            & "product_mkt_Discount * qty AS MarketingDiscount, pro_vat * qty AS VAT FROM tblSalesLineItemsNPTill AS tblSalesLineItemsNPTill_1 ) AS tblSalesLineItemsNPTill  " _
+            & "product_mkt_Discount * qty AS MarketingDiscount, pro_vat * qty AS VAT FROM tblSalesLineItemsNPTill AS tblSalesLineItemsNPTill_1 WHERE      (shop_id = '" & ShopID & "')) AS tblSalesLineItemsNPTill  " _
             & " ON tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND  tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id LEFT OUTER JOIN " _
             & "tblDefCreditCards ON tblSalesNPTill.credit_card_id = tblDefCreditCards.credit_card_id " _
-            & " WHERE    sale_date between '" & Format(CDate(FromDate.Date & " 00:00:01"), "yyyy/MM/dd hh:mm:ss tt") & "' and  '" & Format(CDate(ToDate.Date & " 23:59:59"), "yyyy/MM/dd hh:mm:ss tt") & "'   " _
+            & " WHERE    sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & Format(ToDate.Date.AddDays(1), "yyyyMMdd") & "'   " _
             & IIf(POSCode.Trim = "", "", _
             " and pos_code = '" & Replace(POSCode, "'", "''") & "'") _
             & IIf(SaleID.Trim = "", "", " and tblSalesNPTill.Sale_ID = '" & Replace(SaleID, "'", "''") & "'") _
