@@ -40,7 +40,7 @@ Partial Public Class NonPaymentTillDAL
                 ' line amount.
                 strSQL &= "                      tblSalesLineItemsNPTill.product_discount_amount * tblSalesLineItemsNPTill.qty AS product_discount_amount," & vbLf
                 strSQL &= "                          (SELECT     SUM(tblSalesLineItemsNPTill.mem_discount_amount * tblSalesLineItemsNPTill.qty)" & vbLf
-                strSQL &= "                            From tblSales, tblSalesLineItemsNPTill" & vbLf
+                strSQL &= "                            From tblSalesLineItemsNPTill" & vbLf
                 strSQL &= "                            WHERE      tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id AND (tblSalesNPTill.sale_id = @SalesIds) AND" & vbLf
                 strSQL &= "                                                   (tblSalesNPTill.shop_id = @ShopIds)) AS mem_discount_amount, tblSalesNPTill.pos_code," & vbLf
                 ' The member number is padded and joined, so member_no 42, percentage_code 5 and
@@ -93,7 +93,7 @@ Partial Public Class NonPaymentTillDAL
                 strSQL &= "                      tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS Product_code, tblSalesLineItemsNPTill.Unit_price,"
                 strSQL &= "                      tblSalesLineItemsNPTill.qty, tblSalesLineItemsNPTill.product_discount_amount * tblSalesLineItemsNPTill.qty AS product_discount_amount,"
                 strSQL &= "                          (SELECT     SUM(tblSalesLineItemsNPTill.mem_discount_amount * tblSalesLineItemsNPTill.qty)" & vbLf
-                strSQL &= "                            From tblSales, tblSalesLineItemsNPTill" & vbLf
+                strSQL &= "                            From tblSalesLineItemsNPTill" & vbLf
                 strSQL &= "                            WHERE      tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id AND (tblSalesNPTill.sale_id = @SalesIds) AND"
                 strSQL &= "                                                   (tblSalesNPTill.shop_id = @ShopIds)) AS mem_discount_amount, tblSalesNPTill.pos_code," & vbLf
                 strSQL &= "                           tblDefShops.address AS Address, tblDefShops.phone1, RIGHT('000000' + CONVERT(varchar(6)," & vbLf
@@ -174,10 +174,13 @@ Partial Public Class NonPaymentTillDAL
             End If
             myHashTable.Add("PrintRights", blnCanPrint)
             myHashTable.Add("ExportRights", blnCanExport)
-            ' Hashtable.Add throws on an existing key, so any earlier invoice entry is removed
-            ' before the new one is added.
+            ' Hashtable.Add throws on an existing key, so any earlier invoice entries are removed
+            ' before the new ones are added.
             If gObjMyAppHashTable.Contains(EnumHashTableKeyConstants.PrintInvoice) Then
                 gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.PrintInvoice)
+            End If
+            If gObjMyAppHashTable.Contains(EnumHashTableKeyConstants.PrintVariables) Then
+                gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.PrintVariables)
             End If
             gObjMyAppHashTable.Add(EnumHashTableKeyConstants.PrintInvoice, myHashTable)
             gObjMyAppHashTable.Add(EnumHashTableKeyConstants.PrintVariables, htblSPIPVariables)
@@ -319,6 +322,7 @@ Partial Public Class NonPaymentTillDAL
             Next
 
             objTrans.Commit()
+            Return True
 
         Catch ex As Exception
             ' One failure undoes the deletes of every sale in the list, not only the one that
