@@ -25,7 +25,7 @@ Partial Public Class NonPaymentTillDAL
             Dim dtSize As DataTable
             Dim intCounter As Integer
             Dim arrSizes() As String
-            Dim arrSizesQty() As Integer
+            Dim arrSizesQty() As Double
             Dim dt As DataTable
             Dim strSaleId As String
             Dim curPrice As Double
@@ -34,7 +34,7 @@ Partial Public Class NonPaymentTillDAL
             Dim intSize As Double
             Dim dblMemberDist As Double, dblMarkdonwn As Double, AdjDiscount As Double
             Dim dtSaleDate As String
-            Dim intItmQty As Integer
+            Dim intItmQty As Double
             Dim strProductDesc As String, strCustomerName As String, strCustomerAddress As String, strCustomerNo As String
             Dim strArticleCode As String
             Dim blnIsInserted As Boolean = False
@@ -66,10 +66,10 @@ Partial Public Class NonPaymentTillDAL
                 ' If the sale has no sizes, every slot keeps its empty name and zero quantity.
                 If dtSize.Rows.Count > 0 Then
                     ' There are only nine size columns. With more than nine distinct sizes the
-                    ' method returns before writing anything, the Finally block still closes the
-                    ' connection, and myTrans is never committed.
+                    ' method raises an error before writing anything, myTrans is rolled back and
+                    ' the Finally block still closes the connection.
                     If dtSize.Rows.Count > 9 Then
-                        Exit Sub
+                        Throw New Exception("The sale has more than nine distinct sizes, which the invoice cannot show.")
                     Else
                         For intCounter = 0 To dtSize.Rows.Count - 1
                             arrSizes(intCounter) = CStr(CType(dtSize.Rows(intCounter).Item(0), String))
@@ -191,6 +191,7 @@ Partial Public Class NonPaymentTillDAL
                 strQ += "                        tblDefShops ON tblSalesNPTill.shop_id = tblDefShops.shop_id ON tblMemberInfo.member_id = tblSalesNPTill.member_id LEFT OUTER JOIN"
                 strQ += "                         tblDefShopEmployees ON tblSalesNPTill.employee_id = tblDefShopEmployees.shop_employee_id"
                 strQ &= "    WHERE     (tblDefShops.shop_id = " & intShopId & ") AND (CONVERT(varchar, tblSalesNPTill.sale_id) = '" & intSaleIdForInvoiceNo & "')"
+                strQ &= "    ORDER BY tblDefProducts.Product_number, tblDefCombinitions.field_name"
 
 
                 dt = New DataTable
@@ -209,8 +210,8 @@ Partial Public Class NonPaymentTillDAL
                     blnIsInserted = False
 
                     ' Rows are merged only while Code and Color equal those of the row before, so
-                    ' a group is a run of adjacent rows. The query has no ORDER BY, so the runs
-                    ' follow whatever order SQL Server returns.
+                    ' a group is a run of adjacent rows. The query orders by Code and Color, so
+                    ' each article and colour forms a single run.
                     If dt.Rows(CType(TotalInvoices, Integer))("Code") = strPreviouscode And _
                        dt.Rows(CType(TotalInvoices, Integer))("Color") = strPreviousColor Then
 
@@ -226,14 +227,10 @@ Partial Public Class NonPaymentTillDAL
                         strCustomerNo = dt.Rows(CType(TotalInvoices, Integer))("CustomerNo").ToString
                         For intCounter = 0 To 8
                             Dim strTemp As String
-                            ' A size code shorter than three characters gets one leading zero
-                            ' before matching: "12" becomes "012" and "8" becomes "08". A code
-                            ' that matches no slot still counts in QtyTotal but in no S column.
-                            If Len(dt.Rows(CType(TotalInvoices, Integer))("Sizes")) < 3 Then
-                                strTemp = "0" & dt.Rows(CType(TotalInvoices, Integer))("Sizes")
-                            Else
-                                strTemp = dt.Rows(CType(TotalInvoices, Integer))("Sizes")
-                            End If
+                            ' The size code is matched as stored, like the slot names, which
+                            ' come from the same column. A code that matches no slot still
+                            ' counts in QtyTotal but in no S column.
+                            strTemp = dt.Rows(CType(TotalInvoices, Integer))("Sizes")
                             If Trim(arrSizes(intCounter)) = strTemp Then
                                 arrSizesQty(intCounter) = arrSizesQty(intCounter) + dt.Rows(CType(TotalInvoices, Integer))("Qty")
                                 Exit For
@@ -274,8 +271,12 @@ Partial Public Class NonPaymentTillDAL
                         blnIsInserted = True
                         intRtnValue = Convert.ToInt16(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strQ, Nothing, 0))
 
-                        ' Quantities restart at zero for the new group.
+                        ' Quantities and discounts restart at zero for the new group.
                         intItmQty = 0
+                        dblDisc = 0
+                        dblMemberDist = 0
+                        dblMarkdonwn = 0
+                        AdjDiscount = 0
                         For intCounter = 0 To 8
                             arrSizesQty(intCounter) = 0
                         Next
@@ -292,11 +293,7 @@ Partial Public Class NonPaymentTillDAL
                         strCustomerNo = IIf(IsDBNull(dt.Rows(TotalInvoices).Item("CustomerNo")) = True, "", dt.Rows(TotalInvoices).Item("CustomerNo"))
                         For intCounter = 0 To 8
                             Dim strTemp As String
-                            If Len(dt.Rows(CType(TotalInvoices, Integer))("Sizes")) < 3 Then
-                                strTemp = "0" & dt.Rows(CType(TotalInvoices, Integer))("Sizes")
-                            Else
-                                strTemp = dt.Rows(CType(TotalInvoices, Integer))("Sizes")
-                            End If
+                            strTemp = dt.Rows(CType(TotalInvoices, Integer))("Sizes")
 
                             If Trim(arrSizes(intCounter)) = strTemp Then
                                 ' Plain assignment is enough here because the slots were just
@@ -381,7 +378,7 @@ Partial Public Class NonPaymentTillDAL
             End Try
         Finally
             objSelect = Nothing
-            ' This runs on every exit, including the early return for too many sizes.
+            ' This runs on every exit, including the error for too many sizes.
             con.Close()
         End Try
     End Sub
