@@ -43,7 +43,11 @@ Partial Public Class NonPaymentTillDAL
 
                 ' An edit must pass for both the stored invoice date and the new date, so a sale
                 ' cannot be moved into or out of a closed period.
-                ObjCMNDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
+                Try
+                    ObjCMNDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
+                Finally
+                    ObjSaleAndReturn.SaleDateTime = saveDate
+                End Try
             End If
             'Check validations for the current date
             ObjSaleAndReturn.SaleDateTime = saveDate
@@ -145,8 +149,10 @@ Partial Public Class NonPaymentTillDAL
 
             Dim dr As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL, CType(Nothing, SqlParameter()))
             Using dr
-                If Not dr.HasRows Then
+                If dr.HasRows Then
+                    dr.Read()
                     intCreditLimit = Convert.ToInt32(dr(0))
+                    Return intCreditLimit
                 End If
 
                 Return -1
@@ -405,7 +411,7 @@ Partial Public Class NonPaymentTillDAL
                 If dr.HasRows Then
                     dr.Read()
                     ' Only Cost_type "1" counts as Fixed.
-                    strCostType = IIf(IsDBNull(dr("Cost_type").ToString), "Fixed", IIf(dr("Cost_type").ToString() = "1", "Fixed", "Percentage"))
+                    strCostType = IIf(IsDBNull(dr("Cost_type")), "Fixed", IIf(dr("Cost_type").ToString() = "1", "Fixed", "Percentage"))
                     bIsUserDefine = IIf(IsDBNull(dr("IsUserDefine")), 0, dr("IsUserDefine"))
 
                     If bIsUserDefine Then
@@ -492,7 +498,7 @@ Partial Public Class NonPaymentTillDAL
 
         Dim strSelectSQL As String
         Dim drGetClosingBal As SqlDataReader
-        If IsDate(SourceDate) Then
+        If SourceDate <> Date.MinValue Then
             ' Picks the shop's newest opening-balance row strictly before SourceDate.
             strSelectSQL = "select transaction_time as closing_date from tblDefShopOpenBalance  where transaction_time <'" & SourceDate & "'" & _
                             "  AND shop_id ='" & ShopID & "' Order by transaction_time desc"
@@ -528,15 +534,15 @@ Partial Public Class NonPaymentTillDAL
             Dim dblClosingBal As Long
 
 
-            ' The MAX subquery spans all shops, so a row comes back only when this shop holds the
-            ' member's newest closing. Otherwise the sum restarts at BUSINESS_START_DATE from a
-            ' balance of 0.
+            ' The member's newest closing at this shop. With none, the sum restarts at
+            ' BUSINESS_START_DATE from a balance of 0.
             strSelectSQL = "SELECT member_id, closing_date, closing_balance  From tblMemberClosing " & _
                               " WHERE (member_id = " & CustomerID & ") AND Shop_id =" & ShopId & " AND closing_date =(SELECT MAX(closing_date) " & _
-                             "FROM tblMemberClosing WHERE (member_id = " & CustomerID & "))"
+                             "FROM tblMemberClosing WHERE (member_id = " & CustomerID & ") AND Shop_id =" & ShopId & ")"
 
 
             dr = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSelectSQL, CType(Nothing, SqlParameter()))
+            Using dr
             If dr.HasRows Then
                 dr.Read()
                 dtClosingDate = CDate(dr("closing_date"))
@@ -545,7 +551,7 @@ Partial Public Class NonPaymentTillDAL
                 dtClosingDate = GetSystemConfigurationValue("BUSINESS_START_DATE")
                 dblClosingBal = CalculateOutstanding(CustomerID, dtClosingDate, Now.Date, 0, EnumTransactionType.Sale.ToString, ShopId)
             End If
-            dr.Close()
+            End Using
             Return dblClosingBal
         Catch ex As Exception
             Throw ex
