@@ -19,7 +19,7 @@ Public Class POSCashFlowManagementDAL
             strSQL = " Insert Into tblPosCashFlowReport (Shop_ID, SDR_Date, Pos_Msg,Physical_Cash_5000, " & _
                 " Physical_Cash_1000, Physical_Cash_500,Physical_Cash_100,Physical_Cash_50, Physical_Cash_10, Physical_Cash_5, Physical_Cash_Other, Updated_On ,Transaction_Time ,shift_Name,POS_Name,Submitted_Cash,User_Name,SDR_ID,Physical_Cash_20) VALUES (" & ObjModel.Shop.ShopID & ", '" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', N'" & Replace(ObjModel.PosMsg, "'", "''") & "', " & _
                 ObjModel.PhysicalCash5000 & ", " & ObjModel.PhysicalCash1000 & ", " & ObjModel.PhysicalCash500 & ", " & ObjModel.PhysicalCash100 & ", " & ObjModel.PhysicalCash50 & ", " & ObjModel.PhysicalCash10 & ", " & ObjModel.PhysicalCash5 & ", " & ObjModel.PhysicalCashOther & ", '" & ObjModel.UpdatedOn.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & Replace(ObjModel.ShiftName, "'", "''") & "','" & Replace(ObjModel.POSCode, "'", "''") & "',"
-            strSQL += ObjModel.SumbittedCash & ",'" & Replace(ObjModel.UserName, "'", "''") & "','" & ObjModel.SDRID & "', " & ObjModel.PhysicalCash20 & " ) Select Ident_Current('tblPosCashFlowReport') "
+            strSQL += ObjModel.SumbittedCash & ",'" & Replace(ObjModel.UserName, "'", "''") & "','" & ObjModel.SDRID & "', " & ObjModel.PhysicalCash20 & " ) Select SCOPE_IDENTITY() "
 
             ObjModel.ActivityLog.LogRef = SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
 
@@ -59,7 +59,7 @@ Public Class POSCashFlowManagementDAL
 
             strSQL = " Insert into tblPosOpeningBalance (Dated, Opening_Balance, shop_id, Physical_Cash, Cash_Difference, closing_balance, comments, transaction_time, Pos_name, Pos_Ref_no, System_cash ) " & _
             " values ('" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "'," & GettingPOSOpeningBal(ObjModel.TransactionDate, ObjModel.POSCode, ObjModel.Shop.ShopID, sqlTransaction) & ",'" & ObjModel.Shop.ShopID & "','" & ObjModel.PhysicalCashTotal & "','" & dblDifference & "'," & dblRetainCash & ",'" & Replace(ObjModel.PosMsg, "'", "''")
-            strSQL += "','" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & Replace(ObjModel.POSCode, "'", "''") & "','" & GettingPOSCode(ObjModel.Shop.ShopID, ObjModel.POSCode, sqlTransaction) & "'," & dblSystemCash & ") Select Ident_Current('tblPosOpeningBalance') "
+            strSQL += "','" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & Replace(ObjModel.POSCode, "'", "''") & "','" & GettingPOSCode(ObjModel.Shop.ShopID, ObjModel.POSCode, sqlTransaction) & "'," & dblSystemCash & ") Select SCOPE_IDENTITY() "
 
             ObjModel.ActivityLog.LogRef = SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
             ObjModel.ActivityLog.SQLType = "INSERT"
@@ -71,7 +71,7 @@ Public Class POSCashFlowManagementDAL
 
             strSQL = " insert into tblAccountTransactions (shop_id, account_id, amount, transaction_date, " & _
                         " comments,credit_for,transaction_time,pos_code,Entity_id) " & _
-                         " values ('" & ObjModel.Shop.ShopID & "', '" & funGetAccountID("Head Office", sqlTransaction) & "', '" & ObjModel.SumbittedCash * -1 & "', '" & DateAdd(DateInterval.Minute, -1, ObjModel.TransactionDate).ToString("yyyy-MM-dd hh:mm:ss tt") & "', 'Cash From POS', 'POS CASH', '" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' , '" & Replace(ObjModel.POSCode, "'", "''") & "'," & ObjModel.SDRID & ") Select Ident_Current('tblAccountTransactions')"
+                         " values ('" & ObjModel.Shop.ShopID & "', '" & funGetAccountID("Head Office", sqlTransaction) & "', '" & ObjModel.SumbittedCash * -1 & "', '" & DateAdd(DateInterval.Minute, -1, ObjModel.TransactionDate).ToString("yyyy-MM-dd hh:mm:ss tt") & "', 'Cash From POS', 'POS CASH', '" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' , '" & Replace(ObjModel.POSCode, "'", "''") & "'," & ObjModel.SDRID & ") Select SCOPE_IDENTITY()"
 
             ObjModel.ActivityLog.LogRef = SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
             ObjModel.ActivityLog.SQLType = "INSERT"
@@ -241,7 +241,7 @@ Public Class POSCashFlowManagementDAL
 
         strSQL = " SELECT SUM(amount) AS total_receipts " & _
             " From tblMemberReceipts " & _
-            " WHERE (transaction_type = 'CustReceipt') AND (transaction_time  > '" & funGetLastClosing(ShopID, POSCode, TransactionObject) & "') and transaction_time <='" & newClosingDate & "' And Pos_code ='" & Replace(POSCode, "'", "''") & "' " & _
+            " WHERE (transaction_type = 'CustReceipt') AND (transaction_time  > '" & funGetLastClosing(ShopID, POSCode, TransactionObject).ToString("yyyy-MM-dd hh:mm:ss tt") & "') and transaction_time <='" & newClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' And Pos_code ='" & Replace(POSCode, "'", "''") & "' " & _
             " AND Shop_ID = " & ShopID
 
         Dim objDR As System.Data.DataRow
@@ -267,7 +267,7 @@ Public Class POSCashFlowManagementDAL
         strSQL = " SELECT SUM(amount) AS total_payments " & _
             " From tblMemberReceipts " & _
             " WHERE  (transaction_type = 'CustPayment') " & _
-            " AND (transaction_time  > '" & funGetLastClosing(ShopID, POSCode, TransactionObject) & "') and transaction_time <='" & newClosingDate & "' And Pos_code ='" & Replace(POSCode, "'", "''") & "' " & _
+            " AND (transaction_time  > '" & funGetLastClosing(ShopID, POSCode, TransactionObject).ToString("yyyy-MM-dd hh:mm:ss tt") & "') and transaction_time <='" & newClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' And Pos_code ='" & Replace(POSCode, "'", "''") & "' " & _
             " AND Shop_ID = " & ShopID
 
         If TransactionObject IsNot Nothing Then
@@ -325,7 +325,7 @@ Public Class POSCashFlowManagementDAL
             Dim strSQL As String
             strSQL = " Update tblPosCashFlowReport  SET " & _
           " Shop_ID = " & ObjModel.Shop.ShopID & ", " & _
-          " SDR_Date = '" & ObjModel.SDRDate & "', " & _
+          " SDR_Date = '" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', " & _
           " Pos_Msg = N'" & Replace(ObjModel.PosMsg, "'", "''") & "', " & _
           " Physical_Cash_5000 = " & ObjModel.PhysicalCash5000 & ", " & _
           " Physical_Cash_1000  = " & ObjModel.PhysicalCash1000 & ", " & _
@@ -335,7 +335,8 @@ Public Class POSCashFlowManagementDAL
           " Physical_Cash_10 = " & ObjModel.PhysicalCash10 & ", " & _
           " Physical_Cash_5 = " & ObjModel.PhysicalCash5 & ", " & _
           " Physical_Cash_Other = " & ObjModel.PhysicalCashOther & ", " & _
-          " Updated_On = '" & ObjModel.UpdatedOn & "', Submitted_Cash = " & ObjModel.SumbittedCash & _
+          " Physical_Cash_20 = " & ObjModel.PhysicalCash20 & ", " & _
+          " Updated_On = '" & ObjModel.UpdatedOn.ToString("yyyy-MM-dd hh:mm:ss tt") & "', Submitted_Cash = " & ObjModel.SumbittedCash & _
           " WHERE SDR_ID = " & ObjModel.SDRID & _
           " and Shop_ID = " & ObjModel.Shop.ShopID & " and Pos_name = '" & Replace(ObjModel.POSCode, "'", "''") & "'"
             SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
@@ -355,7 +356,7 @@ Public Class POSCashFlowManagementDAL
 
 
             Dim dblLastClose As Double
-            dblLastClose = dblPOSOpening - GettingTotalTransactionValueAfterLastClosing(ObjModel.Shop.ShopID, ObjModel.TransactionDate, funGetLastClosing(ObjModel.Shop.ShopID, ObjModel.POSCode, sqlTransaction), ObjModel.POSCode, sqlTransaction)
+            dblLastClose = dblPOSOpening + GettingTotalTransactionValueAfterLastClosing(ObjModel.Shop.ShopID, ObjModel.TransactionDate, funGetLastClosing(ObjModel.Shop.ShopID, ObjModel.POSCode, sqlTransaction, ObjModel.SDRDate), ObjModel.POSCode, sqlTransaction)
 
             Dim dblSystemCash As Double
             dblSystemCash = dblLastClose + funGetCustomerBalance(ObjModel.Shop.ShopID, ObjModel.TransactionDate, ObjModel.POSCode, sqlTransaction)
@@ -364,9 +365,9 @@ Public Class POSCashFlowManagementDAL
             dblDifference = ObjModel.PhysicalCashTotal - dblSystemCash
 
             strSQL = " Update tblPosOpeningBalance  SET Opening_Balance = " & GettingPOSOpeningBal(ObjModel.TransactionDate, ObjModel.POSCode, ObjModel.Shop.ShopID, sqlTransaction) & ", " & _
-                     " Dated ='" & ObjModel.SDRDate & "', Physical_Cash ='" & ObjModel.PhysicalCashTotal & "', Cash_Difference = '" & dblDifference & "', " & _
-                     "closing_balance = " & dblSystemCash & "," & _
-                     " transaction_time = '" & ObjModel.TransactionDate & "' Where (Pos_Ref_no = " & GettingPOSCode(ObjModel.Shop.ShopID, ObjModel.POSCode, sqlTransaction) & ") And (shop_id = " & ObjModel.Shop.ShopID & ") And (Pos_name = '" & Replace(ObjModel.POSCode, "'", "''") & "')"
+                     " Dated ='" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', Physical_Cash ='" & ObjModel.PhysicalCashTotal & "', Cash_Difference = '" & dblDifference & "', " & _
+                     "closing_balance = " & (ObjModel.PhysicalCashTotal - ObjModel.SumbittedCash) & "," & _
+                     " transaction_time = '" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' Where (Pos_Ref_no = " & ObjModel.SDRID & ") And (shop_id = " & ObjModel.Shop.ShopID & ") And (Pos_name = '" & Replace(ObjModel.POSCode, "'", "''") & "')"
 
 
             SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
@@ -380,6 +381,11 @@ Public Class POSCashFlowManagementDAL
             ObjModel.ActivityLog.LogRef = ObjModel.SDRID
             ObjModel.ActivityLog.RefType = GettingPOSCode(ObjModel.Shop.ShopID, ObjModel.POSCode, sqlTransaction)
             UtilityDAL.BuildActivityLog(ObjModel.ActivityLog, sqlTransaction)
+
+            strSQL = " Update tblAccountShopBAB set  Accumulative_balance = Accumulative_balance + " & ObjModel.SumbittedCash & " + (SELECT ISNULL(SUM(amount), 0) FROM tblAccountTransactions WHERE (Entity_id = " & ObjModel.SDRID & ")" & _
+            " AND (pos_code = '" & Replace(ObjModel.POSCode, "'", "''") & "') AND (credit_for = 'POS CASH') And (shop_id ='" & ObjModel.Shop.ShopID & "')) " & _
+            " where shop_id ='" & ObjModel.Shop.ShopID & "' and Account_id = " & funGetAccountID("Head Office", sqlTransaction)
+            SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
 
             strSQL = " UPDATE tblAccountTransactions SET amount = " & ObjModel.SumbittedCash * -1 & "  WHERE (Entity_id = " & ObjModel.SDRID & ")" & _
             " AND (pos_code = '" & Replace(ObjModel.POSCode, "'", "''") & "') AND (credit_for = 'POS CASH') And (shop_id ='" & ObjModel.Shop.ShopID & "')"
@@ -452,6 +458,11 @@ Public Class POSCashFlowManagementDAL
             ObjModel.ActivityLog.ShopID = ObjModel.Shop.ShopID
             ObjModel.ActivityLog.UserID = ObjModel.ActivityLog.UserID
             UtilityDAL.BuildSQLLog(ObjModel.ActivityLog, sqlTransaction)
+
+            strSQL = " Update tblAccountShopBAB set  Accumulative_balance = Accumulative_balance + (SELECT ISNULL(SUM(amount), 0) FROM tblAccountTransactions WHERE (Entity_id = " & ObjModel.SDRID & ")" & _
+                    " AND (pos_code = '" & Replace(ObjModel.POSCode, "'", "''") & "') AND (credit_for = 'POS CASH') And (shop_id ='" & ObjModel.Shop.ShopID & "')) " & _
+                    " where shop_id ='" & ObjModel.Shop.ShopID & "' and Account_id = " & funGetAccountID("Head Office", sqlTransaction)
+            SQLHelper.ExecuteScaler(sqlTransaction, CommandType.Text, strSQL, Nothing)
 
             strSQL = " DELETE FROM tblAccountTransactions WHERE (Entity_id = " & ObjModel.SDRID & ")" & _
                     " AND (pos_code = '" & Replace(ObjModel.POSCode, "'", "''") & "') AND (credit_for = 'POS CASH') And (shop_id ='" & ObjModel.Shop.ShopID & "') "
