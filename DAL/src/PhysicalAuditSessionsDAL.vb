@@ -301,6 +301,7 @@ Public Class PhysicalAuditSessionsDAL
 
     Public Function LoadItemsFromFile(ByVal strPath As String) As DataTable
         Dim intCounter As Integer = 0
+        Dim objProgress As Utility.frmProgressBar_Dynamic = Nothing
         Try
             Dim arrProductInfo() As String
             Dim arrProductValues(3) As String
@@ -318,7 +319,7 @@ Public Class PhysicalAuditSessionsDAL
             Application.DoEvents()
 
             ' The bar's range is the line count, and it is advanced once per line, matched or not.
-            Dim objProgress As Utility.frmProgressBar_Dynamic = Utility.ShowProgressBar_Dynamic("frmPhysicalAuditSession", arrFileInfo.Length, "Loading")
+            objProgress = Utility.ShowProgressBar_Dynamic("frmPhysicalAuditSession", arrFileInfo.Length, "Loading")
             objProgress.Show()
 
             Dim intLoopCounter As Integer
@@ -371,6 +372,7 @@ Public Class PhysicalAuditSessionsDAL
         Catch ex As Exception
             Throw ex
         Finally
+            If objProgress IsNot Nothing Then objProgress.Dispose()
         End Try
     End Function
 
@@ -507,7 +509,7 @@ Public Class PhysicalAuditSessionsDAL
                         " INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id" & _
                         " INNER JOIN  tblShopProductInventory ON tblProductItem.Product_Item_ID = tblShopProductInventory.Product_Item_ID " & _
                         " INNER JOIN tblDefSizes On tblDefSizes.size_id = tblProductItem.Size_ID " & _
-                        " WHERE  tblShopProductInventory.quantity <> 0  " & _
+                        " WHERE  tblShopProductInventory.quantity <> 0 AND tblShopProductInventory.shop_id = " & intShopID & " " & _
                         " AND  tblShopProductInventory.Product_Item_ID not In ( " & _
                         " Select tblPhysicalInventoryItems.Product_Item_ID  " & _
                         " From tblPhysicalInventoryItems INNER JOIN tblPhysicalInventoryChecks ON tblPhysicalInventoryItems.pcheck_id = tblPhysicalInventoryChecks.pcheck_id AND tblPhysicalInventoryItems.shop_id = tblPhysicalInventoryChecks.shop_id " & _
@@ -544,7 +546,7 @@ Public Class PhysicalAuditSessionsDAL
     Private Function GetPhysicalAuditStatus(ByVal intPCheckId As Integer, ByVal intShopId As Integer) As String
         Try
             Dim strQuery As String = "SELECT status FROM tblPhysicalInventoryChecks " & _
-                                     " WHERE pcheck_id = " & intPCheckId
+                                     " WHERE pcheck_id = " & intPCheckId & " AND shop_id = " & intShopId
 
             Dim strStatus As String = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strQuery, Nothing)
 
