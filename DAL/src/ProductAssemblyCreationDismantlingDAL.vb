@@ -78,7 +78,9 @@ Public Class ProductAssemblyCreationDismantlingDAL
             trans.Commit()
             Return True
         Catch sqlExcep As SqlException
-            trans.Rollback()
+            If trans.Connection IsNot Nothing Then
+                trans.Rollback()
+            End If
             Throw sqlExcep
         Catch exc As Exception
             ' After a commit or rollback the transaction's Connection is Nothing and Rollback
