@@ -244,7 +244,7 @@ Public Class ProductBarcodesDAL
                                  & dr("Atbs3").ToString.Replace("'", "''") & "','" _
                                  & dr("Atbs4").ToString.Replace("'", "''") & "', '" _
                                  & dr("Atbs5").ToString.Replace("'", "''") & "', '" _
-                                 & dr("Atbs4").ToString.Replace("'", "''") & "'," _
+                                 & dr("Atbs6").ToString.Replace("'", "''") & "'," _
                                  & IIf(IsDBNull(dr("Discount")), 0.0, dr("Discount")) & ") "
                         ElseIf PreviosPriceCheck Then
                             strSQL = "INSERT INTO TmpLabels (Company, prod_code, prod_name, prod_size, prod_color, prod_price, prod_atbs1, prod_atbs2, prod_atbs3, prod_atbs4, prod_atbs5, prod_atbs6,Previos_Price) VALUES ('" _
@@ -259,7 +259,7 @@ Public Class ProductBarcodesDAL
                                  & dr("Atbs3").ToString.Replace("'", "''") & "','" _
                                  & dr("Atbs4").ToString.Replace("'", "''") & "', '" _
                                  & dr("Atbs5").ToString.Replace("'", "''") & "', '" _
-                                 & dr("Atbs4").ToString.Replace("'", "''") & "', " _
+                                 & dr("Atbs6").ToString.Replace("'", "''") & "', " _
                                 & IIf(IsDBNull(dr("PrePrice")), 0.0, dr("PrePrice")) & ") "
 
                         Else
@@ -275,7 +275,7 @@ Public Class ProductBarcodesDAL
                                  & dr("Atbs3").ToString.Replace("'", "''") & "','" _
                                  & dr("Atbs4").ToString.Replace("'", "''") & "', '" _
                                  & dr("Atbs5").ToString.Replace("'", "''") & "', '" _
-                                 & dr("Atbs4").ToString.Replace("'", "''") & "')"
+                                 & dr("Atbs6").ToString.Replace("'", "''") & "')"
                         End If
 
 
@@ -287,6 +287,8 @@ Public Class ProductBarcodesDAL
         Catch ex As Exception
             ts.Rollback()
             Throw ex
+        Finally
+            objsql.Close()
         End Try
     End Sub
     Public Function GetProductList(ByVal intShopId As Integer, ByVal strWhere As String) As DataTable
@@ -307,8 +309,8 @@ Public Class ProductBarcodesDAL
                             "                     tblDefCategory ON tblDefProducts.category_id = tblDefCategory.category_id LEFT OUTER JOIN  " & _
                             "         tblDefProductGroups ON tblDefProducts.Product_group_id = tblDefProductGroups.product_group_id LEFT OUTER JOIN  " & _
                             "                    tblDefDefects ON tblDefProducts.subcategory_id = tblDefDefects.defect_id    " & _
-                            "   AND (tblDefProducts.status = 1) AND (ISNULL(tblDefProducts.Barcode_Print, 0) = 0)   " & _
-                            strWhere & "  ORDER BY  tblDefProducts.Product_number, tblDefProducts.sort_order, tblDefSizes.field_code, tblDefSizes.sort_order, tblDefCombinitions.field_code, tblDefCombinitions.sort_order"
+                            strWhere & "   AND (tblDefProducts.status = 1) AND (ISNULL(tblDefProducts.Barcode_Print, 0) = 0)   " & _
+                            "  ORDER BY  tblDefProducts.Product_number, tblDefProducts.sort_order, tblDefSizes.field_code, tblDefSizes.sort_order, tblDefCombinitions.field_code, tblDefCombinitions.sort_order"
                 Else
                     strSQL = "SELECT     tblProductItem.Product_Item_ID, " & _
                              " tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS [Product Code], tblDefProducts.item_name [Product Name], " & _
@@ -322,8 +324,8 @@ Public Class ProductBarcodesDAL
                              "                     tblDefCategory ON tblDefProducts.category_id = tblDefCategory.category_id LEFT OUTER JOIN  " & _
                              "         tblDefProductGroups ON tblDefProducts.Product_group_id = tblDefProductGroups.product_group_id LEFT OUTER JOIN  " & _
                              "                     tblDefDefects ON tblDefProducts.subcategory_id = tblDefDefects.defect_id " & _
-                             " AND (tblDefProducts.status = 1) AND (ISNULL(tblDefProducts.Barcode_Print, 0) = 0)  " & _
-                             strWhere & "  ORDER BY  tblDefProducts.Product_number, tblDefSizes.field_code, tblDefCombinitions.field_code"
+                             strWhere & " AND (tblDefProducts.status = 1) AND (ISNULL(tblDefProducts.Barcode_Print, 0) = 0)  " & _
+                             "  ORDER BY  tblDefProducts.Product_number, tblDefSizes.field_code, tblDefCombinitions.field_code"
                 End If
             Else
                 If GetSystemConfigurationValue("product_code_only") = True Then
