@@ -57,15 +57,15 @@ Partial Public Class ProductDAL
             '***** Now perform the action
             If strAction = "Save" Then
                 ' Save only builds the statement here and runs it further down, so the
-                ' trailing Ident_Current can return the table's last identity value as
-                ' ProductInventoryId.
+                ' trailing Scope_Identity can return the identity value of the row this
+                ' statement inserted as ProductInventoryId.
                 strSQL = "INSERT INTO tblDefProductInvLevelNBlock" & _
                     "(shop_id, min_level, opt_level, max_level, Product_Item_ID)" & _
                     "   VALUES(" & _
                     objReOrderLevel.ShopID & ", @min_level, " & _
                     objReOrderLevel.Opt & ", @max_level, " & _
                     intId & ")" & _
-                    " Select Ident_Current('tblDefProductInvLevelNBlock')"
+                    " Select Scope_Identity()"
 
             ElseIf strAction = "Update" Then
                 strSQL = "UPDATE tblDefProductInvLevelNBlock " & _
@@ -110,6 +110,7 @@ Partial Public Class ProductDAL
                 objReOrderLevel.ActivityLog.SQL = strSQL
                 UtilityDAL.BuildSQLLog(objReOrderLevel.ActivityLog, trans)
             End If
+            Return True
 
         Catch ex As Exception
             Throw ex
