@@ -117,8 +117,9 @@ Partial Public Class ProductDAL
         Dim conn As New SqlConnection(SQLHelper.CON_STR)
         conn.Open()
         Dim mySQLTrans As SqlTransaction = conn.BeginTransaction
+        Dim objfrm As Utility.frmProgressBar_Dynamic = Nothing
         Try
-            Dim objfrm As Utility.frmProgressBar_Dynamic = Utility.Utility.ShowProgressBar_Dynamic("frmUpdateProductInformation", objProductlist.Count, "Updating Grid")
+            objfrm = Utility.Utility.ShowProgressBar_Dynamic("frmUpdateProductInformation", objProductlist.Count, "Updating Grid")
             objfrm.Show()
             Application.DoEvents()
             Application.DoEvents()
@@ -216,6 +217,7 @@ Partial Public Class ProductDAL
 
             UpdateProductInformation = True
         Catch ex As Exception
+            If objfrm IsNot Nothing Then objfrm.Dispose()
             mySQLTrans.Rollback()
             Throw ex
         Finally
