@@ -181,7 +181,7 @@ Partial Public Class ProductDAL
             da.Fill(tblProducts)
             Return tblProducts
         Catch ex As Exception
-
+            Throw (ex)
         End Try
     End Function
 
@@ -239,9 +239,11 @@ Partial Public Class ProductDAL
                 ' "abc", before any query runs.
                 If strCondition.Trim.Length > 0 Then
                     ' With a condition, only prices whose end_date is Null are kept. Without a
-                    ' condition there is no end_date filter, so every price row of each item is
-                    ' returned.
+                    ' condition the same end_date filter applies, so only the current price row
+                    ' of each item is returned.
                     strSQL &= " WHERE tblDefProducts.line_item_id = " & CInt(strCondition) & " And tblDefProductPrice.end_date is Null"
+                Else
+                    strSQL &= " WHERE tblDefProductPrice.end_date is Null"
                 End If
                 ' Ordering by sort_order then Product_number is the same in all three queries.
                 strSQL &= " ORDER BY tblDefProducts.sort_order, tblDefProducts.Product_number"
