@@ -1,6 +1,7 @@
 Imports Utility.Utility
 Imports Model.Model
 Imports System.Data.SqlClient
+Imports System.Globalization
 Partial Public Class ProductDAL
 
 #Region "Functions"
@@ -100,12 +101,12 @@ Partial Public Class ProductDAL
             Catch ex As Exception
                 ' If reading or parsing the sequence fails, only the pack columns and gender are
                 ' used. This fallback selects SKUHelp.[Pack Qty] directly, with no Pack Units
-                ' column, and proddeatils is appended to rather than reset.
+                ' column, and proddeatils is reset to the gender join only.
                 prodselect1 = ", CASE WHEN (tblDefProducts.Pur_Con_factor IS NULL OR tblDefProducts.Pur_Con_factor = 0) THEN 1 ELSE tblDefProducts.Pur_Con_factor END AS [Pack Qty] "
                 strPackPrice = ",SKUHelp.[Pack Qty], SKUHelp.Price * SKUHelp.[Pack Qty] AS [Pack Price]"
                 prodselect1 += ",  cboProductGender.field_name AS [" + GetSystemConfigurationValue("Product Gender") + "]"
                 strPackPrice += " , [" + GetSystemConfigurationValue("Product Gender") + "] "
-                proddeatils += " LEFT OUTER JOIN cboProductGender ON tblDefProducts.Gender = cboProductGender.Product_Gender_ID "
+                proddeatils = " LEFT OUTER JOIN cboProductGender ON tblDefProducts.Gender = cboProductGender.Product_Gender_ID "
 
             End Try
 
@@ -163,9 +164,9 @@ Partial Public Class ProductDAL
                     Dim strSqlPart2 As String = " SELECT tblProductItem.Avg_Cost_Price as [Cost Price], tblDefProducts.line_item_id, tblProductItem.Product_Item_ID, tblDefProducts.Product_ID,tblDefSizes.size_id, tblDefCombinitions.combinition_id , '' as product_combinition_id ,   CASE WHEN IsNull(IsAssortmentEnabled, 0) = 0 THEN  tblDefProducts.Product_number  ELSE  tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code END AS Product_code , tblDefProducts.item_name as item_name, tblDefSizes.field_code as SizeCode ,  tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_code as CombinitionCode, tblDefCombinitions.field_name AS CombinitionName, tblDefProductPrice.product_price as Price, VAT ,    ISNULL(dbo.tblDefProducts.Other_Code, 0) AS [Other_Code],  tblDefProducts.IsUserDefine as [Is User Define], tblProductItem.CustomerSKUCode as [Customer SKU Code] , tblDefProducts.Cost_Type as [Cost Type] , CONVERT(Decimal(9,2), ROUND(ISNULL( Case When VAT_type ='0' or VAT_type ='Percentage' Then ( " & IIf(vatIncludedFlag, " tblDefProductPrice.product_price - tblDefProductPrice.product_price / (1 + (VAT /100))", "tblDefProductPrice.product_price * VAT /100 ") & " ) Else VAT END,0),2),2) as [Vat Value] , case when(vat_type = '0' or vat_type = 'Percentage') then  'Percentage' else 'Value' end as [Vat Type],tblDefProducts.Product_number as [ProductSorting] " & _
                      "     FROM tblDefLineItems  INNER JOIN  tblDefProducts ON tblDefLineItems.Line_Item_ID = tblDefProducts.Line_Item_ID INNER JOIN tblProductItem  ON tblProductItem.Product_ID = tblDefProducts.product_id INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
                          "		INNER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id  " & _
-                     "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date " & _
-                     "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) <= End_date and end_date is not null) " & _
-                     "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date and End_Date is null)) AND tblDefProducts.status = 1  " & _
+                     "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date " & _
+                     "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) <= End_date and end_date is not null) " & _
+                     "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date and End_Date is null)) AND tblDefProducts.status = 1  " & _
                      "     " & " )  SKUHelp  Left Outer Join " & " (select * from dbo.tblDefProductPriceShopBased where Shop_id = " & intShopID & ") as ShopBasedSKUPrices ON ShopBasedSKUPrices.Item_id = SKUHelp.Product_item_ID " & IIf(IsNothing(strPOSLineItemIDs) Or IsDBNull(strPOSLineItemIDs) Or strPOSLineItemIDs = "0" Or strPOSLineItemIDs = "", "", " WHERE line_item_id in (" & IIf(IsNothing(strPOSLineItemIDs) Or IsDBNull(strPOSLineItemIDs), 0, strPOSLineItemIDs) & ")") & IIf(intProductHelpOption = 1, " ORDER BY  [ProductSorting],[Combinition],[Size] ", " ORDER BY  item_name,[Combinition],[Size]")
                     StrSQL = strSqlPart1 + " " + strSqlPart2
 
@@ -177,9 +178,9 @@ Partial Public Class ProductDAL
                     Dim strSqlPart2 As String = " SELECT tblProductItem.Avg_Cost_Price as [Cost Price], tblDefProducts.line_item_id, tblProductItem.Product_Item_ID, tblDefProducts.Product_ID,tblDefSizes.size_id, tblDefCombinitions.combinition_id , '' as product_combinition_id ,   CASE WHEN IsNull(IsAssortmentEnabled, 0) = 0 THEN  tblDefProducts.Product_number  ELSE  tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code END AS Product_code , tblDefProducts.item_name as item_name, tblDefSizes.field_code as SizeCode ,  tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_code as CombinitionCode, tblDefCombinitions.field_name AS CombinitionName, tblDefProductPrice.product_price as Price,  VAT,    ISNULL(dbo.tblDefProducts.Other_Code, 0) AS [Other_Code],  tblDefProducts.IsUserDefine as [Is User Define], tblProductItem.CustomerSKUCode as [Customer SKU Code] , tblDefProducts.Cost_Type as [Cost Type]  ,  CONVERT(Decimal(9,2), ROUND(ISNULL( Case When VAT_type ='0' or VAT_type ='Percentage' Then ( " & IIf(vatIncludedFlag, " tblDefProductPrice.product_price - tblDefProductPrice.product_price / (1 + (VAT /100))", "tblDefProductPrice.product_price * VAT /100 ") & " ) Else VAT END,0),2),2)  as [Vat Value] , case when(vat_type = '0' or vat_type = 'Percentage') then  'Percentage' else 'Value' end as [Vat Type],tblDefProducts.Product_number as [ProductSorting]" & _
                     "     FROM tblDefLineItems  INNER JOIN  tblDefProducts ON tblDefLineItems.Line_Item_ID = tblDefProducts.Line_Item_ID INNER JOIN tblProductItem  ON tblProductItem.Product_ID = tblDefProducts.product_id INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
                         "		INNER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id  " & _
-                    "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date " & _
-                    "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) <= End_date and end_date is not null) " & _
-                    "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date and End_Date is null)) AND tblDefProducts.status = 1  " & _
+                    "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date " & _
+                    "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) <= End_date and end_date is not null) " & _
+                    "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date and End_Date is null)) AND tblDefProducts.status = 1  " & _
                     " )  SKUHelp " & IIf(IsNothing(strPOSLineItemIDs) Or IsDBNull(strPOSLineItemIDs) Or strPOSLineItemIDs = "" Or strPOSLineItemIDs = "0", "", " WHERE line_item_id in (" & IIf(IsNothing(strPOSLineItemIDs) Or IsDBNull(strPOSLineItemIDs), 0, strPOSLineItemIDs) & ")") & IIf(intProductHelpOption = 1, " ORDER BY  [ProductSorting],[Combinition],[Size] ", " ORDER BY  item_name,[Combinition],[Size]")
                     StrSQL = strSqlPart1 + "   " + strSqlPart2
                 End If
@@ -190,7 +191,7 @@ Partial Public Class ProductDAL
                     ' Stock lists add the attribute columns from the configured sequence after
                     ' ProductSorting.
                     Dim strSqlPart1 As String = " SELECT     line_item_id AS [Line Item ID], SKUHelp.Product_Item_ID AS [Product Item ID], Product_ID AS [Product ID], size_id AS [Size ID],  combinition_id AS [Combinition ID], product_combinition_id AS [Product Combinition ID], Product_code AS [Product Code],  item_name AS [Product Name], NULL AS [Line Item Name], SizeCode AS [Size], SizeName AS [Size Name], CombinitionCode AS Combinition, CombinitionName   AS [Combinition Name], ISNULL(ShopBasedSKUPrices.Price, SKUHelp.Price) as Price, [Cost Price] AS [Cost Price], tblShopProductInventory.Quantity as [Stock], VAT , isnUll(Other_Code,0) as [Other Code],  [Is User Define] , [Customer SKU Code] , [Cost Type], [Vat Value],  [Vat Type],[ProductSorting]"
-                    strSqlPart1 = strSqlPart1 + strPackPrice
+                    strSqlPart1 = strSqlPart1 + strPackPrice.Replace("SKUHelp.Price *", "ISNULL(ShopBasedSKUPrices.Price, SKUHelp.Price) *")
                     strSqlPart1 = strSqlPart1 + " FROM ( "
                     Dim strSqlPart2 As String = " SELECT tblProductItem.Avg_Cost_Price as [Cost Price], tblDefProducts.line_item_id, tblProductItem.Product_Item_ID, tblDefProducts.Product_ID,tblDefSizes.size_id, tblDefCombinitions.combinition_id , '' as product_combinition_id ,  CASE WHEN IsNull(IsAssortmentEnabled, 0) = 0 THEN  tblDefProducts.Product_number  ELSE  tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code END AS Product_code , tblDefProducts.item_name as item_name, tblDefSizes.field_code as SizeCode ,  tblDefSizes.field_name AS SizeName, tblDefCombinitions.field_code as CombinitionCode, tblDefCombinitions.field_name AS CombinitionName, tblDefProductPrice.product_price as Price  , VAT, isnUll(Other_Code,0) as [Other_Code] ,  tblDefProducts.IsUserDefine as [Is User Define], tblProductItem.CustomerSKUCode as [Customer SKU Code] , tblDefProducts.Cost_Type as [Cost Type],  CONVERT(Decimal(9,2), ROUND(ISNULL( Case When VAT_type ='0' or VAT_type ='Percentage' Then ( " & IIf(vatIncludedFlag, " tblDefProductPrice.product_price - tblDefProductPrice.product_price / (1 + (VAT /100))", "tblDefProductPrice.product_price * VAT /100 ") & " ) Else VAT END,0),2),2)  as [Vat Value] , case when(vat_type = '0' or vat_type = 'Percentage') then  'Percentage' else 'Value' end as [Vat Type] ,tblDefProducts.Product_number as [ProductSorting] "
                     ' prodselect1 starts with a comma and goes before FROM. An empty string adds
@@ -201,9 +202,9 @@ Partial Public Class ProductDAL
                     ' The attribute joins must sit before the WHERE. They are left outer joins, so
                     ' items missing an attribute are still listed with a null value.
                     strSqlPart2 = strSqlPart2 + proddeatils
-                    strSqlPart2 = strSqlPart2 + "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date "
-                    strSqlPart2 = strSqlPart2 + "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) <= End_date and end_date is not null) "
-                    strSqlPart2 = strSqlPart2 + "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date and End_Date is null)) AND tblDefProducts.status = 1  "
+                    strSqlPart2 = strSqlPart2 + "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date "
+                    strSqlPart2 = strSqlPart2 + "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) <= End_date and end_date is not null) "
+                    strSqlPart2 = strSqlPart2 + "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date and End_Date is null)) AND tblDefProducts.status = 1  "
                     ' The inner join drops items without an inventory row, and the WHERE below
                     ' keeps only rows for intShopID. Every item listed therefore has a stock
                     ' record in that shop.
@@ -230,9 +231,9 @@ Partial Public Class ProductDAL
                     strSqlPart2 = strSqlPart2 + "     FROM tblDefLineItems  INNER JOIN  tblDefProducts ON tblDefLineItems.Line_Item_ID = tblDefProducts.Line_Item_ID INNER JOIN tblProductItem  ON tblProductItem.Product_ID = tblDefProducts.product_id INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id "
                     strSqlPart2 = strSqlPart2 + "		 INNER JOIN tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id  "
                     strSqlPart2 = strSqlPart2 + proddeatils
-                    strSqlPart2 = strSqlPart2 + "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date "
-                    strSqlPart2 = strSqlPart2 + "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) <= End_date and end_date is not null) "
-                    strSqlPart2 = strSqlPart2 + "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy") & "',102) >= Start_Date and End_Date is null))  AND tblDefProducts.status = 1  "
+                    strSqlPart2 = strSqlPart2 + "	    WHERE  ((convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date "
+                    strSqlPart2 = strSqlPart2 + "     and convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) <= End_date and end_date is not null) "
+                    strSqlPart2 = strSqlPart2 + "     OR (convert(datetime,'" & dtDateForRetailPrice.Value.ToString("dd/MMM/yyyy", CultureInfo.InvariantCulture) & "',102) >= Start_Date and End_Date is null))  AND tblDefProducts.status = 1  "
                     strSqlPart2 = strSqlPart2 + " )  SKUHelp INNER JOIN tblShopProductInventory ON  SKUHelp.Product_Item_ID = tblShopProductInventory.Product_Item_ID"
                     strSqlPart2 = strSqlPart2 + " WHERE (tblShopProductInventory.shop_id = " & intShopID & ") "
                     strSqlPart2 = strSqlPart2 + IIf(IsNothing(strPOSLineItemIDs) Or IsDBNull(strPOSLineItemIDs) Or strPOSLineItemIDs = "0" Or strPOSLineItemIDs = "", "", " AND line_item_id in (" & IIf(IsNothing(strPOSLineItemIDs) Or IsDBNull(strPOSLineItemIDs), 0, strPOSLineItemIDs) & ")")
