@@ -44,7 +44,7 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             Throw ex
         Finally
-            da.Dispose()
+            If da IsNot Nothing Then da.Dispose()
         End Try
     End Function
 
@@ -66,7 +66,7 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             Throw ex
         Finally
-            da.Dispose()
+            If da IsNot Nothing Then da.Dispose()
         End Try
     End Function
     Public Function GetProductCombinations(ByVal intProductId As Integer) As DataTable
@@ -89,7 +89,7 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             Throw ex
         Finally
-            da.Dispose()
+            If da IsNot Nothing Then da.Dispose()
         End Try
     End Function
 
@@ -127,7 +127,7 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             Throw ex
         Finally
-            da.Dispose()
+            If da IsNot Nothing Then da.Dispose()
         End Try
     End Function
 
@@ -140,8 +140,8 @@ Partial Public Class ProductDAL
                 For Each objCombination As Combinations In objProduct.Combinations
                     If SKUExists(trans, objProduct.ProductID, objSize.SizeID, objCombination.CombinationID) = False Then
                         sql = "INSERT INTO tblProductItem (Product_ID, Size_ID, Combinition_id, Avg_Cost_Price) " & _
-                            " VALUES(" & objProduct.ProductID & ", " & objSize.SizeID & ", " & objCombination.CombinationID & ", " & objProduct.AverageCost & ") " & _
-                            "SELECT Ident_Current('tblProductItem')"
+                            " VALUES(" & objProduct.ProductID & ", " & objSize.SizeID & ", " & objCombination.CombinationID & ", " & Convert.ToString(objProduct.AverageCost, System.Globalization.CultureInfo.InvariantCulture) & ") " & _
+                            "SELECT SCOPE_IDENTITY()"
 
                         objProductItem.ProductItemID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, sql, Nothing))
 
@@ -159,8 +159,8 @@ Partial Public Class ProductDAL
 
                         If strAction = "Save" Then
                             sql = "INSERT INTO tblDefProductPrice (Product_item_ID, Product_Price, Start_Date, readonly) " & _
-                            " VALUES(" & objProductItem.ProductItemID & ", " & objProduct.Price & ", '" & Format(objProduct.OpeningDate, "yyyy-MM-dd") & "', '') " & _
-                            "SELECT Ident_Current('tblDefProductPrice')"
+                            " VALUES(" & objProductItem.ProductItemID & ", " & Convert.ToString(objProduct.Price, System.Globalization.CultureInfo.InvariantCulture) & ", '" & Format(objProduct.OpeningDate, "yyyy-MM-dd") & "', '') " & _
+                            "SELECT SCOPE_IDENTITY()"
 
                             Dim intProductPriceId As Integer = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, sql, Nothing))
 
@@ -194,16 +194,16 @@ Partial Public Class ProductDAL
                         Dim intPriceId As Integer = CInt(intPricId)
 
                         sql = "UPDATE tblDefProductPrice SET " & _
-                             " product_price = " & objPrice.ProductPrice & ", " & _
-                             " start_date = '" & objPrice.StartDate & "' " & _
+                             " product_price = " & Convert.ToString(objPrice.ProductPrice, System.Globalization.CultureInfo.InvariantCulture) & ", " & _
+                             " start_date = '" & Format(objPrice.StartDate, "yyyy-MM-dd") & "' " & _
                              "WHERE product_price_id = " & intPriceId & " AND end_date IS NULL"
                         Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, sql, Nothing, 0))
 
                         objPrice.ActivityLog.SQLType = "UPDATE"
                         objPrice.ActivityLog.TableName = "TblDefProductPrice"
                         objPrice.ActivityLog.SQL = sql
-                        UtilityDAL.BuildSQLLog(objPrice.ActivityLog, trans)
                         objPrice.ActivityLog.FormAction = "Update"
+                        UtilityDAL.BuildSQLLog(objPrice.ActivityLog, trans)
 
                     End If
                 Next
