@@ -14,8 +14,8 @@ Partial Public Class ProductDAL
         Dim sqlTrans As SqlTransaction = sqlConn.BeginTransaction()
 
         Try
-            strSQL = "SELECT line_item_id FROM tblDefProductsDefaultValues WHERE line_item_id = " & objProduct.LineItemID
-            count = Convert.ToInt32(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSQL, Nothing))
+            strSQL = "SELECT COUNT(*) FROM tblDefProductsDefaultValues WITH (UPDLOCK, HOLDLOCK) WHERE line_item_id = " & objProduct.LineItemID
+            count = Convert.ToInt32(SQLHelper.ExecuteScaler(sqlTrans, CommandType.Text, strSQL, Nothing))
 
             If count = 0 Then
                 strSQL = "INSERT INTO tblDefProductsDefaultValues  " & _
@@ -44,7 +44,7 @@ Partial Public Class ProductDAL
              objProduct.SubCategoryID & ", " & _
              objProduct.CostType & ", " & _
              IIf(objProduct.BarcodePrint = True, 1, 0) & _
-             ") Select Ident_Current('tblDefProductsDefaultValues')"
+             ") Select SCOPE_IDENTITY()"
 
                 Dim newProductDefaultValueId As Integer = Convert.ToInt32(SQLHelper.ExecuteScaler(sqlTrans, CommandType.Text, strSQL, Nothing))
 
@@ -121,6 +121,8 @@ Partial Public Class ProductDAL
         Catch Exception As Exception
             sqlTrans.Rollback()
             Throw Exception
+        Finally
+            sqlConn.Dispose()
         End Try
     End Function
     Public Function GetProductDefaultValues(ByVal intLineItemId As Integer) As DataTable
@@ -143,7 +145,7 @@ Partial Public Class ProductDAL
         Catch Exception As Exception
             Throw Exception
         Finally
-            da.Dispose()
+            If da IsNot Nothing Then da.Dispose()
         End Try
     End Function
     Public Shared Function GetTemplateProBarCode() As DataTable
@@ -294,6 +296,7 @@ Partial Public Class ProductDAL
                 UtilityDAL.BuildSQLLog(ObjProProductItem.ActivityLog, trans)
             End If
 
+            Return True
         Catch ex As Exception
             Throw ex
         Finally
