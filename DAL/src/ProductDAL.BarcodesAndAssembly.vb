@@ -52,7 +52,7 @@ Partial Public Class ProductDAL
                             " tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS Prod_code,  " & _
                             " tblDefSizes.field_name AS [Size], tblDefProducts.item_name, tblDefProductPrice.product_price,  " & _
                             " tblDefCombinitions.field_name AS Combination, isnull(tblDefProductGroups.field_name,'') AS Atbs1,  " & _
-                            " isnull(tblDefCategory.field_name,'') AS Atbs2, ISNULL(tblDefDefects.field_name, 0) AS Atbs3,  " & _
+                            " isnull(tblDefCategory.field_name,'') AS Atbs2, ISNULL(tblDefDefects.field_name, '') AS Atbs3,  " & _
                             " (SELECT     config_value FROM          tblRCMSConfiguration         WHERE      (config_no = 70)) AS Atbs4  " & _
                             " FROM tblDefProductPrice  INNER JOIN       tblDefProducts  " & _
                             " INNER JOIN     tblProductItem ON tblDefProducts.product_id = tblProductItem.Product_ID  " & _
@@ -94,7 +94,7 @@ Partial Public Class ProductDAL
                                 If drstbal("Prod_code").ToString.Length <= objProductBarcode.MaxProductCode Then
                                     sSQL = "INSERT INTO TmpLabels (Company, prod_code, prod_name, prod_size, prod_color, prod_price,prod_atbs1,prod_atbs2,prod_atbs3,prod_atbs4,prod_atbs5,prod_atbs6)" & _
                                               " VALUES ('" & drstbal("Company").ToString.Replace("'", "''") & "', '" & drstbal("Prod_code").ToString.Replace("'", "''") & "', '" & drstbal("item_name").ToString.Replace("'", "''") & "', '" & drstbal("Size").ToString.Replace("'", "''") & "', '" & drstbal("Combination").ToString.Replace("'", "''") & "', " & _
-                                              drstbal("product_price").ToString.Replace("'", "''") & ",'" & drstbal("Atbs1").ToString.Replace("'", "''") & "','" & drstbal("Atbs2").ToString.Replace("'", "''") & "','" & drstbal("Atbs3").ToString.Replace("'", "''") & "','" & drstbal("Atbs4").ToString.Replace("'", "''") & "',Null,Null)"
+                                              Convert.ToString(drstbal("product_price"), System.Globalization.CultureInfo.InvariantCulture).Replace("'", "''") & ",'" & drstbal("Atbs1").ToString.Replace("'", "''") & "','" & drstbal("Atbs2").ToString.Replace("'", "''") & "','" & drstbal("Atbs3").ToString.Replace("'", "''") & "','" & drstbal("Atbs4").ToString.Replace("'", "''") & "',Null,Null)"
                                     Dim intTmpLabelId As Integer = Convert.ToInt32(SQLHelper.ExecuteScaler(sqlTran, CommandType.Text, sSQL, Nothing))
                                 End If
                             Next
@@ -105,7 +105,7 @@ Partial Public Class ProductDAL
                         If drstbal("Prod_code").ToString.Length <= objProductBarcode.MaxProductCode Then
                             sSQL = "INSERT INTO TmpLabels (Company, prod_code, prod_name, prod_size, prod_color, prod_price,prod_atbs1,prod_atbs2,prod_atbs3,prod_atbs4,prod_atbs5,prod_atbs6)" & _
                                               " VALUES ('" & drstbal("Company").ToString.Replace("'", "''") & "', '" & drstbal("Prod_code").ToString.Replace("'", "''") & "', '" & drstbal("item_name").ToString.Replace("'", "''") & "', '" & drstbal("Size").ToString.Replace("'", "''") & "', '" & drstbal("Combination").ToString.Replace("'", "''") & "', " & _
-                                              drstbal("product_price").ToString.Replace("'", "''") & ",'" & drstbal("Atbs1").ToString.Replace("'", "''") & "','" & drstbal("Atbs2").ToString.Replace("'", "''") & "','" & drstbal("Atbs3").ToString.Replace("'", "''") & "','" & drstbal("Atbs4").ToString.Replace("'", "''") & "',Null,Null)"
+                                              Convert.ToString(drstbal("product_price"), System.Globalization.CultureInfo.InvariantCulture).Replace("'", "''") & ",'" & drstbal("Atbs1").ToString.Replace("'", "''") & "','" & drstbal("Atbs2").ToString.Replace("'", "''") & "','" & drstbal("Atbs3").ToString.Replace("'", "''") & "','" & drstbal("Atbs4").ToString.Replace("'", "''") & "',Null,Null)"
                             Dim intTmpLabelId As Integer = Convert.ToInt32(SQLHelper.ExecuteScaler(sqlTran, CommandType.Text, sSQL, Nothing))
                         End If
                     Next
@@ -118,6 +118,7 @@ Partial Public Class ProductDAL
             Throw ex
         Finally
             da = Nothing
+            con.Dispose()
         End Try
 
     End Sub
@@ -332,9 +333,9 @@ Partial Public Class ProductDAL
                 If ProductAssembly.RowState = "Add" Then
                     sSql = "INSERT INTO tblDefProductAssembly (Product_Item_ID_Assembly, Product_Item_ID_Part, Start_Date, Quantity) " & _
                     " VALUES(" & ProductAssembly.ProductIDAssembly & ", " & ProductAssembly.Product.ProductID & ",  getdate(), " & ProductAssembly.Quantity & _
-                    ") Select  Ident_Current('tblDefProductAssembly')"
+                    ") Select  Scope_Identity()"
 
-                    ' Ident_Current returns the last identity generated for tblDefProductAssembly,
+                    ' Scope_Identity returns the identity generated by this insert,
                     ' which is taken as the new row's id.
                     intID = SQLHelper.ExecuteScaler(objtran, CommandType.Text, sSql, Nothing)
 
@@ -384,6 +385,8 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             objtran.Rollback()
             Throw ex
+        Finally
+            conTemp.Dispose()
         End Try
 
     End Function
