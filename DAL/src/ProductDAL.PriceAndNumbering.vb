@@ -109,8 +109,8 @@ Partial Public Class ProductDAL
                         UtilityDAL.BuildSQLLog(objProductPrice.ActivityLog, tran)
 
                         strSQL = "INSERT INTO tblDefProductPrice (Product_item_ID, Product_Price, Start_Date, readonly) " & _
-                             " VALUES(" & objProductItem.ProductItemID & ", " & objProductPrice.ProductPrice & ", CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108), '" & objProductPrice.IsReadonly & "')" & _
-                             " SELECT Ident_Current('tblDefProductPrice')"
+                             " VALUES(" & objProductItem.ProductItemID & ", " & Convert.ToString(objProductPrice.ProductPrice, System.Globalization.CultureInfo.InvariantCulture) & ", CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108), '" & objProductPrice.IsReadonly & "')" & _
+                             " SELECT SCOPE_IDENTITY()"
                         intNewPriceID = SQLHelper.ExecuteScaler(tran, CommandType.Text, strSQL, Nothing)
                         strSQL = "INSERT INTO tblDefProductPrice (product_price_id,Product_item_ID, Product_Price, Start_Date, readonly) " & _
                    " VALUES(" & intNewPriceID & "," & objProductItem.ProductItemID & ", " & objProductPrice.ProductPrice & ", CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108), '" & objProductPrice.IsReadonly & "') "
@@ -152,8 +152,8 @@ Partial Public Class ProductDAL
                         UtilityDAL.BuildSQLLog(objProductPrice.ActivityLog, tran)
 
                         strSQL = "UPDATE tblDefProductPrice SET " & _
-                                 " product_price = " & objProductPrice.ProductPrice & ", " & _
-                                 " start_date = '" & objProductPrice.StartDate & "' WHERE product_price_id = " & intNewPriceID & " AND end_date IS NULL"
+                                 " product_price = " & Convert.ToString(objProductPrice.ProductPrice, System.Globalization.CultureInfo.InvariantCulture) & ", " & _
+                                 " start_date = CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108) WHERE product_price_id = " & intNewPriceID & " AND end_date IS NULL"
 
                         Dim affectedRows2 As Integer = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing, 0)
                         'adding log
@@ -210,7 +210,7 @@ Partial Public Class ProductDAL
                         strSQL = "UPDATE tblDefProductPrice SET " & _
                                " end_date = NULL  WHERE product_price_id = " & _
                                "(SELECT MAX(product_price_id) FROM tblDefProductPrice " & _
-                               " WHERE product_item_id = " & objProductPrice.ProductItemID & ")"
+                               " WHERE product_item_id = " & objProductItem.ProductItemID & ")"
                         SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing, 0)
                         'adding log
                         objProductPrice.ActivityLog.SQLType = "Update"
@@ -229,8 +229,8 @@ Partial Public Class ProductDAL
                     ' Action. Items whose lookup gave no positive product item ID are skipped.
                     If objProductItem.ProductItemID > 0 Then
                         strSQL = "INSERT INTO tblDefProductPrice (Product_item_ID, Product_Price, Start_Date, readonly) " & _
-                                 " VALUES(" & objProductItem.ProductItemID & ", " & objProductPrice.ProductPrice & ", CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108), '" & objProductPrice.IsReadonly & "')" & _
-                                 " SELECT Ident_Current('tblDefProductPrice')"
+                                 " VALUES(" & objProductItem.ProductItemID & ", " & Convert.ToString(objProductPrice.ProductPrice, System.Globalization.CultureInfo.InvariantCulture) & ", CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108), '" & objProductPrice.IsReadonly & "')" & _
+                                 " SELECT SCOPE_IDENTITY()"
                         intNewPriceID = SQLHelper.ExecuteScaler(tran, CommandType.Text, strSQL, Nothing)
 
                         strSQL = "INSERT INTO tblDefProductPrice (Product_Price_id,Product_item_ID, Product_Price, Start_Date, readonly) " & _
@@ -249,6 +249,9 @@ Partial Public Class ProductDAL
 
                         'building activity log
                         objProductPrice.ActivityLog.FormAction = "Save"
+                        objProductPrice.ActivityLog.LogRef = objProductPrice.ProductPriceID
+                        objProductPrice.ActivityLog.RefType = "Product Price ID"
+                        UtilityDAL.BuildActivityLog(objProductPrice.ActivityLog, tran)
 
                     End If
                 End If
@@ -260,6 +263,8 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             tran.Rollback()
             Throw ex
+        Finally
+            con.Close()
         End Try
     End Function
     Public Function GetNextProductNo(ByVal strTemplateCode As String) As String
@@ -450,6 +455,8 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             tran.Rollback()
             Throw New Exception("Default values could not be deleted")
+        Finally
+            con.Close()
         End Try
 
     End Function
