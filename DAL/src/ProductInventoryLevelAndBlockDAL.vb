@@ -152,10 +152,10 @@ Public Class ProductInventoryLevelAndBlockDAL
                 strSql = "insert into tblDefProductInvLevelNBlock (shop_id, min_level, opt_level, max_level, Reorder_Point, product_item_id) " & _
                          " select tblDefShops.shop_id," & Val(objProductInvLevelNBlock.Min) & "," & Val(objProductInvLevelNBlock.Opt) & "," & Val(objProductInvLevelNBlock.Max) & "," & Val(objProductInvLevelNBlock.Reorderpoint) & " ,tblproductitem.product_item_id" & _
                          " from tbldefshops, tblproductitem" & _
-                         " where Product_Item_ID not in (" & _
-                         " select product_item_id from  tblDefProductInvLevelNBlock " & _
-                         " where  product_item_id in (select product_item_id from tblProductItem where Product_ID in(" & objProductInvLevelNBlock.strProducts & ") and Size_ID in (" & objProductInvLevelNBlock.strSizes & ") and Combinition_id in (" & objProductInvLevelNBlock.strCombinations & "))" & _
-                         " and  shop_id in(" & objProductInvLevelNBlock.ShopID & "))" & _
+                         " where not exists (" & _
+                         " select 1 from  tblDefProductInvLevelNBlock " & _
+                         " where  tblDefProductInvLevelNBlock.product_item_id = tblproductitem.product_item_id" & _
+                         " and  tblDefProductInvLevelNBlock.shop_id = tbldefshops.shop_id)" & _
                          " and Product_ID in(" & objProductInvLevelNBlock.strProducts & ") and Size_ID in (" & objProductInvLevelNBlock.strSizes & ") and Combinition_id in (" & objProductInvLevelNBlock.strCombinations & ") and tbldefshops.shop_id in (" & objProductInvLevelNBlock.ShopID & ") "
 
                 intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0))
@@ -190,9 +190,10 @@ Public Class ProductInventoryLevelAndBlockDAL
         Dim objCnn As New SqlConnection(SQLHelper.CON_STR)
         objCnn.Open()
         objTrans = objCnn.BeginTransaction
+        Dim objProgressDialog As Utility.frmProgressBar_Dynamic = Nothing
 
         Try
-            Dim objProgressDialog As Utility.frmProgressBar_Dynamic = CType(Utility.Utility.ShowProgressBar_Dynamic("frmProductInventoryLevelAndBlock", objLists.Count, "Updating Modified Rows"), Utility.frmProgressBar_Dynamic)
+            objProgressDialog = CType(Utility.Utility.ShowProgressBar_Dynamic("frmProductInventoryLevelAndBlock", objLists.Count, "Updating Modified Rows"), Utility.frmProgressBar_Dynamic)
             Dim intCount As Integer = 0
             For Each objProductInvLevelNBlock As Model.ProductInventoryLevelAndBlock In objLists
                 intCount += 1
@@ -229,6 +230,7 @@ Public Class ProductInventoryLevelAndBlockDAL
             objTrans.Rollback()
             Throw ex
         Finally
+            If objProgressDialog IsNot Nothing Then objProgressDialog.Dispose()
             objCnn.Close()
         End Try      '// Always be on finally to close connection
     End Function
