@@ -73,8 +73,8 @@ Public Class ProductGroupDAL
             ' Name, code and comments are trimmed before saving.
             strSQL = "INSERT INTO tblDefProductGroups (line_item_id, field_name, field_code, sort_order, comments, readonly) " & _
                     "VALUES (  " & CStr(objProductGroup.LineItemID) & ",N'" & objProductGroup.ProductGroupName.Trim.Replace("'", "''") & "', N'" & objProductGroup.ProductGroupCode.Trim.Replace("'", "''") & "', '" & CStr(objProductGroup.SortOrder) & "', N'" & objProductGroup.Comments.Trim.Replace("'", "''") & "', '" & IIf(objProductGroup.IsReadOnly, "ReadOnly", "") & "') " & _
-                     " Select Ident_current('tblDefProductGroups')"
-            ' The INSERT and the Ident_current read run as one batch inside the transaction. The
+                     " Select SCOPE_IDENTITY()"
+            ' The INSERT and the SCOPE_IDENTITY read run as one batch inside the transaction. The
             ' value read back becomes ProductGroupID, so it must be set before LogRef is assigned
             ' below.
             objProductGroup.ProductGroupID = Convert.ToInt32(SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQL, Nothing))
@@ -83,7 +83,7 @@ Public Class ProductGroupDAL
             'insert into activity log sql table
             objProductGroup.ActivityLog.SQLType = "INSERT"
             objProductGroup.ActivityLog.TableName = "tblDefProductGroups"
-            ' The exact statement text is logged. In Add this includes the trailing Ident_current
+            ' The exact statement text is logged. In Add this includes the trailing SCOPE_IDENTITY
             ' select.
             objProductGroup.ActivityLog.SQL = strSQL
 
@@ -257,6 +257,7 @@ Public Class ProductItemDAL
             Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, CStr(strSQL), Nothing)
 
         Catch ex As Exception
+            Throw ex
         End Try
 
     End Function
