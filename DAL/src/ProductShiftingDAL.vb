@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports Utility.Utility
 Imports Utility
 Imports Model
@@ -13,6 +14,7 @@ Public Class ProductShiftingDAL
         Dim objProdItem As New Product
         Try
             Dim strSql As String = String.Empty
+            SELECTEDLINEITEMS = String.Join(",", Array.ConvertAll(SELECTEDLINEITEMS.Split(","c), Function(s) Long.Parse(s.Trim(), CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture)))
 
             strSql = "update tblDefProducts Set line_item_Id=" & TARGET_LINEITEM & ",  " & _
                 "Category_Id=Null, subcategory_Id=Null,  Product_group_id=Null, Age_groups_id =Null,  " & _
