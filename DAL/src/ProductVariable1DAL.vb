@@ -89,7 +89,7 @@ Public Class ProductVariable1DAL
             ' and then the LogRef.
             Dim strSQL As String = "INSERT INTO TblDefAgeGroups (line_item_id, field_name, field_code, sort_order, comments, readonly) " _
                                    & " VALUES (@LineItemID, @FieldName, @FieldCode, @SortOrder, @Comments, @ReadOnly) " _
-                                   & " Select Ident_Current('TblDefAgeGroups')"
+                                   & " Select SCOPE_IDENTITY()"
             ' Readable copy of the insert, kept only for the SQL log, and it must match the
             ' parameterised statement above. Single quotes are doubled, so Kid's Pack is recorded
             ' as N'Kid''s Pack'. Trim on a name, code or comment that is Nothing throws here,
@@ -101,7 +101,7 @@ Public Class ProductVariable1DAL
                                    & "', '" & objProductVariable1.SortOrder _
                                    & "', N'" & objProductVariable1.Comments.Trim().Replace("'", "''") _
                                    & "', '" & IIf(objProductVariable1.IsReadOnly, "ReadOnly", "") & "') " _
-                                   & " Select Ident_Current('TblDefAgeGroups')"
+                                   & " Select SCOPE_IDENTITY()"
             ' readonly holds the text ReadOnly or an empty string, not a bit. Name, code and
             ' comments are stored trimmed.
             objProductVariable1.ProductVariable1ID = Convert.ToInt32(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSQL, New SqlParameter() { _
