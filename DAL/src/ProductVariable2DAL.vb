@@ -84,7 +84,7 @@ Public Class ProductVariable2DAL
             ' and then the LogRef.
             Dim strSQL As String = "INSERT INTO tblDefPackagingCodes (line_item_id, field_name, field_code, sort_order, comments, readonly) " _
                                    & " VALUES (@LineItemID, @FieldName, @FieldCode, @SortOrder, @Comments, @ReadOnly) " _
-                                   & " Select Ident_Current('tblDefPackagingCodes')"
+                                   & " Select SCOPE_IDENTITY()"
             ' Readable copy of the insert, kept only for the SQL log, and it must match the
             ' parameterised statement above. Quotes are doubled, so Kid's Box becomes N'Kid''s
             ' Box'. Trim on a name, code or comment that is Nothing throws here, before anything
@@ -96,7 +96,7 @@ Public Class ProductVariable2DAL
                                    & "', '" & objProductVariable2.SortOrder _
                                    & "', N'" & objProductVariable2.Comments.Trim().Replace("'", "''") _
                                    & "', '" & IIf(objProductVariable2.IsReadOnly, "ReadOnly", "") & "') " _
-                                   & " Select Ident_Current('tblDefPackagingCodes')"
+                                   & " Select SCOPE_IDENTITY()"
             ' readonly holds the text ReadOnly or an empty string, not a bit. Name, code and
             ' comments are stored trimmed.
             objProductVariable2.ProductVariable2ID = Convert.ToInt32(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSQL, New SqlParameter() { _
@@ -247,7 +247,7 @@ Public Class ProductVariable2DAL
                                  & " sort_order AS [Sort Order]," _
                                  & " comments AS Comments," _
                                  & " readonly AS [Read Only] " _
-                                 & " FROM         tblDefPackagingCodes " _
+                                 & " FROM         tblDefPackagingCodes " & strCondition _
                                  & " ORDER BY [Sort Order], [" & Utility.Utility.GetSystemConfigurationValue("Packaging Type") & " Name]"
 
             daContent = New SqlDataAdapter(strSQl, SQLHelper.CON_STR)
