@@ -131,7 +131,7 @@ Public Class ProductVariable3DAL
                         objProductVar3.Field_Name.Trim.Replace("'", "''") & "', N'" & _
                         objProductVar3.Field_Code.Trim.Replace("'", "''") & "', '" & _
                         objProductVar3.Sort_Order & "', N'" & _
-                        objProductVar3.Comments.Trim.Replace("'", "''") & "', '" & IIf(objProductVar3.IsReadOnly, "ReadOnly", "") & "') " & " Select Ident_Current('cboProductLifeType')"
+                        objProductVar3.Comments.Trim.Replace("'", "''") & "', '" & IIf(objProductVar3.IsReadOnly, "ReadOnly", "") & "') " & " Select SCOPE_IDENTITY()"
             objProductVar3.Product_Life_Type_ID = Convert.ToInt32(SQLHelper.ExecuteScaler(transProduct3, CommandType.Text, strSQL))
             ' Build SQLLog
             objProductVar3.ActivityLog.SQLType = "INSERT"
