@@ -68,7 +68,7 @@ Public Class ProductVariable4DAL
                         objProductVariable4.SortOrder & "', N'" & _
                         objProductVariable4.Comments.Trim.Replace("'", "''") & "', '" & _
                          IIf(objProductVariable4.IsReadOnly, "ReadOnly", "") & "') " & _
-                        " Select Ident_Current('cboProductGender')"
+                        " Select SCOPE_IDENTITY()"
             objProductVariable4.Product_Gender_ID = Convert.ToInt32(SQLHelper.ExecuteScaler(transGender, CommandType.Text, strSQL))
             ' Build SQLLog
             objProductVariable4.ActivityLog.SQLType = "INSERT"
