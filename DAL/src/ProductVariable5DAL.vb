@@ -63,7 +63,7 @@ Public Class ProductVariable5DAL
 
             strSQL = "INSERT INTO tblDefProductValueAdditionBy ( field_name, field_code, sort_order, comments, readonly)  " & _
                         "VALUES ( N'" & objProductVariable5.Name.Trim.Replace("'", "''") & "', N'" & objProductVariable5.Code.Trim.Replace("'", "''") & "', '" & objProductVariable5.SortOrder & "', N'" & objProductVariable5.Comments.Trim.Replace("'", "''") & "', '" & IIf(objProductVariable5.IsReadOnly = True, "ReadOnly", "") & "') " & _
-                                            " Select Ident_Current('tblDefProductValueAdditionBy')"
+                                            " Select SCOPE_IDENTITY()"
 
             objProductVariable5.Value_Addition_By_ID = Convert.ToInt32(ExecuteScaler(trn, CommandType.Text, strSQL, Nothing))
             objProductVariable5.ActivityLog.SQLType = "INSERT"
