@@ -52,7 +52,7 @@ Public Class ProductWiseSalesProfitMarginDAL
                           " (SUM(ISNULL(tblSalesLineItems.product_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)) +  " & _
                           " SUM(ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)) + " & _
                           " SUM(ISNULL(tblSalesLineItems.product_mkt_Discount, 0)) -  " & _
-                          " SUM(DISTINCT ISNULL(tblSalesLineItems.product_adj_Discount, 0))) -  " & _
+                          " SUM(ISNULL(tblSalesLineItems.product_adj_Discount, 0))) -  " & _
                           " SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost)) /  " & _
                           " (CASE WHEN SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost) " & _
                           " <> 0 THEN  SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost)  " & _
