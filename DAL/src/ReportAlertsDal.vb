@@ -45,8 +45,8 @@ Public Class ReportAlertsDal
             Dim strSQLInsert As String = "INSERT INTO tblAlertsMaster ( alert_name, Daily, Weekly, Monthly, user_list, report_template_list, alert_type, creation_date) " & _
                                          " VALUES ( '" & objReportAlerts.AlertName.Trim.Replace("'", "''") & "', '" & SqlText(objReportAlerts.Daily) & "', '" & SqlText(objReportAlerts.Weekly) & _
                                          "', '" & SqlText(objReportAlerts.Monthly) & "', '" & SqlText(objReportAlerts.UserList) & "', '" & SqlText(objReportAlerts.Report_Template_List) & "', '" & SqlText(objReportAlerts.AlertType) & _
-                                         "', getdate() )  Select Ident_Current('tblAlertsMaster')"
-            ' The insert and Ident_Current run in one batch inside the transaction; the new ID is
+                                         "', getdate() )  Select SCOPE_IDENTITY()"
+            ' The insert and SCOPE_IDENTITY run in one batch inside the transaction; the new ID is
             ' written back to the object.
             objReportAlerts.LineItemID = Convert.ToInt32(SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQLInsert, Nothing))
             'Insert into Log Table
@@ -144,13 +144,8 @@ Public Class ReportAlertsDal
         Dim Trans As SqlTransaction = Conn.BeginTransaction()
         Try
             Dim strSQLDelete As String
-            ' An empty ID list removes the whole message table; otherwise only the listed IDs are
-            ' kept.
-            If strDelteIDs.Length = 0 Then
-                strSQLDelete = " delete  from   tblAlertMessages "
-            Else
-                strSQLDelete = " delete from   tblAlertMessages where Message_Log_Id not in( " & SqlTextList(strDelteIDs) & ")"
-            End If
+            ' Only the listed IDs are deleted.
+            strSQLDelete = " delete from   tblAlertMessages where Message_Log_Id in( " & SqlTextList(strDelteIDs) & ")"
 
             Dim lngRowsAffected As Long = 0
             Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLDelete, Nothing, lngRowsAffected))
@@ -275,7 +270,7 @@ Public Class ReportAlertsDal
     End Function
 
     Public Function SendLogMessages(Optional ByVal MsgList As List(Of String) = Nothing, Optional ByVal strCondition As String = "") As Boolean
-        Dim strLogID As String = String.Empty
+        Dim strSentID As String = String.Empty
         Try
             ' Reads the mail settings from the application configuration on every call, so a
             ' changed SmtpServer, MailSender or PopPassword applies on the next send.
@@ -319,16 +314,10 @@ Public Class ReportAlertsDal
                             ' This counter is shared by e-mail and SMS, so the summary counts both
                             ' kinds of successful sends.
                             iSMSSentCount += 1
+                            strSentID = If(strSentID.Length = 0, "", strSentID & ",") & dtr(0).ToString()
                         Catch ex As Exception
                             ErrMessages &= "Error occured while sending email to: " & dtr("Message_to") & " (" & ex.Message & ")" & ControlChars.Lf
-                            ' The first column of each failed row is collected as a
-                            ' comma-separated ID list; it must hold the Message_Log_Id that
-                            ' DeleteAlertMessages keeps.
-                            If strLogID.Length = 0 Then
-                                strLogID = dtr(0)
-                            Else
-                                strLogID = strLogID & "," & dtr(0)
-                            End If
+                            iSMSErrCount = iSMSErrCount + 1
                         End Try
                         ' Skips the SMS block so an e-mail row is never also sent as an SMS.
                         Continue For
@@ -341,14 +330,10 @@ Public Class ReportAlertsDal
                     Try
                         objSMS.SendSMS(strSMSNumber.Trim().Replace("-", ""), strSMSTextMessage, "COM" & strLastExecutionDate.ToString)
                         iSMSSentCount += 1
+                        strSentID = If(strSentID.Length = 0, "", strSentID & ",") & dtr(0).ToString()
                     Catch ex As Exception
                         'If error during sending
                         iSMSErrCount = iSMSErrCount + 1
-                        If strLogID.Length = 0 Then
-                            strLogID = dtr(0)
-                        Else
-                            strLogID = strLogID & "," & dtr(0)
-                        End If
                     End Try
                     'SMS TRANSACTION ENDS
 
@@ -362,8 +347,9 @@ Public Class ReportAlertsDal
                     ErrMessages = "Message could not send to " & iSMSErrCount & " Contacts " & vbCrLf & ErrMessages
                 End If
 
-                'Delete all messages except the failed ones
-                DeleteAlertMessages(strLogID)
+                'Delete only the messages that were sent; the failed ones and those queued since
+                'the read stay
+                If strSentID.Length > 0 Then DeleteAlertMessages(strSentID)
 
                 If Not MsgList Is Nothing Then
                     ' Always adds two entries, successes first and errors second, even when either
