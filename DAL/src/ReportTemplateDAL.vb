@@ -94,19 +94,19 @@ Public Class ReportTemplateDAL
                 ToDate = objModel.ToDate
             End If
 
-            ' Select Ident_Current returns the new TEMPLATE_MAIN_ID in the same batch, and the
+            ' Select SCOPE_IDENTITY() returns the new TEMPLATE_MAIN_ID in the same batch, and the
             ' detail rows below are keyed on it.
             StrQuery = "Insert Into tblReportTemplateMain (REPORT_REFERENCE, TEMPLATE_NAME, REPORT_TITLE_NAME, DEFAULT_FLAG, DATE_TYPE_RANGE_FLAG_FROM, FROM_DATE, TO_DATE, RELATIVE_DAYS_FROM, BASIC_ADVANCE_QUERY_TYPE_FLAG, ADVANCE_QUERY, ADVANCE_COMMENTS, " _
              & "LINE_ITEM, CATEGORY, GROUPS, SHOPS, SALESPERSON, PRODUCT_BASE_ATTRIBUTE_1, PRODUCT_BASE_ATTRIBUTE_2, DATE_TYPE_RANGE_FLAG_TO, RELATIVE_DAYS_TO, From_Product_code, To_Product_Code) " _
              & "Values ('" & Replace(objModel.ReportReference, "'", "''") & "', N'" & Replace(objModel.TemplateName, "'", "''") & "', N'" & objModel.ReportTitle.Replace("'", "''") & "'," & objModel.DefaultFlag & "," & objModel.DateTypeRangeFlagFrom & "," _
-             & IIf(FromDate <> Nothing, " '" & Format(FromDate, "dd/MMM/yyyy") & "' ", "Null") & "," _
-             & IIf(ToDate <> Nothing, " '" & Format(ToDate, "dd/MMM/yyyy") & "' ", "Null") & "," _
+             & IIf(FromDate <> Nothing, " '" & FromDate.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "' ", "Null") & "," _
+             & IIf(ToDate <> Nothing, " '" & ToDate.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "' ", "Null") & "," _
              & objModel.RelativeDaysFrom & "," _
              & objModel.BasicAdvanceQueryTypeFlag & ",N'" _
              & Replace(objModel.AdvanceQuery, "'", "''") & "',N'" & Replace(objModel.AdvanceComments, "'", "''") & "','" & Replace(objModel.LineItemIDs, "'", "''") & "','" _
              & Replace(objModel.CategoryIDs, "'", "''") & "','" & Replace(objModel.GroupIDs, "'", "''") & "','" & Replace(objModel.ShopIDs, "'", "''") & "','" & Replace(objModel.SalePersonIDs, "'", "''") & "','" _
              & Replace(objModel.ProductBaseAttribute1, "'", "''") & "','" & Replace(objModel.ProductBaseAttribute2, "'", "''") & "'," & objModel.DateTypeRangeFlagTo _
-             & "," & objModel.RelativeDaysTo & ", N'" & Replace(objModel.FromProductCode, "'", "''") & "',N'" & Replace(objModel.ToProductCode, "'", "''") & "') Select Ident_Current('tblReportTemplateMain')"
+             & "," & objModel.RelativeDaysTo & ", N'" & Replace(objModel.FromProductCode, "'", "''") & "',N'" & Replace(objModel.ToProductCode, "'", "''") & "') Select SCOPE_IDENTITY()"
 
 
             ' The new ID is written back to the model so the caller can use it after the add.
@@ -185,8 +185,8 @@ Public Class ReportTemplateDAL
                & " , PRODUCT_BASE_ATTRIBUTE_1 = '" & Replace(.ProductBaseAttribute1, "'", "''") & "'" _
                & " , PRODUCT_BASE_ATTRIBUTE_2 =   '" & Replace(.ProductBaseAttribute2, "'", "''") & "'" _
                & " , RELATIVE_DAYS_FROM = " & .RelativeDaysFrom _
-               & " , FROM_DATE = " & IIf(FromDate <> Nothing, " '" & Format(FromDate, "dd/MMM/yyyy") & "' ", "Null") _
-               & " , TO_DATE = " & IIf(ToDate <> Nothing, " '" & Format(ToDate, "dd/MMM/yyyy") & "' ", "Null") _
+               & " , FROM_DATE = " & IIf(FromDate <> Nothing, " '" & FromDate.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "' ", "Null") _
+               & " , TO_DATE = " & IIf(ToDate <> Nothing, " '" & ToDate.ToString("dd/MMM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "' ", "Null") _
                & " , DATE_TYPE_RANGE_FLAG_TO = " & .DateTypeRangeFlagTo _
                & " , RELATIVE_DAYS_TO = " & .RelativeDaysTo _
                & " , From_Product_code = N'" & Replace(.FromProductCode, "'", "''") & "'" _
