@@ -95,7 +95,11 @@ Public Class RptGRNReportDal
                 sqlStr &= "  UNION ALL "
                 sqlStr &= "   SELECT     TOP 100 PERCENT tblSuppPurchaseReturn.return_no AS invoice_no, tblProductionInventory.transaction_date,"
 
-                sqlStr &= "                   tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS Product,"
+                If Utility.GetSystemConfigurationValue("product_code_only") Then
+                    sqlStr &= "                   tblDefProducts.Product_number AS Product,"
+                Else
+                    sqlStr &= "                   tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS Product,"
+                End If
 
                 sqlStr &= "                  tblDefProducts.item_name AS product_name, tblDefSizes.field_code AS size_code, tblDefCombinitions.field_name AS comb_name,"
 
