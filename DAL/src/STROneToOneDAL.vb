@@ -274,6 +274,7 @@ Public Class STROneToOneDAL
                     dr("SizeID") = dt.Rows(rowIndex)("Size_ID").ToString()
                     dr("SizeCode") = dt.Rows(rowIndex)("sizeCode").ToString()
                     dr("SizeName") = dt.Rows(rowIndex)("Size").ToString()
+                    dtCopy.Rows.Add(dr)
                 Next
                 Return dtCopy
             Else
