@@ -296,6 +296,7 @@ Public Class STRProcessDAL
             UtilityDAL.BuildSQLLog(ObjModal.ActivityLog, Trans)
             UtilityDAL.BuildActivityLog(ObjModal.ActivityLog, Trans)
             Trans.Commit()
+            Return True
         Catch ex As SqlException
             Trans.Rollback()
             Throw ex
@@ -451,9 +452,9 @@ Public Class STRProcessDAL
 
                         Obj.STRID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strsql)
                         strsql = " Insert INTO tblStrItems (Str_Item_Id, Str_ID, carton_no, Product_Item_id, str_quantity, " _
-                        & " dispatch_quantity, receive_quantity, Dispatch_Shop_ID , Receive_Shop_ID,Net_Dispatch_qty, product_price, cost_price) VALUES ( " & Obj.STRID & ", ''" & msta _
+                        & " dispatch_quantity, receive_quantity, Dispatch_Shop_ID , Receive_Shop_ID,Net_Dispatch_qty, product_price, cost_price) VALUES ( " & Obj.STRID & ", '" & msta _
                         & "', '" & Replace(Obj.CartoonNumber, "'", "''") & "', " & Obj.ProductItemId & ", NULL, " & Obj.DispatchQty _
-                        & ", 0, " & Obj.DispatchShopId & ", " & Obj.ReceiveShopId & ", " & Obj.DispatchQty & " , " & Obj.ProductPrice & " "
+                        & ", 0, " & Obj.DispatchShopId & ", " & Obj.ReceiveShopId & ", " & Obj.DispatchQty & " , " & Obj.ProductPrice & " , " & dblPrice & " )"
 
                         'To save table STRITEMS in dataLog
                         Obj.ActivityLog.SQLType = "Insert"
@@ -524,7 +525,7 @@ Public Class STRProcessDAL
                                 intshop_wastage_id = Convert.ToInt32(rowProInventoryWastage.Item("wastage_id"))
 
                                 strsql = " Update tblShopWastage SET " _
-                                & " quantity = quantity - " & Obj.DispatchQty _
+                                & " qty = qty - " & Obj.DispatchQty _
                                 & " WHERE wastage_id = " & proPhysicalInvWastageID(trans) _
                                 & " AND shop_id = " & Obj.DispatchShopId _
                                 & " AND product_item_id = " & Obj.ProductItemId
@@ -711,7 +712,7 @@ Public Class STRProcessDAL
                                 intshop_wastage_id = Convert.ToInt32(rowProInventoryWastage.Item("wastage_id"))
 
                                 strsql = " Update tblShopWastage SET " _
-                                & " qty = case when qty is null then 0 else qty + (" & Obj.DispatchQty & ") end quantity + " _
+                                & " qty = case when qty is null then 0 else qty + (" & Obj.DispatchQty & ") end " _
                                 & " WHERE wastage_id = " & proPhysicalInvWastageID(trans) _
                                 & " AND shop_id = " & Obj.ReceiveShopId _
                                 & " AND product_item_id = " & Obj.ProductItemId
@@ -779,7 +780,7 @@ Public Class STRProcessDAL
                             intshop_wastage_id = Convert.ToInt32(rowProInventoryWastage.Item("wastage_id"))
 
                             strsql = " Update tblShopWastage SET " _
-                            & " qty = qty + case when qty is null then 0 else qty + (" & Obj.dblLoss & ") end " _
+                            & " qty = case when qty is null then 0 else qty end + (" & Obj.dblLoss & ") " _
                             & "  WHERE wastage_id = " & proPhysicalInvWastageID(trans) _
                             & " AND shop_id = " & Obj.DispatchShopId _
                             & " AND product_item_id = " & Obj.ProductItemId
@@ -832,7 +833,7 @@ Public Class STRProcessDAL
                             intshop_id = Convert.ToInt32(rowProInventory.Item("shop_inventory_id"))
 
                             strsql = " Update tblShopProductInventory SET " _
-                            & " quantity = quantity + " & Obj.DispatchQty _
+                            & " quantity = quantity - " & Obj.DispatchQty _
                             & " WHERE shop_inventory_id = " & intshop_id _
                             & " AND shop_id = " & Obj.DispatchShopId
 
@@ -865,7 +866,7 @@ Public Class STRProcessDAL
                             intshop_wastage_id = Convert.ToInt32(rowProInventoryWastage.Item("wastage_id"))
 
                             strsql = " Update tblShopWastage SET " _
-                            & " quantity = quantity - " & Obj.DispatchQty _
+                            & " qty = qty - " & Obj.DispatchQty _
                             & " WHERE wastage_id = " & proPhysicalInvWastageID(trans) _
                             & " AND shop_id = " & Obj.DispatchShopId _
                             & " AND product_item_id = " & Obj.ProductItemId
@@ -1113,8 +1114,8 @@ Public Class STRProcessDAL
                 sql = "SELECT new_item_in_str_dispatch From tblDefShops WHERE (shop_id = " & mObjModal.DispatchShopId & ")"
             End If
             Using dtrCustomer As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, sql, Nothing)
-                If dtrCustomer.HasRows Then
-                    Return True
+                If dtrCustomer.Read() AndAlso Not IsDBNull(dtrCustomer(0)) Then
+                    Return CBool(dtrCustomer(0))
 
                 Else
                     Return False
@@ -1292,7 +1293,7 @@ Public Class STRProcessDAL
                 If strCurrentShopID <> ObjDataTable(x)("DispatchShopId") Then
                     strCurrentShopID = ObjDataTable(x)("DispatchShopId").ToString
 
-                    SQL = "Select max(str_Number) as str_Number From TBLSTRS"
+                    SQL = "Select max(str_Number) as str_Number From TBLSTRS WITH (UPDLOCK, HOLDLOCK)"
                     Dim objreports As New DAL.DALReports()
                     Dim row As DataRow = objreports.ReturnDataRow(SQL, trans)
                     If Not (row Is Nothing) Then
@@ -1404,6 +1405,7 @@ Public Class STRProcessDAL
 
         Conn.Open()
         Dim Trans As SqlClient.SqlTransaction = Conn.BeginTransaction
+        Try
 
         Dim blnPermission As Boolean = Utility.GetSystemConfigurationValue("AllowNewSTRInAdjustment")
         If blnPermission = False Then
@@ -1422,6 +1424,13 @@ Public Class STRProcessDAL
             End If
         End If
         Return True
+        Finally
+            Trans.Dispose()
+            If Conn.State = ConnectionState.Open Then
+                Conn.Close()
+            End If
+            Conn.Dispose()
+        End Try
 
     End Function
 
