@@ -30,7 +30,7 @@ Public Class STRTemplateDAL
             query = "insert into tblDefStrTemplate (field_name, line_item_id, comments) " & _
                                             " values (N'" & Replace(ObjSTRTemplate.FieldName, "'", "''") & "','" & ObjSTRTemplate.LineItemID & "',N'" & _
                                             Replace(ObjSTRTemplate.Comments, "'", "''") & "') " & _
-                                            " Select Ident_Current('tblDefStrTemplate')"
+                                            " Select Scope_Identity()"
 
             ' The scalar is narrowed to Integer here; every detail row below is keyed to it.
             TemplateId = SQLHelper.ExecuteScaler(Trans, CommandType.Text, query)
@@ -261,7 +261,7 @@ Public Class STRTemplateDAL
             query = "insert into tblDefStrTemplate (field_name, line_item_id, comments) " & _
                                             " values (N'" & Replace(ObjSTRTemplate.FieldName, "'", "''") & "','" & ObjSTRTemplate.LineItemID & "',N'" & _
                                             Replace(ObjSTRTemplate.Comments, "'", "''") & "') " & _
-                                            " Select Ident_Current('tblDefStrTemplate')"
+                                            " Select Scope_Identity()"
             ' Holds the new id; the details below attach to it, not to the id passed in.
             TemplateID = SQLHelper.ExecuteScaler(Trans, CommandType.Text, query)
             ObjSTRTemplate.ActivityLog.SQLType = "INSERT"
