@@ -53,19 +53,19 @@ Partial Public Class SaleAndReturnDAL
                 'Insert the Invoice Caption on top!
                 tempString = .Rows(0)("Invoice_Caption").ToString
                 ' Math.Round on a Double rounds halves to even: a 31-character caption gives 4.5
-                ' and 4 spaces, a 29-character one gives 5.5 and 6. Text longer than 40 gives
-                ' Space a negative count, which throws and ends in the empty-string return.
-                tempString = Space(Math.Round((40 - tempString.Length) / 2, 0)) + tempString.ToString
+                ' and 4 spaces, a 29-character one gives 5.5 and 6. Text of 40 or more
+                ' characters gets no leading spaces.
+                tempString = Space(Math.Max(0, Math.Round((40 - tempString.Length) / 2, 0))) + tempString.ToString
                 strBuild.AppendLine(tempString)
 
                 'Insert the Invoice Company Name!
                 tempString = .Rows(0)("Invoice_Company_Name").ToString.Trim
-                tempString = Space(Math.Round((40 - tempString.Length) / 2, 0)) + tempString.ToString
+                tempString = Space(Math.Max(0, Math.Round((40 - tempString.Length) / 2, 0))) + tempString.ToString
                 strBuild.AppendLine(tempString)
 
                 'Insert the Supplier Address to the invoice!
                 tempString = .Rows(0)("Address").ToString
-                tempString = Space(Math.Round((40 - tempString.Length) / 2, 0)) + tempString.ToString
+                tempString = Space(Math.Max(0, Math.Round((40 - tempString.Length) / 2, 0))) + tempString.ToString
                 strBuild.AppendLine(tempString)
 
                 strBuild.AppendLine(String.Empty)
