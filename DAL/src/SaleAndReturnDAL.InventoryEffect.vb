@@ -25,7 +25,7 @@ Partial Public Class SaleAndReturnDAL
                 If drIFUserDefinedCost.HasRows Then
                     drIFUserDefinedCost.Read()
                     ' A Cost_type of "1" means Fixed, and any other value means Percentage.
-                    strCostType = IIf(IsDBNull(drIFUserDefinedCost("Cost_type").ToString()), "Fixed", IIf(drIFUserDefinedCost("Cost_type").ToString() = "1", "Fixed", "Percentage"))
+                    strCostType = IIf(IsDBNull(drIFUserDefinedCost("Cost_type")), "Fixed", IIf(drIFUserDefinedCost("Cost_type").ToString() = "1", "Fixed", "Percentage"))
 
                     IslUserDefinedCostPrice = IIf(IsDBNull(drIFUserDefinedCost("IsUserDefine")), 0, drIFUserDefinedCost("IsUserDefine"))
                     If IslUserDefinedCostPrice Then
@@ -177,7 +177,7 @@ Partial Public Class SaleAndReturnDAL
 
                         strSQLFirst = "insert into tblShopProductInventory (shop_id, product_item_ID, quantity) " & _
                          " values (@ShopID, @ProductItemID, @Qty" & _
-                         ") Select Ident_current('tblShopProductInventory')"
+                         ") Select SCOPE_IDENTITY()"
 
 
                         lngAffectedRows = 0
