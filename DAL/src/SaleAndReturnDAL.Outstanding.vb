@@ -13,7 +13,7 @@ Partial Public Class SaleAndReturnDAL
         Dim params As SqlParameter()
 
         'data opration
-        If IsDate(SourceDate) Then
+        If SourceDate <> Date.MinValue Then
             ' Uses a strict < on transaction_time, so a closing at exactly SourceDate is not
             ' returned.
             strQuery = "select transaction_time as closing_date from tblDefShopOpenBalance  where transaction_time < @SourceDate  AND shop_id = @ShopID Order by transaction_time desc"
@@ -49,7 +49,7 @@ Partial Public Class SaleAndReturnDAL
         Dim params As SqlParameter()
 
         'data opration
-        If IsDate(SourceDate) Then
+        If SourceDate <> Date.MinValue Then
             ' @SourceDate is passed as the day before, so with <= this finds the closing dated up
             ' to yesterday.
             strQuery = "select dated as closing_date from tblDefShopOpenBalance  where dated <= @SourceDate  AND shop_id = @ShopID Order by dated desc"
@@ -78,7 +78,7 @@ Partial Public Class SaleAndReturnDAL
 
     Public Shared Function GetCustomerCurrentOutStanding(ByVal ShopId As Integer, ByVal CustomerID As Integer) As Int64
 
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim CustLastClosing As Date
         Dim CustLastClosingBal As Int64
         Dim strQuery As String
@@ -88,7 +88,7 @@ Partial Public Class SaleAndReturnDAL
 
             strQuery = "SELECT member_id, closing_date, closing_balance " & _
                         " From tblMemberClosing " & _
-                        " WHERE (member_id = @MemberID) AND Shop_id = @ShopID AND closing_date =(SELECT MAX(closing_date) FROM tblMemberClosing WHERE (member_id = @MemberID))"
+                        " WHERE (member_id = @MemberID) AND Shop_id = @ShopID AND closing_date =(SELECT MAX(closing_date) FROM tblMemberClosing WHERE (member_id = @MemberID) AND Shop_id = @ShopID)"
 
             dr = SqlHelper.ExecuteReader(SqlHelper.CON_STR, CommandType.Text, strQuery, _
                                          New SqlParameter() {New SqlParameter("@MemberID", SqlDbType.Int) With {.Value = CustomerID}, _
@@ -109,6 +109,8 @@ Partial Public Class SaleAndReturnDAL
             Return CustLastClosingBal
         Catch ex As Exception
             Throw ex
+        Finally
+            If dr IsNot Nothing Then dr.Close()
         End Try
 
     End Function
