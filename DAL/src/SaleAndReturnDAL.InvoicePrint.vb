@@ -25,7 +25,7 @@ Partial Public Class SaleAndReturnDAL
         Dim objDALTrans As SqlTransaction = objDALCon.BeginTransaction()
 
         Dim intFlag As Integer
-        Dim dtmReader As SqlDataReader
+        Dim dtmReader As SqlDataReader = Nothing
 
         Try
             '##################################################################################
@@ -165,6 +165,7 @@ Partial Public Class SaleAndReturnDAL
                 Dim lngRowsAffected As Long = 0
                 ' Runs inside objDALTrans with no parameters.
                 SQLHelper.ExecuteNonQuery(objDALTrans, CommandType.Text, strSQL, Nothing, lngRowsAffected)
+                objDALTrans.Commit()
             End If
 
             ' A DBNull or empty setting counts as 0, so there is no preview. Any other value is
@@ -221,11 +222,17 @@ Partial Public Class SaleAndReturnDAL
             gObjMyAppHashTable.Add(EnumHashTableKeyConstants.ReportParamHashTable, objReportParamHashTable)
 
             'Add Report Option Hash table
+            If gObjMyAppHashTable.Contains(EnumHashTableKeyConstants.ReportOptionHashTable) Then
+                gObjMyAppHashTable.Remove(EnumHashTableKeyConstants.ReportOptionHashTable)
+            End If
             gObjMyAppHashTable.Add(EnumHashTableKeyConstants.ReportOptionHashTable, oRadioHashTable)
 
         Catch ex As Exception
-            Throw ex
+            Throw
         Finally
+            If dtmReader IsNot Nothing Then dtmReader.Close()
+            objDALTrans.Dispose()
+            objDALCon.Close()
 
         End Try
 
