@@ -63,7 +63,7 @@ Partial Public Class SaleAndReturnDAL
                 SQL = "INSERT INTO tblSalesHolding ( shop_id, member_id, sale_date, credit_card_id, " & _
                                                 " User_id, adjustment_amount, GT_amount, Mark_discount, NT_amount, Adjustment_comments, " & _
                                                 " pos_Code, sale_ref_no, employee_id , " & _
-                                                " isCreditSale, invoice_type, MemberShopID,Cust_name) " & _
+                                                " isCreditSale, invoice_type, vat, MemberShopID,Cust_name) " & _
                                                 " values ('" & QuoteLiteral(objSaleAndReturn.Shop.ShopID) & "'," & _
                                                        IIf(objSaleAndReturn.Customer.MemberID = 0, "Null", objSaleAndReturn.Customer.MemberID) & ",'" & _
                                                        QuoteLiteral(objSaleAndReturn.SaleDateTime) & "'," & _
@@ -76,9 +76,9 @@ Partial Public Class SaleAndReturnDAL
                                                        "" & objSaleAndReturn.Comments.Trim.Replace("'", "''") & "', " & _
                                                        " '" & QuoteLiteral(objSaleAndReturn.UserInfo.POSCode) & "', Null, " & _
                                                        IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & ", " & _
-                                                       " " & IIf(IsCredit, 1, 0) & " , NULL , " & _
+                                                       " " & IIf(IsCredit, 1, 0) & " , " & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & " , " & objSaleAndReturn.VATAmount & " , " & _
                                                        "" & IIf(objSaleAndReturn.CustomerShopID = 0, "NULL", objSaleAndReturn.CustomerShopID) & "   , '" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString & "')  " & _
-                                                        " Select Ident_Current('tblSalesHolding')"
+                                                        " Select SCOPE_IDENTITY()"
 
 
 
