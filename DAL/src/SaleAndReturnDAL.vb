@@ -38,7 +38,11 @@ Partial Public Class SaleAndReturnDAL
                 ' The stored invoice date briefly replaces the caller's date on the shared object.
                 ' It is put back before any further check uses SaleDateTime.
                 ObjSaleAndReturn.SaleDateTime = GetSaleInvoiceDateTime(ObjSaleAndReturn)
-                objDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
+                Try
+                    objDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
+                Finally
+                    ObjSaleAndReturn.SaleDateTime = _tmpSaleTime
+                End Try
             End If
             ObjSaleAndReturn.SaleDateTime = _tmpSaleTime
             objDAL.checkTransactionAllowedOrNot(ObjSaleAndReturn.Shop.ShopID, ObjSaleAndReturn.UserInfo.POSCode, ObjSaleAndReturn.SaleDateTime)
@@ -130,8 +134,9 @@ Partial Public Class SaleAndReturnDAL
                                    "Where (member_id = " & pvCustomerID & ")"
             Dim dr As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL, Nothing)
             Using (dr)
-                If (dr.HasRows = False) Then
+                If (dr.Read()) Then
                     _dblCreditLimit = Convert.ToInt32(dr(0))
+                    Return _dblCreditLimit
                 End If
                 Return -1
             End Using
@@ -390,7 +395,7 @@ Partial Public Class SaleAndReturnDAL
         Catch ex As System.Exception
             Throw ex
         Finally
-            If (dr.IsClosed = False) Then
+            If (dr IsNot Nothing AndAlso dr.IsClosed = False) Then
                 dr.Close()
             End If
         End Try
