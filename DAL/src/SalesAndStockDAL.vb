@@ -103,7 +103,7 @@ Public Class SalesAndStockDAL
             Dim strFindProductId, strFindComb, strFindRef1, strFineShopId, strRowIndex As String
             Dim drResult() As DataRow
             Dim dr As DataRow
-            For iCols = 0 To UBound(strShopsArr) - 1
+            For iCols = 0 To UBound(strShopsArr)
                 dcsales = New DataColumn
                 dcsales.DataType = GetType(Double)
 
@@ -228,8 +228,8 @@ next1:
                                             dtRecord.Rows(CInt(strRowIndex))(iCols) = IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty"))
                                             dblStockSum = dblStockSum + IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty"))
                                         ElseIf Right(dtRecord.Columns(iCols).ColumnName, 6) = "ST Val" Then
-                                            dtRecord.Rows(CInt(strRowIndex))(iCols) = dr("ClosingQty").ToString * dtRecord.Rows(ij)("Price").ToString
-                                            dblStockValue = dblStockValue + dr("ClosingQty").ToString * dtRecord.Rows(ij)("Price").ToString
+                                            dtRecord.Rows(CInt(strRowIndex))(iCols) = IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty")) * dtRecord.Rows(ij)("Price").ToString
+                                            dblStockValue = dblStockValue + IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty")) * dtRecord.Rows(ij)("Price").ToString
                                         End If
                                     End If
                                 Next
@@ -469,7 +469,7 @@ next1:
                           " Intransit.shop_id = tbldefshops.shop_id inner join " & _
                           " (SELECT product_price, start_date, end_date, product_item_id " & _
                           " FROM tblDefProductPrice  " & _
-                          " WHERE (start_date <= '" & dtToDate.ToString("yyyy-MM-dd") & "') AND (end_date >=    '" & dtToDate.ToString("yyyy-MM-dd") & "') OR end_date IS NULL)  Price " & _
+                          " WHERE (start_date <= '" & dtToDate.ToString("yyyy-MM-dd") & "') AND ((end_date >=    '" & dtToDate.ToString("yyyy-MM-dd") & "') OR end_date IS NULL))  Price " & _
                           " on InTransit.product_item_id = price.product_item_id  where InTransit.product_item_id is not null "
 
         Dim objDalog As DALReports = New DALReports
