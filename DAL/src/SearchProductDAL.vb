@@ -36,7 +36,7 @@ Public Class SearchProductDAL
 
             'Save Activity and SQL log
             objArea.ActivityLog.SQLType = "INSERT"
-            objArea.ActivityLog.TableName = "TblDefCities"
+            objArea.ActivityLog.TableName = "TblDefCityAreas"
             objArea.ActivityLog.SQL = strSQL
             BuildSQLLog(objArea.ActivityLog, objSQLTran)
 
