@@ -42,12 +42,12 @@ Public Class SecurityUserDAL
                                      "([GROUP_ID],[User_name],[user_log_id] " & _
                                      ",[User_log_Password] ,[USER_EMAIL] " & _
                                      " ,[USER_COMMENTS],[Shop_id],[end_date] " & _
-                                     ",[isCostUser],[SystemLanguage],[IsRightToLeft],[IsWebUser], [ApplyAdjustment], [ApplyOpenAdjustment], [RestrictPOSCustomerEntry])" & _
+                                     ",[isCostUser],[SystemLanguage],[IsRightToLeft],[IsWebUser], [ApplyAdjustment], [ApplyOpenAdjustment], [RestrictPOSCustomerEntry], [RestrictPOSProductEntry], [AllowPOSDiscountEditing], [AllowPOSPriceEditing])" & _
                                      " VALUES " & _
                                      "( @GroupID , @UserName,  @UserLogID , @UserLogPassword,  @UserEmail, " & _
                                      " @UserComments , @ShopID , @EndDate , @IsCostUser, @SystemLanguage, " & _
-                                     "@IsRightToLeft, @IsWebUser, @ApplyAdjustment, @ApplyOpenAdjustment, @RestrictPOSCustomerEntry) " & _
-                                     " Select Ident_Current('TblSecurityUser')"
+                                     "@IsRightToLeft, @IsWebUser, @ApplyAdjustment, @ApplyOpenAdjustment, @RestrictPOSCustomerEntry, @RestrictPOSProductEntry, @AllowPOSDiscountEditing, @AllowPOSPriceEditing) " & _
+                                     " Select SCOPE_IDENTITY()"
 
 
                 Dim objPara(17) As SqlParameter
@@ -58,7 +58,7 @@ Public Class SecurityUserDAL
                 objPara(4) = SQLHelper.CreateParameter("@UserEmail", SqlDbType.NVarChar, objUser.UserEmail.Trim)
                 objPara(5) = SQLHelper.CreateParameter("@UserComments", SqlDbType.NVarChar, objUser.UserComments.Trim)
                 objPara(6) = SQLHelper.CreateParameter("@ShopID", SqlDbType.BigInt, objUser.ShopInfo.ShopID)
-                objPara(7) = SQLHelper.CreateParameter("@EndDate", SqlDbType.DateTime, IIf(objUser.UserEndDate = Nothing, Nothing, objUser.UserEndDate))
+                objPara(7) = SQLHelper.CreateParameter("@EndDate", SqlDbType.DateTime, If(Not objUser.UserEndDate.HasValue, Nothing, objUser.UserEndDate))
                 objPara(8) = SQLHelper.CreateParameter("@IsCostUser", SqlDbType.Bit, Convert.ToByte(objUser.IsCostUser))
                 objPara(9) = SQLHelper.CreateParameter("@SystemLanguage", SqlDbType.NVarChar, objUser.SystemLanguage)
                 objPara(10) = SQLHelper.CreateParameter("@IsRightToLeft", SqlDbType.Bit, Convert.ToByte(objUser.IsRightToLeft))
@@ -76,10 +76,10 @@ Public Class SecurityUserDAL
                        "(user_id, [GROUP_ID],[User_name],[user_log_id] " & _
                        ",[User_log_Password] ,[USER_EMAIL] " & _
                        " ,[USER_COMMENTS],[Shop_id],[end_date] " & _
-                       ",[isCostUser],[SystemLanguage],[IsRightToLeft],[IsWebUser], [ApplyAdjustment], [ApplyOpenAdjustment], [RestrictPOSCustomerEntry])" & _
+                       ",[isCostUser],[SystemLanguage],[IsRightToLeft],[IsWebUser], [ApplyAdjustment], [ApplyOpenAdjustment], [RestrictPOSCustomerEntry], [RestrictPOSProductEntry], [AllowPOSDiscountEditing], [AllowPOSPriceEditing])" & _
                        " VALUES (" & objUser.UserID & " , " & objPara(0).Value & " ,N'" & objPara(1).Value.ToString.Replace("'", "''") & "'  ,N'" & objPara(2).Value.ToString.Replace("'", "''") & "'  ,N'" & objPara(3).Value.ToString.Replace("'", "''") & "' ,N'" & objPara(4).Value.ToString.Replace("'", "''") & "', " & _
                        "'" & objPara(5).Value.ToString.Replace("'", "''") & "'," & objPara(6).Value & "," & _
-                       IIf(objUser.UserEndDate = Nothing, "NULL", String.Concat("'", objUser.UserEndDate.Value.ToString("yyyy-MM-dd"), "'")) & "," & objPara(8).Value & ",N'" & objPara(9).Value & "'," & objPara(10).Value & "  ," & objPara(11).Value & " ," & objPara(12).Value & "," & objPara(13).Value & " , " & objPara(14).Value & ") "
+                       If(Not objUser.UserEndDate.HasValue, "NULL", String.Concat("'", objUser.UserEndDate.Value.ToString("yyyy-MM-dd"), "'")) & "," & objPara(8).Value & ",N'" & objPara(9).Value & "'," & objPara(10).Value & "  ," & objPara(11).Value & " ," & objPara(12).Value & "," & objPara(13).Value & " , " & objPara(14).Value & "," & objPara(15).Value & "," & objPara(16).Value & "," & objPara(17).Value & ") "
                 objUser.ActivityLog.SQLType = "INSERT"
                 objUser.ActivityLog.TableName = "TblSecurityUser"
                 objUser.ActivityLog.SQL = sSQL
@@ -145,7 +145,7 @@ Public Class SecurityUserDAL
                 objPara(4) = SQLHelper.CreateParameter("@UserEmail", SqlDbType.NVarChar, objUser.UserEmail.Trim)
                 objPara(5) = SQLHelper.CreateParameter("@UserComments", SqlDbType.NVarChar, objUser.UserComments.Trim)
                 objPara(6) = SQLHelper.CreateParameter("@ShopID", SqlDbType.BigInt, objUser.ShopInfo.ShopID)
-                objPara(7) = SQLHelper.CreateParameter("@EndDate", SqlDbType.DateTime, IIf(objUser.UserEndDate = Nothing, Nothing, objUser.UserEndDate))
+                objPara(7) = SQLHelper.CreateParameter("@EndDate", SqlDbType.DateTime, If(Not objUser.UserEndDate.HasValue, Nothing, objUser.UserEndDate))
                 objPara(8) = SQLHelper.CreateParameter("@IsCostUser", SqlDbType.Bit, Convert.ToByte(objUser.IsCostUser))
                 objPara(9) = SQLHelper.CreateParameter("@SystemLanguage", SqlDbType.NVarChar, objUser.SystemLanguage)
                 objPara(10) = SQLHelper.CreateParameter("@IsRightToLeft", SqlDbType.Bit, Convert.ToByte(objUser.IsRightToLeft))
@@ -167,7 +167,7 @@ Public Class SecurityUserDAL
                             " [USER_EMAIL] = N'" & objPara(4).Value.ToString.Replace("'", "''") & "' ," & _
                             " [USER_COMMENTS] =N'" & objPara(5).Value.ToString.Replace("'", "''") & "', " & _
                             " [Shop_id] = " & objPara(6).Value & " ," & _
-                            " [end_date] = " & IIf(objUser.UserEndDate = Nothing, "NULL", String.Concat("'", CStr(objUser.UserEndDate.Value), "'")) & " , " & _
+                            " [end_date] = " & If(Not objUser.UserEndDate.HasValue, "NULL", String.Concat("'", CStr(objUser.UserEndDate.Value), "'")) & " , " & _
                             " [isCostUser] = '" & objPara(8).Value & "' , " & _
                             " [SystemLanguage] =N'" & objPara(9).Value & "' , " & _
                             " [IsRightToLeft] =  '" & objPara(10).Value & "' ,  " & _
@@ -553,6 +553,8 @@ Public Class SecurityUserDAL
         Catch ex As Exception
             transaction.Rollback()
             Throw ex
+        Finally
+            connection.Close()
         End Try
     End Function
 #End Region
