@@ -144,6 +144,8 @@ Public Class SetItemAverageCostPriceDal
             End If
 
 
+            If strCondition <> "" Then QueryString = QueryString & " WHERE " & strCondition
+
             da = New SqlDataAdapter(QueryString, SQLHelper.CON_STR)
             Dim dt As New DataTable
             da.Fill(dt)
