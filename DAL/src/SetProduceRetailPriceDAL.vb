@@ -54,7 +54,7 @@ Public Class SetProduceRetailPriceDAL
                     objProPrice.ActivityLog.SQL = strSQL
                     BuildSQLLog(objProPrice.ActivityLog, trans)
 
-                    strSQL = "Insert Into tblDefProductPrice(Product_Price , start_date , product_item_id) values(" & objProPrice.Price & " , Convert(datetime,'" & Format(objProPrice.StartDate, "dd-MMM-yyyy") & "',108), " & objProPrice.ProductItemID & ") select ident_Current('tblDefProductPrice')"
+                    strSQL = "Insert Into tblDefProductPrice(Product_Price , start_date , product_item_id) values(" & objProPrice.Price & " , Convert(datetime,'" & Format(objProPrice.StartDate, "dd-MMM-yyyy") & "',108), " & objProPrice.ProductItemID & ") select SCOPE_IDENTITY()"
                     Dim ID As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
                     strSQL = "Insert Into tblDefProductPrice(Product_Price_ID , Product_Price , start_date , product_item_id) values(" & ID & ",  " & objProPrice.Price & " , Convert(datetime,'" & Format(objProPrice.StartDate, "dd-MMM-yyyy") & "',108), " & objProPrice.ProductItemID & ")"
                     objProPrice.ActivityLog.SQLType = "INSERT"
