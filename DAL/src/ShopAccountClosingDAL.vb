@@ -11,7 +11,7 @@ Public Class ShopAccountClosingDAL
         Dim tnx As SqlClient.SqlTransaction = cn.BeginTransaction
         Dim objIntegrationDAL As IntegrationDAL
         Try
-            ' The batch inserts the closing and then selects the table's current identity, and
+            ' The batch inserts the closing and then selects the identity generated in its scope, and
             ' ExecuteScaler returns that value as the new ShopOpenBalanceID.
             SQL = "INSERT INTO tblDefShopOpenBalance " & _
             "(Dated, closing_balance, shop_id, cash_difference, Comments,  Frenchise_Closing_PayableTo_HO, transaction_time) " & _
@@ -21,7 +21,7 @@ Public Class ShopAccountClosingDAL
                         "" & objShopOpeningBalance.CashDifference & ", " & _
                         "@Comments, " & _
                         "" & objShopOpeningBalance.FranchiseClosingPayableToHO & ", " & _
-                        "'" & objShopOpeningBalance.TransactionTime & "') SELECT Ident_Current('tblDefShopOpenBalance')"
+                        "'" & objShopOpeningBalance.TransactionTime & "') SELECT SCOPE_IDENTITY()"
 
             ' Only Comments is passed as a parameter. A null comment is stored as an empty string.
             Dim arrParams As SqlParameter() = New SqlParameter() {New SqlParameter("@Comments", If(objShopOpeningBalance.Comments, ""))}
@@ -234,7 +234,7 @@ Public Class ShopAccountClosingDAL
                     ' IsNull makes an empty window sum to 0 rather than null.
                     strsql = "SELECT IsNull(SUM(amount), 0) AS total_receipts " & _
                     "From tblMemberReceipts " & _
-                    "WHERE  (transaction_type = 'CustReceipt') " & _
+                    "WHERE  (transaction_type = 'CustReceipt') AND shop_id = " & ShopId & " " & _
                     "AND (transaction_time  > '" & lastClosing & "') " & _
                     "and transaction_time <='" & dtNewClosingDate & "' "
 
@@ -242,7 +242,7 @@ Public Class ShopAccountClosingDAL
 
                     strsql = "SELECT IsNull(SUM(amount), 0) AS total_payments " & _
                     "From tblMemberReceipts " & _
-                    "WHERE  (transaction_type = 'CustPayment') " & _
+                    "WHERE  (transaction_type = 'CustPayment') AND shop_id = " & ShopId & " " & _
                      " AND (transaction_time  > '" & lastClosing & "') " & _
                      "and transaction_time <='" & dtNewClosingDate & "' "
 
@@ -375,16 +375,16 @@ Public Class ShopAccountClosingDAL
 
                 If FirstDate = Nothing Then
                     Exit Function
-                ElseIf FirstDate > lastClosing Then
+                ElseIf FirstDate > dtNewClosingDate Then
                     Exit Function
-                ElseIf Date.Now.Date < lastClosing Then
+                ElseIf IIf(strShiftType = "Day", Date.Now.Date, Date.Now) < dtNewClosingDate Then
                     Exit Function
                 Else
-                    TotalTransaction = GetTotalTransactionValue(ShopId, lastClosing)
+                    TotalTransaction = GetTotalTransactionValue(ShopId, dtNewClosingDate)
                     If IIf(Utility.Utility.GetSystemConfigurationValue("IsEnableCustomerModule") = "", 0, Utility.Utility.GetSystemConfigurationValue("IsEnableCustomerModule")) Then
-                        CustBalance = GetCustomerBalance(ShopId, lastClosing)
+                        CustBalance = GetCustomerBalance(ShopId, dtNewClosingDate)
                     End If
-                    TotalCredit = GetTotalCreditValue(ShopId, lastClosing)
+                    TotalCredit = GetTotalCreditValue(ShopId, dtNewClosingDate)
                     If TotalCredit <> -1000001 And _
                     TotalCredit <> -1000002 Then
                         Dim objLastClosingTrans As New DAL.ShopAccountTransactionDAL
