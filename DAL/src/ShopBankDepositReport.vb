@@ -47,6 +47,7 @@ Public Class ShopBankDepositReport
 
         Catch ex As SqlException
             tran.Rollback()
+            Throw
         Finally
             tdap = Nothing
             objCon.Close()
