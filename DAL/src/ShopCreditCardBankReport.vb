@@ -69,6 +69,7 @@ Public Class ShopCreditCardBankReport
 
         Catch ex As SqlException
             tran.Rollback()
+            Throw
         Finally
             tdap = Nothing
             objCon.Close()
