@@ -74,6 +74,10 @@ Public Class ShopCreditCardFranchiseOpenningDAL
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not objfrmProgressBar_Dynamic.IsDisposed Then
+                objfrmProgressBar_Dynamic.Dispose()
+            End If
         End Try
 
     End Function
