@@ -31,7 +31,7 @@ Partial Public Class SaleAndReturnDAL
                 ' Declared with upper bound 9, so ten elements exist, but only 0 to 8 are
                 ' used, one for each S1 to S9 column.
                 Dim m_AvaSizeCodeArr(9) As String
-                Dim m_SizeQtyArr(9) As Integer
+                Dim m_SizeQtyArr(9) As Double
                 Dim dtSalesLineItem As New DataTable
                 Dim count, m_counter As Integer
                 Dim m_Sku As Long
@@ -44,7 +44,7 @@ Partial Public Class SaleAndReturnDAL
                 Dim m_Item_Code As String
                 Dim m_SaleId As String
                 Dim m_Color As String
-                Dim m_QtyTotal As Integer
+                Dim m_QtyTotal As Double
                 Dim m_Other_Code As String
 
                 'delete from arrays
@@ -73,10 +73,10 @@ Partial Public Class SaleAndReturnDAL
                 'check for maximum availabe sizes
                 If dtSalesLineItem.Rows.Count > 0 Then
                     ' More than nine sizes cannot fit the nine S columns. The method then
-                    ' returns with nothing written and no report settings stored, and Finally
-                    ' still closes the connection.
+                    ' raises an error with nothing written and no report settings stored, and
+                    ' Finally still closes the connection.
                     If dtSalesLineItem.Rows.Count > 9 Then
-                        Exit Sub
+                        Throw New Exception("The sale has more than nine distinct sizes, which the invoice cannot show.")
                     Else
                         For count = 0 To dtSalesLineItem.Rows.Count - 1
 
@@ -213,6 +213,7 @@ Partial Public Class SaleAndReturnDAL
                 ' intSaleIdForInvoiceNo.
                 m_strSql = m_strSql & "    WHERE     (tblDefShops.shop_id = " & intShopId & ") AND (CONVERT(varchar, tblSales.sale_id) = '" _
                                     & intSaleIdForInvoiceNo & "')"
+                m_strSql = m_strSql & "    ORDER BY tblDefProducts.Product_number, tblDefCombinitions.field_name"
 
                 'Checking for line discount
                 dtSalesLineItem = New DataTable
@@ -232,8 +233,7 @@ Partial Public Class SaleAndReturnDAL
                     m_Line_Disount = False
 
                     ' Rows merge only while Code and Color match the previous row. The query
-                    ' has no ORDER BY, so a pair that reappears after a different one becomes
-                    ' a separate invoice row.
+                    ' orders by Code and Color, so each pair forms a single invoice row.
                     If (dtSalesLineItem.Rows(m_Sku).Item("Code") = m_Item_Code) And (dtSalesLineItem.Rows(m_Sku).Item("Color") = m_Color) Then
 
 
@@ -251,14 +251,9 @@ Partial Public Class SaleAndReturnDAL
 
                         'check for matching size code
                         For m_counter = 0 To 8
-                            'double digit code due to sql padding is padded
-                            If Len(dtSalesLineItem.Rows(m_Sku).Item("Sizes")) < 3 Then
-                                ' A code shorter than three characters gets one leading zero,
-                                ' so 12 becomes 012 before it is compared with the slot codes.
-                                m_SizeCode = "0" & dtSalesLineItem.Rows(m_Sku).Item("Sizes")
-                            Else
-                                m_SizeCode = dtSalesLineItem.Rows(m_Sku).Item("Sizes")
-                            End If
+                            ' The code is compared as stored, like the slot codes, which come
+                            ' from the same column.
+                            m_SizeCode = dtSalesLineItem.Rows(m_Sku).Item("Sizes")
 
                             ' A size that matches no slot adds nothing to S1 to S9, but its
                             ' quantity still counts toward QtyTotal below.
@@ -328,6 +323,10 @@ Partial Public Class SaleAndReturnDAL
                         m_Flag = Convert.ToInt16(SqlHelper.ExecuteNonQuery(dbTran, CommandType.Text, m_strSql, Nothing, 0))
 
                         m_QtyTotal = 0
+                        m_DiscountAmount = 0
+                        m_MemDiscountAmount = 0
+                        m_MrkDiscountAmount = 0
+                        m_AdjDiscount = 0
 
                         For m_counter = 0 To 8
                             m_SizeQtyArr(m_counter) = 0
@@ -343,12 +342,7 @@ Partial Public Class SaleAndReturnDAL
 
                         For m_counter = 0 To 8
 
-                            'double digit code due to sql padding is padded
-                            If Len(dtSalesLineItem.Rows(m_Sku).Item("Sizes")) < 3 Then
-                                m_SizeCode = "0" & dtSalesLineItem.Rows(m_Sku).Item("Sizes")
-                            Else
-                                m_SizeCode = dtSalesLineItem.Rows(m_Sku).Item("Sizes")
-                            End If
+                            m_SizeCode = dtSalesLineItem.Rows(m_Sku).Item("Sizes")
 
                             If Trim(m_AvaSizeCodeArr(m_counter)) = m_SizeCode Then
 
@@ -473,7 +467,7 @@ Partial Public Class SaleAndReturnDAL
             Throw ex
         Finally
             objAdp = Nothing
-            ' This runs on every exit, including the early return for more than nine sizes.
+            ' This runs on every exit, including the error for more than nine sizes.
             conPubs.Close()
         End Try
 
