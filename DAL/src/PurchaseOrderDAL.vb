@@ -491,8 +491,8 @@ Public Class PurchaseOrderDAL
                 str = " SELECT     SUM(" & DB_OWNER & "tblSalesLineItems.qty) FROM         " & DB_OWNER & "tblSales INNER JOIN " & _
                         " " & DB_OWNER & "tblSalesLineItems ON " & DB_OWNER & "tblSales.sale_id = " & DB_OWNER & "tblSalesLineItems.sale_id AND " & _
                         DB_OWNER & "tblSales.shop_id = " & DB_OWNER & "tblSalesLineItems.shop_id " & _
-                        " Where " & DB_OWNER & "tblSales.shop_id in (" & ShopIDs & ") and sale_date Between '" & Format(CDate((FromDate.Date) & " 00:00:01"), "yyyy/MM/dd hh:mm:ss tt") & "' and  '" & _
-                          Format(CDate((Todate.Date) & " 23:59:59"), "yyyy/MM/dd hh:mm:ss tt") & "' and  " & DB_OWNER & "tblSalesLineItems.Product_Item_ID = " & Product_Item_ID & " "
+                        " Where " & DB_OWNER & "tblSales.shop_id in (" & ShopIDs & ") and sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & _
+                          Format(Todate.Date.AddDays(1), "yyyyMMdd") & "' and  " & DB_OWNER & "tblSalesLineItems.Product_Item_ID = " & Product_Item_ID & " "
 
                 If IsDBNull(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, str)) = True Then
                     SaleQty = 0
@@ -1078,8 +1078,8 @@ Public Class PurchaseOrderDAL
                   " " & DB_OWNER & "tblDefProductPrice ON " & DB_OWNER & "tblProductItem.Product_Item_ID = " & DB_OWNER & "tblDefProductPrice.product_item_id ON  " & _
                   " " & DB_OWNER & "tblSalesLineItems.Product_Item_ID = " & DB_OWNER & "tblProductItem.Product_Item_ID  " & _
                   " WHERE " & WhereString & " and (" & DB_OWNER & "tblDefProducts.status = 1)  And " & DB_OWNER & "tblSales.shop_id in (" & Shopids & ")" & _
-                  " and sale_date Between '" & Format(CDate((fromdate.Date) & " 00:00:01"), "yyyy/MM/dd hh:mm:ss tt") & "' and  '" & _
-                          Format(CDate((todate.Date) & " 23:59:59"), "yyyy/MM/dd hh:mm:ss tt") & "' " & _
+                  " and sale_date >= '" & Format(fromdate.Date, "yyyyMMdd") & "' and sale_date < '" & _
+                          Format(todate.Date.AddDays(1), "yyyyMMdd") & "' " & _
                   " Group by " & DB_OWNER & "tblDefProductPrice.product_item_id "
 
 
