@@ -119,8 +119,9 @@ Public Class CustomerPaymentDAL
             strSQL = "SELECT credit_limit From tblMemberInfo Where (member_id = " & pvCustomerID & ")"
             Using objReader As SqlClient.SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL)
 
-                If objReader.HasRows = False Then
+                If objReader.Read() Then
                     CreditLimit = Convert.ToInt32(objReader(0))
+                    Return CreditLimit
                 End If
                 Return -1
             End Using
