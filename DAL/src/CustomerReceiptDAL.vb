@@ -118,9 +118,10 @@ Public Class CustomerReceiptDAL
             Dim sql As String
             sql = "SELECT credit_limit From tblMemberInfo Where (member_id = " & pvCustomerID & ")"
             Using dr As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, sql, Nothing)
-                If dr.HasRows = False Then
+                If dr.Read() Then
                     Dim CreditLimit As Integer
                     CreditLimit = Convert.ToInt32(dr(0))
+                    Return CreditLimit
                 End If
                 Return -1
             End Using
