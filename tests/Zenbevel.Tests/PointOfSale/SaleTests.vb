@@ -224,6 +224,19 @@ Public Class SaleTests
         Assert.Equal("Transaction Failed! Cusomer closing exists after the transaction date.", ex.Message)
     End Sub
 
+    ''' <summary>
+    ''' A sale put on hold for the first time is held with its VAT, as an update of the held sale
+    ''' keeps it.
+    ''' </summary>
+    <Fact>
+    Public Sub NewHeldSaleKeepsItsVat()
+        PointOfSaleData.LoadConfiguration()
+        Dim objSale As SaleAndReturn = CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 400)), 1, 400)
+        objSale.VATAmount = 60
+        Assert.True(New SaleAndReturnDAL().AddToHold(objSale, Utility.Utility.EnumActions.Save))
+        Assert.Equal(60.0, CDbl(PointOfSaleData.Row("SELECT vat FROM tblSalesHolding WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.HoldingSaleID)(0)))
+    End Sub
+
     ''' <summary>Saves a credit sale of a new product to the customer at the test shop's till.</summary>
     Private Shared Function SaveCreditSale(ByVal strPOS As String, ByVal objCustomer As Customer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), dblRate)), dblQty, dblRate)
