@@ -237,6 +237,31 @@ Public Class SaleTests
         Assert.Equal(60.0, CDbl(PointOfSaleData.Row("SELECT vat FROM tblSalesHolding WHERE shop_id = " & objSale.Shop.ShopID & " AND sale_id = " & objSale.HoldingSaleID)(0)))
     End Sub
 
+    ''' <summary>
+    ''' A second invoice printed in the same session (the sale screen's print through report
+    ''' services) is prepared like the first: its settings replace the earlier invoice's.
+    ''' </summary>
+    <Fact>
+    Public Sub SecondInvoicePrintedInASessionIsPrepared()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim strPOS As String = PointOfSaleData.NewPOSCode()
+        Dim objFirst As SaleAndReturn = CashInvoice(strPOS, intItem, 1, 100)
+        Assert.True(New SaleAndReturnDAL().Add(objFirst, Utility.Utility.EnumActions.Save, ""))
+        Dim objSecond As SaleAndReturn = CashInvoice(strPOS, intItem, 2, 100)
+        Assert.True(New SaleAndReturnDAL().Add(objSecond, Utility.Utility.EnumActions.Save, ""))
+        Try
+            SaleAndReturnDAL.proPrintInvoiceNew(objFirst, True, False, False)
+            SaleAndReturnDAL.proPrintInvoiceNew(objSecond, True, False, False)
+            Dim htParams As Hashtable = Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.ReportParamHashTable)
+            Assert.Equal(objSecond.SaleID, CInt(htParams("@SalesIds")))
+        Finally
+            Utility.Utility.gObjMyAppHashTable.Remove(Utility.Utility.EnumHashTableKeyConstants.ReportParamHashTable)
+            Utility.Utility.gObjMyAppHashTable.Remove(Utility.Utility.EnumHashTableKeyConstants.ReportOptionHashTable)
+        End Try
+    End Sub
+
     ''' <summary>Saves a credit sale of a new product to the customer at the test shop's till.</summary>
     Private Shared Function SaveCreditSale(ByVal strPOS As String, ByVal objCustomer As Customer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), dblRate)), dblQty, dblRate)
