@@ -78,6 +78,24 @@ Public Class PosCashFlowTests
     End Sub
 
     ''' <summary>
+    ''' The cash a shift submits raises the shop's Head Office balance; deleting the shift takes it
+    ''' off again.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletingAShiftTakesItsCashOffTheHeadOfficeBalance()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Head Office", "Liability")
+        Dim strBalance As String = "SELECT Accumulative_balance FROM tblAccountShopBAB WHERE shop_id = " & PointOfSaleData.ShopID() & " AND account_id = (SELECT account_id FROM tblDefAccountHeads WHERE field_name = 'Head Office')"
+        Dim dblBefore As Double = CDbl(PointOfSaleData.Row(strBalance)(0))
+        Dim objShift As ModelDailyCashFlow = Shift(PointOfSaleData.NewPOSCode(), Date.Today.AddHours(11), 1, 0, 0, 700)
+        Assert.True(New POSCashFlowManagementDAL().InsertData(objShift))
+        Assert.Equal(dblBefore + 700, CDbl(PointOfSaleData.Row(strBalance)(0)))
+
+        Call New POSCashFlowManagementDAL().DeleteData(objShift)
+        Assert.Equal(dblBefore, CDbl(PointOfSaleData.Row(strBalance)(0)))
+    End Sub
+
+    ''' <summary>
     ''' A new shift entered for another date keeps that date when the date box is left (its list is
     ''' refreshed for the date) and is saved with it.
     ''' </summary>
