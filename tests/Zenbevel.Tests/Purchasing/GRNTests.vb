@@ -33,6 +33,31 @@ Public Class GRNTests
         Assert.True(objNext.batch_no > objSI.batch_no)
     End Sub
 
+    <Fact>
+    Public Sub OrderWithAnInactiveItemStillBringsItsOtherLines()
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objInactive As Product = ProductData.NewProduct(objLineItem, 50)
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 50))
+        ' An order of two lines; the first line's product is made inactive after ordering.
+        Dim objPO As PurchaseOrder = PurchasingData.NewOrder(objSupplier, PurchasingData.ProductItemID(objInactive), 4, 30)
+        Dim objSecond As PurchaseOrder = PurchasingData.NewOrder(objSupplier, intItem, 12, 30)
+        objPO.PurchaseOrderDetail.Add(objSecond.PODetail)
+        Assert.True(New PurchaseOrderDAL().Add(objPO))
+        Dim dvOpen As New DataView(New GRNDAL().GetPO(), "supplier_id = " & objSupplier.SupplierID, "", DataViewRowState.CurrentRows)
+        Dim intPOID As Integer = CInt(dvOpen(0)("po_id"))
+        Call New DALReports().ExecuteQuery("UPDATE tblDefProducts SET status = 0 WHERE product_id = " & objInactive.ProductID)
+        ProductForms.SignInWithLists()
+
+        ' frmGRN and frmGRNMatrix load the order's lines; the active product's line is brought in.
+        Dim dtLines As DataTable = New GRNDAL().GetDetail(0, Date.Today, 2, PurchasingData.ShopID, intPOID, "")
+        Assert.Equal(1, dtLines.Rows.Count)
+        Assert.Equal(intItem, CInt(dtLines.Rows(0)("Product_Item_ID")))
+        dtLines = New GRNDAL().GetDetail(objLineItem.LineItemID, 0, Date.Today, 2, PurchasingData.ShopID, intPOID, "")
+        Assert.Equal(1, dtLines.Rows.Count)
+        Assert.Equal(12.0, CDbl(dtLines.Rows(0)("Total Quantity")))
+    End Sub
+
 End Class
 
 ' The checks frmGRN's IsValidate leaves to the data layer before a note is saved or deleted, and
