@@ -90,7 +90,7 @@ Partial Public Class ProductDAL
                             " VALUES(" & CInt(drProductPro(0)) & ", " & _
                              objProductPrice.ProductPrice & ", " & _
                              "CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108), " & _
-                             "'" & objProductPrice.IsReadonly & "') SELECT Ident_Current('tblDefProductPrice')"
+                             "'" & objProductPrice.IsReadonly & "') SELECT SCOPE_IDENTITY()"
                         newPriceId = SQLHelper.ExecuteScaler(tran, CommandType.Text, sql, Nothing)
                         sql = "INSERT INTO tblDefProductPrice (product_price_id,Product_item_ID, Product_Price, Start_Date, readonly) " & _
                             " VALUES(" & newPriceId & "," & CInt(drProductPro(0)) & ", " & _
@@ -135,7 +135,7 @@ Partial Public Class ProductDAL
                             sql = "INSERT INTO tblDefProductPrice(Product_item_ID, Product_Price, Start_Date) " & _
                             " VALUES(" & CInt(drPProducutItem(0)) & ", " & _
                              objProductPrice.ProductPrice & ", " & _
-                             "CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108)) SELECT Ident_Current('tblDefProductPrice')"
+                             "CONVERT(DATETIME, '" & Format(objProductPrice.StartDate, "dd-MMM-yyyy hh:m tt") & "', 108)) SELECT SCOPE_IDENTITY()"
                             newPriceId = SQLHelper.ExecuteScaler(tran, CommandType.Text, sql, Nothing)
                             sql = "INSERT INTO tblDefProductPrice(product_price_id,Product_item_ID, Product_Price, Start_Date) " & _
                                  " VALUES(" & newPriceId & "," & CInt(drPProducutItem(0)) & ", " & _
@@ -182,6 +182,8 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             tran.Rollback()
             Throw ex
+        Finally
+            con.Close()
         End Try
     End Function
 
@@ -243,6 +245,8 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             tran.Rollback()
             Throw ex
+        Finally
+            con.Close()
         End Try
     End Function
 
@@ -314,6 +318,8 @@ Partial Public Class ProductDAL
         Catch ex As Exception
             trn.Rollback()
             Throw ex
+        Finally
+            conn.Close()
         End Try
     End Function
 
