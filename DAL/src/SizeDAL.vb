@@ -73,11 +73,11 @@ Public Class SizeDAL
         trnEmergency = Conn.BeginTransaction
         Try
             ' The readonly column holds the text "ReadOnly" when flagged and an empty string
-            ' otherwise. The SELECT appended to the batch makes it return the table's identity
+            ' otherwise. The SELECT appended to the batch makes it return this insert's identity
             ' value.
             Dim strSQL As String = "INSERT INTO tblDefSizes (line_item_id, field_name, field_code, sort_order, comments, readonly) " & _
                                    " VALUES ( " & objSize.LineItemID & ", N'" & objSize.SizeName.Trim.Replace("'", "''") & "', N'" & objSize.SizeCode.Trim.Replace("'", "''") & "', '" & objSize.SortOrder & "', N'" & objSize.Comments.Trim.Replace("'", "''") & "', '" & IIf(objSize.IsReadOnly = True, "ReadOnly", "") & "') " _
-                                 & " Select Ident_Current('tblDefSizes')"
+                                 & " Select SCOPE_IDENTITY()"
             ' SizeID has to be set here, before LogRef is built from it.
             objSize.SizeID = Convert.ToInt32(SqlHelper.ExecuteScaler(trnEmergency, CommandType.Text, strSQL, Nothing))
             objSize.ActivityLog.SQLType = "INSERT"
