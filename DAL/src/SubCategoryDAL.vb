@@ -79,7 +79,7 @@ Public Class SubCategoryDAL
             ' returns the identity value that ExecuteScaler reads.
             Dim strSQL As String = "INSERT INTO TblDefDefects ( Line_item_Id, field_name, field_code, sort_order, comments, readonly) " & _
                                    " VALUES ( " & objSubCategory.Line_item_Id & ", N'" & objSubCategory.Field_Name.Trim.Replace("'", "''") & "', N'" & objSubCategory.Field_Code.Trim.Replace("'", "''") & "', '" & objSubCategory.SortOrder & "', N'" & objSubCategory.Comments.Trim.Replace("'", "''") & "', '" & IIf(objSubCategory.IsReadOnly = True, "ReadOnly", "") & "') " _
-                                 & " Select Ident_Current('TblDefDefects')"
+                                 & " Select SCOPE_IDENTITY()"
             objSubCategory.Defect_Id = Convert.ToInt32(SqlHelper.ExecuteScaler(trnEmergency, CommandType.Text, strSQL, Nothing))
             objSubCategory.ActivityLog.SQLType = "INSERT"
             objSubCategory.ActivityLog.TableName = "TblDefDefects"
