@@ -80,7 +80,7 @@ Public Class TemplateDAL
                     objTemplate.Line_item_Id & ", " & _
                     "N'" & objTemplate.Field_Name.Trim.Replace("'", "''") & "', " & _
                     "N'" & objTemplate.Field_Code.Trim.Replace("'", "''") & "', " & _
-                    "'" & SqlLiteral(objTemplate.SortOrder) & "')  Select Ident_Current('TblDefTemplate')"
+                    "'" & SqlLiteral(objTemplate.SortOrder) & "')  Select SCOPE_IDENTITY()"
 
             ' The new ID is stored on the object before logging, so LogRef below records it.
             objTemplate.Template_ID = Convert.ToInt32(SQLHelper.ExecuteScaler(Tran, CommandType.Text, strSQL))
