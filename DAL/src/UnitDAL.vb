@@ -100,7 +100,7 @@ Public Class UnitDAL
                      "'" & SqlLiteral(objUnit.SortOrder) & "', " & _
                       "N'" & objUnit.Comments.Trim.Replace("'", "''") & "', " & _
                       "'" & IIf(objUnit.IsReadOnly, "ReadOnly", "") & "') " & _
-                      " Select Ident_Current('cboDiscountTypes')"
+                      " Select SCOPE_IDENTITY()"
 
             ' UnitID is set before logging so LogRef records the new key.
             objUnit.UnitID = Convert.ToInt32(SQLHelper.ExecuteScaler(Tran, CommandType.Text, strSQL))
