@@ -63,7 +63,7 @@ Public Class TouchScreenDAL
         Try
             Dim strSql As String
             strSql = "INSERT INTO tblDefTouchGroups ( Touch_Group_Name, Touch_Group_Order) " & _
-                     " VALUES (N'" & objTouchScreen.TouchGroupName.Trim.Replace("'", "''") & "', '" & objTouchScreen.TouchGroup_Orders & "')  Select Ident_Current('tblDefTouchGroups')"
+                     " VALUES (N'" & objTouchScreen.TouchGroupName.Trim.Replace("'", "''") & "', '" & objTouchScreen.TouchGroup_Orders & "')  Select SCOPE_IDENTITY()"
 
 
             objTouchScreen.TouchGroupID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql))
