@@ -47,7 +47,7 @@ Public Class CutPieceDiscountDAL
 
             Dim intRcmsKeyNo As Integer = 133
             If intValue = 0 Then
-                strCmd = "INSERT INTO tblRCMSConfiguration(config_no, config_name, config_value) VALUES(" & intRcmsKeyNo & ", 'CutPiece_Discount', '" & Replace(strCutPieceDiscount, "'", "''") & "')" & " Select Ident_Current('tblRCMSConfiguration')"
+                strCmd = "INSERT INTO tblRCMSConfiguration(config_no, config_name, config_value) VALUES(" & intRcmsKeyNo & ", 'CutPiece_Discount', '" & Replace(strCutPieceDiscount, "'", "''") & "')" & " Select SCOPE_IDENTITY()"
 
                 Dim newId As Int16 = Convert.ToInt16(SQLHelper.ExecuteScaler(objTransaction, CommandType.Text, strCmd, Nothing))
                 strCmd = "INSERT INTO tblRCMSConfiguration(config_id , config_no, config_name, config_value) VALUES(" & newId & " ,  " & intRcmsKeyNo & ", 'CutPiece_Discount', '" & Replace(strCutPieceDiscount, "'", "''") & "')"
