@@ -330,7 +330,7 @@ Partial Public Class frmProductLoader
             End If
             strSQL = "INSERT INTO tblProductItem (product_id, size_id, Combinition_ID,Avg_Cost_Price, CustomerSKUCode)" _
                     & " VALUES (" & intProduct & ", " & intSize & ", " & intCombinition & "," & Avg & ", '" & Replace(BarCode, "'", "''") & "')" _
-                    & " select ident_current('tblProductItem')"
+                    & " select SCOPE_IDENTITY()"
             Product_item_ID = Convert.ToInt64(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
 
             ' This statement is never executed here. It is only written to the activity log, with
@@ -376,7 +376,7 @@ Partial Public Class frmProductLoader
                         & "  VALUES" _
                         & "(" & gObjUserInfo.ShopInfo.ShopID & ",  0, " _
                         & " 0,  0, " & Product_item_ID & ")" _
-                        & " select ident_current('tblDefProductInvLevelNBlock')"
+                        & " select SCOPE_IDENTITY()"
 
                 Dim ProductInventoryLevelID As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
 
@@ -432,7 +432,7 @@ Partial Public Class frmProductLoader
             End If
             strSQL = "INSERT INTO tblProductItem (product_id, size_id, Combinition_ID,Avg_Cost_Price, CustomerSKUCode)" _
                               & " VALUES (" & intProduct & ", " & intSize & ", " & intColor & "," & Avg & ", '" & Replace(BarCode, "'", "''") & "')" _
-                              & " select ident_current('tblProductItem')"
+                              & " select SCOPE_IDENTITY()"
             Product_item_ID = Convert.ToInt64(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
 
             ' This statement is only logged, not run, so that shops recreate the item with the
@@ -480,7 +480,7 @@ Partial Public Class frmProductLoader
             Dim strSQL As String
             Dim objActivity As Model.ActivityLog
 
-            strSQL = "Insert into tblDefProductPrice (Product_item_ID, Product_Price, Start_Date, readonly) VALUES (" & itemID & ", " & dblPrice & ", '" & Date.Now.ToString("yyyy/MM/dd") & "','READONLY') Select Ident_Current('tblDefProductPrice')"
+            strSQL = "Insert into tblDefProductPrice (Product_item_ID, Product_Price, Start_Date, readonly) VALUES (" & itemID & ", " & dblPrice & ", '" & Date.Now.ToString("yyyy/MM/dd") & "','READONLY') Select SCOPE_IDENTITY()"
             intPriceID = Convert.ToInt64(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
 
             ' This statement is only logged for replication. It repeats the insert with the price
