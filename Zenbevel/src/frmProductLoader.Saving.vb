@@ -92,7 +92,7 @@ Partial Public Class frmProductLoader
                         & "VALUES     (@LineItemID, @ProductNumber, @ProductCode, @ProductName, " _
                         & " @CategoryID, @ProductGroupID, @AgeGroupID, @GenderID, @PackagingCodeID , " _
                         & "@ProductLifeID, @ValueAdditionID, @CalendarSeasonID, @AcquireTypeID, @PurchaseTypeID, @SupplierID, " _
-                        & "@TechnicalDetails, 1, 1 , GetDate(), 1 , @AverageCost, @SubCategoryID, 0 , @Pur_Con_factor) select ident_current('tblDefProducts')"
+                        & "@TechnicalDetails, 1, 1 , GetDate(), 1 , @AverageCost, @SubCategoryID, 0 , @Pur_Con_factor) select SCOPE_IDENTITY()"
 
             ' The array is built once and shared by both loops. Slot 0 is fixed to the selected
             ' line item. The other slots are reassigned per row only where the matching grid cell
@@ -235,14 +235,14 @@ Partial Public Class frmProductLoader
                                         If rowDuplicate Is Nothing Then
                                             ' The insert and the identity read go in one batch,
                                             ' and ExecuteScaler returns the trailing select.
-                                            ' Ident_Current returns the last identity generated
-                                            ' for the named table by any session.
+                                            ' SCOPE_IDENTITY returns the identity this insert
+                                            ' generated.
                                             strSQL = "insert into [tblDefDefects] ([line_item_id], " _
                                             & "[field_name], [field_code], [sort_order]) " _
                                             & "Values ( " & paramArr(4).Value & ",  " _
                                             & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', " _
                                             & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', 0)" _
-                                            & " Select Ident_Current('tblDefDefects')"
+                                            & " Select SCOPE_IDENTITY()"
                                             ' The new subcategory id goes into slot 17 for
                                             ' SubCategory_ID.
                                             paramArr(17).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
@@ -282,7 +282,7 @@ Partial Public Class frmProductLoader
                                     strSQL = "INSERT INTO tblDefCategory ( line_item_id, field_name, field_code) " & _
                                                     " VALUES ( " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(2).Text.Trim.Replace("'", "''") & "' , " & _
                                                     "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(2).Text.Trim.Replace("'", "''") & "' ) " & _
-                                                    " Select Ident_current('tblDefCategory')"
+                                                    " Select SCOPE_IDENTITY()"
                                     ' Slot 4 now holds the new category id, which the subcategory
                                     ' insert below also uses.
                                     paramArr(4).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
@@ -306,7 +306,7 @@ Partial Public Class frmProductLoader
                                         & "Values ( " & paramArr(4).Value & ",  " _
                                         & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', " _
                                         & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', 0)" _
-                                        & " Select Ident_Current('tblDefDefects')"
+                                        & " Select SCOPE_IDENTITY()"
                                         paramArr(17).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = "insert into [tblDefDefects] (defect_id , [line_item_id], " _
@@ -335,7 +335,7 @@ Partial Public Class frmProductLoader
 
                                     strSQL = "INSERT INTO tblDefProductGroups (line_item_id, field_name, field_code) " & _
                                         "VALUES (  " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(4).Text.Trim.Replace("'", "''") & "', " & _
-                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(4).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefProductGroups')"
+                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(4).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                     paramArr(5).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                     strSQL = "INSERT INTO tblDefProductGroups (product_group_id, line_item_id, field_name, field_code) " & _
@@ -361,7 +361,7 @@ Partial Public Class frmProductLoader
                                 Else
                                     strSQL = "INSERT INTO TblDefAgeGroups (line_item_id, field_name, field_code) " & _
                                         " VALUES ( " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(5).Text.Trim.Replace("'", "''") & "', " & _
-                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(5).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('TblDefAgeGroups')"
+                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(5).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                     paramArr(6).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                     strSQL = "INSERT INTO TblDefAgeGroups (age_group_id, line_item_id, field_name, field_code) " & _
@@ -388,7 +388,7 @@ Partial Public Class frmProductLoader
                                     strSQL = "INSERT INTO cboProductGender ( field_name, field_code) " & _
                                         " VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(6).Text.Trim.Replace("'", "''") & "', " & _
                                         "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(6).Text.Trim.Replace("'", "''") & "')" & _
-                                        " Select Ident_Current('cboProductGender')"
+                                        " Select SCOPE_IDENTITY()"
                                     paramArr(7).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                     strSQL = "INSERT INTO cboProductGender ( product_gender_id, field_name, field_code) " & _
@@ -414,7 +414,7 @@ Partial Public Class frmProductLoader
                                 Else
                                     strSQL = "INSERT INTO tblDefPackagingCodes (line_item_id, field_name, field_code) " & _
                                         " VALUES ( " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(7).Text.Trim.Replace("'", "''") & "', " & _
-                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(7).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefPackagingCodes')"
+                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(7).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                     paramArr(8).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
 
@@ -441,7 +441,7 @@ Partial Public Class frmProductLoader
                                 Else
                                     strSQL = "INSERT INTO cboProductLifeType (field_name, field_code) " & _
                                         " VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "', " & _
-                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('cboProductLifeType')"
+                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                     paramArr(9).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
                                     strSQL = "INSERT INTO cboProductLifeType (product_life_type_id, field_name, field_code) " & _
                                         " VALUES (" & paramArr(9).Value & ",  N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "', " & _
@@ -465,7 +465,7 @@ Partial Public Class frmProductLoader
                                 Else
                                     strSQL = "INSERT INTO tblDefProductValueAdditionBy ( field_name, field_code) " & _
                                         " VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "', " & _
-                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefProductValueAdditionBy')"
+                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                     paramArr(10).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
                                     strSQL = "INSERT INTO tblDefProductValueAdditionBy ( value_addition_by_id, field_name, field_code) " & _
                                         " VALUES (" & paramArr(10).Value & ",  N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "', " & _
@@ -487,7 +487,7 @@ Partial Public Class frmProductLoader
                                 Else
                                     strSQL = "INSERT INTO [tblDefCalendarSeasons]([field_name],[field_code]) VALUES ( " & _
                                         "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(10).Text.Trim.Replace("'", "''") & "', " & _
-                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(10).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefCalendarSeasons')"
+                                        "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(10).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                     paramArr(11).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                     strSQL = "INSERT INTO [tblDefCalendarSeasons](calendar_season_id,  [field_name],[field_code]) VALUES (" & paramArr(11).Value & ", " & _
@@ -537,7 +537,7 @@ Partial Public Class frmProductLoader
                                     strSQL = " Insert Into [tblDefSuppliers]([field_name],[field_code]) " & _
                                 "VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(13).Text.Trim.Replace("'", "''") & "', " & _
                                 "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(13).Text.Trim.Replace("'", "''") & "') " & _
-                                " Select Ident_Current('tblDefSuppliers')"
+                                " Select SCOPE_IDENTITY()"
                                     paramArr(14).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                     strSQL = " Insert Into [tblDefSuppliers](supplier_id, [field_name],[field_code]) " & _
@@ -571,7 +571,7 @@ Partial Public Class frmProductLoader
                                                 "values ('" & paramArr(14).Value & _
                                                 "','" & DAL.CBOCollectionDAL.GetServerDateTime().AddDays(-1).Date.ToString("yyyy-MM-dd") & _
                                                 "'," & dblClosingBalance & ",N'' ,'" & gObjUserInfo.UserID & "') " & _
-                                                " Select Ident_current('tblSupplierClosingBalance')"
+                                                " Select SCOPE_IDENTITY()"
                                         ' The closing id is needed only to build the logged copy
                                         ' of the insert.
                                         Dim lngClosingID_Inser As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing))
@@ -623,7 +623,7 @@ Partial Public Class frmProductLoader
                                                       DAL.CBOCollectionDAL.GetServerDateTime().AddDays(-1).Date.ToString("yyyy-MM-dd") & _
                                                       "','DummBill','" & DAL.CBOCollectionDAL.GetServerDateTime().AddDays(-1).Date.ToString("yyyy-MM-dd") & _
                                                       "','" & intBatchNumber & "','0') " & _
-                                                      " Select Ident_current('tblSupplierInvoice')"
+                                                      " Select SCOPE_IDENTITY()"
                                             ' The invoice id is needed only to build the logged
                                             ' copy of the insert.
                                             Dim lngInvoice_ID_Inser As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing))
@@ -1009,7 +1009,7 @@ Partial Public Class frmProductLoader
                                                 & "Values ( " & paramArr(4).Value & ",  " _
                                                 & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', " _
                                                 & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', 0)" _
-                                                & " Select Ident_Current('tblDefDefects')"
+                                                & " Select SCOPE_IDENTITY()"
                                                 paramArr(17).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                                 strSQL = "insert into [tblDefDefects] (defect_id , [line_item_id], " _
@@ -1033,7 +1033,7 @@ Partial Public Class frmProductLoader
                                         strSQL = "INSERT INTO tblDefCategory ( line_item_id, field_name, field_code) " & _
                                                 " VALUES ( " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(2).Text.Trim.Replace("'", "''") & "' , " & _
                                                 "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(2).Text.Trim.Replace("'", "''") & "' ) " & _
-                                                " Select Ident_current('tblDefCategory')"
+                                                " Select SCOPE_IDENTITY()"
                                         paramArr(4).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = "INSERT INTO tblDefCategory (category_id,  line_item_id, field_name, field_code) " & _
@@ -1054,7 +1054,7 @@ Partial Public Class frmProductLoader
                                             & "Values ( " & paramArr(4).Value & ",  " _
                                             & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', " _
                                             & "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(3).Text.Trim.Replace("'", "''") & "', 0)" _
-                                            & " Select Ident_Current('tblDefDefects')"
+                                            & " Select SCOPE_IDENTITY()"
                                             paramArr(17).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                             strSQL = "insert into [tblDefDefects] (defect_id , [line_item_id], " _
@@ -1082,7 +1082,7 @@ Partial Public Class frmProductLoader
 
                                         strSQL = "INSERT INTO tblDefProductGroups (line_item_id, field_name, field_code) " & _
                                             "VALUES (  " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(4).Text.Trim.Replace("'", "''") & "', " & _
-                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(4).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefProductGroups')"
+                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(4).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                         paramArr(5).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = "INSERT INTO tblDefProductGroups (product_group_id, line_item_id, field_name, field_code) " & _
@@ -1106,7 +1106,7 @@ Partial Public Class frmProductLoader
                                     Else
                                         strSQL = "INSERT INTO TblDefAgeGroups (line_item_id, field_name, field_code) " & _
                                             " VALUES ( " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(5).Text.Trim.Replace("'", "''") & "', " & _
-                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(5).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('TblDefAgeGroups')"
+                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(5).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                         paramArr(6).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = "INSERT INTO TblDefAgeGroups (age_group_id, line_item_id, field_name, field_code) " & _
@@ -1131,7 +1131,7 @@ Partial Public Class frmProductLoader
                                         strSQL = "INSERT INTO cboProductGender ( field_name, field_code) " & _
                                             " VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(6).Text.Trim.Replace("'", "''") & "', " & _
                                             "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(6).Text.Trim.Replace("'", "''") & "')" & _
-                                            " Select Ident_Current('cboProductGender')"
+                                            " Select SCOPE_IDENTITY()"
                                         paramArr(7).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = "INSERT INTO cboProductGender ( product_gender_id, field_name, field_code) " & _
@@ -1156,7 +1156,7 @@ Partial Public Class frmProductLoader
                                     Else
                                         strSQL = "INSERT INTO tblDefPackagingCodes (line_item_id, field_name, field_code) " & _
                                             " VALUES ( " & intLineitemGroupID & ", N'" & grdAllRecords.GetRow(intLoopCounter).Cells(7).Text.Trim.Replace("'", "''") & "', " & _
-                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(7).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefPackagingCodes')"
+                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(7).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                         paramArr(8).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
 
@@ -1181,7 +1181,7 @@ Partial Public Class frmProductLoader
                                     Else
                                         strSQL = "INSERT INTO cboProductLifeType (field_name, field_code) " & _
                                             " VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "', " & _
-                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('cboProductLifeType')"
+                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                         paramArr(9).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
                                         strSQL = "INSERT INTO cboProductLifeType (product_life_type_id, field_name, field_code) " & _
                                             " VALUES (" & paramArr(9).Value & ",  N'" & grdAllRecords.GetRow(intLoopCounter).Cells(8).Text.Trim.Replace("'", "''") & "', " & _
@@ -1205,7 +1205,7 @@ Partial Public Class frmProductLoader
                                     Else
                                         strSQL = "INSERT INTO tblDefProductValueAdditionBy ( field_name, field_code) " & _
                                             " VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "', " & _
-                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefProductValueAdditionBy')"
+                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                         paramArr(10).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
                                         strSQL = "INSERT INTO tblDefProductValueAdditionBy ( value_addition_by_id, field_name, field_code) " & _
                                             " VALUES (" & paramArr(10).Value & ",  N'" & grdAllRecords.GetRow(intLoopCounter).Cells(9).Text.Trim.Replace("'", "''") & "', " & _
@@ -1227,7 +1227,7 @@ Partial Public Class frmProductLoader
                                     Else
                                         strSQL = "INSERT INTO [tblDefCalendarSeasons]([field_name],[field_code]) VALUES ( " & _
                                             "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(10).Text.Trim.Replace("'", "''") & "', " & _
-                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(10).Text.Trim.Replace("'", "''") & "')  Select Ident_Current('tblDefCalendarSeasons')"
+                                            "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(10).Text.Trim.Replace("'", "''") & "')  Select SCOPE_IDENTITY()"
                                         paramArr(11).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = "INSERT INTO [tblDefCalendarSeasons](calendar_season_id,  [field_name],[field_code]) VALUES (" & paramArr(11).Value & ", " & _
@@ -1272,7 +1272,7 @@ Partial Public Class frmProductLoader
                                         strSQL = " Insert Into [tblDefSuppliers]([field_name],[field_code]) " & _
                                     "VALUES ( N'" & grdAllRecords.GetRow(intLoopCounter).Cells(13).Text.Trim.Replace("'", "''") & "', " & _
                                     "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(13).Text.Trim.Replace("'", "''") & "') " & _
-                                    " Select Ident_Current('tblDefSuppliers')"
+                                    " Select SCOPE_IDENTITY()"
                                         paramArr(14).Value = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                         strSQL = " Insert Into [tblDefSuppliers](supplier_id, [field_name],[field_code]) " & _
@@ -1298,7 +1298,7 @@ Partial Public Class frmProductLoader
                                                     "values ('" & paramArr(14).Value & _
                                                     "','" & DAL.CBOCollectionDAL.GetServerDateTime().AddDays(-1).Date.ToString("yyyy-MM-dd") & _
                                                     "'," & dblClosingBalance & ",N'' ,'" & gObjUserInfo.UserID & "') " & _
-                                                    " Select Ident_current('tblSupplierClosingBalance')"
+                                                    " Select SCOPE_IDENTITY()"
                                             Dim lngClosingID_Inser As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing))
                                             strSQL = "insert into tblSupplierClosingBalance (closing_id, supplier_id, closing_date, closing_balance, " & _
                                                     " comments,user_id ) " & _
@@ -1335,7 +1335,7 @@ Partial Public Class frmProductLoader
                                                           DAL.CBOCollectionDAL.GetServerDateTime().AddDays(-1).Date.ToString("yyyy-MM-dd") & _
                                                           "','DummBill','" & DAL.CBOCollectionDAL.GetServerDateTime().AddDays(-1).Date.ToString("yyyy-MM-dd") & _
                                                           "','" & intBatchNumber & "','0') " & _
-                                                          " Select Ident_current('tblSupplierInvoice')"
+                                                          " Select SCOPE_IDENTITY()"
                                                 Dim lngInvoice_ID_Inser As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing))
 
                                                 strSQL = "insert into tblSupplierInvoice (invoice_id, invoice_no, invoice_date, shop_id, " & _
@@ -1419,7 +1419,7 @@ Partial Public Class frmProductLoader
                                         "" & cmbLineItem.SelectedValue & ", " & _
                                         "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(20).Text.Trim.Replace("'", "''") & "', " & _
                                         "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(21).Text.Trim.Replace("'", "''").PadLeft(3, "0") & "') " & _
-                                        " Select Ident_Current('tblDefSizes')"
+                                        " Select SCOPE_IDENTITY()"
                                 ' The identity returned as Object is converted to Int32 on
                                 ' assignment.
                                 intSizeID = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
@@ -1444,7 +1444,7 @@ Partial Public Class frmProductLoader
                                     "" & cmbLineItem.SelectedValue & ", " & _
                                     "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(22).Text.Trim.Replace("'", "''") & "', " & _
                                     "N'" & grdAllRecords.GetRow(intLoopCounter).Cells(23).Text.Trim.Replace("'", "''").PadLeft(3, "0") & "') " & _
-                                    " Select Ident_Current('[tblDefCombinitions]')"
+                                    " Select SCOPE_IDENTITY()"
                                 intColorID = SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strSQL, Nothing)
 
                                 strSQL = " INSERT INTO [tblDefCombinitions] (combinition_ID, [line_item_id],[field_name],[field_code]) VALUES (" & intColorID & " , " & _
