@@ -86,6 +86,56 @@ Public Class ProductTests
     End Sub
 
     ''' <summary>
+    ''' The price tab's Delete for a product with two sizes ticked (its selected price row is the
+    ''' first size's): each size's new price goes and its former price is current again.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletedPriceGivesEachItemItsFormerPrice()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 100)
+        Dim objSize As New Size
+        With objSize
+            .LineItemID = objLineItem.LineItemID
+            .SizeName = TestHelpers.Unique("Size ")
+            .SizeCode = TestHelpers.Unique("S").Substring(0, 3)
+            .Comments = ""
+        End With
+        Assert.True(New SizeDAL().Add(ProductData.Logged(objSize, objSize.ActivityLog)))
+        Dim objFirstSize As Size = objProduct.Sizes(0)
+        objProduct.Sizes = New List(Of Size) From {objSize}
+        Using con As New SqlClient.SqlConnection(SQLHelper.CON_STR)
+            con.Open()
+            Dim trans As SqlClient.SqlTransaction = con.BeginTransaction()
+            Call New ProductDAL().SaveSKUs(trans, objProduct, "Save")
+            trans.Commit()
+        End Using
+
+        Dim objPrice As New ProductPrice
+        With objPrice
+            .ProductID = objProduct.ProductID
+            .ProductItemID = CInt(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Select("[Size ID] = " & objFirstSize.SizeID)(0)("Product_Item_ID"))
+            .ProductPrice = 120
+            .StartDate = Date.Today.AddDays(10)
+            .IsReadonly = "READONLY"
+            .ProductItems = New List(Of ProductItem)
+            For Each intSizeID As Integer In New Integer() {objFirstSize.SizeID, objSize.SizeID}
+                .ProductItems.Add(New ProductItem With {.ProductID = objProduct.ProductID, .SizeID = intSizeID, .CombinitionID = objProduct.Combinations(0).CombinationID})
+            Next
+            .Action = "Save"
+        End With
+        ProductData.Logged(objPrice, objPrice.ActivityLog)
+        Assert.True(New ProductDAL().ModifyPrice(objPrice))
+        objPrice.Action = "Delete"
+        Assert.True(New ProductDAL().ModifyPrice(objPrice))
+
+        Dim dtCurrent As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, False)
+        Assert.Equal(2, dtCurrent.Rows.Count)
+        For Each drPrice As DataRow In dtCurrent.Rows
+            Assert.Equal(100.0, CDbl(drPrice("Product Price")))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' A product saved as an assembly (the definition screen's Assembly option stores design 2) stays in
     ''' the list the screen shows for its line item.
     ''' </summary>
