@@ -65,11 +65,19 @@ Public Class ShopSalesReportDAL
 
         Try
             Dim strSQL As String
+            Dim lineItemIds() As String = CategoryIDs.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim paramNames(lineItemIds.Length - 1) As String
+            For i As Integer = 0 To lineItemIds.Length - 1
+                paramNames(i) = "@LineItemId" & i.ToString()
+            Next
             strSQL = " SELECT     '(' + tblDefLineItems.product_code + ')   ' + tblDefCategory.field_name AS [Category Name], tblDefCategory.category_id as [Category ID]" & _
                      " FROM         tblDefCategory INNER JOIN" & _
                      "      tblDefLineItems ON tblDefCategory.line_item_id = tblDefLineItems.line_item_id" & _
-                     " WHERE     (tblDefCategory.line_item_id IN  (" & CategoryIDs & ")) ORDER BY tblDefLineItems.sort_order, tblDefCategory.sort_order, tblDefCategory.field_name"
+                     " WHERE     (tblDefCategory.line_item_id IN  (" & String.Join(", ", paramNames) & ")) ORDER BY tblDefLineItems.sort_order, tblDefCategory.sort_order, tblDefCategory.field_name"
             da = New SqlClient.SqlDataAdapter(strSQL, SQLHelper.CON_STR)
+            For i As Integer = 0 To lineItemIds.Length - 1
+                da.SelectCommand.Parameters.Add(paramNames(i), SqlDbType.NVarChar, 4000).Value = lineItemIds(i).Trim()
+            Next
             Dim dt As New DataTable(EnumHashTableKeyConstants.CategoriesKey.ToString)
             da.Fill(dt)
             Return dt
@@ -90,7 +98,7 @@ Public Class ShopSalesReportDAL
             & " SUM(tblSalesLineItems.qty * tblSalesLineItems.Unit_price) AS [Net Sale Value], SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost) " _
             & " AS [Net Cost Value], (SUM(tblSalesLineItems.qty * tblSalesLineItems.Unit_price) - (SUM(ISNULL(tblSalesLineItems.product_discount_amount, 0) " _
             & " * ISNULL(tblSalesLineItems.qty, 0)) + SUM(ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)) " _
-            & " + SUM(ISNULL(tblSalesLineItems.product_mkt_Discount, 0)) - SUM(DISTINCT ISNULL(tblSalesLineItems.product_adj_Discount, 0))) " _
+            & " + SUM(ISNULL(tblSalesLineItems.product_mkt_Discount, 0)) - SUM(ISNULL(tblSalesLineItems.product_adj_Discount, 0))) " _
             & " - SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost)) / (CASE WHEN SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost) " _
             & " <> 0 THEN SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost) ELSE 1 END) * 100 AS GP, " _
             & " SUM(ISNULL(tblSalesLineItems.product_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)) AS [Prod Discount], " _
