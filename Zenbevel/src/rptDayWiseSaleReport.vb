@@ -315,7 +315,7 @@ Public Class rptDayWiseSaleReport
                     " - SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost) AS [Gross Margin], " & _
                     " (SUM(tblSalesLineItems.qty * tblSalesLineItems.Unit_price) - (SUM(ISNULL(tblSalesLineItems.product_discount_amount, 0) " & _
                     " * ISNULL(tblSalesLineItems.qty, 0)) + SUM(ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)) " & _
-                    " + SUM(ISNULL(tblSalesLineItems.product_mkt_Discount, 0)) - SUM(DISTINCT ISNULL(tblSalesLineItems.product_adj_Discount, 0))) " & _
+                    " + SUM(ISNULL(tblSalesLineItems.product_mkt_Discount, 0)) - SUM(ISNULL(tblSalesLineItems.product_adj_Discount, 0))) " & _
                     " - SUM(tblSalesLineItems.qty * tblSalesLineItems.avg_Cost)) / " & _
                     " (CASE WHEN (SUM(tblSalesLineItems.qty * tblSalesLineItems.Unit_price)-(SUM(ISNULL(tblSalesLineItems.product_discount_amount, 0)*ISNULL(tblSalesLineItems.qty, 0))+" & _
                     " SUM(ISNULL(tblSalesLineItems.mem_discount_amount, 0)*ISNULL(tblSalesLineItems.qty, 0))+ SUM(ISNULL(tblSalesLineItems.product_mkt_Discount, 0))-" & _
