@@ -699,8 +699,8 @@ Public Class rptSalesAndStock
                                                 objdt.Rows(CInt(strRowIndex))(c) = IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty"))
                                                 dbltempqtyClosing += IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty"))
                                             ElseIf Strings.Right(objdt.Columns(c).ColumnName, 6) = "ST Val" Then
-                                                objdt.Rows(CInt(strRowIndex))(c) = CDbl(dr("ClosingQty").ToString()) * CDbl(objdt.Rows(i)("Price").ToString())
-                                                dbltempvalClosing += CDbl(dr("ClosingQty").ToString()) * CDbl(objdt.Rows(i)("Price").ToString())
+                                                objdt.Rows(CInt(strRowIndex))(c) = IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty")) * CDbl(objdt.Rows(i)("Price").ToString())
+                                                dbltempvalClosing += IIf(IsDBNull(dr("ClosingQty")), 0, dr("ClosingQty")) * CDbl(objdt.Rows(i)("Price").ToString())
                                             End If
                                         End If
                                     Next
@@ -848,8 +848,8 @@ Public Class rptSalesAndStock
             "inner join " & _
             " (SELECT     product_price, start_date, end_date, product_item_id " & _
             " FROM          tblDefProductPrice " & _
-            "  WHERE      (start_date <= '" & Me.dtpToDate.Value.ToString("yyyy-MM-dd") & "') AND (end_date >= " & _
-            "   '" & Me.dtpToDate.Value.ToString("yyyy-MM-dd") & "') OR end_date IS NULL) " & _
+            "  WHERE      (start_date <= '" & Me.dtpToDate.Value.ToString("yyyy-MM-dd") & "') AND ((end_date >= " & _
+            "   '" & Me.dtpToDate.Value.ToString("yyyy-MM-dd") & "') OR end_date IS NULL)) " & _
             " Price " & _
             " on InTransit.product_item_id = price.product_item_id " & _
             " where InTransit.product_item_id is not null "
