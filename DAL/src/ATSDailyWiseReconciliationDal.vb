@@ -96,11 +96,19 @@ Public Class ATSDailyWiseReconciliationDal
 
         Try
             Dim strSQL As String
+            Dim lineItemIds() As String = CategoryIDs.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim paramNames(lineItemIds.Length - 1) As String
+            For i As Integer = 0 To lineItemIds.Length - 1
+                paramNames(i) = "@LineItemId" & i.ToString()
+            Next
             strSQL = " SELECT     '(' + tblDefLineItems.product_code + ')   ' + tblDefCategory.field_name AS [Category Name], tblDefCategory.category_id as [Category ID]" & _
                      " FROM         tblDefCategory INNER JOIN" & _
                      "      tblDefLineItems ON tblDefCategory.line_item_id = tblDefLineItems.line_item_id" & _
-                     " WHERE     (tblDefCategory.line_item_id IN  (" & CategoryIDs & ")) ORDER BY tblDefLineItems.sort_order, tblDefCategory.sort_order, tblDefCategory.field_name"
+                     " WHERE     (tblDefCategory.line_item_id IN  (" & String.Join(", ", paramNames) & ")) ORDER BY tblDefLineItems.sort_order, tblDefCategory.sort_order, tblDefCategory.field_name"
             da = New SqlClient.SqlDataAdapter(strSQL, SQLHelper.CON_STR)
+            For i As Integer = 0 To lineItemIds.Length - 1
+                da.SelectCommand.Parameters.Add(paramNames(i), SqlDbType.NVarChar, 4000).Value = lineItemIds(i).Trim()
+            Next
             Dim dt As New DataTable(EnumHashTableKeyConstants.CategoriesKey.ToString)
             da.Fill(dt)
             Return dt
