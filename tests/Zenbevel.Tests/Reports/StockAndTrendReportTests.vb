@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Windows.Forms
 
 ' Reports of the group whose faults were mended: the sales trend (C-61) keeps the sales or the
-' returns as its option says; the expiry report (G-05) gives the closing stock of the batches that
+' returns as its option says and gives the years ticked, any one alone; the expiry report (G-05) gives the closing stock of the batches that
 ' expire in the range; the order point report (D-06) shows each item's stock against its level;
 ' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
 ' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together. Each test
@@ -49,6 +49,29 @@ Public Class StockAndTrendReportTests
                 Assert.Equal(kv.Value, CDbl(grd.GetRow(0).Cells(strMonth).Value))
             End Using
         Next
+    End Sub
+
+    <Fact>
+    Public Sub SalesTrendOfLastYearAloneGivesItsRow()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddYears(-1), 2, 100)
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim strMonth As String = Date.Today.ToString("MMM", Globalization.CultureInfo.InvariantCulture)
+        Using frm As New Zenbevel.frmAtsSalesTrendAnalysis
+            frm.Show()
+            TestHelpers.Ctl(Of RadioButton)(frm, "optSalesOnly").Checked = True
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkYear1").Checked = False
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkYear2").Checked = True
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkYear3").Checked = False
+            Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopID, intLineItem)
+            Assert.Empty(ShopAccountForms.Messages)
+            Assert.Equal(1, grd.RowCount)
+            Assert.Equal(TestHelpers.Ctl(Of CheckBox)(frm, "chkYear2").Text, grd.GetRow(0).Cells("Year").Value.ToString)
+            Assert.Equal(200.0, CDbl(grd.GetRow(0).Cells(strMonth).Value))
+        End Using
     End Sub
 
     <Fact>
