@@ -75,4 +75,14 @@ Public Class AuditSessionTests
         Assert.Equal(0, dtAfter.Select("Product_Item_ID = " & objShop.ItemA).Length)
     End Sub
 
+    <Fact>
+    Public Sub ProductsStockedOnlyInAnotherShopAreNotLoaded()
+        Dim objShop As New StockAuditShop
+        Dim objOther As New StockAuditShop
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "_Not_In_Physical_Audit_O.rtf")
+        Dim dtRows As DataTable = New PhysicalAuditSessionsDAL().GetProductsNotIncludedInPhyAudit(objShop.ShopID, strFile)
+        Assert.Equal(1, dtRows.Select("Product_Item_ID = " & objShop.ItemA).Length)
+        Assert.Equal(0, dtRows.Select("Product_Item_ID = " & objOther.ItemA).Length)
+    End Sub
+
 End Class
