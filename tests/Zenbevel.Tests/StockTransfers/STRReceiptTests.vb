@@ -62,6 +62,28 @@ Public Class STRReceiptTests
         Assert.Equal(StockTransferData.Shop, CInt(dtAdjustment.Rows(0)("receive_shop_id")))
     End Sub
 
+    ''' <summary>
+    ''' Receipts dated before the shop's last closed audit, as AllowTransBeforePhysical allows them,
+    ''' go to the shop's STR wastage: the first adds its row, the second of the same item adds to it.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceiptsBeforeTheShopsLastClosedAuditAddUpInItsWastage()
+        Dim intItem As Integer
+        Dim intFirst As Integer = DispatchedSTR(intItem)
+        Assert.True(New strBeforeGeneration().Add(StockTransferData.OneToMany(New Integer() {intItem}, New Double() {10})))
+        Dim intSecond As Integer = CInt(StockTransferData.Scalar("SELECT str_id FROM tblStrs WHERE str_master_id = " & StockTransferData.LastMasterSTR()))
+        Call New STRProcessDAL().DispatchUpdate(Rows(intSecond, "Dispatched", 0), "Dispatch", StockTransferData.Warehouse, Date.Today)
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (" & StockTransferData.Shop & ", '" & Date.Today.AddDays(1).ToString("yyyy-MM-dd") & "', 'Close', 1)")
+        Try
+            Call New STRProcessDAL().DispatchUpdate(Rows(intFirst, "Received", 8), "Receive", StockTransferData.Shop, Date.Today)
+            Call New STRProcessDAL().DispatchUpdate(Rows(intSecond, "Received", 8), "Receive", StockTransferData.Shop, Date.Today)
+        Finally
+            SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "DELETE FROM tblPhysicalInventoryChecks WHERE shop_id = " & StockTransferData.Shop & " AND check_date > '" & Date.Today.ToString("yyyy-MM-dd") & "'")
+        End Try
+        Assert.Equal("Received", StockTransferData.Scalar("SELECT receive_status FROM tblStrs WHERE str_id = " & intSecond).ToString)
+        Assert.Equal(16.0, CDbl(StockTransferData.Scalar("SELECT qty FROM tblShopWastage WHERE shop_id = " & StockTransferData.Shop & " AND product_item_id = " & intItem)))
+    End Sub
+
     <Fact>
     Public Sub STRHelpListsTheTransfersTheShopReceived()
         Dim intItem As Integer
