@@ -3,6 +3,7 @@ Imports DAL
 ' The dispatch job of the STR process screen (frmSTRProcess.UpdateSTRByLogedUser): the dispatch
 ' shop's quantities of an STR go to STRProcessDAL.DispatchUpdate in "Dispatch" mode, which marks the
 ' STR dispatched and takes the quantities out of the shop's stock.
+' The shop's adjustment of a dispatched STR ("Adjustment-Dispatch") takes its quantities out too.
 ' Its print of an STR with discounts shows the STR's items.
 Public Class STRDispatchTests
 
@@ -48,6 +49,22 @@ Public Class STRDispatchTests
         Assert.Equal("Dispatched", StockTransferData.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
         Assert.Equal(8.0, CDbl(StockTransferData.Scalar("SELECT dispatch_quantity FROM tblStrItems WHERE str_id = " & intSTR)))
         Assert.Equal(22.0, StockTransferData.Stock(StockTransferData.Warehouse, intItem))
+    End Sub
+
+    ''' <summary>
+    ''' The dispatch shop's adjustment of a dispatched STR (the screen's "Adjustment-Dispatch" for a
+    ''' shop user) takes its quantities out of the shop's stock as well, and marks the STR adjusted.
+    ''' </summary>
+    <Fact>
+    Public Sub AdjustmentDispatchTakesTheStockOut()
+        Dim intItem As Integer
+        Dim intSTR As Integer = NewSTR(intItem)
+        Call New STRProcessDAL().DispatchUpdate(DispatchRows(intSTR, 8), "Dispatch", StockTransferData.Warehouse, Date.Today)
+
+        Call New STRProcessDAL().DispatchUpdate(DispatchRows(intSTR, 2), "Adjustment-Dispatch", 0, Date.Today)
+
+        Assert.Equal("Inventory Adjusted", StockTransferData.Scalar("SELECT dispatch_status FROM tblStrs WHERE str_id = " & intSTR).ToString)
+        Assert.Equal(20.0, StockTransferData.Stock(StockTransferData.Warehouse, intItem))
     End Sub
 
     ''' <summary>The warehouse user opens the screen ready to dispatch: Update (dispatch, receipt) answers.</summary>
