@@ -80,4 +80,23 @@ Public Class ReportTemplateTests
         Assert.Empty(ShopAccountForms.Messages)
     End Sub
 
+    ''' <summary>A template with dates is saved and changed the same under a culture whose month names are not English.</summary>
+    <Fact>
+    Public Sub TemplateDatesAreSavedUnderAFrenchCulture()
+        Dim objTemplate As New Model.ReportTemplate With {.ReportReference = TestHelpers.Unique("P9Report"), .TemplateName = "December", _
+            .FromDate = New Date(2025, 12, 1), .ToDate = New Date(2025, 12, 31), .HashTable = New Hashtable}
+        Dim objCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Assert.True(New ReportTemplateDAL().Add(objTemplate))
+            objTemplate.ToDate = New Date(2025, 12, 24)
+            Assert.True(New ReportTemplateDAL().Update(objTemplate))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = objCulture
+        End Try
+        Dim drMain As DataRow = ShopAccountData.Row("SELECT FROM_DATE, TO_DATE FROM tblReportTemplateMain WHERE TEMPLATE_MAIN_ID = " & objTemplate.TemplateID)
+        Assert.Equal(New Date(2025, 12, 1), CDate(drMain("FROM_DATE")))
+        Assert.Equal(New Date(2025, 12, 24), CDate(drMain("TO_DATE")))
+    End Sub
+
 End Class
