@@ -22,6 +22,28 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub UserAddedWithoutEndDateLogsInWithItsPosRights()
+        Dim objAdmin As SecurityUser = New SecurityUserDAL().FindValidUser("admin", "admin")
+        Dim objUser As New SecurityUser
+        objUser.GroupInfo = objAdmin.GroupInfo
+        objUser.ShopInfo = objAdmin.ShopInfo
+        objUser.UserName = "Till clerk"
+        objUser.LoginID = TestHelpers.Unique("clerk")
+        objUser.LoginPassword = "clerk"
+        objUser.UserEmail = ""
+        objUser.UserComments = ""
+        objUser.SystemLanguage = objAdmin.SystemLanguage
+        objUser.AllowPOSDiscountEditing = True
+        objUser.AllowPOSPriceEditing = True
+        Assert.True(New SecurityUserDAL().Add(objUser))
+
+        Dim objFound As SecurityUser = New SecurityUserDAL().FindValidUser(objUser.LoginID, "clerk")
+        Assert.Equal(objUser.UserID, objFound.UserID)
+        Assert.True(objFound.AllowPOSDiscountEditing)
+        Assert.True(objFound.AllowPOSPriceEditing)
+    End Sub
+
+    <Fact>
     Public Sub LicenceCheckFailsWithNoRegisteredKey()
         Assert.False(New RegisterProductDAL().ValidateZenbevelLicense(Environment.MachineName))
     End Sub
