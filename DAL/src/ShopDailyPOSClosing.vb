@@ -23,7 +23,7 @@ Public Class ShopDailyPOSClosing
                      ObjModel.Shop.ShopID & ", '" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', @Message,0" & _
                      ", '" & ObjModel.UpdatedOn.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', @ShiftName," & _
                      ObjModel.PhysicalCash5 & ")" & _
-                     "Select Ident_Current('tblShopDailyReport')"
+                     "Select SCOPE_IDENTITY()"
 
             Dim arrReportParams() As SqlParameter = {New SqlParameter("@Message", If(ObjModel.Message, "")), _
                                                      New SqlParameter("@ShiftName", If(ObjModel.ShiftName, ""))}
@@ -69,7 +69,7 @@ Public Class ShopDailyPOSClosing
                     ObjModel.PhysicalCashOther & "," & _
                     ObjModel.PhysicalCash100 & "," & _
                     ObjModel.PhysicalCash1000 & ")" & _
-                    " Select Ident_Current('tblDefShopOpenBalance')"
+                    " Select SCOPE_IDENTITY()"
 
             Dim arrBalanceParams() As SqlParameter = {New SqlParameter("@Message", If(ObjModel.Message, ""))}
 
