@@ -1,3 +1,4 @@
+Imports System.Data.SqlClient
 Imports DAL
 Imports Model
 
@@ -41,6 +42,30 @@ Public Class ShopAccountClosingTests
 
         ' A closing dated later than now proposes nothing.
         Assert.False(objDAL.GetShopClosingBalance(intShopID, Date.Now.AddDays(1)).IsValidToCloseAccount)
+    End Sub
+
+    ''' <summary>A customer receipt or payment the shop took two minutes ago.</summary>
+    Private Sub CustomerMoney(ByVal intShopID As Integer, ByVal strType As String, ByVal dblAmount As Double)
+        ShopAccountData.Scalar("INSERT INTO tblMemberReceipts (shop_id, transaction_type, amount, transaction_time, transaction_date) VALUES (@Shop, @Type, @Amount, @When, @When)", _
+                               New SqlParameter("@Shop", intShopID), New SqlParameter("@Type", strType), New SqlParameter("@Amount", dblAmount), New SqlParameter("@When", Date.Now.AddMinutes(-2)))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerMoneyTakenByOtherShopsStaysOutOfTheClosing()
+        ShopAccountData.LoadConfiguration()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intOtherShopID As Integer = ShopAccountData.NewShop()
+        Dim objDAL As New ShopAccountClosingDAL
+        Assert.True(objDAL.Add(Closing(intShopID, Date.Today.AddDays(-1).AddHours(18), 1000, 0)))
+        ' Since then the shop took a customer receipt of 100, and the other shop one of 400 and
+        ' paid out 150.
+        CustomerMoney(intShopID, "CustReceipt", 100)
+        CustomerMoney(intOtherShopID, "CustReceipt", 400)
+        CustomerMoney(intOtherShopID, "CustPayment", 150)
+
+        Dim objBalance As ShopOpeningBalance = objDAL.GetShopClosingBalance(intShopID, Date.Now)
+        Assert.True(objBalance.IsValidToCloseAccount)
+        Assert.Equal(1100, objBalance.ClosingBalance, 2)
     End Sub
 
     <Fact>
