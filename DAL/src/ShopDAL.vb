@@ -128,6 +128,7 @@ Public Class ShopDAL
             Dim dr As DataRow
             Dim bolIsUpdated As Boolean
             Dim intConfigID As Integer
+            Dim intConfigNo As Integer
             strSQL = "  SELECT  Config_Name as [Configuration Name] " + _
             "  FROM    tblShopConfiguration  " + _
             " WHERE  SHOP_ID = '" & objShop.ShopID & "' " + _
@@ -160,12 +161,13 @@ Public Class ShopDAL
                     End If
                 Next
                 If bolIsUpdated = False Then
-                    strSQL = "INSERT INTO tblShopConfiguration (config_no, shop_id, config_name, config_value) values (" & funGetNewConfigNo(trans, objShop) & "," & _
-                   objShop.ShopID & ",'" & objShopConfigurationObject.ShopConfigurationName & "','" & Replace(objShopConfigurationObject.ShopConfigurationValue, "'", "''") & "') Select Ident_Current('tblShopConfiguration')"
+                    intConfigNo = funGetNewConfigNo(trans, objShop)
+                    strSQL = "INSERT INTO tblShopConfiguration (config_no, shop_id, config_name, config_value) values (" & intConfigNo & "," & _
+                   objShop.ShopID & ",'" & objShopConfigurationObject.ShopConfigurationName & "','" & Replace(objShopConfigurationObject.ShopConfigurationValue, "'", "''") & "') Select SCOPE_IDENTITY()"
 
                     intConfigID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing))
 
-                    strSQL = "INSERT INTO tblShopConfiguration (Config_id,config_no, shop_id, config_name, config_value) values (" & intConfigID & "," & funGetNewConfigNo(trans, objShop) & "," & _
+                    strSQL = "INSERT INTO tblShopConfiguration (Config_id,config_no, shop_id, config_name, config_value) values (" & intConfigID & "," & intConfigNo & "," & _
                        objShop.ShopID & ",'" & objShopConfigurationObject.ShopConfigurationName & "','" & Replace(objShopConfigurationObject.ShopConfigurationValue, "'", "''") & "')"
 
                     objActivityLog.SQLType = "INSERT"
@@ -223,7 +225,7 @@ Public Class ShopDAL
                         Replace(objShop.shopAddress, "'", "''") & "',N'" & Replace(objShop.Comments, "'", "''") & "','" & _
                         Replace(objShop.shopOwnerShip, "'", "''") & "','" & Replace(objShop.shopSTNNo, "'", "''") & "','" & _
                         Replace(objShop.shopNTNNo, "'", "''") & "'," & IIf(objShop.PrintSTNNo = True, 1, 0) & "," & IIf(objShop.PrintNTNNo = True, 1, 0) & "," & objShop.STPercentage & "," & objShop.IncomeTaxPercentage & " ," & IIf(objShop.IsSTApplicable = True, 1, 0) & ", 0, '" & objShop.shopMembershipCode.Trim().Replace("'", "''") & "')" & _
-                        " Select Ident_Current('TblDefShops')"
+                        " Select SCOPE_IDENTITY()"
             intShopID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing))
 
             objShop.ShopID = intShopID
@@ -310,7 +312,7 @@ Public Class ShopDAL
 
             ''Insert Activity Log for Child Class
             objShop.ActivityLog.SQLType = "DELETE"
-            objShop.ActivityLog.TableName = "TblDefShops"
+            objShop.ActivityLog.TableName = "tblShopConfiguration"
             objShop.ActivityLog.SQL = strSQL
             UtilityDAL.BuildSQLLog(objShop.ActivityLog, trans)
 
@@ -319,7 +321,7 @@ Public Class ShopDAL
             intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
             ''Insert Activity Log for Child Class
             objShop.ActivityLog.SQLType = "DELETE"
-            objShop.ActivityLog.TableName = "TblDefShops"
+            objShop.ActivityLog.TableName = "tblAccountShopBAB"
             objShop.ActivityLog.SQL = strSQL
             UtilityDAL.BuildSQLLog(objShop.ActivityLog, trans)
 
@@ -380,11 +382,11 @@ Public Class ShopDAL
                 "ShopMembershipCode [Shop Membership Code], " & _
                 "cboTableCollection.cboID as [Ownership ID], " & _
                 "cboTableCollection." & gstrSystemLanguage & " [Ownership],  " & _
-                " CASE (SELECT Config_Value as [STR New Item] FROM tblShopConfiguration WHERE Config_Name ='new_item_in_str_dispatch' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [STR New Item] FROM tblShopConfiguration WHERE Config_Name ='new_item_in_str_dispatch' and tblDefShops.Shop_ID = Shop_ID) END [STR New Item], " & _
-                "CASE (SELECT Config_Value as [Implement Audit] FROM tblShopConfiguration WHERE Config_Name ='physical_audit_implement' and tblDefShops.Shop_ID = Shop_ID)WHEN NULL THEN '' ELSE (SELECT Config_Value as [Implement Audit] FROM tblShopConfiguration WHERE Config_Name ='physical_audit_implement' and tblDefShops.Shop_ID = Shop_ID)END [Implement Audit], " & _
-                "CASE (SELECT Config_Value as [Enable Member Security] FROM tblShopConfiguration WHERE Config_Name ='IsMembershipSecurity' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [Enable Member Security] FROM tblShopConfiguration WHERE Config_Name ='IsMembershipSecurity' and tblDefShops.Shop_ID = Shop_ID)END [Enable Member Security], " & _
-                "CASE (SELECT Config_Value as [Allow whole Sale] FROM tblShopConfiguration WHERE Config_Name ='IsWholeSales' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [Allow whole Sale] FROM tblShopConfiguration WHERE Config_Name ='IsWholeSales' and tblDefShops.Shop_ID = Shop_ID)END [Allow whole Sale], " & _
-                "CASE (SELECT Config_Value as [Allow Shop Auto Closing] FROM tblShopConfiguration WHERE Config_Name ='isShopAutoClosing' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [Allow Shop Auto Closing] FROM tblShopConfiguration WHERE Config_Name ='isShopAutoClosing' and tblDefShops.Shop_ID = Shop_ID) END [Allow Shop Auto Closing] "
+                " CASE WHEN (SELECT Config_Value as [STR New Item] FROM tblShopConfiguration WHERE Config_Name ='new_item_in_str_dispatch' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [STR New Item] FROM tblShopConfiguration WHERE Config_Name ='new_item_in_str_dispatch' and tblDefShops.Shop_ID = Shop_ID) END [STR New Item], " & _
+                "CASE WHEN (SELECT Config_Value as [Implement Audit] FROM tblShopConfiguration WHERE Config_Name ='physical_audit_implement' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [Implement Audit] FROM tblShopConfiguration WHERE Config_Name ='physical_audit_implement' and tblDefShops.Shop_ID = Shop_ID)END [Implement Audit], " & _
+                "CASE WHEN (SELECT Config_Value as [Enable Member Security] FROM tblShopConfiguration WHERE Config_Name ='IsMembershipSecurity' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [Enable Member Security] FROM tblShopConfiguration WHERE Config_Name ='IsMembershipSecurity' and tblDefShops.Shop_ID = Shop_ID)END [Enable Member Security], " & _
+                "CASE WHEN (SELECT Config_Value as [Allow whole Sale] FROM tblShopConfiguration WHERE Config_Name ='IsWholeSales' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [Allow whole Sale] FROM tblShopConfiguration WHERE Config_Name ='IsWholeSales' and tblDefShops.Shop_ID = Shop_ID)END [Allow whole Sale], " & _
+                "CASE WHEN (SELECT Config_Value as [Allow Shop Auto Closing] FROM tblShopConfiguration WHERE Config_Name ='isShopAutoClosing' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [Allow Shop Auto Closing] FROM tblShopConfiguration WHERE Config_Name ='isShopAutoClosing' and tblDefShops.Shop_ID = Shop_ID) END [Allow Shop Auto Closing] "
 
             strSQL = strSQL + " ,CASE  when (SELECT Config_Value as [GL Sales Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_acc_sale' and tblDefShops.Shop_ID = Shop_ID)  is null or   (SELECT Config_Value as [GL Sales Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_acc_sale' and tblDefShops.Shop_ID = Shop_ID) = 0  THEN '' ELSE (SELECT  convert(varchar, dbo.GetGLAccountName (Config_Value)) as [GL Sales Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_acc_sale' and tblDefShops.Shop_ID = Shop_ID)END [GL Sales Ac],  " & _
                 "CASE  when (SELECT Config_Value as [GL Expense Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_acc_expense' and tblDefShops.Shop_ID = Shop_ID)  is null or   (SELECT Config_Value as [GL Expense Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_acc_expense' and tblDefShops.Shop_ID = Shop_ID) = 0  THEN '' ELSE (SELECT  convert(varchar, dbo.GetGLAccountName (Config_Value)) as [GL Expense Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_acc_expense' and tblDefShops.Shop_ID = Shop_ID)END [GL Expense Ac],  " & _
@@ -395,16 +397,16 @@ Public Class ShopDAL
                 "CASE  when (SELECT Config_Value as [GL Shop Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_shop_code' and tblDefShops.Shop_ID = Shop_ID)  is null or   (SELECT Config_Value as [GL Shop Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_shop_code' and tblDefShops.Shop_ID = Shop_ID) = ''  THEN '' ELSE (SELECT  (Config_Value) as [GL Shop Ac] FROM tblShopConfiguration WHERE Config_Name ='gl_shop_code' and tblDefShops.Shop_ID = Shop_ID)END [GL Shop Ac],  " & _
                 "CASE  when (SELECT Config_Value as [Auto Replication] FROM tblShopConfiguration WHERE Config_Name ='Shop_Auto_Replication' and tblDefShops.Shop_ID = Shop_ID)  is null or   (SELECT Config_Value as [Auto Replication] FROM tblShopConfiguration WHERE Config_Name ='Shop_Auto_Replication' and tblDefShops.Shop_ID = Shop_ID) = ''  THEN '' ELSE (SELECT  (Config_Value) as [Auto Replication] FROM tblShopConfiguration WHERE Config_Name ='Shop_Auto_Replication' and tblDefShops.Shop_ID = Shop_ID)END [Auto Replication] "
 
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [Integrated GL] FROM tblShopConfiguration WHERE Config_Name ='isGLIntegratedForShop' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [Integrated GL] FROM tblShopConfiguration WHERE Config_Name ='isGLIntegratedForShop' and tblDefShops.Shop_ID = Shop_ID) END [Integrated GL] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [ShopBasedVAT] FROM tblShopConfiguration WHERE Config_Name ='isShopBasedVAT' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [ShopBasedVAT] FROM tblShopConfiguration WHERE Config_Name ='isShopBasedVAT' and tblDefShops.Shop_ID = Shop_ID) END [ShopBasedVAT] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [VATPercentage] FROM tblShopConfiguration WHERE Config_Name ='VATPercentage' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [VATPercentage] FROM tblShopConfiguration WHERE Config_Name ='VATPercentage' and tblDefShops.Shop_ID = Shop_ID) END [VATPercentage] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [PriceIncludesVATSettings] FROM tblShopConfiguration WHERE Config_Name ='PriceIncludesVAT' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [PriceIncludesVATSettings] FROM tblShopConfiguration WHERE Config_Name ='PriceIncludesVAT' and tblDefShops.Shop_ID = Shop_ID) END [PriceIncludesVATSettings] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [Integrated GL] FROM tblShopConfiguration WHERE Config_Name ='isGLIntegratedForShop' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [Integrated GL] FROM tblShopConfiguration WHERE Config_Name ='isGLIntegratedForShop' and tblDefShops.Shop_ID = Shop_ID) END [Integrated GL] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [ShopBasedVAT] FROM tblShopConfiguration WHERE Config_Name ='isShopBasedVAT' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [ShopBasedVAT] FROM tblShopConfiguration WHERE Config_Name ='isShopBasedVAT' and tblDefShops.Shop_ID = Shop_ID) END [ShopBasedVAT] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [VATPercentage] FROM tblShopConfiguration WHERE Config_Name ='VATPercentage' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [VATPercentage] FROM tblShopConfiguration WHERE Config_Name ='VATPercentage' and tblDefShops.Shop_ID = Shop_ID) END [VATPercentage] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [PriceIncludesVATSettings] FROM tblShopConfiguration WHERE Config_Name ='PriceIncludesVAT' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [PriceIncludesVATSettings] FROM tblShopConfiguration WHERE Config_Name ='PriceIncludesVAT' and tblDefShops.Shop_ID = Shop_ID) END [PriceIncludesVATSettings] "
 
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [IsSubtractCustomerDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractCustomerDiscount' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [IsSubtractCustomerDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractCustomerDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubtractCustomerDiscountOn] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [IsSubtractUnitDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractUnitDiscount' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [IsSubtractUnitDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractUnitDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubtractUnitDiscountOn] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [IsSubtractMarketingDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractMarketingDiscount' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [IsSubtractMarketingDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractMarketingDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubtractMarketingDiscountOn] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [IsSubjectAdjustmentDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractAdjustmentDiscount' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [IsSubjectAdjustmentDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractAdjustmentDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubjectAdjustmentDiscountOn] "
-            strSQL = strSQL + ", CASE (SELECT Config_Value as [IsDiscountFromTAGPriceOn] FROM tblShopConfiguration WHERE Config_Name ='IsDiscountTAGPrice' and tblDefShops.Shop_ID = Shop_ID) WHEN NULL THEN '' ELSE (SELECT Config_Value as [IsDiscountFromTAGPriceOn] FROM tblShopConfiguration WHERE Config_Name ='IsDiscountTAGPrice' and tblDefShops.Shop_ID = Shop_ID) END [IsDiscountFromTAGPriceOn] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [IsSubtractCustomerDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractCustomerDiscount' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [IsSubtractCustomerDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractCustomerDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubtractCustomerDiscountOn] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [IsSubtractUnitDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractUnitDiscount' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [IsSubtractUnitDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractUnitDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubtractUnitDiscountOn] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [IsSubtractMarketingDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractMarketingDiscount' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [IsSubtractMarketingDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractMarketingDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubtractMarketingDiscountOn] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [IsSubjectAdjustmentDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractAdjustmentDiscount' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [IsSubjectAdjustmentDiscountOn] FROM tblShopConfiguration WHERE Config_Name ='IsSubtractAdjustmentDiscount' and tblDefShops.Shop_ID = Shop_ID) END [IsSubjectAdjustmentDiscountOn] "
+            strSQL = strSQL + ", CASE WHEN (SELECT Config_Value as [IsDiscountFromTAGPriceOn] FROM tblShopConfiguration WHERE Config_Name ='IsDiscountTAGPrice' and tblDefShops.Shop_ID = Shop_ID) IS NULL THEN '' ELSE (SELECT Config_Value as [IsDiscountFromTAGPriceOn] FROM tblShopConfiguration WHERE Config_Name ='IsDiscountTAGPrice' and tblDefShops.Shop_ID = Shop_ID) END [IsDiscountFromTAGPriceOn] "
 
             strSQL = strSQL + ", CASE  when (SELECT Config_Value as [Customer Display] FROM tblShopConfiguration WHERE Config_Name ='Customer_Display_Message' and tblDefShops.Shop_ID = Shop_ID)  is null or   (SELECT Config_Value as [Customer Display] FROM tblShopConfiguration WHERE Config_Name ='Customer_Display_Message' and tblDefShops.Shop_ID = Shop_ID) = ''  THEN '' ELSE (SELECT  (Config_Value) as [Customer Display] FROM tblShopConfiguration WHERE Config_Name ='Customer_Display_Message' and tblDefShops.Shop_ID = Shop_ID)END [Customer Display] "
 
@@ -413,7 +415,7 @@ Public Class ShopDAL
                 "LEFT OUTER JOIN (SELECT  CboID, " & gstrSystemLanguage & " as [Group] " & _
                 "  FROM  cboTableCollection  WHERE CboTableName = 'tblDefShopGroup') AS tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.cboID  " & _
                 "LEFT OUTER JOIN cboTableCollection ON cboTableCollection.cboID = tblDefShops.Ownership " & _
-                " WHERE cboTableCollection.cboTableName ='cboShopOwnerShip' " & _
+                " AND cboTableCollection.cboTableName ='cboShopOwnerShip' " & _
                 " ORDER BY [Sort Order],[Shop Name] "
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
             Dim dt As New DataTable(EnumHashTableKeyConstants.DataTableName.ToString)
