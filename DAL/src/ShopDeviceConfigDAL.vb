@@ -30,7 +30,7 @@ Public Class ShopDeviceConfigDAL
         Try
             Dim strSQL As String = "SELECT ISNULL(portinfo, '') FROM tblComputerList WHERE POS_Code = @POSCode"
             Dim strPort As String = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSQL, New SqlParameter() {New SqlParameter("@POSCode", If(strPOSCode, String.Empty))})
-            PortInfo = strPort.Split(",")
+            PortInfo = If(strPort, String.Empty).Split(",")
             Dim drPortInfo As DataRow
             Dim inner() As String
             For i As Integer = 0 To PortInfo.Length - 1
@@ -39,7 +39,7 @@ Public Class ShopDeviceConfigDAL
                     inner = PortInfo(i).Split("-")
                     drPortInfo("DeviceType") = inner(0)
                     drPortInfo("PortNo") = inner(1).Substring(0, inner(1).IndexOf("/"))
-                    drPortInfo("IsOPOSEnabled") = IIf(inner(1).Substring(inner(1).IndexOf("/") + 1) = "Y", True, False)
+                    drPortInfo("IsOPOSEnabled") = IIf(inner(1).Split("/")(1) = "Y", True, False)
 
                     If inner(1).Split("/").Length > 2 Then
 
@@ -71,7 +71,7 @@ Public Class ShopDeviceConfigDAL
             cmd.Parameters.AddWithValue("@PortInfo", If(objRegisterNewClient.PortInfo, String.Empty))
             cmd.Parameters.AddWithValue("@ComputerID", objRegisterNewClient.ComputerID)
             Dim temp = Convert.ToInt32(cmd.ExecuteNonQuery())
-            Dim portInfo() As String = objRegisterNewClient.PortInfo.Split(",")
+            Dim portInfo() As String = If(objRegisterNewClient.PortInfo, String.Empty).Split(",")
             For i As Integer = 0 To portInfo.Length - 1
                 Select Case portInfo(i).Split("/")(0).Split("-")(0)
                     Case "Display"
@@ -83,7 +83,7 @@ Public Class ShopDeviceConfigDAL
             Next
             objRegisterNewClient.ActivityLog.SQLType = "UPDATE"
             objRegisterNewClient.ActivityLog.TableName = "tblComputerList"
-            objRegisterNewClient.ActivityLog.SQL = "UPDATE tblComputerList SET  PortInfo = '" & objRegisterNewClient.PortInfo.Replace("'", "''") & "' WHERE computer_id = " & objRegisterNewClient.ComputerID
+            objRegisterNewClient.ActivityLog.SQL = "UPDATE tblComputerList SET  PortInfo = '" & If(objRegisterNewClient.PortInfo, String.Empty).Replace("'", "''") & "' WHERE computer_id = " & objRegisterNewClient.ComputerID
             BuildSQLLog(objRegisterNewClient.ActivityLog, trans)
 
             objRegisterNewClient.ActivityLog.FormAction = "Update"
@@ -112,7 +112,7 @@ Public Class ShopDeviceConfigDAL
             Dim temp = Convert.ToInt32(cmd.ExecuteNonQuery())
             Dim objLog As New ActivityLog
             objLog.SQLType = "UPDATE"
-            objLog.TableName = "tblComputerList"
+            objLog.TableName = "tblRCMSConfiguration"
             objLog.SQL = "UPDATE tblRCMSConfiguration SET  config_value = '" & If(strValue, String.Empty).Replace("'", "''") & "' WHERE config_name = '" & If(strKey, String.Empty).Replace("'", "''") & "'"
             BuildSQLLog(objLog, trans)
             Return True
