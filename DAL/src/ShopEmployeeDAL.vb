@@ -58,7 +58,7 @@ Public Class ShopEmployeeDAL
                      IIf(objShopEmployee.IsSalesPerson = True, 1, 0) & ", " & _
                      objShopEmployee.AttachedUser & ", " & _
                      objShopEmployee.Shop.ShopID & ") " & _
-                     " Select Ident_Current('tblDefShopEmployees')"
+                     " Select SCOPE_IDENTITY()"
             objShopEmployee.ShopEmployeeID = Convert.ToInt32(SqlHelper.ExecuteScaler(sqlTran, CommandType.Text, strSQL, Nothing))
 
 
