@@ -64,7 +64,7 @@ Public Class ShopMessages
                 Dim parameters As SqlParameter() = {New SqlParameter("@message_content", If(objShopMessage.MessageContext, ""))}
                 SQLHelper.ExecuteScaler(transaction, CommandType.Text, strSQL, parameters)
                 objShopMessage.ActivityLog.SQLType = "INSERT"
-                objShopMessage.ActivityLog.TableName = "tblMemberInfo"
+                objShopMessage.ActivityLog.TableName = "tblshopmessages"
                 objShopMessage.ActivityLog.SQL = strSQL
                 UtilityDAL.BuildSQLLog(objShopMessage.ActivityLog, transaction)
             Next
@@ -89,8 +89,8 @@ Public Class ShopMessages
             Dim strSQL As String = " Update tblshopmessages set message_status = 1 where message_id = " & objShopMessage.MessageID
 
             SQLHelper.ExecuteScaler(transaction, CommandType.Text, strSQL, Nothing)
-            objShopMessage.ActivityLog.SQLType = "INSERT"
-            objShopMessage.ActivityLog.TableName = "tblMemberInfo"
+            objShopMessage.ActivityLog.SQLType = "UPDATE"
+            objShopMessage.ActivityLog.TableName = "tblshopmessages"
             objShopMessage.ActivityLog.SQL = strSQL
             UtilityDAL.BuildSQLLog(objShopMessage.ActivityLog, transaction)
 
