@@ -10,7 +10,7 @@ Public Class ShopPriorityDAL
             strSQL = "  SELECT     cboID AS [Priority ID]," & gstrInputLanguage & " AS [Priority Name], sortorder AS [Sort Order], comments AS Comments, " & _
                 "    readonly AS [Read Only] " & _
                 " FROM         cboTableCollection " & _
-                " where cboTableName = 'cboShopPriority' ORDER BY [Sort Order] , [Priority Name]"
+                " where cboTableName = 'cboShopPriority' " & strCondition & " ORDER BY [Sort Order] , [Priority Name]"
 
             daShopPriority = New SqlDataAdapter(strSQL, SqlHelper.CON_STR)
             dtShopPriority = New DataTable(EnumHashTableKeyConstants.GetShopPriorityList.ToString)
