@@ -86,7 +86,7 @@ Public Class ShopPriorityTemplateDAL
                     " WHERE template_name = N'" & Replace(objShopPriorityTemplate.TemplateOldName, "'", "''") & "'" & _
                     " and shop_id = " & objShopPriorityTemplate.ShopID & _
                                         ""
-                objShopPriorityTemplate.ShopPriorityTemplateID = Convert.ToInt32(SQLHelper.ExecuteScaler(objTran, CommandType.Text, strSQL))
+                SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, strSQL)
 
                 'update log table
                 objShopPriorityTemplate.ActivityLog.SQLType = "UPDATE"
@@ -175,12 +175,12 @@ Public Class ShopPriorityTemplateDAL
                                 "ISNULL(tblDefShopPriorityTemplate.shop_priority, 0) AS Priority, tblDefShops.sort_order , tblDefShops.shop_code FROM  tblDefShops LEFT OUTER JOIN tblDefShopPriorityTemplate ON " & _
                                 "tblDefShops.shop_id = tblDefShopPriorityTemplate.shop_id INNER JOIN tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.shop_group_id WHERE " & _
                                 "(tblDefShopGroups.field_name IN ('Sales Shop', " & _
-                                "'Packing Shop')) AND (tblDefShopPriorityTemplate.template_name = '" & strTemplateName & "')" & _
+                                "'Packing Shop')) AND (tblDefShopPriorityTemplate.template_name = N'" & strTemplateName & "')" & _
                                 " Union All " & _
-                                "SELECT 0 AS shop_priority_template_id, '" & strTemplateName & "' AS template_name, tblDefShops.shop_id, '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name, 0 AS shop_priority, tblDefShops.sort_order, tblDefShops.shop_code " & _
+                                "SELECT 0 AS shop_priority_template_id, N'" & strTemplateName & "' AS template_name, tblDefShops.shop_id, '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name, 0 AS shop_priority, tblDefShops.sort_order, tblDefShops.shop_code " & _
                                 "FROM  tblDefShops INNER JOIN tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.shop_group_id" & _
                                 " WHERE (tblDefShops.shop_id NOT IN (SELECT shop_id From tblDefShopPriorityTemplate" & _
-                                " WHERE (template_name = '" & strTemplateName & "'))) AND (tblDefShopGroups.field_name IN" & _
+                                " WHERE (template_name = N'" & strTemplateName & "'))) AND (tblDefShopGroups.field_name IN" & _
                                 " ('Sales Shop', 'Packing Shop')) ORDER BY tblDefShops.sort_order, tblDefShops.shop_code "
                 ElseIf intGroupType = 2 Then
                     strSQL = " SELECT     tblDefShopPriorityTemplate.shop_priority_template_id, tblDefShopPriorityTemplate.template_name AS Name, " & _
@@ -191,19 +191,19 @@ Public Class ShopPriorityTemplateDAL
                              "                    tblDefShopPriorityTemplate ON tblDefShops.shop_id = tblDefShopPriorityTemplate.shop_id INNER JOIN  " & _
                              "                    tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.shop_group_id INNER JOIN  " & _
                              "                    tblSecurityGroupShops ON tblDefShops.shop_id = tblSecurityGroupShops.Shop_Id WHERE     (tblDefShopGroups.field_name IN ('Sales Shop', " & _
-                             "                    'Packing Shop')) AND (tblDefShopPriorityTemplate.template_name = '" & strTemplateName & "') AND  " & _
+                             "                    'Packing Shop')) AND (tblDefShopPriorityTemplate.template_name = N'" & strTemplateName & "') AND  " & _
                              "                    (tblSecurityGroupShops.Group_Id = " & _
                              "                        (SELECT     TblSecurityUser.group_id  " & _
                              "        From TblSecurityUser  " & _
                              "         WHERE      User_id = '" & intUserId & "'))" & _
                       " Union All" & _
-                             " SELECT     0 AS shop_priority_template_id, 'garvivan' AS Name, tblDefShops.shop_id, " & _
+                             " SELECT     0 AS shop_priority_template_id, N'" & strTemplateName & "' AS Name, tblDefShops.shop_id, " & _
                              "            '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name AS [Shop Name], 0 AS Priority, tblDefShops.sort_order, tblDefShops.shop_code FROM         tblDefShops INNER JOIN " & _
                              "                    tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.shop_group_id INNER JOIN " & _
                              "                    tblSecurityGroupShops ON tblDefShops.shop_id = tblSecurityGroupShops.Shop_Id WHERE     (tblDefShops.shop_id NOT IN " & _
                              "                        (SELECT     shop_id  " & _
                              "         From tblDefShopPriorityTemplate " & _
-                             "        WHERE      (template_name = '" & strTemplateName & "'))) AND (tblDefShopGroups.field_name IN ('Sales Shop', " & _
+                             "        WHERE      (template_name = N'" & strTemplateName & "'))) AND (tblDefShopGroups.field_name IN ('Sales Shop', " & _
                              "                    'Packing Shop')) AND  " & _
                              "                    (tblSecurityGroupShops.Group_Id = " & _
                              "                        (SELECT     TblSecurityUser.group_id " & _
@@ -216,12 +216,12 @@ Public Class ShopPriorityTemplateDAL
                                 "ISNULL(tblDefShopPriorityTemplate.shop_priority, 0) AS Priority, tblDefShops.sort_order , tblDefShops.shop_code FROM  tblDefShops LEFT OUTER JOIN tblDefShopPriorityTemplate ON " & _
                                 "tblDefShops.shop_id = tblDefShopPriorityTemplate.shop_id INNER JOIN tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.shop_group_id WHERE " & _
                                 "(tblDefShopGroups.field_name IN ('Sales Shop', " & _
-                                "'Packing Shop')) AND (tblDefShopPriorityTemplate.template_name = '" & strTemplateName & "')" & _
+                                "'Packing Shop')) AND (tblDefShopPriorityTemplate.template_name = N'" & strTemplateName & "')" & _
                                 " Union All " & _
-                                "SELECT 0 AS shop_priority_template_id, '" & strTemplateName & "' AS template_name, tblDefShops.shop_id, '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name, 0 AS shop_priority, tblDefShops.sort_order, tblDefShops.shop_code " & _
+                                "SELECT 0 AS shop_priority_template_id, N'" & strTemplateName & "' AS template_name, tblDefShops.shop_id, '(' + tblDefShops.shop_code + ') ' + tblDefShops.shop_name, 0 AS shop_priority, tblDefShops.sort_order, tblDefShops.shop_code " & _
                                 "FROM  tblDefShops INNER JOIN tblDefShopGroups ON tblDefShops.shop_group_id = tblDefShopGroups.shop_group_id" & _
                                 " WHERE (tblDefShops.shop_id NOT IN (SELECT shop_id From tblDefShopPriorityTemplate" & _
-                                " WHERE (template_name = '" & strTemplateName & "'))) AND (tblDefShopGroups.field_name IN" & _
+                                " WHERE (template_name = N'" & strTemplateName & "'))) AND (tblDefShopGroups.field_name IN" & _
                                 " ('Sales Shop', 'Packing Shop')) ORDER BY tblDefShops.sort_order, tblDefShops.shop_code "
                 End If
             Else
