@@ -42,8 +42,8 @@ Public Class ShopStockAuditDAL
                       "Values (" & _
                               objSSA.ShopID & "," & _
                               objSSA.ShopStockAuditNo & ",'" & _
-                              Format(objSSA.ShopStockAuditDate, "yyyy/MM/dd hh:mm:ss tt") & "',N'" & _
-                              objSSA.Comments.Trim.Replace("'", "''") & "','" & Replace(objSSA.POSCode, "'", "''") & "') Select Ident_Current('tblShopStockAudit')"
+                              objSSA.ShopStockAuditDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',N'" & _
+                              objSSA.Comments.Trim.Replace("'", "''") & "','" & Replace(objSSA.POSCode, "'", "''") & "') Select SCOPE_IDENTITY()"
 
             objSSA.ShopStockAuditID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql))
 
@@ -253,6 +253,7 @@ Public Class ShopStockAuditDAL
 
                 'Checking old Transaction is allowed or not
 
+                objSSA.ShopStockAuditDate = GetShopAuditDateTime(objSSA.ShopStockAuditID, objSSA.ShopID)
                 objSSA.POSCode = GetShopAuditPOSCode(objSSA.ShopStockAuditID, objSSA.ShopID)
                 common.checkTransactionAllowedOrNot(objSSA.ShopID, objSSA.POSCode, objSSA.ShopStockAuditDate)
                 objSSA.ShopStockAuditDate = tmpDate
@@ -307,7 +308,7 @@ Public Class ShopStockAuditDAL
         Dim strSql As String
         trans = SQLconn.BeginTransaction
         Try
-            strSql = "Update tblShopStockAudit Set shop_stock_audit_date='" & Format(objSSA.ShopStockAuditDate, "yyyy/MM/dd hh:mm:ss tt") & "',comments=N'" & objSSA.Comments.Trim.Replace("'", "''") & "',pos_code='" & Replace(objSSA.POSCode, "'", "''") & _
+            strSql = "Update tblShopStockAudit Set shop_stock_audit_date='" & objSSA.ShopStockAuditDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',comments=N'" & objSSA.Comments.Trim.Replace("'", "''") & "',pos_code='" & Replace(objSSA.POSCode, "'", "''") & _
                      "' Where shop_stock_audit_id=" & objSSA.ShopStockAuditID & " And shop_id=" & objSSA.ShopID
 
             Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql))
