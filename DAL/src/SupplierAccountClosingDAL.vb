@@ -10,7 +10,7 @@ Public Class SupplierAccountClosingDAL
         Dim trans As SqlTransaction = Con.BeginTransaction()
         Try
             Dim strSQL As String
-            strSQL = "insert into tblSupplierClosingBalance (supplier_id, closing_date, closing_balance,  comments,user_id ) values ('" & objClosing.Supplier.SupplierID & "','" & Format(objClosing.ClosingDate, "yyyy-MM-dd") & " " & Format(objClosing.ClosingDate, "HH:mm") & "'," & objClosing.ClosingBalance & ",N'" & objClosing.Comments.Trim.Replace("'", "''") & "' ,'" & objClosing.User.UserID & "') Select Ident_Current('tblSupplierClosingBalance')"
+            strSQL = "insert into tblSupplierClosingBalance (supplier_id, closing_date, closing_balance,  comments,user_id ) values ('" & objClosing.Supplier.SupplierID & "','" & Format(objClosing.ClosingDate, "yyyy-MM-dd") & " " & Format(objClosing.ClosingDate, "HH:mm") & "'," & objClosing.ClosingBalance & ",N'" & objClosing.Comments.Trim.Replace("'", "''") & "' ,'" & objClosing.User.UserID & "') Select SCOPE_IDENTITY()"
 
             objClosing.ID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
             objClosing.ActivityLog.SQLType = "INSERT"
