@@ -147,7 +147,7 @@ Public Class SupplierDAL
                 "', '" & objSupplier.SupplierNTN.Trim.Replace("'", "''") & _
                 "', " & "N'" & objSupplier.SupplierCity.CityName.Trim.Replace("'", "''") & _
                 "', " & IIf(objSupplier.SupplierGLAccount.ID = 0, "Null", objSupplier.SupplierGLAccount.ID) & ")" & _
-                " Select Ident_Current('tblDefSuppliers')"
+                " Select Scope_Identity()"
 
             objSupplier.SupplierID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, _
             CommandType.Text, strSQL, Nothing))
@@ -164,7 +164,7 @@ Public Class SupplierDAL
             "closing_balance,user_id " & _
             ") values (" & _
             objSupplier.SupplierID & "," & _
-            "'" & OpeningDate & "' ," & _
+            "'" & OpeningDate.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' ," & _
                 objSupplier.OpeningBalance & ",'" & objSupplier.ActivityLog.UserID & "')"
 
             SQLHelper.ExecuteNonQuery(trans, _
@@ -419,7 +419,7 @@ Public Class SupplierDAL
             newDetailcode = MainSubSubCode + "-" + newDetailcode
             Id = CInt(GetSystemConfigurationValue("SupplierSubSubAccHead"))
             strSQL = " Insert into tblGlCOAMainSubSubDetail (main_sub_sub_id, detail_code, detail_title,end_date) Values(" & Id &
-     ", '" & newDetailcode & "','" & ObjSuppplier.SupplierName.Replace("'", "''") & "',NULL)  Select Ident_Current('tblGlCOAMainSubSubDetail')"
+     ", '" & newDetailcode & "','" & ObjSuppplier.SupplierName.Replace("'", "''") & "',NULL)  Select Scope_Identity()"
             ObjSuppplier.SupplierGLAccount.ID = Convert.ToInt32(SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQL, Nothing))
             ObjSuppplier.ActivityLog.SQLType = "INSERT"
             ObjSuppplier.ActivityLog.TableName = "tblGlCOAMainSubSubDetail"
