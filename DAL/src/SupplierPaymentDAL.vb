@@ -63,14 +63,14 @@ Public Class SupplierPaymentDAL
     Public Function GetPurchaseLastClosingDate(ByVal SupplierID As Integer) As DateTime?
 
         Try
-            Dim strLastClosing As String = "SELECT closing_date LastClosing From tblSupplierClosingBalance Where (Supplier_id =  " & SupplierID & ")"
+            Dim strLastClosing As String = "SELECT max(closing_date) as LastClosing From tblSupplierClosingBalance Where (Supplier_id =  " & SupplierID & ")"
 
             Using dtrLastClosing As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
               SQLHelper.CON_STR, CommandType.Text, strLastClosing)
 
                 If dtrLastClosing.HasRows Then
                     dtrLastClosing.Read()
-                    Return dtrLastClosing("LastClosing")
+                    If Not IsDBNull(dtrLastClosing("LastClosing")) Then Return dtrLastClosing("LastClosing")
                 End If
             End Using
 
@@ -90,7 +90,7 @@ Public Class SupplierPaymentDAL
 
             strSQL = " SELECT closing_balance From tblSupplierClosingBalance Where (Supplier_id =  " & _
                         SupplierID & ") AND (closing_date=  '" & _
-                        ClosingDate & "')"
+                        ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "')"
 
             Using dr As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
              SQLHelper.CON_STR, CommandType.Text, strSQL)
@@ -185,7 +185,7 @@ Public Class SupplierPaymentDAL
                                                     " ,N'" & objPayments.BankName.Replace("'", "''") & _
                                                     "' , N'" & objPayments.ChequeNo.Replace("'", "''") & _
                                                      "' ," & objPayments.PaymentMode.ID & _
-                                                    ",N'" & objPayments.Comments.Replace("'", "''") & "') Select Ident_Current('tblSupplierPayments')"
+                                                    ",N'" & objPayments.Comments.Replace("'", "''") & "') Select SCOPE_IDENTITY()"
 
             objPayments.ID = CInt(SQLHelper.ExecuteScaler(objSQLTrans, CommandType.Text, strSQL))
             objPayments.ActivityLog.SQLType = "INSERT"
@@ -263,7 +263,7 @@ Public Class SupplierPaymentDAL
 
             SQLHelper.ExecuteNonQuery(objSQLTrans, CommandType.Text, strSQL)
 
-            objPayments.ActivityLog.SQLType = "INSERT"
+            objPayments.ActivityLog.SQLType = "UPDATE"
             objPayments.ActivityLog.TableName = "tblSupplierPayments"
             objPayments.ActivityLog.SQL = strSQL
             UtilityDAL.BuildSQLLog(objPayments.ActivityLog, objSQLTrans)
@@ -364,7 +364,7 @@ Public Class SupplierPaymentDAL
         Dim SupplPayAdapter As SqlClient.SqlDataAdapter
         Try
             Dim strSQL As String = "SELECT tblSupplierPayments.supplier_payment_id, " & _
-            " tblSupplierAccounts.tranaction_date   as [Payment Date], ISNULL(tblSupplierAccounts.amount,0) as Amount, ISNULL(tblSupplierInvoice.invoice_no,'') as   [Invoice No], ISNULL((tblSupplierInvoice.invoice_amount + tblSupplierInvoice.adjustment_amount),0) as  [Invoice Amount],  " & _
+            " tblSupplierAccounts.tranaction_date   as [Payment Date], ISNULL(tblSupplierAccounts.amount,0) as Amount, ISNULL(tblSupplierInvoice.invoice_no,'') as   [Invoice No], ISNULL((tblSupplierInvoice.invoice_amount + ISNULL(tblSupplierInvoice.adjustment_amount,0)),0) as  [Invoice Amount],  " & _
             " tblSuppPaymentType.payment_type, tblSupplierPayments.cheque_no,  tblSupplierPayments.bank_name ," & _
             " tblSupplierAccounts.cheque_bounce_status,  ISNULL(tblSupplierPayments.invoice_id,0),tblSupplierPayments.comments as [Comments],  " & _
             " tblSupplierPayments.shop_id,ISNULL(tblSupplierInvoice.adjustment_amount,0) As adjustment_amount, " & _
