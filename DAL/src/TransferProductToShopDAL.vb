@@ -56,8 +56,10 @@ Public Class TransferProductToShopDAL
             DAL.UtilityDAL.BuildActivityLog(objTPS.ActivityLog, trans)
             Return RowCount
         Catch ex As SqlException
+            PB.Dispose()
             Throw ex
         Catch ex As Exception
+            PB.Dispose()
             Throw ex
         End Try
     End Function
