@@ -5,7 +5,7 @@ Public Class WarehouseTransferDAL
         Try
             Dim strSQL As String
             'Master 
-            strSQL = "INSERT INTO tblWarehouseTransfer (shop_id,warehouse_transfer_no,warehouse_transfer_date,comments) Values (" & objWT.ShopID & "," & objWT.WarehouseTransferNo & ",'" & Format(objWT.WarehouseTransferDate, "yyyy/MM/dd hh:mm:ss tt") & "',N'" & objWT.Comments.Trim.Replace("'", "''") & "') Select Ident_Current('tblWarehouseTransfer')"
+            strSQL = "INSERT INTO tblWarehouseTransfer (shop_id,warehouse_transfer_no,warehouse_transfer_date,comments) Values (" & objWT.ShopID & "," & objWT.WarehouseTransferNo & ",'" & Format(objWT.WarehouseTransferDate, "yyyy/MM/dd hh:mm:ss tt") & "',N'" & objWT.Comments.Trim.Replace("'", "''") & "') Select SCOPE_IDENTITY()"
 
             objWT.WarehouseTransferID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL))
 
