@@ -37,7 +37,7 @@ Public Class strBeforeGeneration
       strSQL = "insert into tblSTRMaster(str_name,src_dest_shop_id,str_date,transfer_mode, Include_Ordered_Qty) values  ('" _
        + Replace(objSTRGen.STR_RefNo, "'", "''") & "'," & CStr(objSTRGen.Source_ShopID) & ",'" & Format(objSTRGen.STRDate, "yyyy-MM-dd") & "'," &
        IIf(objSTRGen.STR_Mode = "OneToMany" Or objSTRGen.STR_Mode = "OneToOne", "0", "1") & " " & _
-       ", " & IIf(objSTRGen.Inc_SourceQty, 1, 0) & " ) Select Ident_Current('tblstrmaster')"
+       ", " & IIf(objSTRGen.Inc_SourceQty, 1, 0) & " ) Select Scope_Identity()"
 
       intStr_master_id = Convert.ToInt32(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSQL, Nothing))
 
@@ -239,13 +239,13 @@ Public Class strBeforeGeneration
           End If
 
           If objSTRGen.STR_Mode = "OneToMany" Or objSTRGen.STR_Mode = "OneToOne" Or objSTRGen.STR_Mode = "ManyToOne" Then
-            strSql = "insert into tblstrs(str_number,str_status,issue_user_id,issue_date,str_mode,dispatch_shop_id,dispatch_status,receive_shop_id,receive_status,delivery_media,comments,Ref_No,str_master_id) values (" & (MSTRSerailNoFixed + 1) & ",'Open'," & objSTRGen.ActivityLog.UserID & ",'" & Format(objSTRGen.STRDate, "yyyy-MM-dd") & "','Wait'," & CStr(DestinationShop) & ",'Awaited'," & SourceShop & ",'Awaited',  '" & Media & "','" & Comments & "','" & RefNo & "'," & dblMasterFixedNo & ") Select Ident_Current('tblstrs')"
+            strSql = "insert into tblstrs(str_number,str_status,issue_user_id,issue_date,str_mode,dispatch_shop_id,dispatch_status,receive_shop_id,receive_status,delivery_media,comments,Ref_No,str_master_id) values (" & (MSTRSerailNoFixed + 1) & ",'Open'," & objSTRGen.ActivityLog.UserID & ",'" & Format(objSTRGen.STRDate, "yyyy-MM-dd") & "','Wait'," & CStr(DestinationShop) & ",'Awaited'," & SourceShop & ",'Awaited',  '" & Media & "','" & Comments & "','" & RefNo & "'," & dblMasterFixedNo & ") Select Scope_Identity()"
 
           End If
           intFixedID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql, Nothing))
 
 
-          strSql = "insert into tblstrs(str_id,str_number,str_status,issue_user_id,issue_date,str_mode,dispatch_shop_id,dispatch_status,receive_shop_id,receive_status,delivery_media,comments,str_master_id) values (" & CStr(intFixedID) & "," & (MSTRSerailNoFixed + 1) & ",'Open'," & objSTRGen.ActivityLog.UserID() & ",'" & Format(objSTRGen.STRDate, "yyyy-MM-dd") & "','Wait'," & CStr(DestinationShop) & ",'Awaited'," & SourceShop & ",'Awaited',  '" & Media & "','" & Comments & "','" & RefNo & "'," & dblMasterFixedNo & ")"
+          strSql = "insert into tblstrs(str_id,str_number,str_status,issue_user_id,issue_date,str_mode,dispatch_shop_id,dispatch_status,receive_shop_id,receive_status,delivery_media,comments,Ref_No,str_master_id) values (" & CStr(intFixedID) & "," & (MSTRSerailNoFixed + 1) & ",'Open'," & objSTRGen.ActivityLog.UserID() & ",'" & Format(objSTRGen.STRDate, "yyyy-MM-dd") & "','Wait'," & CStr(DestinationShop) & ",'Awaited'," & SourceShop & ",'Awaited',  '" & Media & "','" & Comments & "','" & RefNo & "'," & dblMasterFixedNo & ")"
 
 
           objSTRGen.ActivityLog.SQLType = "INSERT"
@@ -582,7 +582,7 @@ Public Class strBeforeGeneration
           objstrOneToOne = New STROneToOne
           objstrOneToOne.FromShopID = intSourceShopID
           objstrOneToOne.Product_Item_ID = CInt(dtPrd.Rows(i).Item("PrdItemID").ToString)
-          drPrd = dt.NewRow
+          If j = 0 Then drPrd = dt.NewRow
           drPrd("Sr No") = dtPrd.Rows(i).Item("Sr No")
           drPrd("PrdItemID") = dtPrd.Rows(i).Item("PrdItemID")
           drPrd("PrdCode") = dtPrd.Rows(i).Item("PrdCode")
@@ -608,10 +608,10 @@ Public Class strBeforeGeneration
           drPrd("Source Qty") = dblspValue
 
           drPrd.Item(dtShop.Rows(j)("ShopCode")) = dtPrd.Rows(i).Item("StrQty")
-          dblTotalQty = dtPrd.Rows(i).Item("StrQty")
+          dblTotalQty = dblTotalQty + CDbl(dtPrd.Rows(i).Item("StrQty"))
           dblSrcBalQty = dblspValue - dblTotalQty
-          dt.Rows.Add(drPrd)
         Next
+        dt.Rows.Add(drPrd)
 
         dt.Rows(i).Item("Total Order Qty") = dblTotalQty
         dt.Rows(i).Item("Src.Bal Qty") = dblSrcBalQty
