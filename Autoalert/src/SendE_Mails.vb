@@ -9,10 +9,11 @@ Public Class SendE_Mails
     Dim ActivityLog As StringBuilder = New StringBuilder
 
     ''' <summary>
-    ''' Closing only hides the form and cancels, so the process stays alive in the tray; only the
-    ''' Exit menu item ends it.
+    ''' Closing by the user only hides the form and cancels, so the process stays alive in the tray;
+    ''' only the Exit menu item or a system shutdown or logoff ends it.
     ''' </summary>
     Private Sub SendE_Mails_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         Me.WindowState = FormWindowState.Minimized
         Me.Visible = False
         e.Cancel = True
@@ -208,9 +209,8 @@ Public Class SendE_Mails
     End Sub
 
     ''' <summary>
-    ''' Timer and button are re-enabled only when sending returns True with no error text in
-    ''' list(1); otherwise the timer stays stopped until Button1 or the report timer's Finally block
-    ''' restarts it.
+    ''' Timer and button are re-enabled in the Finally block whether sending succeeds, returns
+    ''' False or fails.
     ''' </summary>
     Private Sub timerSendMessages_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerSendMessages.Tick
         timerSendMessages.Enabled = False
@@ -253,6 +253,12 @@ Public Class SendE_Mails
 
             EventLog1.WriteEntry("An error occured while sending message: " + ex.Message)
             ShowBalloonMessage(ex.Message, System.Windows.Forms.ToolTipIcon.Error)
+
+        Finally
+            timerSendMessages.Enabled = True
+            timerSendMessages.Start()
+
+            Button1.Enabled = True
 
 
         End Try
