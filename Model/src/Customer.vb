@@ -370,12 +370,12 @@ Public Class Customer
     End Property
     ''' <summary>
     ''' The field is Date? but this property is Date, so reading it before a birth date is set
-    ''' throws InvalidOperationException from the nullable conversion. Setting always stores a
+    ''' returns Date.MinValue. Setting always stores a
     ''' value, so the date cannot be cleared through this property.
     ''' </summary>
     Public Property MemberDOB() As Date
         Get
-            Return _MemberDOB
+            Return _MemberDOB.GetValueOrDefault()
         End Get
         Set(ByVal value As Date)
             _MemberDOB = value
