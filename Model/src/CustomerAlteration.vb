@@ -36,7 +36,7 @@ Public Class CustomerAlteration
     Private _ClearAtShopComments As String
     Private _TimeBarredDate As Date
     Private _TimeBarredComments As String
-    Private _BalanceAmount As Integer
+    Private _BalanceAmount As Double
     Private _PaymentModeforAdvance As String
     Private _CreditCardIDForAdvance As Integer
     Private _PaymentModeForBalance As String
