@@ -92,19 +92,19 @@ Public Class CustomerAlterationDtlItems
             _Fabric = value
         End Set
     End Property
-    Public Property Occasion() As Double
+    Public Property Occasion() As String
         Get
             Return _Occasion
         End Get
-        Set(ByVal value As Double)
+        Set(ByVal value As String)
             _Occasion = value
         End Set
     End Property
-    Public Property Embroidery() As Double
+    Public Property Embroidery() As String
         Get
             Return _Embroidery
         End Get
-        Set(ByVal value As Double)
+        Set(ByVal value As String)
             _Embroidery = value
         End Set
     End Property
