@@ -57,20 +57,20 @@ Public Class LogShipp_SecServer
         End Set
     End Property
 
-    Public Property SQLUser() As Integer
+    Public Property SQLUser() As String
         Get
             Return _SQLUser
         End Get
-        Set(ByVal value As Integer)
+        Set(ByVal value As String)
             _SQLUser = value
         End Set
     End Property
 
-    Public Property SQLPass() As Integer
+    Public Property SQLPass() As String
         Get
             Return _SQLPass
         End Get
-        Set(ByVal value As Integer)
+        Set(ByVal value As String)
             _SQLPass = value
         End Set
     End Property
