@@ -98,7 +98,7 @@ Public Class LogShipping
 
     Public Property CreatedON() As Date
         Get
-            Return _CreatedON
+            Return _CreatedON.GetValueOrDefault()
         End Get
         Set(ByVal value As Date)
             _CreatedON = value
@@ -107,7 +107,7 @@ Public Class LogShipping
 
     Public Property UpdatedON() As Date
         Get
-            Return _UpdatedON
+            Return _UpdatedON.GetValueOrDefault()
         End Get
         Set(ByVal value As Date)
             _UpdatedON = value
