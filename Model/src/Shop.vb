@@ -142,7 +142,7 @@ Public Class Shop
     ''' </summary>
     Public Property shopOpeningDate() As DateTime
         Get
-            Return _shopOpeningDate
+            Return _shopOpeningDate.GetValueOrDefault()
         End Get
         Set(ByVal Value As DateTime)
             _shopOpeningDate = Value
@@ -155,7 +155,7 @@ Public Class Shop
     ''' </summary>
     Public Property shopClosingDate() As DateTime
         Get
-            Return _shopClosingDate
+            Return _shopClosingDate.GetValueOrDefault()
         End Get
         Set(ByVal Value As DateTime)
             _shopClosingDate = Value
@@ -203,7 +203,7 @@ Public Class Shop
     ''' </summary>
     Public Property shopOwnerShip() As Integer
         Get
-            Return _shopOwnerShip
+            Return If(_shopOwnerShip = String.Empty, 0, CInt(_shopOwnerShip))
         End Get
         Set(ByVal Value As Integer)
             _shopOwnerShip = Value
