@@ -84,7 +84,7 @@ Public Class ShopDiscountSharing
 
     Public Property StartDate() As DateTime
         Get
-            Return _StartDate
+            Return _StartDate.GetValueOrDefault()
         End Get
         Set(ByVal Value As DateTime)
             _StartDate = Value
@@ -93,7 +93,7 @@ Public Class ShopDiscountSharing
 
     Public Property EndDate() As DateTime
         Get
-            Return _EndDate
+            Return _EndDate.GetValueOrDefault()
         End Get
         Set(ByVal Value As DateTime)
             _EndDate = Value
