@@ -7,6 +7,7 @@ Partial Public Class BarcodePrinting
    ''' fonts and lengths come from the template's detail rows in tblBarcodePrinterTemplateDetail.
    ''' </summary>
    Private Sub TSCBarcodePrinting(ByVal dr As DataRow)
+      Dim blnPortOpen As Boolean = False
       Try
          Dim strSql As String
          Dim dt As DataTable
@@ -41,6 +42,7 @@ Partial Public Class BarcodePrinting
                ' before the next row opens it again.
                Dim strPortNo As String = dr("bpPrinterPort")
                openport(strPortNo)
+               blnPortOpen = True
                ' Only label width and height come from the template. The other setup values are
                ' fixed and are the same for every template.
                setup(dr("bpLabelWidth").ToString, dr("bpLabelHeight").ToString, "3", "10", "0", "3.04", "0")
@@ -708,6 +710,7 @@ Partial Public Class BarcodePrinting
       Catch ex As Exception
          ' Any failure is passed to the caller, so one bad queued row stops the remaining labels
          ' in the run.
+         If blnPortOpen Then closeport()
          Throw ex
       End Try
    End Sub
