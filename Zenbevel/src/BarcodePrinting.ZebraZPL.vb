@@ -1401,10 +1401,10 @@ Partial Public Class BarcodePrinting
                     fs.Write(mystr_barcode.ToString)
                     fs.AutoFlush = True
                     fs.Close()
-                    ' Shell starts the batch and returns without waiting, so this method finishes
-                    ' before the copy does. A second print started quickly rewrites C:\Bar.txt and
-                    ' runbar.bat while the first batch may still be using them.
-                    Shell(Application.StartupPath & "\runbar.bat")
+                    ' Shell waits for the batch to end, so this method finishes only after the
+                    ' copy does and a second print cannot rewrite C:\Bar.txt or runbar.bat
+                    ' while the first batch is still using them.
+                    Shell(Application.StartupPath & "\runbar.bat", AppWinStyle.MinimizedFocus, True)
 
                 Else
                     ' This branch ignores the value of bpPrinterPort and always copies to LPT1.
@@ -1421,8 +1421,8 @@ Partial Public Class BarcodePrinting
                     fs.Write(mystr_barcode.ToString)
                     fs.AutoFlush = True
                     fs.Close()
-                    ' This also runs without waiting, the same as the shared-printer branch.
-                    Shell(Application.StartupPath & "\runbar.bat")
+                    ' This also waits for the batch to end, the same as the shared-printer branch.
+                    Shell(Application.StartupPath & "\runbar.bat", AppWinStyle.MinimizedFocus, True)
 
                 End If
 
