@@ -23,13 +23,16 @@ Partial Module ModShopReleaseUpdate
             FilePatchTo = dir & strFileName
             If System.IO.File.Exists(filePatchFrom) Then
                 If System.IO.File.Exists(FilePatchTo) Then
+                    System.IO.File.Copy(filePatchFrom, FilePatchTo & ".tmp", True)
                     System.IO.File.Delete(FilePatchTo)
+                    System.IO.File.Move(FilePatchTo & ".tmp", FilePatchTo)
+                Else
+                    System.IO.File.Copy(filePatchFrom, FilePatchTo, True)
                 End If
-                System.IO.File.Copy(filePatchFrom, FilePatchTo, True)
                 funCopydLL = True
             End If
         Catch ex As Exception
-            ' A failed copy after the delete leaves no old file.
+            ' A failed copy leaves the old file in place.
             funCopydLL = False
         End Try
     End Function
