@@ -291,7 +291,7 @@ Partial Module ModShopReleaseUpdate
             ' As in 6.07.0, the collection stays empty and only the banner and date are logged for
             ' this method.
             col = New Collection
-            VerNo = 6071
+            VerNo = 6072
             blnUpdate = True
 
             If blnUpdate = True Then
