@@ -319,7 +319,7 @@ Partial Module ModShopReleaseUpdate
 
             If Directory.Exists(Application.StartupPath & "\Release") Then
                 funCopyImages("Images", "\grid_Setting_Saved.jpg", True)
-                funCopyReport("Images", "\save_grid_Setting.jpg", True)
+                funCopyImages("Images", "\save_grid_Setting.jpg", True)
             End If
 
 
