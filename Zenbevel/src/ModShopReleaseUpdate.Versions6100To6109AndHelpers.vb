@@ -455,7 +455,10 @@ Partial Module ModShopReleaseUpdate
                 key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\", True)
                 subKey = key.CreateSubKey("Selrotor\")
                 subKey.SetValue("Zenbevel Path", Application.StartupPath.ToString())
-
+                subKey.Close()
+                key.Close()
+            Else
+                CType(regkey, Microsoft.Win32.RegistryKey).Close()
             End If
 
 
