@@ -724,9 +724,9 @@ TheEnd:
             End If
 
             If IO.Directory.Exists(Application.StartupPath & "\Release") Then
-                funCopyReport("Inventory Reports", "crptStr3inch.rpt", True)
-                funCopyReport("Movement Reports", "crptStr3inch.rpt", True)
-                funCopyReport("Sales Reports\Sales Invoices", "rptInvoice3Inch.rdlc", True)
+                funCopyReport("Inventory Reports\", "crptStr3inch.rpt", True)
+                funCopyReport("Movement Reports\", "crptStr3inch.rpt", True)
+                funCopyReport("Sales Reports\Sales Invoices\", "rptInvoice3Inch.rdlc", True)
             End If
             funUpdateVersion6117 = True
         Catch ex As Exception
