@@ -131,8 +131,6 @@ Partial Module ModVersionScripts
             ArrStrScriptFiles.Add("Release\6080_28_gMsgRestrictCostSingle.sql")
             ArrStrScriptFiles.Add("Release\6080_29_Add RCMS Key.sql")
             ArrStrScriptFiles.Add("Release\6080_30_frmSaleAndReturn_Lang.sql")
-            ArrStrScriptFiles.Add("Release\6080_29_Add RCMS Key.sql")
-            ArrStrScriptFiles.Add("Release\6080_30_frmSaleAndReturn_Lang.sql")
             ArrStrScriptFiles.Add("Release\6080_31_ReplicationReport_MenuItem.sql")
             ' This header and these scripts are skipped on a subscriber. The list above is still
             ' built either way.
