@@ -329,6 +329,10 @@ Partial Module ModVersionScripts
             Dim objsubkey As Microsoft.Win32.RegistryKey
             objsubkey = objkey.CreateSubKey("Selrotor\")
             objsubkey.SetValue("Zenbevel Path", System.Windows.Forms.Application.StartupPath.ToString)
+            objsubkey.Close()
+            objkey.Close()
+        Else
+            CType(objSoftwarePath, Microsoft.Win32.RegistryKey).Close()
         End If
     End Sub
 
