@@ -177,7 +177,7 @@ Partial Module ModVersionScripts
             Dim collQueryCollection As New Collection
             ' This value is written into the log banner and passed to funExecuteScriptFile with
             ' this release's scripts.
-            Dim dblVersion As Double = 6110
+            Dim dblVersion As Double = 6109
             Dim If_flag As Boolean
 
             ' The flag is worked out before the script is queued. Neither step depends on the
