@@ -297,7 +297,7 @@ Partial Module ModVersionScripts
             strMessageLog += "Changing encryption for GL IDs ..." + vbNewLine
             ' The GL IDs are read inside the transaction, so the values decrypted below are the
             ' ones the updates replace.
-            strSQL = "SELECT * From tblGlConfiguration WHERE (config_name IN ('GL_ID', 'GL_ID1', 'GL_ID2'))"
+            strSQL = "SELECT * From tblGlConfiguration WHERE (config_name IN ('GL_ID', 'GL_ID1', 'GL_ID2')) ORDER BY config_name"
             Dim dt As New DataTable
             dt = New DALReports().GetDataTable(strSQL, trans, CommandType.Text)
 
@@ -375,6 +375,7 @@ Partial Module ModVersionScripts
 
             ' Nothing is persisted until this commit.
             trans.Commit()
+            Return True
 
         Catch ex As Exception
             ' The rollback undoes every update. strMessageLog still holds the lines appended
@@ -384,6 +385,8 @@ Partial Module ModVersionScripts
             ' The exception is re-raised so the caller decides how to report the failed
             ' conversion.
             Throw ex
+        Finally
+            cn.Close()
         End Try
 
     End Function
