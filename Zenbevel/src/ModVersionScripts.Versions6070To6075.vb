@@ -8,8 +8,8 @@ Partial Module ModVersionScripts
     ''' <summary>
     ''' Applies release 6.07.4. It builds the script list, runs it unless the shop is a replicated
     ''' subscriber, and writes a banner and the server date to UpdateLog in the application folder.
-    ''' It returns True whenever the outer block completes, and False only when an exception reaches
-    ''' the outer Catch.
+    ''' It returns False when the script run fails or an exception reaches the outer Catch, and True
+    ''' otherwise.
     ''' </summary>
     Private Function funUpdateVersion6074() As Boolean
 
@@ -81,9 +81,9 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dbVersion)
 
                 Try
-                    ' A failure here is logged and shown to the user, but execution then goes on
-                    ' to the report check and Return True. The return value therefore does not
-                    ' tell a caller whether the scripts failed.
+                    ' A failure here is logged and shown to the user, and the function then
+                    ' returns False, so the return value tells a caller whether the scripts
+                    ' failed.
                     UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString, ScriptCol, dbVersion) ''Final 
                 Catch ex As Exception
                     ' Inside this Catch, Err.Description holds the caught exception's message. The
@@ -91,6 +91,7 @@ Partial Module ModVersionScripts
                     ' only the localized text.
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dbVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ScriptCol = Nothing
             End If
@@ -111,7 +112,7 @@ Partial Module ModVersionScripts
 #Region " Version 6.07.3 "
 
     ''' <summary>
-    ''' Applies release 6.07.3, using the same subscriber rule, log banner and error handling as
+    ''' Applies release 6.07.3, using the same subscriber rule and log banner as
     ''' 6.07.4. It also copies two customer report layouts.
     ''' </summary>
     Private Function funUpdateVersion6073() As Boolean
@@ -167,8 +168,8 @@ Partial Module ModVersionScripts
 #Region "Version 6.07.2"
 
     ''' <summary>
-    ''' Applies release 6.07.2 with two scripts. It follows the same subscriber rule, logging and
-    ''' return behaviour as 6.07.4.
+    ''' Applies release 6.07.2 with two scripts. It follows the same subscriber rule and logging
+    ''' as 6.07.4.
     ''' </summary>
     Private Function funUpdateVersion6072() As Boolean
         Try
@@ -312,6 +313,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dbVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ScriptCol = Nothing
             End If
@@ -392,8 +394,8 @@ Partial Module ModVersionScripts
 #Region "Version 6.07.5"
 
     ''' <summary>
-    ''' Applies release 6.07.5 with a single language script. It follows the same subscriber rule,
-    ''' logging and return behaviour as 6.07.4.
+    ''' Applies release 6.07.5 with a single language script. It follows the same subscriber rule
+    ''' and logging as 6.07.4.
     ''' </summary>
     Private Function funUpdateVersion6075() As Boolean
         Try
