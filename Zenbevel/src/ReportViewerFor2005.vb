@@ -23,6 +23,7 @@ Public Class ReportViewerFor2005
     Public AmountInWords As String = String.Empty
     Public HideDetail As Boolean = False
     Private ReportDataSource1 As New Microsoft.Reporting.WinForms.ReportDataSource
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
 
     Public Sub New()
@@ -41,7 +42,12 @@ Public Class ReportViewerFor2005
         Try
             Try
                 ' A missing or bad icon image is ignored so the invoice still loads.
-                Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon)
+                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon
+                Try
+                    Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+                Finally
+                    DestroyIcon(hIcon)
+                End Try
             Catch ex As Exception
 
             End Try
