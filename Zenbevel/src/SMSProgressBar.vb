@@ -6,6 +6,7 @@ Public Class SMSProgressBar
     Dim DtResults As New DataTable("Dtab")
     Dim FilterData As Boolean = False
     Private StopSending As Boolean = False
+    Private Sending As Boolean = False
     Private StrMobile As String
 
     Private CurrentIndex As Integer = 0
@@ -25,6 +26,7 @@ Public Class SMSProgressBar
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        If Sending Then Exit Sub
         ' This prevents the filter combo from rebinding the grid while a resend is running.
         FilterData = False
         BuildMobile()
@@ -117,6 +119,7 @@ Public Class SMSProgressBar
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Timer1.Enabled = False
+        Sending = True
         Try
             If Str_MobileNos.Trim.Length > 0 Then
                 Dim Mobile_Nos As String() = Str_MobileNos.Split(";"c)
@@ -136,7 +139,7 @@ Public Class SMSProgressBar
                     If currentNo >= CurrentIndex Then
                         ' A number already in DtResults is skipped, so a number is not sent twice
                         ' within one pass.
-                        If strmobile.Trim.Length > 0 AndAlso Not Utility.Utility.GetFilterDataFromDataTable(DtResults, "MobileNo='" + strmobile.ToString + "'", "").Count > 0 Then
+                        If strmobile.Trim.Length > 0 AndAlso Not Utility.Utility.GetFilterDataFromDataTable(DtResults, "MobileNo='" + strmobile.Trim + "'", "").Count > 0 Then
                             Try
                                 AddRowInDataTable(strmobile, "Sending Message")
                                 ' The port name is "COM" followed by the configured value, so a
@@ -190,6 +193,7 @@ Public Class SMSProgressBar
                 OK_Button.Enabled = False
             End If
             StopSending = False
+            Sending = False
         End Try
     End Sub
 
@@ -202,9 +206,9 @@ Public Class SMSProgressBar
                 ElseIf ComboBox1.SelectedIndex = 1 Then
                     ' Index 1 shows failures and index 2 shows successes, following the combo item
                     ' order.
-                    FilterString = " Sent=False"
+                    FilterString = " Sent='False'"
                 Else
-                    FilterString = " Sent=True"
+                    FilterString = " Sent='True'"
                 End If
                 GridEX1.DataSource = Utility.Utility.GetFilterDataFromDataTable(DtResults, FilterString, "")
             End If
