@@ -64,7 +64,7 @@ Public Class SQLReportUtils
             bytes = Nothing
             Process.Start(suggestedFilename)
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -88,7 +88,7 @@ Public Class SQLReportUtils
             bytes = Nothing
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 #End Region
@@ -97,7 +97,7 @@ Public Class SQLReportUtils
     Private streamList As List(Of Stream)
     ''' <summary>
     ''' Render calls this once for each EMF page. Each page gets its own temp file stream, which
-    ''' stays open in streamList until Dispose. tmpFileName holds the name of the latest one.
+    ''' stays open in streamList until Dispose or the next Print. tmpFileName holds the name of the latest one.
     ''' </summary>
     Private Function CreateStream(ByVal name As String, ByVal fileNameExtension As String, ByVal encoding As Encoding, ByVal mimeType As String, _
      ByVal willSeek As Boolean) As Stream
@@ -164,7 +164,10 @@ Public Class SQLReportUtils
         End Using
     End Sub
     Public Sub Print(ByVal report As LocalReport, ByVal Orientation As Orientation, Optional ByVal Copies As Integer = 1)
+        ' Pages left from an earlier call are closed and their temp files deleted first.
+        If streamList IsNot Nothing Then Dispose()
         streamList = New List(Of Stream)
+        currentPageIndex = 0
 
 
         ExportToStream(report, Orientation)
@@ -221,7 +224,7 @@ Public Class SQLReportUtils
     End Sub
 #End Region
     ''' <summary>
-    ''' Closes every page stream before deleting the temp file, since an open stream keeps the file
+    ''' Closes every page stream before deleting its temp file, since an open stream keeps the file
     ''' locked. Errors are caught here, so Dispose does not throw.
     ''' </summary>
     Public Sub Dispose() Implements System.IDisposable.Dispose
@@ -229,7 +232,10 @@ Public Class SQLReportUtils
             If streamList IsNot Nothing Then
                 Dim stream As Stream
                 For Each stream In streamList
+                    Dim pageFile As String = String.Empty
+                    If TypeOf stream Is FileStream Then pageFile = CType(stream, FileStream).Name
                     stream.Close()
+                    If pageFile <> String.Empty AndAlso File.Exists(pageFile) Then File.Delete(pageFile)
                 Next
                 streamList.Clear()
                 streamList = Nothing
