@@ -23,6 +23,8 @@ Public Class ShopAuditingViewer
 
     Dim objReportViewOption As Hashtable
 
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+
     Dim intLoopIndex As Integer
     Dim strCriteriaList As String
 
@@ -86,7 +88,7 @@ Public Class ShopAuditingViewer
         Dim myTable As Table
         Dim myTableLogonInfo As TableLogOnInfo
 
-        myReportDocument.Load(strReportPath + rptPath, strServerName)
+        myReportDocument.Load(strReportPath + rptPath)
         ' Only the first data source connection is set here. Each table still gets the logon
         ' individually below.
         myReportDocument.DataSourceConnections.Item(0).SetConnection(strServerName, strDatabaseName, False, strPassword)
@@ -107,13 +109,12 @@ Public Class ShopAuditingViewer
             myTableLogonInfo.ConnectionInfo = myConnectionInfo
             myTable.ApplyLogOnInfo(myTableLogonInfo)
         Next
-        paramFieldsCurValues = New ParameterValues
-        paramDiscreteValue = New ParameterDiscreteValue
-
         For Each strParamName As String In objHashTableParamter.Keys
             ' These keys are control entries, not report parameters. Every other key must match a
             ' parameter name in the report, or paramField is Nothing and ApplyCurrentValues fails.
             If strParamName <> "ReportPath" And strParamName <> "ExportRights" And strParamName <> "PrintRights" And strParamName <> "DataTable" Then
+                paramFieldsCurValues = New ParameterValues
+                paramDiscreteValue = New ParameterDiscreteValue
                 paramDiscreteValue.Value = objHashTableParamter.Item(strParamName)
                 paramFields = myReportDocument.DataDefinition.ParameterFields
                 paramField = paramFields(strParamName)
@@ -181,8 +182,8 @@ Public Class ShopAuditingViewer
 
         If objReportViewOption IsNot Nothing Then
             If objReportViewOption.Item("Print Option") IsNot Nothing Then
-                ' When the print option is present, the report is sent to the printer and no
-                ' ReportSource is assigned.
+                ' When the print option is present, the report is assigned and sent to the printer.
+                CR.ReportSource = myReportDocument
                 CR.PrintReport()
             Else
                 CR.ReportSource = myReportDocument
@@ -200,7 +201,9 @@ Public Class ShopAuditingViewer
     Private Sub rptViewer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' If the icon cannot be built, the error is swallowed so the form still opens.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon)
+            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon
+            Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+            DestroyIcon(hIcon)
         Catch ex As Exception
         End Try
 
@@ -250,16 +253,22 @@ Public Class ShopAuditingViewer
         myParamField.CurrentValues.Add(myParamDiscreteVal)
         myParamFields.Add(myParamField)
 
+        myParamField = New ParameterField
+        myParamDiscreteVal = New ParameterDiscreteValue
         myParamField.ParameterFieldName = "ShowAddress"
         myParamDiscreteVal.Value = IIf(RptAddress = "", True, RptAddress)
         myParamField.CurrentValues.Add(myParamDiscreteVal)
         myParamFields.Add(myParamField)
 
+        myParamField = New ParameterField
+        myParamDiscreteVal = New ParameterDiscreteValue
         myParamField.ParameterFieldName = "strCompanyName"
         myParamDiscreteVal.Value = Utility.Utility.GetSystemConfigurationValue("Invoice_Company_Name")
         myParamField.CurrentValues.Add(myParamDiscreteVal)
         myParamFields.Add(myParamField)
 
+        myParamField = New ParameterField
+        myParamDiscreteVal = New ParameterDiscreteValue
         myParamField.ParameterFieldName = "strCompanyAddress"
         myParamDiscreteVal.Value = Utility.Utility.GetSystemConfigurationValue("Company_Address")
         myParamField.CurrentValues.Add(myParamDiscreteVal)
