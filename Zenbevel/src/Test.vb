@@ -78,6 +78,8 @@ Public Class Test
             Dim dtAge As DataTable = objReport.GetDataTable("Select age_group_id,field_name from tbldefagegroups where field_name like '%X%' or  field_name like '%ml%' ")
             For Each obj As DataRow In dtAge.Rows
                 Dim str As String = obj(1).ToString
+                value = 1
+                value2 = 1
                 ' The split is case-sensitive on lowercase "x". A name with only an uppercase X
                 ' gives one part and is stored as 1.
                 Dim str1() As String = str.Split("x")
@@ -95,7 +97,7 @@ Public Class Test
                     ElseIf str1(1).Contains("'s") Then
                         value = Convert.ToInt32(Trim(str1(0)))
                         value2 = Convert.ToInt32(Trim(Replace(str1(1), "'s", "")))
-                    ElseIf str1(0).Contains("ml") Then
+                    ElseIf str1(0).Contains("ml") And Not str1(1).Contains("Vial") Then
                         value = Convert.ToInt32(Trim(str1(0).Replace(str1(0), 1)))
                         value2 = Convert.ToInt32(Trim(Replace(str1(1), "Amp", "")))
                     ElseIf str1(0).Contains("Amp") Then
