@@ -58,7 +58,7 @@ Public Class TransferInvoices
     End Sub
 
     Private Sub btnTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransfer.Click
-        If Not Me.IsValidate() Then Exit Sub
+        If Not Me.IsValidate(Utility.Utility.EnumDataMode.[New], If(Con = DAL.SQLHelper.CON_STR.ToString(), "DestLocal", "")) Then Exit Sub
         If grdEmail.GetCheckedRows().Length > 0 Then
             ' Buttons are disabled first because DoEvents inside the loop would otherwise let a
             ' click start a second search or transfer mid-run.
@@ -96,7 +96,7 @@ Public Class TransferInvoices
                     sqlHistory = " insert into tblSalesTransferHistory " & _
                                  "(transferDate,ShopId,SalesId,SourceDB, DestinationDB) " & _
                         "values('" & _
-                                Now & "'," & gObjUserInfo.ShopInfo.ShopID & " ," & _
+                                Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'," & gObjUserInfo.ShopInfo.ShopID & " ," & _
                                  Id & " , " & _
                         "'" & ConSource.DataSource.ToString().ToUpper.Replace("'", "''") + "-" + ConSource.Database.ToString().ToUpper.Replace("'", "''") + "', " & _
                         "'" & ConDest.DataSource.ToString().ToUpper.Replace("'", "''") + "-" + ConDest.Database.ToString().ToUpper.Replace("'", "''") + "') "
