@@ -73,10 +73,10 @@ Public Class frmAddConfigValue
                 ' the answer defaults to Yes and the add goes straight through.
                 If nDialogResult = Windows.Forms.DialogResult.Yes AndAlso DAL.CBOCollectionDAL.AddConfigurationValue(Me.TableName, Me.txtCode.Text, Me.txtName.Text, Me.LineItemID) Then
                     ReSetControls()
+                    'set result 
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
                     Me.Close()
                 End If
-                'set result 
-                Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
         Catch ex As Exception
             ' When the data layer throws with the same text as a duplicate message, that text is
@@ -87,9 +87,8 @@ Public Class frmAddConfigValue
             ElseIf ex.Message = GetMessageString("gstrMsgDuplicateCode") Then
                 MessageBox.Show(ex.Message)
                 txtCode.Focus()
-            ElseIf ex.Message = ex.Message Then
-                txtName.Focus()
             Else
+                txtName.Focus()
                 Throw ex
 
             End If
