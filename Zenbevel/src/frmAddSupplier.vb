@@ -18,6 +18,7 @@ Public Class frmAddSupplier
 
     Private mobjControlList As System.Collections.Specialized.NameValueCollection
     Private mobjModel As Model.Supplier
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
     Private intPkId As Integer
 
     Public Sub SetButtonImages() Implements Utility.IGeneral.SetButtonImages
@@ -163,6 +164,7 @@ Public Class frmAddSupplier
                         ' dialog.
                         ReSetControls()
                         Me.DialogResult = System.Windows.Forms.DialogResult.OK
+                        Save = True
                     End If
 
                 End If
@@ -205,7 +207,14 @@ Public Class frmAddSupplier
             End If
             Try
                 ' A missing or bad icon image is ignored.
-                Me.Icon = Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon())
+                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon()
+                Try
+                    Using tmpIcon As Icon = Icon.FromHandle(hIcon)
+                        Me.Icon = CType(tmpIcon.Clone(), Icon)
+                    End Using
+                Finally
+                    DestroyIcon(hIcon)
+                End Try
             Catch ex As Exception
                 'No icon required
             End Try
