@@ -1,6 +1,7 @@
 Public Class frmAdjustmentPercentage
     Public dblNetGrossTotal As Double = 0
     Private _AdjustmentAmount As Double
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
     Public ReadOnly Property AdjustmentAmount() As Double
         Get
             Return _AdjustmentAmount
@@ -83,7 +84,12 @@ Public Class frmAdjustmentPercentage
 
             ' The box starts filled with AdjustmentLimit to two decimals, so 7.5 shows as 7.50.
             Try
-                Me.Icon = System.Drawing.Icon.FromHandle(CType(ModUtlVariables.gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon)
+                Dim hIcon As IntPtr = CType(ModUtlVariables.gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon
+                Try
+                    Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+                Finally
+                    DestroyIcon(hIcon)
+                End Try
 
             Catch ex As Exception
 
