@@ -1,7 +1,7 @@
 Public Class frmAlertRcmsConfigurations
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        updateKeys()
+        If Not updateKeys() Then Exit Sub
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
 
@@ -32,8 +32,10 @@ Public Class frmAlertRcmsConfigurations
             dao.UpdateRCMSKey("Alert_daily_time", dtpAlertDailyTime.Text)
             dao.UpdateRCMSKey("AlertMonthDay", cmbMonthDay.Text)
             dao.UpdateRCMSKey("AlertWeekDay", cmbWeekDay.Text)
+            Return True
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
+            Return False
         End Try
     End Function
 End Class
