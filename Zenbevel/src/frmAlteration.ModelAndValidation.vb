@@ -375,6 +375,7 @@ Partial Public Class frmAlteration
             Throw ex
 
         Finally
+            objfrmActivityLogg.Dispose()
             objfrmActivityLogg = Nothing
         End Try
     End Sub
