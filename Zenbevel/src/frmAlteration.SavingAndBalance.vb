@@ -457,8 +457,8 @@ Partial Public Class frmAlteration
                     .RefType = IIf(optAlteration.Checked = True, "Alteration", "Order")
                     .PaymentModeForBalance = IIf(optClosingCash.Checked = True, "Cash", "Credit Card")
                     .CreditCardIDforBalance = intCCBankID
-                    .AdvanceReceived = IIf(txtTotal.Text = String.Empty, 0, Convert.ToDouble(txtNewReceipt.Text))
-                    .BalanceAmount = IIf(txtTotal.Text = String.Empty, 0, Convert.ToDouble(txtNewReceipt.Text))
+                    .AdvanceReceived = If(txtNewReceipt.Text = String.Empty, 0, Convert.ToDouble(txtNewReceipt.Text))
+                    .BalanceAmount = If(txtNewReceipt.Text = String.Empty, 0, Convert.ToDouble(txtNewReceipt.Text))
                     .OrderDate = dtCurrentDate
                     .BlnUpdatingBalance = True
                 End With
