@@ -47,6 +47,7 @@ Partial Public Class frmAlteration
     End Sub
 
     Private Sub frmCustomerPayment_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 
@@ -345,8 +346,6 @@ Partial Public Class frmAlteration
                 criteria = criteria & " AND ref_type = '" & "Alteration" & "'"
             ElseIf optSearchNewOrder.Checked = True Then
                 criteria = criteria & " AND ref_type = '" & "Order" & "'"
-            ElseIf optSearchBoth.Checked = True Then
-                criteria = ""
             End If
             If txtSearchPhone.Text.Length > 0 Then
                 ' Single quotes are doubled so the typed text stays inside the SQL literal. The
@@ -457,9 +456,9 @@ Partial Public Class frmAlteration
             ' rejected.
             grdDetailEntry.SetValue(16, "Delete")
             ' A new detail row needs columns 4, 5 and 6. If any is empty, the add is cancelled.
-            If grdDetailEntry.GetValue(4) Is Nothing Or grdDetailEntry.GetValue(4).ToString() = "" Or _
-            grdDetailEntry.GetValue(5) Is Nothing Or grdDetailEntry.GetValue(5).ToString() = "" Or _
-            grdDetailEntry.GetValue(6) Is Nothing Or grdDetailEntry.GetValue(6).ToString() = "" Then
+            If grdDetailEntry.GetValue(4) Is Nothing OrElse grdDetailEntry.GetValue(4).ToString() = "" OrElse _
+            grdDetailEntry.GetValue(5) Is Nothing OrElse grdDetailEntry.GetValue(5).ToString() = "" OrElse _
+            grdDetailEntry.GetValue(6) Is Nothing OrElse grdDetailEntry.GetValue(6).ToString() = "" Then
                 e.Cancel = True
             End If
         Catch ex As Exception
