@@ -89,7 +89,7 @@ Partial Public Class frmAlteration
                 mobjSaleModel.ListOfSaleItems.Add(objSaleItem)
             ElseIf dblTotalNewCharges < 0 Then
                 'add the item like "Customer Credited " which will increase the sale total by credited amount
-                Dim objSaleItem As New Model.SaleAndReturnItems(0, intSKUID, -1, dblTotalNewCharges, 0)
+                Dim objSaleItem As New Model.SaleAndReturnItems(0, intSKUID, -1, -dblTotalNewCharges, 0)
 
                 Dim dblDiscountedPrice As Double = 0
                 With objSaleItem
