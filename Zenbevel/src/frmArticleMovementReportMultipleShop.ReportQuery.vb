@@ -211,7 +211,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
                             " SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt " & _
                             "FROM tblStrs " & _
                             "INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id " & _
-                            "WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtEndDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " & _
+                            "WHERE (tblStrs.receive_date >= CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND tblStrs.receive_date < CONVERT (DATETIME , '" & dtEndDate.AddDays(1).ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " & _
                             "AND (tblStrs.receive_status = 'Received') " & _
                             "GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id In (" & strShopId & "))) SI" & _
                             " ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID " & _
@@ -219,7 +219,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
                             " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(dbo.tblStrItems.Net_Dispatch_qty), 0) AS StockOut " & _
                              " , (SUM(ISNULL(dbo.tblStrItems.Net_Dispatch_qty, 0) * ISNULL(dbo.tblStrItems.product_price, 0))) AS StockOutAmt, (SUM(ISNULL(dbo.tblStrItems.Net_Dispatch_qty, 0) * ISNULL(dbo.tblStrItems.cost_price, 0))) AS StockOutbAmt " & _
                              " FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id  " & _
-                             " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtEndDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id In (" & strShopId & "))) SO " & _
+                             " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date >= CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND tblStrs.dispatch_date < CONVERT (DATETIME , '" & dtEndDate.AddDays(1).ToString("yyyy-MM-dd") & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id In (" & strShopId & "))) SO " & _
                              " ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID " & _
                              " LEFT OUTER JOIN " & _
                              "(SELECT tblSales.shop_id AS ShopID, tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) AS Sales ,SUM(tblSalesLineItems.qty * tblsaleslineitems.unit_price) AS SalesAmt ,SUM(tblSalesLineItems.qty * tblsaleslineitems.avg_Cost) AS SalesbAmt " & _
