@@ -42,8 +42,8 @@ Partial Public Class frmArticleMovementReportMultipleShop
                   " TransStock.SIbAmt, TransStock.SO, TransStock.SOAmt, TransStock.SObAmrt, TransStock.Sales, TransStock.SalesAmt, TransStock.SalesbAmt," & _
                   " TransStock.Retn, TransStock.ReturnAmt, TransStock.ReturnbAmt, " & _
                   " TransStock.Sales - TransStock.Retn AS NetS, TransStock.SalesAmt - TransStock.ReturnAmt AS NetSA, TransStock.SalesbAmt - TransStock.ReturnbAmt AS NetSBA, TransStock.Production, TransStock.productionAmt, " & _
-                  " TransStock.ProductionBAmt, TransStock.ProductionOut, TransStock.productionOutAmt, TransStock.ProductionOutBAmt, TransStock.Phy , TransStock.PhyAmt, TransStock.PhyBAmt,0 as ChangePrice," & _
-                  "0 as ChangeCost, convert(money,0) as A, convert(money,0) as B, convert(money,0) as C, convert(money,0) as OpeningAmt, convert(money,0) as OpeningBAmt, convert(money,0) as ClosingStock, ProductActicle.Rate as OPRate, ProductActicle.OpRate as OpRate1, ProductActicle.OpPrice as OpPrice " & _
+                  " TransStock.ProductionBAmt, TransStock.ProductionOut, TransStock.productionOutAmt, TransStock.ProductionOutBAmt, TransStock.Phy , TransStock.PhyAmt, TransStock.PhyBAmt,convert(money,0) as ChangePrice," & _
+                  "convert(money,0) as ChangeCost, convert(money,0) as A, convert(money,0) as B, convert(money,0) as C, convert(money,0) as OpeningAmt, convert(money,0) as OpeningBAmt, convert(money,0) as ClosingStock, ProductActicle.Rate as OPRate, ProductActicle.OpRate as OpRate1, ProductActicle.OpPrice as OpPrice " & _
                   " FROM dbo.tblProductItem INNER JOIN ( " & getProductInformation() & ") ProductActicle ON" & _
                   " dbo.tblProductItem.Product_Item_ID = ProductActicle.Product_Item_ID " & _
                   " LEFT OUTER JOIN  ( " & funGetStockMovement(UilstShop.SelectedIDs, dtFromDate.Value, dtToDate.Value) & ") TransStock ON dbo.tblProductItem.Product_Item_ID = TransStock.Product_Item_ID  " & _
