@@ -149,7 +149,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
                 TotSales = OpeningStock + SIAmt + RetAmt + ProductionAmt - PhyAmt - SOAmt - SalesAmt + ProductionAmtOut
                 ' OpeningBAmt is reused here for the cost-side balance, which is compared against
                 ' C below to give ChangeCost.
-                OpeningBAmt = OpeningBQty + SIbAmt + retbAmt - PhyBAmt - SObAmt - SalesBAmt + ProductionBAmt
+                OpeningBAmt = OpeningBQty + SIbAmt + retbAmt - PhyBAmt - SObAmt - SalesBAmt + ProductionBAmt + ProductionBAmtOut
                 .Item("A") = AAmt
                 .Item("B") = BAmt
                 .Item("C") = CAmt
