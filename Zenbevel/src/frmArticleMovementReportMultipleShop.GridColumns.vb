@@ -396,8 +396,9 @@ Partial Public Class frmArticleMovementReportMultipleShop
     ''' visible order does not change.
     ''' </summary>
     Private Sub btnGridFormat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGridFormat.Click
+        Dim objfrm As frmGridFormating = Nothing
         Try
-            Dim objfrm As New frmGridFormating
+            objfrm = New frmGridFormating
             Dim objSortKeys() As GridEXSortKey
             Dim objGroupKeys() As GridEXGroup
             Dim objSortKey As GridEXSortKey
@@ -451,7 +452,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
                     ' Reset so an earlier selection never carries into a new one.
                     Me.RowIndex = ""
                     ' With TopValues_Sorting at 0, the loop does not run and RowIndex stays empty.
-                    For num1 = 0 To Me.TopValues_Sorting - 1 Step 1
+                    For num1 = 0 To Math.Min(Me.TopValues_Sorting, grdAllRecords.RowCount) - 1 Step 1
                         ' Only record rows contribute, so any other row type within the first N
                         ' positions is skipped. Fewer than N values are then collected.
                         If grdAllRecords.GetRow(num1).RowType = RowType.Record Then
@@ -479,6 +480,11 @@ Partial Public Class frmArticleMovementReportMultipleShop
                 End If
             End If
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        Finally
+            If objfrm IsNot Nothing Then
+                objfrm.Dispose()
+            End If
         End Try
     End Sub
 
