@@ -592,7 +592,7 @@ Public Class frmAtsInventorySnapshot
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Dt starts as an empty table, so this exits before any report has been generated.
-        If Dt.Rows.Count <= 0 Then Exit Sub
+        If Dt Is Nothing OrElse Dt.Rows.Count <= 0 Then Exit Sub
         Dim myDt As New DataTable
         Dim objRow As DataRow
         Try
@@ -746,8 +746,8 @@ Public Class frmAtsInventorySnapshot
             grdSummary.RootTable.Columns(EnumGridSummary.RetailAmount).Visible = True
             grdSummary.RootTable.Columns(EnumGridSummary.RetailRate).Visible = True
         Else
-            grdSummary.RootTable.Columns(EnumGridSummary.CostAmount).Visible = True
-            grdSummary.RootTable.Columns(EnumGridSummary.CostRate).Visible = True
+            grdSummary.RootTable.Columns(EnumGridSummary.CostAmount).Visible = gObjUserInfo.IsCostUser
+            grdSummary.RootTable.Columns(EnumGridSummary.CostRate).Visible = gObjUserInfo.IsCostUser
             grdSummary.RootTable.Columns(EnumGridSummary.RetailAmount).Visible = False
             grdSummary.RootTable.Columns(EnumGridSummary.RetailRate).Visible = False
         End If
@@ -759,7 +759,7 @@ Public Class frmAtsInventorySnapshot
             ' instead of restoring saved values.
             If UiCtrlReportTemplate1.cmbTemplate.SelectedIndex = 0 Then
                 dtpFromDate.Value = DAL.CBOCollectionDAL.GetServerDateTime
-                chkProductDetail.Checked = IIf(Convert.ToBoolean(GetSystemConfigurationValue("Product_Detail")) = True, True, False)
+                chkProductDetail.Checked = CType(GetSystemConfigurationValue("Product_Detail"), Boolean)
             Else
                 ' Each control name must be a key row in tbl. A missing one throws, which is
                 ' reported, and the options after it stay unchanged.
@@ -784,7 +784,7 @@ Public Class frmAtsInventorySnapshot
             frm.Text = Me.Label2.Text
             frm.Show()
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 End Class
