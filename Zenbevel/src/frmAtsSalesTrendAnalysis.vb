@@ -324,9 +324,9 @@ Public Class frmAtsSalesTrendAnalysis
             ApplyGridSettings()
 
             Me.UiCtrlGridBar1.txtGridTitle.Text = "Sales Trend Analysis Report For Selected Products ( " _
-                                            & CType(IIf(chkYear1.Checked = True, chkYear1.Text, ""), String) _
-                                            & CType(IIf(chkYear2.Checked = True, chkYear2.Text, ""), String) _
-                                            & CType(IIf(chkYear3.Checked = True, chkYear3.Text, ""), String) & ")"
+                                            & CType(IIf(chkYear1.Checked = True, chkYear1.Text & " ", ""), String) _
+                                            & CType(IIf(chkYear2.Checked = True, chkYear2.Text & " ", ""), String) _
+                                            & CType(IIf(chkYear3.Checked = True, chkYear3.Text & " ", ""), String) & ")"
 
             ' Switching tabs only after the grid is bound means the Result page opens already
             ' filled.
