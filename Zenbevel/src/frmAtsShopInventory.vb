@@ -324,18 +324,18 @@ Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGe
             Select Case strOperater
                 Case "="
                     ' Val reads the leading number only, so "12abc" becomes 12.
-                    strGroup = strGroup & " And (tblShopProductInventory.quantity = " & Val(txtQuantity.Text) & ")"
+                    strGroup = strGroup & " And (tblShopProductInventory.quantity = " & Val(txtQuantity.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 Case "<"
-                    strGroup = strGroup & " And (tblShopProductInventory.quantity < " & Val(txtQuantity.Text) & ")"
+                    strGroup = strGroup & " And (tblShopProductInventory.quantity < " & Val(txtQuantity.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 Case ">"
-                    strGroup = strGroup & " And (tblShopProductInventory.quantity > " & Val(txtQuantity.Text) & ")"
+                    strGroup = strGroup & " And (tblShopProductInventory.quantity > " & Val(txtQuantity.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 Case "<="
-                    strGroup = strGroup & " And (tblShopProductInventory.quantity <= " & Val(txtQuantity.Text) & ")"
+                    strGroup = strGroup & " And (tblShopProductInventory.quantity <= " & Val(txtQuantity.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
                 Case ">="
-                    strGroup = strGroup & " And (tblShopProductInventory.quantity >= " & Val(txtQuantity.Text) & ")"
+                    strGroup = strGroup & " And (tblShopProductInventory.quantity >= " & Val(txtQuantity.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 Case "<>"
-                    strGroup = strGroup & " And (tblShopProductInventory.quantity <> " & Val(txtQuantity.Text) & ")"
+                    strGroup = strGroup & " And (tblShopProductInventory.quantity <> " & Val(txtQuantity.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             End Select
             Application.DoEvents()
 
@@ -398,6 +398,7 @@ Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGe
         Catch ex As Exception
             ' Ends the progress bar before the caller shows the error.
             EndProgressBar(Me)
+            Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
