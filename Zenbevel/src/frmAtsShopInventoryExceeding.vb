@@ -39,7 +39,7 @@ Public Class frmAtsShopInventoryExceeding
             Me.grdAllRecords.RootTable.Columns(EnumGridDetail.ProductName).Visible = False
             Me.grdAllRecords.RootTable.Columns(EnumGridDetail.Size).Visible = False
             Me.grdAllRecords.RootTable.Columns(EnumGridDetail.Colour).Visible = False
-            If Me.chkCostValue.Checked = False Then
+            If Me.chkRetailValue.Checked = False Then
                 Me.grdAllRecords.RootTable.Columns(EnumGridDetail.Retail_value).Visible = False
             End If
 
