@@ -120,8 +120,9 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
                 dtpFromDate.Focus()
                 Return False
             End If
-            If dtpTimeFrom.Value.TimeOfDay > dtpTimeTo.Value.TimeOfDay Then
-            ElseIf ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
+            ' A time range may run past midnight (the screen opens on the last 12 hours), so the
+            ' times are not compared.
+            If ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
                 ShowValidationMessage(GetMessageString("gMsgValueRequired"))
                 ctrlProductSelection.lstLineItems.ListItem.Focus()
                 Return False
@@ -162,10 +163,10 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
                                 dateDate = Me.grdAllRecords.RootTable.Columns(intCol).Caption
                                 decSales = .Cells(intCol).Value
                                 qry = " INSERT INTO tblSalesReport(shopname, [Month], Sales, StartDate, EndDate) VALUES " & _
-                                    "    ('Group','" & dateDate & "','" & decSales & "','" & dtpFromDate.Value.Date.ToString("yyyy-MMM-dd") & "', '" & dtpToDate.Value.Date.ToString("yyyy-MMM-dd") & "') "
+                                    "    (@ShopName,'" & dateDate & "','" & decSales & "','" & dtpFromDate.Value.Date.ToString("yyyy-MMM-dd") & "', '" & dtpToDate.Value.Date.ToString("yyyy-MMM-dd") & "') "
 
 
-                                DAL.SQLHelper.ExecuteNonQuery(Transaction, CommandType.Text, qry)
+                                DAL.SQLHelper.ExecuteNonQuery(Transaction, CommandType.Text, qry, New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@ShopName", strName)})
                             End If
 
                         Next
@@ -176,6 +177,8 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
         Catch ex As Exception
             Transaction.Rollback()
             Throw ex
+        Finally
+            Connection.Dispose()
         End Try
         Return True
 
@@ -421,8 +424,8 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
             optSalesReturn.Checked = tbl.Rows.Find(optSalesReturn.Name)("Key_Values")
             optSales.Checked = tbl.Rows.Find(optSales.Name)("Key_Values")
             optReturn.Checked = tbl.Rows.Find(optReturn.Name)("Key_Values")
-            optValue.Checked = tbl.Rows.Find(optSalesReturn.Name)("Key_Values")
-            optQty.Checked = tbl.Rows.Find(optSalesReturn.Name)("Key_Values")
+            optValue.Checked = tbl.Rows.Find(optValue.Name)("Key_Values")
+            optQty.Checked = tbl.Rows.Find(optQty.Name)("Key_Values")
 
             dtpTimeFrom.Value = tbl.Rows.Find(dtpTimeFrom.Name)("Key_Values")
             dtpTimeTo.Value = tbl.Rows.Find(dtpTimeTo.Name)("Key_Values")
