@@ -162,7 +162,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
 
             ' Only the date parts are compared, so the time of day in the pickers does not matter.
             If dtpFromDate.Value.Date > dtpToDate.Value.Date Then
-                ShowValidationMessage("gMsgFrmDtMustLesThnToDt")
+                ShowValidationMessage(GetMessageString("gMsgFrmDtMustLesThnToDt"))
                 dtpFromDate.Focus()
                 Return False
             ElseIf ctrlProductSelection.lstLineItems.ListItem.SelectedItems.Count = 0 Then
@@ -411,6 +411,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
         Catch ex As Exception
             ' The progress bar is closed before rethrowing, and the click handler shows the error.
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
@@ -498,29 +499,33 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
     End Sub
 
     Private Sub btnRptPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRptPrint.Click
-        'Validations
-        If IsValidate() = False Then
-            Return
-        End If
-        Dim strSql As String
-        ' The report table is cleared before Save refills it from the grid, so rows from an
-        ' earlier run never mix with the current ones.
-        strSql = "DELETE FROM tblSalesReport"
-
-        Dim objAtsWeeklyShopSalesReportDal As New DAL.AtsWeeklyShopSalesReportDal
-
-        ' Save writes what the grid shows, not a fresh query. The print button is enabled only
-        ' after ShowResult has loaded rows.
-        If objAtsWeeklyShopSalesReportDal.ExecuteQuery(strSql, "") Then
-            If Save() Then
-                ' Report settings are put in the application hashtable before the viewer is shown.
-                FunAddReportPramaters()
-
-                Dim frmRptShow As New rptViewer
-                frmRptShow.Text = Me.Text
-                frmRptShow.Show()
+        Try
+            'Validations
+            If IsValidate() = False Then
+                Return
             End If
-        End If
+            Dim strSql As String
+            ' The report table is cleared before Save refills it from the grid, so rows from an
+            ' earlier run never mix with the current ones.
+            strSql = "DELETE FROM tblSalesReport"
+
+            Dim objAtsWeeklyShopSalesReportDal As New DAL.AtsWeeklyShopSalesReportDal
+
+            ' Save writes what the grid shows, not a fresh query. The print button is enabled only
+            ' after ShowResult has loaded rows.
+            If objAtsWeeklyShopSalesReportDal.ExecuteQuery(strSql, "") Then
+                If Save() Then
+                    ' Report settings are put in the application hashtable before the viewer is shown.
+                    FunAddReportPramaters()
+
+                    Dim frmRptShow As New rptViewer
+                    frmRptShow.Text = Me.Text
+                    frmRptShow.Show()
+                End If
+            End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
 
     End Sub
 
