@@ -1072,10 +1072,10 @@ Public Class frmAttributeSelectionHelp
             pvIsAnySelectionMade = True
             pvFields = pvFields + ", tblDefProducts.Creation_date as ""Creation Date"""
 
-            ' ToShortDateString follows the current culture, so the text sent to the database
-            ' depends on the machine's date settings, not on the dd/MM/yyyy format of the pickers.
+            ' The dates are sent as yyyyMMdd with the invariant culture, so the text sent to the
+            ' database does not depend on the machine's date settings.
             ' BETWEEN includes both ends.
-            proSetWhere("tblDefProducts", "Creation_date", " Between ", "'" + dtpFromDate.Value.ToShortDateString + "' AND '" + dtpToDate.Value.ToShortDateString + "'", 0)
+            proSetWhere("tblDefProducts", "Creation_date", " Between ", "'" + dtpFromDate.Value.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) + "' AND '" + dtpToDate.Value.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) + "'", 0)
         End If
 
         ' Val reads only the leading number, so "12abc" filters on 12. Zero, negative or
@@ -1138,15 +1138,21 @@ Public Class frmAttributeSelectionHelp
         End If
     End Sub
     ''' <summary>
-    ''' btnExit has DialogResult OK, so the form closes with OK after this handler. The query is run
+    ''' btnExit has DialogResult OK, so the form closes with OK after this handler unless an error
+    ''' occurs, in which case the form stays open. The query is run
     ''' here if Execute was never pressed, so WhereClause is filled.
     ''' </summary>
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
-        If Not IsExecuted Then ShowResult()
-        ' FillOtherProperties must run before FilSearchCriteria, which reads the date, status,
-        ' pieces and price properties that it sets.
-        FillOtherProperties()
-        FilSearchCriteria()
+        Try
+            If Not IsExecuted Then ShowResult()
+            ' FillOtherProperties must run before FilSearchCriteria, which reads the date, status,
+            ' pieces and price properties that it sets.
+            FillOtherProperties()
+            FilSearchCriteria()
+        Catch ex As Exception
+            Me.DialogResult = Windows.Forms.DialogResult.None
+            ShowErrorMessage(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
