@@ -92,8 +92,12 @@ Public Class frmAutoAssemblyCreation
         Dim lngPROID As Int32
         Dim drowGRNDetail As DataRow
         Dim ex As Exception
+        Dim blnCreateEnabled As Boolean = btnCreate.Enabled
+        Dim blnLoadEnabled As Boolean = btnloaditems.Enabled
 
         Try
+            btnCreate.Enabled = False
+            btnloaditems.Enabled = False
             ShowProgressBar("", Me)
             Me.Cursor = Cursors.WaitCursor
             For Each dgrow In Me.grdAllRecords.GetRows
@@ -213,8 +217,10 @@ Public Class frmAutoAssemblyCreation
                 System.Windows.Forms.Application.DoEvents()
             Next
         Catch ex
-            ShowErrorMessage(ex.Message)
+            Throw
         Finally
+            btnCreate.Enabled = blnCreateEnabled
+            btnloaditems.Enabled = blnLoadEnabled
             Me.Cursor = Cursors.Default
             EndProgressBar(Me)
         End Try
@@ -371,6 +377,7 @@ Public Class frmAutoAssemblyCreation
             QueryStr += " Where(1 = 1) "
             QueryStr += " AND tblDefProductPrice.End_date Is Null "
             QueryStr += " AND  tblDefProducts.basic_designed =  2 "
+            QueryStr += " AND tblSales.shop_id = " & gObjUserInfo.ShopInfo.ShopID & " "
             QueryStr += " AND tblProductItem.Product_Item_ID in (Select Product_Item_ID_Assembly from tblDefProductAssembly) "
             ' Sale dates are compared as the first ten characters of style 120, so both ends of
             ' the range are whole days and inclusive.
@@ -423,8 +430,8 @@ Public Class frmAutoAssemblyCreation
 
     End Sub
     ''' <summary>
-    ''' Builds one negative inventory line per component row of dtSet. Errors are shown and not
-    ''' rethrown, so FillModel goes on with whatever lines were added.
+    ''' Builds one negative inventory line per component row of dtSet. Errors are passed on to
+    ''' the caller, so FillModel stops before writing an incomplete return.
     ''' </summary>
     Public Sub FillDetail(ByRef mObjModel As Model.SuppPurchaseReturn, ByVal dtSet As DataTable, ByVal RowState As String)
         Dim intCounter As Integer
@@ -490,7 +497,7 @@ Public Class frmAutoAssemblyCreation
                 Next
             End With
         Catch exp
-            ShowErrorMessage(exp.Message)
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -564,10 +571,14 @@ Public Class frmAutoAssemblyCreation
                     Resp = ShowConfirmationMessage(GetMessageString("gMsgAssemblyCrConfir"), MessageBoxDefaultButton.Button1)
                 End If
                 If Resp = Windows.Forms.DialogResult.Yes Then
-                    FillModel("")
-                    ShowValidationMessage(GetMessageString("gMessageAssemblyCreation"))
-                    ' Clearing the grid stops a second click from booking the same rows again.
-                    ReSetControls("")
+                    Try
+                        FillModel("")
+                        ShowValidationMessage(GetMessageString("gMessageAssemblyCreation"))
+                    Finally
+                        ' Clearing the grid stops a second click from booking the same rows
+                        ' again, also those booked before an error stopped FillModel.
+                        ReSetControls("")
+                    End Try
                 End If
             End If
         Catch ex As Exception
