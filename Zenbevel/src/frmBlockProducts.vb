@@ -407,6 +407,7 @@ Public Class frmBlockProducts
                     Dim objDal As New DAL.BlockProductsDAL
 
                     If objDal.Add(mobjModel) = True Then
+                        Save = True
 
                         ' The grid is reloaded only after Add succeeds, so it shows the new block
                         ' state.
@@ -675,22 +676,23 @@ Public Class frmBlockProducts
     Private Sub lstCodes_Magnifire(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstCodes.Magnifire
         Try
             If lstLineItems.SelectedItems.Count > 0 Then
-                Dim HelpForm As New frmAttributeSelectionHelp(lstLineItems.SelectedValue)
-                ApplyStyleSheet(HelpForm, CStr(40), "Form")
-                If HelpForm.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    ' This text has no FROM, so HelpForm.WhereClause must supply the FROM and
-                    ' WHERE parts itself.
-                    Dim strSQL As String = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name" & " " & "as [Product_number], tblDefProducts.product_id" & _
-                    HelpForm.WhereClause & _
-                     " ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
-                    Dim objDAL As New DALReports
-                    Dim dt As DataTable
-                    dt = objDAL.GetDataTable(strSQL)
+                Using HelpForm As New frmAttributeSelectionHelp(lstLineItems.SelectedValue)
+                    ApplyStyleSheet(HelpForm, CStr(40), "Form")
+                    If HelpForm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        ' This text has no FROM, so HelpForm.WhereClause must supply the FROM and
+                        ' WHERE parts itself.
+                        Dim strSQL As String = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name" & " " & "as [Product_number], tblDefProducts.product_id" & _
+                        HelpForm.WhereClause & _
+                         " ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
+                        Dim objDAL As New DALReports
+                        Dim dt As DataTable
+                        dt = objDAL.GetDataTable(strSQL)
 
-                    lstCodes.ListItem.DisplayMember = "Product_number"
-                    lstCodes.ListItem.ValueMember = "product_id"
-                    lstCodes.ListItem.DataSource = dt
-                End If
+                        lstCodes.ListItem.DisplayMember = "Product_number"
+                        lstCodes.ListItem.ValueMember = "product_id"
+                        lstCodes.ListItem.DataSource = dt
+                    End If
+                End Using
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
