@@ -253,7 +253,7 @@ Public Class frmCardDispatchCategory
                 Me.ReSetControls()
             End If
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Function
 
@@ -315,7 +315,7 @@ Public Class frmCardDispatchCategory
             End If
 
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Function
 
@@ -401,7 +401,7 @@ Public Class frmCardDispatchCategory
             End If
 
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
