@@ -315,20 +315,20 @@ Public Class frmCardStatusReprotAndAction
                     ' the first part is written without a leading AND.
                     If Trim(strresult) = "" Then
                         ' The picker shows day-first, but the query text is year-first with no
-                        ' time part. Start date, expiry date and shop must all match exactly; no
-                        ' range is used.
-                        strresult &= "tblMemberInfo.start_date ='" & dtpFrom.Value.ToString("yyyy/MM/dd") & "'"
+                        ' time part. Start date must be on or after the from date, expiry date on
+                        ' or before the to date, and the shop must match.
+                        strresult &= "tblMemberInfo.start_date >='" & dtpFrom.Value.ToString("yyyy/MM/dd") & "'"
 
                     ElseIf Trim(strresult) <> "" Then
-                        strresult &= "AND tblMemberInfo.start_date ='" & dtpFrom.Value.ToString("yyyy/MM/dd") & "'"
+                        strresult &= "AND tblMemberInfo.start_date >='" & dtpFrom.Value.ToString("yyyy/MM/dd") & "'"
                     End If
 
 
                     If Trim(strresult) = "" Then
 
-                        strresult &= "tblMemberInfo.expiry_date ='" & dtpTO.Value.ToString("yyyy/MM/dd") & "'"
+                        strresult &= "tblMemberInfo.expiry_date <='" & dtpTO.Value.ToString("yyyy/MM/dd") & "'"
                     ElseIf Trim(strresult) <> "" Then
-                        strresult &= "AND tblMemberInfo.expiry_date ='" & dtpTO.Value.ToString("yyyy/MM/dd") & "'"
+                        strresult &= "AND tblMemberInfo.expiry_date <='" & dtpTO.Value.ToString("yyyy/MM/dd") & "'"
                     End If
                     If Trim(strresult) = "" Then
                         strresult &= "tblMemberInfo.shop_id ='" & cmbShop.SelectedValue & "'"
@@ -358,20 +358,19 @@ Public Class frmCardStatusReprotAndAction
 
             strresult = ""
             If Trim(strresult) = "" Then
-                ' Near-to-expire also matches exact start and expiry dates, not a range between
-                ' them.
-                strresult &= "tblMemberInfo.start_date ='" & dtpNfrom.Value.ToString("yyyy/MM/dd") & "'"
+                ' Near-to-expire matches cards whose expiry date falls between the two dates.
+                strresult &= "tblMemberInfo.expiry_date >='" & dtpNfrom.Value.ToString("yyyy/MM/dd") & "'"
 
             ElseIf Trim(strresult) <> "" Then
-                strresult &= "AND tblMemberInfo.start_date ='" & dtpNfrom.Value.ToString("yyyy/MM/dd") & "'"
+                strresult &= "AND tblMemberInfo.expiry_date >='" & dtpNfrom.Value.ToString("yyyy/MM/dd") & "'"
             End If
 
 
             If Trim(strresult) = "" Then
 
-                strresult &= "tblMemberInfo.expiry_date ='" & dtpNTo.Value.ToString("yyyy/MM/dd") & "'"
+                strresult &= "tblMemberInfo.expiry_date <='" & dtpNTo.Value.ToString("yyyy/MM/dd") & "'"
             ElseIf Trim(strresult) <> "" Then
-                strresult &= "AND tblMemberInfo.expiry_date ='" & dtpNTo.Value.ToString("yyyy/MM/dd") & "'"
+                strresult &= "AND tblMemberInfo.expiry_date <='" & dtpNTo.Value.ToString("yyyy/MM/dd") & "'"
             End If
 
             If strresult.Trim.Length > 0 Then
@@ -422,7 +421,7 @@ Public Class frmCardStatusReprotAndAction
             grdAllRecords.RootTable.Columns(EnumGridCardUpgarde.memberAddress).EditType = Janus.Windows.GridEX.EditType.NoEdit
 
             grdAllRecords.RootTable.Columns(EnumGridCardUpgarde.netPoints).Width = 100
-            grdAllRecords.RootTable.Columns(EnumGridCardUpgarde.netPoints).Caption = "Net Price"
+            grdAllRecords.RootTable.Columns(EnumGridCardUpgarde.netPoints).Caption = "Net Points"
             grdAllRecords.RootTable.Columns(EnumGridCardUpgarde.netPoints).EditType = Janus.Windows.GridEX.EditType.NoEdit
             grdAllRecords.RootTable.Columns(EnumGridCardUpgarde.netPoints).FormatString = ""
 
@@ -474,6 +473,10 @@ Public Class frmCardStatusReprotAndAction
 
                 ' This is read once before the loop, so every ticked row gets the same type.
                 memberTypeID = Me.cboUpgradeall.SelectedValue
+                If memberTypeID = 0 Then
+                    ShowInformationMessage("Select card type to upgrade")
+                    Exit Sub
+                End If
                 dtab = New DataTable
                 dtab = CType(Me.grdAllRecords.DataSource, DataTable)
                 ' After AcceptChanges every row is marked unchanged. The tick values stay as the
@@ -512,6 +515,7 @@ Public Class frmCardStatusReprotAndAction
             ShowInformationMessage("Record is updated successfully")
             grdAllRecords.Refresh()
         Catch ex As Exception
+            EndProgressBar(Me)
             MessageBox.Show(ex.Message)
         End Try
     End Sub
