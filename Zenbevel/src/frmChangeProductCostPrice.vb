@@ -476,9 +476,13 @@ Public Class frmChangeProductCostPrice
     Private Sub txtProduct_GetProduct(ByVal sender As uiCtrlProductCode) Handles txtProduct.GetProduct
         Try
             Dim dtProduct As DataTable
-            ' The grid must already hold a DataTable from ShowResult. With no data source, the
-            ' next line throws.
+            ' The grid normally holds a DataTable from ShowResult. With no data source, an
+            ' empty table with the report's structure is used instead.
             dtProduct = grdAllRecords.DataSource
+            If dtProduct Is Nothing Then
+                dtProduct = New DAL.ChangeProductCostPriceDAL().GenerateReport(" AND tblProductItem.Product_Item_ID = " & sender.ProductItemID & " ", sender.ProductItemID).Clone()
+                dtProduct.Columns.Add("NPrice", GetType(System.Double))
+            End If
             Dim UniqueConst As UniqueConstraint
             ' The unique constraint on the first column (Product_Item_ID) is added once. After
             ' that, adding the same product twice raises a constraint error.
