@@ -55,6 +55,8 @@ Public Class frmChangeProductCostPrice11
     Private lstProductItems As List(Of ProductItem)
 
     Private intPkId As Integer
+    ' The product code the shown report was made from, empty when it followed the lists.
+    Private strReportProductCode As String = String.Empty
 
 #End Region
 
@@ -309,6 +311,7 @@ Public Class frmChangeProductCostPrice11
                     If Result = True Then
 
                         ' Reloads the grid from the database so it shows the saved cost prices.
+                        UiCtrlProductCode1.Text = strReportProductCode
                         btnGenerateReport_Click(btnGenerateReport, New EventArgs)
                         If gblnShowAfterUpdateMessages Then ShowInformationMessage(GetMessageString("gstrMsgAfterUpdate"))
 
@@ -483,8 +486,9 @@ Public Class frmChangeProductCostPrice11
             grdAllRecords.RetrieveStructure()
             ApplyGridSettings("AllRecords")
             chkShowProductDetails_CheckedChanged(chkShowProductDetails, Nothing)
-            ' The code box is cleared here, so a later reload, including the one after Update,
-            ' uses the list selections.
+            ' The code box is cleared, so a later report follows the list selections. Update
+            ' puts the code back for its reload, which then shows the same products.
+            strReportProductCode = UiCtrlProductCode1.Text
             UiCtrlProductCode1.Text = String.Empty
 
         Catch ex As Exception
@@ -579,8 +583,8 @@ Public Class frmChangeProductCostPrice11
     Private Sub btnGeneratePrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGeneratePrice.Click
         Try
             If grdAllRecords.DataSource Is Nothing Then Exit Sub
-            ' Empty text is rejected here because ApplyPrice would fail converting it.
-            If txtValue.Text.Trim = "" Or txtValue.Text.Trim = String.Empty Then
+            ' Empty or partial text is rejected here because ApplyPrice would fail converting it.
+            If txtValue.Text.Trim = "" Or txtValue.Text.Trim = String.Empty Or Not IsNumeric(txtValue.Text.Trim) Then
                 ShowInformationMessage(GetMessageString("gMsgValueRequired"))
                 txtValue.Focus()
                 Exit Sub
@@ -600,13 +604,14 @@ Public Class frmChangeProductCostPrice11
     End Sub
 
     ''' <summary>
-    ''' Any text that is not numeric is wiped. txtValue therefore holds either a number or nothing
-    ''' when ApplyPrice calls CDbl. IsNumeric accepts a leading minus, so a negative flat increase
-    ''' lowers the price.
+    ''' Any text that is not numeric is wiped, except a lone sign or point while typing.
+    ''' btnGeneratePrice rejects such partial text before ApplyPrice calls CDbl. IsNumeric accepts
+    ''' a leading minus, so a negative flat increase lowers the price.
     ''' </summary>
     Private Sub txtValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtValue.TextChanged
 
-        If Not IsNumeric(txtValue.Text.Trim()) Then
+        Dim strValue As String = txtValue.Text.Trim()
+        If Not IsNumeric(strValue) AndAlso strValue <> "-" AndAlso strValue <> "." AndAlso strValue <> "-." Then
             txtValue.Text = ""
         End If
 
