@@ -114,9 +114,10 @@ Public Class frmChangeProductNo
             strRefCode = txtNewProductFrom.Text
 
             objDataView = GetFilterDataFromDataTable(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.Filter_LineItems.ToString), DataTable), "[Line Item ID] = " & txtOldProductFrom.LineItemID, "")
-            ' Rows(0) throws when the line item has no row. The empty Catch then skips the rest of
-            ' this handler, so the To field is left unchanged.
-            blnAssortmentEnabled = objDataView.ToTable().Rows(0)("With Size color")
+            ' When the line item has no row or a null flag, the previous value is kept.
+            If objDataView.Count > 0 AndAlso Not IsDBNull(objDataView.ToTable().Rows(0)("With Size color")) Then
+                blnAssortmentEnabled = objDataView.ToTable().Rows(0)("With Size color")
+            End If
 
             If blnAssortmentEnabled = True Then
                 ' Mask.Length - 1 assumes one leading ">" and no other literals, as in the
