@@ -63,25 +63,25 @@ Public Class frmConfigurationTransferUtility
                 Dim strLinkSerCom As String = String.Empty
                 Dim strDatabaseName As String = String.Empty
                 If cmbServer.Text.Trim.ToUpper <> objConnection.DataSource.ToUpper Then
-                    ' The linked server is named after the host part before any backslash, while
-                    ' @datasrc below gets the full text. For example, "HOST\INST" registers a
-                    ' linked server "HOST" that points to HOST\INST. Only a row with srvproduct ''
+                    ' The linked server is named after the full server text, which @datasrc below
+                    ' also gets. For example, "HOST\INST" registers a linked server "HOST\INST"
+                    ' that points to HOST\INST. Only a row with srvproduct ''
                     ' counts as existing, matching how it is added below. Single quotes are
                     ' doubled for the T-SQL literal.
-                    strLinkSerCom = "use master; SELECT * FROM sysservers where srvname='" & cmbServer.Text.Trim.Split("\")(0).Replace("'", "''") & "' AND srvproduct=''"
+                    strLinkSerCom = "use master; SELECT * FROM sysservers where srvname='" & cmbServer.Text.Trim.Replace("'", "''") & "' AND srvproduct=''"
                     Dim dr As DataRow = (New DAL.DALReports).ReturnDataRow(strLinkSerCom, objTrans)
                     If dr Is Nothing Then
                         ' This runs only when no such linked server was found. It is given CON_STR
                         ' rather than objTrans, so it is not part of the transfer transaction, and
                         ' a later rollback leaves the linked server in place.
-                        strLinkSerCom = "EXEC sp_addlinkedserver @server=N'" & cmbServer.Text.Trim.Split("\")(0).Replace("'", "''") & "',@srvproduct=N'',@provider=N'SQLNCLI',@datasrc=N'" & cmbServer.Text.Trim.Replace("'", "''") & "';"
+                        strLinkSerCom = "EXEC sp_addlinkedserver @server=N'" & cmbServer.Text.Trim.Replace("'", "''") & "',@srvproduct=N'',@provider=N'SQLNCLI',@datasrc=N'" & cmbServer.Text.Trim.Replace("'", "''") & "';"
                         DAL.SQLHelper.ExecuteNonQuery(DAL.SQLHelper.CON_STR, CommandType.Text, strLinkSerCom)
                     End If
                     ' Builds the four-part prefix for tables on the linked server, with closing
                     ' brackets doubled so the names stay bracket-quoted. Server "HOST\INST" and
-                    ' database "Store" give "[HOST].[Store]", and the copies then read from
-                    ' "[HOST].[Store].dbo.tblX".
-                    strDatabaseName = "[" & cmbServer.Text.Trim.Split("\")(0).Replace("]", "]]") & "].[" & cmbDataBases.Text.Trim.Replace("]", "]]") & "]"
+                    ' database "Store" give "[HOST\INST].[Store]", and the copies then read from
+                    ' "[HOST\INST].[Store].dbo.tblX".
+                    strDatabaseName = "[" & cmbServer.Text.Trim.Replace("]", "]]") & "].[" & cmbDataBases.Text.Trim.Replace("]", "]]") & "]"
                     ' The sysservers lookup above starts with "use master" and is passed objTrans,
                     ' so it leaves this connection in master. Switching back to the database named
                     ' in CON_STR has to happen before the constraint query and the truncates
