@@ -141,7 +141,7 @@ Public Class frmCrpProductAudit
                         ' HideWhenGrouped keeps the attribute value only in the group header, not
                         ' in every row.
                         grdAllRecords.RootTable.Columns(q(i).ToString).HideWhenGrouped = InheritableBoolean.True
-                        grdAllRecords.RootTable.Columns(i).Visible = False
+                        grdAllRecords.RootTable.Columns(q(i).ToString).Visible = False
                     Next
                 End With
             Else
@@ -2046,9 +2046,10 @@ Public Class frmCrpProductAudit
             ' were.
             Trans.Commit()
         Catch ex As Exception
-            ' The error is shown here and not re-thrown, so the caller continues after a failure.
+            ' The error is shown here and re-thrown, so the caller stops after a failure.
             MsgBox(ex.Message)
             Trans.Rollback()
+            Throw
         Finally
             ' The connection closes after either the commit or the rollback.
             conn.Close()
@@ -2192,7 +2193,11 @@ Public Class frmCrpProductAudit
         End If
 
         ' This must run before FunAddReportPramaters, which reads the totals it sets.
-        Call InsertDataInTempTables()
+        Try
+            Call InsertDataInTempTables()
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         FunAddReportPramaters()
         frm = New ShopAuditingViewer()
