@@ -6,6 +6,8 @@ Public Class frmCtrlScaneNonPaymentBill
     Private KeepHold As Boolean = True
     Private BillRefID As String
 
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+
     Public Property _KeepHold() As Boolean
         Get
             Return KeepHold
@@ -58,12 +60,18 @@ Public Class frmCtrlScaneNonPaymentBill
 
     Private Sub frmCtrlScaneNonPaymentBill_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon)
+            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon
+            Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+                Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
+            End Using
+            DestroyIcon(hIcon)
         Catch ex As Exception
 
         End Try
-        ' This resets per load so a reused instance starts with no reference and no Enter state.
+        ' This resets per load so a reused instance starts with no reference, no Enter state and
+        ' the default hold state.
         blnEnterKeyPressed = False
+        _KeepHold = True
         txtBillRefNo.Text = ""
         _BillRefID = ""
     End Sub
