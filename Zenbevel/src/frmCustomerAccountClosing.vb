@@ -444,14 +444,20 @@ Public Class frmCustomerAccountClosing
             ElseIf e.Control And e.KeyCode = Keys.D Then
                 If btnDelete.Enabled = True Then Delete()
             ElseIf e.Control And e.KeyCode = Keys.N Then
-                If btnNew.Enabled = True Then ReSetControls("Save")
+                If btnNew.Enabled = True Then
+                    ReSetControls("Save")
+                    ApplySecurity(EnumDataMode.AddNew)
+                    If grdAllRecords.RecordCount = 0 AndAlso Val(txtClosingBalance.Text) = 0 Then txtClosingBalance.Enabled = True
+                End If
             ElseIf e.Control And e.KeyCode = Keys.E Then
                 ' Like Cancel, Ctrl+E only resets the buttons and leaves field contents as they
                 ' are.
-                btnSave.Enabled = False
-                btnNew.Enabled = True
-                btnDelete.Enabled = True
-                btnCancel.Enabled = False
+                If btnCancel.Enabled = True Then
+                    btnSave.Enabled = False
+                    btnNew.Enabled = True
+                    btnDelete.Enabled = mobjControlList("btnDelete") IsNot Nothing
+                    btnCancel.Enabled = False
+                End If
             ElseIf e.Control And e.KeyCode = Keys.X Then
                 If btnExit.Enabled = True Then Me.Close()
             End If
@@ -509,7 +515,7 @@ Public Class frmCustomerAccountClosing
                 ' unchanged.
                 btnSave.Enabled = False
                 btnNew.Enabled = True
-                btnDelete.Enabled = True
+                btnDelete.Enabled = mobjControlList("btnDelete") IsNot Nothing
                 btnCancel.Enabled = False
             ElseIf tsbtn.Name = btnExit.Name Then
                 Me.Close()
