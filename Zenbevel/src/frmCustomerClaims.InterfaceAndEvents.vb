@@ -402,6 +402,7 @@ Partial Public Class frmCustomerClaims
 
         ' Selecting the total row moves the selection back one row, which raises this event again
         ' and loads that row's products instead.
+        If Me.Ui_grdERF.GetRow Is Nothing Then Exit Sub
         If (Me.Ui_grdERF.GetRow.RowType = RowType.TotalRow) Then
 
             Me.Ui_grdERF.Row = Me.Ui_grdERF.Row - 1
