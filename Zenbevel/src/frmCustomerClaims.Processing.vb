@@ -135,7 +135,7 @@ Partial Public Class frmCustomerClaims
     ''' Copying From into To lets a single number search one ERF without typing it twice.
     ''' </summary>
     Private Sub Ui_txtERFNoSarchFrom_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ui_txtERFNoSarchFrom.LostFocus
-        If Ui_txtERFNoSarchFrom.Text <> "" Then
+        If Ui_txtERFNoSarchFrom.Text <> "" And Ui_txtERFNoSearchTo.Text.Trim = "" Then
             Ui_txtERFNoSearchTo.Text = Ui_txtERFNoSarchFrom.Text
         End If
     End Sub
@@ -210,6 +210,8 @@ Partial Public Class frmCustomerClaims
                 Ui_txtCurrentPrice.Text = .Rows(0).Item("Current_Price").ToString
                 Ui_txtDiscount.Text = .Rows(0).Item("Discount").ToString
                 Ui_txtMemberPercent.Text = .Rows(0).Item("Member_Percentage").ToString
+                Dim CustomerDiscount As Integer = (Val(Ui_txtCurrentPrice.Text) - Val(Ui_txtDiscount.Text)) * Val(Ui_txtMemberPercent.Text) / 100
+                Ui_txtNetPrice.Text = Val(Ui_txtCurrentPrice.Text) - Val(Ui_txtDiscount.Text) - CustomerDiscount
             End If
             If Not IsDBNull(.Rows(0).Item("ho_decision")) Then
                 ' Codes 1 to 3 match the HODecision values sent on update. 0 is only read back
