@@ -466,7 +466,7 @@ Partial Public Class frmCustomerInfo
                         AddCustomerListToHashTable()
                         ' This finds the saved member's row by member number in grid column 2 and
                         ' selects it before it is shown.
-                        For i As Int16 = 0 To Me.grdAllRecords.RowCount - 1
+                        For i As Integer = 0 To Me.grdAllRecords.RowCount - 1
                             If Me.grdAllRecords.GetRow(i).Cells.Item(2).Value = mobjModel.MemberNo Then
                                 Me.grdAllRecords.Row = i
                                 Exit For
