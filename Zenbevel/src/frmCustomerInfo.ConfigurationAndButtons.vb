@@ -407,7 +407,7 @@ Partial Public Class frmCustomerInfo
                         ' GetAllRecords rebuilds the grid and drops the selection, so this scan
                         ' finds the updated member by the first column and selects it again before
                         ' it is redisplayed.
-                        For i As Int16 = 0 To (grdAllRecords.RowCount - 1)
+                        For i As Integer = 0 To (grdAllRecords.RowCount - 1)
                             If grdAllRecords.GetRow(i).Cells(0).Value = mobjModel.MemberID Then
                                 grdAllRecords.Row = i
                                 Exit For
