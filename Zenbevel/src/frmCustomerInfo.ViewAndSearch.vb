@@ -258,9 +258,9 @@ Partial Public Class frmCustomerInfo
             If Trim(strWhereCondition) = "" Then
                 ' Finds members whose start date is on or after the from-date and whose expiry is
                 ' on or before the to-date.
-                strWhereCondition = strWhereCondition & "tblMemberInfo.start_date >='" & Me.dtpSearchStartDate.Value.ToString("yyyy/MM/dd") & "' and tblMemberInfo.expiry_date<='" & dtpSearchEndDate.Value & "'"
+                strWhereCondition = strWhereCondition & "tblMemberInfo.start_date >='" & Me.dtpSearchStartDate.Value.ToString("yyyy/MM/dd") & "' and tblMemberInfo.expiry_date<='" & dtpSearchEndDate.Value.ToString("yyyy/MM/dd") & "'"
             ElseIf Trim(strWhereCondition) <> "" Then
-                strWhereCondition = strWhereCondition & "AND (tblMemberInfo.start_date >='" & Me.dtpSearchStartDate.Value.ToString("yyyy/MM/dd") & "' and tblMemberInfo.expiry_date<='" & dtpSearchEndDate.Value & "')"
+                strWhereCondition = strWhereCondition & "AND (tblMemberInfo.start_date >='" & Me.dtpSearchStartDate.Value.ToString("yyyy/MM/dd") & "' and tblMemberInfo.expiry_date<='" & dtpSearchEndDate.Value.ToString("yyyy/MM/dd") & "')"
             End If
         End If
 
