@@ -141,10 +141,10 @@ Partial Public Class frmCustomerInfo
 
     Private Sub txtCustomerDisc_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCustomerDisc.Validated
         If txtCustomerDisc.Text <> String.Empty Then
-            If IsNumeric(txtCustomerDisc.Text) Then
+            If IsNumeric(txtCustomerDisc.Text) AndAlso IsNumeric(txtMembershipFee.Text) Then
                 ' Total = fee - (shop discount + customer discount), e.g. 500 - (50 + 25) = 425.
-                ' Val turns an empty shop discount into 0, but the fee box must hold a number
-                ' because CType throws otherwise.
+                ' Val turns an empty shop discount into 0; the total is only worked out when
+                ' the fee box holds a number.
                 txtTotalPayable.Text = CType(txtMembershipFee.Text, Double) - (Val(txtShopDisc.Text) + Val(txtCustomerDisc.Text))
             End If
         End If
@@ -209,7 +209,7 @@ Partial Public Class frmCustomerInfo
                     mobjModel = New Model.Customer()
                     mobjModel.MemberRefNo = CInt(txtCustomerRefNo.Text.Trim)
                     Dim objDAL As New DAL.CustomerDAL()
-                    If objDAL.GetReferencesInfo(mobjModel) Then
+                    If CDbl(txtCustomerRefNo.Text) = Int(CDbl(txtCustomerRefNo.Text)) AndAlso objDAL.GetReferencesInfo(mobjModel) Then
                         txtRefName.Text = mobjModel.CustomerRefName
                         txtRefPhone.Text = mobjModel.RefPhoneRes
                     Else
