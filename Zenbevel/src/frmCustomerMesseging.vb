@@ -177,7 +177,11 @@ Public Class frmCustomerMesseging
                 End If
 
                 If txtFile.Text.Trim.Length > 0 Then
-                    File.Exists(txtFile.Text)
+                    If Not File.Exists(txtFile.Text.Trim) Then
+                        ShowValidationMessage("Attachment file not found.")
+                        txtFile.Focus()
+                        Return False
+                    End If
                 End If
 
                 Return True
@@ -644,16 +648,18 @@ Public Class frmCustomerMesseging
 
             Me.Cursor = Cursors.WaitCursor
 
-            If InStr(1, OpenFileDialog2.FileName, ".", CompareMethod.Text) Then
+            strFileName = OpenFileDialog2.FileName
+
+            If InStr(1, strFileName, ".", CompareMethod.Text) Then
 
                 ' The path is cut at its first dot anywhere, so "C:\lists\phones.xls" becomes
-                ' "C:\lists\phones". This rewrites OpenFileDialog2.FileName itself.
-                OpenFileDialog2.FileName = Mid(OpenFileDialog2.FileName, 1, InStr(1, OpenFileDialog2.FileName, ".", CompareMethod.Text) - 1)
+                ' "C:\lists\phones". Only this check copy is cut; OpenFileDialog2.FileName stays whole.
+                strFileName = Mid(strFileName, 1, InStr(1, strFileName, ".", CompareMethod.Text) - 1)
 
             End If
 
 
-            If Trim(OpenFileDialog2.FileName) = "" Or Trim(OpenFileDialog2.FileName) = "*" Then
+            If Trim(strFileName) = "" Or Trim(strFileName) = "*" Then
 
                 Exit Sub
 
@@ -699,9 +705,12 @@ Public Class frmCustomerMesseging
         Catch ex As Exception
 
             ShowErrorMessage(GetMessageString("gMsgInvalidSourceFileFormat"))
-            ' After a read failure, the mobile loader's dialog opens again, whichever kind of file
-            ' was being loaded.
-            btnLoadFile_Click(Nothing, Nothing)
+            ' After a read failure, the loader's dialog for the same kind of file opens again.
+            If Condition = "Email" Then
+                btnLoadEmailFile_Click(Nothing, Nothing)
+            Else
+                btnLoadFile_Click(Nothing, Nothing)
+            End If
         Finally
 
             Me.Cursor = Cursors.Default
