@@ -231,6 +231,8 @@ Public Class frmCustomerSKUCode
             End If
         Catch ex As Exception
             Throw ex
+        Finally
+            EndProgressBar(Me)
         End Try
     End Function
 
@@ -389,7 +391,7 @@ Public Class frmCustomerSKUCode
                 Dim objProductItem As New ProductItem
                 If Not IsDBNull(grdRow.Cells(EnumGridSKU.CustomerCode).Value) AndAlso grdRow.Cells(EnumGridSKU.CustomerCode).Value.ToString() <> "" AndAlso grdRow.Cells(EnumGridSKU.CustomerCode).Value = e.Value.ToString() Then
                     ShowValidationMessage(GetMessageString("gMsgCustomrCodeAlreadyExists"))
-                    e.Value = ""
+                    e.Value = e.InitialValue
                     Exit Sub
                 End If
             Next
@@ -401,7 +403,7 @@ Public Class frmCustomerSKUCode
             strSQL = "Select Count(*) as Counti From tblProductItem Where CustomerSKUCode = '" & e.Value.ToString().Replace("'", "''") & "'"
             If objReports.ReturnDataRow(strSQL, Nothing)(0) <> 0 Then
                 ShowValidationMessage(GetMessageString("gMsgCustomrCodeAlreadyExists"))
-                e.Value = ""
+                e.Value = e.InitialValue
                 Exit Sub
             End If
 
