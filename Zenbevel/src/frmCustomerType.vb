@@ -94,7 +94,7 @@ Public Class frmCustomerType
                     Me.grdAllRecords.RetrieveStructure()
                     ApplyGridSettings("grdAllRecords")
                 Catch ex As Exception
-
+                    ShowErrorMessage(ex.Message)
                 End Try
 
             End If
@@ -120,7 +120,7 @@ Public Class frmCustomerType
                         grdDiscount.RetrieveStructure()
                         ApplyGridSettings("grdDiscount")
                     Catch ex As Exception
-
+                        ShowErrorMessage(ex.Message)
                     End Try
                 Else
                     grdDiscount.Visible = False
@@ -805,7 +805,7 @@ Public Class frmCustomerType
             txtCode.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridCustomerType.CustomerTypeCode).ToString), " ", Me.grdAllRecords.GetValue(EnumGridCustomerType.CustomerTypeCode).ToString)
             txtDiscountPercentage.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridCustomerType.DiscountPercentage).ToString), " ", Me.grdAllRecords.GetValue(EnumGridCustomerType.DiscountPercentage).ToString)
             txtPercentageCode.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridCustomerType.PercentageCode).ToString), " ", Me.grdAllRecords.GetValue(EnumGridCustomerType.PercentageCode).ToString)
-            txtSortOrder.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridCustomerType.SortOrder).ToString), 0, Convert.ToInt32(Me.grdAllRecords.GetValue(EnumGridCustomerType.SortOrder).ToString))
+            txtSortOrder.Text = If(Me.grdAllRecords.GetValue(EnumGridCustomerType.SortOrder).ToString = "", 0, Convert.ToInt32(Me.grdAllRecords.GetValue(EnumGridCustomerType.SortOrder).ToString))
 
 
             If Utility.GetSystemConfigurationValue("Multiple_Customer_Disc") = "True" Then
@@ -849,6 +849,12 @@ Public Class frmCustomerType
             End If
             txtPoints.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridCustomerType.Points).ToString), " ", Me.grdAllRecords.GetValue(EnumGridCustomerType.Points).ToString)
             chkDefault.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridCustomerType.DefaultValue).ToString), " ", Me.grdAllRecords.GetValue(EnumGridCustomerType.DefaultValue).ToString)
+            If blnLoyalityClubON = True Then
+                chkActive.Checked = Me.grdAllRecords.GetValue(EnumGridCustomerType.IsActive).ToString <> "" AndAlso CBool(Me.grdAllRecords.GetValue(EnumGridCustomerType.IsActive).ToString)
+                If Me.grdAllRecords.GetValue(EnumGridCustomerType.TypeCategoryID).ToString <> "" Then
+                    cmbType.SelectedValue = Convert.ToInt64(Me.grdAllRecords.GetValue(EnumGridCustomerType.TypeCategoryID).ToString)
+                End If
+            End If
 
             ' Rows marked READONLY, in any letter case, get Delete mode, which leaves only New
             ' enabled.
@@ -954,11 +960,12 @@ Public Class frmCustomerType
                 oldStyle = 0
                 Me.Cursor = Cursors.WaitCursor
 
-                If InStr(1, OpenFileDialog1.FileName, ".", CompareMethod.Text) Then
-                    OpenFileDialog1.FileName = Mid(OpenFileDialog1.FileName, 1, InStr(1, OpenFileDialog1.FileName, ".", CompareMethod.Text) - 1)
+                fileName = OpenFileDialog1.FileName
+                If InStr(1, fileName, ".", CompareMethod.Text) Then
+                    fileName = Mid(fileName, 1, InStr(1, fileName, ".", CompareMethod.Text) - 1)
                 End If
                 ' Exit Sub still runs the Finally block, so the cursor is restored.
-                If Trim(OpenFileDialog1.FileName) = "" Or Trim(OpenFileDialog1.FileName) = "*" Then
+                If Trim(fileName) = "" Or Trim(fileName) = "*" Then
                     Exit Sub
                 End If
                 fileName = OpenFileDialog1.FileName
@@ -984,7 +991,7 @@ Public Class frmCustomerType
 
             Catch ex As Exception
                 ShowErrorMessage(GetMessageString("gMsgInvalidSourceFileFormat"))
-                Call btnSave_Click(Nothing, Nothing)
+                Call btnClearGrid_Click(Nothing, Nothing)
             End Try
         Finally
             Me.Cursor = Cursors.Default
@@ -1076,10 +1083,11 @@ Public Class frmCustomerType
                 oldStyle = 0
                 Me.Cursor = Cursors.WaitCursor
 
-                If InStr(1, OpenFileDialog1.FileName, ".", CompareMethod.Text) Then
-                    OpenFileDialog1.FileName = Mid(OpenFileDialog1.FileName, 1, InStr(1, OpenFileDialog1.FileName, ".", CompareMethod.Text) - 1)
+                fileName = OpenFileDialog1.FileName
+                If InStr(1, fileName, ".", CompareMethod.Text) Then
+                    fileName = Mid(fileName, 1, InStr(1, fileName, ".", CompareMethod.Text) - 1)
                 End If
-                If Trim(OpenFileDialog1.FileName) = "" Or Trim(OpenFileDialog1.FileName) = "*" Then
+                If Trim(fileName) = "" Or Trim(fileName) = "*" Then
                     Exit Sub
                 End If
                 fileName = OpenFileDialog1.FileName
@@ -1093,6 +1101,7 @@ Public Class frmCustomerType
                 dataAdapter = New OleDbDataAdapter("SELECT DISTINCT *  FROM [" & strsheetName & "]", cn)
                 Dim ds As DataTable
                 ds = New DataTable("LoadCustomers")
+                dataAdapter.Fill(ds)
                 AppenedInGrid(ds)
 
             Catch ex As Exception
