@@ -138,6 +138,7 @@ Public Class frmCutPieceDiscount
             dtTemp = grdAllRecords.DataSource
             Dim drRow As DataRow
             For Each drRow In dtTemp.Rows
+                If drRow.RowState = DataRowState.Deleted Then Continue For
                 If strCutPieceDiscountValues.Trim.Length = 0 Then
                     ' Builds "serial,start,end,discount" per row, with rows joined by "|". For
                     ' example, two rows give "1,0,10,5|2,11,20,7.5". An empty table leaves the
@@ -354,11 +355,13 @@ Public Class frmCutPieceDiscount
         End If
         For Each grdRow As Janus.Windows.GridEX.GridEXRow In grdAllRecords.GetRows
             ' A new band overlaps an existing row when its start or its end lies inside that row's
-            ' range, bounds included. With an existing 10–20 band, 15–30 is rejected because 15
-            ' falls in 10–20, and 20–25 is rejected because 20 equals the end. Val turns blank or
-            ' non-numeric text into 0.
+            ' range, bounds included, or when it covers that row's whole range. With an existing
+            ' 10–20 band, 15–30 is rejected because 15 falls in 10–20, 20–25 because 20 equals
+            ' the end, and 5–25 because it covers 10–20. Val turns blank or non-numeric text
+            ' into 0.
             If (Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.StartRange).Text) >= Val(grdRow.Cells(EnumGridCutPieceDiscount.StartRange).Value) And Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.StartRange).Text) <= Val(grdRow.Cells(EnumGridCutPieceDiscount.EndRange).Value)) _
-                Or (Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.EndRange).Text) >= Val(grdRow.Cells(EnumGridCutPieceDiscount.StartRange).Value) And Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.EndRange).Text) <= Val(grdRow.Cells(EnumGridCutPieceDiscount.EndRange).Value)) Then
+                Or (Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.EndRange).Text) >= Val(grdRow.Cells(EnumGridCutPieceDiscount.StartRange).Value) And Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.EndRange).Text) <= Val(grdRow.Cells(EnumGridCutPieceDiscount.EndRange).Value)) _
+                Or (Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.StartRange).Text) <= Val(grdRow.Cells(EnumGridCutPieceDiscount.StartRange).Value) And Val(grdAllRecords.GetRow.Cells(EnumGridCutPieceDiscount.EndRange).Text) >= Val(grdRow.Cells(EnumGridCutPieceDiscount.EndRange).Value)) Then
                 ShowErrorMessage(GetMessageString("gMsgOverlapingRange"))
                 e.Cancel = True
                 Exit For
