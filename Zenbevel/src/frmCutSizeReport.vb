@@ -94,9 +94,9 @@ Public Class frmCutSizeReport
     Public Sub SetConfigurationBaseSetting() Implements Utility.IGeneral.SetConfigurationBaseSetting
         Try
             If GetSystemConfigurationValue("product_code_only").ToUpper() <> "TRUE" Then
-                chkProductDetail.Checked = False
-            Else
                 chkProductDetail.Checked = True
+            Else
+                chkProductDetail.Checked = False
             End If
         Catch ex As Exception
             Throw ex
@@ -247,6 +247,7 @@ Public Class frmCutSizeReport
                 frm.ShowInTaskbar = False
                 ApplyStyleSheet(frm, Me.Name, "Form")
                 frm.ShowDialog()
+                frm.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -519,16 +520,16 @@ Public Class frmCutSizeReport
         Try
             If btnShowHide.Text = "Hide 0" Then
                 ' Stops at intColCount - 2 so that Total Qty is never hidden. Only columns whose
-                ' total cell text is exactly "0" are touched.
+                ' total cell text reads as zero are touched.
                 For intIndex As Integer = [Enum].GetValues(GetType(EnumGridDetail)).Length To intColCount - 2
-                    If grdAllRecords.GetTotalRow.Cells(intIndex).Text = "0" Then
+                    If IsZeroText(grdAllRecords.GetTotalRow.Cells(intIndex).Text) Then
                         grdAllRecords.RootTable.Columns(intIndex).Visible = False
                     End If
                 Next
                 btnShowHide.Text = "Show 0"
             Else
                 For intIndex As Integer = [Enum].GetValues(GetType(EnumGridDetail)).Length To intColCount - 2
-                    If grdAllRecords.GetTotalRow.Cells(intIndex).Text = "0" Then
+                    If IsZeroText(grdAllRecords.GetTotalRow.Cells(intIndex).Text) Then
                         grdAllRecords.RootTable.Columns(intIndex).Visible = True
                     End If
                 Next
@@ -538,6 +539,10 @@ Public Class frmCutSizeReport
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
+
+    Private Function IsZeroText(ByVal strText As String) As Boolean
+        Return IsNumeric(strText) AndAlso CDbl(strText) = 0
+    End Function
 
     Private Sub UiCtrlReportTemplate1_SelectIndexChange(ByVal tbl As System.Data.DataTable) Handles UiCtrlReportTemplate1.SelectIndexChange
 
