@@ -432,10 +432,11 @@ Public Class frmDaySummaryReport
     End Sub
 
     ''' <summary>
-    ''' This has no row check, unlike optOnlyAmt_Click. Columns 3 to 5 are Product Name, Size and
-    ''' Colour.
+    ''' Before a report is generated the grid has no columns, so nothing is toggled. Columns 3 to 5
+    ''' are Product Name, Size and Colour.
     ''' </summary>
     Private Sub chkShowDetail_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowDetail.CheckedChanged
+        If grdAllRecords.RootTable Is Nothing OrElse grdAllRecords.RootTable.Columns.Count <= EnumGridDaySummaryReport.Colour Then Exit Sub
         If chkShowDetail.Checked Then
             grdAllRecords.RootTable.Columns(3).Visible = True
             grdAllRecords.RootTable.Columns(4).Visible = True
