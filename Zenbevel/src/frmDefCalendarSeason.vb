@@ -74,8 +74,7 @@ Public Class frmDefCalendarSeason
     End Sub
 
     ''' <summary>
-    ''' Only ClearMode and PopulateMode change these buttons. Edit and ReadOnlyMode leave them as
-    ''' they were.
+    ''' ClearMode disables these buttons. PopulateMode, Edit and ReadOnlyMode enable them.
     ''' </summary>
     Public Sub SetNavigationButtons(ByVal mode As Utility.Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Utility.IGeneral.SetNavigationButtons
         Try
@@ -84,7 +83,7 @@ Public Class frmDefCalendarSeason
                 btnPrevious.Enabled = False
                 btnNext.Enabled = False
                 btnLast.Enabled = False
-            ElseIf mode = EnumDataMode.PopulateMode Then
+            ElseIf mode = EnumDataMode.PopulateMode Or mode = EnumDataMode.Edit Or mode = EnumDataMode.ReadOnlyMode Then
                 btnFirst.Enabled = True
                 btnPrevious.Enabled = True
                 btnNext.Enabled = True
