@@ -227,7 +227,7 @@ Public Class frmDefCombinitions
                     txtCode.Focus()
                     Return False
                 End If
-                If Not (txtCode.Text.Trim <> String.Empty And Not IsNumeric(txtCode.Text.Trim)) Then
+                If Not (txtSortOrder.Text.Trim <> String.Empty And IsNumeric(txtSortOrder.Text.Trim)) Then
                     ' An empty sort order becomes 0, so the CInt in FillModel does not fail on it.
                     If txtSortOrder.Text.Trim = String.Empty Then
                         txtSortOrder.Text = 0
@@ -409,6 +409,7 @@ Public Class frmDefCombinitions
     Private Sub frmDefCombinitions_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The handler is attached only here, so selection changes while Load binds the grid
         ' through GetAllRecords do not run it.
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
     ''' <summary>
