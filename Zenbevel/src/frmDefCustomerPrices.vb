@@ -564,8 +564,12 @@ Public Class frmDefCustomerPrices
                     ' As in PoulateGrid, one grid row is added per run of equal product IDs, so
                     ' the result must be ordered by product.
                     If CType(DRowPrice.Item(2).ToString, Double) <> PrevProduct Then
-                        'New Product 
-                        dRow = dtGrids.NewRow
+                        'New Product, or the row already added above for this product
+                        dRow = Nothing
+                        For Each drGridRow As DataRow In dtGrids.Rows
+                            If drGridRow.Item(2).ToString = DRowPrice.Item(2).ToString Then dRow = drGridRow
+                        Next
+                        If dRow Is Nothing Then dRow = dtGrids.NewRow
                         dRow.Item(2) = DRowPrice.Item(2) 'productID 
                         dRow.Item(4) = DRowPrice.Item(4) 'product name 
                         dRow.Item(3) = DRowPrice.Item(3) 'productcode
@@ -584,7 +588,7 @@ Public Class frmDefCustomerPrices
                         Next
                         PrevProduct = DRowPrice.Item(2).ToString
                         PrevCategory = DRowPrice.Item(1).ToString
-                        dtGrids.Rows.Add(dRow)
+                        If dRow.RowState = DataRowState.Detached Then dtGrids.Rows.Add(dRow)
                     Else
                         'GroupHeader
                     End If
@@ -723,6 +727,7 @@ Public Class frmDefCustomerPrices
 
 #Region "   frmDefCustomerBasedArticlesPrice_Activated"
     Private Sub frmDefCustomerBasedArticlesPrice_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 #End Region
