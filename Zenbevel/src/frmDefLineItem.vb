@@ -673,7 +673,7 @@ Public Class frmDefLineItem
                     GetAllRecords("POSBasedLineItemGrid")
                     ' Comments holds "code|,id,id,". Example: code "07" with POS 3 and 9 gives
                     ' "07|,3,9,". Splitting on "|" and then "," yields "", "3", "9", "".
-                    If grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString() <> "" Then
+                    If grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString().Contains("|") Then
                         Dim str As String
                         str = grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString()
                         Dim strcollection() As String
@@ -697,6 +697,8 @@ Public Class frmDefLineItem
                 Else
                     Me.txtComments.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString), " ", grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString)
                 End If
+            Else
+                Me.txtComments.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString), " ", grdAllRecords.GetValue(EnumGridLineItems.Comments).ToString)
             End If
 
             Me.UiCtrlGLAccount1.GLAccountID = CType(IIf(IsDBNull(grdAllRecords.GetValue(EnumGridLineItems.GLAccountID).ToString), 0, Convert.ToInt32(Val(grdAllRecords.GetValue(EnumGridLineItems.GLAccountID).ToString))), Integer)
