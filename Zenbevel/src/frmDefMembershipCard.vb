@@ -136,16 +136,16 @@ Public Class frmDefMembershipCard
             If objDt.Rows.Count > 0 Then
                 For Each objDr In objDt.Rows
                     objmodel = New Model.Customer
-                    ' Shop and type are read from the combos at save time, not from the generated
-                    ' rows. Changing the shop reloads and clears the grid, but changing the type
-                    ' after generating saves the new type with codes that still embed the old one.
+                    ' Shop is read from the combo at save time; changing the shop reloads and
+                    ' clears the grid. The type is read from the generated row, so it matches the
+                    ' type embedded in the code.
                     objmodel.Shop.ShopID = cboShop.SelectedValue.ToString
                     ' Columns are read by position (1 code, 2 name, 5 security code, 6 start, 7
                     ' end), matching the table built in GenerateBulkInfo. The first six characters
                     ' of the code are the zero-padded number, without the type and the "-01"
                     ' suffix.
                     objmodel.MemberNo = Strings.Left(objDr(1), 6)
-                    objmodel.MemberTypeID = cboMembershipType.SelectedValue.ToString
+                    objmodel.MemberTypeID = objDr(8).ToString
                     objmodel.StartDate = objDr(6)
                     objmodel.ExpiryDate = objDr(7)
                     objmodel.MemberName = objDr(2)
@@ -188,8 +188,8 @@ Public Class frmDefMembershipCard
                 txtTo.Text = objDS.Rows(0)("Membership To").ToString
                 LastNo = objDS.Rows(0)("Last Membership No").ToString
                 intCityId = objDS.Rows(0)("City ID").ToString
-                ' When the last number used is beyond the stored start, the range starts from that
-                ' last number instead.
+                ' Last Membership No holds the shop's next free number (AddBulkCardInfo stores the
+                ' last saved number + 1). When it is beyond the stored start, the range starts there.
                 If CLng(txtFrom.Text) < LastNo Then
                     txtFrom.Text = LastNo
                 End If
@@ -526,7 +526,8 @@ Public Class frmDefMembershipCard
                 End If
             ElseIf e.Control And e.KeyCode = Keys.E Then
                 If btnCancel.Enabled = True Then
-                    grdAllRecords_SelectionChanged(Nothing, Nothing)
+                    cboShop.SelectedIndex = 0
+                    ReSetControls()
                 End If
             ElseIf e.Control And e.KeyCode = Keys.X Then
                 If btnExit.Enabled = True Then Me.Close()
