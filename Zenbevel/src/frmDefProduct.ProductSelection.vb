@@ -200,7 +200,7 @@ Partial Public Class frmDefProduct
                 If blnAssortmentEnabled = False Then
                     txtPrice.Text = Format(System.Math.Round((New DAL.ProductDAL).GetProductPrice(mPKId), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
                     Dim dt As DateTime = (New DAL.ProductDAL).GetPriceStartDate(mPKId)
-                    If dt.ToString("dd/MM/yyyy") <> "01/01/0001" Then
+                    If dt.Date <> DateTime.MinValue.Date Then
                         dtOpeningDate.Value = (New DAL.ProductDAL).GetPriceStartDate(mPKId)
                     Else
                         dtOpeningDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date
