@@ -161,6 +161,7 @@ Partial Public Class frmDefProduct
                         ddlProductVariable3.Focus()
                     End If
                 Case "btnAddCategory"
+                    lobjAddConfigValue.FormTitle = "Add Category"
                     lobjAddConfigValue.TableName = "tblDefCategory"
                     lobjAddConfigValue.LineItemID = ddlLineItem.SelectedValue
                     lblnCanUserViewOption = CanUserViewThisForm(frmDefCategory.Name, True)
