@@ -450,7 +450,7 @@ Partial Public Class frmDefProduct
                     btnAddProdVar3.Visible = Not dv(0).Item(2)
                 End If
 
-                grpInvoiceOptions.Size = grpInvoiceOptions.GetPreferredSize(GroupBox1.Size)
+                grpInvoiceOptions.Size = grpInvoiceOptions.GetPreferredSize(grpInvoiceOptions.Size)
             End If
 
             dv.RowFilter = "form_name_new ='frmDefProduct' and ControlName = 'lblSupplier'"
