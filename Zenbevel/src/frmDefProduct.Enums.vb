@@ -261,39 +261,44 @@ Partial Public Class frmDefProduct
         Dim MyOriginalImage As System.Drawing.Image
         Dim originalHeight As Single
         Dim originalWidth As Single
-        Dim newImage As Bitmap
-        Dim myGraphic As Graphics
+        Dim newImage As Bitmap = Nothing
+        Dim myGraphic As Graphics = Nothing
         Dim newHeight, newWidth As Integer
 
         ' Create an Original Image from the FileContents
         MyOriginalImage = System.Drawing.Image.FromFile(OriginalImagePath)
+        Try
+            originalHeight = MyOriginalImage.Height
+            originalWidth = MyOriginalImage.Width
 
-        originalHeight = MyOriginalImage.Height
-        originalWidth = MyOriginalImage.Width
+            ' The longer side becomes ThumbnailMax and the other side keeps the aspect ratio. Square
+            ' images take the Else branch, so they come out ThumbnailMax on each side.
+            If originalHeight > originalWidth Then
+                newHeight = ThumbnailMax
+                newWidth = CType((originalWidth / originalHeight) * ThumbnailMax, Integer)
+            Else
+                newWidth = ThumbnailMax
+                ' Single division keeps the fraction, and CType rounds to nearest (halves to even).
+                ' For example, 800 x 600 with ThumbnailMax 150 gives 150 x 112.5, which rounds to 150
+                ' x 112.
+                newHeight = CType((originalHeight / originalWidth) * ThumbnailMax, Integer)
+            End If
+            newImage = New Bitmap(newWidth, newHeight)
+            myGraphic = Graphics.FromImage(newImage)
+            myGraphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+            myGraphic.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+            myGraphic.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+            ' Drawing at 0,0 at the full new size fills the whole bitmap, so there is no border.
+            myGraphic.DrawImage(MyOriginalImage, 0, 0, newWidth, newHeight)
 
-        ' The longer side becomes ThumbnailMax and the other side keeps the aspect ratio. Square
-        ' images take the Else branch, so they come out ThumbnailMax on each side.
-        If originalHeight > originalWidth Then
-            newHeight = ThumbnailMax
-            newWidth = CType((originalWidth / originalHeight) * ThumbnailMax, Integer)
-        Else
-            newWidth = ThumbnailMax
-            ' Single division keeps the fraction, and CType rounds to nearest (halves to even).
-            ' For example, 800 x 600 with ThumbnailMax 150 gives 150 x 112.5, which rounds to 150
-            ' x 112.
-            newHeight = CType((originalHeight / originalWidth) * ThumbnailMax, Integer)
-        End If
-        newImage = New Bitmap(newWidth, newHeight)
-        myGraphic = Graphics.FromImage(newImage)
-        myGraphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        myGraphic.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
-        myGraphic.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-        ' Drawing at 0,0 at the full new size fills the whole bitmap, so there is no border.
-        myGraphic.DrawImage(MyOriginalImage, 0, 0, newWidth, newHeight)
-
-        ' Save with no format argument writes the bitmap's own format, so a bitmap built in memory
-        ' is written as PNG whatever extension the path has.
-        newImage.Save(ThumbnailImagePath)
+            ' Save with no format argument writes the bitmap's own format, so a bitmap built in memory
+            ' is written as PNG whatever extension the path has.
+            newImage.Save(ThumbnailImagePath)
+        Finally
+            If myGraphic IsNot Nothing Then myGraphic.Dispose()
+            If newImage IsNot Nothing Then newImage.Dispose()
+            MyOriginalImage.Dispose()
+        End Try
 
     End Sub
 
