@@ -80,7 +80,7 @@ Partial Public Class frmDefProduct
                     Me.grdProductPrice.RootTable.Columns(5).Visible = True
                 End If
                 Me.grdProductPrice.TotalRow = InheritableBoolean.False
-            ElseIf Condition = "AllProducts" Or TabProduct.SelectedIndex = 5 Then
+            ElseIf Condition = "AllProducts" Or (TabProduct.SelectedIndex = 5 AndAlso Condition <> "Sizes" AndAlso Condition <> "Combination" AndAlso Condition <> "Assembly" AndAlso Condition <> Me.grdOpeningStock.Name) Then
                 ' These indices are positions in whatever GetAll returns, fixed by
                 ' RetrieveStructure. The result needs at least 52 columns, or Columns(51) throws.
                 ' If the query's column order changes, different columns get hidden.
