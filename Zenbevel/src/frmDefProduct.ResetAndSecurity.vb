@@ -128,7 +128,7 @@ Partial Public Class frmDefProduct
                     ' CBool needs text such as "True", "False" or a number here. Empty text
                     ' throws. The barcode column below is wrapped in Val, so empty text there
                     ' gives False.
-                    chkBarcodePrintPreview.Checked = CBool(drProductDefault("Status").ToString())
+                    chkActiveProduct.Checked = CBool(drProductDefault("Status").ToString())
                     dtCreationDate.Value = CBOCollectionDAL.GetServerDateTime().Date
                     txtTechDetails.Text = drProductDefault("Technical Details").ToString()
                     chkSetDefault.Checked = False
@@ -496,12 +496,12 @@ Partial Public Class frmDefProduct
                 If Mode.ToString = Utility.EnumDataMode.Delete.ToString Then
                     btnNew.Enabled = False
                     btnSave.Enabled = False
-                    btnUpdate.Enabled = True
+                    btnUpdate.Enabled = mobjControlList("btnUpdate") IsNot Nothing
                     btnDelete.Enabled = False
                 ElseIf Mode.ToString = Utility.EnumDataMode.Edit.ToString Then
                     btnNew.Enabled = False
                     btnUpdate.Enabled = False
-                    btnSave.Enabled = True
+                    btnSave.Enabled = mobjControlList("btnSave") IsNot Nothing
                     btnDelete.Enabled = False
                 End If
             ElseIf TabProduct.SelectedIndex = 5 Then
