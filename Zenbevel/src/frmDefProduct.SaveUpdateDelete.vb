@@ -215,9 +215,10 @@ Partial Public Class frmDefProduct
                             ' CheckDelePic marks that the picture is to be removed. Column 49 of
                             ' the selected product holds its stored file name under
                             ' images\Products.
+                            Dim strOldPicPath As String = ""
                             If CheckDelePic = True AndAlso GrdAllRecords.GetValue(49) IsNot Nothing Then
                                 If GrdAllRecords.GetValue(49).ToString.Trim.Length > 0 Then
-                                    System.IO.File.Delete(Convert.ToString(Application.StartupPath & "\Images\Products\") & GrdAllRecords.GetValue(49).ToString)
+                                    strOldPicPath = Convert.ToString(Application.StartupPath & "\Images\Products\") & GrdAllRecords.GetValue(49).ToString
                                     pbProductImage.ImageLocation = Application.StartupPath & "\Images\noImageAvailable.jpg"
                                     ' Clearing both image fields before Update makes the database
                                     ' record drop the picture along with the file.
@@ -232,6 +233,7 @@ Partial Public Class frmDefProduct
                             End If
 
                             If (New DAL.ProductDAL).Update(objProduct) = True Then
+                                If strOldPicPath.Length > 0 Then System.IO.File.Delete(strOldPicPath)
                                 If strImageFileName.Length > 0 Then
                                     ' A file name without an extension gets no stored image, but
                                     ' the choice is still cleared below.
