@@ -422,6 +422,7 @@ Public Class frmDefProductVariable5
     Private Sub frmDefProductVariable5_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The handler is attached here, not with Handles, so the SelectionChanged events raised by
         ' GetAllRecords during Load do not run it before Activated.
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 
