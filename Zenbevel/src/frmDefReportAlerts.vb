@@ -528,9 +528,9 @@ Public Class frmDefReportAlerts
             End If
             intPkId = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.AlertId).ToString), 0, Val(Me.grdAllRecords.GetValue(EnumGridLineItems.AlertId).ToString))
             txtName.Text = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.AlertName).ToString), " ", Me.grdAllRecords.GetValue(EnumGridLineItems.AlertName).ToString)
-            CheckBox1.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.Daily).ToString), False, Me.grdAllRecords.GetValue(EnumGridLineItems.Daily).ToString)
-            CheckBox2.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.Weekly).ToString), False, Me.grdAllRecords.GetValue(EnumGridLineItems.Weekly).ToString)
-            CheckBox3.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.Monthly).ToString), False, Me.grdAllRecords.GetValue(EnumGridLineItems.Monthly).ToString)
+            CheckBox1.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.Daily)), False, Me.grdAllRecords.GetValue(EnumGridLineItems.Daily).ToString)
+            CheckBox2.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.Weekly)), False, Me.grdAllRecords.GetValue(EnumGridLineItems.Weekly).ToString)
+            CheckBox3.Checked = IIf(IsDBNull(Me.grdAllRecords.GetValue(EnumGridLineItems.Monthly)), False, Me.grdAllRecords.GetValue(EnumGridLineItems.Monthly).ToString)
 
             ' The previous row's selection is cleared first, so IDs from one alert never carry
             ' over to the next.
