@@ -130,9 +130,10 @@ Partial Public Class frmDefShop
                         End If
 
 
-                    ElseIf Me.txtEmployeeSalary.Text.Trim = String.Empty Then
-                        ' This is reached only when no earlier branch matched, including the date
-                        ' branch.
+                    End If
+                    If Me.txtEmployeeSalary.Text.Trim = String.Empty Then
+                        ' This is reached only when no earlier check exited, including the date
+                        ' check.
                         Me.txtEmployeeSalary.Text = 0
                     End If
                     ' A user may be mapped to one salesperson only. Index 0 means no user, so no
