@@ -376,7 +376,7 @@ Partial Public Class frmDefShop
                         ShowErrorMessage(ex.Message)
                         Me.txtShopCode.Focus()
                     Else
-                        Me.txtShopEmployeeName.Focus()
+                        Me.txtShopName.Focus()
                         Throw ex
                     End If
                 End Try
