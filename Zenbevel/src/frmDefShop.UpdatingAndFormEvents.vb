@@ -147,7 +147,7 @@ Partial Public Class frmDefShop
                 Catch ex As Exception
                     Throw ex
                 End Try
-            ElseIf TabShop.SelectedIndex = 5 Then
+            ElseIf TabShop.SelectedTab Is TabPgShopLineItems Then
                 Try
                     If IsValidate(Utility.Utility.EnumDataMode.EDIT, "") Then
                         Dim objUserMessageResult As DialogResult = DialogResult.Yes
@@ -384,6 +384,7 @@ Partial Public Class frmDefShop
     End Sub
 
     Private Sub frmDefShop_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+        RemoveHandler GrdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler GrdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 
@@ -483,8 +484,8 @@ Partial Public Class frmDefShop
             Call btnSave_Click(btnCancel, e)
         ElseIf TabShop.SelectedIndex = 3 Then
             Call btnSave_Click(btnCancel, e)
-        ElseIf TabShop.SelectedIndex = 6 Then
-            ' Tab 6 has no edit path here, so it only applies DELETE-mode security.
+        ElseIf TabShop.SelectedTab Is TabPgAllShopList Then
+            ' The all shop list has no edit path here, so it only applies DELETE-mode security.
             Call ApplySecurity(Utility.Utility.EnumDataMode.DELETE, CStr(6))
         ElseIf TabShop.SelectedIndex = 5 Then
             Call btnSave_Click(btnCancel, e)
