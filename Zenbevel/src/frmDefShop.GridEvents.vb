@@ -43,18 +43,18 @@ Partial Public Class frmDefShop
             ddlShopType.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(7).ToString), 0, CInt(Val(GrdAllRecords.GetValue(7).ToString)))
             If IsDate(GrdAllRecords.GetValue(8).ToString) = False Then
                 dtpShopOpeningDate.Text = CBOCollectionDAL.GetServerDateTime().Date
-                dtpEmployeeStartDate.Checked = False
+                dtpShopOpeningDate.Checked = False
             Else
                 dtpShopOpeningDate.Text = CDate(GrdAllRecords.GetValue(8).ToString)
-                dtpEmployeeStartDate.Checked = True
+                dtpShopOpeningDate.Checked = True
             End If
 
             If IsDate(GrdAllRecords.GetValue(9).ToString) = False Then
                 dtpShopClosingDate.Text = CBOCollectionDAL.GetServerDateTime().Date
-                dtpEmployeeStartDate.Checked = False
+                dtpShopClosingDate.Checked = False
             Else
                 dtpShopClosingDate.Text = CDate(GrdAllRecords.GetValue(9).ToString)
-                dtpEmployeeStartDate.Checked = True
+                dtpShopClosingDate.Checked = True
             End If
 
             txtShopEmail.Text = IIf(IsDBNull(GrdAllRecords.GetValue(10).ToString), "", GrdAllRecords.GetValue(10).ToString)
@@ -66,13 +66,13 @@ Partial Public Class frmDefShop
             ' Flags match "TRUE" in any case; any other text, including empty, gives False.
             mblnIsReplecatedShop = IIf(GrdAllRecords.GetValue(15).ToString.ToUpper() = "TRUE", True, False)
 
-            txtSTNNo.Text = IIf(IsDBNull(GrdAllRecords.GetValue(16).ToString), "0", GrdAllRecords.GetValue(16).ToString)
+            txtSTNNo.Text = IIf(IsDBNull(GrdAllRecords.GetValue(16)), "0", GrdAllRecords.GetValue(16).ToString)
             chkPrintSTNNo.Checked = IIf(GrdAllRecords.GetValue(17).ToString.ToUpper() = "TRUE", True, False)
             txtNTNNo.Text = IIf(IsDBNull(GrdAllRecords.GetValue(18).ToString), "", GrdAllRecords.GetValue(18).ToString)
             chkPrintNTNNo.Checked = IIf(GrdAllRecords.GetValue(19).ToString.ToUpper() = "TRUE", True, False)
-            txtSTPercentage.Text = IIf(IsDBNull(GrdAllRecords.GetValue(20).ToString), "0", GrdAllRecords.GetValue(20).ToString)
+            txtSTPercentage.Text = IIf(IsDBNull(GrdAllRecords.GetValue(20)), "0", GrdAllRecords.GetValue(20).ToString)
             chkSaleTaxApplicable.Checked = IIf(GrdAllRecords.GetValue(21).ToString.ToUpper() = "TRUE", True, False)
-            txtITPercentage.Text = IIf(IsDBNull(GrdAllRecords.GetValue(22).ToString), "0", GrdAllRecords.GetValue(22).ToString)
+            txtITPercentage.Text = IIf(IsDBNull(GrdAllRecords.GetValue(22)), "0", GrdAllRecords.GetValue(22).ToString)
             txtShopMembershipCode.Text = IIf(IsDBNull(GrdAllRecords.GetValue(23).ToString), 0, GrdAllRecords.GetValue(23).ToString)
             ' The membership code can be typed only while it is blank; once a shop has one it is
             ' locked.
@@ -101,25 +101,30 @@ Partial Public Class frmDefShop
             chkDiscountTAGPrice.Checked = IIf(GrdAllRecords.GetValue(47).ToString.ToUpper() = "TRUE", True, False)
 
             txtVATPercentage.Text = IIf(IsDBNull(GrdAllRecords.GetValue(41).ToString), "", GrdAllRecords.GetValue(41).ToString)
-            ddlPriceIncludesVAT.SelectedValue = IIf(IsDBNull(GrdAllRecords.GetValue(42).ToString) Or (GrdAllRecords.GetValue(42).ToString = ""), (ddlPriceIncludesVAT.SelectedIndex = 0), GrdAllRecords.GetValue(42).ToString)
+            If IsDBNull(GrdAllRecords.GetValue(42)) OrElse (GrdAllRecords.GetValue(42).ToString = "") Then
+                If ddlPriceIncludesVAT.Items.Count > 0 Then ddlPriceIncludesVAT.SelectedIndex = 0
+            Else
+                ddlPriceIncludesVAT.SelectedValue = CInt(Val(GrdAllRecords.GetValue(42).ToString))
+            End If
 
             Dim PoldisplayText As String
 
             PoldisplayText = GrdAllRecords.GetValue(48).ToString
             ' The display text holds two lines split on "~", e.g. "Line A~Line B"; with no "~"
-            ' only the first box is set, and parts after a second "~" are dropped.
+            ' the second box is cleared, and parts after a second "~" are dropped.
             Dim str As String() = PoldisplayText.Split(New [Char]() {"~"c})
             If str.Length > 1 Then
                 txt_Poldisplay1.Text = str(0).ToString
                 txt_Poldisplay2.Text = str(1).ToString
             Else
                 txt_Poldisplay1.Text = str(0).ToString
+                txt_Poldisplay2.Text = ""
             End If
 
 
             ' Empty means 0 minutes; other text goes through CDec, which throws on non-numeric
             ' input and ends in the error message below.
-            If GrdAllRecords.GetValue(38) = "" Then
+            If GrdAllRecords.GetValue(38).ToString = "" Then
                 txtMins.Value = 0
             Else
                 txtMins.Value = CDec(GrdAllRecords.GetValue(38))
@@ -154,12 +159,12 @@ Partial Public Class frmDefShop
             strShopInfoText = txtShopName.Text & "  " & "(" & txtShopCode.Text & ")" & "      " & "(" & IIf(optCompanyOwned.Checked, optCompanyOwned.Text, optFranchised.Text) & ")"
             ' Only the size changes to 18; family, style and unit are kept from the label's
             ' current font.
-            lblShopInfo1.Font = New Font(lblShopInfo1.Font.FontFamily, 18, lblShopInfo1.Font.Style, lblShopInfo1.Font.Unit)
-            lblShopInfo2.Font = New Font(lblShopInfo2.Font.FontFamily, 18, lblShopInfo2.Font.Style, lblShopInfo2.Font.Unit)
-            lblShopInfo3.Font = New Font(lblShopInfo3.Font.FontFamily, 18, lblShopInfo3.Font.Style, lblShopInfo3.Font.Unit)
-            lblShopInfo4.Font = New Font(lblShopInfo4.Font.FontFamily, 18, lblShopInfo4.Font.Style, lblShopInfo4.Font.Unit)
-            lblShopInfo5.Font = New Font(lblShopInfo5.Font.FontFamily, 18, lblShopInfo5.Font.Style, lblShopInfo5.Font.Unit)
-            lblShopInfo6.Font = New Font(lblShopInfo1.Font.FontFamily, 18, lblShopInfo1.Font.Style, lblShopInfo1.Font.Unit)
+            If lblShopInfo1.Font.Size <> 18 Then lblShopInfo1.Font = New Font(lblShopInfo1.Font.FontFamily, 18, lblShopInfo1.Font.Style, lblShopInfo1.Font.Unit)
+            If lblShopInfo2.Font.Size <> 18 Then lblShopInfo2.Font = New Font(lblShopInfo2.Font.FontFamily, 18, lblShopInfo2.Font.Style, lblShopInfo2.Font.Unit)
+            If lblShopInfo3.Font.Size <> 18 Then lblShopInfo3.Font = New Font(lblShopInfo3.Font.FontFamily, 18, lblShopInfo3.Font.Style, lblShopInfo3.Font.Unit)
+            If lblShopInfo4.Font.Size <> 18 Then lblShopInfo4.Font = New Font(lblShopInfo4.Font.FontFamily, 18, lblShopInfo4.Font.Style, lblShopInfo4.Font.Unit)
+            If lblShopInfo5.Font.Size <> 18 Then lblShopInfo5.Font = New Font(lblShopInfo5.Font.FontFamily, 18, lblShopInfo5.Font.Style, lblShopInfo5.Font.Unit)
+            If lblShopInfo6.Font.Size <> 18 Then lblShopInfo6.Font = New Font(lblShopInfo1.Font.FontFamily, 18, lblShopInfo1.Font.Style, lblShopInfo1.Font.Unit)
             lblShopInfo1.Text = strShopInfoText
             lblShopInfo2.Text = strShopInfoText
             lblShopInfo3.Text = strShopInfoText
