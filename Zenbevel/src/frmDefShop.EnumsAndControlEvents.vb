@@ -242,8 +242,8 @@ Partial Public Class frmDefShop
     End Sub
 
     Private Sub txtVATPercentage_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtVATPercentage.KeyPress
-        ' Any key whose single character IsNumeric rejects is swallowed.
-        If IsNumeric(e.KeyChar) = False Then
+        ' Any key whose single character IsNumeric rejects is swallowed, except backspace and the decimal point.
+        If IsNumeric(e.KeyChar) = False AndAlso e.KeyChar <> ControlChars.Back AndAlso e.KeyChar <> "."c Then
             e.Handled = True
         End If
     End Sub
