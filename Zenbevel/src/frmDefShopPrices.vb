@@ -780,6 +780,7 @@ Public Class frmDefShopPrices
 
     Private Sub frmDefShopBasedArticlesPrice_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
 
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
 
     End Sub
