@@ -323,7 +323,7 @@ Public Class frmDefSizes
     End Sub
 
     ''' <summary>
-    ''' ReadOnly is not handled here, so the navigation buttons keep whatever state they had.
+    ''' ReadOnly enables the navigation buttons the same way as Edit.
     ''' </summary>
     Public Sub SetNavigationButtons(ByVal Mode As Utility.EnumDataMode, Optional ByVal Condition As String = "") Implements Utility.Utility.IGeneral.SetNavigationButtons
         Try
@@ -332,7 +332,7 @@ Public Class frmDefSizes
                 btnPrevious.Enabled = False
                 btnNext.Enabled = False
                 btnLast.Enabled = False
-            ElseIf Mode = EnumDataMode.Edit Then
+            ElseIf Mode = EnumDataMode.Edit Or Mode = EnumDataMode.[ReadOnly] Then
                 btnFirst.Enabled = True
                 btnPrevious.Enabled = True
                 btnNext.Enabled = True
@@ -531,15 +531,18 @@ Public Class frmDefSizes
 
     Private Sub txtCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCode.LostFocus
         ' Left-pads the code with zeros to three characters, e.g. "7" becomes "007"; MaxLength 3
-        ' keeps the pad count from going negative.
+        ' keeps the pad count from going negative. An empty code stays empty for the required-code
+        ' check.
+        If txtCode.Text.Trim = String.Empty Then Exit Sub
         txtCode.Text = New String("0"c, (3 - (txtCode.Text.Trim.Length))) + txtCode.Text
     End Sub
 
     ''' <summary>
-    ''' This handles txtName.Validating, so the code is padded whenever the name box validates; an
-    ''' empty code then becomes "000" and passes the required-code check.
+    ''' This handles txtCode.Validating, so the code is padded when the code box validates; an
+    ''' empty code stays empty for the required-code check.
     ''' </summary>
-    Private Sub txtCode_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtName.Validating
+    Private Sub txtCode_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCode.Validating
+        If txtCode.Text.Trim = String.Empty Then Exit Sub
         txtCode.Text = New String("0"c, (3 - (txtCode.Text.Trim.Length))) + txtCode.Text
     End Sub
 End Class
