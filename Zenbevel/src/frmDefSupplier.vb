@@ -580,6 +580,7 @@ Public Class frmDefSupplier
     End Sub
 
     Private Sub frmCalendarSeason_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         Try
             SetShopComboOnMDI(False)
