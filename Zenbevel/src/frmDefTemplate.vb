@@ -388,6 +388,7 @@ Public Class frmDefTemplate
     Private Sub frmDefTemplate_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
             ModUtlGlobalFunctions.SetShopComboOnMDI(False)
+            RemoveHandler grdAllRecords.SelectionChanged, AddressOf Me.grdAllRecords_SelectionChanged
             AddHandler grdAllRecords.SelectionChanged, AddressOf Me.grdAllRecords_SelectionChanged
 
         Catch ex As Exception
