@@ -10,10 +10,10 @@ Partial Public Class frmDeleteTransactions
 
 #Region " Constants Declaration "
 	''' <summary>
-	''' The month is written as an abbreviated name, so day and month cannot be swapped when SQL
-	''' Server reads the literal.
+	''' The date is written as yyyyMMdd, which SQL Server reads the same under any language or
+	''' date order setting, so day and month cannot be swapped when SQL Server reads the literal.
 	''' </summary>
-	Private Const DATE_FORMAT As String = "yyyy-MMM-dd"
+	Private Const DATE_FORMAT As String = "yyyyMMdd"
 #End Region
 
 #Region " Variables Declaration "
@@ -222,9 +222,9 @@ Partial Public Class frmDeleteTransactions
                 Else
                     GetShopWiseTransaction("Selected Shop")
                 End If
+                ' Deletion becomes possible only after this fetch step.
+                btnDeleteTransactions.Enabled = True
             End If
-            ' Deletion becomes possible only after this fetch step.
-            btnDeleteTransactions.Enabled = True
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         Finally
@@ -241,14 +241,12 @@ Partial Public Class frmDeleteTransactions
 		Dim strsql As String
 		Try
 
-			' The progress bar is ended only in the Catch block.
+			' The progress bar is ended in the Finally block.
 			ShowProgressBar("Shrinking Data (X.MDF) file,please wait.....", Nothing)
 			System.Windows.Forms.Application.DoEvents()
 			lblprgtext.Text = "Shrinking Data file"
 
-			strsql = "GO " _
-				  & " BACKUP LOG mushroom WITH TRUNCATE_ONLY " _
-				  & " GO " _
+			strsql = " BACKUP LOG mushroom WITH TRUNCATE_ONLY " _
 				  & " DBCC SHRINKFILE ('MushroomSource_Data','TruncateOnly')"
 
 			objDAL.ExecuteQuery(strsql, "", Nothing)
@@ -265,9 +263,9 @@ Partial Public Class frmDeleteTransactions
 
 			MessageBox.Show("Files Shrinked Successfully", "Shrinking completed", MessageBoxButtons.OK, MessageBoxIcon.Information)
 		Catch ex As Exception
-			EndProgressBar(Nothing)
 			ShowErrorMessage(ex.Message)
 		Finally
+			EndProgressBar(Nothing)
 			btnDeleteSQLLog.Enabled = True
 			lblprgtext.Text = String.Empty
 		End Try
@@ -401,8 +399,8 @@ Partial Public Class frmDeleteTransactions
 
 	''' <summary>
 	''' Rebuilds the STR master side tables empty, then deletes closed transfers received up to the
-	''' chosen date. Any exception is swallowed and returned as False, so the caller gets no
-	''' message. Statements that already ran before the failure are not undone here.
+	''' chosen date. Any exception is shown to the user and returned as False. Statements that
+	''' already ran before the failure are not undone here.
 	''' </summary>
 	Private Function DeleteSTR() As Boolean
 
@@ -620,6 +618,11 @@ Partial Public Class frmDeleteTransactions
 
 			objDAL.ExecuteQuery(str, "", Nothing)
 
+			str = "ALTER TABLE [dbo].[tblStrMasterProductShopData] ADD " _
+				 & " CONSTRAINT [FK_tblStrMasterProductShopData_tblStrMasterProductData] FOREIGN KEY " _
+				 & " ( [str_productdata_id] ) REFERENCES [dbo].[tblStrMasterProductData] ( [str_productdata_id] )"
+			objDAL.ExecuteQuery(str, "", Nothing)
+
 			System.Windows.Forms.Application.DoEvents()
 
 			System.Windows.Forms.Application.DoEvents()
@@ -728,6 +731,7 @@ Partial Public Class frmDeleteTransactions
 
 			Return True
 		Catch ex As Exception
+			ShowErrorMessage(ex.Message)
 			Return False
 		Finally
 

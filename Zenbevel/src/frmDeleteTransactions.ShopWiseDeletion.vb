@@ -105,7 +105,7 @@ Partial Public Class frmDeleteTransactions
                         lblprgtext.Text = "Deleting Data from Accounts Transaction"
                         Application.DoEvents()
                         ' The cut-off is inclusive and is sent as a date-only literal. For
-                        ' example, 5 March 2023 becomes '2023-Mar-05'. If the column holds times,
+                        ' example, 5 March 2023 becomes '20230305'. If the column holds times,
                         ' rows later that same day are kept.
                         strQuery = "DELETE FROM tblAccountTransactions WHERE (transaction_date <='" & Format(dtpDeleteUpTo.Value, DATE_FORMAT) & "') AND (shop_id = " & ShopDelUpTo & ")"
 
