@@ -187,6 +187,10 @@ Partial Public Class frmDeleteTransactions
                     "    [str_master_id]     " & _
                     ") "
             objDal.ExecuteQuery(strSQL, "")
+            strSQL = "ALTER TABLE [dbo].[tblStrMasterProductShopData] ADD  " & _
+                    "CONSTRAINT [FK_tblStrMasterProductShopData_tblStrMasterProductData] FOREIGN KEY " & _
+                    " ( [str_productdata_id] ) REFERENCES [dbo].[tblStrMasterProductData] ( [str_productdata_id] )"
+            objDal.ExecuteQuery(strSQL, "")
             Application.DoEvents()
             Application.DoEvents()
 
@@ -309,6 +313,7 @@ Partial Public Class frmDeleteTransactions
 
                 End While
             End If
+            drReader.Close()
 
             'Find The Latest Physical Audit Details Id
             strSQL = "Select ISNULL(max(pcheck_items_id),0) as [PAudDtl ID] from tblPhysicalInventoryItems where Shop_id=" & _
@@ -349,7 +354,7 @@ Partial Public Class frmDeleteTransactions
         Catch ex As Exception
             Return False
         Finally
-
+            If drReader IsNot Nothing Then drReader.Close()
         End Try
     End Function
 #End Region
@@ -379,6 +384,7 @@ Partial Public Class frmDeleteTransactions
                     Application.DoEvents()
                 End While
             End If
+            drReader.Close()
 
             'Find The Latest Physical Audit Details Id
             strSQL = "Select ISNULL(max(pcheck_items_id),0) as [PAudDtl ID] from tblPhysicalInventoryItems where Shop_id=" & _
@@ -416,7 +422,7 @@ Partial Public Class frmDeleteTransactions
         Catch ex As Exception
             Return False
         Finally
-
+            If drReader IsNot Nothing Then drReader.Close()
         End Try
     End Function
 #End Region
