@@ -200,7 +200,7 @@ Partial Public Class frmDeleteTransactions
         ' This uses the combo selection itself. DeleteSaleShopWise is the variant that takes the
         ' shop id as a parameter.
         Dim db As DALReports = New DALReports()
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim lngSaleDtlId As Long
         Dim lngSaleID As Long
 
@@ -231,6 +231,7 @@ Partial Public Class frmDeleteTransactions
                     System.Windows.Forms.Application.DoEvents()
                 End While
             End If
+            dr.Close()
 
 
             ' Takes the highest line-item id of the last sale on or before the cutoff. Line items
@@ -267,6 +268,8 @@ Partial Public Class frmDeleteTransactions
         Catch ex As Exception
             ''''''''''''Error handling in case of Exception
             DeleteSale = False
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
 
     End Function
@@ -277,7 +280,7 @@ Partial Public Class frmDeleteTransactions
     ''' <remarks></remarks>
     Private Function DeleteSaleShopWise(ByVal ShopID As Integer) As Boolean
         Dim db As DALReports = New DALReports()
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim lngSaleDtlId As Long
         Dim lngSaleID As Long
 
@@ -298,6 +301,7 @@ Partial Public Class frmDeleteTransactions
                     System.Windows.Forms.Application.DoEvents()
                 End While
             End If
+            dr.Close()
 
 
             strQuery = "Select ISNULL(Max(sale_line_item_id),0) as [Sale Dtl ID] from TblSalesLineItems where sale_id=" & lngSaleID & ""
@@ -336,6 +340,8 @@ Partial Public Class frmDeleteTransactions
         Catch ex As Exception
             ''''''''''''Error handling in case of Exception
             DeleteSaleShopWise = False
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
 
     End Function
@@ -388,6 +394,7 @@ Partial Public Class frmDeleteTransactions
         Catch ex As Exception
             ''''''''''''Error handling in case of Exception
             DeleteShopProductInventory = False
+            Throw ex
         End Try
 
     End Function
@@ -491,7 +498,7 @@ Partial Public Class frmDeleteTransactions
     ''' range.
     ''' </summary>
     Private Function DeleteDataUpto(ByVal ShopID As Integer) As Date
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim LastPhysicalAuditDate As New Date
         Dim SqlStmnt As String
         Try
@@ -514,6 +521,8 @@ Partial Public Class frmDeleteTransactions
             Return LastPhysicalAuditDate.AddDays(-1)
         Catch ex As Exception
             Throw ex
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
 
     End Function
