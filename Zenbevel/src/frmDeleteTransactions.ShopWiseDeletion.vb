@@ -302,21 +302,23 @@ Partial Public Class frmDeleteTransactions
             Else
                 If OptReplicated.Checked = True Then
                     strQuery = "Select IsReplecatedShop as Replicated from tblDefshops where Shop_ID=" & shopID & ""
-                    Dim dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
-                    While dr.Read
-                        If CBool(dr("Replicated")) = True Then
-                            Return True
-                        End If
-                    End While
+                    Using dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
+                        While dr.Read
+                            If CBool(dr("Replicated")) = True Then
+                                Return True
+                            End If
+                        End While
+                    End Using
 
                 ElseIf OptNonReplicated.Checked = True Then
                     strQuery = "Select IsReplecatedShop as Replicated from tblDefshops where Shop_ID=" & shopID & ""
-                    Dim dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
-                    While dr.Read
-                        If CBool(dr("Replicated")) = False Then
-                            Return True
-                        End If
-                    End While
+                    Using dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
+                        While dr.Read
+                            If CBool(dr("Replicated")) = False Then
+                                Return True
+                            End If
+                        End While
+                    End Using
                 End If
                 Return False
             End If
@@ -642,6 +644,7 @@ Partial Public Class frmDeleteTransactions
 
                 End While
             End If
+            dr.Close()
 
             ' With no qualifying audit, PhysicalAudID is 0, so this looks up audit 0 and normally
             ' yields 0.
@@ -654,6 +657,7 @@ Partial Public Class frmDeleteTransactions
                     Application.DoEvents()
                 End While
             End If
+            dr.Close()
             Application.DoEvents()
             GetPhysicalAuditShopWiseID = PhysicalAudtDtlID
         Catch ex
