@@ -13,7 +13,7 @@ Partial Public Class frmDeleteTransactions
     Implements IGeneral
 
     ''' <summary>
-    ''' Any exception returns 0, so a zero count can mean either no items or a failed query.
+    ''' Any exception is passed on to the caller, so a zero count means no items.
     ''' </summary>
     Private Function GetSaleShopWise(ByVal ShopID As Int32) As Double
         Dim dr As SqlDataReader
@@ -37,6 +37,7 @@ Partial Public Class frmDeleteTransactions
                     Application.DoEvents()
                 End While
             End If
+            dr.Close()
             str = "Select ISNULL(Max(sale_line_item_id),0) as [Sale Dtl ID] from tblSalesLineItems  where sale_id=" & saleID & ""
             str = str & " AND shop_id = " & shopNo
             dr = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, str, Nothing)
@@ -46,6 +47,7 @@ Partial Public Class frmDeleteTransactions
                     Application.DoEvents()
                 End While
             End If
+            dr.Close()
             ' Counts all of the shop's items with ids up to the last item of the latest sale, not
             ' only items of that sale.
             str = "SELECT ISNULL(COUNT(sale_line_item_id),0) from tblSalesLineItems where sale_line_item_id <= " & saleDtlID & ""
@@ -53,7 +55,7 @@ Partial Public Class frmDeleteTransactions
             shopSale = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, str, Nothing)
             Return shopSale
         Catch ex As Exception
-            Return 0.0
+            Throw
         End Try
     End Function
 
