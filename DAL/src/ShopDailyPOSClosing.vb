@@ -174,8 +174,8 @@ testing:
             Dim mAmount As Double = 0
             Dim strSqlQuery As String
             If Decrypt(Utility.Utility.GetSystemConfigurationValue("integrated_with_gl"), "f") = "1" Then
-                strSqlQuery = "Select ISNULL(SUM(tblSales.Card_amt),0) from tblSales Where shop_id=" & mShopID & " And sale_date > '" & mLastClosingDate & "'"
-                mAmount = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSqlQuery, Nothing)
+                strSqlQuery = "Select ISNULL(SUM(tblSales.Card_amt),0) from tblSales Where shop_id=" & mShopID & " And sale_date > @LastClosingDate"
+                mAmount = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSqlQuery, New SqlParameter() {New SqlParameter("@LastClosingDate", mLastClosingDate)})
                 If mAmount <> 0 Then
                     Return True
                 End If
