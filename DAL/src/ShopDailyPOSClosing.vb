@@ -288,12 +288,13 @@ testing:
             Exit Sub
 
         Catch ex As SqlException
-
+            objTrans.Rollback()
             Throw ex
         Catch ex As Exception
-
+            objTrans.Rollback()
             Throw ex
         Finally
+            objConn.Close()
         End Try
 
     End Sub
