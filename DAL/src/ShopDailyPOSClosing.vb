@@ -20,8 +20,8 @@ Public Class ShopDailyPOSClosing
 
             SQL = " Insert Into tblShopDailyReport (Shop_ID, SDR_Date, Franchise_Msg,Franchise_Paid_To_HO, " & _
                      " Updated_On ,Transaction_Time ,shift_Name, Physical_Cash_5) VALUES (" & _
-                     ObjModel.Shop.ShopID & ", '" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', @Message,0" & _
-                     ", '" & ObjModel.UpdatedOn.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "', @ShiftName," & _
+                     ObjModel.Shop.ShopID & ", '" & ObjModel.SDRDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', @Message,0" & _
+                     ", '" & ObjModel.UpdatedOn.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "','" & ObjModel.TransactionDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', @ShiftName," & _
                      ObjModel.PhysicalCash5 & ")" & _
                      "Select SCOPE_IDENTITY()"
 
@@ -61,11 +61,11 @@ Public Class ShopDailyPOSClosing
                     " Physical_Cash," & _
                     " Cash_Submitted," & _
                     " System_Cash) " & _
-                    " values ('" & ObjModel.SDRDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "','" & ObjModel.ClosingBalance & _
+                    " values ('" & ObjModel.SDRDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "','" & ObjModel.ClosingBalance & _
                     "','" & ObjModel.Shop.ShopID & _
                     "','" & ObjModel.CashDifference & _
                     "', @Message," & ObjModel.PhysicalCash50 & _
-                    ",'" & ObjModel.TransactionDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "'," & iReturn & "," & ObjModel.PhysicalCash10 & "," & _
+                    ",'" & ObjModel.TransactionDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'," & iReturn & "," & ObjModel.PhysicalCash10 & "," & _
                     ObjModel.PhysicalCashOther & "," & _
                     ObjModel.PhysicalCash100 & "," & _
                     ObjModel.PhysicalCash1000 & ")" & _
