@@ -43,7 +43,7 @@ Public Class ShopAccountTransactionDAL
             dated = GetLastClosingDate(objShopAccountTransaction.ShopID, Nothing, Utility.Utility.GetSystemConfigurationValue("Shift Type")) 'Last Closing Date
 
             ' The insert and the identity read go in one batch, so the scalar that comes back is
-            ' the Ident_Current value for tblAccountTransactions. Dates use a 12-hour clock with
+            ' this insert's own identity (SCOPE_IDENTITY). Dates use a 12-hour clock with
             ' AM/PM, so 14:05:09 is written as 02:05:09 PM.
             strSQL = "INSERT INTO tblAccountTransactions(shop_id, account_id, amount, transaction_date, comments,  transaction_time, pos_code, credit_for) " & _
                                " VALUES(" & objShopAccountTransaction.ShopID & ", " & _
@@ -55,7 +55,7 @@ Public Class ShopAccountTransactionDAL
                                Replace(objShopAccountTransaction.PosCode, "'", "''") & "', '" & _
                                Replace(objShopAccountTransaction.CreditFor, "'", "''") & _
                                "') " & _
-                               "SELECT Ident_Current('tblAccountTransactions')"
+                               "SELECT SCOPE_IDENTITY()"
 
             ' This must be set before LogRef is filled below, or the activity log would point at
             ' the old id.
