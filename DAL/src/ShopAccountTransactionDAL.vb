@@ -43,15 +43,15 @@ Public Class ShopAccountTransactionDAL
             dated = GetLastClosingDate(objShopAccountTransaction.ShopID, Nothing, Utility.Utility.GetSystemConfigurationValue("Shift Type")) 'Last Closing Date
 
             ' The insert and the identity read go in one batch, so the scalar that comes back is
-            ' this insert's own identity (SCOPE_IDENTITY). Dates use a 12-hour clock with
-            ' AM/PM, so 14:05:09 is written as 02:05:09 PM.
+            ' this insert's own identity (SCOPE_IDENTITY). Dates are written in the invariant
+            ' 24-hour form, so 14:05:09 stays 14:05:09.
             strSQL = "INSERT INTO tblAccountTransactions(shop_id, account_id, amount, transaction_date, comments,  transaction_time, pos_code, credit_for) " & _
                                " VALUES(" & objShopAccountTransaction.ShopID & ", " & _
                                objShopAccountTransaction.AccountID & ", " & _
                                objShopAccountTransaction.Amount & ", '" & _
-                               Format(objShopAccountTransaction.TransactionDate, "yyyy-MM-dd hh:mm:ss tt") & "', N'" & _
+                               objShopAccountTransaction.TransactionDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', N'" & _
                                Replace(objShopAccountTransaction.Comments, "'", "''") & "', '" & _
-                               Format(objShopAccountTransaction.TransactionTime, "yyyy-MM-dd hh:mm:ss tt") & "', '" & _
+                               objShopAccountTransaction.TransactionTime.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', '" & _
                                Replace(objShopAccountTransaction.PosCode, "'", "''") & "', '" & _
                                Replace(objShopAccountTransaction.CreditFor, "'", "''") & _
                                "') " & _
@@ -110,9 +110,9 @@ Public Class ShopAccountTransactionDAL
             ' credit_for is always reset to empty here, whatever CreditFor holds.
             strSQL = " UPDATE tblAccountTransactions SET  Account_id = " & objShopAccountTransaction.AccountID & ", " & _
                     " amount = " & objShopAccountTransaction.Amount & ", " & _
-                    " transaction_date = '" & Format(objShopAccountTransaction.TransactionDate, "yyyy-MM-dd hh:mm:ss tt") & "', " & _
+                    " transaction_date = '" & objShopAccountTransaction.TransactionDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', " & _
                     " comments = N'" & Replace(objShopAccountTransaction.Comments, "'", "''") & "' ," & _
-                    " transaction_time = '" & Format(objShopAccountTransaction.TransactionTime, "yyyy-MM-dd hh:mm:ss tt") & "', " & _
+                    " transaction_time = '" & objShopAccountTransaction.TransactionTime.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', " & _
                     " pos_code = '" & Replace(objShopAccountTransaction.PosCode, "'", "''") & "', " & _
                     " credit_for = '" & "" & _
                     "' WHERE account_record_id = " & objShopAccountTransaction.AccountRecordID & _
