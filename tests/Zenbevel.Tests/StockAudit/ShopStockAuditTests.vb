@@ -58,4 +58,18 @@ Public Class ShopStockAuditTests
         Assert.StartsWith("Action Failed. Stock Audit date must be greater than the last Physical Audit date", ex.Message)
     End Sub
 
+    <Fact>
+    Public Sub AuditOfAClosedDayCannotBeMovedToAnOpenOne()
+        Dim objShop As New StockAuditShop
+        Dim objAudit As ShopStockAudit = NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)
+        objAudit.ShopStockAuditDate = Date.Today.AddDays(-1).AddHours(10)
+        Assert.True(New ShopStockAuditDAL().Add(objAudit))
+        ' The till closes that day after the audit.
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblPosOpeningBalance (Dated, Pos_name, shop_id, transaction_time) VALUES (@Closed, 'P7', @ShopID, @Closed)", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Closed", Date.Today.AddDays(-1).AddHours(20)), New SqlClient.SqlParameter("@ShopID", objShop.ShopID)})
+
+        objAudit.ShopStockAuditDate = Date.Now
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New ShopStockAuditDAL().IsValidateForUpdate(objAudit))
+        Assert.Equal("POS is closed before the requested Transaction Date", ex.Message)
+    End Sub
+
 End Class
