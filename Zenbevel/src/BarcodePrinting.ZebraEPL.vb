@@ -1208,10 +1208,11 @@ Partial Public Class BarcodePrinting
                     ' Closing before Shell makes the complete batch text available on disk when
                     ' cmd starts reading it.
                     SW.Close()
-                    ' Shell starts the batch and returns without waiting, in a minimized window by
-                    ' default. Nothing from net use or copy comes back to this method, so a port
-                    ' that cannot be reached raises no exception here.
-                    Shell(Application.StartupPath & "\runbar.bat")
+                    ' Shell waits for the batch to end, in a minimized window, so a second print
+                    ' cannot rewrite C:\Bar.txt or runbar.bat while this copy still uses them.
+                    ' Nothing from net use or copy comes back to this method, so a port that
+                    ' cannot be reached raises no exception here.
+                    Shell(Application.StartupPath & "\runbar.bat", AppWinStyle.MinimizedFocus, True)
                 Else
                     If Not File.Exists(Application.StartupPath & "\runbar.bat") Then
                         SW = New StreamWriter(Application.StartupPath & "\runbar.bat")
@@ -1226,7 +1227,7 @@ Partial Public Class BarcodePrinting
                     SW.AutoFlush = True
                     ' Closed before Shell so the batch is complete when cmd reads it.
                     SW.Close()
-                    Shell(Application.StartupPath & "\runbar.bat")
+                    Shell(Application.StartupPath & "\runbar.bat", AppWinStyle.MinimizedFocus, True)
                 End If
             End If
         Catch ex As Exception
