@@ -249,11 +249,11 @@ Partial Module ModVersionScripts
             If System.IO.Directory.Exists(Application.StartupPath & "\Release") Then
                 ' The same crptStr3inch.rpt file is refreshed under both Inventory Reports and
                 ' Movement Reports.
-                funCopyReport("Inventory Reports", "crptStr3inch.rpt", True)
-                funCopyReport("Movement Reports", "crptStr3inch.rpt", True)
+                funCopyReport("Inventory Reports\", "crptStr3inch.rpt", True)
+                funCopyReport("Movement Reports\", "crptStr3inch.rpt", True)
                 ' This entry is an .rdlc file, unlike the .rpt files refreshed elsewhere, and it
                 ' goes into a nested Sales Reports\Sales Invoices folder.
-                funCopyReport("Sales Reports\Sales Invoices", "rptInvoice3Inch.rdlc", True)
+                funCopyReport("Sales Reports\Sales Invoices\", "rptInvoice3Inch.rdlc", True)
             End If
             Return True
         Catch ex As Exception
