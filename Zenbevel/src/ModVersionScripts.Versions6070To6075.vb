@@ -112,7 +112,7 @@ Partial Module ModVersionScripts
 #Region " Version 6.07.3 "
 
     ''' <summary>
-    ''' Applies release 6.07.3, using the same subscriber rule and log banner as
+    ''' Applies release 6.07.3, using the same subscriber rule, log banner and error handling as
     ''' 6.07.4. It also copies two customer report layouts.
     ''' </summary>
     Private Function funUpdateVersion6073() As Boolean
@@ -146,6 +146,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dbVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ScriptCol = Nothing
             End If
@@ -168,8 +169,8 @@ Partial Module ModVersionScripts
 #Region "Version 6.07.2"
 
     ''' <summary>
-    ''' Applies release 6.07.2 with two scripts. It follows the same subscriber rule and logging
-    ''' as 6.07.4.
+    ''' Applies release 6.07.2 with two scripts. It follows the same subscriber rule, logging and
+    ''' return behaviour as 6.07.4.
     ''' </summary>
     Private Function funUpdateVersion6072() As Boolean
         Try
@@ -198,6 +199,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dbVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ScriptCol = Nothing
             End If
@@ -377,6 +379,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dbVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ScriptCol = Nothing
             End If
@@ -394,8 +397,8 @@ Partial Module ModVersionScripts
 #Region "Version 6.07.5"
 
     ''' <summary>
-    ''' Applies release 6.07.5 with a single language script. It follows the same subscriber rule
-    ''' and logging as 6.07.4.
+    ''' Applies release 6.07.5 with a single language script. It follows the same subscriber rule,
+    ''' logging and return behaviour as 6.07.4.
     ''' </summary>
     Private Function funUpdateVersion6075() As Boolean
         Try
@@ -425,6 +428,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dbVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ScriptCol = Nothing
             End If
