@@ -170,6 +170,7 @@ Public Class ReportViewerFor2005
             If Print = True Then
                 Dim R As New SQLReportUtils
                 R.Print(ReportViewer1.LocalReport, SQLReportUtils.Orientation.Portrait, Copies)
+                R.Dispose()
 
                 ' Closing here means a printed invoice never stays on screen.
                 Print = False
@@ -190,6 +191,7 @@ Public Class ReportViewerFor2005
             Dim R As New SQLReportUtils
             ' Reprints the loaded report in portrait with the same Copies count.
             R.Print(ReportViewer1.LocalReport, SQLReportUtils.Orientation.Portrait, Copies)
+            R.Dispose()
 
             Print = False
         Catch ex As Exception
