@@ -51,6 +51,43 @@ Public Class MessagingAndGridTests
     End Sub
 
     <Fact>
+    Public Sub SmsGoesOnceToANumberListedTwice()
+        ConfigurationScreenTests.SignIn()
+        Dim strName As String = Unique("Sms Twice ")
+        Dim strOutbox As String = IO.Path.GetTempFileName()
+        AddVendor(strName & " A", "0300 765 4321")
+        AddVendor(strName & " B", "0300 765 4321")
+        Environment.SetEnvironmentVariable("ZB_SMS_OUTBOX", strOutbox)
+        Call New SystemConfigurationDAL().UpdateRCMSKey("IsEnableMobileSMS", "True")
+        LoadConfiguration()
+        Dim frmMessage As New Zenbevel.frmEmail
+        Dim tmrClose As New Timer With {.Interval = 200}
+        AddHandler tmrClose.Tick, Sub()
+                                      For Each frmOpen As Zenbevel.SMSProgressBar In Application.OpenForms.OfType(Of Zenbevel.SMSProgressBar)().ToArray()
+                                          If frmOpen.Text = "Message sending complete" Then frmOpen.Close()
+                                      Next
+                                  End Sub
+        Try
+            frmMessage.Show()
+            Application.DoEvents()
+            Ctl(Of TextBox)(frmMessage, "txtCustomerName").Text = strName
+            Ctl(Of Janus.Windows.GridEX.GridEX)(frmMessage, "grdHelp").CheckAllRecords()
+            Ctl(Of RichTextBox)(frmMessage, "txtMessageBody").Text = "Sale starts Friday"
+            tmrClose.Start()
+            ConfigurationScreenTests.Click(frmMessage, "btnSendSMS_Click")
+            ' The two contacts share one number, which is texted once.
+            Assert.Single(IO.File.ReadAllLines(strOutbox))
+        Finally
+            tmrClose.Dispose()
+            frmMessage.Dispose()
+            Environment.SetEnvironmentVariable("ZB_SMS_OUTBOX", Nothing)
+            Call New SystemConfigurationDAL().UpdateRCMSKey("IsEnableMobileSMS", "False")
+            LoadConfiguration()
+            IO.File.Delete(strOutbox)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SmsButtonIsOffUntilSmsIsEnabled()
         ConfigurationScreenTests.SignIn()
         Dim frmMessage As New Zenbevel.frmEmail
