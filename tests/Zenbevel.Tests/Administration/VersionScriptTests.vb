@@ -57,4 +57,27 @@ Public Class VersionScriptTests
         Assert.Contains("Not found: Release\6120_AAS_2_2808_MsgBoxScripts.sql", File.ReadAllLines(strLog).Skip(intLines))
     End Sub
 
+    <Fact>
+    Public Sub ReleaseWithAFailingScriptStopsTheUpdates()
+        AdministrationEnv.SignIn()
+        Dim dtDatabase As New DataTable
+        dtDatabase.Columns.Add("replication status", GetType(Boolean))
+        dtDatabase.Rows.Add(False)
+        Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.DBHashTable.ToString) = dtDatabase
+        Dim strRelease As String = Path.Combine(Application.StartupPath, "Release")
+        Dim blnMade As Boolean = Not Directory.Exists(strRelease)
+        Dim strScript As String = Path.Combine(strRelease, "6074_1_1403_AdvanceCancelButton.sql")
+        Directory.CreateDirectory(strRelease)
+        File.WriteAllText(strScript, "UPDATE tblNoSuchTable SET no_such_column = 1")
+        AdministrationEnv.Messages.Clear()
+        Try
+            ' The login screen stops at a step that returns False, so 6.07.5 and later are not run.
+            Assert.False(CBool(Run("funVersionUpdate", 6074.0)))
+        Finally
+            File.Delete(strScript)
+            If blnMade Then Directory.Delete(strRelease)
+        End Try
+        Assert.Contains(AdministrationEnv.Message("gMsgErrVerUpdate"), AdministrationEnv.Messages)
+    End Sub
+
 End Class
