@@ -394,12 +394,15 @@ Partial Module ModVersionScripts
             Dim strDestination As String = srcFolder & strFile
             If System.IO.File.Exists(strSource) Then
                 If (System.IO.File.Exists(strDestination)) Then
-                    ' If the delete or copy throws, e.g. because the file is in use, the Catch
-                    ' returns False. If the delete succeeded and the copy then failed, the old
-                    ' file is already gone.
+                    ' If the copy, delete or move throws, e.g. because the file is in use, the
+                    ' Catch returns False. The new file is copied beside the old one first, so a
+                    ' failed copy leaves the old file in place.
+                    System.IO.File.Copy(strSource, strDestination & ".tmp", True)
                     System.IO.File.Delete(strDestination)
+                    System.IO.File.Move(strDestination & ".tmp", strDestination)
+                Else
+                    System.IO.File.Copy(strSource, strDestination, True)
                 End If
-                System.IO.File.Copy(strSource, strDestination, True)
                 Return True
             End If
         Catch ex As Exception
