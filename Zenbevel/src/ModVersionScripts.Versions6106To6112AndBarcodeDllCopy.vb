@@ -416,13 +416,16 @@ Partial Module ModVersionScripts
             ' If the file is missing from Release, nothing is touched and any existing copy at the
             ' target is left in place.
             If (System.IO.File.Exists(strOldfilename)) Then
-                ' The existing target is deleted before the copy, even though Copy is also told to
-                ' overwrite. If the delete fails, for example because the library is in use, the
-                ' Catch returns False.
+                ' The new file is copied beside the existing target first, then replaces it. If
+                ' a step fails, for example because the library is in use, the Catch returns
+                ' False.
                 If (System.IO.File.Exists(strNewfilename)) Then
+                    System.IO.File.Copy(strOldfilename, strNewfilename & ".tmp", True)
                     System.IO.File.Delete(strNewfilename)
+                    System.IO.File.Move(strNewfilename & ".tmp", strNewfilename)
+                Else
+                    System.IO.File.Copy(strOldfilename, strNewfilename, True)
                 End If
-                System.IO.File.Copy(strOldfilename, strNewfilename, True)
                 Return True
             End If
         Catch ex As Exception
