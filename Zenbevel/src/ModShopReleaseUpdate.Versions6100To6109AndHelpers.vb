@@ -529,11 +529,14 @@ Partial Module ModShopReleaseUpdate
             Dim strNewPath As String = strAppPath & "\" & strFileName
             If File.Exists(strReleasePath) Then
                 If File.Exists(strNewPath) Then
-                    ' The old file is deleted before the copy. If the delete fails, the old file
-                    ' stays in place and False is returned.
+                    ' The new file is copied beside the old one before the old one is deleted. If
+                    ' a step fails, the old file stays in place and False is returned.
+                    File.Copy(strReleasePath, strNewPath & ".tmp", True)
                     File.Delete((strNewPath))
+                    File.Move(strNewPath & ".tmp", strNewPath)
+                Else
+                    File.Copy(strReleasePath, strNewPath, True)
                 End If
-                File.Copy(strReleasePath, strNewPath, True)
                 Return True
             End If
 
