@@ -233,7 +233,7 @@ Partial Module ModVersionScripts
             End If
             If System.IO.Directory.Exists(System.Windows.Forms.Application.StartupPath & "\Release") Then
                 funCopyImages("Images", "\grid_Setting_Saved.jpg", True)
-                funCopyReport("Images", "\save_grid_Setting.jpg", True)
+                funCopyImages("Images", "\save_grid_Setting.jpg", True)
             End If
 
             funUpdateVersion6092 = True
