@@ -71,4 +71,34 @@ Public Class UploadSalesTests
         Assert.Equal({lstSales(0).SaleID, lstSales(2).SaleID}, dtHistory.Rows.Cast(Of DataRow).Select(Function(dr) CInt(dr(0))))
     End Sub
 
+    ''' <summary>
+    ''' With another database as the source and the local one as the destination (Use Local),
+    ''' Transfer needs no destination fields: with no sale ticked it only asks for one.
+    ''' </summary>
+    <Fact>
+    Public Sub LocalDestinationNeedsNoDestinationFields()
+        PointOfSaleData.LoadConfiguration()
+        Dim strCopy As String = "ZenbevelTestCopy"
+        Dim objStart As New ProcessStartInfo(IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "tools", "services")), "--fresh " & strCopy)
+        objStart.UseShellExecute = False
+        Using objServices As Process = Process.Start(objStart)
+            objServices.WaitForExit(120000)
+        End Using
+        PointOfSaleData.SignInAtTill(PointOfSaleData.ShopID())
+        Dim objSource As New SqlConnectionStringBuilder(SQLHelper.CON_STR)
+
+        Using frm As New Zenbevel.TransferInvoices
+            frm.Show()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtServerNameSrc").Text = objSource.DataSource
+            TestHelpers.Ctl(Of TextBox)(frm, "txtUserSrc").Text = objSource.UserID
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPasswordSrc").Text = objSource.Password
+            TestHelpers.Ctl(Of TextBox)(frm, "txtDBNameSrc").Text = strCopy
+            TestHelpers.Ctl(Of Button)(frm, "btnTestSrc").PerformClick()
+            TestHelpers.Ctl(Of Button)(frm, "btnUseLocal").PerformClick()
+            MessageBoxes.Seen.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnTransfer").PerformClick()
+        End Using
+        Assert.Equal({"Please select records"}, MessageBoxes.Seen.ToArray())
+    End Sub
+
 End Class
