@@ -243,8 +243,7 @@ Partial Public Class frmDeleteTransactions
 
     ''' <summary>
     ''' Children are removed before the discount headers. Sales line items keep their rows but lose
-    ''' the link (discount_id set to NULL), so nothing refers to a deleted discount. Dates use
-    ''' dd/MMM/yyyy here, for example '05/Mar/2023', not DATE_FORMAT.
+    ''' the link (discount_id set to NULL), so nothing refers to a deleted discount.
     ''' </summary>
     Private Function DelDiscount(ByVal ShopId As Integer, ByVal DelDate As Date) As Boolean
 
@@ -255,14 +254,14 @@ Partial Public Class frmDeleteTransactions
         Try
             strQuery = "Delete from tblDefDiscountShops " & _
                        " where discount_id in (Select discount_id  from tblDefDiscounts " & _
-                       "where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "')"
+                       "where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "')"
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
             Application.DoEvents()
 
             strQuery = "Delete from tblDefDiscountProducts " & _
                        "where discount_id in (Select discount_id  from tblDefDiscounts " &
-                       "where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "')"
+                       "where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "')"
 
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
@@ -270,12 +269,12 @@ Partial Public Class frmDeleteTransactions
 
             strQuery = "update tblSalesLineitems set discount_id=Null" & _
                       " where discount_id in (Select discount_id from tblDefDiscounts " & _
-                      "where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "')"
+                      "where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "')"
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
             Application.DoEvents()
 
-            strQuery = "Delete from tblDefDiscounts where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "'"
+            strQuery = "Delete from tblDefDiscounts where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "'"
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
             Application.DoEvents()
@@ -567,7 +566,7 @@ Partial Public Class frmDeleteTransactions
 
                         ' Not filtered by shop, so every row shows the same discount count.
                         strQuery = "SELECT COUNT(Discount_product_id) from tblDefDiscountProducts Where discount_id IN " & _
-                              "(SELECT discount_id  from tblDefDiscounts Where discount_end_date <= '" & Format(dtpDeleteUpTo.Value, "dd/MMM/yyyy") & "')"
+                              "(SELECT discount_id  from tblDefDiscounts Where discount_end_date <= '" & Format(dtpDeleteUpTo.Value, DATE_FORMAT) & "')"
 
                         dr.Item("Discount") = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strQuery, Nothing)
 
