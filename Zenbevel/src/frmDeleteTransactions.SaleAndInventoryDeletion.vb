@@ -435,6 +435,7 @@ Partial Public Class frmDeleteTransactions
         Catch ex As Exception
             ''''''''''''Error handling in case of Exception
             DeleteShopProductInventoryShopWise = False
+            Throw ex
         End Try
 
     End Function
