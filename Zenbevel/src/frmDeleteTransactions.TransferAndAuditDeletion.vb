@@ -271,6 +271,7 @@ Partial Public Class frmDeleteTransactions
             Return True
 
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
             Return False
         Finally
         End Try
@@ -352,6 +353,7 @@ Partial Public Class frmDeleteTransactions
 
             Return True
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
             Return False
         Finally
             If drReader IsNot Nothing Then drReader.Close()
@@ -420,6 +422,7 @@ Partial Public Class frmDeleteTransactions
 
             Return True
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
             Return False
         Finally
             If drReader IsNot Nothing Then drReader.Close()
