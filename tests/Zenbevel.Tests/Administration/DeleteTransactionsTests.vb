@@ -39,4 +39,20 @@ Public Class DeleteTransactionsTests
         Assert.True(blnDeleteEnabled)
     End Sub
 
+    <Fact>
+    Public Sub GetTransactionsWorksUnderAFrenchRegionalSetting()
+        AdministrationEnv.SignIn()
+        Dim intShop As Integer = CInt(AdministrationEnv.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+        AdministrationEnv.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (@Shop, '2000-06-15', 'Close', 1)", New SqlParameter("@Shop", intShop))
+        Dim objCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Dim blnDeleteEnabled As Boolean
+            Preview(intShop, blnDeleteEnabled)
+            Assert.True(blnDeleteEnabled)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = objCulture
+        End Try
+    End Sub
+
 End Class
