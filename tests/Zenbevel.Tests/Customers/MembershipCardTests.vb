@@ -1,3 +1,4 @@
+Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports Model
 
@@ -24,6 +25,26 @@ Public Class MembershipCardTests
         Assert.Equal(objCustomer.MemberNo + 1, CInt(drCard("member_no")))
         Assert.Equal(objCustomer.MemberTypeID, CInt(drCard("member_type_id")))
         Assert.Equal("Applied", drCard("status"))
+    End Sub
+
+    <Fact>
+    Public Sub ProcessWithNoCardTypeChosenKeepsTheMembersType()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, False)
+        CustomerData.Scalar("INSERT INTO tblDefGroupPolicy (member_type_id, Switch_after_points) VALUES (@Type, 10)", New SqlParameter("@Type", objCustomer.MemberTypeID))
+        CustomerData.Scalar("INSERT INTO tblMemberPointsEarnings (member_id, shop_id, earned_points, earning_date) VALUES (@Member, @Shop, 20, GETDATE())", New SqlParameter("@Member", objCustomer.MemberID), New SqlParameter("@Shop", intShopID))
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.frmCardStatusReprotAndAction
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboReadyToUpgrad").SelectedValue = objCustomer.MemberTypeID
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Equal(1, TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+            TestHelpers.Ctl(Of CheckBox)(frm, "cboSelectAll").Checked = True
+            ' Upgrade all cards to is left at its placeholder.
+            TestHelpers.Ctl(Of Button)(frm, "btnProcess").PerformClick()
+        End Using
+        Assert.Equal(objCustomer.MemberTypeID, CInt(CustomerData.Scalar("SELECT member_type_id FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID)))
     End Sub
 
 End Class
