@@ -502,7 +502,7 @@ Public Class frmAutoAssemblyCreation
     End Sub
     ''' <summary>
     ''' Builds one receipt line for the finished assembly itself, not one per component. Errors are
-    ''' shown and not rethrown.
+    ''' passed on to the caller, so FillModel stops before writing a receipt without its line.
     ''' </summary>
     Public Sub FillGRNDetail(ByRef mObjModel As Model.SupplierInvoice, ByVal dtSet As DataTable, ByVal RowState As String, ByVal Productid As Integer)
         Dim intCounter As Integer
@@ -557,7 +557,7 @@ Public Class frmAutoAssemblyCreation
             End With
 
         Catch exp
-            ShowErrorMessage(exp.Message)
+            Throw
         End Try
     End Sub
     Private Sub btnCreate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreate.Click
