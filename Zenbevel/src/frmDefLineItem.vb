@@ -532,6 +532,7 @@ Public Class frmDefLineItem
     Private Sub frmDefLineItem_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The handler is attached only here, and Activated follows Load, so the binding done
         ' during Load does not reach it.
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         txtName.Focus()
     End Sub
