@@ -452,6 +452,7 @@ Public Class frmProductVariable1
     Private Sub frmProductVariable1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The selection handler is wired here instead of with Handles, so grid bindings made
         ' during Load do not fill the fields.
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 
