@@ -441,6 +441,7 @@ Public Class frmDefProductVariable2
 #End Region
 
     Private Sub frmDefProductVariable2_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        RemoveHandler Me.grdAllRecords.SelectionChanged, AddressOf Me.grdAllRecords_SelectionChanged
         AddHandler Me.grdAllRecords.SelectionChanged, AddressOf Me.grdAllRecords_SelectionChanged
     End Sub
 
