@@ -2,7 +2,8 @@ Imports DAL
 Imports Model
 
 ' The attribute definition screens (frmDefLineItem, frmDefCategory, frmDefSubCategory,
-' frmDefProdcutVariable3): the DAL calls they make to save, check and delete.
+' frmDefProdcutVariable3): the DAL calls they make to save, check and delete, and the line
+' item screen's update of a row picked in its list.
 Public Class DefinitionTests
 
     <Fact>
@@ -14,6 +15,30 @@ Public Class DefinitionTests
         ' size and colour.
         Assert.Equal(1, dtSizes.Select("[Line Item ID] = " & objLineItem.LineItemID & " AND [Read Only] = 'READONLY'").Length)
         Assert.Equal(1, dtColours.Select("[Line Item ID] = " & objLineItem.LineItemID & " AND [Read Only] = 'READONLY'").Length)
+    End Sub
+
+    ''' <summary>
+    ''' frmDefLineItem: a line item picked in the list and updated keeps the comments it was saved
+    ''' with (the POS-based line item setting is off).
+    ''' </summary>
+    <Fact>
+    Public Sub LineItemUpdatedOnTheScreenKeepsItsComments()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefLineItems SET comments = 'Kept', product_code = '" & TestHelpers.Unique("C") & "' WHERE line_item_id = " & objLineItem.LineItemID, Nothing)
+        ProductForms.SignIn()
+        Using frm As New Zenbevel.frmDefLineItem
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            For intRow As Integer = 0 To grd.RowCount - 1
+                If grd.GetRow(intRow).Cells(0).Value.ToString = CStr(objLineItem.LineItemID) Then grd.Row = intRow
+            Next
+            ' The list's handler, which the screen attaches when it is activated, loads the row.
+            frm.GetType().GetMethod("grdAllRecords_SelectionChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {grd, EventArgs.Empty})
+            Assert.Equal(objLineItem.LineItemName, TestHelpers.Ctl(Of System.Windows.Forms.TextBox)(frm, "txtName").Text)
+            TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnUpdate").PerformClick()
+        End Using
+        Assert.Equal("Kept", New DALReports().ReturnDataRow("SELECT comments FROM tblDefLineItems WHERE line_item_id = " & objLineItem.LineItemID)(0).ToString)
     End Sub
 
     <Fact>

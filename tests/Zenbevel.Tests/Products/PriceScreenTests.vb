@@ -50,6 +50,38 @@ Public Class PriceScreenTests
         Assert.Equal(New String() {"Assembly -6"}, Moves(intPart))
     End Sub
 
+    ''' <summary>
+    ''' The auto assembly screen lists the assemblies sold at the signed-in shop, which it books
+    ''' them to; what another shop sold of the same assembly is not counted in.
+    ''' </summary>
+    <Fact>
+    Public Sub AssemblySoldAtAnotherShopIsNotCounted()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objAssembly As Product = ProductData.NewProduct(objLineItem, 100)
+        Dim intAssembly As Integer = PurchasingData.ProductItemID(objAssembly)
+        Dim intPart As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 20))
+        Dim objPart As New ProductAssembly With {.RowState = "Add", .ProductIDAssembly = intAssembly, .Product = New Product With {.ProductID = intPart}, .Quantity = 2}
+        Assert.True(New ProductDAL().SaveAssembly(New List(Of ProductAssembly) From {ProductData.Logged(objPart, objPart.ActivityLog)}))
+        ' Sold 3 times today at the signed-in shop (1) and 4 times at shop 2.
+        For Each intSale As Integer() In {New Integer() {1, 3}, New Integer() {2, 4}}
+            SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "DECLARE @id int SELECT @id = ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = " & intSale(0) & " " & _
+                "INSERT INTO tblSales (shop_id, sale_id, sale_date) VALUES (" & intSale(0) & ", @id, GETDATE()) " & _
+                "INSERT INTO tblSalesLineItems (shop_id, sale_id, product_item_id, qty, is_return_item) VALUES (" & intSale(0) & ", @id, " & intAssembly & ", " & intSale(1) & ", 0)", Nothing)
+        Next
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProducts SET basic_designed = 2 WHERE product_id = " & objAssembly.ProductID, Nothing)
+        ProductForms.SignInWithLists()
+        Using mdi As New Zenbevel.MDIParent1
+            mdi.Show()
+            Dim frm As New Zenbevel.frmAutoAssemblyCreation
+            mdi.ShowForm(frm)
+            Application.DoEvents()
+            TestHelpers.Ctl(Of Button)(frm, "btnloaditems").PerformClick()
+            Dim dtSold As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Assert.Equal(3.0, CDbl(dtSold.Select("Product_Item_ID = " & intAssembly)(0)("Quantity")))
+            frm.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TouchProductIsSavedUnderItsGroup()
         Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 30)
