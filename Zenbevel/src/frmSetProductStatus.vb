@@ -335,6 +335,7 @@ Public Class frmSetProductStatus
     End Sub
 
     Private Sub frmSetProductStatus_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         Try
             SetShopComboOnMDI(False)
