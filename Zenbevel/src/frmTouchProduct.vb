@@ -660,6 +660,7 @@ Public Class frmTouchProduct
     Private Sub frmTouchProduct_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' The selection handler is attached here and in tab Selecting rather than with Handles.
         ' Selection changes raised while Load fills the grid therefore do not run it.
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
 
     End Sub
@@ -998,6 +999,7 @@ Public Class frmTouchProduct
             ' Selecting fires before the switch, so SelectedIndex still holds the tab being left;
             ' e.TabPageIndex is the tab being entered.
             If e.TabPageIndex = EnumTab.Tab1 Then
+                RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
                 AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
             Else
                 cboProductGroup_SelectedIndexChanged(Nothing, Nothing)
