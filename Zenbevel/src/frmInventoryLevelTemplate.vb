@@ -423,6 +423,7 @@ Public Class frmInventoryLevelTemplate
     End Sub
 
     Private Sub frmDefInventoryLevelTemplate_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+        RemoveHandler Me.grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler Me.grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click, btnNew.Click, btnUpdate.Click, btnDelete.Click, btnCancel.Click, btnExit.Click
