@@ -479,6 +479,8 @@ Public Class frmChangeProductCostPrice11
             Else
                 dt = New ChangeProductCostPriceDAL().GenerateReport(IIf(lstLineItems.SelectedIDs = "", "", " AND tblDefProducts.line_item_id IN (" & lstLineItems.SelectedIDs & ")") & IIf(lstProducts.SelectedIDs = "", "", " AND tblDefProducts.product_id IN (" & lstProducts.SelectedIDs & ")"), lstProducts.SelectedIDs)
             End If
+            ' The new price column (NRate) that ApplyPrice fills and FillModel reads.
+            dt.Columns.Add("NPrice", GetType(System.Double))
 
             grdAllRecords.DataSource = dt
             ' RetrieveStructure rebuilds every column from the new table. Format, edit type,
