@@ -475,7 +475,7 @@ Public Class frmChangeProductCostPrice11
             ' A typed product code takes precedence over the line item and product list
             ' selections.
             If UiCtrlProductCode1.Text.Trim.Length > 0 Then
-                dt = New ChangeProductCostPriceDAL().GenerateReport(UiCtrlProductCode1.LineItemID, UiCtrlProductCode1.ProductID)
+                dt = New ChangeProductCostPriceDAL().GenerateReport(" AND tblDefProducts.product_id = " & UiCtrlProductCode1.ProductID, CStr(UiCtrlProductCode1.ProductID))
             Else
                 dt = New ChangeProductCostPriceDAL().GenerateReport(IIf(lstLineItems.SelectedIDs = "", "", " AND tblDefProducts.line_item_id IN (" & lstLineItems.SelectedIDs & ")") & IIf(lstProducts.SelectedIDs = "", "", " AND tblDefProducts.product_id IN (" & lstProducts.SelectedIDs & ")"), lstProducts.SelectedIDs)
             End If
