@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 
 Public Class frmEmptyProducts
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
     Dim con_str As String = System.Configuration.ConfigurationManager.ConnectionStrings("CON_STR").ConnectionString
 
@@ -8,7 +9,12 @@ Public Class frmEmptyProducts
         Try
             ' If the icon can't be loaded, the form keeps its default icon and the list still
             ' loads.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon)
+            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon
+            Try
+                Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+            Finally
+                DestroyIcon(hIcon)
+            End Try
         Catch ex As Exception
 
         End Try
