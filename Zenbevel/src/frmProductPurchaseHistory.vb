@@ -7,6 +7,7 @@ Imports Utility
 ''' </summary>
 Public Class frmProductPurchaseHistory
     Implements IGeneral
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
     Private _ItemID As Integer
     Private _ShopID As Integer = 0
@@ -488,7 +489,12 @@ Public Class frmProductPurchaseHistory
             Try
                 ' If the icon cannot be loaded, the form keeps its default icon and loading
                 ' continues.
-                Me.Icon = Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon)
+                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon
+                Try
+                    Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+                Finally
+                    DestroyIcon(hIcon)
+                End Try
             Catch ex As Exception
             End Try
 
