@@ -103,7 +103,7 @@ Public Class TouchScreenDAL
             For Each objTouchScreen As Model.TouchScreen In objTouchScreens
                 strSql = "INSERT INTO tblDefTouchGroupProduct ( Touch_Group_ID, TouchProduct_Name, Touch_Product_order, TouchProduct_Item_ID) " & _
                          " VALUES ('" & objTouchScreen.Touch_Group_ID & "',N'" & objTouchScreen.TouchProduct_Name.Trim.Replace("'", "''") & "', '" & objTouchScreen.Touch_Product_order & "','" & objTouchScreen.TouchProduct_Item_ID & "') "
-                objTouchScreen.TouchGroupID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql))
+                SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
 
             Next
 
@@ -250,7 +250,7 @@ Public Class TouchScreenDAL
             dt.Fill(Dtcheckin2)
             Return Dtcheckin2
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Function
     Public Function GetDetailByGroups(Optional ByVal GroupId As Integer = 0) As DataTable
@@ -279,7 +279,7 @@ Public Class TouchScreenDAL
             dt.Fill(Dtcheckin2)
             Return Dtcheckin2
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Function
     Public Function GetAllTuochProducts(ByVal GroupId As Integer)
