@@ -104,7 +104,7 @@ Public Class SupplierPaymentDAL
             End Using
 
             strSQL = "SELECT     SUM(invoice_amount+ isnull(adjustment_amount,0) + ((invoice_amount+ isnull(adjustment_amount,0)) * (sales_tax/100))) AS Total  FROM         tblSupplierInvoice  WHERE     (invoice_date > CONVERT(DATETIME, '" & _
-                        ClosingDate & "', 102)) AND (payment_mode = 'Credit')  AND (supplier_id =" & _
+                        ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "', 102)) AND (payment_mode = 'Credit')  AND (supplier_id =" & _
                         SupplierID & ") AND (invoice_no <> 'ClosingInv')"
 
             Using dr As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
@@ -124,7 +124,7 @@ Public Class SupplierPaymentDAL
                         "tblSupplierPayments.supplier_payment_id = tblSupplierAccounts.transaction_id " & _
                         "WHERE (tblSupplierPayments.supplier_id = " & SupplierID & _
                         ") AND (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & _
-                        ClosingDate & "', 102)) " & _
+                        ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "', 102)) " & _
                         "AND (tblSupplierAccounts.transaction_type = '" & Utility.EnumTransactionType.Payment.ToString & "')"
 
             Using dr As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
@@ -145,7 +145,7 @@ Public Class SupplierPaymentDAL
                         "tblSuppPurchaseReturn.return_id = tblSupplierAccounts.transaction_id " & _
                         "WHERE (tblSuppPurchaseReturn.supplier_id = " & SupplierID & _
                         ") AND (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & _
-                        ClosingDate & "', 102)) AND (tblSupplierAccounts.transaction_type = '" & _
+                        ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "', 102)) AND (tblSupplierAccounts.transaction_type = '" & _
                         Utility.EnumTransactionType.Return.ToString & "')"
 
             Using dr As SqlClient.SqlDataReader = SqlHelper.ExecuteReader( _
@@ -376,7 +376,7 @@ Public Class SupplierPaymentDAL
                                     SupplierID & "')"
 
             If PayClosingValue = 1 Then
-                strSQL = strSQL & " AND   (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & ClosingDate & "', 102))"
+                strSQL = strSQL & " AND   (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "', 102))"
             End If
 
             SupplPayAdapter = New SqlClient.SqlDataAdapter(strSQL, SQLHelper.CON_STR)
@@ -429,7 +429,7 @@ Public Class SupplierPaymentDAL
                                     "BETWEEN Convert(Datetime,'" & Format(dptFromDate, "yyyy-MM-dd") & "',102) and Convert(Datetime,'" & _
                                     Format(dptToDate, "yyyy-MM-dd") & "',102)"
                 If PayClosingValue = 1 Then
-                    strSQL = strSQL & " AND   (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & ClosingDate & "', 102))"
+                    strSQL = strSQL & " AND   (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "', 102))"
                 End If
             Else
                 strSQL = " SELECT     " & _
@@ -462,7 +462,7 @@ Public Class SupplierPaymentDAL
                                   "BETWEEN Convert(Datetime,'" & Format(dptFromDate, "yyyy-MM-dd") & "',102) and Convert(Datetime,'" & _
                                   Format(dptToDate, "yyyy-MM-dd") & "',102)"
                 If PayClosingValue = 1 Then
-                    strSQL = strSQL & " AND   (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & ClosingDate & "', 102))"
+                    strSQL = strSQL & " AND   (tblSupplierAccounts.tranaction_date > CONVERT(DATETIME, '" & ClosingDate.ToString("yyyyMMdd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "', 102))"
                 End If
             End If
 
