@@ -536,6 +536,7 @@ Public Class frmSupplierPayments
 #Region "Form Events"
     Private Sub frmDefArea_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         Try
             SetShopComboOnMDI(False)
