@@ -448,7 +448,7 @@ Public Class STRProcessDAL
                         strsql = " Insert INTO tblStrItems (Str_ID, carton_no, Product_Item_id, str_quantity, " _
                         & " dispatch_quantity, receive_quantity, Dispatch_Shop_ID , Receive_Shop_ID,Net_Dispatch_qty, product_price, cost_price) VALUES ('" & msta _
                         & "', '" & Replace(Obj.CartoonNumber, "'", "''") & "', " & Obj.ProductItemId & ", NULL, " & Obj.DispatchQty _
-                        & ", 0, " & Obj.DispatchShopId & ", " & Obj.ReceiveShopId & ", " & Obj.DispatchQty & " , " & Obj.ProductPrice & " , " & dblPrice & " ) Select Ident_Current('tblStrItems') "
+                        & ", 0, " & Obj.DispatchShopId & ", " & Obj.ReceiveShopId & ", " & Obj.DispatchQty & " , " & Obj.ProductPrice & " , " & dblPrice & " ) Select Scope_Identity() "
 
                         Obj.STRID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strsql)
                         strsql = " Insert INTO tblStrItems (Str_Item_Id, Str_ID, carton_no, Product_Item_id, str_quantity, " _
@@ -502,7 +502,7 @@ Public Class STRProcessDAL
 
                             Else
                                 strsql = " Insert Into tblShopProductInventory (shop_id, product_Item_id, quantity) " _
-                                    & "VALUES (" & Obj.DispatchShopId & ", " & Obj.ProductItemId & ", " & Obj.DispatchQty * -1 & ") Select Ident_Current('tblShopProductInventory') "
+                                    & "VALUES (" & Obj.DispatchShopId & ", " & Obj.ProductItemId & ", " & Obj.DispatchQty * -1 & ") Select Scope_Identity() "
                                 Obj.PhysicalInvWastagID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strsql)
                                 strsql = " Insert Into tblShopProductInventory (shop_inventory_id, shop_id, product_Item_id, quantity) " _
                                    & "VALUES (" & Obj.PhysicalInvWastagID & ", " & Obj.DispatchShopId & ", " & Obj.ProductItemId & ", " & Obj.DispatchQty * -1 & ") "
@@ -615,7 +615,7 @@ Public Class STRProcessDAL
                         strsql = " Insert INTO tblStrItems (Str_ID, carton_no, Product_Item_id, str_quantity, " _
                         & " dispatch_quantity, receive_quantity, Dispatch_Shop_ID , Receive_Shop_ID,Net_Dispatch_qty, product_price) VALUES ('" & msta _
                         & "', '" & Replace(Obj.CartoonNumber, "'", "''") & "', " & Obj.ProductItemId & ", NULL, NULL, " & Obj.ReceiveQty _
-                        & ", " & Obj.DispatchShopId & ", " & Obj.ReceiveShopId & ", 0, " & Obj.ProductPrice & " ) Select Ident_Current('tblStrItems')"
+                        & ", " & Obj.DispatchShopId & ", " & Obj.ReceiveShopId & ", 0, " & Obj.ProductPrice & " ) Select Scope_Identity()"
                         Obj.STRID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strsql)
 
                         strsql = " Insert INTO tblStrItems (Str_Item_Id, Str_ID, carton_no, Product_Item_id, str_quantity, " _
@@ -679,7 +679,7 @@ Public Class STRProcessDAL
 
                             If Obj.DispatchQty <> Obj.ReceiveQty Then
                                 strsql = " Insert Into tblStrItemAdjustment (str_item_id, Dispatch_Shop_ID , Receive_Shop_ID) " _
-                                    & "VALUES (" & Obj.STRID & "," & Obj.DispatchShopId & "," & Obj.ReceiveShopId & ") Select Ident_Current('tblStrItemAdjustment') "
+                                    & "VALUES (" & Obj.STRID & "," & Obj.DispatchShopId & "," & Obj.ReceiveShopId & ") Select Scope_Identity() "
                                 Obj.PhysicalInvWastagID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strsql, Nothing)
 
                                 strsql = " Insert Into tblStrItemAdjustment (str_item_adj_id, str_item_id, Dispatch_Shop_ID , Receive_Shop_ID) " _
