@@ -137,4 +137,29 @@ Public Class SupplierAccountTests
         Assert.Equal(-60.0, objSummary.TotalReturns)
     End Sub
 
+    <Fact>
+    Public Sub PaymentSummaryStartsFromTheLatestClosing()
+        Dim objUser As SecurityUser = SignedIn()
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier(2000)
+
+        ' A closing after the opening, as frmSuppAccountClosing saves it.
+        Dim objClosing As New SupplierAccountClosing
+        With objClosing
+            .Supplier = objSupplier
+            .ClosingDate = Date.Today.AddDays(-10).AddHours(23).AddMinutes(59)
+            .ClosingBalance = 1500
+            .User = objUser
+            .ActivityLog = New ActivityLog
+            .ActivityLog.ShopID = -1
+            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.LogGroup = "Purchase"
+            .ActivityLog.UserID = 1
+        End With
+        Assert.True(New SupplierAccountClosingDAL().Add(objClosing))
+
+        Dim dtClosing As Date = New SupplierPaymentDAL().GetPurchaseLastClosingDate(objSupplier.SupplierID)
+        Assert.Equal(objClosing.ClosingDate, dtClosing)
+        Assert.Equal(1500.0, New SupplierPaymentDAL().GetPaymentDetail(objSupplier.SupplierID, dtClosing).OpeningBalance)
+    End Sub
+
 End Class
