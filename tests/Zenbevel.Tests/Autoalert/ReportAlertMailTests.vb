@@ -64,4 +64,17 @@ Public Class ReportAlertMailTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SendTimerRunsOnAfterATickWithNothingToSend()
+        MessageBoxes.Start()
+        AutoalertEnv.Scalar("DELETE FROM tblAlertMessages")
+        Using frm As New Autoalert.SendE_Mails
+            frm.Show()
+            AutoalertEnv.Raise(frm, "timerSendMessages_Tick", EventArgs.Empty)
+            Assert.True(TestHelpers.Ctl(Of Timer)(frm, "timerSendMessages").Enabled)
+            Assert.True(TestHelpers.Ctl(Of Button)(frm, "Button1").Enabled)
+            TestHelpers.Ctl(Of NotifyIcon)(frm, "NotifyIcon1").Visible = False
+        End Using
+    End Sub
+
 End Class
