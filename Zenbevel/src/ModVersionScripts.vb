@@ -542,7 +542,7 @@ Partial Module ModVersionScripts
     ''' <summary>
     ''' Scripts are skipped on a database that is not the publisher once replication is done, so
     ''' replicated subscribers take changes from the publisher. Script errors are logged and shown,
-    ''' but the function still returns True. Only an error outside that inner block reaches the
+    ''' and the function returns False. An error outside that inner block reaches the
     ''' outer Catch, which leaves the result at its default of False.
     ''' </summary>
     Private Function funUpdateVersion6121() As Boolean
@@ -574,6 +574,7 @@ Partial Module ModVersionScripts
 
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strUpdateLog, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblSchemaVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
 
                 End Try
 
