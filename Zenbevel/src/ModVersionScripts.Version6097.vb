@@ -3,9 +3,9 @@ Imports DAL
 Partial Module ModVersionScripts
     ''' <summary>
     ''' Applies release 6097. It runs the listed SQL scripts, logs to UpdateLog in the startup
-    ''' folder, then copies the report layouts. It returns True once the copy step is past. If an
-    ''' error is raised outside the script run, the message is shown and it returns the Boolean
-    ''' default, False.
+    ''' folder, then copies the report layouts. It returns True once the copy step is past, and
+    ''' False after a failed script. If an error is raised outside the script run, the message is
+    ''' shown and it returns the Boolean default, False.
     ''' </summary>
     Private Function funUpdateVersion6097() As Boolean
 
@@ -88,8 +88,8 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & LogFileName, "===================  " & VersionNo & " =============================", VersionNo)
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & LogFileName, "===============================================================", VersionNo)
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & LogFileName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", VersionNo)
-                ' A failing script is logged with the error text and shown to the user. It stops
-                ' neither the layout copy nor the True result.
+                ' A failing script is logged with the error text and shown to the user, and the
+                ' function returns False.
                 Try
 
                     UtilityDAL.funExecuteScriptFile(Application.StartupPath.ToString(), FileNames, VersionNo)
@@ -97,6 +97,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & LogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, VersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
 
                 End Try
                 FileNames = Nothing
