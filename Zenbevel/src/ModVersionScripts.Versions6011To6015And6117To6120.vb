@@ -52,8 +52,7 @@ Partial Module ModVersionScripts
                 funSaveToFile(Application.StartupPath.ToString & "\" & strPath, "Update Date: " & GetServerDateTime.Date & "", dblVersionNo)
                 Try
                     ' Any exception that escapes script execution lands in the Catch below. It is
-                    ' logged and shown there instead of passed up, and execution continues with
-                    ' the report refresh.
+                    ' logged and shown there instead of passed up, and the method returns False.
                     funExecuteScriptFile(Application.StartupPath.ToString, con, dblVersionNo)
 
                 Catch ex As Exception
@@ -61,6 +60,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -74,8 +74,7 @@ Partial Module ModVersionScripts
                 funCopyReport("Purchase\", "rptPOReport.rpt", True)
 
             End If
-            ' This is reached even after the inner Catch has handled a script failure, so True
-            ' only means the method finished, not that every script succeeded.
+            ' This is reached only when no script failed.
             Return True
         Catch ex As Exception
             ' After this message the function ends with no Return, so it yields the Boolean
@@ -128,6 +127,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -181,6 +181,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -242,6 +243,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -296,6 +298,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -347,6 +350,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -393,6 +397,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -440,6 +445,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
@@ -498,6 +504,7 @@ Partial Module ModVersionScripts
                     funSaveToFile(Application.StartupPath.ToString & "" & "\" & strPath, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersionNo)
                     'Show the message to user that an error has occured while trying to update
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 con = Nothing
             End If
