@@ -8,9 +8,8 @@ Partial Module ModVersionScripts
     ''' <summary>
     ''' Applies release 6016. It runs the scripts and writes the log only when replication allows,
     ''' then copies three report layouts if a Release folder sits beside the executable. It returns
-    ''' True even when a script failed, because that failure is caught inside. It returns False only
-    ''' when an exception reaches the outer Catch, since a Boolean function with no Return yields
-    ''' False.
+    ''' False when a script fails, and also when an exception reaches the outer Catch, since a
+    ''' Boolean function with no Return yields False.
     ''' </summary>
     Private Function funUpdateVersion6016() As Boolean
         Try
@@ -57,9 +56,8 @@ Partial Module ModVersionScripts
                 ' runs and the method returns False.
                 funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, "Update Date: " & CBOCollectionDAL.GetServerDateTime().Date & "", dblVersion)
 
-                ' This inner Try keeps a script failure from reaching the outer Catch. The report
-                ' copy still runs and the method still returns True, so the failure shows only in
-                ' the log and in the message box.
+                ' This inner Try keeps a script failure from reaching the outer Catch. The failure
+                ' is logged and shown, and the method returns False.
                 Try
                     funExecuteScriptFile(Application.StartupPath.ToString, strScriptFiles, dblVersion)
                 Catch ex As Exception
@@ -68,6 +66,7 @@ Partial Module ModVersionScripts
                     ' the user sees only the generic message.
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -135,10 +134,11 @@ Partial Module ModVersionScripts
                 Try
                     funExecuteScriptFile(Application.StartupPath.ToString, strScriptFiles, dblVersion)
                 Catch ex As Exception
-                    ' Err.Description is the caught exception's message here. The method still
-                    ' goes on to the report copy and returns True.
+                    ' Err.Description is the caught exception's message here. The method then
+                    ' returns False.
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -188,6 +188,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -234,7 +235,7 @@ Partial Module ModVersionScripts
             strScriptFiles.Add("Release\6019_8_UpdateStockReportSecScript.sql")
             strScriptFiles.Add("Release\6019_10_Add_RCMSConfigKey.sql")
             ' This script's name refers to a unique key. If existing rows break that key, the
-            ' exception is caught by the inner Catch, logged, and the method still returns True.
+            ' exception is caught by the inner Catch, logged, and the method returns False.
             strScriptFiles.Add("Release\6019_11_UniqueKeyOnShopProductInventory.sql")
             strScriptFiles.Add("Release\6019_12_D25_Secrurity_Script.sql")
 
@@ -252,6 +253,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -318,6 +320,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -383,6 +386,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -448,6 +452,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -518,6 +523,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString & "\" & strlogFile, GetMessageString("gMsgErrVerUpdate") + Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScriptFiles = Nothing
             End If
@@ -532,8 +538,7 @@ Partial Module ModVersionScripts
                 funCopyReport("Account Reports", "\rptDaliySalesPositionReport.rpt", True)
             End If
 
-            ' Like every method here, this returns True even when a script failed inside the inner
-            ' Try. Read the UpdateLog to confirm a clean run.
+            ' This is reached only when no script failed.
             Return True
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
