@@ -8,9 +8,8 @@ Partial Module ModVersionScripts
     ''' <summary>
     ''' Applies release 6024 in two stages: it logs a banner and runs the SQL scripts when
     ''' blnRunScript allows, then copies report layouts. It returns True once both stages are
-    ''' reached, even if a script failed, because that failure is caught and reported inside. It
-    ''' returns False, the default, only when something outside the inner Try throws, such as a log
-    ''' write or the server date lookup.
+    ''' reached. It returns False when a script fails, and, as the default, when something outside
+    ''' the inner Try throws, such as a log write or the server date lookup.
     ''' </summary>
     Private Function funUpdateVersion6024() As Boolean
         Try
@@ -53,12 +52,13 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dblNewUpdateVer)
                 Try
                     ' A failure here is logged with Err.Description, which the Catch fills from
-                    ' the caught exception, and then shown to the user. Execution still carries on
-                    ' to the report copy rather than stopping this release.
+                    ' the caught exception, and then shown to the user. The function then returns
+                    ' False and skips the report copy.
                     UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString, colArrFiles, dblNewUpdateVer)
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
@@ -68,7 +68,7 @@ Partial Module ModVersionScripts
             If System.IO.Directory.Exists(Application.StartupPath & "\Release") Then
                 funCopyReport("Purchase", "\rptGRNDateWiseReport.rpt", True)
             End If
-            ' This is also reached after a script failure handled by the inner Catch.
+            ' This is reached only when no script failed.
             funUpdateVersion6024 = True
         Catch ex As Exception
             ' The message is shown and the function returns False.
@@ -117,6 +117,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
@@ -163,6 +164,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
@@ -230,6 +232,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
@@ -279,6 +282,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
@@ -330,6 +334,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
@@ -402,6 +407,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblNewUpdateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colArrFiles = Nothing
             End If
