@@ -8,9 +8,9 @@ Partial Module ModVersionScripts
     '************************************************
     Private Function funUpdateVersion6031() As Boolean
         ' Applies release 6031. Its scripts run unless this database is a replicated subscriber.
-        ' Report templates are then refreshed if a Release folder exists. Returns True even when a
-        ' script fails, because that failure is caught and logged inside. It returns False, the
-        ' Boolean default, only when something else throws, after the message is shown.
+        ' Report templates are then refreshed if a Release folder exists. Returns False when a
+        ' script fails. It also returns False, the Boolean default, when something else throws,
+        ' after the message is shown.
         Try
             Dim strLogFileName As String = "UpdateLog"
             Dim dblCurrentLoadedVersion As Double
@@ -56,11 +56,12 @@ Partial Module ModVersionScripts
                     ' just the generic message, so the log is where the cause appears.
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentLoadedVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colUpdateScripts = Nothing
             End If
 
-            ' Runs whether the scripts ran, were skipped or failed. A subscriber that skipped its
+            ' Runs whether the scripts ran or were skipped. A subscriber that skipped its
             ' scripts still gets the refreshed report templates.
             If Directory.Exists(Application.StartupPath & "\Release") = True Then
 
@@ -77,8 +78,7 @@ Partial Module ModVersionScripts
 
             End If
 
-            ' Also reached after a caught script failure, so callers cannot tell from the result
-            ' whether the scripts succeeded.
+            ' Reached only when no script failed.
             Return True
         Catch ex As Exception
             ' Any failure outside the script run, such as a log write or a report copy, ends here,
@@ -89,7 +89,7 @@ Partial Module ModVersionScripts
 
     Private Function funUpdateVersion6032() As Boolean
         ' Release 6032, same flow as 6031. Scripts are skipped on a replicated non-publisher.
-        ' Errors in the script run are logged and swallowed. The report copy depends only on the
+        ' A failed script run is logged and returns False. The report copy depends only on the
         ' Release folder.
         Try
             Dim strLogFileName As String = "UpdateLog"
@@ -125,11 +125,12 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFileName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dblCurrentLoadedVersion)
                 Try
                     ' One call runs the whole list. A failure anywhere in it lands in the Catch
-                    ' below and does not stop the report copy or the True result.
+                    ' below, which returns False.
                     UtilityDAL.funExecuteScriptFile(Application.StartupPath.ToString, colUpdateScripts, dblCurrentLoadedVersion)
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentLoadedVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colUpdateScripts = Nothing
             End If
@@ -143,7 +144,7 @@ Partial Module ModVersionScripts
                 funCopyReport("Inventory Reports", "\crptStrSS.rpt", True)
             End If
 
-            ' Also returned after a logged script failure.
+            ' Not reached after a script failure.
             Return True
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
@@ -203,6 +204,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentLoadedVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colUpdateScripts = Nothing
             End If
@@ -284,6 +286,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentLoadedVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colUpdateScripts = Nothing
             End If
@@ -382,6 +385,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentLoadedVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 colUpdateScripts = Nothing
             End If
@@ -391,8 +395,7 @@ Partial Module ModVersionScripts
 
             End If
 
-            ' True here does not mean the scripts ran. They may have been skipped, or may have
-            ' failed and been logged.
+            ' True here does not mean the scripts ran. They may have been skipped.
             Return True
         Catch ex As Exception
             ' Reached only for failures outside the inner script Try, and the function then
