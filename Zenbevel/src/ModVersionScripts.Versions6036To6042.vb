@@ -85,14 +85,15 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", updateVer)
 
                 Try
-                    ' A failing script does not stop the step. The error is logged and shown, the
-                    ' report copy below still runs, and the function still returns True.
+                    ' A failing script stops the step. The error is logged and shown, and the
+                    ' function returns False.
                     UtilityDAL.funExecuteScriptFile(Application.StartupPath.ToString, grsfile, updateVer)
                 Catch ex As Exception
                     ' Inside a Catch, Err.Description holds the caught exception's message. The
                     ' log line is therefore the localized prefix followed by the error text.
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
@@ -105,8 +106,7 @@ Partial Module ModVersionScripts
                 funCopyReport("Purchase", "\crptPurchaseOrder.rpt", True)
             End If
 
-            ' Also reached after a caught script failure, so True means the step ran to the end,
-            ' not that every script succeeded.
+            ' Reached only when no script failed.
             Return True
 
         Catch ex As Exception
@@ -162,6 +162,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
@@ -206,6 +207,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
@@ -268,6 +270,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
@@ -317,6 +320,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
@@ -373,6 +377,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
@@ -427,6 +432,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & gstrLogFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, updateVer)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 grsfile = Nothing
             End If
