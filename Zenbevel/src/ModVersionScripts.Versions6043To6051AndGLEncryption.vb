@@ -61,14 +61,15 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dblVersion)
 
                 Try
-                    ' A script failure is caught here, logged and shown. Execution then goes on to
-                    ' the report copy and the method still returns True.
+                    ' A script failure is caught here, logged and shown, and the method returns
+                    ' False.
                     UtilityDAL.funExecuteScriptFile(Application.StartupPath.ToString, colScripts, dblVersion)
                 Catch ex As Exception
                     ' Inside this Catch, Err.Description carries the message of the exception just
                     ' caught.
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 colScripts = Nothing
@@ -87,7 +88,7 @@ Partial Module ModVersionScripts
             Return True
         Catch Ex As Exception
             ' This is reached only for failures outside the inner Try, such as log writing,
-            ' reading the server date or copying reports. It is the only path that returns False.
+            ' reading the server date or copying reports. It returns False as well.
             ShowErrorMessage(Ex.Message)
             Return False
         End Try
@@ -140,6 +141,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 colScripts = Nothing
@@ -196,6 +198,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 colScripts = Nothing
@@ -250,6 +253,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 colScripts = Nothing
@@ -434,6 +438,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 colScripts = Nothing
@@ -481,6 +486,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 colScripts = Nothing
