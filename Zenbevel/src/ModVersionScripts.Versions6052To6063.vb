@@ -6,10 +6,9 @@ Imports System.Data.SqlClient
 Partial Module ModVersionScripts
 
     ''' <summary>
-    ''' Upgrade step for 6052. It returns True even when a script fails, because that failure is
-    ''' caught and reported inside. It returns False (the Boolean default) only when something
-    ''' outside that inner block throws, such as a log write, the server date lookup or the folder
-    ''' check.
+    ''' Upgrade step for 6052. It returns False when a script fails, which is caught and reported
+    ''' inside, and also (the Boolean default) when something outside that inner block throws, such
+    ''' as a log write, the server date lookup or the folder check.
     ''' </summary>
     Private Function funUpdateVersion6052() As Boolean
         Try
@@ -50,10 +49,11 @@ Partial Module ModVersionScripts
                 Catch Ex As Exception
                     ' Inside a Catch, Err.Description holds the message of the caught exception,
                     ' so the log line is the localized error text followed by that message. The
-                    ' exception is not rethrown, so the steps below still run.
+                    ' exception is not rethrown; the function returns False.
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strFileDirectory, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentVersion)
                     strMsg = GetMessageString("gMsgErrVerUpdate")
                     ShowErrorMessage(strMsg)
+                    Return False
                 End Try
                 strScripts = Nothing
             End If
@@ -147,6 +147,7 @@ Partial Module ModVersionScripts
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strFileDirectory, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentVersion)
                     strMsg = GetMessageString("gMsgErrVerUpdate")
                     ShowErrorMessage(strMsg)
+                    Return False
                 End Try
                 strScripts = Nothing
             End If
@@ -212,6 +213,7 @@ Partial Module ModVersionScripts
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strFileDirectory, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentVersion)
                     strMsg = GetMessageString("gMsgErrVerUpdate")
                     ShowErrorMessage(strMsg)
+                    Return False
                 End Try
                 strScripts = Nothing
             End If
@@ -263,6 +265,7 @@ Partial Module ModVersionScripts
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strFileDirectory, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentVersion)
                     strMsg = GetMessageString("gMsgErrVerUpdate")
                     ShowErrorMessage(strMsg)
+                    Return False
                 End Try
                 strScripts = Nothing
             End If
@@ -324,6 +327,7 @@ Partial Module ModVersionScripts
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strFileDirectory, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblCurrentVersion)
                     strMsg = GetMessageString("gMsgErrVerUpdate")
                     ShowErrorMessage(strMsg)
+                    Return False
                 End Try
                 strScripts = Nothing
             End If
