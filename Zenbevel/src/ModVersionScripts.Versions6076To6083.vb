@@ -6,8 +6,8 @@ Imports DAL
 Partial Module ModVersionScripts
     ''' <summary>
     ''' Runs the 6076 update. It logs a header to UpdateLog and executes the script list, unless the
-    ''' database is a replication subscriber. It returns True unless an error escapes the inner
-    ''' script Try.
+    ''' database is a replication subscriber. It returns True unless a script fails or an error
+    ''' occurs outside the inner script Try.
     ''' </summary>
     Private Function funUpdateVersion6076() As Boolean
         Try
@@ -44,8 +44,8 @@ Partial Module ModVersionScripts
                 ' The date comes from the database server, not the workstation clock. .Date drops
                 ' the time part, so only the day is written.
                 UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strErrFileName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dblVersion)
-                ' A script failure is logged and shown to the user but stops nothing else. The
-                ' rest of the function still runs.
+                ' A script failure is logged and shown to the user, and the function returns
+                ' False.
                 Try
                     ' Nothing was added to the collection for this version, so the header is
                     ' logged with no script files behind it. Script paths are resolved against the
@@ -57,6 +57,7 @@ Partial Module ModVersionScripts
                     ' appended.
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strErrFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ArrStrScriptFiles = Nothing
             End If
@@ -64,12 +65,11 @@ Partial Module ModVersionScripts
             End If
 
 
-            ' This is reached even when a script fails, because the inner Catch does not rethrow.
-            ' True here does not prove every script succeeded.
+            ' This is reached only when no script failed.
             Return True
         Catch ex As Exception
             ' The function then ends with no Return, so it yields False, the Boolean default.
-            ' False only means an error outside the inner Try, such as building the list or a
+            ' Here False means an error outside the inner Try, such as building the list or a
             ' failing header write.
             ShowErrorMessage(ex.Message)
         End Try
@@ -144,6 +144,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strErrFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ArrStrScriptFiles = Nothing
             End If
@@ -190,6 +191,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strErrFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ArrStrScriptFiles = Nothing
             End If
@@ -268,6 +270,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strErrFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ArrStrScriptFiles = Nothing
             End If
@@ -352,6 +355,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strErrFileName, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 ArrStrScriptFiles = Nothing
             End If
