@@ -6,8 +6,7 @@ Partial Module ModVersionScripts
     ''' Each funUpdateVersionNNNN follows one pattern: decide whether this machine runs the database
     ''' scripts, list the scripts, log and run them, then copy release files. It returns True when
     ''' no exception reaches the outer Catch. An exception there shows its message and leaves the
-    ''' default False. A script failure is caught by the inner Catch, so it does not change the
-    ''' result.
+    ''' default False. A script failure is caught by the inner Catch, which returns False.
     ''' </summary>
     Private Function funUpdateVersion6090() As Boolean
         Try
@@ -121,12 +120,13 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dblVersionNo)
                 Try
                     ' A failure here is logged and shown to the user but not rethrown. The method
-                    ' still copies release files and returns True.
+                    ' then returns False.
                     UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString, collScripts, dblVersionNo)
                 Catch ex As Exception
                     ' Inside a Catch, Err.Description holds the message of the caught exception.
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -185,6 +185,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -228,6 +229,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -299,6 +301,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -436,6 +439,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
