@@ -54,10 +54,10 @@ Partial Module ModVersionScripts
                     UtilityDAL.funExecuteScriptFile(Application.StartupPath.ToString, cmbScripts, lngVersionNumber)
                 Catch ex As Exception
                     ' Err.Description holds the message of the exception caught here. The error is
-                    ' logged and shown but not rethrown, so the release still counts as done and
-                    ' the function returns True.
+                    ' logged and shown but not rethrown, and the function returns False.
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
@@ -112,6 +112,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
@@ -220,6 +221,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
@@ -268,6 +270,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
@@ -331,6 +334,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
@@ -382,6 +386,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
@@ -435,6 +440,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(Application.StartupPath.ToString & "\" & strLogFile, GetMessageString("gMsgErrVerUpdate") & Err.Description, lngVersionNumber)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
 
                 cmbScripts = Nothing
