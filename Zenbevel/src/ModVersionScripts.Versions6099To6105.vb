@@ -1,9 +1,9 @@
 Partial Module ModVersionScripts
     ''' <summary>
     ''' Applies release 6105. It runs the scripts when the check below allows, writes a log header
-    ''' and then copies report layouts. It returns True even when a script fails, because that
-    ''' failure is caught and only logged. It returns False only when something outside the inner
-    ''' Try throws, because the outer Catch falls through to End Function with the Boolean default.
+    ''' and then copies report layouts. It returns False when a script fails, which is caught and
+    ''' logged, and also when something outside the inner Try throws, because the outer Catch
+    ''' falls through to End Function with the Boolean default.
     ''' </summary>
     Private Function funUpdateVersion6105() As Boolean
         Try
@@ -57,10 +57,10 @@ Partial Module ModVersionScripts
                     DAL.UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString(), strScript, dblVersion)
                 Catch exp As Exception
                     ' The Catch fills Err.Description with the exception's message. The failure is
-                    ' logged and shown but not rethrown, so the report copy below still runs and
-                    ' the function still returns True.
+                    ' logged and shown but not rethrown, and the function returns False.
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
@@ -125,12 +125,12 @@ Partial Module ModVersionScripts
                 DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, "===============================================================", dblVersion)
                 DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, "Update Date: " & DAL.CBOCollectionDAL.GetServerDateTime.Date & "", dblVersion)
                 Try
-                    ' A script failure here is logged and shown, and the function still returns
-                    ' True.
+                    ' A script failure here is logged and shown, and the function returns False.
                     DAL.UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString(), strScript, dblVersion)
                 Catch exp As Exception
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
@@ -179,6 +179,7 @@ Partial Module ModVersionScripts
                 Catch exp As Exception
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
@@ -233,6 +234,7 @@ Partial Module ModVersionScripts
                 Catch exp As Exception
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
@@ -277,12 +279,12 @@ Partial Module ModVersionScripts
                 DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, "===============================================================", dblVersion)
                 DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, "Update Date: " & DAL.CBOCollectionDAL.GetServerDateTime.Date & "", dblVersion)
                 Try
-                    ' A failure here is logged under 6101 and does not stop the function from
-                    ' returning True.
+                    ' A failure here is logged under 6101, and the function returns False.
                     DAL.UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString(), strScript, dblVersion)
                 Catch exp As Exception
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
@@ -335,6 +337,7 @@ Partial Module ModVersionScripts
                 Catch exp As Exception
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
@@ -391,6 +394,7 @@ Partial Module ModVersionScripts
                 Catch exp As Exception
                     DAL.UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strLogFile, (ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate") & Err.Description), dblVersion)
                     Call ModUtlGlobalFunctions.ShowErrorMessage(ModUtlGlobalFunctions.GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 strScript = Nothing
             End If
