@@ -49,8 +49,8 @@ Partial Module ModVersionScripts
                 ' Uses the date from GetServerDateTime, not the local clock, and keeps only the
                 ' date part.
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "Update Date: " & GetServerDateTime().Date & "", dblVersion)
-                ' A failure while running the scripts is logged and shown here but not rethrown.
-                ' The report copy below still runs, and the function still returns True.
+                ' A failure while running the scripts is logged and shown here but not rethrown,
+                ' and the function returns False.
                 Try
                     funExecuteScriptFile(Application.StartupPath.ToString, collQueryCollection, dblVersion)
                 Catch ex As Exception
@@ -58,6 +58,7 @@ Partial Module ModVersionScripts
                     ' Err.Description holds the failing exception's message.
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
@@ -105,12 +106,13 @@ Partial Module ModVersionScripts
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "===================  " & dblVersion & " =============================", dblVersion)
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "===============================================================", dblVersion)
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "Update Date: " & GetServerDateTime().Date & "", dblVersion)
-                ' Script failures are logged and shown without stopping the report copy below.
+                ' Script failures are logged and shown, and the function returns False.
                 Try
                     funExecuteScriptFile(Application.StartupPath.ToString, collQueryCollection, dblVersion)
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
@@ -152,6 +154,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
@@ -193,12 +196,13 @@ Partial Module ModVersionScripts
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "===================  " & dblVersion & " =============================", dblVersion)
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "===============================================================", dblVersion)
                 funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, "Update Date: " & GetServerDateTime().Date & "", dblVersion)
-                ' A script failure is logged and shown here, and the report copy still follows.
+                ' A script failure is logged and shown here, and the function returns False.
                 Try
                     funExecuteScriptFile(Application.StartupPath.ToString, collQueryCollection, dblVersion)
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
@@ -250,6 +254,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
@@ -301,6 +306,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
@@ -371,6 +377,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     funSaveToFile(Application.StartupPath.ToString + "\" + strlogfilename, GetMessageString("gMsgErrVerUpdate") & Err.Description, dblVersion)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collQueryCollection = Nothing
             End If
