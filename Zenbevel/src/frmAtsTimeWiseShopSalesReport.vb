@@ -316,6 +316,7 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
             End If
         Catch ex As Exception
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
