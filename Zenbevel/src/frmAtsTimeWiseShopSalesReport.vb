@@ -387,18 +387,22 @@ Partial Public Class frmAtsTimeWiseShopSalesReport
     End Sub
 
     Private Sub btnRptPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRptPrint.Click
-        If IsValidate() = False Then Exit Sub
-        Dim strDel As String = "DELETE FROM tblSalesReport"
-        Dim objclass As New AtsTimeWiseShopSalesReportDal
+        Try
+            If IsValidate() = False Then Exit Sub
+            Dim strDel As String = "DELETE FROM tblSalesReport"
+            Dim objclass As New AtsTimeWiseShopSalesReportDal
 
-        If objclass.ExecuteQuery(strDel, "") Then
-            If Save() Then
-                FunAddReportPramaters()
-                Dim RptView As New rptViewer
-                RptView.Text = Me.Text
-                RptView.Show()
+            If objclass.ExecuteQuery(strDel, "") Then
+                If Save() Then
+                    FunAddReportPramaters()
+                    Dim RptView As New rptViewer
+                    RptView.Text = Me.Text
+                    RptView.Show()
+                End If
             End If
-        End If
+        Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+        End Try
 
     End Sub
 
