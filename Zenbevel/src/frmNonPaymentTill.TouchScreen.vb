@@ -140,7 +140,7 @@ Partial Public Class frmNonPaymentTill
         objConnection = New CrystalDecisions.Shared.ConnectionInfo
 
         'Load Report
-        objReportDocument.Load(StrReportPath & objHashTableParamter.Item("ReportPath"), StrDBServerName)
+        objReportDocument.Load(StrReportPath & objHashTableParamter.Item("ReportPath"))
 
         objReportDocument.DataSourceConnections(0).SetConnection(StrDBServerName, StrDBName, False, StrPassword)
         objReportDocument.DataSourceConnections(0).SetLogon(StrUserName, StrPassword)
