@@ -68,7 +68,7 @@ Partial Public Class frmSaleAndReturn
         ReportPath = gstrReportPath
 
         Dim objreportconnection As New CrystalDecisions.Shared.ConnectionInfo
-        ObjReportDocument.Load(ReportPath & objHashTableParamter.Item("ReportPath"), StrDBServerName)
+        ObjReportDocument.Load(ReportPath & objHashTableParamter.Item("ReportPath"))
 
 
         ObjReportDocument.DataSourceConnections.Item(0).SetConnection(StrDBServerName, StrDBName, False, strPassword)
