@@ -371,7 +371,7 @@ Public Class frmArticleMovementReportSingleShop
         & " SUM(tblStrItems.receive_quantity) AS STockIn ," _
         & "   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt," _
         & "  SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt FROM tblStrs INNER JOIN tblStrItems" _
-        & " ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & dtStartDate & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtEndDate & " 00:00:00' , 102))" _
+        & " ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date >= CONVERT (DATETIME , '" & dtStartDate & " 00:00:00' , 102) AND tblStrs.receive_date < CONVERT (DATETIME , '" & dtEndDate.AddDays(1) & " 00:00:00' , 102))" _
         & " AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID" _
         & " LEFT OUTER JOIN " _
         & " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut " _
@@ -384,7 +384,7 @@ Public Class frmArticleMovementReportSingleShop
         & "FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN" _
         & " tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id  WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted')" _
         & " GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " _
-        & " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & dtStartDate & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtEndDate & " 00:00:00' , 102))" _
+        & " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date >= CONVERT (DATETIME , '" & dtStartDate & " 00:00:00' , 102) AND tblStrs.dispatch_date < CONVERT (DATETIME , '" & dtEndDate.AddDays(1) & " 00:00:00' , 102))" _
         & " GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO " _
         & " ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID " _
         & " LEFT OUTER JOIN" _
@@ -395,7 +395,7 @@ Public Class frmArticleMovementReportSingleShop
         & " ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND" _
         & " tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND" _
         & " tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID " _
-        & " WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & dtStartDate & " 00:00:00', 102) AND CONVERT(DATETIME, '" & dtEndDate & " 00:00:00', 102))" _
+        & " WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date >= CONVERT(DATETIME, '" & dtStartDate & " 00:00:00', 102) AND tblStrs.dispatch_date < CONVERT(DATETIME, '" & dtEndDate.AddDays(1) & " 00:00:00', 102))" _
         & " GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID" _
         & " HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment " _
         & " ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID " _
