@@ -100,15 +100,15 @@ Public Class ArticleMovementSingleShopDAL
                         "LEFT OUTER JOIN (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn " & _
                         ",   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, " & _
                         " SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt" & _
-                        " FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102)" & _
-                        " AND CONVERT (DATETIME , '" & dtEndDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102))" & _
+                        " FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date >= CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102)" & _
+                        " AND tblStrs.receive_date < CONVERT (DATETIME , '" & dtEndDate.AddDays(1).ToString("yyyy-MM-dd") & " 00:00:00' , 102))" & _
                         " AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id In (" & strShopId & "))) SI ON tblShopProductInventory.shop_id = SI.ShopID " & _
                         "AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN  (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, " & _
                           "ISNULL(SUM(dbo.tblStrItems.Net_Dispatch_qty), 0) AS StockOut  , (SUM(ISNULL(dbo.tblStrItems.Net_Dispatch_qty, 0) * ISNULL(dbo.tblStrItems.product_price, 0))) AS StockOutAmt, " & _
                     "(SUM(ISNULL(dbo.tblStrItems.Net_Dispatch_qty, 0) * ISNULL(dbo.tblStrItems.cost_price, 0))) AS StockOutbAmt " & _
                           " FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id  " & _
-                          " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND" & _
-                          " CONVERT (DATETIME , '" & dtEndDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102))" & _
+                          " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date >= CONVERT (DATETIME , '" & dtStartDate.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND" & _
+                          " tblStrs.dispatch_date < CONVERT (DATETIME , '" & dtEndDate.AddDays(1).ToString("yyyy-MM-dd") & " 00:00:00' , 102))" & _
                           " GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING" & _
                           " (tblStrs.dispatch_shop_id In (" & strShopId & "))) SO  ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID " & _
                         " LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID, tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) AS Sales ,SUM(tblSalesLineItems.qty * tblsaleslineitems.unit_price) AS SalesAmt " & _
