@@ -221,7 +221,7 @@ Public Class ArticleMovementSingleShopDAL
               " TransStock.SIbAmt, TransStock.SO, TransStock.SOAmt, TransStock.SObAmrt, TransStock.Sales, TransStock.SalesAmt, TransStock.SalesbAmt, TransStock.Retn, TransStock.ReturnAmt, TransStock.ReturnbAmt,  " & _
                 "TransStock.Sales - TransStock.Retn AS NetS, TransStock.SalesAmt - TransStock.ReturnAmt AS NetSA, TransStock.SalesbAmt - TransStock.ReturnbAmt AS NetSBA, " & _
               "TransStock.Production, TransStock.productionAmt, " & _
-              " TransStock.ProductionBAmt, TransStock.ProductionOut, TransStock.productionOutAmt, TransStock.ProductionOutBAmt, TransStock.Phy , TransStock.PhyAmt, TransStock.PhyBAmt,0 as ChangePrice,0 as ChangeCost, convert(money,0) as A, convert(money,0) as B, convert(money,0) as C, convert(money,0) as OpeningAmt, convert(money,0) as OpeningBAmt, convert(money,0) as ClosingStock, ProductActicle.Rate as OPRate,ProductActicle.OpRate as OpRate1 " & _
+              " TransStock.ProductionBAmt, TransStock.ProductionOut, TransStock.productionOutAmt, TransStock.ProductionOutBAmt, TransStock.Phy , TransStock.PhyAmt, TransStock.PhyBAmt,convert(money,0) as ChangePrice,convert(money,0) as ChangeCost, convert(money,0) as A, convert(money,0) as B, convert(money,0) as C, convert(money,0) as OpeningAmt, convert(money,0) as OpeningBAmt, convert(money,0) as ClosingStock, ProductActicle.Rate as OPRate,ProductActicle.OpRate as OpRate1 " & _
               " FROM dbo.tblProductItem" & _
               " INNER JOIN ( " & getProductInformation(dtFromDate, dtToDate, strCriteria) & ") ProductActicle ON dbo.tblProductItem.Product_Item_ID = ProductActicle.Product_Item_ID " & _
               " LEFT OUTER JOIN " & _
