@@ -1632,7 +1632,7 @@ Public Class rptSalesAndStock
                 objFormatStyle = New GridEXFormatStyle()
                 objFormatStyle.BackColor = Color_Sorting
                 RowIndex = ""
-                For k = 0 To TopValues_Sorting - 1
+                For k = 0 To Math.Min(TopValues_Sorting, Me.grdAllRecords.RowCount) - 1
                     If Me.grdAllRecords.GetRow(k).RowType = Janus.Windows.GridEX.RowType.Record Then
                         RowIndex = RowIndex & "," & Me.grdAllRecords.GetRow(k).Cells("Product_item_id").Text
                     End If
