@@ -33,6 +33,27 @@ Public Class InventorySnapshotTests
     End Sub
 
     <Fact>
+    Public Sub SummaryWithTheCostOptionShowsNoCostColumnsToAUserWithoutCostRights()
+        Dim intLineItem, intItem As Integer
+        Dim intShopID As Integer = ShopAccountForms.SignInAtShopWithASale(intLineItem, intItem)
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.IsCostUser = False
+        ' The summary adds up by product code, which the product screen sets to the number.
+        ShopAccountData.Scalar("UPDATE tblDefProducts SET Product_code = Product_number WHERE product_id = (SELECT Product_ID FROM tblProductItem WHERE Product_Item_ID = " & intItem & ")")
+        Using frm As New Zenbevel.frmAtsInventorySnapshot
+            frm.Show()
+            Generate(frm, intShopID, intLineItem)
+            ' A saved template can check the cost option, which the screen hides from this user.
+            TestHelpers.Ctl(Of RadioButton)(frm, "optCostPrice").Checked = True
+            TestHelpers.Ctl(Of Button)(frm, "Button1").PerformClick()
+            Dim grdSummary As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdSummary")
+            Assert.Equal(1, grdSummary.RowCount)
+            ' Columns 5 and 6 are the cost rate and amount.
+            Assert.False(grdSummary.RootTable.Columns(5).Visible)
+            Assert.False(grdSummary.RootTable.Columns(6).Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReceiptPrinterItemPrintsTheSnapshotsRows()
         Dim intLineItem, intItem As Integer
         Dim intShopID As Integer = ShopAccountForms.SignInAtShopWithASale(intLineItem, intItem)
