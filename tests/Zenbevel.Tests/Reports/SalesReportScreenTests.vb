@@ -1,8 +1,9 @@
 Imports System.Windows.Forms
 
 ' The sales reports of the group through their screens: the day wise sales report (the chosen
-' shop's sales of each day, returns taken off; a from date after the to date refused) and the shop
-' sales report (each item the chosen shop sold in the range, with its net sales). The tests
+' shop's sales of each day, returns taken off; a from date after the to date refused), the shop
+' sales report (each item the chosen shop sold in the range, with its net sales) and the clock wise
+' shop sales report's print (each shop's sales by hour, under the shop's name). The tests
 ' use ShopAccountData and ShopAccountForms for a shop of their own, an item, its sales and the signed-in user.
 Public Class SalesReportScreenTests
 
@@ -72,6 +73,43 @@ Public Class SalesReportScreenTests
             Assert.Equal(2D, CDec(grd.GetRow(0).Cells("Sale Qty").Value))
             Assert.Equal(200D, CDec(grd.GetRow(0).Cells("Net Sales").Value))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClockWiseReportPrintsEachShopUnderItsName()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 3, 100)
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
+        Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
+        Dim strText As String
+        Try
+            Using frm As New Zenbevel.frmAtsTimeWiseShopSalesReport
+                frm.Show()
+                Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
+                CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(intLineItem.ToString)
+                Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+                lst.DeSelect()
+                lst.SelectItemsByIDs(intShopID.ToString)
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTimeFrom").Value = Date.Today.AddHours(8)
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpTimeTo").Value = Date.Today.AddHours(12)
+                ShopAccountForms.Messages.Clear()
+                TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+                TestHelpers.Ctl(Of Button)(frm, "btnRptPrint").PerformClick()
+                Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
+                strText = TestHelpers.ShownReportText()
+            End Using
+        Finally
+            Utility.ModUtlVariables.gstrReportPath = strReportPath
+        End Try
+        Dim strShop As String = ShopAccountData.Scalar("SELECT shop_name FROM tblDefShops WHERE shop_id = " & intShopID).ToString
+        ' One row a shop and hour: the shop's 300 of sales at 10 o'clock.
+        Assert.Contains(strShop & ",10:00:00,300.00,", strText)
     End Sub
 
 End Class
