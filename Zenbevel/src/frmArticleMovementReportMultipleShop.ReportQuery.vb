@@ -68,6 +68,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
             objfrmAttributeSelection.ShowInTaskbar = False
             ApplyStyleSheet(objfrmAttributeSelection, Me.Name, "Form")
             objfrmAttributeSelection.ShowDialog()
+            objfrmAttributeSelection.Dispose()
         Else
             gstrSelectedAttribute = ""
         End If
