@@ -359,6 +359,7 @@ Public Class frmAtsInventorySnapshot
                     ' The dialog is modal, so the query below waits until the attribute choice is
                     ' made.
                     myform.ShowDialog()
+                    myform.Dispose()
                 Else
                     ' Clearing the selection removes any grouping left from an earlier run.
                     gstrSelectedAttribute = ""
