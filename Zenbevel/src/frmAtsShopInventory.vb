@@ -253,6 +253,7 @@ Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGe
                 frmAttrib.ShowInTaskbar = False
                 ApplyStyleSheet(frmAttrib, Me.Name, "Form")
                 frmAttrib.ShowDialog()
+                frmAttrib.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
