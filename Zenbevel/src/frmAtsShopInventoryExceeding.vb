@@ -280,6 +280,7 @@ Public Class frmAtsShopInventoryExceeding
                 objChangeAttributeGrouping.ShowInTaskbar = False
                 ModUtlGlobalFunctions.ApplyStyleSheet(objChangeAttributeGrouping, Me.Name, "Form")
                 objChangeAttributeGrouping.ShowDialog()
+                objChangeAttributeGrouping.Dispose()
 
             Else
 
