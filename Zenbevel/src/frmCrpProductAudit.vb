@@ -375,6 +375,7 @@ Public Class frmCrpProductAudit
                 frmData.ShowInTaskbar = False
                 ApplyStyleSheet(frmData, Me.Name, "Form")
                 frmData.ShowDialog()
+                frmData.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
