@@ -1646,6 +1646,7 @@ Public Class rptSalesAndStock
 
             End If
         End If
+        frm.Dispose()
 
     End Sub
 
