@@ -503,6 +503,7 @@ Partial Public Class frmAlteration
         Catch Ex As Exception
             Throw Ex
         Finally
+            objDatabase.Dispose()
             objDatabase = Nothing
         End Try
     End Sub
