@@ -438,6 +438,7 @@ Public Class frmDefMembershipCard
     End Sub
     Private Sub frmCustomerReceipt_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
+            RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
             AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
