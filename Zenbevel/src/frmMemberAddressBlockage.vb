@@ -418,6 +418,7 @@ Public Class frmMemberAddressBlockage
     End Sub
 
     Private Sub frmEmployeeType_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 
