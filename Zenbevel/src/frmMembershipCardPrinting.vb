@@ -467,6 +467,7 @@ Public Class frmMembershipCardPrinting
 
     Private Sub frmCustomerReceipt_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Try
+            RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
             AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         Catch ex As Exception
             ModUtlGlobalFunctions.ShowErrorMessage(ex.Message)
