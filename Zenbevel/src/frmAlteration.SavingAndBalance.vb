@@ -120,7 +120,7 @@ Partial Public Class frmAlteration
                         ' clear the fields. Printing before reselecting would print another row.
                         Call GetAllRecords(StrGeneralCond)
 
-                        For i As Int16 = 0 To grdAllRecords.RowCount - 1
+                        For i As Integer = 0 To grdAllRecords.RowCount - 1
                             If grdAllRecords.GetRow(i).Cells(2).Value = mobjModel.RefNo Then
                                 grdAllRecords.Row = i
                                 Exit For
@@ -228,7 +228,7 @@ Partial Public Class frmAlteration
 
                             End If
                             Call GetAllRecords(StrGeneralCond)
-                            For i As Int16 = 0 To grdAllRecords.RowCount - 1
+                            For i As Integer = 0 To grdAllRecords.RowCount - 1
                                 ' After an update, the row is found by OrderAltrationID in column
                                 ' 0, whereas Save matches on the reference number in column 2.
                                 If grdAllRecords.GetRow(i).Cells(0).Value = mobjModel.OrderAltrationID Then
@@ -403,7 +403,7 @@ Partial Public Class frmAlteration
                         End If
                     End If
                     Call GetAllRecords(StrGeneralCond)
-                    For i As Int16 = 0 To grdAllRecords.RowCount - 1
+                    For i As Integer = 0 To grdAllRecords.RowCount - 1
                         If grdAllRecords.GetRow(i).Cells(0).Value = mobjModel.OrderAltrationID Then
                             grdAllRecords.Row = i
                             Exit For
