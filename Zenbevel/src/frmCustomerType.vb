@@ -522,7 +522,7 @@ Public Class frmCustomerType
                     If objDALCust.Add(mobjModel, dt) Then
                         GetAllRecords("")
                         ' After reloading, the saved row is selected again by id.
-                        For K As Int16 = 0 To Me.grdAllRecords.RowCount - 1
+                        For K As Integer = 0 To Me.grdAllRecords.RowCount - 1
                             If Me.grdAllRecords.GetRow(K).Cells(EnumGridCustomerType.CustomerTypeID).Value = mobjModel.customer_type_id Then
                                 grdAllRecords.Row = K
                                 Exit For
@@ -592,7 +592,7 @@ Public Class frmCustomerType
                     objDALCust = New DAL.CustomerTypeDAL
                     If objDALCust.Update(mobjModel, dt) Then
                         GetAllRecords("")
-                        For K As Int16 = 0 To Me.grdAllRecords.RowCount - 1
+                        For K As Integer = 0 To Me.grdAllRecords.RowCount - 1
                             If Me.grdAllRecords.GetRow(K).Cells(EnumGridCustomerType.CustomerTypeID).Value = mobjModel.customer_type_id Then
                                 grdAllRecords.Row = K
                                 Exit For
