@@ -382,10 +382,11 @@ Public Class frmCustomerLoader
             Dim lngValue As Long = 0
             lngValue = 0
             Me.Cursor = Cursors.WaitCursor
-            If InStr(1, OpenFileDialog1.FileName, ".", 1) <> 0 Then
-                OpenFileDialog1.FileName = Mid(OpenFileDialog1.FileName, 1, InStr(1, OpenFileDialog1.FileName, ".", 1) - 1)
+            strFilePath = OpenFileDialog1.FileName
+            If InStr(1, strFilePath, ".", 1) <> 0 Then
+                strFilePath = Mid(strFilePath, 1, InStr(1, strFilePath, ".", 1) - 1)
             End If
-            If Trim(OpenFileDialog1.FileName) = "" Or Trim(OpenFileDialog1.FileName) = "*" Then
+            If Trim(strFilePath) = "" Or Trim(strFilePath) = "*" Then
                 Exit Sub
             End If
             strFilePath = OpenFileDialog1.FileName
