@@ -647,10 +647,11 @@ Public Class frmEmail
             lngRowsAffected = 0
             Me.Cursor = Cursors.WaitCursor
 
-            ' The path is cut at its first dot, e.g. "C:\lists\mobiles.xls" becomes
-            ' "C:\lists\mobiles".
-            If InStr(1, Me.OpenFileDialog2.FileName, ".", CompareMethod.Text) <> 0 Then Me.OpenFileDialog2.FileName = Mid(Me.OpenFileDialog2.FileName, 1, InStr(1, Me.OpenFileDialog2.FileName, ".", CompareMethod.Text) - 1)
-            If Trim(Me.OpenFileDialog2.FileName) = "" Or Trim(Me.OpenFileDialog2.FileName) = "*" Then
+            ' Only a copy of the path is cut at its first dot for this check, e.g.
+            ' "C:\lists\mobiles.xls" gives "C:\lists\mobiles"; OpenFileDialog2.FileName stays whole.
+            FileName = Me.OpenFileDialog2.FileName
+            If InStr(1, FileName, ".", CompareMethod.Text) <> 0 Then FileName = Mid(FileName, 1, InStr(1, FileName, ".", CompareMethod.Text) - 1)
+            If Trim(FileName) = "" Or Trim(FileName) = "*" Then
             Else
                 FileName = Me.OpenFileDialog2.FileName
                 ' HDR=Yes takes the first sheet row as column names. IMEX=1 reads mixed-type
@@ -683,9 +684,13 @@ Public Class frmEmail
             End If
         Catch ex As Exception
             ShowErrorMessage(GetMessageString("gMsgInvalidSourceFileFormat"))
-            ' Any failure shows the format message and then opens the mobile-number load dialog
-            ' again.
-            btnLoadFile_Click(Nothing, Nothing)
+            ' Any failure shows the format message and then opens the load dialog for the same
+            ' kind of file again.
+            If Condition = "Email" Then
+                btnLoadEmailFile_Click(Nothing, Nothing)
+            Else
+                btnLoadFile_Click(Nothing, Nothing)
+            End If
         Finally
             Me.Cursor = Cursors.Default
             myCon.Close()
