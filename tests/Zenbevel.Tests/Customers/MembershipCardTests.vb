@@ -47,4 +47,25 @@ Public Class MembershipCardTests
         Assert.Equal(objCustomer.MemberTypeID, CInt(CustomerData.Scalar("SELECT member_type_id FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID)))
     End Sub
 
+    ' A type chosen after the cards were generated does not change them: the saved members keep the
+    ' type their codes were generated with.
+    <Fact>
+    Public Sub BulkCardsKeepTheTypeTheyWereGeneratedWith()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim intType As Integer = CustomerData.NewType(5)
+        Dim intOtherType As Integer = CustomerData.NewType(10)
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.frmDefMembershipCard
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboShop").SelectedValue = intShopID
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboMembershipType").SelectedValue = intType
+            TestHelpers.Ctl(Of TextBox)(frm, "txtMemershipCards").Text = "1"
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateMemberCards").PerformClick()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboMembershipType").SelectedValue = intOtherType
+            frm.Save()
+        End Using
+        Assert.Equal(intType, CInt(CustomerData.Row("SELECT member_type_id FROM tblMemberInfo WHERE shop_id = " & intShopID)("member_type_id")))
+    End Sub
+
 End Class
