@@ -455,7 +455,10 @@ Partial Module ModShopReleaseUpdate
                 key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\", True)
                 subKey = key.CreateSubKey("Selrotor\")
                 subKey.SetValue("Zenbevel Path", Application.StartupPath.ToString())
-
+                subKey.Close()
+                key.Close()
+            Else
+                CType(regkey, Microsoft.Win32.RegistryKey).Close()
             End If
 
 
@@ -526,11 +529,14 @@ Partial Module ModShopReleaseUpdate
             Dim strNewPath As String = strAppPath & "\" & strFileName
             If File.Exists(strReleasePath) Then
                 If File.Exists(strNewPath) Then
-                    ' The old file is deleted before the copy. If the delete fails, the old file
-                    ' stays in place and False is returned.
+                    ' The new file is copied beside the old one before the old one is deleted. If
+                    ' a step fails, the old file stays in place and False is returned.
+                    File.Copy(strReleasePath, strNewPath & ".tmp", True)
                     File.Delete((strNewPath))
+                    File.Move(strNewPath & ".tmp", strNewPath)
+                Else
+                    File.Copy(strReleasePath, strNewPath, True)
                 End If
-                File.Copy(strReleasePath, strNewPath, True)
                 Return True
             End If
 

@@ -6,8 +6,7 @@ Partial Module ModVersionScripts
     ''' Each funUpdateVersionNNNN follows one pattern: decide whether this machine runs the database
     ''' scripts, list the scripts, log and run them, then copy release files. It returns True when
     ''' no exception reaches the outer Catch. An exception there shows its message and leaves the
-    ''' default False. A script failure is caught by the inner Catch, so it does not change the
-    ''' result.
+    ''' default False. A script failure is caught by the inner Catch, which returns False.
     ''' </summary>
     Private Function funUpdateVersion6090() As Boolean
         Try
@@ -121,12 +120,13 @@ Partial Module ModVersionScripts
                 UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, "Update Date: " & CBOCollectionDAL.GetServerDateTime.Date & "", dblVersionNo)
                 Try
                     ' A failure here is logged and shown to the user but not rethrown. The method
-                    ' still copies release files and returns True.
+                    ' then returns False.
                     UtilityDAL.funExecuteScriptFile(System.Windows.Forms.Application.StartupPath.ToString, collScripts, dblVersionNo)
                 Catch ex As Exception
                     ' Inside a Catch, Err.Description holds the message of the caught exception.
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -185,6 +185,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -228,12 +229,13 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
             If System.IO.Directory.Exists(System.Windows.Forms.Application.StartupPath & "\Release") Then
                 funCopyImages("Images", "\grid_Setting_Saved.jpg", True)
-                funCopyReport("Images", "\save_grid_Setting.jpg", True)
+                funCopyImages("Images", "\save_grid_Setting.jpg", True)
             End If
 
             funUpdateVersion6092 = True
@@ -299,6 +301,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If
@@ -329,6 +332,10 @@ Partial Module ModVersionScripts
             Dim objsubkey As Microsoft.Win32.RegistryKey
             objsubkey = objkey.CreateSubKey("Selrotor\")
             objsubkey.SetValue("Zenbevel Path", System.Windows.Forms.Application.StartupPath.ToString)
+            objsubkey.Close()
+            objkey.Close()
+        Else
+            CType(objSoftwarePath, Microsoft.Win32.RegistryKey).Close()
         End If
     End Sub
 
@@ -390,12 +397,15 @@ Partial Module ModVersionScripts
             Dim strDestination As String = srcFolder & strFile
             If System.IO.File.Exists(strSource) Then
                 If (System.IO.File.Exists(strDestination)) Then
-                    ' If the delete or copy throws, e.g. because the file is in use, the Catch
-                    ' returns False. If the delete succeeded and the copy then failed, the old
-                    ' file is already gone.
+                    ' If the copy, delete or move throws, e.g. because the file is in use, the
+                    ' Catch returns False. The new file is copied beside the old one first, so a
+                    ' failed copy leaves the old file in place.
+                    System.IO.File.Copy(strSource, strDestination & ".tmp", True)
                     System.IO.File.Delete(strDestination)
+                    System.IO.File.Move(strDestination & ".tmp", strDestination)
+                Else
+                    System.IO.File.Copy(strSource, strDestination, True)
                 End If
-                System.IO.File.Copy(strSource, strDestination, True)
                 Return True
             End If
         Catch ex As Exception
@@ -429,6 +439,7 @@ Partial Module ModVersionScripts
                 Catch ex As Exception
                     UtilityDAL.funSaveToFile(System.Windows.Forms.Application.StartupPath.ToString & "\" & strFolderName, GetMessageString("gMsgErrVerUpdate") & (Err.Description), dblVersionNo)
                     ShowErrorMessage(GetMessageString("gMsgErrVerUpdate"))
+                    Return False
                 End Try
                 collScripts = Nothing
             End If

@@ -23,6 +23,7 @@ Public Class ReportViewerFor2005
     Public AmountInWords As String = String.Empty
     Public HideDetail As Boolean = False
     Private ReportDataSource1 As New Microsoft.Reporting.WinForms.ReportDataSource
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
 
     Public Sub New()
@@ -41,7 +42,12 @@ Public Class ReportViewerFor2005
         Try
             Try
                 ' A missing or bad icon image is ignored so the invoice still loads.
-                Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon)
+                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon
+                Try
+                    Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+                Finally
+                    DestroyIcon(hIcon)
+                End Try
             Catch ex As Exception
 
             End Try
@@ -164,6 +170,7 @@ Public Class ReportViewerFor2005
             If Print = True Then
                 Dim R As New SQLReportUtils
                 R.Print(ReportViewer1.LocalReport, SQLReportUtils.Orientation.Portrait, Copies)
+                R.Dispose()
 
                 ' Closing here means a printed invoice never stays on screen.
                 Print = False
@@ -184,6 +191,7 @@ Public Class ReportViewerFor2005
             Dim R As New SQLReportUtils
             ' Reprints the loaded report in portrait with the same Copies count.
             R.Print(ReportViewer1.LocalReport, SQLReportUtils.Orientation.Portrait, Copies)
+            R.Dispose()
 
             Print = False
         Catch ex As Exception

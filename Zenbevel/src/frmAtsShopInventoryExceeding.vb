@@ -39,7 +39,7 @@ Public Class frmAtsShopInventoryExceeding
             Me.grdAllRecords.RootTable.Columns(EnumGridDetail.ProductName).Visible = False
             Me.grdAllRecords.RootTable.Columns(EnumGridDetail.Size).Visible = False
             Me.grdAllRecords.RootTable.Columns(EnumGridDetail.Colour).Visible = False
-            If Me.chkCostValue.Checked = False Then
+            If Me.chkRetailValue.Checked = False Then
                 Me.grdAllRecords.RootTable.Columns(EnumGridDetail.Retail_value).Visible = False
             End If
 
@@ -280,6 +280,7 @@ Public Class frmAtsShopInventoryExceeding
                 objChangeAttributeGrouping.ShowInTaskbar = False
                 ModUtlGlobalFunctions.ApplyStyleSheet(objChangeAttributeGrouping, Me.Name, "Form")
                 objChangeAttributeGrouping.ShowDialog()
+                objChangeAttributeGrouping.Dispose()
 
             Else
 

@@ -55,6 +55,8 @@ Public Class frmChangeProductCostPrice11
     Private lstProductItems As List(Of ProductItem)
 
     Private intPkId As Integer
+    ' The product code the shown report was made from, empty when it followed the lists.
+    Private strReportProductCode As String = String.Empty
 
 #End Region
 
@@ -309,6 +311,7 @@ Public Class frmChangeProductCostPrice11
                     If Result = True Then
 
                         ' Reloads the grid from the database so it shows the saved cost prices.
+                        UiCtrlProductCode1.Text = strReportProductCode
                         btnGenerateReport_Click(btnGenerateReport, New EventArgs)
                         If gblnShowAfterUpdateMessages Then ShowInformationMessage(GetMessageString("gstrMsgAfterUpdate"))
 
@@ -472,10 +475,12 @@ Public Class frmChangeProductCostPrice11
             ' A typed product code takes precedence over the line item and product list
             ' selections.
             If UiCtrlProductCode1.Text.Trim.Length > 0 Then
-                dt = New ChangeProductCostPriceDAL().GenerateReport(UiCtrlProductCode1.LineItemID, UiCtrlProductCode1.ProductID)
+                dt = New ChangeProductCostPriceDAL().GenerateReport(" AND tblDefProducts.product_id = " & UiCtrlProductCode1.ProductID, CStr(UiCtrlProductCode1.ProductID))
             Else
                 dt = New ChangeProductCostPriceDAL().GenerateReport(IIf(lstLineItems.SelectedIDs = "", "", " AND tblDefProducts.line_item_id IN (" & lstLineItems.SelectedIDs & ")") & IIf(lstProducts.SelectedIDs = "", "", " AND tblDefProducts.product_id IN (" & lstProducts.SelectedIDs & ")"), lstProducts.SelectedIDs)
             End If
+            ' The new price column (NRate) that ApplyPrice fills and FillModel reads.
+            dt.Columns.Add("NPrice", GetType(System.Double))
 
             grdAllRecords.DataSource = dt
             ' RetrieveStructure rebuilds every column from the new table. Format, edit type,
@@ -483,8 +488,9 @@ Public Class frmChangeProductCostPrice11
             grdAllRecords.RetrieveStructure()
             ApplyGridSettings("AllRecords")
             chkShowProductDetails_CheckedChanged(chkShowProductDetails, Nothing)
-            ' The code box is cleared here, so a later reload, including the one after Update,
-            ' uses the list selections.
+            ' The code box is cleared, so a later report follows the list selections. Update
+            ' puts the code back for its reload, which then shows the same products.
+            strReportProductCode = UiCtrlProductCode1.Text
             UiCtrlProductCode1.Text = String.Empty
 
         Catch ex As Exception
@@ -579,8 +585,8 @@ Public Class frmChangeProductCostPrice11
     Private Sub btnGeneratePrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGeneratePrice.Click
         Try
             If grdAllRecords.DataSource Is Nothing Then Exit Sub
-            ' Empty text is rejected here because ApplyPrice would fail converting it.
-            If txtValue.Text.Trim = "" Or txtValue.Text.Trim = String.Empty Then
+            ' Empty or partial text is rejected here because ApplyPrice would fail converting it.
+            If txtValue.Text.Trim = "" Or txtValue.Text.Trim = String.Empty Or Not IsNumeric(txtValue.Text.Trim) Then
                 ShowInformationMessage(GetMessageString("gMsgValueRequired"))
                 txtValue.Focus()
                 Exit Sub
@@ -600,13 +606,14 @@ Public Class frmChangeProductCostPrice11
     End Sub
 
     ''' <summary>
-    ''' Any text that is not numeric is wiped. txtValue therefore holds either a number or nothing
-    ''' when ApplyPrice calls CDbl. IsNumeric accepts a leading minus, so a negative flat increase
-    ''' lowers the price.
+    ''' Any text that is not numeric is wiped, except a lone sign or point while typing.
+    ''' btnGeneratePrice rejects such partial text before ApplyPrice calls CDbl. IsNumeric accepts
+    ''' a leading minus, so a negative flat increase lowers the price.
     ''' </summary>
     Private Sub txtValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtValue.TextChanged
 
-        If Not IsNumeric(txtValue.Text.Trim()) Then
+        Dim strValue As String = txtValue.Text.Trim()
+        If Not IsNumeric(strValue) AndAlso strValue <> "-" AndAlso strValue <> "." AndAlso strValue <> "-." Then
             txtValue.Text = ""
         End If
 

@@ -105,7 +105,7 @@ Partial Public Class frmDeleteTransactions
                         lblprgtext.Text = "Deleting Data from Accounts Transaction"
                         Application.DoEvents()
                         ' The cut-off is inclusive and is sent as a date-only literal. For
-                        ' example, 5 March 2023 becomes '2023-Mar-05'. If the column holds times,
+                        ' example, 5 March 2023 becomes '20230305'. If the column holds times,
                         ' rows later that same day are kept.
                         strQuery = "DELETE FROM tblAccountTransactions WHERE (transaction_date <='" & Format(dtpDeleteUpTo.Value, DATE_FORMAT) & "') AND (shop_id = " & ShopDelUpTo & ")"
 
@@ -243,8 +243,7 @@ Partial Public Class frmDeleteTransactions
 
     ''' <summary>
     ''' Children are removed before the discount headers. Sales line items keep their rows but lose
-    ''' the link (discount_id set to NULL), so nothing refers to a deleted discount. Dates use
-    ''' dd/MMM/yyyy here, for example '05/Mar/2023', not DATE_FORMAT.
+    ''' the link (discount_id set to NULL), so nothing refers to a deleted discount.
     ''' </summary>
     Private Function DelDiscount(ByVal ShopId As Integer, ByVal DelDate As Date) As Boolean
 
@@ -255,14 +254,14 @@ Partial Public Class frmDeleteTransactions
         Try
             strQuery = "Delete from tblDefDiscountShops " & _
                        " where discount_id in (Select discount_id  from tblDefDiscounts " & _
-                       "where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "')"
+                       "where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "')"
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
             Application.DoEvents()
 
             strQuery = "Delete from tblDefDiscountProducts " & _
                        "where discount_id in (Select discount_id  from tblDefDiscounts " &
-                       "where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "')"
+                       "where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "')"
 
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
@@ -270,12 +269,12 @@ Partial Public Class frmDeleteTransactions
 
             strQuery = "update tblSalesLineitems set discount_id=Null" & _
                       " where discount_id in (Select discount_id from tblDefDiscounts " & _
-                      "where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "')"
+                      "where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "')"
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
             Application.DoEvents()
 
-            strQuery = "Delete from tblDefDiscounts where discount_end_date<='" & Format(DelDate, "dd/MMM/yyyy") & "'"
+            strQuery = "Delete from tblDefDiscounts where discount_end_date<='" & Format(DelDate, DATE_FORMAT) & "'"
 
             objDALRpts.ExecuteQuery(strQuery, "", Nothing)
             Application.DoEvents()
@@ -302,21 +301,23 @@ Partial Public Class frmDeleteTransactions
             Else
                 If OptReplicated.Checked = True Then
                     strQuery = "Select IsReplecatedShop as Replicated from tblDefshops where Shop_ID=" & shopID & ""
-                    Dim dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
-                    While dr.Read
-                        If CBool(dr("Replicated")) = True Then
-                            Return True
-                        End If
-                    End While
+                    Using dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
+                        While dr.Read
+                            If CBool(dr("Replicated")) = True Then
+                                Return True
+                            End If
+                        End While
+                    End Using
 
                 ElseIf OptNonReplicated.Checked = True Then
                     strQuery = "Select IsReplecatedShop as Replicated from tblDefshops where Shop_ID=" & shopID & ""
-                    Dim dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
-                    While dr.Read
-                        If CBool(dr("Replicated")) = False Then
-                            Return True
-                        End If
-                    End While
+                    Using dr As SqlDataReader = ExecuteReader(CON_STR, CommandType.Text, strQuery, Nothing)
+                        While dr.Read
+                            If CBool(dr("Replicated")) = False Then
+                                Return True
+                            End If
+                        End While
+                    End Using
                 End If
                 Return False
             End If
@@ -565,7 +566,7 @@ Partial Public Class frmDeleteTransactions
 
                         ' Not filtered by shop, so every row shows the same discount count.
                         strQuery = "SELECT COUNT(Discount_product_id) from tblDefDiscountProducts Where discount_id IN " & _
-                              "(SELECT discount_id  from tblDefDiscounts Where discount_end_date <= '" & Format(dtpDeleteUpTo.Value, "dd/MMM/yyyy") & "')"
+                              "(SELECT discount_id  from tblDefDiscounts Where discount_end_date <= '" & Format(dtpDeleteUpTo.Value, DATE_FORMAT) & "')"
 
                         dr.Item("Discount") = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strQuery, Nothing)
 
@@ -642,6 +643,7 @@ Partial Public Class frmDeleteTransactions
 
                 End While
             End If
+            dr.Close()
 
             ' With no qualifying audit, PhysicalAudID is 0, so this looks up audit 0 and normally
             ' yields 0.
@@ -654,6 +656,7 @@ Partial Public Class frmDeleteTransactions
                     Application.DoEvents()
                 End While
             End If
+            dr.Close()
             Application.DoEvents()
             GetPhysicalAuditShopWiseID = PhysicalAudtDtlID
         Catch ex
