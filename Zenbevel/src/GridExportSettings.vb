@@ -12,13 +12,7 @@ Public Class GridExportSettings
     Private Sub GridExportSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
 
-            Dim hIcon As IntPtr = CType(ModUtlVariables.gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon
-            Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-            Try
-                DestroyIcon(hIcon)
-            Catch ex As EntryPointNotFoundException
-                ' Mono has no user32 DestroyIcon; there the handle stays as before.
-            End Try
+            SetZenbevelIcon(Me)
 
             Me.MaximizeBox = False
             Me.MinimizeBox = False
@@ -29,10 +23,6 @@ Public Class GridExportSettings
             ModUtlGlobalFunctions.ShowErrorMessage(ex.Message)
         End Try
     End Sub
-
-    <System.Runtime.InteropServices.DllImport("user32.dll")>
-    Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
-    End Function
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel

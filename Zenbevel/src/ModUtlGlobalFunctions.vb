@@ -58,6 +58,21 @@ Public Module ModUtlGlobalFunctions
         Global.Utility.ModUtlGlobalFunctions.ShowErrorMessage(strMessage)
     End Sub
 
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+
+    ''' <summary>
+    ''' Gives the form the operation bar's "Zenbevel2" picture as its icon, and frees the icon handle
+    ''' that GetHicon makes. Mono has no user32 DestroyIcon; there the handle stays as before.
+    ''' </summary>
+    Public Sub SetZenbevelIcon(ByVal frm As Form)
+        Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon
+        frm.Icon = CType(Icon.FromHandle(hIcon).Clone(), Icon)
+        Try
+            DestroyIcon(hIcon)
+        Catch ex As EntryPointNotFoundException
+        End Try
+    End Sub
+
     Public Sub ShowValidationMessage(ByVal strMessage As String)
         Global.Utility.ModUtlGlobalFunctions.ShowValidationMessage(strMessage)
     End Sub

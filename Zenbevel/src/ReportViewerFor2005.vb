@@ -23,8 +23,6 @@ Public Class ReportViewerFor2005
     Public AmountInWords As String = String.Empty
     Public HideDetail As Boolean = False
     Private ReportDataSource1 As New Microsoft.Reporting.WinForms.ReportDataSource
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
 
     Public Sub New()
 
@@ -42,12 +40,7 @@ Public Class ReportViewerFor2005
         Try
             Try
                 ' A missing or bad icon image is ignored so the invoice still loads.
-                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon
-                Try
-                    Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-                Finally
-                    DestroyIcon(hIcon)
-                End Try
+                SetZenbevelIcon(Me)
             Catch ex As Exception
 
             End Try

@@ -23,8 +23,6 @@ Public Class ShopAuditingViewer
 
     Dim objReportViewOption As Hashtable
 
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
     Dim intLoopIndex As Integer
     Dim strCriteriaList As String
 
@@ -201,9 +199,7 @@ Public Class ShopAuditingViewer
     Private Sub rptViewer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' If the icon cannot be built, the error is swallowed so the form still opens.
-            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon
-            Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-            DestroyIcon(hIcon)
+            SetZenbevelIcon(Me)
         Catch ex As Exception
         End Try
 

@@ -18,7 +18,6 @@ Public Class frmAddSupplier
 
     Private mobjControlList As System.Collections.Specialized.NameValueCollection
     Private mobjModel As Model.Supplier
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
     Private intPkId As Integer
 
     Public Sub SetButtonImages() Implements Utility.IGeneral.SetButtonImages
@@ -207,14 +206,7 @@ Public Class frmAddSupplier
             End If
             Try
                 ' A missing or bad icon image is ignored.
-                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon()
-                Try
-                    Using tmpIcon As Icon = Icon.FromHandle(hIcon)
-                        Me.Icon = CType(tmpIcon.Clone(), Icon)
-                    End Using
-                Finally
-                    DestroyIcon(hIcon)
-                End Try
+                SetZenbevelIcon(Me)
             Catch ex As Exception
                 'No icon required
             End Try

@@ -1,7 +1,6 @@
 Public Class frmAdjustmentPercentage
     Public dblNetGrossTotal As Double = 0
     Private _AdjustmentAmount As Double
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
     Public ReadOnly Property AdjustmentAmount() As Double
         Get
             Return _AdjustmentAmount
@@ -84,12 +83,7 @@ Public Class frmAdjustmentPercentage
 
             ' The box starts filled with AdjustmentLimit to two decimals, so 7.5 shows as 7.50.
             Try
-                Dim hIcon As IntPtr = CType(ModUtlVariables.gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon
-                Try
-                    Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-                Finally
-                    DestroyIcon(hIcon)
-                End Try
+                SetZenbevelIcon(Me)
 
             Catch ex As Exception
 

@@ -175,20 +175,11 @@ Public Class frmAttributeSelection
 
 #Region "Form Events"
 
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
     Private Sub frmAttributeSelection_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             ' If the icon cannot be loaded, the error is ignored so the form still opens with its
             ' labels set.
-            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon
-            Try
-                Using tmpIcon As Icon = Icon.FromHandle(hIcon)
-                    Me.Icon = CType(tmpIcon.Clone(), Icon)
-                End Using
-            Finally
-                DestroyIcon(hIcon)
-            End Try
+            SetZenbevelIcon(Me)
         Catch ex As Exception
         End Try
         setAttributeConfiguration()

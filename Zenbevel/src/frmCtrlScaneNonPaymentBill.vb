@@ -6,8 +6,6 @@ Public Class frmCtrlScaneNonPaymentBill
     Private KeepHold As Boolean = True
     Private BillRefID As String
 
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
     Public Property _KeepHold() As Boolean
         Get
             Return KeepHold
@@ -60,11 +58,7 @@ Public Class frmCtrlScaneNonPaymentBill
 
     Private Sub frmCtrlScaneNonPaymentBill_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon
-            Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
-                Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
-            End Using
-            DestroyIcon(hIcon)
+            SetZenbevelIcon(Me)
         Catch ex As Exception
 
         End Try

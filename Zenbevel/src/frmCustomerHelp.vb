@@ -7,7 +7,6 @@ Public Class frmCustomerHelp
 #Region "Declarations"
 
     Dim strTotalRecords As String = String.Empty
-    Private Declare Auto Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
     ''' <summary>
     ''' Members are used as column positions in RootTable.Columns and GetValue, so their order must
     ''' match the column order of the master customers table once RetrieveStructure runs. Inserting
@@ -103,12 +102,7 @@ Public Class frmCustomerHelp
     End Sub
     Private Sub frmCustomerHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim hIconHandle As IntPtr = CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), System.Drawing.Bitmap).GetHicon()
-            Try
-                Me.Icon = CType(System.Drawing.Icon.FromHandle(hIconHandle).Clone(), System.Drawing.Icon)
-            Finally
-                DestroyIcon(hIconHandle)
-            End Try
+            SetZenbevelIcon(Me)
         Catch ex As Exception
         End Try
         Dim dtHelpTable As DataTable

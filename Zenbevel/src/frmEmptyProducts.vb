@@ -1,20 +1,13 @@
 Imports System.Data.SqlClient
 
 Public Class frmEmptyProducts
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
     Dim con_str As String = System.Configuration.ConfigurationManager.ConnectionStrings("CON_STR").ConnectionString
 
     Private Sub frmProducts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' If the icon can't be loaded, the form keeps its default icon and the list still
             ' loads.
-            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon
-            Try
-                Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-            Finally
-                DestroyIcon(hIcon)
-            End Try
+            SetZenbevelIcon(Me)
         Catch ex As Exception
 
         End Try

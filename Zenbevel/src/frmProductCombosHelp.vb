@@ -6,8 +6,6 @@ Imports Utility.Utility
 ''' </summary>
 Public Class frmProductCombosHelp
     Inherits System.Windows.Forms.Form
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
 #Region "Member Variables"
     Dim strTotalRecords As String = String.Empty
 #End Region
@@ -302,12 +300,7 @@ Public Class frmProductCombosHelp
         Try
 
             ' A missing icon must not stop the list from loading, so the failure is ignored.
-            Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon
-            Try
-                Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-            Finally
-                DestroyIcon(hIcon)
-            End Try
+            SetZenbevelIcon(Me)
         Catch ex As Exception
 
         End Try

@@ -7,8 +7,6 @@ Imports Utility
 ''' </summary>
 Public Class frmProductPurchaseHistory
     Implements IGeneral
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
-
     Private _ItemID As Integer
     Private _ShopID As Integer = 0
     Private _SupplierID As Integer = 0
@@ -489,12 +487,7 @@ Public Class frmProductPurchaseHistory
             Try
                 ' If the icon cannot be loaded, the form keeps its default icon and loading
                 ' continues.
-                Dim hIcon As IntPtr = CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), Bitmap).GetHicon
-                Try
-                    Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-                Finally
-                    DestroyIcon(hIcon)
-                End Try
+                SetZenbevelIcon(Me)
             Catch ex As Exception
             End Try
 
