@@ -46,6 +46,10 @@ Public Class frmDesigner
         End Try
     End Sub
 
+    Private Function MakeTag(ByVal w As Double, ByVal h As Double, ByVal x As Double, ByVal y As Double) As String
+        Return String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1}|{2},{3}", w, h, x, y)
+    End Function
+
 #End Region
 
 #Region "Events"
@@ -55,8 +59,10 @@ Public Class frmDesigner
     ''' </summary>
     Private Sub frmDesigner_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            If e.KeyCode = Keys.Delete Then
+            If e.KeyCode = Keys.Delete AndAlso Not TypeOf Me.ActiveControl Is NumericUpDown Then
                 PnlLabel.Controls.Remove(SelectedPanel)
+                If SelectedPanel IsNot Nothing Then SelectedPanel.Dispose()
+                SelectedPanel = Nothing
             End If
         Catch ex As Exception
 
@@ -104,7 +110,7 @@ Public Class frmDesigner
                 NewPanel.Cursor = Cursors.Hand
                 NewPanel.AllowDrop = True
                 Me.PnlLabel.Cursor = Cursors.Default
-                NewPanel.Tag = NewPanel.Size.Width / factor & "," & NewPanel.Size.Height / factor & "|" & NewPanel.Location.X / factor & "," & NewPanel.Location.Y / factor
+                NewPanel.Tag = MakeTag(NewPanel.Size.Width / factor, NewPanel.Size.Height / factor, NewPanel.Location.X / factor, NewPanel.Location.Y / factor)
                 ' Selecting here also loads the new box's values into the four numeric boxes.
                 PanelSelected(NewPanel, Nothing)
                 rc = New ResizeableControl(NewPanel)
@@ -162,6 +168,7 @@ Public Class frmDesigner
     Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem.Click
         Try
             Me.PnlLabel.Controls.Remove(Me.SelectedPanel)
+            If Me.SelectedPanel IsNot Nothing Then Me.SelectedPanel.Dispose()
             Me.SelectedPanel = Nothing
         Catch ex As Exception
         End Try
@@ -176,7 +183,7 @@ Public Class frmDesigner
             If Not Me.SelectedPanel Is Nothing Then
                 Me.SelectedPanel.Width = Me.numpnlWidth.Value * factor
                 Me.SelectedPanel.Height = Me.numPnlHeight.Value * factor
-                SelectedPanel.Tag = numpnlWidth.Value & "," & numPnlHeight.Value & "|" & SelectedPanel.Location.X / factor & "," & SelectedPanel.Location.Y / factor
+                SelectedPanel.Tag = MakeTag(numpnlWidth.Value, numPnlHeight.Value, SelectedPanel.Location.X / factor, SelectedPanel.Location.Y / factor)
             End If
 
         Catch ex As Exception
@@ -195,7 +202,7 @@ Public Class frmDesigner
                 loc.X = Me.numPnlLocX.Value * factor
                 loc.Y = Me.numPnlLocY.Value * factor
                 Me.SelectedPanel.Location = loc
-                SelectedPanel.Tag = numpnlWidth.Value & "," & numPnlHeight.Value & "|" & numPnlLocX.Value & "," & numPnlLocY.Value
+                SelectedPanel.Tag = MakeTag(numpnlWidth.Value, numPnlHeight.Value, numPnlLocX.Value, numPnlLocY.Value)
             End If
         Catch ex As Exception
 
@@ -220,6 +227,7 @@ Public Class frmDesigner
             Do While Not Me.PnlLabel.Controls.Count = 0
                 For Each ctrl As Panel In Me.PnlLabel.Controls
                     Me.PnlLabel.Controls.Remove(ctrl)
+                    ctrl.Dispose()
                 Next
             Loop
         Catch ex As Exception
@@ -262,6 +270,9 @@ Public Class frmDesigner
             Me.numpnlWidth.Value = (Pnl.Width / factor)
             Me.numPnlLocX.Value = (Pnl.Location.X / factor)
             Me.numPnlLocY.Value = (Pnl.Location.Y / factor)
+            ' Focus leaves the numeric boxes (a panel takes none), so Delete then removes the
+            ' selected box.
+            Me.TrackBar.Focus()
             Me.SelectedPanel = Pnl
 
         Catch ex As Exception
@@ -293,9 +304,11 @@ Public Class frmDesigner
                 loc.Y = 1
                 pnl.Location = loc
             End If
-            pnl.Tag = pnl.Size.Width / factor & "," & pnl.Size.Height / factor & "|" & pnl.Location.X / factor & "," & pnl.Location.Y / factor
-            Me.numPnlLocX.Value = (pnl.Location.X / factor)
-            Me.numPnlLocY.Value = (pnl.Location.Y / factor)
+            pnl.Tag = MakeTag(pnl.Size.Width / factor, pnl.Size.Height / factor, pnl.Location.X / factor, pnl.Location.Y / factor)
+            If pnl Is Me.SelectedPanel Then
+                Me.numPnlLocX.Value = (pnl.Location.X / factor)
+                Me.numPnlLocY.Value = (pnl.Location.Y / factor)
+            End If
         Catch ex As Exception
 
         End Try
@@ -305,9 +318,11 @@ Public Class frmDesigner
     Private Sub Pnl_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim Pnl As Panel = sender
-            Pnl.Tag = Pnl.Size.Width / factor & "," & Pnl.Size.Height / factor & "|" & Pnl.Location.X / factor & "," & Pnl.Location.Y / factor
-            Me.numPnlHeight.Value = (Pnl.Height / factor)
-            Me.numpnlWidth.Value = (Pnl.Width / factor)
+            Pnl.Tag = MakeTag(Pnl.Size.Width / factor, Pnl.Size.Height / factor, Pnl.Location.X / factor, Pnl.Location.Y / factor)
+            If Pnl Is Me.SelectedPanel Then
+                Me.numPnlHeight.Value = (Pnl.Height / factor)
+                Me.numpnlWidth.Value = (Pnl.Width / factor)
+            End If
         Catch ex As Exception
 
         End Try
