@@ -190,6 +190,7 @@ Partial Public Class frmDiscounts
 
                     objDiscountDAL = New DAL.DiscountDAL
                     If objDiscountDAL.Delete(mobjModel) = True Then
+                        Delete = True
                         Application.DoEvents()
                         ' The row index is captured before the grid is reloaded, so the selection
                         ' can return to about the same place.
