@@ -48,7 +48,7 @@ Partial Public Class frmDiscounts
                 ' from the time picker. A start date with 12:01 AM becomes that day at 00:01:00.
                 dtStartTime = New DateTime(.Discountstartdate.Date.Year, .Discountstartdate.Date.Month, .Discountstartdate.Date.Day, dtpStartTime.Value.Hour, dtpStartTime.Value.Minute, dtpStartTime.Value.Second)
 
-                dtEndTime = New DateTime(.DiscountEndDate.Date.Year, .DiscountEndDate.Date.Month, .DiscountEndDate.Date.Day, dtpEndTime.Value.Hour, dtpEndTime.Value.Minute, dtpStartTime.Value.Second)
+                dtEndTime = New DateTime(.DiscountEndDate.Date.Year, .DiscountEndDate.Date.Month, .DiscountEndDate.Date.Day, dtpEndTime.Value.Hour, dtpEndTime.Value.Minute, dtpEndTime.Value.Second)
 
                 .DiscountStartTime = dtStartTime
                 .DiscountEndTime = dtEndTime
@@ -129,7 +129,7 @@ Partial Public Class frmDiscounts
             grdAllRecords.RetrieveStructure()
             ApplyGridSettings("")
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
@@ -458,6 +458,7 @@ Partial Public Class frmDiscounts
                     Application.DoEvents()
 
                     If New DAL.DiscountDAL().Add(mobjModel) Then
+                        Save = True
                         Application.DoEvents()
                         ' This flag stays set while the list refreshes and the controls are
                         ' cleared, and is lowered afterwards.
@@ -537,6 +538,7 @@ Partial Public Class frmDiscounts
                     Application.DoEvents()
 
                     If New DAL.DiscountDAL().Update(mobjModel) Then
+                        Update = True
                         Application.DoEvents()
                         ' The ID is kept in a local across the list refresh and written back
                         ' before the row search.
