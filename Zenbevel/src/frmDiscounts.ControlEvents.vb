@@ -546,8 +546,8 @@ Partial Public Class frmDiscounts
 	End Sub
 	Private Sub txtMultiTask_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMultiTask.Validated
 		Try
-			' The cap applies only when the combo text is exactly "Quantity Discount".
-			If cboDiscountType.Text = "Quantity Discount" Then
+			' The cap applies only to the quantity percentage type, whose second box is a percentage.
+			If cboDiscountType.Text = funFilterReserveText(EnumDiscountValue.Qty_Disc_Percentage.ToString).ToString Then
 				If Val(txtMultiTask.Text) > 100 Then
 					txtMultiTask.Text = String.Empty
 					txtMultiTask.Focus()
