@@ -347,17 +347,19 @@ Partial Public Class frmDiscounts
     End Sub
 
     Private Sub btnLoadProducts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadProducts.Click
+        Dim Conn As SqlClient.SqlConnection = Nothing
+        Dim myTran As SqlClient.SqlTransaction = Nothing
         Try
             OpenFileDialog1.Filter = "Text files (*.txt)|*.txt|All files|*.*"
             If Not System.Windows.Forms.DialogResult.OK = OpenFileDialog1.ShowDialog() Then
                 Exit Sub
             End If
-            Dim Conn As New SqlClient.SqlConnection(SQLHelper.CON_STR)
+            Conn = New SqlClient.SqlConnection(SQLHelper.CON_STR)
             Conn.Open()
             Dim str() As String
             Dim strProd(3) As String
             Dim i As Integer
-            Dim myTran As SqlClient.SqlTransaction = Conn.BeginTransaction
+            myTran = Conn.BeginTransaction
             ' A copy of the cached product list is filtered, so the shared table is left
             ' untouched.
             Dim dt As DataTable = gObjMyAppHashTable(EnumHashTableKeyConstants.ProductList.ToString).Copy
@@ -411,13 +413,17 @@ Partial Public Class frmDiscounts
                 ' above when needed.
                 strProdNotFound = Nothing
                 writer.Close()
-                myTran.Commit()
-                Conn.Close()
             End If
+            myTran.Commit()
+            Conn.Close()
             UiCtrlProductCode.txtProductCode.Text = ""
         Catch ex As Exception
             UiCtrlProductCode.txtProductCode.Text = ""
             ShowErrorMessage(ex.Message)
+        Finally
+            If Conn IsNot Nothing Then
+                Conn.Close()
+            End If
         End Try
     End Sub
 
