@@ -354,7 +354,7 @@ Public Class frmDispatchAdvanceOrder
                 End If
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
 
     End Sub
@@ -766,6 +766,8 @@ Public Class frmDispatchAdvanceOrder
                 EndProgressBar(Me)
                 ShowInformationMessage("Dispatch Order exported complete at " & Application.StartupPath & "\Dispatch\Dispatch_" & lblDispatchNo.Text.Trim & " .txt")
 
+            Else
+                EndProgressBar(Me)
             End If
             ' Runs whether or not any line was written, setting dispatch_status to 1 for this
             ' dispatch and shop.
@@ -1014,10 +1016,10 @@ Public Class frmDispatchAdvanceOrder
 
     Private Sub dtpFirst_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpEnd.LostFocus, dtpFirst.LostFocus
 
-        ' Reloads only when the first date is strictly earlier than the end date, so equal dates
-        ' give no reload on leaving the picker.
+        ' Reloads only when the first date is not later than the end date, so equal dates
+        ' reload a one-day range on leaving the picker.
         If Not chkAllDates.Checked = True Then
-            If DateTime.Compare(dtpFirst.Value.Date, dtpEnd.Value.Date) < 0 Then
+            If DateTime.Compare(dtpFirst.Value.Date, dtpEnd.Value.Date) <= 0 Then
                 GetAllRecords()
             End If
         End If
@@ -1159,8 +1161,8 @@ Public Class frmDispatchAdvanceOrder
             intAmountPos = 12
             If e.Column.Index = EnumDtlGrid.Qty Then
                 With grdDtlRecord
-                    ' Convert.ToInt16 rounds a fractional quantity to even and throws above 32767.
-                    .SetValue(intAmountPos, Convert.ToInt16(.GetValue(EnumDtlGrid.Qty)) * Convert.ToDouble(.GetValue(EnumDtlGrid.ProductRate)))
+                    ' Qty is read as a double, the same type FillModelDetail saves.
+                    .SetValue(intAmountPos, Convert.ToDouble(.GetValue(EnumDtlGrid.Qty)) * Convert.ToDouble(.GetValue(EnumDtlGrid.ProductRate)))
 
                 End With
             End If
@@ -1478,7 +1480,7 @@ Public Class frmDispatchAdvanceOrder
                 Next
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
     ' Showing Detail Data
