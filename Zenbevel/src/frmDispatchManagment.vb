@@ -13,6 +13,7 @@ Public Class frmDispatchManagment
     ''' ID of the entry loaded into the form. A value of 0 means a new, unsaved entry.
     ''' </summary>
     Private intPkId As Integer
+    Private mblnModelFilled As Boolean
 
 #Region " Private Const Area "
     ''' <summary>
@@ -191,6 +192,7 @@ Public Class frmDispatchManagment
     ''' </summary>
     Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         mobjModel = New Model.DispatchManagmentModel
+        mblnModelFilled = False
         Try
             With mobjModel
                 .DispatchID = intPkId
@@ -204,6 +206,7 @@ Public Class frmDispatchManagment
                 .TransType = CInt(ddlTransType.SelectedValue)
                 .Remarks = txtRemarks.Text
             End With
+            mblnModelFilled = True
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
@@ -258,7 +261,7 @@ Public Class frmDispatchManagment
             End If
 
             Me.FillModel()
-            Return True
+            Return mblnModelFilled
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -293,11 +296,11 @@ Public Class frmDispatchManagment
                 If objResponse = Windows.Forms.DialogResult.Yes Then
                     If New DispatchManagmentDAL().Add(mobjModel) Then
                         Me.GetAllRecords()
+                        ' Runs only after a successful add, so the entered values are
+                        ' cleared only then.
+                        ReSetControls()
                     End If
                 End If
-                ' Runs whether the user said No or the add failed, so the entered values are
-                ' cleared in both cases.
-                ReSetControls()
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
