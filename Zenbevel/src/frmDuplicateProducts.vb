@@ -218,6 +218,7 @@ Public Class frmDuplicateProducts
         Finally
             ' The grid is reloaded whether the deletes succeeded or failed, so it shows what is
             ' now in the database.
+            con.Dispose()
             LoadduplicateProducts()
         End Try
     End Sub
@@ -306,13 +307,13 @@ Public Class frmDuplicateProducts
             tran = con.BeginTransaction
             com.Transaction = tran
 
-            Dim mitem_name As String = GridEX1.GetRow.Cells(2).Value
+            Dim mitem_name As String = Nothing
             Dim mitem_id As Integer = GridEX1.GetRow.Cells(1).Value
 
             ' Checked rows are handled as groups by name. The first checked row whose name differs
             ' from the last name seen becomes the target for every other checked row of that name.
             For Each r As GridEXRow In GridEX1.GetCheckedRows
-                If Not mitem_name = r.Cells(2).Value Then
+                If mitem_name Is Nothing OrElse Not mitem_name = r.Cells(2).Value Then
                     mitem_name = r.Cells(2).Value
                     mitem_id = r.Cells(1).Value
                     For Each rw As GridEXRow In GridEX1.GetCheckedRows
@@ -347,6 +348,8 @@ Public Class frmDuplicateProducts
         Catch ex As Exception
             If tran IsNot Nothing Then tran.Rollback()
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            con.Dispose()
         End Try
     End Sub
 

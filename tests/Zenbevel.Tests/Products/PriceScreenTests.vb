@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ' Product, price and discount jobs tried from the menu, through the program's own classes: assemblies sold
 ' are booked by the auto assembly screen, touch-screen products are saved under their group, shop
 ' and customer-type prices are kept (0 removes one), product information is updated from its grid,
-' empty products are ticked and deleted, the discount screen's lists start with their select row, and the POS dialogs for a user price and
+' empty products are ticked and deleted, ticked duplicate products are merged, the discount screen's lists start with their select row, and the POS dialogs for a user price and
 ' an adjustment percentage give what was typed.
 Public Class PriceScreenTests
 
@@ -188,6 +188,30 @@ Public Class PriceScreenTests
             TestHelpers.Ctl(Of Button)(frm, "Button1").PerformClick()
         End Using
         Assert.Equal(0, CInt(New DALReports().ReturnDataRow("SELECT COUNT(*) FROM tblDefProducts WHERE product_id = " & intProduct)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateProductsTickedOnTheCurrentRowAreMerged()
+        ' Two items of one name, each with shop stock; the merge (btnMerge's handler) deletes the stock of
+        ' the items merged into the first ticked one.
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objFirst As Product = ProductData.NewProduct(objLineItem, 100)
+        Dim objSecond As Product = ProductData.NewProduct(objLineItem, 100)
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProducts SET item_name = @Name WHERE Product_number = @Number", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Name", objFirst.ItemName), New SqlClient.SqlParameter("@Number", objSecond.ProductNumber)})
+        Dim strItems As String = "SELECT product_item_id FROM tblProductItem WHERE product_id IN (SELECT product_id FROM tblDefProducts WHERE item_name = @Name)"
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity, closing_inv) SELECT 1, product_item_id, 5, 5 FROM tblProductItem WHERE product_item_id IN (" & strItems & ")", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Name", objFirst.ItemName)})
+        ProductForms.SignInWithLists()
+        Using frm As New Zenbevel.frmDuplicateProducts
+            frm.Show()
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GridEX1")
+            ' Ticking a row makes it the current one, as a click on its box does.
+            For Each rowSame As Janus.Windows.GridEX.GridEXRow In grd.GetRows().Where(Function(row) CStr(row.Cells(2).Value) = objFirst.ItemName).ToArray()
+                grd.Row = rowSame.Position
+                rowSame.IsChecked = True
+            Next
+            ConfigurationScreenTests.Click(frm, "Button1_Click")
+        End Using
+        Assert.Equal(1, CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, "SELECT COUNT(*) FROM tblShopProductInventory WHERE Product_Item_ID IN (" & strItems & ")", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Name", objFirst.ItemName)})))
     End Sub
 
     ' Raises KeyDown on a form as a key press reaches it with KeyPreview on.
