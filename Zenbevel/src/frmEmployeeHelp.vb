@@ -79,7 +79,7 @@ Public Class frmEmployeeHelp
     Private Sub frmEmployeeHelp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Errors are ignored, so a missing image leaves the default icon.
-            Me.Icon = Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon)
+            SetZenbevelIcon(Me)
 
         Catch ex As Exception
 
