@@ -76,6 +76,8 @@ Public Class frmEmptyProducts
         Catch ex As Exception
             If transact IsNot Nothing Then transact.Rollback()
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            con.Dispose()
         End Try
     End Sub
 End Class
