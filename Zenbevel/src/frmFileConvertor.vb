@@ -102,6 +102,7 @@ Public Class frmFileConvertor
     Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
         Dim Saperater As Char
         Dim filepath As String
+        Dim objStreamReader As StreamReader = Nothing
         Try
             Dim data As New StringBuilder
             Dim js As String
@@ -141,7 +142,7 @@ Public Class frmFileConvertor
             ' example, "A12,Shirt,3" with code 0 and quantity 2 gives "A12,3".
             Dim Qtyindex As Integer = cbxQuantity.SelectedItem
             Dim Codeindex As Integer = cbxCode.SelectedItem
-            Dim objStreamReader As StreamReader = File.OpenText(filepath)
+            objStreamReader = File.OpenText(filepath)
 
             thestr = objStreamReader.ReadLine()
             While (thestr IsNot Nothing)
@@ -196,6 +197,8 @@ Public Class frmFileConvertor
             ShowErrorMessage("Invalid index")
         Catch ex As Exception
             ShowErrorMessage(ex.Message.ToString)
+        Finally
+            If objStreamReader IsNot Nothing Then objStreamReader.Close()
         End Try
     End Function
 
