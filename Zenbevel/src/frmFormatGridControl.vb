@@ -30,7 +30,7 @@ Public Class frmFormatGridControl
      
         Try
             ' A missing icon only keeps the default icon, and the dialog still opens.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon)
+            SetZenbevelIcon(Me)
             ' Set the form's icons
         Catch ex As Exception
         End Try
@@ -122,6 +122,7 @@ Public Class frmFormatGridControl
                 If chkAlternateRows.Checked = True Then
                     ' This is a grid-wide style, so every pass of the loop writes the same value.
                     _MyGrid.AlternatingRowFormatStyle.BackColor = CType(lstColors.SelectedItem, Color)
+                    _MyGrid.AlternatingColors = True
                 Else
                     x.CellStyle.BackColor = CType(lstColors.SelectedItem, Color)
 
