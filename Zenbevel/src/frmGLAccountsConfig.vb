@@ -502,6 +502,7 @@ Public Class frmGLAccountsConfig
                     grdSupplierM.SetValue(EnumSuppGrid.GLSuppCode, CType(frm.Tag, GridEXRow).Cells(2).Value)
                     grdSupplierM.SetValue(EnumSuppGrid.GLSuppName, CType(frm.Tag, GridEXRow).Cells(3).Value)
                 End If
+                frm.Dispose()
                 frm = Nothing
             End If
 
@@ -593,6 +594,7 @@ Public Class frmGLAccountsConfig
                     grdCustomerM.SetValue(EnumCustGrid.MemberGLCode, CType(frm.Tag, GridEXRow).Cells(2).Value)
                     grdCustomerM.SetValue(EnumCustGrid.MemberGLName, CType(frm.Tag, GridEXRow).Cells(3).Value)
                 End If
+                frm.Dispose()
                 frm = Nothing
             End If
 
