@@ -379,6 +379,7 @@ Partial Public Class frmGRN
                         Me.ShowDetail()
                         If i > grdDtlRecords.RowCount - 1 Then i = grdDtlRecords.RowCount - 1
                         If i >= 0 Then grdDtlRecords.Row = i
+                        Return True
                     End If
                 End If
             End If
