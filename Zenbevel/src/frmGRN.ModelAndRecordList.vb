@@ -82,9 +82,9 @@ Partial Public Class frmGRN
                         If Condition = "dtCopy" Then
                             FillDetail(mobjModel, dtCopy, "New")
                         Else
-                            If dtModified Is Nothing Then
-                                ' With no modified rows, all rows are accepted and resent as
-                                ' Modified.
+                            If dtModified Is Nothing AndAlso dtDeleted Is Nothing Then
+                                ' With no modified or added rows, all rows are accepted and
+                                ' resent as Modified.
                                 dtSet.AcceptChanges()
                                 FillDetail(mobjModel, dtSet, "Modified")
                             End If
@@ -126,7 +126,7 @@ Partial Public Class frmGRN
                     ' A DBNull cell becomes 0 before rounding, because IIf returns the chosen
                     ' value.
                     .ProInv.Product_Discount_amount = Math.Round(IIf(IsDBNull(dtSet.Rows(i)("Disc Amt")) = True, 0, dtSet.Rows(i)("Disc Amt")), gintAmountRound)
-                    .ProInv.Sale_Tax_Amount = Math.Round((dtSet.Rows(i)("ST Amt")), gintAmountRound)
+                    .ProInv.Sale_Tax_Amount = Math.Round(IIf(IsDBNull(dtSet.Rows(i)("ST Amt")) = True, 0, dtSet.Rows(i)("ST Amt")), gintAmountRound)
                     .ProInv.product_ref_no = dtSet.Rows(i)("FOC").ToString
                     ' Expiry is set only for a non-null cell holding a date; otherwise the model
                     ' default stays.
@@ -143,10 +143,10 @@ Partial Public Class frmGRN
                     .ProInv.Tax_At_Retail_Price = 0
                     .ProInv.price = Math.Round(IIf(IsDBNull(dtSet.Rows(i)("R Price")) = True, 0, dtSet.Rows(i)("R Price")), gintAmountRound)
                     .ProInv.N_Rate = Math.Round(IIf(IsDBNull(dtSet.Rows(i)("N Rate")) = True, 0, dtSet.Rows(i)("N Rate")), gintAmountRound)
-                    If IsDBNull(grdDtlRecords.GetValue(37)) Then
+                    If IsDBNull(dtSet.Rows(i)(grdDtlRecords.RootTable.Columns(37).DataMember)) Then
                         .ProInv.pro_Weight = 0
                     Else
-                        .ProInv.pro_Weight = Math.Round(Val(grdDtlRecords.GetValue(37)), gintQtyRound)
+                        .ProInv.pro_Weight = Math.Round(Val(dtSet.Rows(i)(grdDtlRecords.RootTable.Columns(37).DataMember)), gintQtyRound)
                     End If
                     .ProInv.RowState = RowState
                     .ProInv.Product_Cost_Type = DAL.ProductDAL.GetProductCostingMethod(dtSet.Rows(i)("Product_ID"))
