@@ -92,8 +92,12 @@ Partial Public Class frmGRN
             ' This lets the progress bar paint before the fetch blocks the UI thread.
             Application.DoEvents()
             Application.DoEvents()
-            Dim tblGetDetailRecordsTable As DataTable = New GRNDAL().GetDetail(uiCtrlProductCode.ProductItemID, dtpDate.Value, intNoOfSKUs, gObjUserInfo.ShopInfo.ShopID, intPONo, "")
-            EndProgressBar(Me)
+            Dim tblGetDetailRecordsTable As DataTable = Nothing
+            Try
+                tblGetDetailRecordsTable = New GRNDAL().GetDetail(uiCtrlProductCode.ProductItemID, dtpDate.Value, intNoOfSKUs, gObjUserInfo.ShopInfo.ShopID, intPONo, "")
+            Finally
+                EndProgressBar(Me)
+            End Try
 
             If gstrSystemLanguage <> EnumLanguagConstants.ENGL_US.ToString Then
                 If tblGetDetailRecordsTable.Rows.Count > 0 Then
