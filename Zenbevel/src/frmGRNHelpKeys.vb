@@ -12,7 +12,7 @@ Public Class frmGRNHelpKeys
     Private Sub frmGRNHelpKeys_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Use the toolbar as source of images list for the menu icon
         Try
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images.Item("Zenbevel2"), System.Drawing.Bitmap).GetHicon)
+            SetZenbevelIcon(Me)
         Catch exc As Exception
             'catching all the exceptions
         End Try
