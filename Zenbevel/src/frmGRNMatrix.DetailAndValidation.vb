@@ -113,10 +113,10 @@ Partial Public Class frmGRNMatrix
                         .ProInv.price = CDbl(Round((IIf(IsDBNull(dtSet.Rows(intIndex2).Item("R Price")), 0, dtSet.Rows(intIndex2).Item("R Price"))), gintAmountRound))
                         .ProInv.N_Rate = CDbl(Round((IIf(IsDBNull(dtSet.Rows(intIndex2).Item("N Rate")), 0, dtSet.Rows(intIndex2).Item("N Rate"))), gintAmountRound))
                         'Weight
-                        If IsDBNull(grdDtlRecords.GetValue(37)) Then
+                        If IsDBNull(dtSet.Rows(intIndex2).Item(37)) Then
                             .ProInv.pro_Weight = 0
                         Else
-                            .ProInv.pro_Weight = Round(Val(grdDtlRecords.GetValue(37)), gintQtyRound)
+                            .ProInv.pro_Weight = Round(Val(dtSet.Rows(intIndex2).Item(37)), gintQtyRound)
                         End If
                         ' Every line built in this call gets the same row state.
                         .ProInv.RowState = RowState
@@ -125,8 +125,8 @@ Partial Public Class frmGRNMatrix
                 Next
             End With
         Catch ex As Exception
-            ' On error, the lines added before the failure stay in lstProInventory.
-            ShowErrorMessage(ex.Message)
+            ' On error, the error is passed on to the caller, which shows it.
+            Throw
         End Try
     End Sub
     Public Sub GetAllRecords(Optional ByVal Condition As String = "") Implements IGeneral.GetAllRecords
