@@ -609,6 +609,7 @@ Partial Class frmGRNMatrix
     'NumericUpDown2
     '
     Me.NumericUpDown2.Location = New System.Drawing.Point(92, 19)
+    Me.NumericUpDown2.Maximum = New Decimal(New Integer() {1874919423, 2328306, 0, 0})
     Me.NumericUpDown2.Name = "NumericUpDown2"
     Me.NumericUpDown2.Size = New System.Drawing.Size(83, 20)
     Me.NumericUpDown2.TabIndex = 38
