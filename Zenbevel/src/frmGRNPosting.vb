@@ -152,6 +152,7 @@ Public Class frmGRNPosting
             ApplyGridSettings()
             dtMain = Nothing
         Catch Ex As Exception
+            Throw Ex
         End Try
 
     End Sub
@@ -220,13 +221,19 @@ Public Class frmGRNPosting
                         btnSave.Enabled = False
                         btnDelete.Enabled = False
                         btnExit.Enabled = False
-                        If New DAL.GRNPostingDAL().Save(mobjModel) Then
-                            ShowInformationMessage("Record Saved")
-                            GetAllRecords()
-                        Else
-                            ShowErrorMessage("Record not saved")
-                        End If
-                        ReSetControls()
+                        Try
+                            If New DAL.GRNPostingDAL().Save(mobjModel) Then
+                                ShowInformationMessage("Record Saved")
+                                GetAllRecords()
+                            Else
+                                ShowErrorMessage("Record not saved")
+                            End If
+                        Catch exSave As Exception
+                            btnDelete.Enabled = (grdAllRecords.RowCount > 0)
+                            Throw
+                        Finally
+                            ReSetControls()
+                        End Try
                 End Select
             End If
         Catch ex As Exception
@@ -261,6 +268,7 @@ Public Class frmGRNPosting
     Private Sub frmGRNPosting_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         Try
+            RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
             AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
 
             SetShopComboOnMDI(False) 'Set the current shop selected in the combo on MDI form 
