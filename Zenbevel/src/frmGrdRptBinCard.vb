@@ -472,7 +472,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 strQuery = strQuery & "  SELECT    '' as SrNo,  tblStrs.dispatch_date AS T_Date, 'STR-Out' AS Activity, tblStrs.str_number AS Refno, ISNULL(tblStrItems.net_dispatch_qty, 0)"
                 strQuery = strQuery & "               AS Qty, ISNULL(tblStrItems.net_dispatch_qty, 0)"
                 strQuery = strQuery & "               * ISNULL(tblStrItems.product_price, 0) AS RetialVal,"
-                strQuery = strQuery & "              (ISNULL(tblStrItems.dispatch_quantity, 0))"
+                strQuery = strQuery & "              (ISNULL(tblStrItems.net_dispatch_qty, 0))"
                 strQuery = strQuery & "              * ISNULL(tblStrItems.cost_price, 0) AS CostVal, '5' AS Tr_Type, 0.0 as Balance "
                 strQuery = strQuery & "  FROM         tblStrs INNER JOIN     tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN"
                 strQuery = strQuery & "                      tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND"
@@ -499,7 +499,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 ' movement on the start date is therefore counted once, in the rows, and not also
                 ' in the opening figure. The filter keeps the price row with no end date.
                 Dim dt As DataTable = New DAL.AtsInventorySnapshotDal().GetRecords(strSDate & " 11:59:59 PM", lstShopInfo.SelectedIDs, " tblProductItem.Product_Item_ID=" & strProductItemID & "  AND tblDefProductPrice.end_date Is Null ", "Old", False)
-                Dim OpenBal As Integer = 0
+                Dim OpenBal As Double = 0
                 Application.DoEvents()
                 If dt.Rows.Count > 0 Then
                     OpenBal = dt.Rows(0)("ClosingStock")
@@ -749,8 +749,9 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
         Try
 
-            If dtpFromDate.Value > dtpToDate.Value Then
+            If chkApplyDate.Checked AndAlso dtpFromDate.Value > dtpToDate.Value Then
                 ShowErrorMessage(GetMessageString("gMsgFrmDtMustLesThnToDt"))
+                Exit Sub
             End If
             Panel2.Visible = False
             ' IsValidate sets strProductItemID, which ShowResult uses, so these two calls must
