@@ -19,7 +19,7 @@ Public Class frmGridFormating
         End Set
     End Property
 
-    Private _ApplyFormat As Boolean = True
+    Private _ApplyFormat As Boolean = False
     Public Property ApplyFormat() As Boolean
         Get
             ApplyFormat = _ApplyFormat
@@ -109,7 +109,7 @@ Public Class frmGridFormating
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        ' ApplyFormat starts as True, so Close sets it to False to let the caller tell a cancel
+        ' ApplyFormat starts as False, and Close sets it to False to let the caller tell a cancel
         ' from an apply.
         ApplyFormat = False
         Me.Close()
@@ -119,7 +119,7 @@ Public Class frmGridFormating
         ' Validation runs first, so on bad input no property changes and the form stays open.
         If Validate_Record() = False Then Exit Sub
         ApplyFormat = True
-        TopValues = txtTopValue.Text
+        TopValues = Val(txtTopValue.Text & "")
         ' These boxes are hidden in the designer; appending "" and using Val turns an empty box
         ' into 0.
         BottomValues = Val(txtBottomValue.Text & "")
