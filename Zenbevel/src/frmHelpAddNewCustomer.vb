@@ -483,7 +483,7 @@ Public Class frmHelpAddNewCustomer
     Private Sub cboCity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCity.SelectedIndexChanged
         Try
             ' Rows with Area ID 0 stay in the list whatever city is chosen.
-            FillAreaDropDown("[Area ID] = 0 OR [City ID] = " & cboCity.SelectedIndex)
+            FillAreaDropDown("[Area ID] = 0 OR [City ID] = " & CInt(cboCity.SelectedValue))
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

@@ -1,3 +1,4 @@
+Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports DAL
@@ -5,7 +6,8 @@ Imports Model
 
 ' The customer screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
 ' for a typed card number, the account closing screen's balance (carried balance + credit sales +
-' payments - receipts) and the messaging screen's recipients (the ticked rows only).
+' payments - receipts), the messaging screen's recipients (the ticked rows only) and the new
+' customer dialog's areas (those of the chosen city).
 Public Class CustomerScreenTests
 
     <Fact>
@@ -71,6 +73,25 @@ Public Class CustomerScreenTests
             frm.BuildMobile()
             Dim strMobiles As String = CStr(GetType(Zenbevel.frmCustomerMesseging).GetField("StrMobile", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm))
             Assert.Equal(objTicked.PhoneMobile & "; ", strMobiles)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewCustomerDialogListsTheChosenCitysAreas()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        ' Listed first after the placeholder, so its place in the list is not its ID.
+        Dim intCityID As Integer = CInt(CustomerData.Scalar("INSERT INTO tblDefCities (field_name, field_code, sort_order, comments, readonly) VALUES (@Name, 'T', -1, '', '') SELECT SCOPE_IDENTITY()", _
+                                                            New SqlParameter("@Name", TestHelpers.Unique("0 City "))))
+        Dim strArea As String = TestHelpers.Unique("Area ")
+        CustomerData.Scalar("INSERT INTO tblDefCityAreas (field_name, city_id, field_code, sort_order, comments, readonly) VALUES (@Name, @City, 'T', 1, '', '') SELECT 1", _
+                            New SqlParameter("@Name", strArea), New SqlParameter("@City", intCityID))
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.frmHelpAddNewCustomer
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "cboCity").SelectedValue = intCityID
+            Dim cboArea As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboArea")
+            Assert.Contains(strArea, cboArea.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("Area Name"))))
         End Using
     End Sub
 
