@@ -441,6 +441,7 @@ Partial Class frmInventoryAgeingReport_SaleBased
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1028, 744)
+        Me.Controls.Add(Me.UiCtrlReportTemplate1)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Panel3)
         Me.Controls.Add(Me.TabPgSummary)
