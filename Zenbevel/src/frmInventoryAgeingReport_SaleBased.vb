@@ -239,7 +239,7 @@ Public Class frmInventoryAgeingReport_SaleBased
             ' Sale Days counts days from the last sale to the server's current date, not to the
             ' ageing date. For a product last sold 10 days before today it is 10. In not-sold mode
             ' SaleDate is null, so it is null too.
-            stbQuery.AppendLine(" Select   a.Product_ID , a.product_Code as [Product Code], a.Item_name as [Product Name], a.Shop_code, a.[Closing Inv],a.Avg_Cost_Price [Cost Price],d.product_price as [Retail Price],b.GRNDate [Last GRN Date],c.SaleDate [Last Sale Date],Datediff(dd,c.SaleDate,'" & dtCurrentDate.Date & "') [Sale Days],a.Product_Pic as [Product Picture] from ")
+            stbQuery.AppendLine(" Select   a.Product_ID , a.product_Code as [Product Code], a.Item_name as [Product Name], a.Shop_code, a.[Closing Inv],a.Avg_Cost_Price [Cost Price],d.product_price as [Retail Price],b.GRNDate [Last GRN Date],c.SaleDate [Last Sale Date],Datediff(dd,c.SaleDate,'" & dtCurrentDate.Date.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "') [Sale Days],a.Product_Pic as [Product Picture] from ")
             stbQuery.AppendLine(" (SELECT     tblDefProducts.product_id, tblDefProducts.Product_code, tblDefProducts.item_name, tblProductItem.Avg_Cost_Price, tblDefShops.shop_code,  ")
             stbQuery.AppendLine(" SUM(tblShopProductInventory.quantity) AS [Closing Inv], tblDefShops.shop_id,tblDefProducts.Product_Pic ")
             stbQuery.AppendLine(" FROM         tblDefProducts INNER JOIN ")
@@ -283,7 +283,7 @@ Public Class frmInventoryAgeingReport_SaleBased
                 stbQuery.AppendLine(" ON A.product_id = c.Product_ID   LEFT OUTER JOIN ")
 
             Else
-                stbQuery.AppendLine(" (SELECT     tblProductItem.Product_ID, null AS SaleDate")
+                stbQuery.AppendLine(" (SELECT DISTINCT    tblProductItem.Product_ID, null AS SaleDate")
                 stbQuery.AppendLine(" FROM          tblProductItem ")
                 ' Keeps products with no sale line in any chosen shop; SaleDate is null by design.
                 stbQuery.AppendLine(" Where  Product_item_ID not in (select Product_Item_ID from tblSalesLineItems where tblSalesLineItems.shop_id IN (" & lstShopInfo.SelectedIDs & ")))  as c")
@@ -372,7 +372,7 @@ Public Class frmInventoryAgeingReport_SaleBased
                         row(EnumGrid.GRNDate) = objRow("Last GRN Date")
                     End If
                     If row(EnumGrid.Price) Is DBNull.Value Then
-                        row(EnumGrid.Price) = objRow("Price")
+                        row(EnumGrid.Price) = objRow("Retail Price")
                     End If
                 End If
             Next
@@ -397,8 +397,10 @@ Public Class frmInventoryAgeingReport_SaleBased
                         Continue For
                     End If
                     Try
-                        Dim thumb As Image = Image.FromFile(PathPic + "\Images\Products\" + Row("Product Picture").ToString).GetThumbnailImage(81, 81, Nothing, IntPtr.Zero)
-                        Row("Picture") = thumb
+                        Using imgFull As Image = Image.FromFile(PathPic + "\Images\Products\" + Row("Product Picture").ToString)
+                            Dim thumb As Image = imgFull.GetThumbnailImage(81, 81, Nothing, IntPtr.Zero)
+                            Row("Picture") = thumb
+                        End Using
                     Catch ex As Exception
                         Continue For
                     End Try
