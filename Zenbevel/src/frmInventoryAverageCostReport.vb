@@ -32,7 +32,7 @@ Public Class frmInventoryAverageCostReport
         grdAllRecords.RootTable.Columns(EnumGrid.ShopInventory).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." + New String("0", gintAmountRound))
         grdAllRecords.RootTable.Columns(EnumGrid.ShopInventory).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." + New String("0", gintAmountRound))
 
-        grdAllRecords.RootTable.Columns(EnumGrid.AverageCost).AggregateFunction = AggregateFunction.Sum
+        grdAllRecords.RootTable.Columns(EnumGrid.AverageCost).AggregateFunction = AggregateFunction.None
         grdAllRecords.RootTable.Columns(EnumGrid.AverageCost).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." + New String("0", gintAmountRound))
         grdAllRecords.RootTable.Columns(EnumGrid.AverageCost).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." + New String("0", gintAmountRound))
 
