@@ -112,7 +112,7 @@ Public Class frmInventoryMatrixSnapshot
 
             ' Covers every per-size column and the two totals. Example: 2 sizes give intColCount
             ' 23 and indexes 11 to 22.
-            For intCount = System.Enum.GetValues(GetType(EnumGridDetail)).Length To intColCount - (1 + intLengthOfAttributes)
+            For intCount = System.Enum.GetValues(GetType(EnumGridDetail)).Length To intColCount - 1
                 grdAllRecords.RootTable.Columns(intCount).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
                 grdAllRecords.RootTable.Columns(intCount).TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
                 grdAllRecords.RootTable.Columns(intCount).AggregateFunction = AggregateFunction.Sum
@@ -136,45 +136,45 @@ Public Class frmInventoryMatrixSnapshot
 
                 If chkShowPrice.Checked Then
                     If optRetail.Checked Then
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 10) = "Cost-Price" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "Cst. Price" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 10) = "Cost-Value" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "Cst. Value" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
 
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 7) = "R-Price" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "R. Price" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = True
                         End If
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 7) = "R-Value" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "R. Val" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = True
                         End If
                     ElseIf optCost.Checked Then
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 10) = "Cost-Price" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "Cst. Price" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = True
                         End If
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 10) = "Cost-Value" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "Cst. Value" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = True
                         End If
 
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 7) = "R-Price" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "R. Price" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 7) = "R-Value" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "R. Val" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
                     Else
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 10) = "Cost-Price" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "Cst. Price" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 10) = "Cost-Value" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "Cst. Value" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
 
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 7) = "R-Price" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "R. Price" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
-                        If Strings.Right(grdAllRecords.RootTable.Columns(intCount).Caption, 7) = "R-Value" Then
+                        If grdAllRecords.RootTable.Columns(intCount).Caption = "R. Val" Then
                             grdAllRecords.RootTable.Columns(intCount).Visible = False
                         End If
                     End If
@@ -283,10 +283,10 @@ Public Class frmInventoryMatrixSnapshot
             Else
                 grdAllRecords.RootTable.Columns("Total Value").Caption = "Total Retail Value"
             End If
-            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 1).TextAlignment = TextAlignment.Far
-            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 2).TextAlignment = TextAlignment.Far
-            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 1).AggregateFunction = AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 2).AggregateFunction = AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 1 - intLengthOfAttributes).TextAlignment = TextAlignment.Far
+            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 2 - intLengthOfAttributes).TextAlignment = TextAlignment.Far
+            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 1 - intLengthOfAttributes).AggregateFunction = AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(grdAllRecords.RootTable.Columns.Count - 2 - intLengthOfAttributes).AggregateFunction = AggregateFunction.Sum
             ' Column 1 is Product Name.
             grdAllRecords.RootTable.Columns(1).Visible = chkProductDetail.Checked
 
@@ -322,9 +322,9 @@ Public Class frmInventoryMatrixSnapshot
             ' ''Product Detail
 
             If CType(Utility.Utility.GetSystemConfigurationValue("Product_Detail"), String).ToUpper = "TRUE" Then
-                chkProductDetail.Checked = False
-            Else
                 chkProductDetail.Checked = True
+            Else
+                chkProductDetail.Checked = False
 
             End If
             ' Users without cost rights cannot choose cost price. chkShowPrice also forces retail
@@ -658,9 +658,9 @@ Public Class frmInventoryMatrixSnapshot
                 Dim dcGoogol5 As DataColumn
 
                 For intCount As Integer = 0 To dtSize.Rows.Count - 1
-                    ' Size quantity columns are Int32, so a fractional quantity is stored as a
-                    ' whole number.
-                    dcGoogol5 = New DataColumn(dtSize.Rows(intCount).Item("Size"), GetType(System.Int32))
+                    ' Size quantity columns are Double, so a fractional quantity keeps its
+                    ' decimal part.
+                    dcGoogol5 = New DataColumn(dtSize.Rows(intCount).Item("Size"), GetType(System.Double))
                     dcGoogol2 = New DataColumn(dtSize.Rows(intCount).Item("Size") & "R-Price", GetType(System.Double))
                     dcGoogol3 = New DataColumn(dtSize.Rows(intCount).Item("Size") & "R-Value", GetType(System.Double))
                     dcGoogol = New DataColumn(dtSize.Rows(intCount).Item("Size") & "Cost-Price", GetType(System.Double))
@@ -814,7 +814,7 @@ Public Class frmInventoryMatrixSnapshot
                         If Not (grdAllRecords.RootTable.Columns(i).Type.ToString = "System.String" Or grdAllRecords.RootTable.Columns(i).Type.ToString = "System.DateTime") Then
                             ' A column is hidden when its total-row value is 0 and tagged "H".
                             ' Unchecking then shows only the columns this handler hid.
-                            If grdAllRecords.GetTotalRow.Cells(i).Value = 0 Then
+                            If grdAllRecords.RootTable.Columns(i).AggregateFunction <> AggregateFunction.None AndAlso grdAllRecords.GetTotalRow.Cells(i).Value = 0 Then
                                 grdAllRecords.RootTable.Columns(i).Visible = False
                                 grdAllRecords.RootTable.Columns(i).Tag = "H"
                             End If
@@ -976,8 +976,8 @@ Public Class frmInventoryMatrixSnapshot
                 ' controls keep their values. Setting each control fires its handler.
                 chkProductDetail.Checked = tbl.Rows.Find(chkProductDetail.Name)("Key_Values")
                 chkShowPrice.Checked = tbl.Rows.Find(chkShowPrice.Name)("Key_Values")
-                optRetail.Checked = tbl.Rows.Find(optRetail.Name)("Key_Values")
-                optCost.Checked = tbl.Rows.Find(optCost.Name)("Key_Values")
+                optRetail.Checked = CBool(tbl.Rows.Find(optRetail.Name)("Key_Values")) OrElse Not gObjUserInfo.IsCostUser
+                optCost.Checked = CBool(tbl.Rows.Find(optCost.Name)("Key_Values")) AndAlso gObjUserInfo.IsCostUser
                 chkHideZero.Checked = tbl.Rows.Find(chkHideZero.Name)("Key_Values")
                 ' cmbView is a drop-down list, so setting the text selects the item with that
                 ' text.
