@@ -109,8 +109,7 @@ Public Class frmInvoiceHelp
 
         Try
             ' Any failure to set the icon is ignored so the grid still loads.
-            Dim objBitmap As Bitmap = gobjMyImageListForOperationBar.Images("Zenbevel2")
-            Me.Icon = Drawing.Icon.FromHandle(objBitmap.GetHicon)
+            SetZenbevelIcon(Me)
         Catch ex As Exception
 
         End Try
@@ -133,10 +132,10 @@ Public Class frmInvoiceHelp
                 "from tblSupplierInvoice where supplier_id = '" & FilterBySupplierID & "' and " & _
                 "payment_mode = '" & Utility.Utility.EnumSaleTransactionType.Purchase.ToString & "'"
 
-        If chkAfterClosing.Checked Then
+        If chkAfterClosing.Checked AndAlso LastClosingDate <> Date.MinValue Then
             ' The invoice date must be strictly after the last closing date, so invoices dated on
             ' it are left out.
-            strSQL += " AND (invoice_date > CONVERT(DATETIME, '" & LastClosingDate & "', 102))"
+            strSQL += " AND (invoice_date > CONVERT(DATETIME, '" & LastClosingDate.ToString("yyyy.MM.dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "', 102))"
         End If
 
         Dim objReport As New DALReports
@@ -186,7 +185,7 @@ Public Class frmInvoiceHelp
         Try
             ' Selecting the total row moves the selection to the last row, so the total row is not
             ' what gets picked.
-            If grdHelp.GetRow.RowType = RowType.TotalRow Then
+            If grdHelp.GetRow IsNot Nothing AndAlso grdHelp.GetRow.RowType = RowType.TotalRow Then
                 If grdHelp.RowCount > 0 Then
                     If grdHelp.GetRow.RowType = Janus.Windows.GridEX.RowType.TotalRow Then
                         grdHelp.MoveLast()
