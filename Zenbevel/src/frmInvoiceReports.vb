@@ -104,7 +104,7 @@ Public Class frmInvoiceReports
             Call ApplySecurity(EnumDataMode.Find)
 
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
 
     End Sub
