@@ -222,12 +222,12 @@ Public Class frmIvoicePageSettings
                 Query = "UPDATE    tblComputerList  " _
                       & "SET              InvoicePrinterName ='" & cmbPrinter.Text.ToString.Replace("'", "''") _
                       & "', InvoiceType ='" & cmbInvoice.Text.ToString.Replace("'", "''") _
-                      & "', TopMargin =" & txtTop.Value _
-                      & ", BottomMargin =" & txtBottom.Value _
-                      & ", LeftMargin =" & txtLeft.Value _
-                      & ", RightMargin =" & txtRight.Value _
-                      & ", InvoiceHeight =" & txtHeight.Value _
-                      & ", InvoiceWidth =" & txtWidth.Value _
+                      & "', TopMargin =" & txtTop.Value.ToString(System.Globalization.CultureInfo.InvariantCulture) _
+                      & ", BottomMargin =" & txtBottom.Value.ToString(System.Globalization.CultureInfo.InvariantCulture) _
+                      & ", LeftMargin =" & txtLeft.Value.ToString(System.Globalization.CultureInfo.InvariantCulture) _
+                      & ", RightMargin =" & txtRight.Value.ToString(System.Globalization.CultureInfo.InvariantCulture) _
+                      & ", InvoiceHeight =" & txtHeight.Value.ToString(System.Globalization.CultureInfo.InvariantCulture) _
+                      & ", InvoiceWidth =" & txtWidth.Value.ToString(System.Globalization.CultureInfo.InvariantCulture) _
                       & "  WHERE     (computer_name = '" & Environment.MachineName.Replace("'", "''") & "') "
 
 
