@@ -64,7 +64,7 @@ Public Class frmKIOSK
         Try
             Try
                 ' A missing or bad icon image is ignored so it cannot stop the form from loading.
-                Me.Icon = Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon)
+                SetZenbevelIcon(Me)
 
             Catch ex As Exception
 
