@@ -256,6 +256,7 @@ Public Class frmLanguageTranslater
                         ApplyGridSettings()
                         Utility.AddLanguageBasedControlList()
                         ReSetControls()
+                        Return True
 
                     End If
 
@@ -485,7 +486,7 @@ Public Class frmLanguageTranslater
             ' Open a connection with the application's connection string.
             Dim cnt As SqlClient.SqlConnection
             Dim tr As SqlClient.SqlTransaction
-            Dim fileReader As System.IO.StreamReader
+            Dim fileReader As System.IO.StreamReader = Nothing
             cnt = New SqlClient.SqlConnection(DAL.SQLHelper.CON_STR)
             cnt.Open()
 
@@ -502,6 +503,7 @@ Public Class frmLanguageTranslater
                 tr.Rollback()
                 Utility.ShowErrorMessage(ex.Message)
             Finally
+                If fileReader IsNot Nothing Then fileReader.Close()
                 ' Close connection.
                 cnt.Close()
             End Try
