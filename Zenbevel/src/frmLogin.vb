@@ -40,6 +40,7 @@ Public Class frmLogin
                 End If
 
             Finally
+                objSqlConnection.Dispose()
                 objSqlConnection = Nothing
             End Try
 
@@ -223,7 +224,7 @@ Public Class frmLogin
                         Next
 
                     Catch ex As Exception
-                        If ex.ToString = "No Maintanance Agreement" Then
+                        If ex.Message = "No Maintanance Agreement" Then
                             ShowErrorMessage("Release Can't be updated,Contact Selrotor for Services Agreement")
                         Else
                             ShowErrorMessage(ex.Message)
@@ -535,12 +536,14 @@ Public Class frmLogin
                     If gblnIsReplicatedShop = True Then
                         ShowErrorMessage(GetMessageString("gMsgReplUserValidation"))
                         txtLoginID.Focus()
+                        dr.Close()
                         dr = Nothing
 
                         MDIForm = Nothing
                         Exit Sub
                     End If
                 End If
+                dr.Close()
                 dr = Nothing
                 MDIForm.mnuReplication.Enabled = False
             End If
@@ -562,7 +565,7 @@ Public Class frmLogin
             ' Shell returns at once, and any error is ignored.
             If System.IO.File.Exists(Application.StartupPath & "\Autoalert.exe") Then
                 If Not System.IO.File.Exists(Application.StartupPath & "\Autoalert.exe.config") Then
-                    System.IO.File.Copy("Zenbevel.exe.config", "Autoalert.exe.config")
+                    System.IO.File.Copy(Application.StartupPath & "\Zenbevel.exe.config", Application.StartupPath & "\Autoalert.exe.config")
                 End If
                 Dim strPath As String
                 ' Joined with the system's separator: under Mono a backslash in the started path leaves
