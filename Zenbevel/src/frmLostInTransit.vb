@@ -34,6 +34,9 @@ Public Class frmLostInTransit
         Dim oDBHeader As SqlDataAdapter
         ' This text goes as-is inside IN ( ), so it must be a list SQL accepts there.
         Dim ShopIds As String = Me.UiListControl1.SelectedIDs
+        If String.IsNullOrEmpty(ShopIds) OrElse ShopIds.Trim().Length = 0 Then
+            Return 1
+        End If
 
         GetAllRecords = Nothing
         Dim strSQL As String
