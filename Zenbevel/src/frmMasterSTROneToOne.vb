@@ -339,7 +339,7 @@ Public Class frmMasterSTROneToOne
             dr1("Src.Bal Qty") = SourceQty - dr1(dvShopCode(0).ToString)
         Else
             dr = dtProductHelp.NewRow
-            dr("Sr No") = Val(dtProductHelp.Rows.Count & "") + Val(IIf(txtProductQty.Text = "", 1, txtProductQty.Text))
+            dr("Sr No") = Val(dtProductHelp.Rows.Count & "") + 1
             dr("Product_Pic") = ""
             dr("PrdName") = uiCtrlProductCode.ProductName
             dr("PrdItemID") = uiCtrlProductCode.ProductItemID
@@ -564,7 +564,7 @@ Public Class frmMasterSTROneToOne
             ' Column 13 is the destination "-Prev Bal" column. It is set by position because its
             ' name depends on the destination shop code.
             objDT.Rows(i).Item(13) = shopQty
-            objDT.Rows(i)("Src.Bal Qty") = SourceQty - shopQty
+            objDT.Rows(i)("Src.Bal Qty") = SourceQty - Val(objDT.Rows(i).Item(GridCols.ShopCodeQty).ToString)
         Next
         If dtProductHelp Is Nothing Then
             dtProductHelp = New DataTable()
@@ -864,7 +864,9 @@ Public Class frmMasterSTROneToOne
 
         dlgSTRFile.Filter = "Text (*.txt)|*.txt"
         dlgSTRFile.FilterIndex = 0
-        dlgSTRFile.ShowDialog()
+        If dlgSTRFile.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
 
         Dim strFilepath As String = dlgSTRFile.FileName
         Dim fileWriter As IO.StreamWriter
@@ -892,6 +894,7 @@ Public Class frmMasterSTROneToOne
 
             ShowProgressBar("Loading STR Data", Me)
 
+            Try
             While fileReader.Peek <> -1
                 Dim line As String
                 line = fileReader.ReadLine().Trim
@@ -906,8 +909,8 @@ Public Class frmMasterSTROneToOne
                             ' good line is processed once.
                             If inCrnt = 0 Then
                                 ' Lines with zero or negative quantity are skipped without a
-                                ' report. A non-numeric quantity makes CDbl throw.
-                                If CDbl(strArr(1)) > 0 Then
+                                ' report, as are lines whose quantity is not numeric.
+                                If IsNumeric(strArr(1)) AndAlso CDbl(strArr(1)) > 0 Then
                                     ' Single quotes are doubled for the filter expression; for
                                     ' example, O'Neil becomes O''Neil.
                                     dr1srch = GetFilterDataFromDataTable(dtSTRLoader, "[Product code] = '" & Replace(strArr(0).ToString, "'", "''") & "'  ", "")
@@ -932,13 +935,16 @@ Public Class frmMasterSTROneToOne
                                     End If
                                 End If
                             End If
-                        Else
+                        ElseIf inCrnt = 0 Then
                             strProdNotFound.AppendLine(strArr(0).ToString)
                         End If
                     Next
                 End If
             End While
-            EndProgressBar(Me)
+            Finally
+                EndProgressBar(Me)
+                fileReader.Close()
+            End Try
             If strProdNotFound.ToString <> "" Then
                 ' Both branches open the report file for overwriting, so it holds only the latest
                 ' load's codes.
@@ -1018,6 +1024,7 @@ Public Class frmMasterSTROneToOne
         If frnGRNLoader.ShowDialog = Windows.Forms.DialogResult.OK Then
             dtGRNLoader = frnGRNLoader.Tag
         End If
+        frnGRNLoader.Dispose()
         ' Batch No is kept for the next step and then removed, so the remaining columns line up
         ' with GridCols. Only the first row's batch number is taken.
         If dtGRNLoader.Columns.Contains("Batch No") Then
