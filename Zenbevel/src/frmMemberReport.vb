@@ -506,7 +506,7 @@ Public Class frmMemberReport
 
                 strSaleWhere = strSaleWhere & "     tblDefShops ON tblSales.shop_id = tblDefShops.shop_id"
 
-                strSaleWhere = strSaleWhere & strSaleException & IIf(lstShopInfo.SelectedIDs = "", "", " AND " & "(tblDefShops.shop_id IN (" & lstShopInfo.SelectedIDs & "))") & IIf(txtMemberCode.Text.Length <= 0 Or chkMemberCode.Checked = True, "", " AND (tblSales.member_no = " & Val(Me.txtMemberCode.Text) & ")") & "  Group by tblSales.memberShopID,tblSales.member_id ) sales"
+                strSaleWhere = strSaleWhere & strSaleException & IIf(lstShopInfo.SelectedIDs = "", "", " AND " & "(tblDefShops.shop_id IN (" & lstShopInfo.SelectedIDs & "))") & IIf(txtMemberCode.Text.Length <= 0 Or chkMemberCode.Checked = False, "", " AND (tblSales.member_no = " & Val(Me.txtMemberCode.Text) & ")") & "  Group by tblSales.memberShopID,tblSales.member_id ) sales"
 
                 strSaleWhere = strSaleWhere & " group by sales.MemberShopId, sales.member_id"
                 strSaleWhere = strSaleWhere & strSaleHaving
@@ -555,6 +555,8 @@ Public Class frmMemberReport
             End If
 
         Catch ex As Exception
+            EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
