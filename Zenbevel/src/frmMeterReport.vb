@@ -222,13 +222,13 @@ Public Class frmMeterReport
                          " tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id ON tblProductItem.Product_Item_ID = tblSalesLineItems.Product_Item_ID " & _
                          " WHERE (tblDefLineItems.line_item_id = " & Me.ddlLineItem.SelectedValue & _
                          ") AND (tblSales.sale_date > '" & StartingDate & "') " & _
-                         " AND (tblSales.sale_date <= '" & Format(dtpToDate.Value, "yyyy-MM-dd hh:mm:ss tt") & "') AND (tblSales.shop_id = " & Me.lstShopInfo.SelectedIDs & _
+                         " AND (tblSales.sale_date <= '" & Format(dtpToDate.Value, "yyyy-MM-dd 23:59:59") & "') AND (tblSales.shop_id = " & Me.lstShopInfo.SelectedIDs & _
                          ") AND (tblDefLineItems.line_item_id = " & Me.ddlLineItem.SelectedValue & ") " & _
                          " GROUP BY tblProductItem.Product_Item_ID ) Sales On tblProductItem.Product_Item_ID = Sales.Product_Item_ID " & _
                          " Left Outer Join ( SELECT tblProductItem.Product_Item_ID, tblPhysicalInventoryItems.Physical_Quantity AS Quantity " & _
                          " FROM tblPhysicalInventoryChecks INNER JOIN tblPhysicalInventoryItems ON tblPhysicalInventoryChecks.pcheck_id = tblPhysicalInventoryItems.pcheck_id AND " & _
                          " tblPhysicalInventoryChecks.shop_id = tblPhysicalInventoryItems.shop_id INNER JOIN tblProductItem ON tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id " & _
-                         " WHERE (tblPhysicalInventoryChecks.check_date = '" & StartingDate & "') AND (tblPhysicalInventoryItems.shop_id = " & Me.lstShopInfo.SelectedIDs & ") " & _
+                         " WHERE (tblPhysicalInventoryChecks.check_date = '" & StartingDate.ToString("yyyy-MM-dd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "') AND (tblPhysicalInventoryItems.shop_id = " & Me.lstShopInfo.SelectedIDs & ") " & _
                          " AND (tblDefProducts.line_item_id = " & Me.ddlLineItem.SelectedValue & ") " & _
                          " ) PhyscialAudit On tblProductItem.Product_Item_ID = PhyscialAudit.Product_Item_ID WHERE (tblDefProducts.line_item_id = " & Me.ddlLineItem.SelectedValue & ")"
 

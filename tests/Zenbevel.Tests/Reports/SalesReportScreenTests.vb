@@ -112,4 +112,33 @@ Public Class SalesReportScreenTests
         Assert.Contains(strShop & ",10:00:00,300.00,", strText)
     End Sub
 
+    ''' <summary>
+    ''' The meter report of a past day takes that day's sales up to its end, whatever time of day the
+    ''' picker carries: with no audit, the reading of the petroleum line item's item is its sales.
+    ''' </summary>
+    <Fact>
+    Public Sub MeterReportOfAPastDayTakesTheWholeDaysSales()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-1).AddHours(22), 4, 100)
+        Call New DAL.SystemConfigurationDAL().UpdateRCMSKey("PetroleumProductLineItem", CStr(intLineItem))
+        Try
+            ShopAccountForms.SignIn(intShopID)
+            Using frm As New Zenbevel.frmMeterReport
+                frm.Show()
+                TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo").SelectItemsByIDs(intShopID.ToString)
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today.AddDays(-1).AddHours(12)
+                ShopAccountForms.Messages.Clear()
+                TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+                Assert.Empty(ShopAccountForms.Messages)
+                Dim dtRows As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+                Assert.Equal(4.0, CDbl(dtRows.Select("ProductItemID = " & intItem)(0)("MeterReading")))
+            End Using
+        Finally
+            Call New DAL.SystemConfigurationDAL().UpdateRCMSKey("PetroleumProductLineItem", "0")
+            ShopAccountData.LoadConfiguration()
+        End Try
+    End Sub
+
 End Class
