@@ -313,7 +313,7 @@ Partial Public Class frmNonPaymentTill
                 End If
             End If
 
-            If (gObjUserInfo.POSType = "Terminal") Then
+            If (gObjUserInfo.POSType = "Terminal") AndAlso Mode <> EnumDataMode.ReadOnly Then
                 ApplySecurity(EnumDataMode.ReadOnly)
                 Exit Sub
             End If

@@ -98,4 +98,23 @@ Public Class NonPaymentBillTests
         Assert.Equal(intItem, CInt(drSale("product_item_id")))
     End Sub
 
+    ''' <summary>
+    ''' On a till whose computer is a Terminal the non-payment till opens read-only.
+    ''' </summary>
+    <Fact>
+    Public Sub TillOnATerminalOpensReadOnly()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.SignInAtTill(PointOfSaleData.ShopID())
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.POSType = "Terminal"
+        Try
+            Using frm As New Zenbevel.frmNonPaymentTill
+                frm.Show()
+                Assert.False(TestHelpers.Ctl(Of Button)(frm, "btnSave").Enabled)
+            End Using
+            Assert.Empty(MessageBoxes.Seen)
+        Finally
+            Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.POSType = ""
+        End Try
+    End Sub
+
 End Class
