@@ -133,15 +133,15 @@ Partial Public Class frmNonPaymentTill
     ''' </summary>
     Private Sub txtProductQty_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtProductQty.Validating
         Try
-            'RoundOff Quantity & Show it
-            txtProductQty.Text = Format(Math.Round(Val(txtProductQty.Text.Replace(",", "")), gintQtyRound), IIf(gintQtyRound = 0, _
-            "", "########0." & New String("0", gintQtyRound)))
             ' A quantity that does not parse keeps focus in the box and resets to 1.
             If Not IsNumeric(txtProductQty.Text) Then
                 e.Cancel = True
                 ShowErrorMessage(GetMessageString("gMsgQtyNumericValidation"))
                 txtProductQty.Text = 1
             End If
+            'RoundOff Quantity & Show it
+            txtProductQty.Text = Format(Math.Round(Val(txtProductQty.Text.Replace(",", "")), gintQtyRound), IIf(gintQtyRound = 0, _
+            "", "########0." & New String("0", gintQtyRound)))
 
         Catch ex As Exception
         End Try
@@ -159,9 +159,10 @@ Partial Public Class frmNonPaymentTill
 
     Private Sub picTitle_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picTitle.Paint
         Try
-            Dim titleFont As New Font("Arial", 25, FontStyle.Bold)
-            ' The title shows the company name from the system configuration.
-            e.Graphics.DrawString(GetSystemConfigurationValue("Invoice_Company_Name"), titleFont, System.Drawing.Brushes.Blue, 10, 10)
+            Using titleFont As New Font("Arial", 25, FontStyle.Bold)
+                ' The title shows the company name from the system configuration.
+                e.Graphics.DrawString(GetSystemConfigurationValue("Invoice_Company_Name"), titleFont, System.Drawing.Brushes.Blue, 10, 10)
+            End Using
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -349,7 +350,7 @@ Partial Public Class frmNonPaymentTill
             If Not mblnIsReturnON Then
                 Me.btnReturn.BackColor = Color.Red
                 mblnIsReturnON = True
-                Me.txtProductQty.Text = Format(Math.Round((Math.Abs(Val(txtProductQty.Text))) * -1, gintQtyRound), IIf(gintQtyRound = 0, _
+                Me.txtProductQty.Text = Format(Math.Round((Math.Abs(Val(txtProductQty.Text.Replace(",", "")))) * -1, gintQtyRound), IIf(gintQtyRound = 0, _
                 "", "###,###,##0." & New String("0", gintQtyRound)))
 
             Else
@@ -358,7 +359,7 @@ Partial Public Class frmNonPaymentTill
                 mblnIsReturnON = False
 
 
-                Me.txtProductQty.Text = Format(Math.Round((Math.Abs(Val(txtProductQty.Text))), gintQtyRound), IIf(gintQtyRound = 0, _
+                Me.txtProductQty.Text = Format(Math.Round((Math.Abs(Val(txtProductQty.Text.Replace(",", "")))), gintQtyRound), IIf(gintQtyRound = 0, _
                 "", "###,###,##0." & New String("0", gintQtyRound)))
             End If
 
@@ -577,7 +578,9 @@ Partial Public Class frmNonPaymentTill
                 ' file clears the picture instead of raising an error.
                 strPicTureName = Application.StartupPath & "\" & funGetPicPath(CInt(grdSaleReturn.GetRow.Cells(3).Value))
                 img = Image.FromFile(strPicTureName)
+                Dim oldImg As Image = PictureBox1.Image
                 PictureBox1.Image = img
+                If oldImg IsNot Nothing Then oldImg.Dispose()
             Else
                 PictureBox1.Image = Nothing
             End If
