@@ -343,6 +343,7 @@ Partial Public Class frmPOMatrix
                     If objPBLL.Deleted(mobjModel) Then
                         GetAllRecords()
                         grdAll_SelectionChanged(Nothing, Nothing)
+                        Delete = True
                     End If
 
                 End If
@@ -524,7 +525,7 @@ Partial Public Class frmPOMatrix
 
 
         Catch ex As Exception
-
+            Throw ex
         End Try
     End Sub
 
