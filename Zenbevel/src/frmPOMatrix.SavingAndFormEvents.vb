@@ -229,6 +229,11 @@ Partial Public Class frmPOMatrix
             lstLineItems.Focus()
             ApplySecurity(EnumDataMode.New, "")
             grdResults.DataSource = Nothing
+            RemoveHandler grdAll.SelectionChanged, AddressOf grdAll_SelectionChanged
+            RemoveHandler cmbSupplier.SelectedIndexChanged, AddressOf cmbSupplier_SelectedIndexChanged
+            RemoveHandler chkAllDates.CheckedChanged, AddressOf chkAllDates_CheckedChanged
+            RemoveHandler dtpFirst.ValueChanged, AddressOf dtpFirst_ValueChanged
+            RemoveHandler chkViewAll.CheckedChanged, AddressOf chkViewAll_CheckedChanged
             AddHandler grdAll.SelectionChanged, AddressOf grdAll_SelectionChanged
             AddHandler cmbSupplier.SelectedIndexChanged, AddressOf cmbSupplier_SelectedIndexChanged
             AddHandler chkAllDates.CheckedChanged, AddressOf chkAllDates_CheckedChanged
@@ -359,10 +364,10 @@ Partial Public Class frmPOMatrix
             RemoveHandler dtpFirst.ValueChanged, AddressOf dtpFirst_ValueChanged
             RemoveHandler chkViewAll.CheckedChanged, AddressOf chkViewAll_CheckedChanged
             FillCombos("")
-            GetAllRecords("")
             ' The default filter covers the last month up to the current server date.
             dtpFirst.Value = DAL.CBOCollectionDAL.GetServerDateTime.AddMonths(-1)
             dtpEnd.Value = DAL.CBOCollectionDAL.GetServerDateTime
+            GetAllRecords("")
             ReSetControls("")
 
         Catch ex As Exception
@@ -461,6 +466,7 @@ Partial Public Class frmPOMatrix
                 lstCodes.ListItem.DataSource = objDt
 
             End If
+            objfrmHelp.Dispose()
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
@@ -612,7 +618,7 @@ Partial Public Class frmPOMatrix
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
-            objPrgBar.Dispose()
+            If objPrgBar IsNot Nothing Then objPrgBar.Dispose()
         End Try
     End Sub 'btnMoveNext_Click
 #Region " Functions "
