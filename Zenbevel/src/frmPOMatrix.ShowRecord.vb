@@ -150,7 +150,7 @@ Partial Public Class frmPOMatrix
                 objDRResult("Total") = dblTotal
             Next
 
-            txtPoNo.Text = Environment.NewLine & grdAll.GetRow.Cells(3).Value.ToString
+            txtPoNo.Text = grdAll.GetRow.Cells(3).Value.ToString
             txtRefNo.Text = grdAll.GetRow.Cells(4).Value.ToString
             dtpDeliveryDate.Value = grdAll.GetRow.Cells(7).Value
             dtpIssueDate.Value = grdAll.GetRow.Cells(2).Value
