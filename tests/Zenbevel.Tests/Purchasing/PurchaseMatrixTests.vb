@@ -64,4 +64,42 @@ Public Class PurchaseMatrixTests
         Assert.Equal(3.0, StockAuditData.Stock(PurchasingData.ShopID, intItem))
     End Sub
 
+    ''' <summary>
+    ''' The PO matrix prints an order of two articles as one line each with its own total, with the
+    ''' second article's row selected in the matrix.
+    ''' </summary>
+    <Fact>
+    Public Sub MatrixOrderPrintsEachArticleWithItsTotal()
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim intItemA As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 50, TestHelpers.Unique("A")))
+        Dim intItemB As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 50, TestHelpers.Unique("B")))
+        Dim objPO As PurchaseOrder = PurchasingData.NewOrder(objSupplier, intItemA, 12, 30)
+        Dim objLineB As PurchaseOrderDetail = PurchasingData.NewOrder(objSupplier, intItemB, 5, 30).PurchaseOrderDetail(0)
+        objPO.PurchaseOrderDetail.Add(objLineB)
+        objPO.po_type = "PurchaseSS"
+        Assert.True(New PurchaseOrderDAL().Add(objPO))
+        ProductForms.SignInWithLists()
+        Using frm As New Zenbevel.frmPOMatrix
+            frm.Show()
+            Dim grdAll As GridEX = TestHelpers.Ctl(Of GridEX)(frm, "grdAll")
+            grdAll.MoveTo(grdAll.GetRows().First(Function(row) CInt(row.Cells(0).Value) = objPO.po_id))
+            ' The newest order is already the current row: its selection shows it as a click would.
+            GetType(Zenbevel.frmPOMatrix).GetMethod("grdAll_SelectionChanged", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {grdAll, EventArgs.Empty})
+            Dim grdResults As GridEX = TestHelpers.Ctl(Of GridEX)(frm, "grdResults")
+            Assert.Equal(2, grdResults.RowCount)
+            grdResults.Row = 1
+            ProductForms.Messages.Clear()
+            ' The print button is enabled but its tab is not shown, so its click is called.
+            Assert.True(TestHelpers.Ctl(Of Button)(frm, "btnPrintCR").Enabled)
+            GetType(Zenbevel.frmPOMatrix).GetMethod("btnPrintCR_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {Nothing, EventArgs.Empty})
+            Assert.Empty(ProductForms.Messages)
+            TestHelpers.ShownReportText()
+        End Using
+        Dim dtPrinted As DataTable = PointOfSaleData.Rows("SELECT Article_Code, QtyTotal FROM tblTempPO WHERE Pos_Code = '" & Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.POSCode & "' ORDER BY Article_Code")
+        Assert.Equal(2, dtPrinted.Rows.Count)
+        Assert.Equal(12.0, CDbl(dtPrinted.Rows(0)("QtyTotal")))
+        Assert.Equal(5.0, CDbl(dtPrinted.Rows(1)("QtyTotal")))
+    End Sub
+
 End Class
