@@ -168,7 +168,7 @@ Partial Public Class frmPOSCashFlow
                 If mobjControlList("btnUpdate") Is Nothing Then
                     btnUpdate.Enabled = False
                 Else
-                    btnUpdate.Enabled = False
+                    btnUpdate.Enabled = True
                 End If
                 If mobjControlList("btnDelete") Is Nothing Then
                     btnDelete.Enabled = False
@@ -224,7 +224,7 @@ Partial Public Class frmPOSCashFlow
         mobjModel.ActivityLog.UserID = gObjUserInfo.UserID
         Dim blnDeleted As Boolean
         Dim objDaily As New DAL.POSCashFlowManagementDAL
-        objDaily.DeleteData(mobjModel)
+        blnDeleted = objDaily.DeleteData(mobjModel)
         'Enter This Code in each form
         Return blnDeleted
     End Function
@@ -261,7 +261,7 @@ Partial Public Class frmPOSCashFlow
                 If dtTemp.Rows(0)("Shop") = gstrComboZeroIndexString Then
                     dtTemp.Rows.RemoveAt(0)
                 End If
-                Me.UilstShop.ListItem.DataSource = dtTemp
+                Me.UilstShop.ListItem.DataSource = dvSearchResults
                 Me.UilstShop.ListItem.SelectedIndex = 0
 
             End If
@@ -310,6 +310,7 @@ Partial Public Class frmPOSCashFlow
 
 
         Catch ex As Exception
+            Throw ex
         Finally
             strQry = Nothing
             objDAl = Nothing
