@@ -222,7 +222,7 @@ Partial Public Class frmPOSCashFlow
 
         ' The opening balance is Physical_Cash_5 of the daily report at the last closing; a
         ' missing row or NULL counts as 0.
-        strSql = " Select Physical_Cash_5 From tblShopDailyReport Where SDR_Date = '" & New frmShopDailyPOSClosing().GetLastClosing(UilstShop.SelectedIDs, "").ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND Shop_ID = " & gObjUserInfo.ShopInfo.ShopID
+        strSql = " Select Physical_Cash_5 From tblShopDailyReport Where SDR_Date = '" & New frmShopDailyPOSClosing().GetLastClosing(UilstShop.SelectedIDs, "").ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND Shop_ID = " & UilstShop.SelectedIDs
 
 
         Dim drReturn As DataRow
@@ -375,10 +375,10 @@ Partial Public Class frmPOSCashFlow
             If dt.Rows.Count > 0 Then
                 grdAllRecords.DataSource = dt
                 grdAllRecords.RetrieveStructure()
-
+                ApplyGridSettings("")
             End If
-            ApplyGridSettings("")
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
 
 
             Exit Sub
