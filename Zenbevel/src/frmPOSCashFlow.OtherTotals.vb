@@ -147,7 +147,7 @@ Partial Public Class frmPOSCashFlow
         strQuery = " SELECT SUM(CASE WHEN Sale_ID IS NULL " & _
                     "THEN amount END) AS  CustomerSales  " & _
                     "FROM  tblAccountTransactions  " & _
-                    "WHERE credit_for = 'Customer Sales' and transaction_time  <= '" & Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt").ToString & "'  And transaction_time > '" & Format(POSCashFlowManagementDAL.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "'  and account_id  Not in(select account_id from tblDefAccountHeads where field_name in('Credit Card','Bank Cheque'))  AND Shop_ID = " & CInt(UilstShop.SelectedIDs) & " And (tblAccountTransactions.pos_code ='" & SqlText(grdAllRecords.GetRow.Cells(16).Text) & "')"
+                    "WHERE credit_for = 'Customer Sales' and transaction_time  <= '" & Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt").ToString & "'  And transaction_time > '" & Format(POSCashFlowManagementDAL.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "'  and account_id  Not in(select account_id from tblDefAccountHeads where field_name in('Credit Card','Bank Cheque','Customer / Vendor Checks'))  AND Shop_ID = " & CInt(UilstShop.SelectedIDs) & " And (tblAccountTransactions.pos_code ='" & SqlText(grdAllRecords.GetRow.Cells(16).Text) & "')"
 
         Dim Report As New DALReports
         Dim dr As DataRow
