@@ -120,7 +120,7 @@ Partial Public Class frmPOSCashFlow
                       " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN " & _
                       " tblDefCombinitions ON tblProductItem.Combinition_id = tblDefCombinitions.combinition_id " & _
             " WHERE  (tblSales.shop_id IN ('" & grdAllRecords.GetRow.Cells(2).Text & "' ) AND" & _
-               " (tblSales.pos_code = '" & grdAllRecords.GetRow.Cells(16).Text & "') AND (tblSales.sale_date BETWEEN '" & Format(grdAllRecords.GetRow.Cells(14).Value, "yyyy-MM-dd hh:mm:ss tt") & "' AND  '" & objPOSCashFlow.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")).ToString("yyyy-MM-dd hh:mm:ss tt") & "')) GROUP BY tblDefProducts.Product_number, tblDefProducts.item_name, tblSalesLineItems.Unit_price "
+               " (tblSales.pos_code = '" & grdAllRecords.GetRow.Cells(16).Text & "') AND (tblSales.sale_date > '" & objPOSCashFlow.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(CDate(grdAllRecords.GetRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND tblSales.sale_date <= '" & Format(grdAllRecords.GetRow.Cells(14).Value, "yyyy-MM-dd hh:mm:ss tt") & "')) GROUP BY tblDefProducts.Product_number, tblDefProducts.item_name, tblSalesLineItems.Unit_price "
 
         Else
             str = " SELECT TOP (100) PERCENT '" & grdAllRecords.GetRow.Cells(15).Text & "'  AS ShiftName, '" & gObjUserInfo.UserName & "'  AS ShiftUser, '" & Format(grdAllRecords.GetRow.Cells(14).Value, "yyyy-MM-dd hh:mm:ss tt") & "' AS ShiftDate, " & _
@@ -217,7 +217,7 @@ Partial Public Class frmPOSCashFlow
             End If
 
         Catch ex As Exception
-
+            Throw
         Finally
             strSQL = Nothing
             objDBL = Nothing
