@@ -68,8 +68,8 @@ Partial Public Class frmPartialSchema
                 Case chkGL.Name
                     grpGL.Enabled = chkGL.Checked
                 Case chkGLSQLLog.Name
-                    dtpGLLogDateTo.Enabled = False
-                    dtpGLLogFrom.Enabled = False
+                    dtpGLLogDateTo.Enabled = chkGLSQLLog.Checked
+                    dtpGLLogFrom.Enabled = chkGLSQLLog.Checked
                 Case chkAccountingTransaction.Name
                     grpAccountingTransaction.Enabled = chkAccountingTransaction.Checked
                 Case chkAdvanceOrder.Name
