@@ -364,6 +364,7 @@ Public Class frmPhysicalAduitReport
             GetAllRecords()
             chkProductDetail.Checked = True
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
         End Try
 
     End Sub
