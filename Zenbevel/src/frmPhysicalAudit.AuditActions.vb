@@ -92,7 +92,9 @@ Partial Public Class frmPhysicalAudit
             Dim decInvQty As Double
 
             '(1)Calculate Inventory difference
-            If IsDBNull(grdAllRecords.GetValue(5)) Then
+            If IsDBNull(grdAllRecords.GetValue(6)) Then
+                decInvQty = 0
+            ElseIf IsDBNull(grdAllRecords.GetValue(5)) Then
                 ' With no system quantity, the difference equals the counted quantity: physical 5
                 ' gives 5.
                 decInvQty = CDbl(grdAllRecords.GetValue(6))
@@ -108,7 +110,7 @@ Partial Public Class frmPhysicalAudit
                 grdAllRecords.SetValue(7, Format(System.Math.Round(0D, gintQtyRound), "###,###,##0." & New String("0"c, gintQtyRound)))
             End If
             '(2)Calculate new total cost price
-            decInvDiff = Val(grdAllRecords.GetValue(7)) * Val(grdAllRecords.GetValue(9))
+            decInvDiff = CDbl(grdAllRecords.GetValue(7)) * Val(grdAllRecords.GetValue(9))
 
             grdAllRecords.SetValue(10, Format(System.Math.Round(decInvDiff, gintAmountRound), "###,###,##0." & New String("0"c, gintAmountRound)))
 
@@ -570,13 +572,13 @@ Partial Public Class frmPhysicalAudit
                         End If
                     End If
 
-                    ' The difference and amount assume one counted unit. Closing 5 and price 20
-                    ' give a difference of -4 and an amount of -80.
-                    drTemp(7) = 1 - drArr(0)("ClosingStock")
+                    ' The difference and amount use the counted quantity. Physical 1, closing 5
+                    ' and price 20 give a difference of -4 and an amount of -80.
+                    drTemp(7) = CDbl(drTemp(6)) - drArr(0)("ClosingStock")
                     drTemp(8) = "PhyInv Wastage"
                     drTemp(9) = drArr(0)("Price")
 
-                    drTemp(10) = drArr(0)("Price") * (1 - drArr(0)("ClosingStock"))
+                    drTemp(10) = drArr(0)("Price") * (CDbl(drTemp(6)) - drArr(0)("ClosingStock"))
                     drTemp(11) = ""
                     drTemp(12) = drArr(0)("Product_Item_ID")
                     drTemp(13) = drArr(0)("Product_Number")
