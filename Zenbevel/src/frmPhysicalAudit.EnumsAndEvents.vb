@@ -299,7 +299,7 @@ Partial Public Class frmPhysicalAudit
                         'Task #27094 for repeating sessions in physical audit session screen
                         If arrNewRows.Length > 0 Then
                             For Each row As DataRow In arrNewRows
-                                row(EnumGridPhyInvChecks.PhysicalInventory) = Val(row(EnumGridPhyInvChecks.PhysicalInventory)) + dt_Updates.Rows(i)("Quantity")
+                                row(EnumGridPhyInvChecks.PhysicalInventory) = Val(row(EnumGridPhyInvChecks.PhysicalInventory)) + dblSessionQty
                                 row(EnumGridPhyInvChecks.QtyDifference) = Val(row(EnumGridPhyInvChecks.PhysicalInventory)) - Val(row(EnumGridPhyInvChecks.SystemInventory))
                                 row(EnumGridPhyInvChecks.Amount) = Val(row(EnumGridPhyInvChecks.Rate)) * row(EnumGridPhyInvChecks.QtyDifference)
                                 ' A PCheckItemsID other than "0" marks a row already saved, so it
@@ -344,10 +344,10 @@ Partial Public Class frmPhysicalAudit
                                 ' The difference is taken from the session quantity, not the
                                 ' physical cell. Example: session 3 and closing stock 5 give -2,
                                 ' and the amount is the price times -2.
-                                dtRow(EnumGridPhyInvChecks.QtyDifference) = dt_Updates.Rows(i)("Quantity") - arrRow(0)("ClosingStock")
+                                dtRow(EnumGridPhyInvChecks.QtyDifference) = dblSessionQty - arrRow(0)("ClosingStock")
                                 dtRow(EnumGridPhyInvChecks.ChargeTo) = "PhyInv Wastage"
                                 dtRow(EnumGridPhyInvChecks.Rate) = arrRow(0)("Price")
-                                dtRow(EnumGridPhyInvChecks.Amount) = arrRow(0)("Price") * (dt_Updates.Rows(i)("Quantity") - arrRow(0)("ClosingStock"))
+                                dtRow(EnumGridPhyInvChecks.Amount) = arrRow(0)("Price") * (dblSessionQty - arrRow(0)("ClosingStock"))
                                 dtRow(EnumGridPhyInvChecks.Remarks) = ""
                                 dtRow(EnumGridPhyInvChecks.ProductItemID) = arrRow(0)("Product_Item_ID")
                                 dtRow(EnumGridPhyInvChecks.ProductNo) = arrRow(0)("Product_Number")
@@ -569,7 +569,7 @@ Partial Public Class frmPhysicalAudit
                 UiCtrlReportCriteria1.lstLineItems.ListItem.Focus()
                 Exit Sub
             End If
-            objCursor = Cursors.WaitCursor
+            Me.Cursor = Cursors.WaitCursor
             ' The structure is cleared before the query, so an empty result leaves the grid empty.
             grdAllRecords.ClearStructure()
             dt_Temp = New DataTable
@@ -596,7 +596,7 @@ Partial Public Class frmPhysicalAudit
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         Finally
-
+            Me.Cursor = Cursors.Arrow
         End Try
     End Sub
 
