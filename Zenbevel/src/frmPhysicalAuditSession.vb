@@ -334,6 +334,7 @@ Public Class frmPhysicalAuditSession
 
     Private Sub dlgOpenSessionsFile_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dlgOpenSessionsFile.FileOk
         Try
+            _SavedPhysicalSessions = Nothing
             GetAllRecords()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
@@ -564,8 +565,8 @@ Public Class frmPhysicalAuditSession
             ' DoEvents lets the form repaint before a file load that may take some time.
             Application.DoEvents()
 
-            ' A table kept from a save takes precedence over any file, so after saving, reloads
-            ' show the saved grid and not the file.
+            ' A table kept from a save takes precedence over the file, so after saving, reloads
+            ' show the saved grid until a new file is picked.
             If Not _SavedPhysicalSessions Is Nothing Then
                 dt = _SavedPhysicalSessions
             Else
