@@ -598,7 +598,7 @@ Public Class frmPoIntransit
             ' Index 0 means no template, so the defaults are restored.
             If UiCtrlReportTemplate1.cmbTemplate.SelectedIndex = 0 Then
                 optDontSum.Checked = True
-                chkProductDetail.Checked = IIf(System.Convert.ToBoolean(GetSystemConfigurationValue("Product_Detail")) = True, True, False)
+                chkProductDetail.Checked = IIf(CBool(GetSystemConfigurationValue("Product_Detail")) = True, True, False)
             Else
                 ' Rows.Find needs a primary key on the control-name column. A missing row returns
                 ' Nothing, and the indexer then throws, which the handler reports. Radio buttons
