@@ -179,8 +179,8 @@ Public Class frmPostDatedEnteries
     Private Sub ShowResult()
         Dim strSql As String
         ' The shop IDs go in as the first procedure argument and the date as a quoted string;
-        ' "hh:mm:ss tt" is a 12-hour time with an AM/PM marker, for example 02:05:00 PM.
-        strSql = "Exec spFutureDateTransactions " & Me.lstShopInfo.SelectedIDs & " , '" & CDate(Me.dtpFromDate.Value).ToString("yyyy-MM-dd hh:mm:ss tt") & "' "
+        ' "HH:mm:ss" is a 24-hour time in the invariant culture, for example 14:05:00.
+        strSql = "Exec spFutureDateTransactions " & Me.lstShopInfo.SelectedIDs & " , '" & CDate(Me.dtpFromDate.Value).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' "
         Dim obj As New DAL.DALReports
         obj.ExecuteQuery(strSql, "", Nothing)
     End Sub
