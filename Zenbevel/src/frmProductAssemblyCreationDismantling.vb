@@ -343,6 +343,7 @@ Public Class frmProductAssemblyCreationDismantling
             ' mobjModelPR and mobjModelGRN to Add without rebuilding them, so this call must stay
             ' at the end of validation.
             FillModel()
+            If mobjModelPR Is Nothing OrElse mobjModelGRN Is Nothing Then Return False
             Return True
         Catch ex As Exception
             Throw ex
@@ -435,6 +436,8 @@ Public Class frmProductAssemblyCreationDismantling
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
+            Me.mobjModelPR = Nothing
+            Me.mobjModelGRN = Nothing
         End Try
     End Sub
 
@@ -620,7 +623,7 @@ Public Class frmProductAssemblyCreationDismantling
                 grdAllRecords.DataSource = Nothing
             End If
         Catch ex As Exception
-            Throw ex
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
@@ -743,7 +746,7 @@ Public Class frmProductAssemblyCreationDismantling
 
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw ex
         End Try
     End Sub
 
@@ -815,6 +818,7 @@ Public Class frmProductAssemblyCreationDismantling
 
                         strSql = "SELECT     Avg_Cost_Price  FROM         tblProductItem WHERE     (Product_Item_ID = @ProductItemID)  "
                         PriceAverage = CType(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSql, New System.Data.SqlClient.SqlParameter() {New System.Data.SqlClient.SqlParameter("@ProductItemID", .ProInv.Product_Item_ID)}), Double)
+                        .ProInv.Product_Unit_Price = Math.Round(PriceAverage, gintAmountRound)
                         .ProInv.Gross_Unit_Price = Math.Round(PriceAverage, gintAmountRound)
                         .ProInv.product_ref_no = String.Empty
                         .ProInv.Product_distcount = 0.0
@@ -842,7 +846,7 @@ Public Class frmProductAssemblyCreationDismantling
                 End If
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw ex
         End Try
     End Sub
 
