@@ -1001,7 +1001,7 @@ Public Class frmProductBarcodes
 
                 drw = dtbaddedProducts.NewRow
                 drw("Product_Item_ID") = dttCriteriaReturn.Rows(intRowCounter)("Product_Item_ID").ToString
-                drw("Product Code") = dttCriteriaReturn.Rows(intRowCounter)("Product_Item_ID").ToString
+                drw("Product Code") = dttCriteriaReturn.Rows(intRowCounter)("Product Code").ToString
                 drw("Product Name") = dttCriteriaReturn.Rows(intRowCounter)("Product Name").ToString
                 drw("Size") = dttCriteriaReturn.Rows(intRowCounter)("Size").ToString
                 drw("Colour") = dttCriteriaReturn.Rows(intRowCounter)("Colour").ToString
