@@ -213,8 +213,8 @@ Public Class frmProductInventoryLevelAndBlock
 
                 End If
 
-                ' Every column from index 4 gets a sum, quantity format and right alignment.
-                For i As Integer = 4 To grdAllRecords.RootTable.Columns.Count - 1
+                ' Every level column gets a sum, quantity format and right alignment.
+                For i As Integer = EnumGridDetail.Min To grdAllRecords.RootTable.Columns.Count - 1
                     grdAllRecords.RootTable.Columns(i).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
                     grdAllRecords.RootTable.Columns(i).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
                     grdAllRecords.RootTable.Columns(i).TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
@@ -486,14 +486,14 @@ Public Class frmProductInventoryLevelAndBlock
                 For Each drGrid As DataRow In dTemptable.Rows()
                     ' Rows whose checked levels are all zero produce no model, so blank template
                     ' rows save nothing.
-                    If Val(drGrid(EnumGridShop.Min)) > 0 Or Val(drGrid(EnumGridShop.OPt)) > 0 Or Val(drGrid(EnumGridShop.Max)) > 0 Or Val(drGrid(6)) > 0 Then
+                    If Val(drGrid(EnumGridShop.Min)) > 0 Or Val(drGrid(EnumGridShop.OPt)) > 0 Or Val(drGrid(EnumGridShop.Max)) > 0 Or Val(drGrid(EnumGridShop.ReorderPoint)) > 0 Then
                         ObjModel = New ProductInventoryLevelAndBlock
                         ObjModel.strCombinations = lstCombination.SelectedIDs
                         ObjModel.strLineItems = lstLineItems.SelectedIDs
                         ObjModel.strProducts = lstProduct.SelectedIDs
                         ObjModel.ShopID = drGrid(EnumGridShop.ShopID)
                         ObjModel.strSizes = lstSize.SelectedIDs
-                        ObjModel.Reorderpoint = Val(drGrid(6))
+                        ObjModel.Reorderpoint = Val(drGrid(EnumGridShop.ReorderPoint))
                         ObjModel.Min = Val(drGrid(EnumGridShop.Min))
                         ObjModel.Opt = Val(drGrid(EnumGridShop.OPt))
                         ObjModel.Max = Val(drGrid(EnumGridShop.Max))
@@ -514,7 +514,7 @@ Public Class frmProductInventoryLevelAndBlock
                         Dim dTemptable As DataTable
                         dTemptable = grdAllRecords.DataSource
                         dTemptable = dTemptable.GetChanges
-                        If dTemptable.Rows.Count = 0 Then Exit Sub
+                        If dTemptable Is Nothing OrElse dTemptable.Rows.Count = 0 Then Exit Sub
 
                         For intRowCount As Integer = 0 To dTemptable.Rows.Count - 1
                             ObjModel = New ProductInventoryLevelAndBlock
@@ -533,6 +533,7 @@ Public Class frmProductInventoryLevelAndBlock
                             ObjModel.ActivityLog.UserID = gObjUserInfo.UserID
                             mobjModels.Add(ObjModel)
                         Next
+                        Exit For
 
                     Else
                         ObjModel = New ProductInventoryLevelAndBlock
@@ -616,7 +617,7 @@ Public Class frmProductInventoryLevelAndBlock
                 End If
             End If
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Function
 #End Region
