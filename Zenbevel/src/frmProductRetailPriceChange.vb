@@ -356,7 +356,7 @@ Public Class frmProductRetailPriceChange
             End If
             ' Cuts the trailing comma, so "12,15," becomes "12,15", the form the IN list of the
             ' reload queries in Save and Update expects.
-            strProductItemIDs = strProductItemIDs.Substring(0, strProductItemIDs.Length - 1)
+            strProductItemIDs = strProductItemIDs.TrimEnd(","c)
         Catch ex As Exception
             Throw ex
 
