@@ -85,7 +85,7 @@ Public Class frmProductWiseSalesProfitMargin
                 If total = 0 Then total = 1
                 ' The total is written into the expression as a fixed number. The shares therefore
                 ' match the rows present when this runs, not any later change to the table.
-                dtbl.Columns(EnumGridDetail.ProfitShare).Expression = "isnull([" & dtbl.Columns(EnumGridDetail.GrossMargin).ColumnName & "],0) / " & total & " * 100"
+                dtbl.Columns(EnumGridDetail.ProfitShare).Expression = "isnull([" & dtbl.Columns(EnumGridDetail.GrossMargin).ColumnName & "],0) / " & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & " * 100"
                 ' GP is margin as a percentage of net sales. Margin 25 on net sales 200 gives
                 ' 12.5. Rows with null or zero net sales divide by 1 instead, so their GP is
                 ' margin times 100.
@@ -340,6 +340,8 @@ Public Class frmProductWiseSalesProfitMargin
 
     Private Sub btnGenerateReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerateReport.Click
         Try
+
+            If Not IsValidate() Then Exit Sub
 
             ' The attribute dialog sets gstrSelectedAttribute. Without grouping it is cleared, so
             ' ApplyGridSettings removes any groups.
