@@ -369,7 +369,7 @@ Public Class frmProductsShifting
                 ' source shows the placeholder, its text equals gstrComboZeroIndexString, so the
                 ' target's own placeholder row is filtered out and index 0 is then a real line
                 ' item.
-                Dim dvRecords As DataView = GetFilterDataFromDataTable(dtTemp, "[With Size color]<>1" & " and [Line Item Name] <> '" & ddlSourceLineItem.Text & "'", "")
+                Dim dvRecords As DataView = GetFilterDataFromDataTable(dtTemp, "[With Size color]<>1" & " and [Line Item Name] <> '" & funFilterReserveText(ddlSourceLineItem.Text) & "'", "")
                 ddlTargetLineItem.DisplayMember = "Line Item Name"
                 ddlTargetLineItem.ValueMember = "Line Item ID"
                 ddlTargetLineItem.DataSource = dvRecords
