@@ -268,7 +268,7 @@ Partial Public Class frmPurchaseOrder
 
 
             grdAllRecords.TotalRow = CType(2, Janus.Windows.GridEX.InheritableBoolean)
-            grdDtlRecords.TotalRowFormatStyle.BackColor = gobjRequiredFieldtBKColor
+            grdAllRecords.TotalRowFormatStyle.BackColor = gobjRequiredFieldtBKColor
             grdAllRecords.RootTable.Columns(13).ButtonStyle = CType(5, Janus.Windows.GridEX.ButtonStyle)
             grdAllRecords.RootTable.Columns(13).ButtonDisplayMode = CType(3, Janus.Windows.GridEX.CellButtonDisplayMode)
             grdAllRecords.RootTable.Columns(13).Caption = String.Empty
