@@ -208,7 +208,7 @@ Partial Public Class frmPurchaseOrder
                     If rows IsNot Nothing Then
                         ' A null weighted price is stored as zero.
                         rowPOBL("Unit Rate") = IIf(IsDBNull(rows(1)), 0, rows(1))
-                        rowPOBL("ProductNRate") = IIf(IsDBNull(rows(1)), 0, rows(1)) * (Val((rowPOBL("Sales Tax"))) + IIf(IsDBNull(rows(1)), 0, rows(1)))
+                        rowPOBL("ProductNRate") = IIf(IsDBNull(rows(1)), 0, rows(1)) * (1 + Val((rowPOBL("Sales Tax"))))
                     End If
                 End If
 

@@ -93,4 +93,30 @@ Public Class PurchaseOrderTests
         Assert.Contains(",12.00,Null,0.00,", strText)
     End Sub
 
+    ''' <summary>
+    ''' The supplier's products loaded into a new order (btn_LoadProducts, GetPoDetail) take the
+    ''' last received rate as unit rate and that rate with the product's sales tax as net rate.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadedProductsNetRateAddsTheSalesTaxToTheUnitRate()
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 50)
+        Call New DALReports().ExecuteQuery("UPDATE tblDefProducts SET Sale_Tax = 10, supplier_id = " & objSupplier.SupplierID & " WHERE product_id = " & objProduct.ProductID)
+        Assert.True(New GRNDAL().Add(PurchasingData.NewGRN(objSupplier, PurchasingData.ProductItemID(objProduct), 5, 20, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))))
+        ProductForms.SignInWithLists()
+        Using frm As New Zenbevel.frmPurchaseOrder
+            frm.Show()
+            TestHelpers.Ctl(Of Windows.Forms.Button)(frm, "btnNew").PerformClick()
+            Dim cbo As Windows.Forms.ComboBox = TestHelpers.Ctl(Of Windows.Forms.ComboBox)(frm, "cboSupplier")
+            cbo.SelectedIndex = cbo.FindStringExact(objSupplier.SupplierName)
+            ProductForms.Messages.Clear()
+            TestHelpers.Ctl(Of Windows.Forms.Button)(frm, "btn_LoadProducts").PerformClick()
+            Assert.Empty(ProductForms.Messages)
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdDtlRecords")
+            Assert.Equal(1, grd.RowCount)
+            Assert.Equal(20.0, CDbl(grd.GetRow(0).Cells("Unit Rate").Value))
+            Assert.Equal(22.0, CDbl(grd.GetRow(0).Cells("ProductNRate").Value), 2)
+        End Using
+    End Sub
+
 End Class
