@@ -96,7 +96,7 @@ Open_Error:
         Try
             If grdDtlRecords.RecordCount > 0 Then grdDtlRecords.MoveFirst()
 
-            For RecordCount As Integer = 0 To grdDtlRecords.RecordCount
+            For RecordCount As Integer = 0 To grdDtlRecords.RecordCount - 1
                 If Val(grdDtlRecords.GetValue(DtlGridEnum.ReturnRate)) = 0.0 Then
                     ZeroRate = True
                     Exit Function
@@ -309,8 +309,10 @@ GetDetailRecordsError:
             grdDtlRecords.RootTable.Columns(DtlGridEnum.ProductDescription).Visible = True
 
             grdDtlRecords.RootTable.Columns(DtlGridEnum.ShopName).Visible = chkProductDetail.Checked
-            grdDtlRecords.RootTable.Columns(DtlGridEnum.BatchNo).Visible = chkProductDetail.Checked
-            grdDtlRecords.RootTable.Columns(DtlGridEnum.MRP).Visible = chkProductDetail.Checked
+            If GetSystemConfigurationValue("product_code_only") = "False" Then
+                grdDtlRecords.RootTable.Columns(DtlGridEnum.BatchNo).Visible = chkProductDetail.Checked
+                grdDtlRecords.RootTable.Columns(DtlGridEnum.MRP).Visible = chkProductDetail.Checked
+            End If
             grdDtlRecords.RootTable.Columns(DtlGridEnum.Quantity).Visible = True
             ' The decimal places come from gintQtyRound. A value of 2 gives "###,###,##0.00",
             ' so 1234.5 shows as 1,234.50.
