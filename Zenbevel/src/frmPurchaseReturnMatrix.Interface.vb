@@ -285,6 +285,7 @@ Partial Public Class frmPurchaseReturnMatrix
                 If MsgBoxResult = System.Windows.Forms.DialogResult.Yes Then
                     objDAL = New DAL.PurchaseReturnDAL
                     If objDAL.Deleted(mobjModel) = True Then
+                        Delete = True
                         ' The current row is captured before the reload so the selection can be
                         ' restored afterwards.
                         iGridPosition = Me.grdDtlRecords.Row
