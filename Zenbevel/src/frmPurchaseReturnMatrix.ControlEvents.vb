@@ -320,7 +320,7 @@ Partial Public Class frmPurchaseReturnMatrix
             For i = 0 To odtDispatchMaster.Rows.Count - 1
                 strProducts = strProducts & ", " & odtDispatchMaster.Rows(i)("product_id")
             Next
-            strProducts = strProducts.Remove(0, 1)
+            If strProducts.Length > 0 Then strProducts = strProducts.Remove(0, 1)
             strSql = "Select Count(Distinct(line_item_id)) AS LineItemCount from tbldefProducts where product_id in (" & strProducts & ")"
             Dim dtCheck As DataTable
             dtCheck = New DAL.GRNDAL().GetLineItemCount(strProducts)
@@ -329,7 +329,7 @@ Partial Public Class frmPurchaseReturnMatrix
                 ReSetControls("")
                 Exit Sub
             End If
-            If dtCheck.Rows.Count <> 0 Or dtCheck IsNot Nothing Then
+            If dtCheck IsNot Nothing AndAlso dtCheck.Rows.Count <> 0 Then
                 cboLineItem.SelectedValue = dtCheck.Rows(0)("LineItem")
             End If
             If Mode = 1 Then
