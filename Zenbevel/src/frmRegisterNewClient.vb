@@ -382,6 +382,7 @@ Public Class frmRegisterNewClient
     Private Sub frmRegisterNewClient_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The handler is attached here rather than with Handles, so the grid load during form load
         ' does not fill the fields.
+        RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
         AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
     End Sub
 
@@ -492,8 +493,8 @@ Public Class frmRegisterNewClient
             txtName.Text = IIf(IsDBNull(CType(grdAllRecords.GetValue(EnumGridComputerList.CompputerName), Object).ToString), " ", CType(grdAllRecords.GetValue(EnumGridComputerList.CompputerName), Object).ToString)
             txtCode.Text = IIf(IsDBNull(CType(grdAllRecords.GetValue(EnumGridComputerList.POSCode), Object).ToString), " ", CType(grdAllRecords.GetValue(EnumGridComputerList.POSCode), Object).ToString)
             ' The flag columns hold text. Only "Yes" ticks the box.
-            chkIsHeadOffice.Checked = IIf(IsDBNull(CType(grdAllRecords.GetValue(EnumGridComputerList.IsHeadOfficeComputer), Object).ToString), False, IIf(CType(grdAllRecords.GetValue(EnumGridComputerList.IsHeadOfficeComputer), Object) = "Yes", True, False))
-            chkIsNonPaymentTill.Checked = IIf(IsDBNull(CType(grdAllRecords.GetValue(EnumGridComputerList.NonPaymentTill), Object).ToString), False, IIf(CType(grdAllRecords.GetValue(EnumGridComputerList.NonPaymentTill), Object) = "Yes", True, False))
+            chkIsHeadOffice.Checked = IIf(IsDBNull(CType(grdAllRecords.GetValue(EnumGridComputerList.IsHeadOfficeComputer), Object)), False, IIf(CType(grdAllRecords.GetValue(EnumGridComputerList.IsHeadOfficeComputer), Object).ToString = "Yes", True, False))
+            chkIsNonPaymentTill.Checked = IIf(IsDBNull(CType(grdAllRecords.GetValue(EnumGridComputerList.NonPaymentTill), Object)), False, IIf(CType(grdAllRecords.GetValue(EnumGridComputerList.NonPaymentTill), Object).ToString = "Yes", True, False))
 
             ' A loaded record puts the form in Edit mode, which enables Update and Delete when
             ' they are permitted.
