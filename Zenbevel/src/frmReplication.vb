@@ -54,7 +54,7 @@ Public Class frmReplication
                     FrameReplication.Enabled = True
                     SetMsg("Done")
                 End If
-                cmdConnect.Text = "Disconnect"
+                If bConnected Then cmdConnect.Text = "Disconnect"
                 cmdConnect.Enabled = True
                 Me.Cursor = Cursors.Default
             ElseIf cmdConnect.Text = "Disconnect" Then
@@ -84,10 +84,20 @@ Public Class frmReplication
         Dim cn As SqlConnection
         Dim sClientConString As String
         Try
-            ' The connection is built from app settings, not from the parameters. Nothing here
-            ' opens it, so True means only that the objects were created.
+            ' The connection is built from the parameters, with the database taken from app
+            ' settings. It is opened once, so True means the server could be reached.
             sClientConString = GetClientConnectionString()
-            cn = New SqlConnection(sClientConString)
+            Dim csb As New SqlConnectionStringBuilder(sClientConString)
+            csb.DataSource = strServerName
+            If blnWindowsAuth Then
+                csb.IntegratedSecurity = True
+            Else
+                csb.UserID = strUserName
+                csb.Password = strpassword
+            End If
+            cn = New SqlConnection(csb.ConnectionString)
+            cn.Open()
+            cn.Close()
             oSQLClient = New Server(New ServerConnection(cn))
         Catch Ex As Exception
             ConnectToServer = False
@@ -145,15 +155,14 @@ Public Class frmReplication
     Private Function GetPublisherName() As String
         Try
             Dim sqlStr As String = "SELECT config_value From tblRCMSConfiguration WHERE (config_name = 'PublisherName')"
-            Dim dbReader As SqlDataReader
-            dbReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, sqlStr, Nothing)
+            Using dbReader As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, sqlStr, Nothing)
             ' Only the first matching row is used. With no row the function returns Nothing, which
             ' leaves the publisher box empty.
             If dbReader.HasRows Then
                 dbReader.Read()
                 Return dbReader.Item("config_value").ToString().Trim()
             End If
-            dbReader = Nothing
+            End Using
         Catch ex As Exception
             Call ShowErrorMessage(ex.Message)
         End Try
@@ -163,8 +172,8 @@ Public Class frmReplication
 
     '--------------------------------------------------
     Private Sub SetMsg(ByVal Msg As String)
-        lblStatus.Refresh()
         lblStatus.Text = "Status : " & Msg
+        lblStatus.Refresh()
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim timeDifference As TimeSpan
