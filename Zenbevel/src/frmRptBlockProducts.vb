@@ -374,6 +374,7 @@ Public Class frmRptBlockProducts
             ' The progress bar is closed before rethrowing. btnGenerateReport_Click shows the
             ' message.
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
 
