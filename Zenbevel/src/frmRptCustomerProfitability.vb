@@ -15,6 +15,7 @@ Public Class frmRptCustomerProfitability
 #Region "Halper"
 
     Private mobjControlList As Collections.Specialized.NameValueCollection
+    Private mblnBusy As Boolean
 
 #End Region
 
@@ -87,12 +88,12 @@ Public Class frmRptCustomerProfitability
 
     ''' <summary>
     ''' Formats the grid after each rebuild. Column indexes rely on the SELECT order of the query
-    ''' just run, and the layout chosen must match the optItemWise value the grid was bound with.
+    ''' just run, and the layout is taken from the kind of source the grid is bound to.
     ''' </summary>
     Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements IGeneral.ApplyGridSettings
         Try
             'Grid Item Wise
-            If optItemWise.Checked = True Then
+            If TypeOf grdAllRecords.DataSource Is DataTable Then
                 With grdAllRecords
                     .FilterMode = Janus.Windows.GridEX.FilterMode.Automatic
                     .FilterRowInfoText = "Search here...."
@@ -370,18 +371,21 @@ Public Class frmRptCustomerProfitability
                     UiCustomerFrom.txtCustomerCode.Focus()
                     Return False
                 End If
-                If UiCustomerFrom.txtCustomerCode.Text <> String.Empty And UiCustomerTo.txtCustomerCode.Text = String.Empty Then
-                    ' Assigns the From control itself to the UiCustomerTo field, so the range
-                    ' becomes the single From customer. From then on UiCustomerTo refers to the
-                    ' From control for the life of the form.
-                    UiCustomerTo = UiCustomerFrom
-                End If
             End If
             Return True
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Upper end of the customer range. With the To code empty, the range becomes the single
+    ''' From customer.
+    ''' </summary>
+    Private Function ToCustomerIDText() As String
+        If UiCustomerTo.txtCustomerCode.Text = String.Empty Then Return UiCustomerFrom.CustomerID.ToString()
+        Return UiCustomerTo.CustomerID.ToString()
     End Function
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
@@ -496,12 +500,12 @@ Public Class frmRptCustomerProfitability
     End Sub
 
     ''' <summary>
-    ''' Takes the layout from the current option, so it assumes the grid was last built with that
-    ''' same option. No data is fetched again.
+    ''' Takes the layout from the source the grid is bound to. No data is fetched again.
     ''' </summary>
     Private Sub chkProductDetail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkProductDetail.CheckedChanged
         Try
-            If optItemWise.Checked = True Then
+            If mblnBusy OrElse grdAllRecords.DataSource Is Nothing OrElse grdAllRecords.RootTable Is Nothing Then Exit Sub
+            If TypeOf grdAllRecords.DataSource Is DataTable Then
                 grdAllRecords.RootTable.Columns(EnumGridItemWise.ProductName).Visible = chkProductDetail.Checked
                 If GetSystemConfigurationValue("product_code_only") = "False" Then
                     grdAllRecords.RootTable.Columns(EnumGridItemWise.Size).Visible = chkProductDetail.Checked
@@ -532,6 +536,8 @@ Public Class frmRptCustomerProfitability
     ''' the grid. Errors go back to the caller after the progress bar is closed.
     ''' </summary>
     Private Sub procShowResult()
+        If mblnBusy Then Exit Sub
+        mblnBusy = True
         Try
             Dim strSaleSql As New StringBuilder
             Dim dtbCustomerWise As DataTable
@@ -548,10 +554,11 @@ Public Class frmRptCustomerProfitability
             Me.Cursor = Cursors.WaitCursor
             'select group atrribute
             If chkProductGroup.Checked Then
-                Dim dlgAttribute As New frmAttributeSelection
-                dlgAttribute.ShowInTaskbar = False
-                ApplyStyleSheet(dlgAttribute, Me.Name, "Form")
-                dlgAttribute.ShowDialog()
+                Using dlgAttribute As New frmAttributeSelection
+                    dlgAttribute.ShowInTaskbar = False
+                    ApplyStyleSheet(dlgAttribute, Me.Name, "Form")
+                    dlgAttribute.ShowDialog()
+                End Using
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -590,7 +597,7 @@ Public Class frmRptCustomerProfitability
                 If Not chkAllCustomer.Checked Then
                     ' The customer range is by member_id with both ends included. It assumes the
                     ' From customer's ID is not above the To customer's.
-                    strSaleSql.AppendLine(" And tblMemberInfo.member_id Between " & UiCustomerFrom.CustomerID.ToString() & " And " & UiCustomerTo.CustomerID.ToString)
+                    strSaleSql.AppendLine(" And tblMemberInfo.member_id Between " & UiCustomerFrom.CustomerID.ToString() & " And " & ToCustomerIDText())
                 End If
                 ' Closes the Share % subquery. It divides this customer's margin by the margin of
                 ' every sale the report covers, then multiplies by 100. Example: customer margins
@@ -610,7 +617,7 @@ Public Class frmRptCustomerProfitability
                 Application.DoEvents()
                 strSaleSql.AppendLine("Where sale_date Between '" & dtpFromDate.Value.ToString("yyyy-MM-dd") & "' And '" & dtpToDate.Value.ToString("yyyy-MM-dd") & "'")
                 If Not chkAllCustomer.Checked Then
-                    strSaleSql.AppendLine(" And tblMemberInfo.member_id Between " & UiCustomerFrom.CustomerID.ToString() & " And " & UiCustomerTo.CustomerID.ToString)
+                    strSaleSql.AppendLine(" And tblMemberInfo.member_id Between " & UiCustomerFrom.CustomerID.ToString() & " And " & ToCustomerIDText())
                 End If
                 strSaleSql.AppendLine(" And " & ctrlProductSelection.WhereString)
                 ' Replace works on the whole builder, so this also strips the condition from the
@@ -659,7 +666,7 @@ Public Class frmRptCustomerProfitability
                 strSaleSql.AppendLine("Where sale_date Between '" & dtpFromDate.Value.ToString("yyyy-MM-dd") & "' And '" & dtpToDate.Value.ToString("yyyy-MM-dd") & "'")
                 If Not chkAllCustomer.Checked Then
                     ' The same range as Between, written as two comparisons.
-                    strSaleSql.AppendLine(" And tblMemberInfo.member_id >= " & UiCustomerFrom.CustomerID.ToString() & " And tblMemberInfo.member_id <= " & UiCustomerTo.CustomerID.ToString)
+                    strSaleSql.AppendLine(" And tblMemberInfo.member_id >= " & UiCustomerFrom.CustomerID.ToString() & " And tblMemberInfo.member_id <= " & ToCustomerIDText())
                 End If
                 strSaleSql.AppendLine(" And " & ctrlProductSelection.WhereString)
                 strSaleSql.Replace("AND tblDefProductPrice.end_date Is Null", "")
@@ -757,7 +764,7 @@ Public Class frmRptCustomerProfitability
                 strSaleSql.AppendLine("tblDefCombinitions ON tblProductItem.Combinition_id = tblDefCombinitions.combinition_id ")
                 strSaleSql.AppendLine("Where sale_date Between '" & dtpFromDate.Value.ToString("yyyy-MM-dd") & "' And '" & dtpToDate.Value.ToString("yyyy-MM-dd") & "'")
                 If Not chkAllCustomer.Checked Then
-                    strSaleSql.AppendLine(" And tblMemberInfo.member_id >= " & UiCustomerFrom.CustomerID.ToString() & " And tblMemberInfo.member_id <= " & UiCustomerTo.CustomerID.ToString)
+                    strSaleSql.AppendLine(" And tblMemberInfo.member_id >= " & UiCustomerFrom.CustomerID.ToString() & " And tblMemberInfo.member_id <= " & ToCustomerIDText())
                 End If
                 strSaleSql.AppendLine(" And " & ctrlProductSelection.WhereString)
                 strSaleSql.Replace("AND tblDefProductPrice.end_date Is Null", "")
@@ -815,6 +822,7 @@ Public Class frmRptCustomerProfitability
         Finally
             Me.Cursor = Cursors.Default
             EndProgressBar(Me)
+            mblnBusy = False
         End Try
 
     End Sub
