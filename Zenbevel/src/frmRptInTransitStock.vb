@@ -191,8 +191,8 @@ Public Class frmRptInTransitStock
                 If dtpUptoDate.Checked = False Then
                     strQuery += "  AND (tblStrs.receive_status = 'Awaited') "
                 Else
-                    strQuery = strQuery + "  AND (tblStrs.dispatch_date <=  '" & dtpUptoDate.Value.Date & "' ) "
-                    strQuery = strQuery + " And (receive_date is null or receive_date > '" & dtpUptoDate.Value.Date & "') "
+                    strQuery = strQuery + "  AND (tblStrs.dispatch_date <=  '" & dtpUptoDate.Value.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' ) "
+                    strQuery = strQuery + " And (receive_date is null or receive_date > '" & dtpUptoDate.Value.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "') "
                 End If
                 strQuery = strQuery + " AND (tblStrs.receive_shop_id IN (" & lstShopInfo.SelectedIDs & ")) AND"
                 strQuery += " (tblDefProductPrice.end_date IS NULL) AND " & vbCrLf
@@ -218,8 +218,8 @@ Public Class frmRptInTransitStock
                 If dtpUptoDate.Checked = False Then
                     strQuery += "  AND (tblStrs.receive_status = 'Awaited') "
                 Else
-                    strQuery = strQuery + "  AND (tblStrs.dispatch_date <=  '" & dtpUptoDate.Value.Date & "' ) "
-                    strQuery = strQuery + " And (receive_date is null or receive_date > '" & dtpUptoDate.Value.Date & "') "
+                    strQuery = strQuery + "  AND (tblStrs.dispatch_date <=  '" & dtpUptoDate.Value.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' ) "
+                    strQuery = strQuery + " And (receive_date is null or receive_date > '" & dtpUptoDate.Value.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "') "
                 End If
                 strQuery = strQuery + " AND (tblStrs.receive_shop_id IN (" & lstShopInfo.SelectedIDs & ")) AND"
                 Application.DoEvents()
