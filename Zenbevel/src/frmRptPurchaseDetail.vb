@@ -207,6 +207,7 @@ Public Class frmRptPurchaseDetail
                     'Setting the Grid Captions.
                     ApplyGridCaptions(Me.Name, grdAllRecords.Name, grdAllRecords, "")
 
+                    RemoveHandler chkProductDetail.CheckedChanged, AddressOf chkProductDetail_CheckedChanged
                     chkProductDetail_CheckedChanged(chkProductDetail, Nothing)
                     AddHandler chkProductDetail.CheckedChanged, AddressOf chkProductDetail_CheckedChanged
 
@@ -384,6 +385,7 @@ Public Class frmRptPurchaseDetail
             'Setting the Grid Captions.
             ApplyGridCaptions(Me.Name, grdAllRecords.Name, grdAllRecords, "")
 
+            RemoveHandler chkProductDetail.CheckedChanged, AddressOf chkProductDetail_CheckedChanged
             chkProductDetail_CheckedChanged(chkProductDetail, Nothing)
             AddHandler chkProductDetail.CheckedChanged, AddressOf chkProductDetail_CheckedChanged
         Catch ex As Exception
@@ -764,6 +766,9 @@ Public Class frmRptPurchaseDetail
                     StrQuery.AppendLine(" tbldefproductPrice ON tbldefproductPrice.Product_Item_ID = tblProductItem.Product_Item_ID inner join tblDefSuppliers  ")
                     StrQuery.AppendLine(" on TblSupplierInvoice.Supplier_ID = tblDefSuppliers.Supplier_ID ")
                     StrQuery.AppendLine("where invoice_Date between '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & " 00:00:00' and '" & dtpToDate.Value.Date.ToString("yyy-MM-dd") & " 23:59:59'  ")
+                    If cboSupplier.SelectedIndex > 0 Then
+                        StrQuery.AppendLine("and tblDefSuppliers.field_name = @Supplier ")
+                    End If
                     Windows.Forms.Application.DoEvents()
                     If strSupplierType <> String.Empty Then
                         StrQuery.AppendLine("and payment_mode in (" & strSupplierType & ")")
@@ -776,8 +781,10 @@ Public Class frmRptPurchaseDetail
 
                     Windows.Forms.Application.DoEvents()
                     Windows.Forms.Application.DoEvents()
-                    Dim dtAllRecords As DataTable
-                    dtAllRecords = New DAL.DALReports().GetDataTable(StrQuery.ToString, Nothing, CommandType.Text)
+                    Dim dtAllRecords As New DataTable
+                    Using drRecords As SqlClient.SqlDataReader = DAL.SQLHelper.ExecuteReader(DAL.SQLHelper.CON_STR, CommandType.Text, StrQuery.ToString, New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Supplier", cboSupplier.Text)})
+                        dtAllRecords.Load(drRecords)
+                    End Using
                     If Len(gstrSelectedAttribute) > 0 Then
                         dtAllRecords = MergeProductAttribute(dtAllRecords, "Product_Item_ID", gstrSelectedAttribute)
                         dtAllRecords.Columns.Remove("Product_Item_ID")

@@ -109,4 +109,39 @@ Public Class GRNRuleTests
         Assert.Equal(Utility.Utility.gstrMsgDuplicateName, ex.Message)
     End Sub
 
+    ''' <summary>
+    ''' The purchase detail report (frmRptPurchaseDetail), item wise, with a supplier chosen lists
+    ''' only that supplier's notes.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemWisePurchaseDetailShowsOnlyTheChosenSupplier()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(objLineItem, 50))
+        Dim objSupplier As Supplier = PurchasingData.NewSupplier()
+        Dim objOther As Supplier = PurchasingData.NewSupplier()
+        Assert.True(New GRNDAL().Add(PurchasingData.NewGRN(objSupplier, intItem, 2, 10, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))))
+        Assert.True(New GRNDAL().Add(PurchasingData.NewGRN(objOther, intItem, 3, 10, Utility.EnumSaleTransactionType.Cash.ToString, Date.Today.AddDays(-1))))
+        ProductForms.SignInWithLists()
+        Using frm As New Zenbevel.frmRptPurchaseDetail
+            frm.Show()
+            Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "ctrlProductSelection")
+            CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl).SelectItemsByIDs(objLineItem.LineItemID.ToString)
+            Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            lst.DeSelect()
+            lst.SelectItemsByIDs(PurchasingData.ShopID.ToString)
+            TestHelpers.Ctl(Of Windows.Forms.CheckBox)(frm, "chkCash").Checked = True
+            TestHelpers.Ctl(Of Windows.Forms.RadioButton)(frm, "optItem").Checked = True
+            Dim cbo As Windows.Forms.ComboBox = TestHelpers.Ctl(Of Windows.Forms.ComboBox)(frm, "cboSupplier")
+            cbo.SelectedIndex = cbo.FindStringExact(objSupplier.SupplierName)
+            ProductForms.Messages.Clear()
+            TestHelpers.Ctl(Of Windows.Forms.Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Empty(ProductForms.Messages)
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            Assert.NotEqual(0, grd.RowCount)
+            For Each objRow As Janus.Windows.GridEX.GridEXRow In grd.GetRows()
+                Assert.Equal(objSupplier.SupplierName, objRow.Cells("Supplier").Value.ToString)
+            Next
+        End Using
+    End Sub
+
 End Class
