@@ -73,6 +73,7 @@ Public Class frmRptSTRDetail
                 objAttributeSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objAttributeSelection, Me.Name, "Form")
                 objAttributeSelection.ShowDialog()
+                objAttributeSelection.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -843,9 +844,9 @@ Public Class frmRptSTRDetail
                     Return False
                 End If
                 If txtMasterSTRFrom.Text <> String.Empty Then
-                    ' Val turns empty text into 0, and this check runs before To is filled in. An
-                    ' empty To with a From above zero is therefore rejected here.
-                    If Val(txtMasterSTRTo.Text) < Val(txtMasterSTRFrom.Text) Then
+                    ' Val turns empty text into 0, and this check runs before To is filled in, so
+                    ' an empty To is skipped here and filled in below.
+                    If txtMasterSTRTo.Text <> String.Empty AndAlso Val(txtMasterSTRTo.Text) < Val(txtMasterSTRFrom.Text) Then
                         ShowValidationMessage(GetMessageString("gMsgSTRFromNoMustBeGrtThnToNo"))
                         txtMasterSTRFrom.Focus()
                         Return False
