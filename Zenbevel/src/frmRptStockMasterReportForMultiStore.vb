@@ -41,6 +41,7 @@ Public Class frmRptStockMasterReportForMultiStore
             cmbColors.DataSource = dt
 
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
