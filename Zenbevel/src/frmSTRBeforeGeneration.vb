@@ -591,13 +591,15 @@ Public Class frmSTRBeforeGeneration
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim dtScript As DataTable = Create_Language_Script(Me, Me.Name)
         Dim strwriter As StreamWriter
-        If Not File.Exists("\" & Me.Name & ".txt") Then
+        If Not File.Exists(Application.StartupPath & "\" & Me.Name & ".txt") Then
             strwriter = New StreamWriter(Application.StartupPath & "\" & Me.Name & ".txt")
         Else
+            strwriter = New StreamWriter(Application.StartupPath & "\" & Me.Name & ".txt", False)
             strwriter.Write("")
         End If
         strwriter.Write(CType(strLangSQL, System.Text.StringBuilder).ToString())
         strwriter.AutoFlush = True
+        strwriter.Close()
         strLangSQL = Nothing
         ExcelExport(dtScript)
         dtLangScript = Nothing
@@ -739,7 +741,8 @@ Public Class frmSTRBeforeGeneration
         strLangSQL.AppendLine("If not Exists(SELECT * FROM tblLanguageBasedControls WHERE FormID = dbo.GetFormID('" & FormName & "') AND ControlType='" & ControlType & "' and ControlName='" & ControlName & "' ) " & vbCrLf & _
                       "  Begin " & vbCrLf & _
                       "  INSERT INTO [dbo].[tblLanguageBasedControls] ([FormID],[ControlType],[ControlName],[ENGL_US],[Urdu_PK],[Arabic_UAE]) " & vbCrLf & _
-                      "  VALUES (" & FrmID & ",'" & ControlType & "','" & ControlName & "','" & ControlValue & "','', '')")
+                      "  VALUES (" & FrmID & ",'" & ControlType & "','" & ControlName & "','" & ControlValue & "','', '')" & vbCrLf & _
+                      "  End ")
 
         strLangSQL.AppendLine(vbCrLf)
     End Sub
