@@ -166,12 +166,12 @@ Public Class frmSTRByInvLevel
             lstSizes.Focus()
             Return False
         End If
-        If lstCodes.ListItem.SelectedIndex > 0 And lstCombinitions.ListItem.SelectedIndex = -1 Then
+        If lstCodes.ListItem.SelectedIndex >= 0 And lstCombinitions.ListItem.SelectedIndex = -1 Then
             ShowErrorMessage(GetMessageString("gMsgProductCombValidation"))
             lstCombinitions.Focus()
             Return False
         End If
-        If cboSourceShop.SelectedIndex <= 0 Then
+        If cboSourceShop.SelectedIndex < 0 OrElse cboSourceShop.GetItemText(cboSourceShop.SelectedItem) = gstrComboZeroIndexString Then
             ShowErrorMessage(GetMessageString("gMsgSourceShopValidation"))
             cboSourceShop.Focus()
             Return False
@@ -409,7 +409,7 @@ Public Class frmSTRByInvLevel
             End If
         Next
 
-        ' Runs before the priority passes. Every destination with current quantity of 0 or less
+        ' Runs before the priority passes. Every unblocked destination with current quantity of 0 or less
         ' gets 1 unit while the source has spare stock. That unit then counts as already allocated
         ' when the targets are applied.
         If chkAtLeastOne.Checked = True Then
@@ -431,7 +431,7 @@ Public Class frmSTRByInvLevel
                             ' The destination table is keyed on (Product_Item_ID, Shop_ID) by
                             ' FillDestinationShops. Find needs that key in the same order.
                             Dim drDest As DataRow = dtDestShop.Rows.Find(arr)
-                            If drDest IsNot Nothing Then
+                            If drDest IsNot Nothing AndAlso Val(drDest.Item("IsBlocked") & "") <> 1 Then
                                 If Val(drDest.Item("Current Qty") & "") <= 0 Then
                                     dtProductHelp.Rows(j).Item(i) = 1
                                     ' DataRow column lookup is case-insensitive, so "Source qty"
@@ -873,6 +873,7 @@ Public Class frmSTRByInvLevel
             uniqueBlockConst(0) = dtDestination.Rows(p).Item("Product_Item_ID")
             uniqueBlockConst(1) = dtDestination.Rows(p).Item("Shop_ID")
             drBlk = dtBlockedSKU.Rows.Find(uniqueBlockConst)
+            dtDestination.Rows(p).Item("IsBlocked") = IIf(drBlk Is Nothing, 0, 1)
             ' Blocked SKU/shop pairs keep null levels, which the allocation treats as 0.
             If drBlk Is Nothing Then
                 uniqueLevelConst = {dtDestination.Rows(p).Item("Product_Item_ID"), dtDestination.Rows(p).Item("Shop_ID")}
@@ -1119,6 +1120,10 @@ Public Class frmSTRByInvLevel
                 ShowErrorMessage(GetMessageString("gMsgSTRRecNotExisitValidation"))
                 Exit Sub
             End If
+            If grd.DataSource Is Nothing Then
+                ShowErrorMessage(GetMessageString("gMsgSTRRecNotExisitValidation"))
+                Exit Sub
+            End If
 
             Dim daSTR As New DAL.STROneToOneDAL()
             FillModel()
@@ -1279,12 +1284,12 @@ Public Class frmSTRByInvLevel
     End Sub
 
     ''' <summary>
-    ''' Keyboard counterpart of cboDestinationShop_DropDownClosed, run when Down changes the source
-    ''' shop without opening the list.
+    ''' Keyboard counterpart of cboDestinationShop_DropDownClosed, run when arrow, paging or typed keys
+    ''' change the source shop without opening the list.
     ''' </summary>
     Private Sub cboSourceShop_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboSourceShop.KeyUp
         Dim objDALSS As New DAL.STROneToManyDAL
-        If e.KeyCode = Keys.Down Then
+        If e.KeyCode = Keys.Down OrElse e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.PageUp OrElse e.KeyCode = Keys.PageDown OrElse e.KeyCode = Keys.Home OrElse e.KeyCode = Keys.End OrElse Char.IsLetterOrDigit(ChrW(e.KeyValue)) Then
             If cboShopPriority.SelectedIndex > 0 Then
                 Dim dtShopPriority As New DataTable
                 dtShopPriority = objDALSS.GetShop_ShopPriority(gObjUserInfo.GroupInfo.GroupType, gObjUserInfo.UserID, cboSourceShop.SelectedValue, cboShopPriority.Text)
