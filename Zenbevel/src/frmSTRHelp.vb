@@ -33,7 +33,7 @@ Public Class frmSTRHelp
 
     Private Sub frmCustomerHelp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(ModUtlVariables.gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon)
+            SetZenbevelIcon(Me)
 
         Catch ex As Exception
 
@@ -79,7 +79,7 @@ Public Class frmSTRHelp
             ' the highest STR number comes first. ShopID is 0 unless the caller set it.
             Dim CustomerSearchString As String = "SELECT     str_number as [STR No], receive_date as [Receive Date], str_status as [STR Status] " & _
                                               "From tblStrs " & _
-                                              "Where (tblStrs.receive_shop_id in (" & _ShopID & "  )) AND  (tblStrs.receive_date BETWEEN '" & Me.dtpStart.Value & "' AND '" & Me.dtpEnd.Value & "' ) " & _
+                                              "Where (tblStrs.receive_shop_id in (" & _ShopID & "  )) AND  (tblStrs.receive_date >= '" & Me.dtpStart.Value.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' AND tblStrs.receive_date < '" & Me.dtpEnd.Value.Date.AddDays(1).ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' ) " & _
                                               "  ORDER BY str_number DESC"
             Dim objDal As New DAL.DALReports
             Dim objDatatable As DataTable = objDal.GetDataTable(CustomerSearchString)
