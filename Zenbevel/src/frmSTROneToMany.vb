@@ -179,8 +179,9 @@ Public Class frmSTROneToMany
 
     Public Function IsValidate(Optional ByVal Mode As Utility.EnumDataMode = Utility.EnumDataMode.View, Optional ByVal Condition As String = "") As Boolean Implements IGeneral.IsValidate
         ' Index 0 counts as no selection. Unlike the destination list, the source list is bound
-        ' without dropping a leading placeholder row.
-        If cboSourceShop.SelectedIndex <= 0 Then
+        ' without dropping a leading placeholder row. For other groups the list holds only their
+        ' own shop, so index 0 is a real selection there.
+        If cboSourceShop.SelectedIndex < 0 OrElse (cboSourceShop.SelectedIndex = 0 AndAlso gObjUserInfo.GroupInfo.GroupType <> GroupTypes.OtherGroups) Then
             ShowInformationMessage(GetMessageString("gMsgSourceShopValidation"))
             cboSourceShop.Focus()
             Return False
@@ -354,7 +355,7 @@ Public Class frmSTROneToMany
     Private Sub DisplaySTRTemplate()
         Dim dt As DataTable
         Dim strSQL As String
-        ' Any exception ends the fill silently. Quantities already written stay in the grid.
+        ' Any exception ends the fill and is reported. Quantities already written stay in the grid.
         Try
             strSQL = "SELECT m.field_name, m.line_item_id, m.comments, d.shop_id, d.size_id, convert(int,d.quantity) as Quantity, sizes.field_code as Size "
             strSQL = strSQL & " FROM tblDefStrTemplate m Inner join tblDefStrTemplateDetails d on m.str_template_id = d.str_template_id "
@@ -383,7 +384,7 @@ Public Class frmSTROneToMany
 
 
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -778,7 +779,7 @@ Public Class frmSTROneToMany
         Try
             If lstLineItems.ListItem.SelectedItems.Count <= 0 Then Return
 
-            Dim objfrmSearch As New frmAttributeSelectionHelp(lstLineItems.SelectedIDs)
+            Using objfrmSearch As New frmAttributeSelectionHelp(lstLineItems.SelectedIDs)
 
             Dim strsql As String
             Dim dt As DataTable
@@ -800,6 +801,7 @@ Public Class frmSTROneToMany
                 lstCodes.ListItem.DataSource = dt
 
             End If
+            End Using
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
