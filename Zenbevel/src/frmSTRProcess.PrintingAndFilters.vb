@@ -32,9 +32,9 @@ Partial Public Class frmSTRProcess
         Dim strQuery1 As String = ""
         Dim strWhereCluase As String = ""
         Dim strRptTitle As String = ""
-        ' DISTINCT merges result rows that match in every selected column, including two item
-        ' lines with the same product, carton and quantities.
-        strQuery = " SELECT DISTINCT " & _
+        ' Each item line gives its own row, so two item lines with the same product, carton and
+        ' quantities both print.
+        strQuery = " SELECT " & _
                    "TOP 100 PERCENT " & _
                    "tblStrs.str_master_id, " & _
                    "tblStrs.str_number, " & _
@@ -152,6 +152,7 @@ Partial Public Class frmSTRProcess
             strstringquery = " select dispatch_shop_id from tblStrs where str_id = " & CLng(grdAllRecords.GetValue(0)).ToString & " and dispatch_shop_id = " & gObjUserInfo.ShopInfo.ShopID & " "
             Dim objreport As DALReports = New DALReports
             objDispatchShopTable = objreport.GetDataTable(strstringquery)
+            BlnStrStatus = False
 
             If objDispatchShopTable.Rows.Count > 0 Then
                 BlnStrStatus = True

@@ -128,4 +128,29 @@ Public Class STRDispatchTests
         Assert.Matches("(?m)^" & strNumber & ",[^,]*,[^,]*,[^,]*,10,(,0,){15}10,", strText)
     End Sub
 
+    ''' <summary>
+    ''' The STR print (btnPrintSTR) of an STR with two like item lines (same product, carton and
+    ''' quantities) shows both lines.
+    ''' </summary>
+    <Fact>
+    Public Sub STRPrintShowsEachOfTwoLikeItemLines()
+        Dim intItem As Integer
+        Dim intSTR As Integer = NewSTR(intItem)
+        Dim strColumns As String = "Product_Item_ID, str_id, dispatch_quantity, receive_quantity, Receive_Shop_ID, Dispatch_Shop_ID, str_quantity, product_price, net_dispatch_qty, carton_no, cost_price"
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblStrItems (" & strColumns & ") SELECT " & strColumns & " FROM tblStrItems WHERE str_id = " & intSTR)
+        StockAuditData.SignIn("wh", StockTransferData.Warehouse)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+
+        Dim strText As String
+        Using frm As New Zenbevel.frmSTRProcess
+            frm.Show()
+            Dim grdSTRs As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            grdSTRs.MoveTo(grdSTRs.GetRows().First(Function(row) CInt(row.Cells(0).Value) = intSTR))
+            TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnPrintSTR").PerformClick()
+            strText = TestHelpers.ShownReportText()
+        End Using
+
+        Assert.Matches("\] 2 rows", strText)
+    End Sub
+
 End Class
