@@ -30,8 +30,8 @@ Partial Public Class frmSTRProcess
             frm.Show()
             Exit Sub
         Catch ex As Exception
-            ' Every failure is swallowed silently, so the viewer never opens and no message is
-            ' shown.
+            ' On failure the viewer does not open and the error message is shown.
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
