@@ -237,6 +237,7 @@ Partial Public Class frmSTRProcess
         If IsDiscountedPrice Then
             Dim objRow As DataRow
             For Each objRow In DTAllProducts.Rows
+                If IsDBNull(objRow("Product_Item_ID")) Then Continue For
                 ' The discount is the list price minus the price after the current user's shop
                 ' discount as of now, to the minute. A price of 1000 discounted to 850 stores 150.
                 objRow("Discount") = Math.Round(objRow("product_price") - _
@@ -316,6 +317,7 @@ Partial Public Class frmSTRProcess
         Dim intSizeCount(18) As Integer
         intColCount = intColCount - 1
         For i = 0 To DTAllProducts.Rows.Count - 1
+            If i > 0 AndAlso DTAllProducts.Rows(i).Item("Product_Number").ToString = DTAllProducts.Rows(i - 1).Item("Product_Number").ToString AndAlso DTAllProducts.Rows(i).Item("CombName").ToString = DTAllProducts.Rows(i - 1).Item("CombName").ToString Then Continue For
             Dim k As Integer = 0
             ' intColCount was reduced by one, so this runs over the size columns only. With eight
             ' base columns and five sizes, Col goes from 8 to 12 and fills slots 0 to 4.
