@@ -130,9 +130,9 @@ Partial Public Class frmSTRProcess
     'set the navigation when changes
     Private Sub SetNavigation()
         Try
-            ' A grid with exactly one record is treated as New mode, and the grid itself is
+            ' An empty grid is treated as New mode, and the grid itself is
             ' disabled.
-            If Me.grdAllRecords.RecordCount > 1 Then
+            If Me.grdAllRecords.RecordCount > 0 Then
                 Me.SetNavigationButtons(EnumDataMode.Selection, "")
                 Me.grdAllRecords.Enabled = True
             Else
