@@ -260,6 +260,7 @@ Partial Public Class frmSTRProcess
             grdSTRAdjustment.GetRow().Cells(12).Value = Val(grdSTRAdjustment.GetRow().Cells(5).Value.ToString) + Val(grdSTRAdjustment.GetRow().Cells(7).Value.ToString) - Val(e.Value.ToString) + Val(grdSTRAdjustment.GetRow().Cells(9).Value.ToString) - Val(grdSTRAdjustment.GetRow().Cells(11).Value.ToString)
         ElseIf e.Column.Index = 7 Then
             ' Edit Swapped
+            grdSTRAdjustment.GetRow().Cells(12).Value = Val(grdSTRAdjustment.GetRow().Cells(5).Value.ToString) + Val(e.Value.ToString) - Val(grdSTRAdjustment.GetRow().Cells(8).Value.ToString) + Val(grdSTRAdjustment.GetRow().Cells(9).Value.ToString) - Val(grdSTRAdjustment.GetRow().Cells(11).Value.ToString)
             grdSTRAdjustment.GetRow().Cells(13).Value = (Val(e.Value.ToString) + Val(grdSTRAdjustment.GetRow().Cells(9).Value.ToString)) * -1
         ElseIf e.Column.Index = 10 Then
             ' Edit New
