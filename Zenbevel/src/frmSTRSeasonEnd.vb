@@ -66,7 +66,7 @@ Public Class frmSTRSeasonEnd
             If gObjUserInfo.GroupInfo.GroupType = EnumUserGroupBehavior.Administrator Or gObjUserInfo.GroupInfo.GroupType = EnumUserGroupBehavior.OrcanationOwner Then
                 dtShop = CType(gObjMyAppHashTable(EnumHashTableKeyConstants.lstFromShop.ToString), DataTable).Copy()
                 ' The placeholder row is kept in the destination combo, which is why IsValidate
-                ' rejects index 0.
+                ' rejects the placeholder row.
                 cboDestinationShop.DataSource = dtShop
                 cboDestinationShop.DisplayMember = "Shop"
                 cboDestinationShop.ValueMember = "Shop ID"
@@ -126,7 +126,7 @@ Public Class frmSTRSeasonEnd
 
         ' Checks run in this order and stop at the first failure, moving focus to the control that
         ' needs input.
-        If cboDestinationShop.SelectedIndex <= 0 Then
+        If cboDestinationShop.SelectedIndex < 0 OrElse cboDestinationShop.GetItemText(cboDestinationShop.SelectedItem) = gstrComboZeroIndexString Then
             ShowErrorMessage(GetMessageString("gMsgDestShopValidation"))
             cboDestinationShop.Focus()
             Return False
@@ -402,12 +402,12 @@ Public Class frmSTRSeasonEnd
 
                     Rslt = DAL.GetShopProductQtyCrnt(tempModel, "D")
                     ' Available quantity is current stock less the keep level. For example, stock
-                    ' 10 with a keep level of 4 gives 6. A negative result from this branch is
+                    ' 10 with a keep level of 4 gives 6. Stock below the keep level is
                     ' written as 0.
                     If Rslt >= minLevel Then
                         dtProductHelp.Rows(Row).Item(col) = Rslt - minLevel
                     Else
-                        If Rslt < 0 Then
+                        If Rslt < minLevel Then
                             Rslt = 0
                         End If
                         dtProductHelp.Rows(Row).Item(col) = Rslt
@@ -614,7 +614,7 @@ Public Class frmSTRSeasonEnd
             Dim strSearchString As String = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' " & _
                                 "+ tblDefProducts.item_name as [Product_number], tblDefProducts.product_id" & _
                                 " FROM tblDefProducts INNER JOIN tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id" & _
-                                "  WHERE (tblDefProducts.status <> 0 and tblDefLineItems.line_item_id in (" & Me.lstLineItems.SelectedIDs & "))" & _
+                                "  WHERE (tblDefProducts.status <> 0 and tblDefLineItems.line_item_id in (" & IIf(Len(Me.lstLineItems.SelectedIDs) > 0, Me.lstLineItems.SelectedIDs, 0) & "))" & _
                      " ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
             Dim objDalReports As New DALReports
             dTable = objDalReports.GetDataTable(strSearchString)
