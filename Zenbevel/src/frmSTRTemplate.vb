@@ -384,7 +384,7 @@ Public Class frmSTRTemplate
     Private Sub ActionNew()
         Try
             btnNew.Enabled = False
-            btnSave.Enabled = True
+            btnSave.Enabled = mobjControlList("btnSave") IsNot Nothing
             btnUpdate.Enabled = False
             btnCancel.Enabled = True
             btnDelete.Enabled = False
@@ -704,9 +704,9 @@ Public Class frmSTRTemplate
             If cboExistingTemplate.SelectedIndex > 0 Then
                 btnNew.Enabled = False
                 btnSave.Enabled = False
-                btnUpdate.Enabled = True
+                btnUpdate.Enabled = mobjControlList("btnUpdate") IsNot Nothing
                 btnCancel.Enabled = True
-                btnDelete.Enabled = True
+                btnDelete.Enabled = mobjControlList("btnDelete") IsNot Nothing
             End If
             If cboExistingTemplate.SelectedIndex > 0 Then
                 ' FillGrid has to come first. It clears earlier entries and rebuilds the columns
