@@ -288,7 +288,9 @@ Partial Public Class frmSaleAndReturn
     ''' </summary>
     Private Sub TextPrint(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs)
 
-        e.Graphics.DrawString(strInvoice.ToString(), New Font(New FontFamily("Lucida Console"), 8, FontStyle.Regular), Brushes.Black, 0.0F, 0.0F)
+        Using objFamily As New FontFamily("Lucida Console"), objFont As New Font(objFamily, 8, FontStyle.Regular)
+            e.Graphics.DrawString(strInvoice.ToString(), objFont, Brushes.Black, 0.0F, 0.0F)
+        End Using
         e.HasMorePages = False
 
     End Sub
