@@ -104,7 +104,8 @@ Partial Public Class frmSaleAndReturn
                 frm.ShowDialog()
                 ' Stock is checked against the quantity entered in the dialog, not the scanned
                 ' one.
-                If Not checkStock(txtProductCode.ProductItemID, frm.Qty) Then
+                If btnReturn.BackColor <> Color.Red AndAlso Not checkStock(txtProductCode.ProductItemID, frm.Qty) Then
+                    frm.Dispose()
                     frm = Nothing
                     Exit Sub
                 End If
@@ -112,6 +113,7 @@ Partial Public Class frmSaleAndReturn
                 ' A dialog quantity of 0 keeps the scanned quantity; otherwise the dialog quantity
                 ' is used, negated in return mode. Example: return mode, dialog qty 3 gives -3.
                 drRowToAdd.Item("Qty") = CDbl(IIf(Val(frm.Qty) = 0, dblQty, IIf(btnReturn.BackColor = Color.Red, Val(frm.Qty) * -1, Val(frm.Qty))))
+                frm.Dispose()
                 frm = Nothing
             Else
                 'txtRate = Scanned Price From SKU Table
@@ -139,9 +141,9 @@ Partial Public Class frmSaleAndReturn
             End If
 
             ' g1 is the quantity in single units, used for VAT and the discount lookup; it equals
-            ' dblQty unless pack mode scales it.
+            ' the row quantity unless pack mode scales it.
             Dim g1 As Double = 0
-            g1 = dblQty
+            g1 = Val(drRowToAdd.Item("Qty"))
             If Val(DefaultSalesUnit.ToString) = 0 Then
                 drRowToAdd.Item("Con_Factor") = 0
             Else
@@ -181,6 +183,7 @@ Partial Public Class frmSaleAndReturn
             ' Any failure loading the picture, such as a missing file, only clears the image and
             ' does not stop the scan.
             Try
+                If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
                 If chkShowPicture.Checked = True Then
                     Dim picPath As String
                     Dim img As Image
@@ -424,9 +427,10 @@ Partial Public Class frmSaleAndReturn
         Try
             ' Rounds to gintQtyRound decimals and drops thousands separators. Example:
             ' gintQtyRound 2 turns "1,234.5" into "1234.50".
+            Dim strQty As String = txtProductQty.Text.Replace(",", "")
             txtProductQty.Text = Format(Math.Round(Val(txtProductQty.Text.Replace(",", "")), gintQtyRound), IIf(gintQtyRound = 0, "", "########0." & New String("0", gintQtyRound)))
             ' Non-numeric input keeps focus in the box and resets it to 1.
-            If Not IsNumeric(txtProductQty.Text) Then
+            If strQty.Trim <> "" AndAlso Not IsNumeric(strQty) Then
                 e.Cancel = True
                 ShowErrorMessage(GetMessageString("gMsgQtyNumericValidation"))
                 txtProductQty.Text = 1
