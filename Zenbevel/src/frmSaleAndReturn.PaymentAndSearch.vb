@@ -301,9 +301,10 @@ Partial Public Class frmSaleAndReturn
 
     Private Sub picTitle_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picTitle.Paint
         Try
-            Dim objfont As New Font("Arial", 25, FontStyle.Bold)
+            Using objfont As New Font("Arial", 25, FontStyle.Bold)
             ' The configured company name is redrawn on every paint.
             e.Graphics.DrawString(GetSystemConfigurationValue("Invoice_Company_Name"), objfont, Brushes.Blue, 10, 10)
+            End Using
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -411,6 +412,7 @@ Partial Public Class frmSaleAndReturn
                     ' With a net total of 850, cash of 850 is rejected.
                     If Val(txtCash.Text.Replace(",", "").ToString) >= Val(txtNetTotal.Text.Replace(",", "").ToString) Then
                         MsgBox("Split Invoice Amount (Cash) must be less than Net Total.")
+                        e.Cancel = True
                         txtCash.Focus()
                         Exit Sub
                     End If
