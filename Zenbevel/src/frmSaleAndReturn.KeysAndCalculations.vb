@@ -408,7 +408,9 @@ Partial Public Class frmSaleAndReturn
                 Dim ii As Image
                 ' Image.FromFile keeps the file open for as long as the image is in use.
                 ii = Image.FromFile(filepath)
+                Dim oldImage As Image = PictureBox1.Image
                 PictureBox1.Image = ii
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Else
                 PictureBox1.Image = Nothing
             End If
@@ -486,7 +488,7 @@ Partial Public Class frmSaleAndReturn
 
                 End If
                 grdSaleReturn.UpdateData()
-                UpdateItemCalculations(grdSaleReturn.GetRow, grdSaleReturn.GetRow.RowIndex)
+                UpdateItemCalculations(grdSaleReturn.GetRow, 0)
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
