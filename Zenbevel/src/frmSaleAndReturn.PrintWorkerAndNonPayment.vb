@@ -104,6 +104,8 @@ Partial Public Class frmSaleAndReturn
             ' These keys hold settings rather than report parameters. Every other key must match a
             ' parameter field name in the report, or the lookup fails.
             If ParamKey <> "ReportPath" And ParamKey <> "ExportRights" And ParamKey <> "PrintRights" And ParamKey <> "DataTable" Then
+                CrParameterValues = New CrystalDecisions.Shared.ParameterValues
+                crParameterDiscreetValue = New CrystalDecisions.Shared.ParameterDiscreteValue
                 crParameterDiscreetValue.Value = objHashTableParamter.Item(ParamKey)
                 crParameterFieldDefinitions = ObjReportDocument.DataDefinition.ParameterFields
                 crParameterFieldDefinition = crParameterFieldDefinitions.Item(ParamKey)
@@ -126,6 +128,8 @@ Partial Public Class frmSaleAndReturn
 
         ObjReportDocument.PrintToPrinter(Val("" & Me.txtNoofCopies.Text), False, 1, 1)
 
+        ObjReportDocument.Close()
+        ObjReportDocument.Dispose()
         ObjReportDocument = Nothing
         'end new code
 
