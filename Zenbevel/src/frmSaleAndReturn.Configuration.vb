@@ -258,7 +258,7 @@ Partial Public Class frmSaleAndReturn
                                 ShowErrorMessage("Error occred while connecting printer device" + vbLf + ex.Message)
                             End Try
                         Else
-                            blnOPOSEnabledDisplay = False
+                            blnOPOSEnabledOposPrinter = False
                             Me.SerialPort1.PortName = Row("PortNo").ToString
 
                         End If
@@ -274,7 +274,7 @@ Partial Public Class frmSaleAndReturn
                     If r("DeviceType") = "Drawer" Then
                         If CBool(r("IsOPOSEnabled")) = True Then
                             Try
-                                blnOPOSEnabledCashDrawer = True
+                                blnOPOSEnabledCashDrawer = False
                                 strOPOSCashDrawerName = r("PortNo").ToString
                                 myExplorer = New PosExplorer(CType(Me, ISynchronizeInvoke))
                                 Dim info As DeviceInfo = myExplorer.GetDevice(DeviceType.CashDrawer, strOPOSCashDrawerName)
@@ -284,13 +284,14 @@ Partial Public Class frmSaleAndReturn
                                 ' a 2 second wait. A failure here only shows a message.
                                 myDrawer.Claim(2000)
                                 myDrawer.DeviceEnabled = True
+                                blnOPOSEnabledCashDrawer = True
 
 
                             Catch ex As Exception
                                 ShowErrorMessage("Error occred while connecting cash drawer device" + vbLf + ex.Message)
                             End Try
                         Else
-                            blnOPOSEnabledDisplay = False
+                            blnOPOSEnabledCashDrawer = False
                             ' Only the port name is set, and the drawer port is not opened here.
                             Me.CashDrawerSerialPort.PortName = r("PortNo").ToString
 
