@@ -76,7 +76,7 @@ Partial Public Class frmSaleAndReturn : Inherits System.Windows.Forms.Form : Imp
             Dim blnIsDisabled As Boolean = False
             ' blnIsDisabled is returned by reference. When it is True, the marketing discount is
             ' ticked and locked.
-            DAL.SaleAndReturnDAL.GetMarketingDiscountValue(gObjUserInfo.ShopInfo.ShopID, Date.Now, 0, blnIsDisabled)
+            DAL.SaleAndReturnDAL.GetMarketingDiscountValue(gObjUserInfo.ShopInfo.ShopID, ServerDate, 0, blnIsDisabled)
             chkMarketDiscount.Checked = blnIsDisabled
             chkMarketDiscount.Enabled = Not blnIsDisabled
             txtMarketingDiscount.Text = Format(System.Math.Round(Decimal.Zero, gintAmountRound), (IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))))
