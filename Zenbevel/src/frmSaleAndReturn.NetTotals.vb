@@ -86,9 +86,11 @@ Partial Public Class frmSaleAndReturn
             grdSaleReturn.GetTotalRow.Cells(24).Text = Format(Math.Round(dblVAT, Utility.gintAmountRound), IIf(Utility.gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", Utility.gintAmountRound)))
         End If
 
-        ' A zero VAT total leaves txtVAT as it was.
+        ' A zero VAT total writes zero into txtVAT.
         If dblVAT <> 0 Then
             txtVAT.Text = Format(Math.Round(dblVAT, Utility.gintAmountRound), IIf(Utility.gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", Utility.gintAmountRound)))
+        Else
+            txtVAT.Text = Format(Math.Round(0, Utility.gintAmountRound), IIf(Utility.gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", Utility.gintAmountRound)))
         End If
 
 
