@@ -2182,7 +2182,7 @@ Partial Class frmSaleAndReturn
         '
         Me.btnNote7.Enabled = False
         Me.btnNote7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnNote7.ImageIndex = 7
+        Me.btnNote7.ImageIndex = 6
         Me.btnNote7.ImageList = Me.ImageList1
         Me.btnNote7.Location = New System.Drawing.Point(0, 114)
         Me.btnNote7.Margin = New System.Windows.Forms.Padding(0)
@@ -2197,7 +2197,7 @@ Partial Class frmSaleAndReturn
         '
         Me.btnNote8.Enabled = False
         Me.btnNote8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnNote8.ImageIndex = 8
+        Me.btnNote8.ImageIndex = 7
         Me.btnNote8.ImageList = Me.ImageList1
         Me.btnNote8.Location = New System.Drawing.Point(75, 114)
         Me.btnNote8.Margin = New System.Windows.Forms.Padding(0)
@@ -2212,7 +2212,7 @@ Partial Class frmSaleAndReturn
         '
         Me.btnNote9.Enabled = False
         Me.btnNote9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnNote9.ImageIndex = 9
+        Me.btnNote9.ImageIndex = 8
         Me.btnNote9.ImageList = Me.ImageList1
         Me.btnNote9.Location = New System.Drawing.Point(0, 152)
         Me.btnNote9.Margin = New System.Windows.Forms.Padding(0)
