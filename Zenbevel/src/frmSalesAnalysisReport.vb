@@ -360,7 +360,7 @@ Public Class frmSalesAnalysisReport
                 '--------------------------------------------------------------------------------
             End If
             If ctrlProductSelection.PriceFrom.Trim <> String.Empty Then
-                strSelectSalesQry += "  inner join tbldefproductprice on tblproductitem.product_item_id =tbldefproductprice.product_item_id"
+                strSelectSalesQry += "  inner join tbldefproductprice on tblproductitem.product_item_id =tbldefproductprice.product_item_id "
 
             End If
             Application.DoEvents()
@@ -458,6 +458,7 @@ Public Class frmSalesAnalysisReport
             '--------------------------------------------------------------------
         Catch ex As Exception
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
