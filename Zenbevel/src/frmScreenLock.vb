@@ -29,12 +29,12 @@ Public Class frmScreenLock
             Dim User As SecurityUser
             User = ObjSecurityUserDAL.FindValidUser(LoginID, LoginPassword)
 
-            ' These are captured before gObjUserInfo is replaced, so the locked session's shop and
-            ' group type carry over to the unlocking user.
+            ' These are captured before gObjUserInfo is replaced, so the locked session's shop
+            ' carries over to the unlocking user, who keeps their own group type.
             Dim actShopID As Integer = gObjUserInfo.ShopInfo.ShopID
             Dim actShopName As String = gObjUserInfo.ShopInfo.ShopName
             Dim actShopCode As String = gObjUserInfo.ShopInfo.ShopCode
-            Dim intGroupType As String = gObjUserInfo.GroupInfo.GroupType
+            Dim intGroupType As String = User.GroupInfo.GroupType
 
             Dim strVersion As String = SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f")
             ' When the decrypted "Version" setting is "1", any user returned by FindValidUser

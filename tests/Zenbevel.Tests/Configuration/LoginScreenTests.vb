@@ -50,4 +50,27 @@ Public Class LoginScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The screen lock of an administrator's session (group type 1) unlocked by the head office user
+    ''' ho (group type 2): the session goes on with ho's own group type.
+    ''' </summary>
+    <Fact>
+    Public Sub ScreenLockUnlockedByAnotherUserKeepsThatUsersGroupType()
+        PointOfSaleData.LoadConfiguration()
+        Dim objLocked As Model.SecurityUser = Zenbevel.ModUtlGlobalFunctions.gObjUserInfo
+        Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = New DAL.SecurityUserDAL().FindValidUser("admin", "admin")
+        Try
+            Using frmLock As New Zenbevel.frmScreenLock
+                Ctl(Of TextBox)(frmLock, "txtLoginID").Text = "ho"
+                Ctl(Of TextBox)(frmLock, "txtLoginPassword").Text = "ho"
+                Assert.True(CBool(GetType(Zenbevel.frmScreenLock).GetMethod("LoginUser", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmLock, Nothing)))
+                CType(GetType(Zenbevel.frmScreenLock).GetField("frmLayer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmLock), Form).Dispose()
+            End Using
+            Assert.Equal("ho", Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.LoginID)
+            Assert.Equal(2, CInt(Zenbevel.ModUtlGlobalFunctions.gObjUserInfo.GroupInfo.GroupType))
+        Finally
+            Zenbevel.ModUtlGlobalFunctions.gObjUserInfo = objLocked
+        End Try
+    End Sub
+
 End Class
