@@ -122,7 +122,7 @@ Public Class frmSearchProduct
     Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         Try
             ' AppSettings returns Nothing for a missing key, and ToString on it throws. The catch
-            ' below reports it, and mobjModel is not rebuilt.
+            ' below reports it and clears mobjModel.
             Dim StrUsername As String = System.Configuration.ConfigurationSettings.AppSettings("StrUserName").ToString
             Dim StrPassword As String = System.Configuration.ConfigurationSettings.AppSettings("StrPassword").ToString
             Dim StrDatabaseName As String = System.Configuration.ConfigurationSettings.AppSettings("StrDBName").ToString
@@ -143,6 +143,7 @@ Public Class frmSearchProduct
                 .Password = StrPassword
             End With
         Catch ex As Exception
+            mobjModel = Nothing
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
@@ -340,6 +341,7 @@ Public Class frmSearchProduct
             ' exact captions.
             If btnConnect.Text = "Connect" Then
                 FillModel()
+                If mobjModel Is Nothing Then Exit Sub
                 ' On a False result nothing changes, and the screen stays in the "Not Connected"
                 ' state.
                 Dim BooRes As Boolean = New DAL.SearchProductDAL().ConnectToServer(mobjModel)
