@@ -248,7 +248,7 @@ Public Class frmSendEmail
         ' The icon setup has its own Try so that a failure there does not stop the controls being
         ' reset below.
         Try
-            Me.Icon = Icon.FromHandle(CType(gobjMyImageListForOperationBar.Images("Zenbevel2"), System.Drawing.Bitmap).GetHicon)
+            SetZenbevelIcon(Me)
             Me.MaximizeBox = False
             Me.MinimizeBox = False
             Me.CancelButton = Me.btnCancel
@@ -265,9 +265,8 @@ Public Class frmSendEmail
 
         Try
 
-            ' The path is always set before the IIf below, so the attachment argument is always
-            ' this path.
-            txtFilepath = "C:\Report.xls"
+            ' The path is cleared before the IIf below, so no file is attached.
+            txtFilepath = ""
             ' A failed validation returns before the confirmation prompt, so nothing is sent.
             If Not IsValidate() Then Return
             Dim result As DialogResult = DialogResult.Yes

@@ -101,6 +101,29 @@ Public Class MessagingAndGridTests
     End Sub
 
     <Fact>
+    Public Sub EmailTypedOnTheScreenIsSent()
+        ConfigurationScreenTests.SignIn()
+        AutoalertEnv.StartMailSink()
+        ' The mail server as the login screen sets it.
+        Dim strServer As String = Utility.Utility.SmtpServer
+        Utility.Utility.SmtpServer = Configuration.ConfigurationManager.AppSettings("SmtpServer")
+        Dim strSubject As String = Unique("Screen mail ")
+        Try
+            Using frm As New Zenbevel.frmSendEmail
+                frm.Show()
+                Ctl(Of TextBox)(frm, "txtEmailTo").Text = "buyer@example.com"
+                Ctl(Of TextBox)(frm, "txtSubject").Text = strSubject
+                Ctl(Of TextBox)(frm, "txtMessageBody").Text = "Sale starts Friday"
+                ConfigurationScreenTests.Click(frm, "btnSendMail_Click")
+            End Using
+        Finally
+            Utility.Utility.SmtpServer = strServer
+        End Try
+        ' No file is attached, so the mail goes out and reaches the sink.
+        Assert.Contains(IO.Directory.GetFiles(AutoalertEnv.MailDir(), "*.eml"), Function(strFile) IO.File.ReadAllText(strFile).Contains(strSubject))
+    End Sub
+
+    <Fact>
     Public Sub FormatDialogRestylesEveryColumnWhenTheFirstIsCurrent()
         ConfigurationScreenTests.SignIn()
         Dim frmOwner As Form = GridScreen()
