@@ -210,15 +210,16 @@ Public Class frmSetIdentityValue
             ' Nothing here means no identity column was found, which is reported by the Else
             ' branch.
             If drIdentity IsNot Nothing Then
-                ' ISNULL turns the MAX of an empty table into 0, so the reseed value becomes 1.
+                ' ISNULL turns the MAX of an empty table into 0, so the reseed value becomes 0.
                 ' The column name is bracket-quoted the same way as the table name.
                 strColumnName = "Select ISNULL(Max([" & Replace(CStr(drIdentity(0)), "]", "]]") & "]),0) from " & strQuotedTableName
                 drMaxIdentity = (New DALReports).ReturnDataRow(strColumnName, Nothing)
 
                 If drMaxIdentity IsNot Nothing Then
                     ' The bracketed name now sits inside a string literal, so its single quotes
-                    ' are doubled as well. A highest value of 57 reseeds the counter to 58.
-                    strColumnName = "DBCC CheckIDENT ('" & Replace(strQuotedTableName, "'", "''") & "',Reseed," & drMaxIdentity(0) + 1 & ")"
+                    ' are doubled as well. A highest value of 57 reseeds the counter to 57, so the
+                    ' next row gets 58.
+                    strColumnName = "DBCC CheckIDENT ('" & Replace(strQuotedTableName, "'", "''") & "',Reseed," & drMaxIdentity(0) & ")"
                     Dim intResult As Integer = (New DALReports).ExecuteQuery(strColumnName, "", Nothing)
                     ShowInformationMessage("Identity column reseed completed successfully.")
                 End If

@@ -71,9 +71,9 @@ Public Class AdministrationTests
         AdministrationEnv.Scalar("SET IDENTITY_INSERT tblAlertMessages ON INSERT INTO tblAlertMessages (Message_Log_ID, Message_Title) VALUES (@ID, 'P10 identity') SET IDENTITY_INSERT tblAlertMessages OFF", New SqlParameter("@ID", intHigh))
         SetIdentity("tblAlertMessages")
         Assert.Equal({"Identity column reseed completed successfully."}, AdministrationEnv.Messages.ToArray())
-        ' The counter is set to the highest value + 1, so the next row comes one after that.
+        ' The counter is set to the highest value, so the next row comes right after it.
         Dim intNext As Integer = CInt(AdministrationEnv.Scalar("INSERT INTO tblAlertMessages (Message_Title) VALUES ('P10 identity') SELECT SCOPE_IDENTITY()"))
-        Assert.Equal(intHigh + 2, intNext)
+        Assert.Equal(intHigh + 1, intNext)
     End Sub
 
     <Fact>
