@@ -241,7 +241,7 @@ Public Class frmSetItemAverageCostPrice
         Catch ex As Exception
             ' Duplicate messages are shown here and the function returns False. Any other error
             ' goes to the caller, which shows it.
-            If ex.Message = GetMessageString("gstrMsgDuplicateName ") Then
+            If ex.Message = GetMessageString("gstrMsgDuplicateName") Then
                 ShowErrorMessage(ex.Message)
                 Exit Function
             ElseIf ex.Message = GetMessageString("gstrMsgDuplicateCode") Then
