@@ -324,11 +324,12 @@ Public Class frmShopAccountClosing
                         Me.GetAllRecords()
 
                         Me.ReSetControls()
+                        Return True
                     End If
                 End If
             End If
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Function
 
@@ -494,6 +495,9 @@ Public Class frmShopAccountClosing
                 ' number.
                 Me.txtClosingBalance.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridShopAccountClosing.ClosingBalance)), 0, grdAllRecords.GetValue(EnumGridShopAccountClosing.ClosingBalance))
                 Me.txtCashDifference.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridShopAccountClosing.CashDifference)), 0, grdAllRecords.GetValue(EnumGridShopAccountClosing.CashDifference))
+                Me.dtClosingDate.Value = grdAllRecords.GetValue(EnumGridShopAccountClosing.ClosingDate)
+                Me.txtCashInHand.Text = Val(Me.txtClosingBalance.Text) + Val(Me.txtCashDifference.Text)
+                Me.txtComments.Text = IIf(IsDBNull(grdAllRecords.GetValue(EnumGridShopAccountClosing.Comments)), "", grdAllRecords.GetValue(EnumGridShopAccountClosing.Comments))
                 ApplySecurity(Utility.EnumDataMode.EditDelete)
             End If
         Catch ex As Exception
