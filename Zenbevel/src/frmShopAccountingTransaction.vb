@@ -9,6 +9,7 @@ Public Class frmShopAccountingTransaction
 
     Dim mobjModelShopAcctTransaction As Model.ShopAccountTransaction
     Dim mobjControlList As Collections.Specialized.NameValueCollection
+    Dim mobjOpeningBalanceDate As Object = Nothing
 
     ''' <summary>
     ''' Columns are addressed by position. These ordinals must match the column order of the table
@@ -265,6 +266,7 @@ Public Class frmShopAccountingTransaction
                 .ActivityLog.UserID = gObjUserInfo.UserID
             End With
         Catch ex As Exception
+            mobjModelShopAcctTransaction = Nothing
             ShowErrorMessage(ex.Message)
         End Try
     End Sub
@@ -277,9 +279,11 @@ Public Class frmShopAccountingTransaction
                 ' A search loads the date picked in dtSearchDate. Otherwise the server's current
                 ' date is loaded. Index 0 of the POS combo sends an empty POS code.
                 dtShopAcctTrans = (New DAL.ShopAccountTransactionDAL).GetCashTransDetails(dtSearchDate.Value, gObjUserInfo.ShopInfo.ShopID, True, IIf(cboPOSCode.SelectedIndex = 0, "", cboPOSCode.Text))
+                mobjOpeningBalanceDate = dtSearchDate.Value
 
             Else
                 dtShopAcctTrans = (New DAL.ShopAccountTransactionDAL).GetCashTransDetails(DAL.CBOCollectionDAL.GetServerDateTime, gObjUserInfo.ShopInfo.ShopID, False, IIf(cboPOSCode.SelectedIndex = 0, "", cboPOSCode.Text))
+                mobjOpeningBalanceDate = Nothing
             End If
 
             grdAllRecords.DataSource = dtShopAcctTrans
@@ -380,6 +384,7 @@ Public Class frmShopAccountingTransaction
             ' send mobjModelShopAcctTransaction to the DAL, so they depend on this call having
             ' run.
             FillModel()
+            If mobjModelShopAcctTransaction Is Nothing Then Return False
             Return True
         Catch ex As Exception
             Throw ex
@@ -530,7 +535,7 @@ Public Class frmShopAccountingTransaction
                 End If
             Next
             Dim objShopOpeningBalance As New Model.ShopOpeningBalance
-            objShopOpeningBalance = (New DAL.ShopAccountTransactionDAL).GetLastClosingBalance(gObjUserInfo.ShopInfo.ShopID, Nothing)
+            objShopOpeningBalance = (New DAL.ShopAccountTransactionDAL).GetLastClosingBalance(gObjUserInfo.ShopInfo.ShopID, mobjOpeningBalanceDate)
             txtOpeningBalance.Text = CStr(objShopOpeningBalance.OpeningBalance)
 
             ' The shown total is the sum of every grid amount plus the last closing balance.
@@ -633,6 +638,8 @@ Public Class frmShopAccountingTransaction
             End If
 
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
+            ReSetControls()
         End Try
     End Sub
 
@@ -738,7 +745,7 @@ Public Class frmShopAccountingTransaction
             ' date on or before the last closing date locks the editor. A later date, or no
             ' closing date, leaves it editable.
             If dtLastClosingDate <> CDate(Nothing) Then
-                If dtLastClosingDate >= Me.dtSearchDate.Value Then
+                If dtLastClosingDate.Date >= Me.dtSearchDate.Value.Date Then
                     Me.grpBoxMain.Enabled = False
                     Me.ApplySecurity(EnumDataMode.Delete)
                 Else
