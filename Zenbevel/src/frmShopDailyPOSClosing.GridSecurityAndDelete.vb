@@ -166,10 +166,11 @@ Partial Public Class frmShopDailyPOSClosing
             mobjModel.ActivityLog.ShopID = gObjUserInfo.ShopInfo.ShopID
             mobjModel.ActivityLog.UserID = gObjUserInfo.UserID
             mobjModel.ActivityLog.ScreenTitle = Me.Text
-            ' If the delete or reading the row throws, the exception is swallowed by the empty
-            ' Catch.
+            ' If the delete or reading the row throws, the exception is passed on to the
+            ' caller.
             objSDR.DeleteData(mobjModel)
         Catch ex As Exception
+            Throw (ex)
         Finally
             objSDR = Nothing
         End Try
