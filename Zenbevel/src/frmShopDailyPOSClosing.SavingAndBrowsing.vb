@@ -37,7 +37,7 @@ Partial Public Class frmShopDailyPOSClosing
                 Me.UilstShop.ListItem.ValueMember = "Shop ID"
                 dtTab = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.Shop.ToString), DataTable).Copy
                 Dim dvView As DataView = GetFilterDataFromDataTable(dtTab, "[Shop ID] = " & gObjUserInfo.ShopInfo.ShopID, "")
-                dtTab = CType(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.Shop.ToString), DataTable).Copy
+                dtTab = dvView.ToTable()
                 If dtTab.Rows(0).Item("Shop") = GetMessageString("gstrComboZeroIndexString") Then dtTab.Rows.RemoveAt(0)
                 Me.UilstShop.ListItem.DataSource = dtTab
             End If
@@ -310,7 +310,8 @@ Partial Public Class frmShopDailyPOSClosing
 
                 ApplyGridSettings("")
             Catch ex As Exception
-
+                Me.grdAllRecords.DataSource = Nothing
+                ShowErrorMessage(ex.Message)
             Finally
                 DtblShowResult = Nothing
                 SQLSTRING = Nothing
@@ -502,7 +503,7 @@ Partial Public Class frmShopDailyPOSClosing
     ''' <summary>
     ''' The next shift code is the highest shift number plus one, padded to five digits. A highest
     ''' of 41 gives "00042"; a null or zero result gives "00001". If the query fails, the exception
-    ''' is swallowed and Nothing is returned.
+    ''' is passed on to the caller.
     ''' </summary>
     Public Function GetShiftCode() As String
         Dim strSql As String = ""
@@ -522,7 +523,7 @@ Partial Public Class frmShopDailyPOSClosing
                 End If
             End If
         Catch ex As Exception
-
+            Throw
         Finally
             strSql = Nothing
             objDal = Nothing
