@@ -92,7 +92,7 @@ Partial Public Class frmShopDailyPOSClosing
             ' transaction stamped exactly at the last closing belongs to the earlier period.
             strSql = " SELECT SUM(amount) AS total_receipts " & _
                    " From tblMemberReceipts " & _
-                   " WHERE (transaction_type = 'CustReceipt') AND (transaction_time  > '" & GetLastClosing(UilstShop.SelectedIDs) & "') and transaction_time <='" & Format(dtSDRDate.Value, "yyyy-MM-dd hh:mm:ss tt") & "' "
+                   " WHERE (transaction_type = 'CustReceipt') AND (transaction_time  > '" & Format(GetLastClosing(UilstShop.SelectedIDs), "yyyy-MM-dd hh:mm:ss tt") & "') and transaction_time <='" & Format(dtSDRDate.Value, "yyyy-MM-dd hh:mm:ss tt") & "' "
 
             dataRowOfSales = objDALReports.ReturnDataRow(strSql, Nothing)
             If dataRowOfSales Is Nothing = False Then
@@ -400,7 +400,7 @@ Partial Public Class frmShopDailyPOSClosing
         ' Reset first, so a failed or empty lookup never leaves another shop's or date's amount
         ' behind.
         dblGlobal_OpeningPayableTOHO = 0
-        Dim strSql As String = "Select frenchise_closing_payableTo_Ho From tblDefShopOpenBalance Where dated = '" & GetLastClosing(ShopID, dt) & "' AND shop_ID = " & ShopID
+        Dim strSql As String = "Select frenchise_closing_payableTo_Ho From tblDefShopOpenBalance Where dated = '" & Format(GetLastClosing(ShopID, dt), "yyyy-MM-dd HH:mm:ss.fff") & "' AND shop_ID = " & ShopID
 
 
         Dim objDALReports As New DALReports
