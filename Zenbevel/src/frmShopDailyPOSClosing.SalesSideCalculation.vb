@@ -24,6 +24,7 @@ Partial Public Class frmShopDailyPOSClosing
         ' loop. Otherwise a second run on the same form would add onto the previous shop's
         ' totals.
         dblGlobal_CashSalesReturn = 0
+        dblGlobal_CreditSalesReturn = 0
         dblGlobal_CashSales = 0
         dblGlobal_CashDifference = 0
         dblGlobal_PhysicalCash = 0
@@ -167,11 +168,11 @@ Partial Public Class frmShopDailyPOSClosing
             ' Each POS appends one SELECT followed by " UNION ". After the loop the string
             ' ends in " UNION ", or is empty when there are no POS rows. Quotes in the POS
             ' name are doubled. Both time bounds are strict. The DataRow dates are turned into
-            ' text with the default conversion, not the explicit format used above.
+            ' text with the same explicit format used above.
             dblGlobal_ExpenseString = dblGlobal_ExpenseString & " " & _
                 " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
                 " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
-                " WHERE tblAccountTransactions.transaction_time < '" & dTSet.Rows(count)("LastShopClosing") & "' And transaction_time > '" & dTSet.Rows(count)("BeginingDateTime") & "' " & _
+                " WHERE tblAccountTransactions.transaction_time < '" & CDate(dTSet.Rows(count)("LastShopClosing")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & CDate(dTSet.Rows(count)("BeginingDateTime")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
                 " AND tblAccountTransactions.shop_id = " & strShopId & " AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims' " & _
                 " And (tblAccountTransactions.pos_code = '" & Replace(CStr(dTSet.Rows(count)("POSName")), "'", "''") & "')" & _
                 " GROUP BY tblDefAccountHeads.field_name " & _
