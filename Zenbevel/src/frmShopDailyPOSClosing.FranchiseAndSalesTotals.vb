@@ -215,10 +215,9 @@ Partial Public Class frmShopDailyPOSClosing
         Dim v2 As Double
         ' Line discounts are per unit, so they are multiplied by qty. For example, qty 3 at 100
         ' with 5 membership and 10 product discount gives 300 - (15 + 30) = 255. If every row's
-        ' discount column is NULL, that SUM is NULL, the whole expression becomes NULL and v1 is
-        ' 0.
-        StrSQL = " SELECT SUM(tblSalesLineItems.qty * tblSalesLineItems.Unit_price) - (SUM(tblSalesLineItems.mem_discount_amount * tblSalesLineItems.qty) " & _
-                 " + SUM(tblSalesLineItems.product_discount_amount * tblSalesLineItems.qty)) AS CashSales " & _
+        ' discount column is NULL, that SUM counts as 0.
+        StrSQL = " SELECT SUM(tblSalesLineItems.qty * tblSalesLineItems.Unit_price) - (IsNull(SUM(tblSalesLineItems.mem_discount_amount * tblSalesLineItems.qty),0) " & _
+                 " + IsNull(SUM(tblSalesLineItems.product_discount_amount * tblSalesLineItems.qty),0)) AS CashSales " & _
                  " FROM tblSales INNER JOIN " & _
                  " tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id " & _
                  " WHERE  (tblSales.credit_card_id IS NULL) And (isCreditSale is NULL) " & _
@@ -237,13 +236,12 @@ Partial Public Class frmShopDailyPOSClosing
             v1 = 0
         End If
 
-        ' Header-level Mark_Discount and adjustment_amount are added to the line total. In SQL a
-        ' NULL sum makes the addition NULL, so if every adjustment_amount is NULL, v2 is 0 even
-        ' when Mark_Discount has values.
-        StrSQL = " SELECT SUM(tblSales.Mark_Discount) + SUM(adjustment_amount) AS CashDisc" & _
+        ' Header-level Mark_Discount and adjustment_amount are added to the line total. A NULL
+        ' sum counts as 0, so Mark_Discount still counts when every adjustment_amount is NULL.
+        StrSQL = " SELECT IsNull(SUM(tblSales.Mark_Discount),0) + IsNull(SUM(adjustment_amount),0) AS CashDisc" & _
                  " FROM tblSales" & _
                  " WHERE tblSales.credit_card_id IS NULL And (isCreditSale is NULL)" & _
-                " AND tblSales.sale_date <= '" & Format(dtSDRDate.Value, "yyyy-MM-dd hh:mm:ss tt") & "'" & _
+                " AND tblSales.sale_date <= '" & Format(CDate(grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "'" & _
                  " and tblSales.sale_date > '" & Format(GetLastClosing(CInt(grdAllRecords.GetRow.Cells(1).Text), CStr(grdAllRecords.GetRow.Cells(4).Value)), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
                  " AND tblSales.Shop_ID = " & grdAllRecords.GetRow.Cells(1).Text
         objDataRow = ObjDB.ReturnDataRow(StrSQL)
@@ -455,11 +453,10 @@ Partial Public Class frmShopDailyPOSClosing
             ' not from the previous closing.
             AccountsClosingDate = dt.Rows(i)("LastClosing")
 
-            ' These dates are concatenated with the default Date-to-String conversion, which
-            ' follows the current culture, unlike the yyyy-MM-dd text used elsewhere.
+            ' These dates are written as yyyy-MM-dd text, as used elsewhere.
             StrSQL = " SELECT SUM(cc_commission) AS CreditCardCommission " & _
                      " FROM tblAccountTransactions " & _
-                     " WHERE shop_id = " & ShopID & " AND account_id IN ( SELECT Account_ID FROM tblDefAccountHeads WHERE Field_Name = 'Credit Card' ) AND tblAccountTransactions.transaction_time <= '" & AccountsClosingDate & "' And transaction_time > '" & LastPosClosingDate & "' " & _
+                     " WHERE shop_id = " & ShopID & " AND account_id IN ( SELECT Account_ID FROM tblDefAccountHeads WHERE Field_Name = 'Credit Card' ) AND tblAccountTransactions.transaction_time <= '" & Format(AccountsClosingDate, "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(LastPosClosingDate, "yyyy-MM-dd hh:mm:ss tt") & "' " & _
                      " AND shop_id = " & ShopID & _
                      " AND (tblAccountTransactions.pos_code = '" & Replace(dt.Rows(i)("POSName").ToString, "'", "''") & "')"
 
