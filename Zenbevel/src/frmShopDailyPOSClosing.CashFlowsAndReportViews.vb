@@ -217,7 +217,7 @@ Partial Public Class frmShopDailyPOSClosing
 
         strQuery = " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
                    " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
-                   " WHERE tblAccountTransactions.transaction_time < '" & Format(CDate(grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(GetLastClosing(CInt(grdAllRecords.GetRow.Cells(1).Text), grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
+                   " WHERE tblAccountTransactions.transaction_time <= '" & Format(CDate(grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(GetLastClosing(CInt(grdAllRecords.GetRow.Cells(1).Text), grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
                    " AND tblAccountTransactions.shop_id = " & grdAllRecords.GetRow.Cells(1).Text & _
                    " AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims'  GROUP BY tblDefAccountHeads.field_name "
 
