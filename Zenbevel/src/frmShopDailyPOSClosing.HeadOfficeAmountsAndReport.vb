@@ -29,7 +29,7 @@ Partial Public Class frmShopDailyPOSClosing
             strQuery = " Select Closing_Balance, Frenchise_Closing_PayableTo_HO" _
                    & " From tblDefShopOpenBalance" _
                    & " Where Dated = '" & GetLastClosing(CInt(Me.UilstShop.SelectedIDs), "").ToString("yyyy-MM-dd hh:mm:ss tt") & "'" _
-                   & " AND Shop_ID = " & gObjUserInfo.ShopInfo.ShopID
+                   & " AND Shop_ID = " & CInt(Me.UilstShop.SelectedIDs)
             dbrCashValues = objDALReport.ReturnDataRow(strQuery, Nothing)
             If Not dbrCashValues Is Nothing Then
                 If IsDBNull(dbrCashValues.Item("Closing_Balance")) Then
@@ -119,7 +119,7 @@ Partial Public Class frmShopDailyPOSClosing
 
         strCash = " Select Physical_Cash_5 From tblShopDailyReport " _
                  & "Where SDR_Date = '" & GetLastClosing(CInt(Me.UilstShop.SelectedIDs), "").ToString("yyyy-MM-dd hh:mm:ss tt") & "'" _
-                 & " AND Shop_ID = " & gObjUserInfo.ShopInfo.ShopID
+                 & " AND Shop_ID = " & CInt(Me.UilstShop.SelectedIDs)
         dbrCashValues = objDALReport.ReturnDataRow(strCash, Nothing)
         If Not dbrCashValues Is Nothing Then
             If IsDBNull(dbrCashValues.Item("Physical_Cash_5")) Then
@@ -307,7 +307,7 @@ Partial Public Class frmShopDailyPOSClosing
                                  & " AS a INNER JOIN (" _
                                  & " SELECT MAX(start_date) AS start_date, account_id " _
                                  & " FROM tblDefShopExpenseSharing" _
-                                 & " WHERE (start_date <= '') AND (shop_id = " & ShopID & ") " _
+                                 & " WHERE (start_date <= '" & CurrentClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "') AND (shop_id = " & ShopID & ") " _
                                  & " GROUP BY account_id) AS b ON a.start_date = b.start_date AND a.account_id = b.account_id ) AS b " _
                                  & " ON a.account_id = b.account_id)" _
                                  & " dt "
