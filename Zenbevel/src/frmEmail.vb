@@ -569,9 +569,10 @@ Public Class frmEmail
 
     Private Sub lstCities_SelectedIndexChaned(ByVal sender As Object, ByVal e As Zenbevel.IndexEventArgs) Handles lstCities.SelectedIndexChaned
         Try
-            ' With no city checked, the area list is cleared and the grid is not refiltered.
+            ' With no city checked, the area list is cleared and the grid is refiltered for customers only.
             If lstCities.SelectedIDs = String.Empty Then
                 lstArea.ListItem.DataSource = Nothing
+                If Me.ComboBox1.SelectedIndex = 1 AndAlso Not Dt Is Nothing Then GetRecords("Filter Only")
                 Exit Sub
             End If
             lstArea.ListItem.DisplayMember = "Area Name"
