@@ -694,7 +694,7 @@ Public Class frmEmail
             End If
         Finally
             Me.Cursor = Cursors.Default
-            myCon.Close()
+            If Not myCon Is Nothing Then myCon.Close()
         End Try
     End Sub
 
