@@ -714,7 +714,7 @@ Public Class frmCustomerMesseging
         Finally
 
             Me.Cursor = Cursors.Default
-            objOLEDBConn.Close()
+            If Not objOLEDBConn Is Nothing Then objOLEDBConn.Close()
 
         End Try
 
