@@ -407,7 +407,7 @@ Public Class frmCustomerLoader
             ShowErrorMessage(GetMessageString("gMsgInvalidSourceFileFormat"))
         Finally
             Me.Cursor = Cursors.Default
-            cn.Close()
+            If Not cn Is Nothing Then cn.Close()
         End Try
     End Sub
 #End Region
