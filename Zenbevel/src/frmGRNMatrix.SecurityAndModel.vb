@@ -422,7 +422,7 @@ Partial Public Class frmGRNMatrix
                 .ActivityLog.UserID = gObjUserInfo.UserID
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
 #End Region
