@@ -99,13 +99,13 @@ Partial Public Class frmGRN
                 .ActivityLog.UserID = ModUtlVariables.gobjuserinfo.UserID
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
 
     ''' <summary>
     ''' Appends one ProductionInventory per row of dtSet to lstProInventory, tagged with RowState.
-    ''' An error mid-loop leaves the rows added so far in the list.
+    ''' An error mid-loop is passed on, so the caller stops instead of saving the rows added so far.
     ''' </summary>
     Public Sub FillDetail(ByRef mObjModel As Model.SupplierInvoice, ByVal dtSet As DataTable, ByVal RowState As String)
         Try
@@ -154,7 +154,7 @@ Partial Public Class frmGRN
                 Next
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
 
