@@ -67,6 +67,7 @@ Public Class frmMemberAddressBlockage
             grdAllRecords.RootTable.Columns(EnumGridMemberBlock.MemberNo).EditType = Janus.Windows.GridEX.EditType.NoEdit
             grdAllRecords.RootTable.Columns(EnumGridMemberBlock.MemberName).EditType = Janus.Windows.GridEX.EditType.NoEdit
             grdAllRecords.RootTable.Columns(EnumGridMemberBlock.SpouseName).EditType = Janus.Windows.GridEX.EditType.NoEdit
+            grdAllRecords.RootTable.Columns(EnumGridMemberBlock.PhoneRes).EditType = Janus.Windows.GridEX.EditType.NoEdit
             grdAllRecords.RootTable.Columns(EnumGridMemberBlock.PhoneOff).EditType = Janus.Windows.GridEX.EditType.NoEdit
             grdAllRecords.RootTable.Columns(EnumGridMemberBlock.PhoneMobile).EditType = Janus.Windows.GridEX.EditType.NoEdit
             grdAllRecords.RootTable.Columns(EnumGridMemberBlock.Area).EditType = Janus.Windows.GridEX.EditType.NoEdit
