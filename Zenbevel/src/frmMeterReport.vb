@@ -221,7 +221,7 @@ Public Class frmMeterReport
                          " tblDefProducts INNER JOIN  tblProductItem ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id INNER JOIN " & _
                          " tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id ON tblProductItem.Product_Item_ID = tblSalesLineItems.Product_Item_ID " & _
                          " WHERE (tblDefLineItems.line_item_id = " & Me.ddlLineItem.SelectedValue & _
-                         ") AND (tblSales.sale_date > '" & StartingDate & "') " & _
+                         ") AND (tblSales.sale_date > '" & StartingDate.ToString("yyyy-MM-dd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & "') " & _
                          " AND (tblSales.sale_date <= '" & Format(dtpToDate.Value, "yyyy-MM-dd 23:59:59") & "') AND (tblSales.shop_id = " & Me.lstShopInfo.SelectedIDs & _
                          ") AND (tblDefLineItems.line_item_id = " & Me.ddlLineItem.SelectedValue & ") " & _
                          " GROUP BY tblProductItem.Product_Item_ID ) Sales On tblProductItem.Product_Item_ID = Sales.Product_Item_ID " & _
