@@ -186,6 +186,8 @@ Public Class frmMeterReport
         Dim StartingDate As DateTime
         Dim objDataTable As Object
         Dim strFromdateSQL As Object
+        ' With no shop selected the "shop_id =" comparisons below would be invalid SQL.
+        If Me.lstShopInfo.SelectedIDs = "" Then Exit Sub
 
         ' Dates are compared up to 23:59:59 of the chosen day whatever time the picker shows, so a
         ' closed audit later that same day still becomes the starting point.
