@@ -174,9 +174,6 @@ Partial Public Class frmNonPaymentTill
         Dim objParameterValues As ParameterValues
         Dim objParameterDiscreteValue As ParameterDiscreteValue
 
-        objParameterValues = New ParameterValues
-        objParameterDiscreteValue = New ParameterDiscreteValue
-
         For Each StrKey In objHashTableParamter.Keys
 
             Select Case StrKey
@@ -185,6 +182,8 @@ Partial Public Class frmNonPaymentTill
                 Case "ReportPath", "ExportRights", "PrintRights", "DataTable"
                 Case Else
 
+                    objParameterValues = New ParameterValues
+                    objParameterDiscreteValue = New ParameterDiscreteValue
                     objParameterDiscreteValue.Value = objHashTableParamter.Item(StrKey)
 
                     objParameterFieldDefinitions = objReportDocument.DataDefinition.ParameterFields
