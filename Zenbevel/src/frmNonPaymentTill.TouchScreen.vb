@@ -207,6 +207,8 @@ Partial Public Class frmNonPaymentTill
         ' 1 prints only the first page.
         objReportDocument.PrintToPrinter(Val("" & txtNoofCopies.Text), False, 1, 1)
 
+        objReportDocument.Close()
+        objReportDocument.Dispose()
         objReportDocument = Nothing
     End Sub
 
