@@ -237,6 +237,7 @@ Public Class frmIvoicePageSettings
                     GetAllRecords()
                     Dim Rp As New SQLReportUtils
                     Rp.SetInvoiceVariables()
+                    Return True
 
 
                 End If
