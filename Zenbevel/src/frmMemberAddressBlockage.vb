@@ -326,6 +326,7 @@ Public Class frmMemberAddressBlockage
             Else
                 If BlockUnBlockMembers() Then
                     ShowInformationMessage(GetMessageString("gMsgMemberBlockUnblockComp"))
+                    Return True
                 End If
             End If
         Catch ex As Exception
