@@ -261,6 +261,7 @@ Partial Public Class frmPOMatrix
                         GetAllRecords("")
                         ' Reloads the details of the row now selected in the refreshed list.
                         grdAll_SelectionChanged(Nothing, Nothing)
+                        Save = True
                     End If
                 End If
             End If
@@ -326,7 +327,7 @@ Partial Public Class frmPOMatrix
                         End If
                         GetAllRecords("")
                         grdAll_SelectionChanged(Nothing, Nothing)
-
+                        Update = True
                     End If
                 End If
             End If
