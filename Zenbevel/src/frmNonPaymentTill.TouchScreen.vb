@@ -216,6 +216,7 @@ Partial Public Class frmNonPaymentTill
         Try
             Dim frmSaleAndReturnKeysHelp As New frmSaleAndReturnKeysHelp
             frmSaleAndReturnKeysHelp.ShowDialog()
+            frmSaleAndReturnKeysHelp.Dispose()
             frmSaleAndReturnKeysHelp = Nothing
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
