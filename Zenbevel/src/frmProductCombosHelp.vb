@@ -391,11 +391,11 @@ Public Class frmProductCombosHelp
     End Sub
 
     ''' <summary>
-    ''' With one row or fewer every key here is ignored. Escape still closes through the form's
+    ''' With no rows every key here is ignored. Escape still closes through the form's
     ''' KeyDown.
     ''' </summary>
     Private Sub txtTitle_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTitle.KeyDown
-        If Me.grdHelp.RowCount <= 1 Then Exit Sub
+        If Me.grdHelp.RowCount < 1 Then Exit Sub
         If e.KeyCode = Keys.Escape Then
             Me.Tag = Nothing
             Me.Close()
