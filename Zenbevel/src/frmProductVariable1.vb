@@ -357,6 +357,7 @@ Public Class frmProductVariable1
                 ShowErrorMessage(ex.Message)
                 txtCode.Focus()
             ElseIf ex.Message = ex.Message Then
+                ShowErrorMessage(ex.Message)
                 txtName.Focus()
             Else
                 Throw ex
@@ -435,6 +436,7 @@ Public Class frmProductVariable1
                 ShowErrorMessage(ex.Message)
                 txtCode.Focus()
             ElseIf ex.Message = ex.Message Then
+                ShowErrorMessage(ex.Message)
                 txtName.Focus()
             Else
                 Throw ex
