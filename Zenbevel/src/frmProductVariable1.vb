@@ -381,7 +381,7 @@ Public Class frmProductVariable1
                 btnNext.Enabled = False
                 btnLast.Enabled = False
 
-            ElseIf Mode = Utility.EnumDataMode.Edit Then
+            ElseIf Mode = Utility.EnumDataMode.Edit Or Mode = Utility.EnumDataMode.View Then
 
                 btnFirst.Enabled = True
                 btnPrevious.Enabled = True
