@@ -95,8 +95,8 @@ Partial Public Class frmProductLoader
                         & "@TechnicalDetails, 1, 1 , GetDate(), 1 , @AverageCost, @SubCategoryID, 0 , @Pur_Con_factor) select SCOPE_IDENTITY()"
 
             ' The array is built once and shared by both loops. Slot 0 is fixed to the selected
-            ' line item. The other slots are reassigned per row only where the matching grid cell
-            ' is filled or a lookup succeeds.
+            ' line item. Slots 4 to 17 are cleared for each new product and then set only where the
+            ' matching grid cell is filled or a lookup succeeds.
             Dim paramArr(18) As SqlParameter
             ' Cell map for each row: 0 code (used for both number and code), 1 name, 2 category, 3
             ' subcategory, 4 product group, 5 age group, 6 gender, 7 packaging code, 8 life type,
@@ -186,7 +186,9 @@ Partial Public Class frmProductLoader
                             stbLogMessage.AppendLine()
                         Else
 
-
+                            For intParam As Integer = 4 To 17
+                                paramArr(intParam).Value = System.DBNull.Value
+                            Next
                             ' Product_number and Product_code both take the untrimmed code cell.
                             paramArr(1).Value = grdAllRecords.GetRow(intLoopCounter).Cells(0).Text
                             paramArr(2).Value = grdAllRecords.GetRow(intLoopCounter).Cells(0).Text
@@ -970,6 +972,9 @@ Partial Public Class frmProductLoader
                             ' same lookups and defaults as the product-only path. Several rows
                             ' sharing one code create the product once and then add SKUs to it.
                             If intProductID = 0 Then
+                                For intParam As Integer = 4 To 17
+                                    paramArr(intParam).Value = System.DBNull.Value
+                                Next
                                 paramArr(1).Value = grdAllRecords.GetRow(intLoopCounter).Cells(0).Text
                                 paramArr(2).Value = grdAllRecords.GetRow(intLoopCounter).Cells(0).Text
 
