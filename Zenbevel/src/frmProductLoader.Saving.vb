@@ -720,6 +720,7 @@ Partial Public Class frmProductLoader
                 ' This is the single commit for the whole product-only import. Rejected rows wrote
                 ' nothing, so there is nothing to undo for them.
                 objTrans.Commit()
+                Save = True
 
                 ' The cached lists are reloaded only after Commit, once the new lookup rows and
                 ' products are committed.
@@ -1478,6 +1479,7 @@ Partial Public Class frmProductLoader
             ' One commit covers every product, size, colour, supplier and lookup row created from
             ' the file.
             objTrans.Commit()
+            Save = True
             AddSupplierListToHashTable()
             AddCalendarSeasonListToHashTable()
             AddProductVariable5ListToHashTable()
