@@ -512,15 +512,16 @@ Partial Public Class frmProductLoader
                 msg = msg & "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Jet\4.0\Engines\Excel" & vbCrLf
                 msg = msg & "double click on TypeGuessRows and set its value to zero"
                 Help.ShowPopup(Me.cmbLineItem, msg, New Point(Me.cmbLineItem.Location.X + 150, 175))
-                ' If the "With Size color" value cannot be converted, the empty Catch leaves the
-                ' previous flag unchanged.
+                ' If the "With Size color" value cannot be converted, the Catch clears the flag
+                ' and shows the error.
                 blnWithSizeColor = CType(CType(Me.cmbLineItem.SelectedItem, System.Data.DataRowView)("With Size color"), Boolean)
             Else
                 blnWithSizeColor = False
             End If
 
         Catch ex As Exception
-
+            blnWithSizeColor = False
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
