@@ -363,6 +363,7 @@ Public Class frmDefProductVariable2
                 MessageBox.Show(ex.Message)
                 Me.txtCode.Focus()
             ElseIf ex.Message = ex.Message Then
+                MessageBox.Show(ex.Message)
                 Me.txtName.Focus()
             Else
                 Throw ex
