@@ -350,6 +350,7 @@ Public Class frmProductWiseSalesProfitMargin
                 frm.ShowInTaskbar = False
                 ApplyStyleSheet(frm, Me.Name, "Form")
                 frm.ShowDialog()
+                frm.Dispose()
             Else : gstrSelectedAttribute = ""
             End If
 
