@@ -294,6 +294,7 @@ Public Class frmRptBlockProducts
                 frmAttribute.ShowInTaskbar = False
                 ApplyStyleSheet(frmAttribute, Me.Name, "Form")
                 frmAttribute.ShowDialog()
+                frmAttribute.Dispose()
             Else
                 ' The global is cleared so that a selection from an earlier run does not add
                 ' attribute columns or groups to this one.
