@@ -577,6 +577,7 @@ Public Class frmRptPurchaseDetail
                 objAttributeSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objAttributeSelection, Me.Name, "Form")
                 objAttributeSelection.ShowDialog()
+                objAttributeSelection.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
