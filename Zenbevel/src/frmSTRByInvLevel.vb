@@ -1066,7 +1066,7 @@ Public Class frmSTRByInvLevel
             Dim dtTemp As DataTable
             SQL = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name as [Product_number], tblDefProducts.product_id " & _
             "FROM tblDefProducts INNER JOIN tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id  " & _
-            "WHERE (tblDefProducts.status <> 0 and tblDefLineItems.line_item_id in (" & lstLineItems.SelectedIDs & ")) ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
+            "WHERE (tblDefProducts.status <> 0 and tblDefLineItems.line_item_id in (" & IIf(Len(lstLineItems.SelectedIDs) > 0, lstLineItems.SelectedIDs, 0) & ")) ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
             Dim daTemp As New DALReports
 
             dtTemp = daTemp.GetDataTable(SQL)
