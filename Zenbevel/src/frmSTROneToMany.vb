@@ -814,7 +814,7 @@ Public Class frmSTROneToMany
             Dim dt As DataTable
             strsql = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name as [Product_number], tblDefProducts.product_id" & _
                      " FROM tblDefProducts INNER JOIN tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id " & _
-                     " WHERE (tblDefProducts.status <> 0 and tblDefLineItems.line_item_id in (" & lstLineItems.SelectedIDs & "))" & _
+                     " WHERE (tblDefProducts.status <> 0 and tblDefLineItems.line_item_id in (" & IIf(lstLineItems.SelectedIDs = "", 0, lstLineItems.SelectedIDs) & "))" & _
                      " ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
 
             Dim objDAl As New DALReports
