@@ -49,7 +49,7 @@ Partial Public Class frmShopDailyPOSClosing
                     & " FROM tblPosCashFlowReport " _
                     & " WHERE (SDR_Date > CONVERT(DATETIME, '" & GetLastClosing(CInt(Me.UilstShop.SelectedIDs), "").ToString("yyyy-MM-dd hh:mm:ss tt") & "', 102)" _
                     & " AND SDR_Date <= CONVERT(DATETIME, '" & UpToDateTime.ToString("yyyy-MM-dd hh:mm:ss tt") & "', 102)) " _
-                    & " AND Shop_ID = " & gObjUserInfo.ShopInfo.ShopID
+                    & " AND Shop_ID = " & CInt(Me.UilstShop.SelectedIDs)
 
             dbrCashValues = objDALReport.ReturnDataRow(strQuery, Nothing)
             If Not dbrCashValues Is Nothing Then
@@ -68,7 +68,7 @@ Partial Public Class frmShopDailyPOSClosing
                     & " From tblPosOpeningBalance " _
                     & " WHERE (Dated > CONVERT(DATETIME, '" & GetLastClosing(CInt(Me.UilstShop.SelectedIDs), "").ToString("yyyy-MM-dd hh:mm:ss tt") & "', 102)" _
                     & " AND Dated <= CONVERT(DATETIME, '" & UpToDateTime.ToString("yyyy-MM-dd hh:mm:ss tt") & "', 102)) " _
-                    & " And Shop_ID = " & gObjUserInfo.ShopInfo.ShopID
+                    & " And Shop_ID = " & CInt(Me.UilstShop.SelectedIDs)
 
             dbrCashValues = objDALReport.ReturnDataRow(strQuery, Nothing)
             If Not dbrCashValues Is Nothing Then
