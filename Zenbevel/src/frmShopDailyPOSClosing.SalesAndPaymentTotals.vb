@@ -330,9 +330,9 @@ Partial Public Class frmShopDailyPOSClosing
     End Function
 
     ''' <summary>
-    ''' The upper bound is strict (&lt;), so a transaction stamped exactly at CurrentClosingDate is
-    ''' left out. Abs drops the sign of the net total: a net -300 and a net 300 both return 300.
-    ''' Heads named 'Customer Claims' are excluded.
+    ''' The upper bound is inclusive (&lt;=), so a transaction stamped exactly at CurrentClosingDate
+    ''' counts, as in the closing's other totals. Abs drops the sign of the net total: a net -300
+    ''' and a net 300 both return 300. Heads named 'Customer Claims' are excluded.
     ''' </summary>
     Public Function getExpenses(ByVal POSCode As String, ByVal ShopID As String, ByVal CurrentClosingDate As Date, ByVal LastClosingDate As Date) As Double
         Dim objDALPOSCashFlow As New POSCashFlowManagementDAL
@@ -341,7 +341,7 @@ Partial Public Class frmShopDailyPOSClosing
         Dim Expense As Double = 0
         strSql = "SELECT Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
         " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
-        " WHERE tblAccountTransactions.transaction_time < '" & CurrentClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "'" & _
+        " WHERE tblAccountTransactions.transaction_time <= '" & CurrentClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "'" & _
         " And transaction_time > '" & LastClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "'  AND tblAccountTransactions.shop_id = " & Val(ShopID) & _
         " And (tblAccountTransactions.pos_code ='" & Replace(POSCode, "'", "''") & "') AND (tblDefAccountHeads.account_type = 'Expense')" & _
         " AND  tblDefAccountHeads.field_name <> 'Customer Claims' "

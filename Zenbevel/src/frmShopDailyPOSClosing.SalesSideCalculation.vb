@@ -167,12 +167,12 @@ Partial Public Class frmShopDailyPOSClosing
             Call gettingOtherCashFlows(CStr(dTSet.Rows(count)("POSName")), strShopId, CDate(dTSet.Rows(count)("LastShopClosing")), CDate(dTSet.Rows(count)("BeginingDateTime")))
             ' Each POS appends one SELECT followed by " UNION ". After the loop the string
             ' ends in " UNION ", or is empty when there are no POS rows. Quotes in the POS
-            ' name are doubled. Both time bounds are strict. The DataRow dates are turned into
-            ' text with the same explicit format used above.
+            ' name are doubled. The closing time itself is included. The DataRow dates are
+            ' turned into text with the same explicit format used above.
             dblGlobal_ExpenseString = dblGlobal_ExpenseString & " " & _
                 " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
                 " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
-                " WHERE tblAccountTransactions.transaction_time < '" & CDate(dTSet.Rows(count)("LastShopClosing")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & CDate(dTSet.Rows(count)("BeginingDateTime")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
+                " WHERE tblAccountTransactions.transaction_time <= '" & CDate(dTSet.Rows(count)("LastShopClosing")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & CDate(dTSet.Rows(count)("BeginingDateTime")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
                 " AND tblAccountTransactions.shop_id = " & strShopId & " AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims' " & _
                 " And (tblAccountTransactions.pos_code = '" & Replace(CStr(dTSet.Rows(count)("POSName")), "'", "''") & "')" & _
                 " GROUP BY tblDefAccountHeads.field_name " & _
