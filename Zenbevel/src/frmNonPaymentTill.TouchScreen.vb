@@ -174,9 +174,6 @@ Partial Public Class frmNonPaymentTill
         Dim objParameterValues As ParameterValues
         Dim objParameterDiscreteValue As ParameterDiscreteValue
 
-        objParameterValues = New ParameterValues
-        objParameterDiscreteValue = New ParameterDiscreteValue
-
         For Each StrKey In objHashTableParamter.Keys
 
             Select Case StrKey
@@ -185,6 +182,8 @@ Partial Public Class frmNonPaymentTill
                 Case "ReportPath", "ExportRights", "PrintRights", "DataTable"
                 Case Else
 
+                    objParameterValues = New ParameterValues
+                    objParameterDiscreteValue = New ParameterDiscreteValue
                     objParameterDiscreteValue.Value = objHashTableParamter.Item(StrKey)
 
                     objParameterFieldDefinitions = objReportDocument.DataDefinition.ParameterFields
@@ -208,6 +207,8 @@ Partial Public Class frmNonPaymentTill
         ' 1 prints only the first page.
         objReportDocument.PrintToPrinter(Val("" & txtNoofCopies.Text), False, 1, 1)
 
+        objReportDocument.Close()
+        objReportDocument.Dispose()
         objReportDocument = Nothing
     End Sub
 
@@ -215,6 +216,7 @@ Partial Public Class frmNonPaymentTill
         Try
             Dim frmSaleAndReturnKeysHelp As New frmSaleAndReturnKeysHelp
             frmSaleAndReturnKeysHelp.ShowDialog()
+            frmSaleAndReturnKeysHelp.Dispose()
             frmSaleAndReturnKeysHelp = Nothing
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -357,6 +357,7 @@ Public Class frmProductVariable1
                 ShowErrorMessage(ex.Message)
                 txtCode.Focus()
             ElseIf ex.Message = ex.Message Then
+                ShowErrorMessage(ex.Message)
                 txtName.Focus()
             Else
                 Throw ex
@@ -380,7 +381,7 @@ Public Class frmProductVariable1
                 btnNext.Enabled = False
                 btnLast.Enabled = False
 
-            ElseIf Mode = Utility.EnumDataMode.Edit Then
+            ElseIf Mode = Utility.EnumDataMode.Edit Or Mode = Utility.EnumDataMode.View Then
 
                 btnFirst.Enabled = True
                 btnPrevious.Enabled = True
@@ -435,6 +436,7 @@ Public Class frmProductVariable1
                 ShowErrorMessage(ex.Message)
                 txtCode.Focus()
             ElseIf ex.Message = ex.Message Then
+                ShowErrorMessage(ex.Message)
                 txtName.Focus()
             Else
                 Throw ex
