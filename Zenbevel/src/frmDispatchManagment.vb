@@ -13,7 +13,6 @@ Public Class frmDispatchManagment
     ''' ID of the entry loaded into the form. A value of 0 means a new, unsaved entry.
     ''' </summary>
     Private intPkId As Integer
-    Private mblnModelFilled As Boolean
 
 #Region " Private Const Area "
     ''' <summary>
@@ -187,12 +186,11 @@ Public Class frmDispatchManagment
     End Sub
 
     ''' <summary>
-    ''' CInt and CDate throw on bad text. The error is shown, and mobjModel keeps only the fields
-    ''' set before the failure.
+    ''' CInt and CDate throw on bad text. The error is passed on to IsValidate, which shows it and
+    ''' returns False.
     ''' </summary>
     Public Sub FillModel(Optional ByVal Condition As String = "") Implements IGeneral.FillModel
         mobjModel = New Model.DispatchManagmentModel
-        mblnModelFilled = False
         Try
             With mobjModel
                 .DispatchID = intPkId
@@ -206,10 +204,9 @@ Public Class frmDispatchManagment
                 .TransType = CInt(ddlTransType.SelectedValue)
                 .Remarks = txtRemarks.Text
             End With
-            mblnModelFilled = True
 
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -261,7 +258,7 @@ Public Class frmDispatchManagment
             End If
 
             Me.FillModel()
-            Return mblnModelFilled
+            Return True
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
