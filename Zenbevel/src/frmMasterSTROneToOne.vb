@@ -895,52 +895,52 @@ Public Class frmMasterSTROneToOne
             ShowProgressBar("Loading STR Data", Me)
 
             Try
-            While fileReader.Peek <> -1
-                Dim line As String
-                line = fileReader.ReadLine().Trim
-                If Len(line.ToString) > 0 Then
+                While fileReader.Peek <> -1
+                    Dim line As String
+                    line = fileReader.ReadLine().Trim
+                    If Len(line.ToString) > 0 Then
 
-                    ' Each non-empty line must be "code,quantity". A line with any other number of
-                    ' fields goes into the not-found list.
-                    strArr = line.Split(","c)
-                    For inCrnt = 0 To strArr.Length - 1
-                        If UBound(strArr, 1) = 1 Then
-                            ' Only the first pass over a two-field line does any work, so each
-                            ' good line is processed once.
-                            If inCrnt = 0 Then
-                                ' Lines with zero or negative quantity are skipped without a
-                                ' report, as are lines whose quantity is not numeric.
-                                If IsNumeric(strArr(1)) AndAlso CDbl(strArr(1)) > 0 Then
-                                    ' Single quotes are doubled for the filter expression; for
-                                    ' example, O'Neil becomes O''Neil.
-                                    dr1srch = GetFilterDataFromDataTable(dtSTRLoader, "[Product code] = '" & Replace(strArr(0).ToString, "'", "''") & "'  ", "")
-                                    If dr1srch.Count > 0 Then
-                                        ' A code that appears on several lines adds up. For
-                                        ' example, "A1,2" followed by "A1,3" gives 5.
-                                        GetProduct_ForLoader(dr1srch, CDbl(strArr(1)))
-                                    Else
-                                        ' When the product code is not found and the setting is
-                                        ' "True", the line is matched against the customer SKU
-                                        ' code.
-                                        If GetSystemConfigurationValue("IsCutomerOldBarcodeEnabled") = "True" Then
-                                            dr1srch = GetFilterDataFromDataTable(dtSTRLoader, "[Customer SKU code] = '" & Replace(strArr(0).ToString, "'", "''") & "'  ", "")
-                                            If dr1srch.Count > 0 Then
-                                                GetProduct_ForLoader(dr1srch, CDbl(strArr(1)))
+                        ' Each non-empty line must be "code,quantity". A line with any other number of
+                        ' fields goes into the not-found list.
+                        strArr = line.Split(","c)
+                        For inCrnt = 0 To strArr.Length - 1
+                            If UBound(strArr, 1) = 1 Then
+                                ' Only the first pass over a two-field line does any work, so each
+                                ' good line is processed once.
+                                If inCrnt = 0 Then
+                                    ' Lines with zero or negative quantity are skipped without a
+                                    ' report, as are lines whose quantity is not numeric.
+                                    If IsNumeric(strArr(1)) AndAlso CDbl(strArr(1)) > 0 Then
+                                        ' Single quotes are doubled for the filter expression; for
+                                        ' example, O'Neil becomes O''Neil.
+                                        dr1srch = GetFilterDataFromDataTable(dtSTRLoader, "[Product code] = '" & Replace(strArr(0).ToString, "'", "''") & "'  ", "")
+                                        If dr1srch.Count > 0 Then
+                                            ' A code that appears on several lines adds up. For
+                                            ' example, "A1,2" followed by "A1,3" gives 5.
+                                            GetProduct_ForLoader(dr1srch, CDbl(strArr(1)))
+                                        Else
+                                            ' When the product code is not found and the setting is
+                                            ' "True", the line is matched against the customer SKU
+                                            ' code.
+                                            If GetSystemConfigurationValue("IsCutomerOldBarcodeEnabled") = "True" Then
+                                                dr1srch = GetFilterDataFromDataTable(dtSTRLoader, "[Customer SKU code] = '" & Replace(strArr(0).ToString, "'", "''") & "'  ", "")
+                                                If dr1srch.Count > 0 Then
+                                                    GetProduct_ForLoader(dr1srch, CDbl(strArr(1)))
+                                                Else
+                                                    strProdNotFound.AppendLine(strArr(0).ToString)
+                                                End If
                                             Else
                                                 strProdNotFound.AppendLine(strArr(0).ToString)
                                             End If
-                                        Else
-                                            strProdNotFound.AppendLine(strArr(0).ToString)
                                         End If
                                     End If
                                 End If
+                            ElseIf inCrnt = 0 Then
+                                strProdNotFound.AppendLine(strArr(0).ToString)
                             End If
-                        ElseIf inCrnt = 0 Then
-                            strProdNotFound.AppendLine(strArr(0).ToString)
-                        End If
-                    Next
-                End If
-            End While
+                        Next
+                    End If
+                End While
             Finally
                 EndProgressBar(Me)
                 fileReader.Close()

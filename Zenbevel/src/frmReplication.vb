@@ -156,12 +156,12 @@ Public Class frmReplication
         Try
             Dim sqlStr As String = "SELECT config_value From tblRCMSConfiguration WHERE (config_name = 'PublisherName')"
             Using dbReader As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, sqlStr, Nothing)
-            ' Only the first matching row is used. With no row the function returns Nothing, which
-            ' leaves the publisher box empty.
-            If dbReader.HasRows Then
-                dbReader.Read()
-                Return dbReader.Item("config_value").ToString().Trim()
-            End If
+                ' Only the first matching row is used. With no row the function returns Nothing, which
+                ' leaves the publisher box empty.
+                If dbReader.HasRows Then
+                    dbReader.Read()
+                    Return dbReader.Item("config_value").ToString().Trim()
+                End If
             End Using
         Catch ex As Exception
             Call ShowErrorMessage(ex.Message)

@@ -781,26 +781,26 @@ Public Class frmSTROneToMany
 
             Using objfrmSearch As New frmAttributeSelectionHelp(lstLineItems.SelectedIDs)
 
-            Dim strsql As String
-            Dim dt As DataTable
+                Dim strsql As String
+                Dim dt As DataTable
 
-            'To apply stylesheet on form
-            ApplyStyleSheet(objfrmSearch, "40", "Form")
+                'To apply stylesheet on form
+                ApplyStyleSheet(objfrmSearch, "40", "Form")
 
-            If objfrmSearch.ShowDialog() = DialogResult.OK Then
-                ' WhereClause supplies everything between the select list and ORDER BY, including
-                ' the FROM part.
-                strsql = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name as [Product_number], tblDefProducts.product_id" & objfrmSearch.WhereClause & _
-                            " ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
+                If objfrmSearch.ShowDialog() = DialogResult.OK Then
+                    ' WhereClause supplies everything between the select list and ORDER BY, including
+                    ' the FROM part.
+                    strsql = " SELECT DISTINCT '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name as [Product_number], tblDefProducts.product_id" & objfrmSearch.WhereClause & _
+                                " ORDER BY '('+tblDefProducts.Product_number + ')   ' + tblDefProducts.item_name"
 
-                Dim objDALTemp As New DALReports
-                dt = objDALTemp.GetDataTable(strsql)
+                    Dim objDALTemp As New DALReports
+                    dt = objDALTemp.GetDataTable(strsql)
 
-                lstCodes.ListItem.DisplayMember = "Product_number"
-                lstCodes.ListItem.ValueMember = "product_id"
-                lstCodes.ListItem.DataSource = dt
+                    lstCodes.ListItem.DisplayMember = "Product_number"
+                    lstCodes.ListItem.ValueMember = "product_id"
+                    lstCodes.ListItem.DataSource = dt
 
-            End If
+                End If
             End Using
 
         Catch ex As Exception

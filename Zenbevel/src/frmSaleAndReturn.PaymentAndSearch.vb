@@ -302,8 +302,8 @@ Partial Public Class frmSaleAndReturn
     Private Sub picTitle_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picTitle.Paint
         Try
             Using objfont As New Font("Arial", 25, FontStyle.Bold)
-            ' The configured company name is redrawn on every paint.
-            e.Graphics.DrawString(GetSystemConfigurationValue("Invoice_Company_Name"), objfont, Brushes.Blue, 10, 10)
+                ' The configured company name is redrawn on every paint.
+                e.Graphics.DrawString(GetSystemConfigurationValue("Invoice_Company_Name"), objfont, Brushes.Blue, 10, 10)
             End Using
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
