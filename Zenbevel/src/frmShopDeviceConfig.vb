@@ -178,6 +178,8 @@ Public Class frmShopDeviceConfig
             ' SelectedItem is a DataRowView because cboPOS is bound to a DataTable. If nothing is
             ' selected, this throws and the message is shown.
             dtbData = New ShopDeviceConfigDAL().GetDeviceInfo(CType(cboPOS.SelectedItem, DataRowView)("POS Code").ToString)
+            ' All three devices start disabled; only saved rows for this till enable them.
+            ReSetControls()
 
             If dtbData.Rows.Count > 0 Then
                 For Each drw As DataRow In dtbData.Rows
