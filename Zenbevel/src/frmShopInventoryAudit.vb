@@ -301,8 +301,10 @@ Public Class frmShopInventoryAudit
                         If Me.lstShopInfo.ListItem.SelectedItems.Count = 0 Then
                             Me.lstShopInfo.ListItem.SelectedIndex = 0
                         End If
-                        ' SelectedIDs is a comma-separated list of shop ids. Rows for shops not in
-                        ' the list are left untouched, so values from an earlier run stay in them.
+                        ' SelectedIDs is a comma-separated list of shop ids. Each row is cleared
+                        ' first, so rows for shops not in the list show no values from an earlier run.
+                        r.Item(5) = DBNull.Value
+                        r.Item(6) = DBNull.Value
                         Dim ShopArr() As String = Me.lstShopInfo.SelectedIDs.Split(",")
                         For Each strShopID As String In ShopArr
                             Application.DoEvents()
@@ -552,14 +554,15 @@ Public Class frmShopInventoryAudit
                     Exit Function
                 End If
                 ' This branch has no opening balance because closing_inv is not read, so stock is
-                ' built up from zero at the business start date. It joins no product tables and
-                ' has no status filter, so it sums every item row of the shop, whereas
-                ' GetAllRecords counts active products only.
+                ' built up from zero at the business start date. Like GetAllRecords, it counts
+                ' active products only.
                 strSQL = "SELECT SUM(ISNULL(Production.Production, 0) " _
                 & "+ ISNULL(SI.STockIn, 0) - ISNULL(SO.STockOut, 0) " _
                 & " + ISNULL(S_Adjustment.Adjustment, 0)" _
                 & " - ISNULL(S.Sales, 0) + ISNULL(R.SaleReturns, 0)) AS ClosingStock " _
                 & "FROM tblShopProductInventory " _
+                & "INNER JOIN tblProductItem ON tblShopProductInventory.Product_Item_ID = tblProductItem.Product_Item_ID " _
+                & "INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id " _
                 & "LEFT OUTER JOIN (SELECT tblStrs.receive_shop_id AS ShopID , " _
                 & "tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn " _
                 & "FROM tblStrs " _
@@ -617,7 +620,7 @@ Public Class frmShopInventoryAudit
                 & "HAVING (shop_id = " & ShopID & ")) Production " _
                 & "ON tblShopProductInventory.shop_id = Production.ShopID " _
                 & "AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID " _
-                & "WHERE tblShopProductInventory.shop_id = " & ShopID
+                & "WHERE tblShopProductInventory.shop_id = " & ShopID & " AND tblDefProducts.status = 1"
             End If
 
             Dim objD As New DAL.DALReports
