@@ -52,7 +52,7 @@ Public Class frmShopMessages : Implements IGeneral
             ElseIf Mode.ToString = Utility.EnumDataMode.Edit.ToString Then
                 Me.btnNew.Enabled = True
                 Me.btnSave.Enabled = False
-                If Me.mobjControlList("btnUpdate") Is Nothing Then Me.btnUpdate.Enabled = False Else Me.btnUpdate.Enabled = False
+                If Me.mobjControlList("btnUpdate") Is Nothing Then Me.btnUpdate.Enabled = False Else Me.btnUpdate.Enabled = True
                 If Me.mobjControlList("btnDelete") Is Nothing Then Me.btnDelete.Enabled = False Else Me.btnDelete.Enabled = False
                 Me.btnCancel.Enabled = False
 
@@ -215,7 +215,7 @@ Public Class frmShopMessages : Implements IGeneral
             ' Errors are shown here and not passed to the caller.
             ShowErrorMessage(exc.Message)
         End Try
-
+        Return ReturnValue
     End Function
 
     Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
