@@ -137,7 +137,7 @@ Public Class frmShopOpenningBalanceForCreditCardAndFrenchise
                     With objModel
                         .ShopID = Convert.ToInt32(dttable.Rows(i).Item("ShopID"))
                         .OwnerShop = Convert.ToString(dttable.Rows(i).Item("ShopType"))
-                        .CreditCard = Val(dttable.Rows(i).Item("CC"))
+                        .CreditCard = Val(dttable.Rows(i).Item("CC").ToString)
                         ' An empty franchise cell is saved as 0.
                         If IsDBNull(dttable.Rows(i).Item("Franchise")) Then
                             .Frenchise = 0
@@ -151,8 +151,8 @@ Public Class frmShopOpenningBalanceForCreditCardAndFrenchise
             Next
 
             ' mobjModel is replaced only after the whole loop finishes. If a row throws, the error
-            ' is shown, mobjModel stays the empty list set above, and IsValidate still returns
-            ' True.
+            ' is shown, mobjModel stays the empty list set above, and IsValidate returns
+            ' False.
             mobjModel = mobjopeningCreditCardFranchise
 
         Catch ex As Exception
@@ -190,6 +190,7 @@ Public Class frmShopOpenningBalanceForCreditCardAndFrenchise
         ' Save relies on this call to fill mobjModel, so the model is only built when validation
         ' passes.
         FillModel()
+        If mobjModel Is Nothing OrElse mobjModel.Count = 0 Then Return False
         Return True
     End Function
 
@@ -213,6 +214,7 @@ Public Class frmShopOpenningBalanceForCreditCardAndFrenchise
                 Dim objShopCreditCardFrenchiseOpenningDAL As New DAL.ShopCreditCardFranchiseOpenningDAL
                 If objShopCreditCardFrenchiseOpenningDAL.Add(mobjModel) Then
                     ModUtlGlobalFunctions.ShowInformationMessage(ModUtlGlobalFunctions.GetMessageString("gMsgRecordSaveConfirm"))
+                    Return True
                 End If
 
             End If
@@ -281,7 +283,9 @@ Public Class frmShopOpenningBalanceForCreditCardAndFrenchise
                     Me.Close()
                 End If
             ElseIf e.Control = True And e.KeyCode = Keys.S Then
-                Me.Save()
+                If btnSave.Enabled Then
+                    Me.Save()
+                End If
             End If
 
         Catch ex As Exception
