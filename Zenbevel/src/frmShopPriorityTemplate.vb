@@ -375,12 +375,17 @@ Public Class frmShopPriorityTemplate
         Try
             If IsValidate(Utility.Utility.EnumDataMode.EditMode, "") Then
                 Dim resp As DialogResult = DialogResult.Yes
+                ' As in Save, the typed name is kept for selecting the template again in the
+                ' rebuilt list, which holds the new name if the template was renamed.
+                Dim strTempID As String = txtTemplateName.Text
 
                 resp = ShowConfirmationMessage(GetMessageString("gstrMsgUpdate"), MessageBoxDefaultButton.Button1)
                 'check response from user and do operation 
                 If resp = Windows.Forms.DialogResult.Yes Then
                     If (New ShopPriorityTemplateDAL).Add(lstPriorities, IIf(cboExistingTemplates.SelectedIndex > 0, cboExistingTemplates.Text, String.Empty)) Then
                         GetAllRecords()
+                        FillCombos()
+                        cboExistingTemplates.Text = strTempID.ToString()
                         If gblnShowAfterUpdateMessages Then
                             ShowInformationMessage(GetMessageString("gstrMsgAfterUpdate"))
                         End If
@@ -454,7 +459,7 @@ Public Class frmShopPriorityTemplate
             ElseIf btnSender.Name = btnSave.Name Then
                 Save()
             ElseIf btnSender.Name = btnUpdate.Name Then
-                Save()
+                Update()
             ElseIf btnSender.Name = btnDelete.Name Then
                 Delete()
             ElseIf btnSender.Name = btnCancel.Name Then
