@@ -304,13 +304,9 @@ Public Class frmShopSalesTaxReport
             System.Windows.Forms.Application.DoEvents()
             Application.DoEvents()
             Me.UiCtrlGridBar1.txtGridTitle.Text = Me.dtpFromDate.Value.Date & " - " & Me.dtpToDate.Value.Date
-            Me.chkMktDiscount.Checked = False
             Me.chkMktDiscount_CheckedChanged(Me.chkMktDiscount, New System.EventArgs())
-            Me.chkAdjDiscount.Checked = False
             Me.chkMktDiscount_CheckedChanged(Me.chkAdjDiscount, New System.EventArgs())
-            Me.chkDiscount.Checked = True
             Me.chkMktDiscount_CheckedChanged(Me.chkDiscount, New System.EventArgs())
-            Me.chkCustomerDiscount.Checked = False
             Me.chkMktDiscount_CheckedChanged(Me.chkCustomerDiscount, New System.EventArgs())
             Me.TabShopSalesTaxReport.SelectedIndex = EnumTabPages.Result
             EndProgressBar(Me)
