@@ -126,6 +126,8 @@ Public Class frmShopSelectionHelp
             Dim group_clause As String
 
             SelectedCities = ""
+            SelectedGroups = ""
+            SelectedTypes = ""
             city_clause = ""
             group_clause = ""
             SelectedOwnerships = ""
@@ -296,8 +298,8 @@ Public Class frmShopSelectionHelp
                 _ShopList.ListItem.DataSource = dt
             End If
 
-            ' Clearing these is what resets SelectedGroups and SelectedTypes between runs, since
-            ' the start of this method does not clear them.
+            ' These are also cleared at the start of this method, so each run uses only the
+            ' current selection.
             SelectedCities = ""
             SelectedGroups = ""
             SelectedTypes = ""
