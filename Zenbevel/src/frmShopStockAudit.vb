@@ -168,9 +168,8 @@ Public Class frmShopStockAudit
 
         Try
             Mode = 1
-            ' On the entry tab the selected audit is reloaded first. Unsaved grid edits are
-            ' replaced before validation.
-            If TabShopStockAduit.SelectedIndex = 0 Then
+            ' Only from the Records tab is the selected audit loaded first before validation.
+            If TabShopStockAduit.SelectedIndex = 1 Then
                 ShowDetail("ButtonClick")
             End If
 
@@ -951,13 +950,17 @@ Public Class frmShopStockAudit
                 dtAuditDetail = grdDtlRecord.DataSource
 
                 ' When Distinct_items_in_Sales is on and the product is already listed, the first
-                ' matching row's SystemQty column goes up by 1 and no second row is added.
+                ' matching row's Inv1 count goes up by 1, its totals are recalculated and no
+                ' second row is added.
                 If blnDistinctItem Then
                     ' The filter reads like "[Product Item ID] = 42", using the real name of the
                     ' ProductItemID column.
                     Dim dr As DataRow() = dtAuditDetail.Select("[" & dtAuditDetail.Columns(EnumDtlGrid.ProductItemID).ColumnName & "] = " & Me.uiCtrlProductCode.ProductItemID)
                     If dr.Length > 0 Then
-                        dr(0)(EnumDtlGrid.SystemQty) += 1
+                        dr(0)(EnumDtlGrid.Inv1) = Convert.ToDouble(dr(0)(EnumDtlGrid.Inv1)) + 1
+                        dr(0)(EnumDtlGrid.TotalQty) = Convert.ToDouble(dr(0)(EnumDtlGrid.Inv1)) + Convert.ToDouble(dr(0)(EnumDtlGrid.Inv2)) + Convert.ToDouble(dr(0)(EnumDtlGrid.Inv3)) + Convert.ToDouble(dr(0)(EnumDtlGrid.Inv4))
+                        dr(0)(EnumDtlGrid.Difference) = Convert.ToDouble(dr(0)(EnumDtlGrid.TotalQty)) - Convert.ToDouble(dr(0)(EnumDtlGrid.SystemQty))
+                        dr(0)(EnumDtlGrid.Total) = Convert.ToDouble(dr(0)(EnumDtlGrid.Difference)) * Convert.ToDouble(dr(0)(EnumDtlGrid.ProductRate))
                         grdDtlRecord.Refetch()
                         Exit Sub
                     End If
@@ -1105,8 +1108,8 @@ Public Class frmShopStockAudit
             ' This runs after the checkbox-based settings above, so it decides Size and Color
             ' visibility on every refresh.
             If GetSystemConfigurationValue("product_code_only") = "False" Then
-                grdDtlRecord.RootTable.Columns(EnumDtlGrid.Size).Visible = True
-                grdDtlRecord.RootTable.Columns(EnumDtlGrid.Color).Visible = True
+                grdDtlRecord.RootTable.Columns(EnumDtlGrid.Size).Visible = chkProductDetail.Checked
+                grdDtlRecord.RootTable.Columns(EnumDtlGrid.Color).Visible = chkProductDetail.Checked
             Else
                 grdDtlRecord.RootTable.Columns(EnumDtlGrid.Size).Visible = False
                 grdDtlRecord.RootTable.Columns(EnumDtlGrid.Color).Visible = False
