@@ -336,143 +336,149 @@ Public Class frmShopWastage
         End If
         ''Progress bar
         ShowProgressBar("", Me)
-        ' DoEvents gives the progress bar a chance to paint before the query blocks the UI thread.
-        Application.DoEvents()
-
-        ''Calculation Physical Inventory
-        If optDetailReport.Checked = True Then
-            ' In product-code-only mode, the size and shop filters are added only when something
-            ' is selected, and ProductCode is the bare product number.
-            If GetSystemConfigurationValue("product_code_only") Then
-                Application.DoEvents()
-                QRY = " SELECT tblDefShops.shop_name, tblDefProducts.Product_number AS ProductCode," & _
-                      " tblDefCombinitions.field_name, tblShopWastageDetails.Dated," & _
-                      " ROUND(tblShopWastageDetails.Qty, 0)  AS qty, tblDefWastages.field_name AS wastagetype," & _
-                      " tblShopWastageDetails.Comments" & _
-                      " FROM tblDefCombinitions INNER JOIN " & _
-                      " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
-                      " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN" & _
-                      " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN" & _
-                      " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
-                      " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN" & _
-                      " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
-                      " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON " & _
-                      " tblDefCombinitions.combinition_id = tblProductItem.Combinition_ID" & _
-                      " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) " & _
-                      IIf(lstSizes.SelectedIDs.Trim <> "", " AND tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")", "") & _
-                      IIf(lstShopInfo.SelectedIDs.Trim <> "", " AND tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & ")", "") & _
-                      " AND (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & " )) AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
-                      IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
-                      " ORDER BY tblDefShops.shop_name, tblShopWastageDetails.Dated, tblDefProducts.sort_order, ProductCode, tblDefSizes.sort_order, tblDefSizes.field_code "
-
-            Else
-                Application.DoEvents()
-                ' ProductCode here joins product number, size code and colour code. For example,
-                ' "P100", "M" and "RD" give "P100-M-RD". In this branch, sizes and shops are
-                ' always part of the WHERE clause.
-                QRY = "  SELECT tblDefShops.shop_name, tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' +" & _
-                      "   tblDefCombinitions.field_code AS ProductCode, tblDefCombinitions.field_name, tblShopWastageDetails.Dated," & _
-                      "   ROUND(tblShopWastageDetails.Qty, 0) AS qty, tblDefWastages.field_name AS wastagetype, tblShopWastageDetails.Comments" & _
-                      "   FROM tblDefCombinitions LEFT OUTER JOIN" & _
-                      " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
-                      " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN" & _
-                      " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN" & _
-                      " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
-                      " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN" & _
-                      " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
-                      " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
-                      " tblDefCombinitions.combinition_id = tblProductItem.Combinition_ID" & _
-                      "   WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) AND " & _
-                      "  (tblProductItem.Size_ID IN  (" & lstSizes.SelectedIDs & " )) AND " & _
-                      "  (tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & " )) AND " & _
-                      "  (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & ")) AND " & _
-                      "  (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
-                      IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
-                      "  ORDER BY tblDefShops.shop_name, tblShopWastageDetails.Dated, tblDefProducts.sort_order, tblDefProducts.Product_number, tblDefSizes.sort_order, tblDefSizes.field_code, tblDefCombinitions.sort_order, tblDefCombinitions.field_code "
-            End If
-        End If
-        Application.DoEvents()
-
-        If optSummaryReport.Checked = True Then
+        Try
+            ' DoEvents gives the progress bar a chance to paint before the query blocks the UI
+            ' thread.
             Application.DoEvents()
-            If GetSystemConfigurationValue("product_code_only") Then
+
+            ''Calculation Physical Inventory
+            If optDetailReport.Checked = True Then
+                ' In product-code-only mode, the size and shop filters are added only when something
+                ' is selected, and ProductCode is the bare product number.
+                If GetSystemConfigurationValue("product_code_only") Then
+                    Application.DoEvents()
+                    QRY = " SELECT tblDefShops.shop_name, tblDefProducts.Product_number AS ProductCode," & _
+                          " tblDefCombinitions.field_name, tblShopWastageDetails.Dated," & _
+                          " ROUND(tblShopWastageDetails.Qty, 0)  AS qty, tblDefWastages.field_name AS wastagetype," & _
+                          " tblShopWastageDetails.Comments" & _
+                          " FROM tblDefCombinitions INNER JOIN " & _
+                          " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
+                          " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN" & _
+                          " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN" & _
+                          " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
+                          " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN" & _
+                          " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
+                          " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON " & _
+                          " tblDefCombinitions.combinition_id = tblProductItem.Combinition_ID" & _
+                          " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) " & _
+                          IIf(lstSizes.SelectedIDs.Trim <> "", " AND tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")", "") & _
+                          IIf(lstShopInfo.SelectedIDs.Trim <> "", " AND tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & ")", "") & _
+                          " AND (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & " )) AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
+                          IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
+                          " ORDER BY tblDefShops.shop_name, tblShopWastageDetails.Dated, tblDefProducts.sort_order, ProductCode, tblDefSizes.sort_order, tblDefSizes.field_code "
+
+                Else
+                    Application.DoEvents()
+                    ' ProductCode here joins product number, size code and colour code. For example,
+                    ' "P100", "M" and "RD" give "P100-M-RD". In this branch, sizes are always part
+                    ' of the WHERE clause, and shops are added only when some are selected.
+                    QRY = "  SELECT tblDefShops.shop_name, tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' +" & _
+                          "   tblDefCombinitions.field_code AS ProductCode, tblDefCombinitions.field_name, tblShopWastageDetails.Dated," & _
+                          "   ROUND(tblShopWastageDetails.Qty, 0) AS qty, tblDefWastages.field_name AS wastagetype, tblShopWastageDetails.Comments" & _
+                          "   FROM tblDefCombinitions LEFT OUTER JOIN" & _
+                          " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
+                          " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN" & _
+                          " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN" & _
+                          " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
+                          " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN" & _
+                          " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
+                          " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
+                          " tblDefCombinitions.combinition_id = tblProductItem.Combinition_ID" & _
+                          "   WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) AND " & _
+                          "  (tblProductItem.Size_ID IN  (" & lstSizes.SelectedIDs & " )) AND " & _
+                          IIf(lstShopInfo.SelectedIDs.Trim <> "", "  (tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & " )) AND ", "") & _
+                          "  (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & ")) AND " & _
+                          "  (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
+                          IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
+                          "  ORDER BY tblDefShops.shop_name, tblShopWastageDetails.Dated, tblDefProducts.sort_order, tblDefProducts.Product_number, tblDefSizes.sort_order, tblDefSizes.field_code, tblDefCombinitions.sort_order, tblDefCombinitions.field_code "
+                End If
+            End If
+            Application.DoEvents()
+
+            If optSummaryReport.Checked = True Then
                 Application.DoEvents()
-                ' Quantities are rounded per row before they are summed. Every non-aggregated
-                ' SELECT column must also appear in the GROUP BY.
-                QRY = " SELECT tblDefShops.shop_name, tblDefProducts.Product_number AS ProductCode, tblDefCombinitions.field_name, SUM(ROUND(tblShopWastageDetails.Qty, 0)) AS qty, tblDefWastages.field_name AS wastagetype " & _
-                      " FROM tblDefCombinitions INNER JOIN" & _
-                      " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
-                      " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN" & _
-                      " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN " & _
-                      " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
-                      " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN " & _
-                      " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
-                      " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
-                      " tblDefCombinitions.combinition_id = tblProductItem.Combinition_id " & _
-                      " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & "))" & _
-                        IIf(lstSizes.SelectedIDs.Trim() <> "", " AND tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")", "") & _
-                        IIf(lstShopInfo.SelectedIDs.Trim <> "", " AND tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & ")", "") & _
-                        " AND " & _
-                        " (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & ")) AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
-                        IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
-                        " GROUP BY tblDefShops.shop_name, tblDefProducts.Product_number, tblDefCombinitions.field_name, tblDefWastages.field_name " & _
-                        " ORDER BY tblDefShops.shop_name, ProductCode "
-            Else
-                Application.DoEvents()
-                ' In the GROUP BY, the full concatenation expression is repeated, because the
-                ' ProductCode alias can be used only in ORDER BY.
-                QRY = " SELECT tblDefShops.shop_name, tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS ProductCode, " & _
-                      " tblDefCombinitions.field_name, SUM(ROUND(tblShopWastageDetails.Qty, 0)) AS qty, tblDefWastages.field_name AS wastagetype" & _
-                      " FROM tblDefCombinitions INNER JOIN " & _
-                      " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
-                      " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN " & _
-                      " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN" & _
-                      " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
-                      " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN " & _
-                      " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
-                      " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
-                      " tblDefCombinitions.combinition_id = tblProductItem.Combinition_id " & _
-                      " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) AND " & _
-                      " (tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")) AND (tblShopWastageDetails.Shop_ID IN (" & _
-                       lstShopInfo.SelectedIDs & ")) AND (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & "))" & _
-                      " AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
-                        IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
-                        "  GROUP BY tblDefShops.shop_name, tblDefProducts.Product_number + N'-' + tblDefSizes.field_code + N'-' + tblDefCombinitions.field_code, tblDefCombinitions.field_name, tblDefWastages.field_name" & _
-                        " ORDER BY tblDefShops.shop_name, ProductCode "
+                If GetSystemConfigurationValue("product_code_only") Then
+                    Application.DoEvents()
+                    ' Quantities are rounded per row before they are summed. Every non-aggregated
+                    ' SELECT column must also appear in the GROUP BY.
+                    QRY = " SELECT tblDefShops.shop_name, tblDefProducts.Product_number AS ProductCode, tblDefCombinitions.field_name, SUM(ROUND(tblShopWastageDetails.Qty, 0)) AS qty, tblDefWastages.field_name AS wastagetype " & _
+                          " FROM tblDefCombinitions INNER JOIN" & _
+                          " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
+                          " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN" & _
+                          " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN " & _
+                          " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
+                          " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN " & _
+                          " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
+                          " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
+                          " tblDefCombinitions.combinition_id = tblProductItem.Combinition_id " & _
+                          " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & "))" & _
+                            IIf(lstSizes.SelectedIDs.Trim() <> "", " AND tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")", "") & _
+                            IIf(lstShopInfo.SelectedIDs.Trim <> "", " AND tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & ")", "") & _
+                            " AND " & _
+                            " (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & ")) AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
+                            IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
+                            " GROUP BY tblDefShops.shop_name, tblDefProducts.Product_number, tblDefCombinitions.field_name, tblDefWastages.field_name " & _
+                            " ORDER BY tblDefShops.shop_name, ProductCode "
+                Else
+                    Application.DoEvents()
+                    ' In the GROUP BY, the full concatenation expression is repeated, because the
+                    ' ProductCode alias can be used only in ORDER BY.
+                    QRY = " SELECT tblDefShops.shop_name, tblDefProducts.Product_number + '-' + tblDefSizes.field_code + '-' + tblDefCombinitions.field_code AS ProductCode, " & _
+                          " tblDefCombinitions.field_name, SUM(ROUND(tblShopWastageDetails.Qty, 0)) AS qty, tblDefWastages.field_name AS wastagetype" & _
+                          " FROM tblDefCombinitions INNER JOIN " & _
+                          " tblShopWastageDetails INNER JOIN tblDefWastages ON tblShopWastageDetails.wastage_id = tblDefWastages.wastage_id INNER JOIN" & _
+                          " tblDefShops ON tblShopWastageDetails.Shop_ID = tblDefShops.shop_id INNER JOIN " & _
+                          " tblProductItem ON tblShopWastageDetails.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN" & _
+                          " tblDefSizes ON tblDefSizes.size_id = tblProductItem.Size_ID INNER JOIN" & _
+                          " tblDefProducts ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN " & _
+                          " tblDefLineItems ON tblDefLineItems.line_item_id = tblDefProducts.line_item_id AND" & _
+                          " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
+                          " tblDefCombinitions.combinition_id = tblProductItem.Combinition_id " & _
+                          " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) AND " & _
+                          " (tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")) AND (tblShopWastageDetails.Shop_ID IN (" & _
+                           lstShopInfo.SelectedIDs & ")) AND (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & "))" & _
+                          " AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
+                            IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
+                            "  GROUP BY tblDefShops.shop_name, tblDefProducts.Product_number + N'-' + tblDefSizes.field_code + N'-' + tblDefCombinitions.field_code, tblDefCombinitions.field_name, tblDefWastages.field_name" & _
+                            " ORDER BY tblDefShops.shop_name, ProductCode "
+                End If
+
             End If
 
-        End If
+            ''
+            objDALReports = New DALReports
+            Application.DoEvents()
+            Application.DoEvents()
+            ObjResult = objDALReports.GetDataTable(QRY)
 
-        ''
-        objDALReports = New DALReports
-        Application.DoEvents()
-        Application.DoEvents()
-        ObjResult = objDALReports.GetDataTable(QRY)
-
-        Application.DoEvents()
-        ''Now populate the grid
-        Application.DoEvents()
-        grdAllRecords.ClearStructure()
-        grdAllRecords.DataSource = ObjResult
-        ''Apply Grid Settings for Template Reports
-        Application.DoEvents()
-        Application.DoEvents()
-        ' RetrieveStructure rebuilds the grid columns from the new ObjResult. ClearStructure runs
-        ' first so that columns from the previous detail or summary layout are not kept.
-        ' ApplyGridSettings must run after this, since it indexes the columns just created.
-        grdAllRecords.RetrieveStructure()
-        ''Apply Grid Settings
-        Application.DoEvents()
-        ApplyGridSettings()
-        ' The Result tab is opened only when rows were found. The progress bar is ended on both
-        ' paths.
-        If grdAllRecords.RowCount > 0 Then
-            TabGRN.SelectTab(TabpgRecords)
+            Application.DoEvents()
+            ''Now populate the grid
+            Application.DoEvents()
+            grdAllRecords.ClearStructure()
+            grdAllRecords.DataSource = ObjResult
+            ''Apply Grid Settings for Template Reports
+            Application.DoEvents()
+            Application.DoEvents()
+            ' RetrieveStructure rebuilds the grid columns from the new ObjResult. ClearStructure runs
+            ' first so that columns from the previous detail or summary layout are not kept.
+            ' ApplyGridSettings must run after this, since it indexes the columns just created.
+            grdAllRecords.RetrieveStructure()
+            ''Apply Grid Settings
+            Application.DoEvents()
+            ApplyGridSettings()
+            ' The Result tab is opened only when rows were found. The progress bar is ended on both
+            ' paths.
+            If grdAllRecords.RowCount > 0 Then
+                TabGRN.SelectTab(TabpgRecords)
+                EndProgressBar(Me)
+            Else
+                EndProgressBar(Me)
+                ShowValidationMessage(GetMessageString("gMsgNoDataFound"))
+            End If
+        Catch ex As Exception
             EndProgressBar(Me)
-        Else
-            EndProgressBar(Me)
-            ShowValidationMessage(GetMessageString("gMsgNoDataFound"))
-        End If
+            ShowErrorMessage(ex.Message)
+        End Try
 
     End Sub
     Private Sub TabGRN_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGRN.SelectedIndexChanged
