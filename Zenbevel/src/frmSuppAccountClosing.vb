@@ -523,6 +523,7 @@ Public Class frmSuppAccountClosing
                 btnUpdate.Enabled = False
                 dtClosingDate.Enabled = True
                 txtComments.Enabled = True
+                txtClosingBalance.Text = ""
                 ' The balance is worked out before the grid reload and the mode change.
                 getClosingBalance()
                 GetAllRecords()
