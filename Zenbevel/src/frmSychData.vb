@@ -63,7 +63,7 @@ Public Class frmSychData
 
                 End If
 
-                cmdConnect.Text = "Disconnect"
+                If bConnected Then cmdConnect.Text = "Disconnect"
                 cmdConnect.Enabled = True
 
                 Me.Cursor = Cursors.Default
@@ -174,6 +174,7 @@ Public Class frmSychData
                 reader.Read()
                 GetPublisherName = reader.Item("config_value").ToString.Trim
             End If
+            reader.Close()
             reader = Nothing
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
@@ -181,8 +182,8 @@ Public Class frmSychData
     End Function
 
     Private Sub SetMsg(ByVal Msg As String)
-        lblStatus.Refresh()
         lblStatus.Text = "Status : " + Msg
+        lblStatus.Refresh()
     End Sub
 
     Private startTime As DateTime
@@ -211,7 +212,7 @@ Public Class frmSychData
                 m_oDataRow = oDALReports.ReturnDataRow(m_strSql, Nothing)
                 ' Any result other than 0 switches to local-only processing. In that mode the
                 ' head-office procedures are never called.
-                If m_oDataRow(0) <> 0 Then
+                If IsDBNull(m_oDataRow(0)) OrElse m_oDataRow(0) <> 0 Then
 
                     ShowInformationMessage("Head office is not connected with your location,only local processing will be done")
                     m_strIsHOConnected = "False"
@@ -240,7 +241,7 @@ Public Class frmSychData
                 If m_strIsHOConnected = "True" Then
                     ' The four-part name runs the procedure on head office through the linked
                     ' server named by the publisher.
-                    m_strSql = " exec " & txtPublisher.Text & "." & txtDatabaseName.Text & ".dbo.SP_SendQueue_FromHO " & m_ShopInfo(0) & " ,'" & m_ShopInfo(1).ToString.Replace("'", "''") & "', '" & txtPublisher.Text.Replace("'", "''") & "', " & maxRecord
+                    m_strSql = " exec [" & txtPublisher.Text.Replace("]", "]]") & "].[" & txtDatabaseName.Text.Replace("]", "]]") & "].dbo.SP_SendQueue_FromHO " & m_ShopInfo(0) & " ,'" & m_ShopInfo(1).ToString.Replace("'", "''") & "', '" & txtPublisher.Text.Replace("'", "''") & "', " & maxRecord
                     Dim oDT As DataTable
                     oDT = (New DAL.DALReports).GetDataTable(m_strSql, Nothing, CommandType.Text)
                     ' An empty result table throws on Rows(0), and the error is reported through
@@ -249,7 +250,7 @@ Public Class frmSychData
                         ' The 15-second pauses run on the UI thread, so the form does not repaint
                         ' while they last. The whole connected path waits at least 45 seconds.
                         Call Threading.Thread.Sleep(15000)
-                        m_strSql = " exec sp_ReceiveQueue_AtShop " & txtPublisher.Text & ",'" & m_strIsHOConnected & "' "
+                        m_strSql = " exec sp_ReceiveQueue_AtShop N'" & txtPublisher.Text.Replace("'", "''") & "','" & m_strIsHOConnected & "' "
                         Dim objDALReport As New DALReports()
                         oDT = objDALReport.GetDataTable(m_strSql)
                         If IsDBNull(oDT.Rows(0)(0)) = False Then
@@ -260,7 +261,7 @@ Public Class frmSychData
                             If IsDBNull(oDT.Rows(0)(0)) = False Then
                                 Call Threading.Thread.Sleep(15000)
 
-                                m_strSql = " exec " & txtPublisher.Text & "." & txtDatabaseName.Text & ".dbo.SP_ReceiveQueue_AtHO " & m_ShopInfo(0) & " ,'" & m_ShopInfo(1).ToString.Replace("'", "''") & "','" & m_strIsHOConnected & "' "
+                                m_strSql = " exec [" & txtPublisher.Text.Replace("]", "]]") & "].[" & txtDatabaseName.Text.Replace("]", "]]") & "].dbo.SP_ReceiveQueue_AtHO " & m_ShopInfo(0) & " ,'" & m_ShopInfo(1).ToString.Replace("'", "''") & "','" & m_strIsHOConnected & "' "
                                 Dim objDALReports2 As New DALReports()
                                 oDT = objDALReports2.GetDataTable(m_strSql)
                             End If
@@ -270,7 +271,7 @@ Public Class frmSychData
                     ' In local-only mode the shop still applies what is already queued locally and
                     ' queues its own records. 'False' tells the receive procedure that head office
                     ' is unreachable.
-                    m_strSql = " exec sp_ReceiveQueue_AtShop " & txtPublisher.Text & ",'" & m_strIsHOConnected & "' "
+                    m_strSql = " exec sp_ReceiveQueue_AtShop N'" & txtPublisher.Text.Replace("'", "''") & "','" & m_strIsHOConnected & "' "
                     Dim objDALRep2 As New DALReports()
                     Dim oDT As DataTable = objDALRep2.GetDataTable(m_strSql)
                     If IsDBNull(oDT.Rows(0)(0)) = False Then
@@ -310,6 +311,7 @@ Public Class frmSychData
             ProgressBar.Value = 0
             ProgressBar.Visible = False
             cmdStartReplication.Enabled = True
+            cmdConnect.Enabled = True
         End Try
 
     End Sub
