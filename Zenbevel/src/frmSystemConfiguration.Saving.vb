@@ -78,10 +78,10 @@ Partial Public Class frmSystemConfiguration
                             ' Convert.ToInt32 throws OverflowException for a file longer than
                             ' Int32.MaxValue bytes.
                             Dim arrSize As Integer = Convert.ToInt32(size)
-                            ' A VB array bound is the upper index, so this holds arrSize + 1
-                            ' bytes. A 2048-byte file gives 2049 elements, and Read fills the
-                            ' first 2048.
-                            Dim bytSignature(arrSize) As Byte
+                            ' A VB array bound is the upper index, so a bound of arrSize - 1
+                            ' holds arrSize bytes. A 2048-byte file gives 2048 elements, and
+                            ' Read fills all of them.
+                            Dim bytSignature(arrSize - 1) As Byte
 
                             FS.Read(bytSignature, 0, arrSize)
 
