@@ -123,7 +123,7 @@ Partial Public Class frmSystemConfiguration
         chkPrinterFriendly.Checked = IIf(Utility.GetSystemConfigurationValue("PrinterFriendlyGrid") = "False", 0, 1)
         chkDuplicateEntry.Checked = IIf(Utility.GetSystemConfigurationValue("IsShowMessageonduplicateEntry") = "False", 0, 1)
 
-        chkSTRAutoProcess.Checked = CBool(Utility.GetSystemConfigurationValue("STR_Auto_Process"))
+        chkSTRAutoProcess.Checked = CBool(IIf(Utility.GetSystemConfigurationValue("STR_Auto_Process") = "", False, Utility.GetSystemConfigurationValue("STR_Auto_Process")))
         ' An empty value unchecks the box. Any other text goes through Boolean conversion.
         chkSTRAutoDispatch.Checked = IIf(Utility.GetSystemConfigurationValue("STR_Auto_Dispatch") = "", 0, Utility.GetSystemConfigurationValue("STR_Auto_Dispatch"))
 
@@ -289,7 +289,9 @@ Partial Public Class frmSystemConfiguration
 
             With Me.picSignature
                 ' StretchImage is assigned last, so it is the size mode that applies.
-                .Image = Image.FromStream(MStrm)
+                Using imgStored As Image = Image.FromStream(MStrm)
+                    .Image = New Bitmap(imgStored)
+                End Using
                 .SizeMode = PictureBoxSizeMode.CenterImage
                 .BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
                 .SizeMode = PictureBoxSizeMode.StretchImage
