@@ -33,13 +33,11 @@ Partial Public Class frmSystemConfiguration
                     strMessage.AppendLine("On ‘Single Shop’, this Static IP is used for remote login, ")
                     strMessage.AppendLine("while in case of ‘Replicated Shops’, this Static IP is used ")
                     strMessage.AppendLine("for data transfer and synchronization.")
-                    ' Help.ShowPopup expects a point in screen coordinates, but ctrl.Location is
-                    ' relative to the control's parent. The fixed offsets stand in for the
-                    ' parent's on-screen position and are tuned by hand for each control. For
-                    ' example, a control at (100, 40) gets its popup at screen (250, 208). Moving
-                    ' the form, or moving a control to another container, moves the popup with no
-                    ' code change.
-                    Help.ShowPopup(ctrl, strMessage.ToString, New System.Drawing.Point(ctrl.Location.X + 150, ctrl.Location.Y + 168))
+                    ' Help.ShowPopup expects a point in screen coordinates. Here the point is
+                    ' taken from ctrl.PointToScreen, just below the control's left edge, so the
+                    ' popup follows the control wherever the form sits. The other Cases still add
+                    ' fixed offsets, tuned by hand, to the parent-relative ctrl.Location.
+                    Help.ShowPopup(ctrl, strMessage.ToString, ctrl.PointToScreen(New System.Drawing.Point(0, ctrl.Height)))
                     ' Select Case runs at most one branch. Exit Sub here simply returns straight
                     ' after the popup is shown.
                     Exit Sub
