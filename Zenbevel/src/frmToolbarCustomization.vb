@@ -593,6 +593,7 @@ Public Class frmToolbarCustomization
             If e.Column.Index() = EnumGrid.colDelete Then
                 ' Deleting is allowed only for the length of this call, so the grid's own delete
                 ' stays off.
+                Dim intDeletedRow As Integer = grdAllRecords.Row
                 grdAllRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.True
                 grdAllRecords.Delete()
                 grdAllRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.False
@@ -605,17 +606,27 @@ Public Class frmToolbarCustomization
                 LoadEmptyRows(dt)
                 grdAllRecords.Refetch()
 
+                ' Later rows moved up one slot, so their icons move up one PicN box too.
+                If intDeletedRow >= 0 Then
+                    For i As Integer = intDeletedRow To 13
+                        CType(Me.Controls.Find("Pic" & i, True)(0), PictureBox).Image = CType(Me.Controls.Find("Pic" & (i + 1), True)(0), PictureBox).Image
+                    Next
+                    CType(Me.Controls.Find("Pic14", True)(0), PictureBox).Image = Nothing
+                End If
+
             ElseIf e.Column.Index() = EnumGrid.colImage Then
                 'browse picture.
                 If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     Try
                         ' The cell value marks that an icon exists; FillModel reads the image from
                         ' the picture box set next.
-                        e.Column.GridEX.SetValue(e.Column.Index, Image.FromFile(OpenFileDialog1.FileName))
-                        ' grdAllRecords.Row is the current row index, which names the PicN box for
-                        ' that slot.
-                        Dim p As PictureBox = CType(Me.Controls.Find("Pic" & grdAllRecords.Row, True)(0), PictureBox)
-                        p.Image = Image.FromFile(OpenFileDialog1.FileName)
+                        Using img As Image = Image.FromFile(OpenFileDialog1.FileName)
+                            e.Column.GridEX.SetValue(e.Column.Index, New Bitmap(img))
+                            ' grdAllRecords.Row is the current row index, which names the PicN box for
+                            ' that slot.
+                            Dim p As PictureBox = CType(Me.Controls.Find("Pic" & grdAllRecords.Row, True)(0), PictureBox)
+                            p.Image = New Bitmap(img)
+                        End Using
                     Catch ex As Exception
                         ShowErrorMessage(GetMessageString("gMsgInvalidFile"))
                     End Try
@@ -685,7 +696,7 @@ Public Class frmToolbarCustomization
                 End If
             End If
         Catch ex As Exception
-            Throw ex
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
