@@ -252,6 +252,7 @@ Public Class frmUndefinedPrice
 
     Private Sub frmUndefinedPrice_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' This must be set before ApplySecurity, which reads it to decide export and print
             ' rights.
             mobjControlList = GetFormSecurityControls(Me.Name)
