@@ -93,6 +93,7 @@ Public Class frmUpdateProductInformation : Implements IGeneral
             GrdAllRecords.RootTable.Columns(EnumGridProduct.BasicDesignedID).EditType = Janus.Windows.GridEX.EditType.NoEdit
             GrdAllRecords.RootTable.Columns(EnumGridProduct.BasicDesignedID).FilterEditType = Janus.Windows.GridEX.FilterEditType.Combo
             GrdAllRecords.RootTable.Columns(EnumGridProduct.BasicDesignedID).HasValueList = True
+            GrdAllRecords.RootTable.Columns(EnumGridProduct.BasicDesignedID).ValueList.Clear()
             GrdAllRecords.RootTable.Columns(EnumGridProduct.BasicDesignedID).ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("1", "Basic"))
             GrdAllRecords.RootTable.Columns(EnumGridProduct.BasicDesignedID).ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("2", "Assembly"))
             GrdAllRecords.RootTable.Columns(EnumGridProduct.PurchaseConversionUnitID).FormatString = ""
@@ -145,6 +146,7 @@ Public Class frmUpdateProductInformation : Implements IGeneral
             GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).FormatString = ""
             GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).EditType = Janus.Windows.GridEX.EditType.NoEdit
             GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).HasValueList = True
+            GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).ValueList.Clear()
             GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("0", "DeActive"))
             GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).ValueList.Add(New Janus.Windows.GridEX.GridEXValueListItem("1", "Active"))
             GrdAllRecords.RootTable.Columns(EnumGridProduct.Status).FilterEditType = Janus.Windows.GridEX.FilterEditType.Combo
@@ -154,6 +156,9 @@ Public Class frmUpdateProductInformation : Implements IGeneral
             If blnAssortmentEnabled Then
                 GrdAllRecords.RootTable.Columns(EnumGridProduct.AverageCost).Visible = False
                 GrdAllRecords.RootTable.Columns(EnumGridProduct.RetialPrice).Visible = False
+            Else
+                GrdAllRecords.RootTable.Columns(EnumGridProduct.AverageCost).Visible = True
+                GrdAllRecords.RootTable.Columns(EnumGridProduct.RetialPrice).Visible = True
             End If
             ' The column format is the pattern applied to zero, not the pattern itself. With
             ' gintAmountRound = 2 the pattern is "###,###,##0.00", and the stored FormatString
@@ -629,9 +634,15 @@ Public Class frmUpdateProductInformation : Implements IGeneral
                     Exit Sub
                 End If
             End If
-            ' This dot count runs for every edited column, not only the numeric ones. Any value
-            ' containing two or more "." characters reverts to its previous value, e.g. a name
-            ' such as "A.B.C".
+            ' This dot count runs only for the amount columns; other columns keep the value as
+            ' entered. An amount containing two or more "." characters reverts to its previous
+            ' value.
+            If Not (e.Column.Index = EnumGridProduct.AverageCost Or _
+               e.Column.Index = EnumGridProduct.RetialPrice Or _
+               e.Column.Index = EnumGridProduct.SalesTax Or _
+                e.Column.Index = EnumGridProduct.VAT) Then
+                Exit Sub
+            End If
             strValues = e.Value.ToString
             intCount = 0
             For i = 1 To strValues.Length
@@ -714,6 +725,9 @@ Public Class frmUpdateProductInformation : Implements IGeneral
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
+        Finally
+            objProduct = Nothing
+            objProductlist = Nothing
         End Try
     End Sub
 
@@ -733,7 +747,7 @@ Public Class frmUpdateProductInformation : Implements IGeneral
                     ' Product Name is excluded because copying it would make every following row a
                     ' duplicate name. Sub-category is excluded because its valid values depend on
                     ' each row's category.
-                    If GrdAllRecords.GetRow.RowType = Janus.Windows.GridEX.RowType.GroupHeader Or GrdAllRecords.Col = EnumGridProduct.ProductName Or GrdAllRecords.Col = EnumGridProduct.SubCategoryID Then
+                    If GrdAllRecords.GetRow.RowType = Janus.Windows.GridEX.RowType.GroupHeader Or GrdAllRecords.Col = EnumGridProduct.ProductCode Or GrdAllRecords.Col = EnumGridProduct.ProductName Or GrdAllRecords.Col = EnumGridProduct.SubCategoryID Then
                         Exit Sub
                     End If
                     intCol = GrdAllRecords.Col
