@@ -53,14 +53,14 @@ Public Class frmUserPrice
                             ShowErrorMessage(GetMessageString("gMessagecheckvalidPrice"))
                             Return
                         End If
-                        _SalePrice = Val(strArr(0))
+                        _SalePrice = CDbl(strArr(0))
                     End If
                     If UBound(strArr) >= 1 Then
                         If IsNumeric(strArr(1)) = False Then
                             ShowErrorMessage(GetMessageString("gMessagecheckvalidqty"))
                             Return
                         End If
-                        _Qty = Val(strArr(1))
+                        _Qty = CDbl(strArr(1))
                     End If
                     ' Reached only when every part present is numeric; a rejected part returns and
                     ' keeps the dialog open.
@@ -86,7 +86,7 @@ Public Class frmUserPrice
         Try
             Try
                 ' An icon that cannot be loaded is ignored so the dialog still opens.
-                Me.Icon = System.Drawing.Icon.FromHandle(DirectCast(gobjMyImageListForOperationBar.Images("Zenbevel2"), Bitmap).GetHicon)
+                SetZenbevelIcon(Me)
             Catch ex As Exception
             End Try
             txtPriceAndQty.Focus()
