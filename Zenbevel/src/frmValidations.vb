@@ -130,8 +130,8 @@ Public Class frmValidations
                 ldrRow1("formName") = lxmlElement.Attributes("formName").Value
                 ldrRow1("formCaption") = lxmlElement.Attributes("formCaption").Value
                 ldrRow1("formCategory") = lxmlElement.Attributes("formCategory").Value
-                ldrRow1("IsInUse") = lxmlElement.Attributes("formCategory").Value
-                ldrRow1("SortOrder") = lxmlElement.Attributes("formCategory").Value
+                ldrRow1("IsInUse") = lxmlElement.Attributes("IsInUse").Value
+                ldrRow1("SortOrder") = lxmlElement.Attributes("SortOrder").Value
                 ldrRow1("formNameNew") = lxmlElement.Attributes("formNameNew").Value
                 ltblFormNames.Rows.Add(ldrRow1)
             Next
@@ -321,9 +321,10 @@ Public Class frmValidations
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnInsertMissingRCMSKeys_Click(sender As Object, e As EventArgs) Handles btnInsertMissingRCMSKeys.Click
+        Dim lindex As Integer
         Try
             Dim lxmlDocument As XmlDocument, lstrInserted As String()
-            Dim lxmlElement As XmlNode, lobjValidationsDAL As DAL.ValidationsDAL, lindex As Integer
+            Dim lxmlElement As XmlNode, lobjValidationsDAL As DAL.ValidationsDAL
 
             lxmlDocument = New XmlDocument
             lxmlDocument.XmlResolver = Nothing
@@ -347,15 +348,19 @@ Public Class frmValidations
             Next
 
             ShowInformationMessage(GetMessageString("gstrMsgMissingRCMSKeySuccess"))
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "Zenbevel Validation Utility", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            EndProgressBar(Nothing)
             lstRCMSConfigMissingValues.Enabled = False
             ' Clearing the binding empties the list, so a second insert pass would loop over
             ' nothing.
             lstRCMSConfigMissingValues.DataSource = Nothing
             btnInsertMissingRCMSKeys.Enabled = False
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Zenbevel Validation Utility", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Keys handled before the failure leave the list, so a retry inserts only the rest.
+            For lindex = lindex - 1 To 0 Step -1
+                CType(lstRCMSConfigMissingValues.DataSource, DataTable).Rows.RemoveAt(lindex)
+            Next
+        Finally
+            EndProgressBar(Nothing)
         End Try
     End Sub
 
