@@ -260,9 +260,9 @@ Public Class frmWareHouseStcokTransferReport
             strQueryBuilder.AppendLine("- ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS Qty , ")
             ' Cost and retail values use the gross dispatched quantity, not the net Qty above.
             strQueryBuilder.AppendLine("sum(tblstritems.dispatch_quantity * tblstritems.cost_price) as [Cost Value] , sum(tblstritems.dispatch_quantity * tblstritems.product_price) as [Retail Value] , ")
-            ' ABS makes the margin non-negative either way round. Cost 800 with retail 1000 gives
-            ' 200, and cost 1200 with retail 1000 also gives 200.
-            strQueryBuilder.AppendLine(" abs(isnull(sum(tblstritems.dispatch_quantity * tblstritems.cost_price) -  sum(tblstritems.dispatch_quantity * tblstritems.product_price), 0)) as [Gross Margin]")
+            ' Margin is retail minus cost. Cost 800 with retail 1000 gives 200, and cost 1200
+            ' with retail 1000 gives -200.
+            strQueryBuilder.AppendLine(" isnull(sum(tblstritems.dispatch_quantity * tblstritems.product_price) -  sum(tblstritems.dispatch_quantity * tblstritems.cost_price), 0) as [Gross Margin]")
             Application.DoEvents()
             strQueryBuilder.AppendLine("FROM         dbo.tblStrs INNER JOIN")
             strQueryBuilder.AppendLine("dbo.tblStrItems ON dbo.tblStrs.str_id = dbo.tblStrItems.str_id INNER JOIN")
@@ -273,9 +273,9 @@ Public Class frmWareHouseStcokTransferReport
             strQueryBuilder.AppendLine(" dbo.tbldefCombinitions on dbo.tblProductItem.combinition_ID  = tbldefCombinitions.combinition_ID inner join")
             strQueryBuilder.AppendLine("tbldefshops on tbldefshops.shop_id = tblstrs.dispatch_shop_id  LEFT OUTER JOIN")
             ' Onward transfers are found through tblStrChain. Here str_id is the parent transfer
-            ' and next_str_id is the child transfer. Child quantities are summed per parent, shop
+            ' and next_str_id is the child transfer. Child quantities are summed per parent
             ' and item, then matched back on parent transfer and item.
-            strQueryBuilder.AppendLine("(SELECT         dbo.tblStrChain.str_id AS ParentStrID, dbo.tblStrs.dispatch_shop_id, dbo.tblStrItems.Product_Item_ID, ")
+            strQueryBuilder.AppendLine("(SELECT         dbo.tblStrChain.str_id AS ParentStrID, dbo.tblStrItems.Product_Item_ID, ")
             Application.DoEvents()
             strQueryBuilder.AppendLine("SUM(dbo.tblStrItems.dispatch_quantity) AS ChildStrQty")
             strQueryBuilder.AppendLine("FROM          dbo.tblStrItems INNER JOIN")
@@ -285,14 +285,14 @@ Public Class frmWareHouseStcokTransferReport
             strQueryBuilder.AppendLine("dbo.tblDefProducts ON dbo.tblProductItem.Product_ID = dbo.tblDefProducts.product_id")
             Application.DoEvents()
             strQueryBuilder.AppendLine("WHERE      (dbo.tblStrs.dispatch_status = 'Dispatched')                      ")
-            strQueryBuilder.AppendLine("GROUP BY dbo.tblStrChain.str_id, dbo.tblStrs.dispatch_shop_id, dbo.tblStrItems.Product_Item_ID) ChildStrs ON ")
+            strQueryBuilder.AppendLine("GROUP BY dbo.tblStrChain.str_id, dbo.tblStrItems.Product_Item_ID) ChildStrs ON ")
             strQueryBuilder.AppendLine("dbo.tblStrItems.str_id = ChildStrs.ParentStrID And dbo.tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
-            ' BETWEEN includes both bounds. The dates are passed as dd/MMM/yyyy text and converted
+            ' BETWEEN includes both bounds. The dates are passed as yyyy.MM.dd text and converted
             ' on the server.
-            strQueryBuilder.AppendLine("WHERE     (dbo.tblStrs.dispatch_status = 'Dispatched') AND (dbo.tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & dtpFrom.Value.Date.ToString("dd/MMM/yyyy") & "' , 102) ")
+            strQueryBuilder.AppendLine("WHERE     (dbo.tblStrs.dispatch_status = 'Dispatched') AND (dbo.tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & dtpFrom.Value.Date.ToString("yyyy.MM.dd", System.Globalization.CultureInfo.InvariantCulture) & "' , 102) ")
             ' SelectedIDs is inserted as-is into an IN list, so it must be a comma-separated list
             ' of shop ids.
-            strQueryBuilder.AppendLine("AND CONVERT(DATETIME, '" & dtpEnd.Value.Date.ToString("dd/MMM/yyyy") & "' , 102)) AND (dbo.tblStrs.dispatch_shop_id in (" & lstShopInfo.SelectedIDs & "))")
+            strQueryBuilder.AppendLine("AND CONVERT(DATETIME, '" & dtpEnd.Value.Date.ToString("yyyy.MM.dd", System.Globalization.CultureInfo.InvariantCulture) & "' , 102)) AND (dbo.tblStrs.dispatch_shop_id in (" & lstShopInfo.SelectedIDs & "))")
             Application.DoEvents()
             strQueryBuilder.AppendLine("GROUP BY dbo.tblStrs.dispatch_shop_id, dbo.tblStrItems.Product_Item_ID, '(' +  tbldefshops.shop_code + ')   ' + tbldefshops.shop_name , ")
             If GetSystemConfigurationValue("product_code_only").ToUpper = "TRUE" Then
