@@ -90,9 +90,9 @@ Public Class frmWarehouseTransfer
     Public Function Delete(Optional ByVal Condition As String = "") As Boolean Implements Utility.IGeneral.Delete
         Try
             Mode = EnumDataMode.GoToUpdateMode
-            ' On the Transfer tab, the selected transfer is reloaded before the delete. Unsaved
-            ' edits are discarded, and the delete acts on the stored record.
-            If TabTransfer.SelectedIndex = 0 Then
+            ' On the Records tab, the selected transfer is loaded before the delete, so the
+            ' delete acts on the stored record of that transfer.
+            If TabTransfer.SelectedIndex = 1 Then
                 ShowDetail("ButtonClick")
             End If
             If IsValidate(EnumDataMode.GoToUpdateMode, "BackEndValidation") Then
@@ -170,7 +170,7 @@ Public Class frmWarehouseTransfer
             End With
 
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -745,7 +745,7 @@ Public Class frmWarehouseTransfer
         Try
             ' Row deletion is allowed only for the duration of this handler, so rows leave the
             ' grid only through the Delete button column.
-            Me.grdDtlRecord.AllowDelete = InheritableBoolean.False
+            Me.grdDtlRecord.AllowDelete = InheritableBoolean.True
             ' In update mode a saved line (TransferDetailID not 0) is recorded in strDeletedIds
             ' before its row goes, because once removed it no longer reaches FillModel. New lines
             ' have ID 0 and need no record.
@@ -765,9 +765,10 @@ Public Class frmWarehouseTransfer
             If Mode = EnumDataMode.GotToAddMode Then
                 dtData.AcceptChanges()
             End If
-            Me.grdDtlRecord.AllowDelete = InheritableBoolean.True
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
+        Finally
+            Me.grdDtlRecord.AllowDelete = InheritableBoolean.False
         End Try
     End Sub
     Private Sub grdDtlRecord_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs) Handles grdDtlRecord.UpdatingCell
@@ -1052,7 +1053,7 @@ Public Class frmWarehouseTransfer
                 Next
             End With
         Catch ex As Exception
-            ShowErrorMessage(ex.Message)
+            Throw
         End Try
     End Sub
 
