@@ -208,66 +208,81 @@ Public Class frmWebstoreDeployment
     ''' </summary>
     Public Function Update(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Update
 
-        Bind()
+        btnUpdate.Enabled = False
+        Try
+            Bind()
 
-        grdEmail.Visible = True
+            grdEmail.Visible = True
 
-        ' No script runs unless every listed file was found.
-        If VarifyFiles() Then
+            ' No script runs unless every listed file was found.
+            If VarifyFiles() Then
 
-            Dim DALWestore As New DALReports
-            ProgressBar1.Maximum = grdEmail.GetRows.Length
-            grpProgress.Text = "Executing Scripts..."
-            grpProgress.BringToFront()
-            grpProgress.Visible = True
-            Label1.Text = "Executing"
-            Dim strFullPath As String
-            Dim strQuery As String
-            Dim Row As GridEXRow
-            For Each Row In grdEmail.GetRows
-                strFullPath = TextBox1.Text.Trim & "\" & Row.Cells(0).Text.Trim
-                Label2.Text = Row.Cells(0).Text
-                Dim grFile As New System.IO.FileInfo(strFullPath)
-                ' The whole file is sent as one query. The read is outside the Try, so only
-                ' ExecuteQuery failures are recorded on the row.
-                strQuery = grFile.OpenText.ReadToEnd
-                Row.BeginEdit()
-                Try
-                    ' A False result leaves the row's status blank and the loop goes on.
-                    If DALWestore.ExecuteQuery(strQuery, "", Nothing) Then
-                        Row.Cells(2).Value = "Complete"
-                        Row.Cells(3).Value = "Executed successfully"
-                    End If
-                Catch ex As Exception
-                    Row.Cells(2).Value = "Error"
-                    Row.Cells(3).Value = ex.Message.ToString
-                    grdEmail.MoveTo(Row)
-                    ShowErrorMessage("Click on the error link to view error detail")
+                Dim DALWestore As New DALReports
+                ProgressBar1.Maximum = grdEmail.GetRows.Length
+                grpProgress.Text = "Executing Scripts..."
+                grpProgress.BringToFront()
+                grpProgress.Visible = True
+                Label1.Text = "Executing"
+                Dim strFullPath As String
+                Dim strQuery As String
+                Dim AllExecuted As Boolean = True
+                Dim Row As GridEXRow
+                For Each Row In grdEmail.GetRows
+                    strFullPath = TextBox1.Text.Trim & "\" & Row.Cells(0).Text.Trim
+                    Label2.Text = Row.Cells(0).Text
+                    Dim grFile As New System.IO.FileInfo(strFullPath)
+                    ' The whole file is sent as one query. The read is outside the Try, so only
+                    ' ExecuteQuery failures are recorded on the row.
+                    Using reader As System.IO.StreamReader = grFile.OpenText
+                        strQuery = reader.ReadToEnd
+                    End Using
+                    Row.BeginEdit()
+                    Try
+                        ' A False result leaves the row's status blank and the loop goes on.
+                        If DALWestore.ExecuteQuery(strQuery, "", Nothing) Then
+                            Row.Cells(2).Value = "Complete"
+                            Row.Cells(3).Value = "Executed successfully"
+                        Else
+                            AllExecuted = False
+                        End If
+                    Catch ex As Exception
+                        AllExecuted = False
+                        Row.Cells(2).Value = "Error"
+                        Row.Cells(3).Value = ex.Message.ToString
+                        grdEmail.MoveTo(Row)
+                        ShowErrorMessage("Click on the error link to view error detail")
+                        Row.EndEdit()
+                        btnUpdate.Enabled = True
+                        ' Later scripts are not run. Scripts already run stay applied.
+                        Exit For
+                    End Try
                     Row.EndEdit()
-                    btnUpdate.Enabled = True
-                    ' Later scripts are not run. Scripts already run stay applied.
-                    Exit For
-                End Try
-                Row.EndEdit()
-                grdEmail.MoveTo(Row)
+                    grdEmail.MoveTo(Row)
 
-                If ProgressBar1.Maximum > ProgressBar1.Value Then
-                    ProgressBar1.Value = ProgressBar1.Value + 1
+                    If ProgressBar1.Maximum > ProgressBar1.Value Then
+                        ProgressBar1.Value = ProgressBar1.Value + 1
+                    End If
+                    Application.DoEvents()
+                Next
+                grpProgress.Visible = False
+                grpProgress.SendToBack()
+                ProgressBar1.Value = 0
+                Label1.Text = ""
+                Label2.Text = ""
+                grdEmail.MoveFirst()
+
+                If AllExecuted Then
+                    ShowInformationMessage("Database updated successfully.")
+                Else
+                    ShowErrorMessage("Not all scripts executed successfully.")
                 End If
-                Application.DoEvents()
-            Next
-            grpProgress.Visible = False
-            grpProgress.SendToBack()
-            ProgressBar1.Value = 0
-            Label1.Text = ""
-            Label2.Text = ""
-            grdEmail.MoveFirst()
+            Else
 
-            ShowInformationMessage("Database updated successfully.")
-        Else
-
-            ShowErrorMessage("Some files not found please make sure the availability.")
-        End If
+                ShowErrorMessage("Some files not found please make sure the availability.")
+            End If
+        Finally
+            btnUpdate.Enabled = True
+        End Try
 
     End Function
 
