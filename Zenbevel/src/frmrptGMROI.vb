@@ -395,7 +395,7 @@ Public Class frmrptGMROI
             _strQuery.AppendLine(" WHERE (start_date >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & "' AND end_Date <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & "') OR end_date IS NULL ")
             _strQuery.AppendLine(" group by product_item_id")
             _strQuery.AppendLine(" ) as P")
-            _strQuery.AppendLine(" WHERE (start_date >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & "' AND end_Date <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & "') OR end_date IS NULL ")
+            _strQuery.AppendLine(" WHERE ((start_date >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & "' AND end_Date <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & "') OR end_date IS NULL) ")
             _strQuery.AppendLine(" and p.Product_item_ID = tbldefproductprice.product_item_id and p.maxi = tbldefproductprice.start_Date) as Retail")
             _strQuery.AppendLine(" on Retail.product_item_id = tblProductItem.product_item_id   inner join tbldefproducts on")
             _strQuery.AppendLine(" tbldefproducts.product_id = tblproductItem.Product_id")
@@ -437,7 +437,7 @@ Public Class frmrptGMROI
             pDataTable.Columns.Add("AvgInvTemp", GetType(Double))
             pDataTable.Columns.Add("Avg Inv at Cost", GetType(Double))
             pDataTable.Columns.Add("Sales to Stock Ratio", GetType(Double), "iif([Avg Inv at Cost] > 0, [Total Sales Value] / [Avg Inv at Cost],0)")
-            pDataTable.Columns.Add("GMROI", GetType(Double), "iif([Avg Inv at Cost] > 0 ,  [Gross Margin] *  [Total Sales Value] / [Avg Inv at Cost], 0)")
+            pDataTable.Columns.Add("GMROI", GetType(Double), "iif([Avg Inv at Cost] > 0 ,  [Gross Margin] / [Avg Inv at Cost], 0)")
             pDataTable.Columns.Add("GMROI %", GetType(Double), "iif([Avg Inv at Cost] > 0 ,[Gross Margin %] *  [Total Sales Value] / [Avg Inv at Cost], 0 )")
             pDataTable.Columns.Add("Inv Turn Over Rate", GetType(Double), "iif([Avg Inv at Cost] > 0 ,[Cost Price] *  [Total Sales Qty] / [Avg Inv at Cost],0)")
             pDataTable.Columns.Add("Opening Stock Qty", GetType(Double))
@@ -726,7 +726,7 @@ Public Class frmrptGMROI
                 Application.DoEvents()
                 prgSplash.PBMain.Value += 1
             Next
-            pDataTable.Columns("Avg Inv at Cost").Expression = "[AvgInvTemp] / " & txtInterval.Text
+            pDataTable.Columns("Avg Inv at Cost").Expression = "[AvgInvTemp] / " & (Val(txtInterval.Text) + 1).ToString()
 
             prgSplash.PB.Value = 0
             ''''''''' Getting Purchase '''''''''''''''''''''''''
@@ -739,7 +739,7 @@ Public Class frmrptGMROI
                 prgSplash.PB.Value += 1
 
                 Application.DoEvents()
-                tbl = New DALReports().GetDataTable("exec SPStockForGMROI '" & Me.dtpToDate.Value.Date.AddDays(-1).ToString("yyyy-MM-dd") & "', '" & CStr(lstShops.SelectedIDs) & "' , " & CStr(Me.lstShops.ListItem.SelectedItems.Count) & ",'Product'", Nothing, CommandType.Text)
+                tbl = New DALReports().GetDataTable("exec SPStockForGMROI '" & Me.dtpFromDate.Value.Date.AddDays(-1).ToString("yyyy-MM-dd") & "', '" & CStr(lstShops.SelectedIDs) & "' , " & CStr(Me.lstShops.ListItem.SelectedItems.Count) & ",'Product'", Nothing, CommandType.Text)
 
                 prgSplash.PB.Value += 1
                 Dim uconst3 As New UniqueConstraint("PID", tbl.Columns("Product_id"), True)
@@ -996,7 +996,7 @@ Public Class frmrptGMROI
                 chkStock.Checked = tbl.Rows.Find(chkStock.Name)("Key_Values")
             End If
         Catch ex As Exception
-
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
