@@ -209,6 +209,7 @@ Public Class fromGroupShopsRights
                         cboFormGroups_SelectedIndexChanged(Nothing, Nothing)
 
                         ReSetControls()
+                        Save = True
 
                     End If
                 End If
