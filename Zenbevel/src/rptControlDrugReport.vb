@@ -72,7 +72,7 @@ Public Class rptControlDrugReport
             Me.lstShopInfo.ConfigureControl()
             Me.lstShopInfo.SelectItemsByIDs(CStr(gObjUserInfo.ShopInfo.ShopID))
 
-            Dim rptControlDrugReport As rptControlDrugReport = New rptControlDrugReport
+            Dim rptControlDrugReport As rptControlDrugReport = Me
             ApplyStyleSheet(rptControlDrugReport, "rptControlDrugReport", "Form")
             Me.SetButtonImages()
             Me.dtpFromDate.Focus()
@@ -164,7 +164,7 @@ Public Class rptControlDrugReport
     End Function
 
     ''' <summary>
-    ''' This takes the product's closingstock from sp_stock as at the To date for the selected shop
+    ''' This takes the product's closingstock from sp_stock as at the end of the day before the From date for the selected shop
     ''' and passes it as OpeningBalance. If no row comes back, the value stays 0. A null
     ''' closingstock becomes an empty string, which CDbl rejects, so the error reaches ShowResult's
     ''' handler.
@@ -174,7 +174,7 @@ Public Class rptControlDrugReport
         Dim dblOPB As Double = 0.0
         Dim strSql As String = ""
         Dim drRow As DataRow
-        strSql = "exec sp_stock '" & dtpToDate.Value & "', " & Me.lstShopInfo.SelectedIDs & ", 'tbldefproductprice.end_date is null and tblproductitem.product_item_id = " & product_item_id & "'"
+        strSql = "exec sp_stock '" & dtpFromDate.Value.Date.AddSeconds(-1).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "', " & Me.lstShopInfo.SelectedIDs & ", 'tbldefproductprice.end_date is null and tblproductitem.product_item_id = " & product_item_id & "'"
 
         drRow = New DAL.DALReports().ReturnDataRow(strSql, Nothing)
         If Not drRow Is Nothing Then
