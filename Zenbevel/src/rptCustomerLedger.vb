@@ -645,7 +645,7 @@ Public Class rptCustomerLedger
                             "FROM tblMemberClosing   WHERE  (member_id = " & UiCtrlCustomerCode.CustomerID & ")  " & _
                             "and (shop_id = " & UiCtrlCustomerCode.SelectedCustomerShopID & ")  and closing_date<'" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "') "
 
-                strQuery = strQuery + " UNION "
+                strQuery = strQuery + " UNION ALL "
                 strQuery = strQuery + "Select Sum(tblSales.NT_amount) AS Balance  FROM " & _
                 "tblSales where (tblSales.member_id =  " & UiCtrlCustomerCode.CustomerID & ") and (tblSales.membershopid =  " & UiCtrlCustomerCode.SelectedCustomerShopID & ") AND (tblSales.isCreditSale=1) and " & _
                 " tblSales.sale_date > (SELECT  " & _
@@ -653,7 +653,7 @@ Public Class rptCustomerLedger
                         "  FROM  tblMemberClosing  WHERE     member_closing_id = " & _
                        "  (SELECT     MAX(member_closing_id) AS  last_closing_id    FROM          tblMemberClosing " & _
                        "   WHERE      (member_id = " & UiCtrlCustomerCode.CustomerID & ") and (Shop_id = " & UiCtrlCustomerCode.SelectedCustomerShopID & "))) And tblSales.sale_date < '" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "'"
-                strQuery = strQuery + " UNION "
+                strQuery = strQuery + " UNION ALL "
                 strQuery = strQuery + " Select (Select ISNULL(sum(amount),0) as Debit from tblMemberReceipts where Member_id=" & UiCtrlCustomerCode.CustomerID & " and shop_id=" & UiCtrlCustomerCode.SelectedCustomerShopID & "  and Transaction_date>(SELECT     closing_date AS last_closing_date " & _
                           "  FROM         tblMemberClosing  WHERE     member_closing_id =  " & _
                           " (SELECT     MAX(member_closing_id) AS  last_closing_id    FROM          tblMemberClosing " & _
@@ -675,15 +675,15 @@ Public Class rptCustomerLedger
                             "FROM tblMemberClosing   WHERE  (member_id = " & UiCtrlCustomerCode.CustomerID & ") and (Shop_id = " & UiCtrlCustomerCode.SelectedCustomerShopID & ") " & _
                             " and closing_date<'" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "') "
 
-                strQuery = strQuery + " UNION "
+                strQuery = strQuery + " UNION ALL "
                 strQuery = strQuery + "Select Sum(tblSales.NT_amount) AS Balance  FROM " & _
                 "tblSales where (tblSales.member_id =  " & UiCtrlCustomerCode.CustomerID & ") AND (tblSales.membershopid=  " & UiCtrlCustomerCode.SelectedCustomerShopID & ") and (tblSales.isCreditSale=1) and " & _
                 " tblSales.sale_date > (SELECT  " & _
                         "   closing_date AS last_closing_date" & _
                         "  FROM  tblMemberClosing  WHERE     member_closing_id = " & _
                        "  (SELECT     MAX(member_closing_id) AS  last_closing_id    FROM          tblMemberClosing " & _
-                       "   WHERE      (member_id = " & UiCtrlCustomerCode.CustomerID & "))) And tblSales.sale_date < '" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "'"
-                strQuery = strQuery + " UNION "
+                       "   WHERE      (member_id = " & UiCtrlCustomerCode.CustomerID & ") and (Shop_id = " & UiCtrlCustomerCode.SelectedCustomerShopID & "))) And tblSales.sale_date < '" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "'"
+                strQuery = strQuery + " UNION ALL "
                 strQuery = strQuery + " Select (Select ISNULL(sum(amount),0) as Debit from tblMemberReceipts where Member_id=" & UiCtrlCustomerCode.CustomerID & " and shop_id=" & UiCtrlCustomerCode.SelectedCustomerShopID & " and Transaction_date>(SELECT     closing_date AS last_closing_date " & _
                           "  FROM         tblMemberClosing  WHERE     member_closing_id =  " & _
                           " (SELECT     MAX(member_closing_id) AS  last_closing_id    FROM          tblMemberClosing " & _
