@@ -297,7 +297,7 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResult.AppendLine(" /* AND  tblAccountTransactions.amount < 0*/ " & _
                                                 "and tblAccountTransactions.shop_id = " & dr.Item(EnumGrid.ShopID))
                 copyOfResult.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & _
-                                                                    dtpToDate.Value.Date & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & dtpFromDate.Value.Date & " 00:00:00', 102)")
+                                                                    Format(dtpToDate.Value, strDateFormat) & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & Format(dtpFromDate.Value, strDateFormat) & " 00:00:00', 102)")
                 copyOfResult.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
                 copyOfResult.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
 
@@ -324,8 +324,8 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResult.AppendLine(" tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  ")
                 copyOfResult.AppendLine(" Where  " & ctrlProductSelection.WhereString)
 
-                copyOfResult.AppendLine(" AND  (tblStrs.receive_shop_id = " & dr.Item(EnumGrid.ShopID) & ") AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  '" & dtpFromDate.Value.Date & "' and '" & _
-                      dtpToDate.Value.Date & "' )  AND (tblDefProductPrice.end_date IS NULL) ")
+                copyOfResult.AppendLine(" AND  (tblStrs.receive_shop_id = " & dr.Item(EnumGrid.ShopID) & ") AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  '" & Format(dtpFromDate.Value, strDateFormat) & "' and '" & _
+                      Format(dtpToDate.Value, strDateFormat) & "' )  AND (tblDefProductPrice.end_date IS NULL) ")
                 copyOfResult.AppendLine(" GROUP BY tblStrs.receive_shop_id ORDER BY  tblStrs.receive_shop_id")
                 Application.DoEvents()
                 Application.DoEvents()
@@ -575,7 +575,7 @@ Public Class rptFranchiseMovementANDAccountReport
         copyOfResultQry.AppendLine(" and (product_price_id IN")
         copyOfResultQry.AppendLine("                      ((SELECT     MAX(product_price_id) AS Expr1")
         copyOfResultQry.AppendLine("                          From tblDefProductPrice")
-        copyOfResultQry.AppendLine("                          WHERE     (start_date <= '" & dtSD & "')")
+        copyOfResultQry.AppendLine("                          WHERE     (start_date <= '" & Format(dtSD, dateformat) & "')")
         copyOfResultQry.AppendLine("                          GROUP BY product_item_id)))")
 
         copyOfResultShopLastClosingQuery.AppendLine("Select max(Check_Date) as Check_Date from tblPhysicalInventoryChecks WHERE Shop_ID = " + strShopId + " AND Status = 'Close' AND (check_date < '" + Format(dtSD, dateformat) + "')")
