@@ -142,7 +142,7 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
                     grdAllRecords.RootTable.Groups.Add(grdG4)
                     grdAllRecords.RootTable.Columns(aryTempAttributeSource(k).ToString).HideWhenGrouped = Janus.Windows.GridEX.InheritableBoolean.True
                 Next
-            Else
+            ElseIf Not chkSubTotal.Checked OrElse (cboSortOn.SelectedIndex <> 1 AndAlso cboSortOn.SelectedIndex <> 2) Then
                 grdAllRecords.RootTable.Groups.Clear()
             End If
             ApplyGridCaptions(Me.Name, "grdAllRecords", grdAllRecords, "")
@@ -238,7 +238,7 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
                 lstShopInfo.ListItem.Focus()
                 Return False
             End If
-            If chkCash.Checked = False AndAlso chkCreditCard.Checked = False AndAlso chkCustCredit.Checked = True AndAlso chkCashCard.Checked = False Then
+            If chkCash.Checked = False AndAlso chkCreditCard.Checked = False AndAlso chkCustCredit.Checked = False AndAlso chkCashCard.Checked = False Then
                 ShowValidationMessage(GetMessageString("gMsgSalesTypeValidation"))
                 chkCash.Focus()
                 Return False
@@ -285,6 +285,7 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
                 frm.ShowInTaskbar = False
                 ApplyStyleSheet(frm, Me.Name, "Form")
                 frm.ShowDialog()
+                frm.Dispose()
 
             Else
 
@@ -430,8 +431,8 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
 
             ' Each combination of the four sales-type boxes maps to conditions on credit_card_id,
             ' isCreditSale and isMixSale, and a NULL flag counts as 0. With all four ticked no
-            ' branch matches and no condition is added. With none ticked, only mixed sales are
-            ' returned.
+            ' branch matches and no condition is added. None ticked is refused by IsValidate; this
+            ' first branch would return only mixed sales.
             If chkCash.Checked = False And chkCreditCard.Checked = False And chkCustCredit.Checked = False And chkCashCard.Checked = False Then
                 sql.AppendLine(" and (tblSales.isMixSale =1)  ")
             ElseIf chkCash.Checked = False And chkCreditCard.Checked = False And chkCustCredit.Checked = True And chkCashCard.Checked = False Then
@@ -443,7 +444,7 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
             ElseIf chkCash.Checked = False And chkCreditCard.Checked = True And chkCustCredit.Checked = False And chkCashCard.Checked = True Then
                 sql.AppendLine(" and ((tblSales.credit_card_id is Not Null)Or (tblSales.isMixSale  =1) )")
             ElseIf chkCash.Checked = False And chkCreditCard.Checked = True And chkCustCredit.Checked = True And chkCashCard.Checked = False Then
-                sql.AppendLine(" and( (tblSales.credit_card_id is Not Null)Or (isCreditSale = 1) or (tblSales.isMixSale  =0 or tblSales.isMixSale is null))  ")
+                sql.AppendLine(" and( (tblSales.credit_card_id is Not Null)Or (isCreditSale = 1)) and (tblSales.isMixSale  =0 or tblSales.isMixSale is null)  ")
             ElseIf chkCash.Checked = False And chkCreditCard.Checked = True And chkCustCredit.Checked = True And chkCashCard.Checked = True Then
                 sql.AppendLine(" and ((tblSales.credit_card_id is Not Null)Or (isCreditSale = 1)Or (tblSales.isMixSale  =1)) ")
             ElseIf chkCash.Checked = True And chkCreditCard.Checked = False And chkCustCredit.Checked = False And chkCashCard.Checked = False Then
@@ -471,10 +472,12 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
 
             Application.DoEvents()
 
-            ' This re-runs the sort handler, which sets chkSubTotal back to checked before
-            ' ApplyGridSettings reads it. The ORDER BY above was taken from pvOrderByFields as it
-            ' stood before this call.
+            ' This re-runs the sort handler, which sets chkSubTotal to checked; the user's choice
+            ' is restored before ApplyGridSettings reads it. The ORDER BY above was taken from
+            ' pvOrderByFields as it stood before this call.
+            Dim blnSubTotal As Boolean = chkSubTotal.Checked
             cboSortOn_SelectedIndexChanged(Nothing, Nothing)
+            chkSubTotal.Checked = blnSubTotal
             Application.DoEvents()
 
 
@@ -532,6 +535,7 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
             ' The progress bar is closed before rethrowing; btnGenerateReport_Click shows the
             ' message.
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
 
         End Try
