@@ -92,7 +92,7 @@ Public Class rptFranchiseSalesReport_Special
                     grdAllRecords.RootTable.Groups.Add(grpGroup)
                     grdAllRecords.RootTable.Columns(Result(mintCounter).ToString).HideWhenGrouped = Janus.Windows.GridEX.InheritableBoolean.True
                 Next
-            Else
+            ElseIf Not ((cboSortOn.SelectedIndex = 1 OrElse cboSortOn.SelectedIndex = 2) AndAlso chkSubTotal.Checked) Then
                 grdAllRecords.RootTable.Groups.Clear()
             End If
             ApplyGridCaptions(Me.Name, "grdAllRecords", grdAllRecords, "")
@@ -175,7 +175,7 @@ Public Class rptFranchiseSalesReport_Special
                 Return False
             End If
 
-            If chkCash.Checked = False AndAlso chkCreditCard.Checked = False AndAlso chkCustCredit.Checked = True AndAlso chkCashCard.Checked = False Then
+            If chkCash.Checked = False AndAlso chkCreditCard.Checked = False AndAlso chkCustCredit.Checked = False AndAlso chkCashCard.Checked = False Then
                 ShowValidationMessage(GetMessageString("gMsgSalesTypeValidation"))
                 chkCash.Focus()
                 Return False
@@ -358,7 +358,7 @@ Public Class rptFranchiseSalesReport_Special
                 stringBuilder.AppendLine(" and ((tblSales.credit_card_id is Not Null)Or (tblSales.isMixSale  =1) )")
 
             ElseIf chkCash.Checked = False And chkCreditCard.Checked = True And chkCustCredit.Checked = True And chkCashCard.Checked = False Then
-                stringBuilder.AppendLine(" and( (tblSales.credit_card_id is Not Null)Or (isCreditSale = 1) or (tblSales.isMixSale  =0 or tblSales.isMixSale is null))  ")
+                stringBuilder.AppendLine(" and( (tblSales.credit_card_id is Not Null)Or (isCreditSale = 1)) and (tblSales.isMixSale  =0 or tblSales.isMixSale is null)  ")
 
             ElseIf chkCash.Checked = False And chkCreditCard.Checked = True And chkCustCredit.Checked = True And chkCashCard.Checked = True Then
                 stringBuilder.AppendLine(" and ((tblSales.credit_card_id is Not Null)Or (isCreditSale = 1)Or (tblSales.isMixSale  =1)) ")
@@ -395,7 +395,7 @@ Public Class rptFranchiseSalesReport_Special
 
             Dim strdet As String
             strdet = stringBuilder.ToString()
-            strdet = "Select Product_Item_ID, Category, [Prod. Group], [Date], [Inv. #], [Product Code], [Product Name], [Size], [Colors], Quantity, [Retail Sales], [Retail Discount], [Retail Net Sales], Case When ([Retail Discount] <> 0) THEN [Retail Net Sales] * 0." & Val(txtNewHO_Share.Text) & " ELSE [Retail Net Sales] * 0." & Val(txtOldHO_Share.Text) & "  END as [HO Share], Case When ([Retail Discount] <> 0) THEN [Retail Net Sales] * 0." & Val(txtNewFranchise_Share.Text) & " ELSE [Retail Net Sales] * 0." & Val(txtOldFranchise_Share.Text) & " END as [Shop Share] From ( " & strdet & " ) tabel Order By  [Inv. #], [Date] "
+            strdet = "Select Product_Item_ID, Category, [Prod. Group], [Date], [Inv. #], [Product Code], [Product Name], [Size], [Colors], Quantity, [Retail Sales], [Retail Discount], [Retail Net Sales], Case When ([Retail Discount] <> 0) THEN [Retail Net Sales] * (" & Val(txtNewHO_Share.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " / 100.0) ELSE [Retail Net Sales] * (" & Val(txtOldHO_Share.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " / 100.0)  END as [HO Share], Case When ([Retail Discount] <> 0) THEN [Retail Net Sales] * (" & Val(txtNewFranchise_Share.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " / 100.0) ELSE [Retail Net Sales] * (" & Val(txtOldFranchise_Share.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " / 100.0) END as [Shop Share] From ( " & strdet & " ) tabel Order By " & pvOrderByFields & " "
 
             Dim dtbRecordsTable As DataTable
             dtbRecordsTable = (New DAL.ShopSalesReportDAL).GetRecords(strdet)
@@ -555,15 +555,15 @@ Public Class rptFranchiseSalesReport_Special
 
 
             If cboSortOn.SelectedIndex = 0 Then
-                pvOrderByFields = " tblSales.sale_id, tblSales.sale_date"
+                pvOrderByFields = " [Inv. #], [Date]"
                 chkSubTotal.Enabled = False
                 chkSubTotal.Checked = True
             ElseIf cboSortOn.SelectedIndex = 1 Then
-                pvOrderByFields = "ISNULL(tblDefCategory.field_name, 'None'), tblSales.sale_id, tblSales.sale_date"
+                pvOrderByFields = " Category, [Inv. #], [Date]"
                 chkSubTotal.Enabled = True
                 chkSubTotal.Checked = True
             ElseIf cboSortOn.SelectedIndex = 2 Then
-                pvOrderByFields = " ISNULL(tblDefProductGroups.field_name, 'None') ,tblSales.sale_id, tblSales.sale_date"
+                pvOrderByFields = " [Prod. Group], [Inv. #], [Date]"
                 chkSubTotal.Enabled = True
                 chkSubTotal.Checked = True
             End If
