@@ -95,8 +95,8 @@ Public Class rptMemberListShopWise
                 lstShopInfo.ListItem.Focus()
                 Return False
             End If
-            ' Compares full DateTime values, time of day included, not just the calendar days.
-            If dtpFromDate.Value > dtpToDate.Value Then
+            ' Compares only the calendar days, ignoring the time of day.
+            If dtpFromDate.Value.Date > dtpToDate.Value.Date Then
                 ShowErrorMessage(GetMessageString("gMsgFrmDtMustLesThnToDt"))
                 dtpFromDate.Focus()
                 Return False
