@@ -128,8 +128,8 @@ Public Class rptMemberReceivable
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            'Move the start date six days back
-            dtpFromDate.Value = dtpFromDate.Value.AddDays(-6)
+            'Set the start date six days before the server date
+            dtpFromDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date.AddDays(-6)
             'Set the end date to the server date
             dtpToDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date
             dtpFromDate.Focus()
