@@ -246,7 +246,8 @@ Public Class rptMemberSaleandReceivable
 
     ''' <summary>
     ''' Fills tblCustomerReceiveable with one row per credit customer of the selected shop whose
-    ''' balances are not all zero. Returns False only when the shop has no credit customers.
+    ''' balances and sales are not all zero. Returns False only when the shop has no credit
+    ''' customers.
     ''' </summary>
     Private Function ISDataInserted() As Boolean
         Dim dblOpeningBalance As Double = 0
@@ -336,17 +337,16 @@ Public Class rptMemberSaleandReceivable
                                             ' receipts.
                                             Dim dblPayment As Double = CDbl(lSQLReader2.Item("total_receipts"))
                                             Dim dblSales As Double = CDbl(lSQLReader2.Item("total_payments"))
-                                            ' A row is written only when the two rounded balances
-                                            ' plus NetSales do not sum to zero. This test uses
-                                            ' dblNetSales, while the Current_Balance written below
-                                            ' uses dblNetSalesReturn.
-                                            If Math.Round(Val(dblOpeningBalance + dblNetSales + dblNetPayment - dblNetReceipt), pbAccountRoundLength) + Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength) + dblNetSalesReturn <> 0 Then
+                                            ' A row is written only when one of the figures
+                                            ' written below (either rounded balance or the
+                                            ' sales) is not zero.
+                                            If Math.Round(Val(dblOpeningBalance + dblNetSalesReturn + dblNetPayment - dblNetReceipt), pbAccountRoundLength) <> 0 OrElse Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength) <> 0 OrElse dblNetSales <> 0 Then
                                                 strQry = "  INSERT INTO tblCustomerReceiveable "
                                                 strQry = strQry & " (Insert_Type, Current_Balance, Date_Balance, total_sale,Customer_id,shop_id)"
                                                 ' Current_Balance = opening + NetSales + payments -
                                                 ' receipts, rounded to pbAccountRoundLength places.
                                                 ' For example, 100 + 40 + 10 - 30 gives 120.
-                                                strQry = strQry & " VALUES ('Customer'," & Math.Round(Val(dblOpeningBalance + dblNetSalesReturn + dblNetPayment - dblNetReceipt), pbAccountRoundLength) & "," & Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength) & "," & dblNetSales & ",'" & .Item("member_id") & "'," & strShopIDs & ")"
+                                                strQry = strQry & " VALUES ('Customer'," & Math.Round(Val(dblOpeningBalance + dblNetSalesReturn + dblNetPayment - dblNetReceipt), pbAccountRoundLength).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dblNetSales.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & .Item("member_id") & "'," & strShopIDs & ")"
                                                 lObjDALReports.ExecuteQuery(strQry)
                                             End If
                                         End If
