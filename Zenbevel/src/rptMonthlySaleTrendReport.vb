@@ -53,7 +53,7 @@ Public Class rptMonthlySaleTrendReport
             End If
             Dim blnCheckTotalColumn As Boolean = False
             Dim loop1 As Integer
-            For loop1 = 3 To grdAllRecords.RootTable.Columns.Count - 1
+            For loop1 = 4 To grdAllRecords.RootTable.Columns.Count - 1
                 ' Example: with gintQtyRound = 2, 1234.5 shows as "1,234.50". With 0, 1234 shows
                 ' as "1,234".
                 grdAllRecords.RootTable.Columns(loop1).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
@@ -93,7 +93,7 @@ Public Class rptMonthlySaleTrendReport
                 grdAllRecords.RootTable.Groups.Clear()
             End If
             If GetSystemConfigurationValue("product_code_only") Then
-                grdAllRecords.RootTable.Columns(3).Visible = False
+                grdAllRecords.RootTable.Columns(2).Visible = False
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
@@ -208,6 +208,7 @@ Public Class rptMonthlySaleTrendReport
                 f.ShowInTaskbar = False
                 ApplyStyleSheet(f, Name, "Form")
                 f.ShowDialog()
+                f.Dispose()
             Else
                 ' Cleared so a selection from an earlier run cannot group this one.
                 gstrSelectedAttribute = ""
