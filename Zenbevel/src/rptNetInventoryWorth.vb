@@ -93,17 +93,18 @@ Public Class rptNetInventoryWorth
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements Utility.IGeneral.ReSetControls
         Try
 
-            ' Users without cost access never see the choice, but the line after this block still
-            ' checks average cost, so their report runs with @flag 1.
+            ' Users without cost access never see the choice, so their report runs on current
+            ' retail price with @flag 0.
             If Not gObjUserInfo.IsCostUser Then 'cost can view
                 grpCriteria.Visible = False
+                optCurrentRetailPrice.Checked = True
                 btnGenerateReport.Focus()
             Else
                 grpCriteria.Visible = True
                 optAvgCost.Checked = True
                 optAvgCost.Focus()
             End If
-            optAvgCost.Checked = True
+            If gObjUserInfo.IsCostUser Then optAvgCost.Checked = True
 
         Catch ex As Exception
             Throw ex
@@ -293,6 +294,8 @@ Public Class rptNetInventoryWorth
                 optAvgCost.Checked = tbl.Rows.Find(optAvgCost.Name)("Key_Values")
                 optCurrentRetailPrice.Checked = tbl.Rows.Find(optCurrentRetailPrice.Name)("Key_Values")
             End If
+            ' Users without cost access stay on current retail price whatever the template holds.
+            If Not gObjUserInfo.IsCostUser Then optCurrentRetailPrice.Checked = True
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
