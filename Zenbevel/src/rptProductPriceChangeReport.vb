@@ -252,9 +252,9 @@ Public Class rptProductPriceChangeReport
                 lstrQry.AppendLine(" Where (tblDefProductPrice.end_date Is Null)")
 
                 '********* Conditon query
-                If ddlSortOn.SelectedIndex = 0 Or ddlSortOn.SelectedIndex = 1 Then '*** By Size
+                If ddlSortOn.SelectedIndex = -1 Or ddlSortOn.SelectedIndex = 0 Or ddlSortOn.SelectedIndex = 1 Then '*** By Size
                     lstrQry.AppendLine(" ORDER BY prev_price.line_item_sort_order, prev_price.line_item, prev_price.product_sort_order, prev_price.product_number, prev_price.size_sort_order, prev_price.product_size, prev_price.color_sort_order, prev_price.product_color")
-                ElseIf ddlSortOn.SelectedIndex = 2 Or ddlSortOn.SelectedIndex = -1 Then '*** By Color
+                ElseIf ddlSortOn.SelectedIndex = 2 Then '*** By Color
                     lstrQry.AppendLine(" ORDER BY prev_price.line_item_sort_order, prev_price.line_item, prev_price.product_sort_order, prev_price.product_number, prev_price.color_sort_order, prev_price.product_color, prev_price.size_sort_order, prev_price.product_size ")
                 End If
 
