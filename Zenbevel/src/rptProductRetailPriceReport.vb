@@ -356,7 +356,7 @@ Public Class rptProductRetailPriceReport
                         ' The RIGHT OUTER JOIN keeps every product, with or without a discount on
                         ' the date.
                         strQry.AppendLine(" WHERE (D .discount_start_date <= '" & dtpDate.Value.ToString("yyyy-MM-dd") & "') AND (D .discount_end_date >= '" & dtpDate.Value.ToString("yyyy-MM-dd") & "'))  Product_Discount_info RIGHT OUTER JOIN ")
-                        strQry.AppendLine(" (SELECT tblProductItem.product_item_id, tblDefProducts.item_name,  tblDefProducts.Product_number, tblDefSizes.field_code AS size, tblDefSizes.field_name AS size_name, tblDefCombinitions.field_code AS combinition, tblDefCombinitions.field_name AS Color_Name,  tblDefSizes.sort_order AS sizeSort, tblDefCombinitions.field_code AS CombSort, ")
+                        strQry.AppendLine(" (SELECT tblProductItem.product_item_id, tblDefProducts.item_name,  tblDefProducts.Product_number, tblDefSizes.field_code AS size, tblDefSizes.field_name AS size_name, tblDefCombinitions.field_code AS combinition, tblDefCombinitions.field_name AS Color_Name,  tblDefSizes.sort_order AS sizeSort, tblDefCombinitions.sort_order AS CombSort, ")
                         strQry.AppendLine(" tblDefSizes.size_id,tblDefCombinitions.combinition_id,tblDefProductPrice.Product_Price,tblDefProductPrice.start_date,tblDefProductPrice.end_date")
                         strQry.AppendLine(" FROM tblDefProducts INNER JOIN tblProductItem ON tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN ")
                         Application.DoEvents()
@@ -435,7 +435,7 @@ Public Class rptProductRetailPriceReport
             Application.DoEvents()
             If dt.Rows.Count > 0 Then
                 TabProductRetail.SelectTab(TabPgResult)
-            Else
+            ElseIf dtDiscount.Rows.Count = 0 Then
                 ShowInformationMessage(GetMessageString("gMsgRecordNoFoundValidatin"))
             End If
 
