@@ -182,9 +182,9 @@ Public Class rptReceivableandPayable
 
             Dim strTotal As Double
 
-            ' strTotal is set only when both sides are non-zero. If either is zero, the net passed
+            ' strTotal is set when either side is non-zero. If both are zero, the net passed
             ' to the report is 0.
-            If strReceivable <> 0 And strPayable <> 0 Then
+            If strReceivable <> 0 Or strPayable <> 0 Then
                 strTotal = strPayable - strReceivable
             End If
             Dim strvalue As String
@@ -454,7 +454,7 @@ Public Class rptReceivableandPayable
                                 ' The invoice total includes the adjustment plus sales tax on
                                 ' both. An invoice of 1000 with no adjustment and 17 tax gives
                                 ' 1000 + 1000 * 0.17 = 1170.
-                                strQry += " SELECT  SUM(invoice_amount+ isnull(adjustment_amount , 0) + (invoice_amount + adjustment_amount) * (IsNull(sales_tax,0) / 100))"
+                                strQry += " SELECT  SUM(invoice_amount+ isnull(adjustment_amount , 0) + (invoice_amount + isnull(adjustment_amount , 0)) * (IsNull(sales_tax,0) / 100))"
                                 strQry += " From tblSupplierInvoice"
                                 strQry += " WHERE (supplier_id = '" & supplier_id & "') AND (REPLACE(CONVERT(VARCHAR(11),invoice_date, 106),' ', '/')  BETWEEN CONVERT(DATETIME, '" & Format(LastClosingDate, "dd/MMM/yyyy") & "', 108) AND CONVERT(DATETIME,'" & Format(CurrentDate, "dd/MMM/yyyy") & "', 108)) AND (payment_mode = 'Credit')) DERIVEDTBL) AS purchase_amount"
                                 strQry += " From tblSupplierAccounts"
