@@ -30,7 +30,7 @@ Public Class rptReplicationErrorLog
             SetConfigurationBaseSetting()
             ApplySecurity(Utility.EnumDataMode.View, "")
 
-            Dim objReport As New rptReplicationErrorLog
+            Dim objReport As rptReplicationErrorLog = Me
             ModUtlGlobalFunctions.ApplyStyleSheet(objReport, "rptReplicationErrorLog", "Form")
             SetButtonImages()
 
