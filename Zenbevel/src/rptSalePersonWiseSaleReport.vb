@@ -219,6 +219,7 @@ Public Class rptSalePersonWiseSaleReport
             End If
         Catch ex As Exception
             EndProgressBar(Me)
+            Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
@@ -532,7 +533,7 @@ Public Class rptSalePersonWiseSaleReport
                     e.Row.Cells(EnumGridDetail.AdjDiscount).Text = FormatNumber(e.Row.Cells(EnumGridDetail.AdjDiscount).Text, gintAmountRound)
                     e.Row.Cells(EnumGridDetail.Discount).Text = FormatNumber(e.Row.Cells(EnumGridDetail.Discount).Text, gintAmountRound)
                 End If
-                GrandGross = IIf(IsDBNull(e.Row.Cells(EnumGridDetail.Sales).Value), 0, e.Row.Cells(EnumGridDetail.Sales).Value) - (IIf(IsDBNull(e.Row.Cells(EnumGridDetail.Discount).Value), 0, e.Row.Cells(EnumGridDetail.Discount).Value) + IIf(IsDBNull(e.Row.Cells(EnumGridDetail.CustDiscount).Value), 0, e.Row.Cells(EnumGridDetail.CustDiscount).Value) + IIf(IsDBNull(e.Row.Cells(EnumGridDetail.MktDiscount).Value), 0, e.Row.Cells(EnumGridDetail.MktDiscount).Value) + IIf(IsDBNull(e.Row.Cells(EnumGridDetail.AdjDiscount).Value), 0, e.Row.Cells(EnumGridDetail.AdjDiscount).Value))
+                GrandGross = (IIf(IsDBNull(e.Row.Cells(EnumGridDetail.Sales).Value), 0, e.Row.Cells(EnumGridDetail.Sales).Value) + IIf(IsDBNull(e.Row.Cells(EnumGridDetail.AdjDiscount).Value), 0, e.Row.Cells(EnumGridDetail.AdjDiscount).Value)) - (IIf(IsDBNull(e.Row.Cells(EnumGridDetail.Discount).Value), 0, e.Row.Cells(EnumGridDetail.Discount).Value) + IIf(IsDBNull(e.Row.Cells(EnumGridDetail.CustDiscount).Value), 0, e.Row.Cells(EnumGridDetail.CustDiscount).Value) + IIf(IsDBNull(e.Row.Cells(EnumGridDetail.MktDiscount).Value), 0, e.Row.Cells(EnumGridDetail.MktDiscount).Value))
                 e.Row.Cells(EnumGridDetail.NetSales).Text = CStr(GrandGross)
                 e.Row.Cells(EnumGridDetail.NetSales).Text = FormatNumber(Val(e.Row.Cells(EnumGridDetail.NetSales).Text), gintAmountRound)
                 e.Row.Cells(EnumGridDetail.Sales).Text = FormatNumber(Val(e.Row.Cells(EnumGridDetail.Sales).Text), gintAmountRound)
