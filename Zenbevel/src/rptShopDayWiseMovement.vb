@@ -842,10 +842,10 @@ Public Class rptShopDayWiseMovement
                                  " LEFT OUTER JOIN " & _
                                  " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.net_dispatch_qty), 0) " & _
                                  " AS STockOut," & _
-                                 "                      SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0))" & _
-                                 "      * SUM(ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt" & _
-                                 ", SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0))" & _
-                                 "            * SUM(ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt" & _
+                                 "                      SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0)" & _
+                                 "      * ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt" & _
+                                 ", SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0)" & _
+                                 "            * ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt" & _
                                  " FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id  " & _
                                  " WHERE (tblStrs.dispatch_status = 'Dispatched' OR" & _
                                  " tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted')" & _
@@ -1159,8 +1159,8 @@ Public Class rptShopDayWiseMovement
 
         ' Style 111 gives yyyy/mm/dd text, which is compared as a string against the Format
         ' output. In .NET custom date formats "/" stands for the current culture's date separator,
-        ' so these bounds line up with style 111 only where that separator is "/".
-        SQL = SQL & "  WHERE (CONVERT(varchar, dbo.tblProductionInventory.transaction_date, 111) between '" & Format(dtFromDate, "yyyy/MM/dd") & "' and '" & Format(ToDate, "yyyy/MM/dd") & "') AND (tblProductionInventory.shop_id =" & ShopID & ") "
+        ' so the slashes are escaped to keep these bounds in line with style 111.
+        SQL = SQL & "  WHERE (CONVERT(varchar, dbo.tblProductionInventory.transaction_date, 111) between '" & Format(dtFromDate, "yyyy\/MM\/dd") & "' and '" & Format(ToDate, "yyyy\/MM\/dd") & "') AND (tblProductionInventory.shop_id =" & ShopID & ") "
         If Len(Criteria) > 0 Then
             SQL = SQL & "  " & Criteria
         End If
