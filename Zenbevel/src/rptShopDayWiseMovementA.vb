@@ -806,7 +806,7 @@ Public Class rptShopDayWiseMovementA
                 ", SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt " & _
                 "FROM tblProductionInventory WHERE (convert(varchar,transaction_date, 111) BETWEEN CONVERT (DATETIME , '" & Format(TempToDate, "yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(dtePreviousDate, "yyyy-MM-dd") & " 00:00:00' , 102)) " & _
                 "GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & ShopID & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID inner join tblProductItem " & _
-                "  on tblProductItem.Product_Item_ID = tblShopProductInventory.Product_Item_ID inner join tblDefProducts on tblDefProducts.Product_ID = tblProductItem.Product_ID inner join tblDefProductPrice on  tblDefProductPrice.Product_Item_ID = tblProductItem.Product_Item_ID  WHERE tblShopProductInventory.shop_id= " & ShopID & " and " & UiCtrlReportCriteria1.WhereString & " AND (convert(datetime ,  left(tblPhysicalInventoryChecks.check_date , 11)) = '" & DateAdd(DateInterval.Day, -1, TempToDate) & "') AND (dbo.tblPhysicalInventoryChecks.status = 'Close') Group By tblShopProductInventory.Product_Item_ID "
+                "  on tblProductItem.Product_Item_ID = tblShopProductInventory.Product_Item_ID inner join tblDefProducts on tblDefProducts.Product_ID = tblProductItem.Product_ID inner join tblDefProductPrice on  tblDefProductPrice.Product_Item_ID = tblProductItem.Product_Item_ID  WHERE tblShopProductInventory.shop_id= " & ShopID & " and " & UiCtrlReportCriteria1.WhereString & " AND (convert(datetime ,  left(tblPhysicalInventoryChecks.check_date , 11)) = '" & Format(DateAdd(DateInterval.Day, -1, TempToDate), "yyyy-MM-dd") & "') AND (dbo.tblPhysicalInventoryChecks.status = 'Close') Group By tblShopProductInventory.Product_Item_ID "
         End If
         strSQLQuery = "select  " & ShopID & " as Shop_id, SUM(b.ClosingStock) as Opening,SUM(b.OpeningAmt) as OpeningAmt,SUM(b.OpeningbAmt) as OpeningbAmt From ( " & _
                       "select A.Product_Item_ID ,A.ClosingStock" & _
@@ -932,7 +932,7 @@ Public Class rptShopDayWiseMovementA
                                     "                                          dbo.tblProductionInventory ON dbo.tblProductItem.Product_Item_ID = dbo.tblProductionInventory.Product_Item_ID " & _
                                     " INNER JOIN dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
                                     " INNER JOIN dbo.tblDefProducts ON dbo.tblProductItem.Product_ID = dbo.tblDefProducts.product_id " & _
-                                    "  WHERE (CONVERT(varchar, dbo.tblProductionInventory.transaction_date, 111) between '" & Format(dtFromDate, "yyyy/MM/dd") & "' and '" & Format(ToDate, "yyyy/MM/dd") & "') AND (tblProductionInventory.shop_id =" & ShopID & ")  and " & UiCtrlReportCriteria1.WhereString
+                                    "  WHERE (CONVERT(varchar, dbo.tblProductionInventory.transaction_date, 111) between '" & Format(dtFromDate, "yyyy\/MM\/dd") & "' and '" & Format(ToDate, "yyyy\/MM\/dd") & "') AND (tblProductionInventory.shop_id =" & ShopID & ")  and " & UiCtrlReportCriteria1.WhereString
         If Len(Criteria) > 0 Then
             strSQLQuery = strSQLQuery & "  " & Criteria
         End If
