@@ -543,11 +543,16 @@ Public Class rptShopInterTransferReport
                     If dtLastChecked.Rows.Count <> 0 Then
                         For Each drLastChecked As DataRow In dtLastChecked.Rows
                             Application.DoEvents()
-                            dtRowOpeningBalance = dt.NewRow
+                            dtRowOpeningBalance = dt.Rows.Find(drLastChecked("Shop_ID"))
+                            If dtRowOpeningBalance Is Nothing Then
+                                dtRowOpeningBalance = dt.NewRow
+                            End If
                             dtRowOpeningBalance(0) = drLastChecked("Shop_ID")
                             dtRowOpeningBalance(1) = IIf(FormatNumber(Val((drLastChecked("quantity")).ToString), gintQtyRound, False, False, True) = "", 0, FormatNumber(Val((drLastChecked("quantity")).ToString), gintQtyRound, False, False, True))
                             dtRowOpeningBalance(2) = IIf(FormatNumber(Val((drLastChecked("Amount")).ToString), gintAmountRound, False, False, True) = "", 0, FormatNumber(Val((drLastChecked("Amount")).ToString), gintAmountRound, False, False, True))
-                            dt.Rows.Add(dtRowOpeningBalance)
+                            If dtRowOpeningBalance.RowState = DataRowState.Detached Then
+                                dt.Rows.Add(dtRowOpeningBalance)
+                            End If
                         Next
                     End If
 
@@ -616,11 +621,16 @@ Public Class rptShopInterTransferReport
                             If dtLastChecked.Rows.Count <> 0 Then
                                 For Each drLastChecked As DataRow In dtLastChecked.Rows
                                     Application.DoEvents()
-                                    dtRowOpeningBalance = dt.NewRow
+                                    dtRowOpeningBalance = dt.Rows.Find(drLastChecked("Shop_ID"))
+                                    If dtRowOpeningBalance Is Nothing Then
+                                        dtRowOpeningBalance = dt.NewRow
+                                    End If
                                     dtRowOpeningBalance(0) = drLastChecked("Shop_ID")
-                                    dtRowOpeningBalance(1) = IIf(FormatNumber(Val((drLastChecked("quantity")).ToString), gintQtyRound, False, False, True) = "", 0, FormatNumber(Val((drLastChecked("quantity")).ToString), gintQtyRound, False, False, True))
+                                    dtRowOpeningBalance(1) = IIf(FormatNumber(Val((drLastChecked("Physical_Quantity")).ToString), gintQtyRound, False, False, True) = "", 0, FormatNumber(Val((drLastChecked("Physical_Quantity")).ToString), gintQtyRound, False, False, True))
                                     dtRowOpeningBalance(2) = IIf(FormatNumber(Val((drLastChecked("Amount")).ToString), gintAmountRound, False, False, True) = "", 0, FormatNumber(Val((drLastChecked("Amount")).ToString), gintAmountRound, False, False, True))
-                                    dt.Rows.Add(dtRowOpeningBalance)
+                                    If dtRowOpeningBalance.RowState = DataRowState.Detached Then
+                                        dt.Rows.Add(dtRowOpeningBalance)
+                                    End If
                                 Next
 
                             End If
@@ -1190,16 +1200,16 @@ Public Class rptShopInterTransferReport
     ''' <summary>
     ''' Net quantity dispatched by the shop in the range to receivers in shop group 1. It is the
     ''' dispatch quantity, minus same-product quantities on STRs chained to it through tblStrChain,
-    ''' minus STR shop adjustments. The amount multiplies that shop-level net quantity by the sum of
-    ''' the distinct current prices met; 10 units over items priced 5 and 8 give 130.
+    ''' minus STR shop adjustments. The amount sums each line's net quantity times its current
+    ''' price.
     ''' </summary>
     Private Function GetStockOut(ByVal strShopId As String, ByVal dtSD As DateTime, ByVal dtED As DateTime, ByVal strWhereCertia As String) As DataTable
         Try
             Dim strCaltype As String = "SELECT tblStrs.dispatch_shop_id , " & _
                                       "(SUM(  ISNULL(tblStrItems.dispatch_quantity, 0)) - SUM( ISNULL(ChildStrs.ChildStrQty, 0)) " & _
                                       " - ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0)) AS STockOutqty, " & _
-                                      "(SUM(ISNULL(tblStrItems.dispatch_quantity, 0)) - sum(ISNULL(ChildStrs.ChildStrQty,0)) - SUM(isnull(tblStrItemAdjustment.str_Shop_Adj,0)))*" & _
-                                      " sum( DISTINCT ISNULL(tblDefProductPrice.product_price, 0)) AS TotalAmount " & _
+                                      "SUM((ISNULL(tblStrItems.dispatch_quantity, 0) - ISNULL(ChildStrs.ChildStrQty,0) - isnull(tblStrItemAdjustment.str_Shop_Adj,0))*" & _
+                                      " ISNULL(tblDefProductPrice.product_price, 0)) AS TotalAmount " & _
                                       "FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblProductItem ON tblStrItems.Product_Item_ID = tblProductItem.Product_Item_ID LEFT OUTER JOIN " & _
                                       "tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND " & _
                                       "       tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND " & _
@@ -1253,17 +1263,16 @@ Public Class rptShopInterTransferReport
     End Function
 
     ''' <summary>
-    ''' Same as GetStockOut for receivers in shop group 2. The outer filter accepts only
-    ''' 'Dispatched' and 'Inventory Update', so 'Inventory Adjusted' dispatches are not counted
-    ''' here. The chained-STR subquery still takes all three statuses.
+    ''' Same as GetStockOut for receivers in shop group 2. The outer filter and the chained-STR
+    ''' subquery both take 'Dispatched', 'Inventory Update' and 'Inventory Adjusted'.
     ''' </summary>
     Private Function GetStockOutS(ByVal strShopId As String, ByVal dtSD As DateTime, ByVal dtED As DateTime, ByVal strWhereCertia As String) As DataTable
         Try
             Dim strCaltype As String = "SELECT tblStrs.dispatch_shop_id , " & _
                                       "(SUM(  ISNULL(tblStrItems.dispatch_quantity, 0)) - SUM( ISNULL(ChildStrs.ChildStrQty, 0)) " & _
                                       " - ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0)) AS STockOutqty, " & _
-                                      "(SUM(ISNULL(tblStrItems.dispatch_quantity, 0)) - sum(ISNULL(ChildStrs.ChildStrQty,0)) - SUM(isnull(tblStrItemAdjustment.str_Shop_Adj,0)))*" & _
-                                      " sum( DISTINCT ISNULL(tblDefProductPrice.product_price, 0)) AS TotalAmount " & _
+                                      "SUM((ISNULL(tblStrItems.dispatch_quantity, 0) - ISNULL(ChildStrs.ChildStrQty,0) - isnull(tblStrItemAdjustment.str_Shop_Adj,0))*" & _
+                                      " ISNULL(tblDefProductPrice.product_price, 0)) AS TotalAmount " & _
                                       "FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblProductItem ON tblStrItems.Product_Item_ID = tblProductItem.Product_Item_ID LEFT OUTER JOIN " & _
                                       "tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND " & _
                                       "       tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND " & _
@@ -1282,7 +1291,7 @@ Public Class rptShopInterTransferReport
                                       " GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON" & _
                                       " tblStrItems.str_id = ChildStrs.ParentStrID AND" & _
                                       " tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID" & _
-                                     " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update'  ) AND (tblStrs.dispatch_shop_id = " & strShopId & ")  AND " & strWhereCertia & " AND (tblStrs.dispatch_date BETWEEN '" & dtSD.Date.ToString("yyyy-MM-dd") & "' AND '" & dtED.Date.ToString("yyyy-MM-dd") & "') AND (tblDefProductPrice.end_date IS NULL) AND (tblDefShops.shop_group_id =2) GROUP BY tblStrs.dispatch_shop_id" & " ORDER BY tblStrs.dispatch_shop_id"
+                                     " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_shop_id = " & strShopId & ")  AND " & strWhereCertia & " AND (tblStrs.dispatch_date BETWEEN '" & dtSD.Date.ToString("yyyy-MM-dd") & "' AND '" & dtED.Date.ToString("yyyy-MM-dd") & "') AND (tblDefProductPrice.end_date IS NULL) AND (tblDefShops.shop_group_id =2) GROUP BY tblStrs.dispatch_shop_id" & " ORDER BY tblStrs.dispatch_shop_id"
 
             Return (New DALReports).GetDataTable(strCaltype)
 
