@@ -247,7 +247,7 @@ Public Class rptShopReplicationStatus
                                   "inner join (select shop_id, config_value from tblShopConfiguration where shop_id in (" &
                                   lstShopInfo.SelectedIDs &
                                   ") and (CONVERT(datetime, config_value) between '" &
-                                   dtpFromDate.Value.Date & " 00:00:00 AM' and '" & dtpToDate.Value.Date & " 11:59:59 PM') and config_name = 'LastSyncDateTime') DT on DT.Shop_id = tblDefShops.Shop_ID where tblDefShops.IsReplecatedShop = 1"
+                                   dtpFromDate.Value.Date.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & " 00:00:00' and '" & dtpToDate.Value.Date.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & " 23:59:59') and config_name = 'LastSyncDateTime') DT on DT.Shop_id = tblDefShops.Shop_ID where tblDefShops.IsReplecatedShop = 1"
 
 
             Dim objDT As DataTable = New DALReports().GetDataTable(strQuery, Nothing, CommandType.Text)
