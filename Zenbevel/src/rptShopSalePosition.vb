@@ -115,7 +115,7 @@ Public Class rptShopSalePosition
         Dim strView As String
         ' Converting the day text back to datetime lets rows sort by date, not alphabetically
         ' by month name. ABS shows discounts as positive amounts.
-        strView = " SELECT   TOP 100 PERCENT  '[  ' + tblDefShops.shop_code + ' ] ' + tblDefShops.shop_name AS Shop,CONVERT(datetime, S.SalesDate) AS SalesDate, Isnull(S.SalesAmount,0)as SalesAmount ,isnull(S.ReturnAmount,0) As ReturnAmount,isnull(Abs(S.NetDisc),0) as NetDisc ,isnull(S.TotalValue,0) as TotalValue, isnull(tblSaleCredit.SalesAmount,0) as CSales,isnull(tblSaleCredit.ReturnAmount,0) as CReturn,isnull(abs(tblSaleCredit.NetDisc),0) as CDisc,isnull(tblSaleCredit.TotalValue,0) as CTotal,isnull(CustOrder.Cash,0) as Cash,isnull(CustOrder.CC,0) as CC ,(isnull(CustOrder.Cash,0) + Isnull(CustOrder.CC,0)) as CustTotal"
+        strView = " SELECT   TOP 100 PERCENT  '[  ' + tblDefShops.shop_code + ' ] ' + tblDefShops.shop_name AS Shop,CONVERT(datetime, ISNULL(S.SalesDate, tblSaleCredit.SalesDate)) AS SalesDate, Isnull(S.SalesAmount,0)as SalesAmount ,isnull(S.ReturnAmount,0) As ReturnAmount,isnull(Abs(S.NetDisc),0) as NetDisc ,isnull(S.TotalValue,0) as TotalValue, isnull(tblSaleCredit.SalesAmount,0) as CSales,isnull(tblSaleCredit.ReturnAmount,0) as CReturn,isnull(abs(tblSaleCredit.NetDisc),0) as CDisc,isnull(tblSaleCredit.TotalValue,0) as CTotal,isnull(CustOrder.Cash,0) as Cash,isnull(CustOrder.CC,0) as CC ,(isnull(CustOrder.Cash,0) + Isnull(CustOrder.CC,0)) as CustTotal"
         strView &= vbCrLf & "     FROM         tblDefShops LEFT OUTER JOIN"
         ' The first 11 characters of CONVERT style 100 hold the month abbreviation, day and
         ' year with no time part. All sales from one calendar day therefore fall into one
@@ -151,7 +151,7 @@ Public Class rptShopSalePosition
             ' same order as the dates, and BETWEEN includes both end days whole.
             strView &= vbCrLf & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN  '" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "' AND '" & Format(dtpToDate.Value, "yyyy-MM-dd") & "' ) "
         End If
-        strView &= vbCrLf & "  GROUP BY tblSales.shop_id,  Left(CONVERT(varchar, tblSales.sale_date, 100),11)) S ON tblDefShops.shop_id = S.shop_id LEFT OUTER JOIN"
+        strView &= vbCrLf & "  GROUP BY tblSales.shop_id,  Left(CONVERT(varchar, tblSales.sale_date, 100),11)) S FULL OUTER JOIN"
         strView &= vbCrLf & "   (SELECT    tblSales.shop_id,  Left(CONVERT(varchar, tblSales.sale_date, 100),11) AS SalesDate,"
         strView &= vbCrLf & "                       SUM(CASE WHEN tblsaleslineitems.qty > 0 THEN (tblsaleslineitems.qty * tblsaleslineitems.unit_price) END) AS SalesAmount,"
         strView &= vbCrLf & "                      Isnull(SUM(CASE WHEN tblsaleslineitems.qty < 0 THEN ABS(tblsaleslineitems.qty * tblsaleslineitems.unit_price) END),0) AS ReturnAmount,"
@@ -169,9 +169,9 @@ Public Class rptShopSalePosition
         If chkSelectedDate.Checked Then
             strView &= vbCrLf & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN  '" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "' AND '" & Format(dtpToDate.Value, "yyyy-MM-dd") & "' ) "
         End If
-        ' Card sales join on S.SalesDate, so they appear only on days that also have a
-        ' cash-sales row for the shop.
-        strView &= vbCrLf & "   GROUP BY tblSales.shop_id,  Left(CONVERT(varchar, tblSales.sale_date, 100),11)) tblSaleCredit On  tblDefShops.shop_id = tblSaleCredit.shop_id and tblSaleCredit.SalesDate =S.SalesDate"
+        ' Card and cash day rows are matched on shop and day with a full outer join, so a
+        ' day with only card sales still appears.
+        strView &= vbCrLf & "   GROUP BY tblSales.shop_id,  Left(CONVERT(varchar, tblSales.sale_date, 100),11)) tblSaleCredit On  S.shop_id = tblSaleCredit.shop_id and tblSaleCredit.SalesDate =S.SalesDate ON tblDefShops.shop_id = ISNULL(S.shop_id, tblSaleCredit.shop_id)"
         strView &= vbCrLf & "   LEFT OUTER JOIN"
         ' Advance and balance payments each count as cash or card, depending on their own card
         ' id. For example, a cash advance of 200 and a card balance of 300 give Cash 200, CC
@@ -186,11 +186,11 @@ Public Class rptShopSalePosition
         If chkSelectedDate.Checked Then
             strView &= vbCrLf & " AND (order_date BETWEEN  '" & Format(dtpFromDate.Value, "yyyy-MM-dd") & "' AND '" & Format(dtpToDate.Value, "yyyy-MM-dd") & "' )"
         End If
-        ' Order payments match only rows whose order_date equals the S day text.
-        strView &= vbCrLf & "   GROUP BY shop_id, order_date) CustOrder On  tblDefShops.shop_id = CustOrder.shop_id and CustOrder.order_date =S.SalesDate"
+        ' Order payments match only rows whose order_date equals the row's day text.
+        strView &= vbCrLf & "   GROUP BY shop_id, order_date) CustOrder On  tblDefShops.shop_id = CustOrder.shop_id and CustOrder.order_date =ISNULL(S.SalesDate, tblSaleCredit.SalesDate)"
         ' The outer query starts from tblDefShops with LEFT JOINs. A selected shop with no
         ' sales still gets a row with zero amounts and no date.
-        strView &= vbCrLf & "   Where 1=1 " & IIf(lstShopInfo.SelectedIDs = "", "", "  AND tblDefShops.shop_id IN (" & lstShopInfo.SelectedIDs & ") ") & " ORDER BY '[  ' + dbo.tblDefShops.shop_code + ' ] ' + dbo.tblDefShops.shop_name, CONVERT(datetime, S.SalesDate) "
+        strView &= vbCrLf & "   Where 1=1 " & IIf(lstShopInfo.SelectedIDs = "", "", "  AND tblDefShops.shop_id IN (" & lstShopInfo.SelectedIDs & ") ") & " ORDER BY '[  ' + dbo.tblDefShops.shop_code + ' ] ' + dbo.tblDefShops.shop_name, CONVERT(datetime, ISNULL(S.SalesDate, tblSaleCredit.SalesDate)) "
 
         ' vwShopSalesPosition is one shared database object, rebuilt with the current
         ' selections on every run. TOP 100 PERCENT in the SELECT is what lets SQL Server
