@@ -331,6 +331,7 @@ Public Class rptShopWiseSalesReport
             End If
         Catch ex As Exception
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
