@@ -276,6 +276,8 @@ Public Class uiCtrlCustomerCode
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If objfrmCustomerHelp IsNot Nothing Then objfrmCustomerHelp.Dispose()
         End Try
     End Sub
 #End Region
@@ -459,17 +461,21 @@ Public Class uiCtrlCustomerCode
             If Not IsNothing(dvCustomer) AndAlso dvCustomer.Count > 0 Then
                 ' A 16-character Customer No is reduced to characters 5–10, a dash, then
                 ' characters 15–16. That gives the 9-character "######-##" shape, which Validating
-                ' below resolves.
+                ' below resolves. A shorter one (a one-digit percentage code) gives the same shape
+                ' from characters 5–10 and its last two characters.
                 If Len(dvCustomer(0)("Customer No").ToString) = 16 Then
                     strCardSerial = Mid(dvCustomer(0)("Customer No").ToString, 5, 6)
                     strCardSerial = strCardSerial & "-" & Mid(dvCustomer(0)("Customer No").ToString.Trim, 15, 2)
                     txtCustomerCode.Text = strCardSerial
+                Else
+                    strCardSerial = Mid(dvCustomer(0)("Customer No").ToString, 5, 6) & "-" & Microsoft.VisualBasic.Right(dvCustomer(0)("Customer No").ToString.Trim, 2)
                 End If
                 txtCustomerCode.Text = strCardSerial
                 Dim objCancelEventArgs As New CancelEventArgs(False)
                 txtCustomerCode_Validating(txtCustomerCode, objCancelEventArgs)
             End If
         Catch ex As Exception
+            ShowErrorMessage(ex.Message)
 
         End Try
 
