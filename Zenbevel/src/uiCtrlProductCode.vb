@@ -729,8 +729,11 @@ Public Class uiCtrlProductCode
                 ' Validating is detached while GetProduct runs, so a handler that moves focus does
                 ' not start a second lookup of the same code. It is attached again right after.
                 RemoveHandler Me.txtProductCode.Validating, AddressOf Me.txtProductCode_Validating
-                RaiseEvent GetProduct(Me)
-                AddHandler Me.txtProductCode.Validating, AddressOf Me.txtProductCode_Validating
+                Try
+                    RaiseEvent GetProduct(Me)
+                Finally
+                    AddHandler Me.txtProductCode.Validating, AddressOf Me.txtProductCode_Validating
+                End Try
             End If
             ' The mask is cleared before the text is rewritten and applied again below. It is set
             ' only when a product or SKU help key is configured.
@@ -953,12 +956,19 @@ execute:
                     ' is 1.
                     If Me.txtProductCode.Text.Trim.Length > 0 And Not ProductNoLength = Me.txtProductCode.Text.Trim.Length Then
                         If GetSystemConfigurationValue("Defualt_Scanning_Mode") = 1 Then
-                            ' The replayed F8 switches back to standard mode only while
-                            ' AllowiWeightBarCodeScanning is on. The replayed Enter then takes the
-                            ' standard lookup branch.
+                            ' The replayed F8 switches back to standard mode while
+                            ' AllowiWeightBarCodeScanning is on, and otherwise the mode is set
+                            ' directly. The replayed Enter then takes the standard lookup branch.
+                            ' Both set the mask, which under Mono drops the text, so the code is
+                            ' put back after.
+                            Dim strCode As String = Me.txtProductCode.Text
                             Dim key As KeyEventArgs = New KeyEventArgs(Keys.F8)
                             txtProductCode_KeyUp(txtProductCode, key)
                             key = Nothing
+                            If _ScanningMode = BarCodeStyles.WeightBarCode Then
+                                ScanningMode = BarCodeStyles.StandardBarCode
+                            End If
+                            Me.txtProductCode.Text = strCode
                             Dim key2 As KeyEventArgs = New KeyEventArgs(Keys.Enter)
                             txtProductCode_KeyUp(txtProductCode, key2)
                             key2 = Nothing
@@ -1161,6 +1171,8 @@ execute:
                 frm.Close()
             End If
         Catch ex As Exception
+            frm.Tag = Nothing
+            ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
