@@ -186,7 +186,7 @@ Public Class uiCtrlReportTemplate
 
         End Get
         Set(ByVal value As Boolean)
-            _IsBasicReport = False
+            _IsBasicReport = value
         End Set
     End Property
     Private _ReportReference As String = String.Empty
@@ -300,7 +300,9 @@ Public Class uiCtrlReportTemplate
             ApplyStyleSheet(frm, frm.Name, "Form")
             ' The list is reloaded only on OK. Reloading reselects the default template and
             ' reapplies its filters.
-            If frm.ShowDialog() = DialogResult.OK Then
+            Dim dlgResult As DialogResult = frm.ShowDialog()
+            frm.Dispose()
+            If dlgResult = DialogResult.OK Then
                 loadTemplateCombo(Me._Form)
 
             End If
