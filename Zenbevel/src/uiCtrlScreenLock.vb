@@ -21,6 +21,7 @@ Public Class uiCtrlScreenLock
             ' unlocking.
             frmLoc.ShowDialog()
             frmLoc.Close()
+            frmLoc.Dispose()
             frmLoc = Nothing
             ' A control with no parent form raises no login request.
             If Me.ParentForm Is Nothing Then
