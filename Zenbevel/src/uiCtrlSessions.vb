@@ -88,6 +88,7 @@ Public Class uiCtrlSessions
             System.Windows.Forms.Application.DoEvents()
             ApplyStyleSheet(FrmSession, EnumProjectForms.frmPhysicalAuditSession.ToString)
             FrmSession.ShowDialog()
+            FrmSession.Dispose()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -119,6 +120,7 @@ Public Class uiCtrlSessions
                 frmSessions.STRAction = mstrSTRAction
             End If
             frmSessions.ShowDialog()
+            frmSessions.Dispose()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
