@@ -67,12 +67,12 @@ Partial Public Class frmShopDailyPOSClosing
         Dim strSql As String = ""
         ' This is the line discount times qty, minus the adjustment_amount total of card sales in
         ' the same window, e.g. 30 - 5 = 25. If no sale in the window has an adjustment, the
-        ' subquery is NULL, the whole difference is NULL, and 0 is returned.
+        ' subquery counts as 0.
         strSql = " SELECT ( SUM(tblSalesLineItems.product_discount_amount * tblSalesLineItems.qty) - " & _
-                " ( SELECT sum(tblSales.adjustment_amount) AS adjust " & _
+                " ISNULL(( SELECT sum(tblSales.adjustment_amount) AS adjust " & _
                 " From tblSales WHERE tblSales.credit_card_id IS NOT NULL AND tblSales.sale_date >= '" & LastClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
                     " AND tblSales.sale_date <= '" & CurrentClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
-                " And tblSales.shop_id = " & Val(ShopID) & " AND tblSales.Pos_Code = '" & Replace(POSCode, "'", "''") & "')) AS CashProductDisc " & _
+                " And tblSales.shop_id = " & Val(ShopID) & " AND tblSales.Pos_Code = '" & Replace(POSCode, "'", "''") & "'), 0)) AS CashProductDisc " & _
                 "FROM tblSales INNER JOIN " & _
                 " tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id " & _
                 " WHERE(tblSales.credit_card_id IS NOT NULL) AND tblSales.sale_date >= '" & LastClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
@@ -97,12 +97,12 @@ Partial Public Class frmShopDailyPOSClosing
 
         Dim strSql As String = ""
         ' Same formula as the card version, restricted to sales with no credit_card_id, e.g. 40 -
-        ' 10 = 30. A NULL adjustment total likewise makes the result 0.
+        ' 10 = 30. A NULL adjustment total likewise counts as 0.
         strSql = " SELECT ( SUM(tblSalesLineItems.product_discount_amount * tblSalesLineItems.qty) - " & _
-                " ( SELECT sum(tblSales.adjustment_amount) AS adjust " & _
+                " ISNULL(( SELECT sum(tblSales.adjustment_amount) AS adjust " & _
                 " From tblSales WHERE tblSales.credit_card_id IS NULL AND tblSales.sale_date >= '" & LastClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
                     " AND tblSales.sale_date <= '" & CurrentClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
-                " And tblSales.shop_id = " & Val(ShopID) & " AND tblSales.Pos_Code = '" & Replace(POSCode, "'", "''") & "')) AS CashProductDisc " & _
+                " And tblSales.shop_id = " & Val(ShopID) & " AND tblSales.Pos_Code = '" & Replace(POSCode, "'", "''") & "'), 0)) AS CashProductDisc " & _
                 "FROM tblSales INNER JOIN " & _
                 " tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id " & _
                 " WHERE(tblSales.credit_card_id Is NULL) AND tblSales.sale_date >= '" & LastClosingDate.ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _
