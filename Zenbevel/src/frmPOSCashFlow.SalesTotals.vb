@@ -296,18 +296,18 @@ Partial Public Class frmPOSCashFlow
         ' (-1) = 5; with adjustments of 1 the result is 4. The subquery must use the same filters
         ' as the outer query, or the adjustments would cover other sales.
         strQuery = " SELECT (SUM(tblSalesLineItems.product_discount_amount * tblSalesLineItems.qty) - " & _
-              " (SELECT sum(tblSales.adjustment_amount) AS adjust " & _
+              " ISNULL((SELECT sum(tblSales.adjustment_amount) AS adjust " & _
               " From tblSales " & _
               " WHERE tblSales.credit_card_id IS NULL " & _
               " And isCreditSale is NULL " & _
-              " AND (tblSales.sale_date <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt") & "' ) and tblSales.sale_date > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "'  AND tblSales.shop_id = " & UilstShop.SelectedIDs & " AND tblSales.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "')) AS CashProductDisc " & _
+              " AND (tblSales.sale_date <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt") & "' ) and tblSales.sale_date > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "'  AND tblSales.shop_id = " & UilstShop.SelectedIDs & " AND tblSales.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "'), 0)) AS CashProductDisc " & _
               " FROM tblSales INNER JOIN  tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id " & _
               " WHERE (tblSales.credit_card_id IS NULL) And isCreditSale is NULL AND  (tblSales.sale_date <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt") & "' ) and tblSales.sale_date > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "' AND (tblSales.shop_id = " & UilstShop.SelectedIDs & ") " & _
               " AND tblSales.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "' "
 
         DTProductDisc = dalSetProductDisc.ReturnDataRow(strQuery)
 
-        ' If either sum is NULL, the subtraction is NULL and the method returns 0.
+        ' A NULL adjustment sum counts as 0; with no line items the result is NULL and 0 is returned.
         If Not DTProductDisc Is Nothing Then
             If Not IsDBNull(DTProductDisc(0)) Then
                 dblProductDisc = CDbl(DTProductDisc(0))
