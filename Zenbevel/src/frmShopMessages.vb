@@ -272,6 +272,7 @@ Public Class frmShopMessages : Implements IGeneral
         Catch exc As Exception
             ShowErrorMessage(exc.Message)
         End Try
+        Return ReturnValue
     End Function
 
     Private Sub frmShopMessages_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
