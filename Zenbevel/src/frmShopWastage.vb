@@ -435,8 +435,9 @@ Public Class frmShopWastage
                           " tblDefLineItems.line_item_id = tblDefSizes.line_item_id ON" & _
                           " tblDefCombinitions.combinition_id = tblProductItem.Combinition_id " & _
                           " WHERE (tblProductItem.Product_ID IN (" & lstProducts.SelectedIDs & " )) AND " & _
-                          " (tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")) AND (tblShopWastageDetails.Shop_ID IN (" & _
-                           lstShopInfo.SelectedIDs & ")) AND (tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & "))" & _
+                          " (tblProductItem.Size_ID IN (" & lstSizes.SelectedIDs & ")) AND " & _
+                          IIf(lstShopInfo.SelectedIDs.Trim <> "", "(tblShopWastageDetails.Shop_ID IN (" & lstShopInfo.SelectedIDs & ")) AND ", "") & _
+                          "(tblDefLineItems.line_item_id IN (" & lstLineItems.SelectedIDs & "))" & _
                           " AND (tblDefWastages.field_name = '" & IIf(Me.cmbSummaries.Text = "Physical Inventory Wastage", "PhyInv Wastage", "STR Wastage") & "') " & _
                             IIf(lstColors.SelectedIDs.Length > 0, " AND tblProductItem.Combinition_id IN (" & lstColors.SelectedIDs & ")", "") & _
                             "  GROUP BY tblDefShops.shop_name, tblDefProducts.Product_number + N'-' + tblDefSizes.field_code + N'-' + tblDefCombinitions.field_code, tblDefCombinitions.field_name, tblDefWastages.field_name" & _
