@@ -51,4 +51,24 @@ Public Class OpeningBalanceTests
         Assert.Null(ShopAccountData.Row("SELECT SDR_ID FROM tblShopDailyReport WHERE Shop_ID = " & intNoReport))
     End Sub
 
+    ''' <summary>
+    ''' A shop's credit card cell cleared on the screen and only its franchise amount entered: the
+    ''' amount is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub FranchiseAmountIsSavedWithTheCardCellCleared()
+        Dim intShopID As Integer = ShopAccountData.NewShop(1)
+        Dim intSDR As Integer = DailyReport(intShopID, Date.Today.AddDays(-1))
+        ShopAccountForms.SignIn(intShopID)
+        Using frm As New Zenbevel.frmShopOpenningBalanceForCreditCardAndFrenchise
+            frm.Show()
+            Dim dtShops As DataTable = CType(Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Dim drShop As DataRow = dtShops.Select("ShopID = " & intShopID)(0)
+            drShop("CC") = DBNull.Value
+            drShop("Franchise") = 300
+            Ctl(Of System.Windows.Forms.Button)(frm, "btnSave").PerformClick()
+        End Using
+        Assert.Equal(300D, CDec(ShopAccountData.Row("SELECT Frenchise_Closing_PayableTo_HO FROM tblDefShopOpenBalance WHERE sdr_ref_id = " & intSDR)(0)))
+    End Sub
+
 End Class
