@@ -72,4 +72,32 @@ Public Class ShopStockAuditTests
         Assert.Equal("POS is closed before the requested Transaction Date", ex.Message)
     End Sub
 
+    ''' <summary>
+    ''' The newer of two audits opened on the entry tab, then the older one selected on the Records
+    ''' tab and deleted: the older one goes, the newer one stays.
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteOnTheRecordsTabDeletesTheSelectedAudit()
+        Dim objShop As New StockAuditShop
+        Dim objOlder As ShopStockAudit = NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)
+        Assert.True(New ShopStockAuditDAL().Add(objOlder))
+        Dim objNewer As ShopStockAudit = NewAudit(objShop.ShopID, objShop.ItemB, 60, 3)
+        Assert.True(New ShopStockAuditDAL().Add(objNewer))
+        StockAuditData.SignIn("admin", objShop.ShopID)
+        Using frm As New Zenbevel.frmShopStockAudit
+            frm.Show()
+            Dim grdAudits As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecord")
+            Dim tabAudit As System.Windows.Forms.TabControl = TestHelpers.Ctl(Of System.Windows.Forms.TabControl)(frm, "TabShopStockAduit")
+            ' The list shows the older audit first; the newer one is opened as by a double click.
+            grdAudits.Row = 1
+            GetType(Zenbevel.frmShopStockAudit).GetMethod("grdAllRecord_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {grdAudits, EventArgs.Empty})
+            tabAudit.SelectedIndex = 1
+            grdAudits.Row = 0
+            TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnDelete").PerformClick()
+        End Using
+        Dim dtList As DataTable = New ShopStockAuditDAL().GetAll(" Where (SSA.shop_id='" & objShop.ShopID & "')")
+        Assert.Equal(1, dtList.Rows.Count)
+        Assert.Equal(objNewer.ShopStockAuditNo, CInt(dtList.Rows(0)("Audit No")))
+    End Sub
+
 End Class
