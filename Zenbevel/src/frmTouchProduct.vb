@@ -876,14 +876,15 @@ Public Class frmTouchProduct
         Try
             objTPList.Clear()
             ' Index 0 loads the products of group ID 0. Button states change only while the
-            ' products tab is showing.
+            ' products tab is showing or, called from the tab's Selecting with the tab control as
+            ' sender, being entered.
             If cboProductGroup.SelectedIndex >= 0 Then
                 intGroupId = cboProductGroup.SelectedValue
                 dtall = tdDAL.GetAllTuochProducts(intGroupId)
                 GridProductDefinition.DataSource = dtall
                 GridProductDefinition.RetrieveStructure()
                 ApplyProductGridSettings()
-                If tabTouchGroupDefinition.SelectedIndex = 1 Then
+                If tabTouchGroupDefinition.SelectedIndex = 1 OrElse sender Is tabTouchGroupDefinition Then
                     If GridProductDefinition.RowCount > 0 Then
                         ApplySecurity(EnumDataMode.Update, 1)
                         chack = True
@@ -893,7 +894,8 @@ Public Class frmTouchProduct
                 End If
             End If
         Catch ex As Exception
-
+            GridProductDefinition.DataSource = Nothing
+            ModUtlGlobalFunctions.ShowErrorMessage(ex.Message)
         End Try
     End Sub
     Dim delDT As New DataTable
@@ -935,7 +937,8 @@ Public Class frmTouchProduct
             cboProductGroup_SelectedIndexChanged(Nothing, Nothing)
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
+            objTPList.Clear()
+            Throw ex
 
         End Try
     End Sub
@@ -1002,7 +1005,7 @@ Public Class frmTouchProduct
                 RemoveHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
                 AddHandler grdAllRecords.SelectionChanged, AddressOf grdAllRecords_SelectionChanged
             Else
-                cboProductGroup_SelectedIndexChanged(Nothing, Nothing)
+                cboProductGroup_SelectedIndexChanged(sender, Nothing)
             End If
         Catch ex As Exception
 
