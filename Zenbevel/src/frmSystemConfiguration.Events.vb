@@ -316,9 +316,9 @@ Partial Public Class frmSystemConfiguration
             builder.AppendLine("12 no is just flag for cost price visiblity and not affective on sequence")
             builder.AppendLine("e.g. 4,1,5")
 
-            ' Help.ShowPopup takes screen coordinates, so the popup sits 225 pixels right of the
-            ' button's form X at a fixed screen Y of 500.
-            Help.ShowPopup(btnProductAttricuteSelectionHelp, builder.ToString, New Point(btnProductAttricuteSelectionHelp.Location.X + 225, 500))
+            ' Help.ShowPopup takes screen coordinates, so the popup is placed from the button's
+            ' screen position, just below it.
+            Help.ShowPopup(btnProductAttricuteSelectionHelp, builder.ToString, btnProductAttricuteSelectionHelp.PointToScreen(New Point(0, btnProductAttricuteSelectionHelp.Height)))
         Catch ex As Exception
         End Try
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class frmSystemConfiguration
             builder.AppendLine("14-17 is price length")
             builder.AppendLine("and the last one is weight divisor")
 
-            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, New Point(btnWeightedBarcodePatternHelp.Location.X + 110, 500))
+            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, btnWeightedBarcodePatternHelp.PointToScreen(New Point(0, btnWeightedBarcodePatternHelp.Height)))
         Catch ex As Exception
 
         End Try
@@ -363,7 +363,7 @@ Partial Public Class frmSystemConfiguration
             builder.AppendLine("")
             builder.AppendLine("Note: You can write any message,  put * where you want to put Company Name plus Shop Code and put # where you want to put invoice amount.")
 
-            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, New Point(btnWeightedBarcodePatternHelp.Location.X + 110, 500))
+            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, Button1.PointToScreen(New Point(0, Button1.Height)))
         Catch ex As Exception
 
         End Try
@@ -374,7 +374,7 @@ Partial Public Class frmSystemConfiguration
             Dim builder As New StringBuilder
             builder.AppendLine("You can also send an SMS copy to some person in management or in Head Office, for this you have to give that person CELL #.")
 
-            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, New Point(btnWeightedBarcodePatternHelp.Location.X + 110, 500))
+            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, Button2.PointToScreen(New Point(0, Button2.Height)))
         Catch ex As Exception
 
         End Try
@@ -393,7 +393,7 @@ Partial Public Class frmSystemConfiguration
             builder.AppendLine("")
             ' The logo is looked up by the fixed file name Logo.jpg in that folder.
             builder.AppendLine("Note: Company Logo should be place with the name of 'Logo.jpg'")
-            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, New Point(btnWeightedBarcodePatternHelp.Location.X + 110, 500))
+            Help.ShowPopup(btnWeightedBarcodePatternHelp, builder.ToString, Button3.PointToScreen(New Point(0, Button3.Height)))
         Catch ex As Exception
 
         End Try
