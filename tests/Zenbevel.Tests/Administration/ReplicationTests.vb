@@ -64,7 +64,7 @@ Public Class ReplicationTests
 
     ''' <summary>
     ''' Data synchronisation of the shop with head office connected: the queues are sent and
-    ''' received through the publisher (the procedures take it as a bare word), ending with the
+    ''' received through the publisher (the procedures take it as a quoted string), ending with the
     ''' completion message. The screen reads the one shop that a user is tied to, so the other
     ''' users' shops are set aside meanwhile.
     ''' </summary>
@@ -85,6 +85,33 @@ Public Class ReplicationTests
                                                 Assert.Equal("Status : " & AdministrationEnv.Message("gMsgStartMergReplInfo"), TestHelpers.Ctl(Of Label)(frm, "lblStatus").Text)
                                             End Using
                                         End Sub)
+        Finally
+            For Each drShop As DataRow In dtShops.Rows
+                AdministrationEnv.Scalar("UPDATE tblSecurityUser SET shop_id = @Shop WHERE user_id = @User", New SqlParameter("@Shop", drShop("shop_id")), New SqlParameter("@User", drShop("user_id")))
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A publisher named as server and port, as seeded ("127.0.0.1,1433"), is quoted in the
+    ''' procedure names and arguments, so the synchronisation runs to its end as with a plain name.
+    ''' </summary>
+    <Fact>
+    Public Sub DataSynchronisationWithAServerAndPortPublisherEnds()
+        AdministrationEnv.SignIn()
+        Dim intUser As Integer = CInt(AdministrationEnv.Scalar("SELECT MIN(user_id) FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0"))
+        Dim dtShops As DataTable = New DALReports().GetDataTable("SELECT user_id, shop_id FROM tblSecurityUser WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        AdministrationEnv.Scalar("UPDATE tblSecurityUser SET shop_id = 0 WHERE ISNULL(shop_id, 0) <> 0 AND user_id <> " & intUser)
+        Try
+            WithPublisher("127.0.0.1,1433", Sub()
+                                                Using frm As New Zenbevel.frmSychData
+                                                    frm.Show()
+                                                    TestHelpers.Ctl(Of Button)(frm, "cmdConnect").PerformClick()
+                                                    AdministrationEnv.Messages.Clear()
+                                                    TestHelpers.Ctl(Of Button)(frm, "cmdStartReplication").PerformClick()
+                                                    Assert.Equal({AdministrationEnv.Message("gMsgReplicationCompConfirm")}, AdministrationEnv.Messages.ToArray())
+                                                End Using
+                                            End Sub)
         Finally
             For Each drShop As DataRow In dtShops.Rows
                 AdministrationEnv.Scalar("UPDATE tblSecurityUser SET shop_id = @Shop WHERE user_id = @User", New SqlParameter("@Shop", drShop("shop_id")), New SqlParameter("@User", drShop("user_id")))
