@@ -149,6 +149,28 @@ Public Class PriceScreenTests
         Assert.Equal(strName, New DALReports().ReturnDataRow("SELECT item_name FROM tblDefProducts WHERE product_id = " & objProduct.ProductID)(0).ToString)
     End Sub
 
+    ''' <summary>
+    ''' A product name typed with two periods is kept as typed; only the amount columns refuse a
+    ''' second period.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductNameWithPeriodsIsKeptAsTyped()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        ProductData.NewProduct(objLineItem, 60)
+        ProductForms.SignInWithLists()
+        Dim strName As String = TestHelpers.Unique("Vit. C. ")
+        Using frm As New Zenbevel.frmUpdateProductInformation
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            Application.DoEvents()
+            Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GrdAllRecords")
+            ' As the grid raises it when the edited Product Name cell (column 3) is left.
+            Dim e As New Janus.Windows.GridEX.UpdatingCellEventArgs(grd.RootTable.Columns(3), "Old name", strName)
+            GetType(Zenbevel.frmUpdateProductInformation).GetMethod("GrdAllRecords_UpdatingCell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {grd, e})
+            Assert.Equal(strName, e.Value)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DiscountListsStartWithTheSelectRow()
         ProductForms.SignInWithLists()
