@@ -27,6 +27,28 @@ Public Class ConfigurationScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An empty STR auto-process setting, as the validation utility inserts a missing key, shows
+    ''' its box unticked, and the screen opens with the other settings shown.
+    ''' </summary>
+    <Fact>
+    Public Sub EmptySTRAutoProcessSettingShowsUnticked()
+        Dim strOld As String = ConfigValue("STR_Auto_Process")
+        Call New SystemConfigurationDAL().UpdateRCMSKey("STR_Auto_Process", "")
+        SignIn()
+        Dim frmConfig As New Zenbevel.frmSystemConfiguration
+        Try
+            frmConfig.Show()
+            Application.DoEvents()
+            Assert.False(Ctl(Of CheckBox)(frmConfig, "chkSTRAutoProcess").Checked)
+            Assert.Equal(ConfigValue("Invoice_Caption"), Ctl(Of TextBox)(frmConfig, "txtCaption").Text)
+        Finally
+            frmConfig.Dispose()
+            Call New SystemConfigurationDAL().UpdateRCMSKey("STR_Auto_Process", strOld)
+            Zenbevel.ModUtlGlobalFunctions.AddSystemConfigurationListToHashTable()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ValidationFindsAndInsertsAMissingConfigurationKey()
         SignIn()
