@@ -49,6 +49,58 @@ Public Class ConfigurationScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Deleting a toolbar row moves the rows below it up one slot, and their icons with them: the
+    ''' update saves the second button, now the first, with its own icon.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletedToolbarRowTakesItsIconAlong()
+        SignIn()
+        Dim objDAL As New ToolBarCustomizationDAL
+        Dim lstButtons As New List(Of Model.ToolBarCustomization)
+        For Each objColour As Drawing.Color In {Drawing.Color.Red, Drawing.Color.Blue}
+            Dim objButton As New Model.ToolBarCustomization
+            objButton.Group = New Model.SecurityGroup
+            objButton.Group.GroupID = 3
+            objButton.ButtonIndex = lstButtons.Count + 1
+            objButton.Caption = ""
+            objButton.ToolTip = objColour.Name
+            objButton.LinkScreenName = If(lstButtons.Count = 0, "frmDefShop", "frmSystemConfiguration")
+            objButton.Status = True
+            objButton.SortOrder = objButton.ButtonIndex
+            Using bmpIcon As New Drawing.Bitmap(16, 16), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmpIcon), msIcon As New IO.MemoryStream
+                g.Clear(objColour)
+                bmpIcon.Save(msIcon, Drawing.Imaging.ImageFormat.Jpeg)
+                objButton.Image = msIcon.ToArray()
+            End Using
+            objButton.ActivityLog = New Model.ActivityLog
+            Logged(objButton.ActivityLog, "Toolbar Customization")
+            lstButtons.Add(objButton)
+        Next
+        Assert.True(objDAL.Add(lstButtons))
+        Dim frmToolbar As New Zenbevel.frmToolbarCustomization
+        Try
+            frmToolbar.Show()
+            Application.DoEvents()
+            Ctl(Of ComboBox)(frmToolbar, "ddlGroups").SelectedValue = 3
+            Dim grdButtons As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmToolbar, "grdAllRecords")
+            grdButtons.Row = 0
+            ' The Delete cell's button of the first row (column 10).
+            frmToolbar.GetType().GetMethod("grdAllRecords_ColumnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmToolbar, New Object() {grdButtons, New Janus.Windows.GridEX.ColumnActionEventArgs(grdButtons.RootTable.Columns(10))})
+            frmToolbar.Update()
+            Dim dtSaved As DataTable = objDAL.GetAllRecords(3)
+            Assert.Single(dtSaved.Rows)
+            Assert.Equal("Blue", dtSaved.Rows(0)("ToolTip").ToString())
+            Using msSaved As New IO.MemoryStream(CType(dtSaved.Rows(0)("Image"), Byte())), bmpSaved As New Drawing.Bitmap(msSaved)
+                Dim objPixel As Drawing.Color = bmpSaved.GetPixel(8, 8)
+                Assert.True(objPixel.B > 200 AndAlso objPixel.R < 50, objPixel.ToString())
+            End Using
+        Finally
+            frmToolbar.Dispose()
+            objDAL.Delete(3, -1, "Toolbar Customization", 1)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ValidationFindsAndInsertsAMissingConfigurationKey()
         SignIn()
