@@ -306,7 +306,7 @@ Public Class strBeforeGeneration
           Next
 
           blnSTR_Auto_Process = True
-          If Utility.Utility.GetSystemConfigurationValue("STR_Auto_Process") Then
+          If Utility.Utility.GetSystemConfigurationValue("STR_Auto_Process") <> "" AndAlso CBool(Utility.Utility.GetSystemConfigurationValue("STR_Auto_Process")) Then
 
             If IsNonReplicatedShop(CInt(dr1(0))) AndAlso IsNonReplicatedShop(SourcShopId) Then
 
