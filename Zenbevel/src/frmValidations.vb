@@ -371,9 +371,10 @@ Public Class frmValidations
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnInsertMissingTableNames_Click(sender As Object, e As EventArgs) Handles btnInsertMissingTableNames.Click
+        Dim lIndex As Integer
         Try
             Dim lxmlFormsDocument As XmlDocument, lxmlFormDetailsDocument As XmlDocument
-            Dim lxmlElement As XmlNode, lobjValidationsDAL As DAL.ValidationsDAL, lIndex As Integer
+            Dim lxmlElement As XmlNode, lobjValidationsDAL As DAL.ValidationsDAL
             Dim lxmlControlNodes As XmlNodeList
 
             lxmlFormsDocument = New XmlDocument
@@ -403,13 +404,17 @@ Public Class frmValidations
             Next
 
             ShowInformationMessage(GetMessageString("gstrMsgMissingFormsSuccess"))
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "Zenbevel Validation Utility", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            EndProgressBar(Nothing)
             lstMissingFormNames.Enabled = False
             lstMissingFormNames.DataSource = Nothing
             btnInsertMissingTableNames.Enabled = False
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Zenbevel Validation Utility", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Forms handled before the failure leave the list, so a retry inserts only the rest.
+            For lIndex = lIndex - 1 To 0 Step -1
+                CType(lstMissingFormNames.DataSource, DataTable).Rows.RemoveAt(lIndex)
+            Next
+        Finally
+            EndProgressBar(Nothing)
         End Try
     End Sub
 #End Region
