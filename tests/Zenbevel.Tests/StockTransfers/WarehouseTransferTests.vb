@@ -49,4 +49,53 @@ Public Class WarehouseTransferTests
         Assert.Equal(15.0, CDbl(drLine("Shop Qty")))
     End Sub
 
+    ''' <summary>A saved transfer of dblQty of the item to the shop, as the screen's Save makes it; its ID.</summary>
+    Private Function NewTransfer(ByVal intItem As Integer, ByVal dblQty As Double) As Integer
+        Dim objWT As New WarehouseTransfer
+        With objWT
+            .WarehouseTransferNo = WarehouseTransferDAL.GetTransferNo
+            .WarehouseTransferDate = Date.Now
+            .Comments = ""
+            .ShopID = intShop
+            .ActivityLog.ShopID = intShop
+            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.LogGroup = "Shop Activities"
+            .ActivityLog.UserID = 1
+            Dim objDetail As New WarehouseTransferDetail
+            objDetail.shop_ID = intShop
+            objDetail.Product_Item_ID = intItem
+            objDetail.ProductRate = 100
+            objDetail.TransferQty = dblQty
+            objDetail.WarehouseQty = 40
+            objDetail.ShopQty = 0
+            objDetail.RowState = "Add"
+            .TransferDetailList.Add(objDetail)
+        End With
+        Assert.True(New WarehouseTransferDAL().Add(objWT))
+        Return objWT.WarehouseTransferID
+    End Function
+
+    <Fact>
+    Public Sub DeleteOnTheRecordsTabDeletesTheTransferSelectedThere()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        StockAuditData.Receive(intShop, intItem, 40, 20, 100, Date.Today.AddDays(-1))
+        Dim intShown As Integer = NewTransfer(intItem, 5)
+        Dim intSelected As Integer = NewTransfer(intItem, 7)
+        StockAuditData.SignIn("shop", intShop)
+        Using frm As New Zenbevel.frmWarehouseTransfer
+            frm.Show()
+            Dim grdAll As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecord")
+            ' The first transfer is opened from the list (double click), then on the Records tab the
+            ' second is selected and Delete pressed.
+            grdAll.MoveTo(grdAll.GetRows().First(Function(row) CInt(row.Cells(2).Value) = intShown))
+            ConfigurationScreenTests.Click(frm, "grdAllRecord_DoubleClick")
+            TestHelpers.Ctl(Of System.Windows.Forms.TabControl)(frm, "TabTransfer").SelectedIndex = 1
+            grdAll.MoveTo(grdAll.GetRows().First(Function(row) CInt(row.Cells(2).Value) = intSelected))
+            frm.Delete()
+        End Using
+        Dim strCount As String = "SELECT COUNT(*) FROM tblWarehouseTransfer WHERE shop_id = " & intShop & " AND warehouse_transfer_id = "
+        Assert.Equal(0, CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strCount & intSelected)))
+        Assert.Equal(1, CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strCount & intShown)))
+    End Sub
+
 End Class
