@@ -252,6 +252,18 @@ Public Class PriceScreenTests
     End Sub
 
     <Fact>
+    Public Sub UserPriceDialogReadsAPriceWithAThousandsSeparator()
+        ProductForms.SignInWithLists()
+        Using frm As New Zenbevel.frmUserPrice
+            frm.Show()
+            TestHelpers.Ctl(Of TextBox)(frm, "txtPriceAndQty").Text = "1,250.5+2"
+            ProductForms.SendKeyDown(frm, Keys.Enter)
+            Assert.Equal(1250.5, frm.SalePrice)
+            Assert.Equal(2.0, frm.Qty)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AdjustmentPercentageGivesANegativeAmount()
         ProductForms.SignInWithLists()
         Using frm As New Zenbevel.frmAdjustmentPercentage
