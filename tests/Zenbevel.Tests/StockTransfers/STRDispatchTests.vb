@@ -5,6 +5,7 @@ Imports DAL
 ' STR dispatched and takes the quantities out of the shop's stock.
 ' The shop's adjustment of a dispatched STR ("Adjustment-Dispatch") takes its quantities out too.
 ' Its print of an STR with discounts shows the STR's items.
+' The warehouse stock transfer report (D-28) nets the dispatched STRs of a shop of what they sent on.
 Public Class STRDispatchTests
 
     ''' <summary>The dispatch rows of an STR as the screen builds them: every line at dblQty.</summary>
@@ -151,6 +152,39 @@ Public Class STRDispatchTests
         End Using
 
         Assert.Matches("\] 2 rows", strText)
+    End Sub
+
+    ''' <summary>A dispatched STR of today from the shop with one line of the item; its id.</summary>
+    Private Shared Function DispatchedSTR(ByVal intFromShop As Integer, ByVal intItem As Integer, ByVal dblQty As Double) As Integer
+        Dim intSTR As Integer = CInt(StockTransferData.Scalar("INSERT INTO tblStrs (str_number, dispatch_shop_id, dispatch_status, receive_shop_id, dispatch_date) VALUES ('" & TestHelpers.Unique("P4") & "', " & intFromShop & ", 'Dispatched', " & StockTransferData.Shop & ", '" & Date.Today.ToString("yyyy-MM-dd") & "') SELECT SCOPE_IDENTITY()"))
+        StockTransferData.Scalar("INSERT INTO tblStrItems (str_id, Product_Item_ID, dispatch_quantity, cost_price, product_price) VALUES (" & intSTR & ", " & intItem & ", " & dblQty & ", 60, 100)")
+        Return intSTR
+    End Function
+
+    ''' <summary>
+    ''' The warehouse stock transfer report (D-28) of an STR of 10 sent on by two STRs of 3 from two
+    ''' shops: its row nets 10 - 3 - 3 = 4 and values the 10 dispatched once.
+    ''' </summary>
+    <Fact>
+    Public Sub TransferReportCountsAnSTRSentOnFromTwoShopsOnce()
+        Dim intShop As Integer = StockAuditData.NewShop()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim intParent As Integer = DispatchedSTR(intShop, intItem, 10)
+        For Each intFrom As Integer In {StockTransferData.Warehouse, StockTransferData.Shop}
+            StockTransferData.Scalar("INSERT INTO tblStrChain (str_id, next_str_id) VALUES (" & intParent & ", " & DispatchedSTR(intFrom, intItem, 3) & ")")
+        Next
+        StockAuditData.SignIn("admin", intShop)
+        Using frm As New Zenbevel.frmWareHouseStcokTransferReport
+            frm.Show()
+            Dim lstShops As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            lstShops.SelectItemsByIDs(intShop.ToString)
+            TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnFill").PerformClick()
+            Dim dtReport As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Dim drItem() As DataRow = dtReport.Select("Product_Item_ID = " & intItem)
+            Assert.Equal(1, drItem.Length)
+            Assert.Equal(4.0, CDbl(drItem(0)("Qty")))
+            Assert.Equal(600.0, CDbl(drItem(0)("Cost Value")))
+        End Using
     End Sub
 
 End Class
