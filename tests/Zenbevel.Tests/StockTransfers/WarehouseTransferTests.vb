@@ -5,6 +5,7 @@ Imports Model
 ' by goods receipt notes as its warehouse quantity, and a saved transfer moves that quantity on to
 ' the shop's own quantity. The shop is one of its own (StockAuditData), as the notes are matched to the
 ' shop's supplier invoices by batch number.
+' The screen's Delete on the Records tab deletes the transfer selected there.
 Public Class WarehouseTransferTests
 
     Private ReadOnly intShop As Integer = StockAuditData.NewShop()
