@@ -20,4 +20,26 @@ Public Class ControlDrugReportTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ControlDrugReportOpensWithTheStockBeforeTheFromDate()
+        Dim intLineItem As Integer
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-1).AddHours(10), 3, 100)
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptControlDrugReport
+            frm.Show()
+            Zenbevel.rptControlDrugReport.product_item_id = intItem
+            Zenbevel.rptControlDrugReport.product_code = "CD" & intItem
+            TestHelpers.Ctl(Of TextBox)(frm, "txtProduct").Text = "CD" & intItem
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-1)
+            ShopAccountForms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Equal(New String() {}, ShopAccountForms.Messages.ToArray())
+            ' Yesterday's sale of 3 is a row of the report, so the opening is the stock before it.
+            Assert.Contains("OpeningBalance,0" & Environment.NewLine, TestHelpers.ShownReportText())
+        End Using
+    End Sub
+
 End Class
