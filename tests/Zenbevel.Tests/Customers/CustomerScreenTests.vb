@@ -95,4 +95,28 @@ Public Class CustomerScreenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LedgerOpeningAddsCreditSalesEqualToTheClosingBalance()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 1000)
+        Dim intNo As Integer = CInt(CustomerData.Scalar("UPDATE tblMemberInfo SET member_no = (SELECT MAX(member_no) + 1 FROM tblMemberInfo) WHERE member_id = " & objCustomer.MemberID & _
+                                                  " SELECT member_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID))
+        ' A credit sale of the closing balance's amount after the closing and before the From date.
+        CustomerData.Scalar("INSERT INTO tblSales (shop_id, member_id, MemberShopid, sale_date, NT_amount, isCreditSale) VALUES (" & intShopID & ", " & objCustomer.MemberID & ", " & intShopID & ", GETDATE(), 1000, 1) SELECT 1")
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.rptCustomerLedger
+            frm.Show()
+            Dim ctlCode As Zenbevel.uiCtrlCustomerCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "UiCtrlCustomerCode")
+            Dim txtCode As MaskedTextBox = TestHelpers.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
+            txtCode.Text = intNo.ToString("000000") & "-01"
+            ctlCode.txtCustomerCode_Validating(txtCode, New System.ComponentModel.CancelEventArgs)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today.AddDays(1)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(1)
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Dim dtRows As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Assert.Equal(2000D, CDec(dtRows.Rows(0)("Balance")))
+        End Using
+    End Sub
+
 End Class
