@@ -388,7 +388,11 @@ Public Class rptFranchiseSalesReport_Special
 
             stringBuilder.AppendLine(" And  LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & "' And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & "'")
             Application.DoEvents()
+            ' The sort handler sets chkSubTotal to checked; the user's choice is restored before
+            ' ApplyGridSettings reads it.
+            Dim blnSubTotal As Boolean = chkSubTotal.Checked
             cboSortOn_SelectedIndexChanged(Nothing, Nothing)
+            chkSubTotal.Checked = blnSubTotal
             Application.DoEvents()
 
             Application.DoEvents()
