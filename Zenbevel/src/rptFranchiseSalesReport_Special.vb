@@ -440,6 +440,7 @@ Public Class rptFranchiseSalesReport_Special
             End If
         Catch ex As Exception
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
