@@ -224,6 +224,7 @@ Public Class rptFranchiseSalesReport_Special
                 objAttSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objAttSelection, Me.Name, "Form")
                 objAttSelection.ShowDialog()
+                objAttSelection.Dispose()
 
             Else
                 gstrSelectedAttribute = ""

@@ -219,6 +219,7 @@ Public Class rptProductPriceChangeReport
                     lfrmAttributeSelection.ShowInTaskbar = False
                     ApplyStyleSheet(lfrmAttributeSelection, Me.Name, "Form")
                     lfrmAttributeSelection.ShowDialog()
+                    lfrmAttributeSelection.Dispose()
                 Else
                     ' Cleared so grouping from an earlier run is not carried into an ungrouped
                     ' one.
