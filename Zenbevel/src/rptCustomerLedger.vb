@@ -201,12 +201,12 @@ Public Class rptCustomerLedger
     End Function
 
     ''' <summary>
-    ''' From moves back one month from its current value on each call, so 15 Mar becomes 15 Feb. To
-    ''' is set from the server clock, not the local clock.
+    ''' From is one month before the server date, so 15 Mar gives 15 Feb. To is set from the
+    ''' server clock, not the local clock.
     ''' </summary>
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements Utility.IGeneral.ReSetControls
         Try
-            dtpFromDate.Value = dtpFromDate.Value.AddMonths(-1)
+            dtpFromDate.Value = CBOCollectionDAL.GetServerDateTime.Date.AddMonths(-1)
             dtpToDate.Value = CBOCollectionDAL.GetServerDateTime.Date
             UiCtrlCustomerCode.Focus()
         Catch ex As Exception

@@ -116,10 +116,8 @@ Public Class rptMemberListShopWise
     ''' <remarks></remarks>
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            ' Steps back one year from whatever the from-picker holds now, not from the server
-            ' date, so each call moves it a further year back; only the to-date is taken from the
-            ' server clock.
-            dtpFromDate.Value = dtpFromDate.Value.AddYears(-1)
+            ' One year back from the server date; the to-date is the server date.
+            dtpFromDate.Value = CBOCollectionDAL.GetServerDateTime.Date.AddYears(-1)
             dtpToDate.Value = CBOCollectionDAL.GetServerDateTime.Date
             optName.Focus()
             dtpFromDate.Focus()

@@ -89,9 +89,8 @@ Public Class rptMemberSaleandReceivable
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            ' Each call moves the From date back a further month from its current value rather
-            ' than from today.
-            Me.dtpFromDate.Value = Me.dtpFromDate.Value.AddMonths(-1)
+            ' The From date is one month before the server date.
+            Me.dtpFromDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date.AddMonths(-1)
             Me.dtpToDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date
             Me.dtpFromDate.Focus()
         Catch ex As Exception
