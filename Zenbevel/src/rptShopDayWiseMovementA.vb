@@ -728,9 +728,9 @@ Public Class rptShopDayWiseMovementA
                 "ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN " & _
                 " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.net_dispatch_qty), 0) " & _
                 " AS STockOut, " & _
-                "                     SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0)) " & _
-                "     * SUM(ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt, SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0)) " & _
-                "           * SUM(ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt FROM tblStrs INNER JOIN tblStrItems " & _
+                "                     SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0) " & _
+                "     * ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt, SUM(ISNULL(dbo.tblStrItems.net_dispatch_qty, 0) " & _
+                "           * ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt FROM tblStrs INNER JOIN tblStrItems " & _
                 "ON tblStrs.str_id = tblStrItems.str_id  " & _
                 " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND " & _
                 "(tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & Format(TempToDate, "yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(dtePreviousDate, "yyyy-MM-dd") & " 00:00:00' , 102))" & _
