@@ -648,6 +648,7 @@ Public Class rptSalesAndStock
                 End If
 
                 Dim prgForm As frmProgressBar_Dynamic = ShowProgressBar_Dynamic(Me.Name, objdt.Rows.Count, "Processing Grid for " & objdt.Rows.Count & " Records")
+                Try
                 For i = 0 To objdt.Rows.Count - 1
                     Application.DoEvents()
                     Application.DoEvents()
@@ -719,7 +720,9 @@ Public Class rptSalesAndStock
                     End If
                 Next
                 prgForm.lblStatus.Text = "Grid Filing completed"
+                Finally
                 prgForm.Dispose()
+                End Try
                 Application.DoEvents()
                 Application.DoEvents()
                 objdt.Columns.Remove("Shop_ID")
@@ -815,6 +818,7 @@ Public Class rptSalesAndStock
                 Cursor = Cursors.Default
             End If
         Catch ex As Exception
+            Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
