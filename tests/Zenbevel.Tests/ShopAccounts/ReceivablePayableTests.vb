@@ -35,4 +35,35 @@ Public Class ReceivablePayableTests
         Assert.Equal(1700D, CDec(ShopAccountData.Row("SELECT Show_Balance FROM tbReceivableandPayable WHERE Insert_Type = 'Vendor' AND Show_Name = '" & strSupplier & "'")(0)))
     End Sub
 
+    ''' <summary>
+    ''' A credit invoice whose adjustment was never entered (NULL) counts in full in its vendor's
+    ''' balance; the shop has no customers, so the net sent to the report is the payable alone.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditInvoiceWithoutAdjustmentCountsAndTheNetIsThePayableAlone()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim strSupplier As String = TestHelpers.Unique("P8 supplier ")
+        Dim intSupplier As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & strSupplier & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
+        ShopAccountData.Scalar("INSERT INTO tblSupplierClosingBalance (supplier_id, closing_date, closing_balance) VALUES (" & intSupplier & ", '" & Format(Date.Today.AddDays(-10), "yyyy-MM-dd") & "', 300)")
+        ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'P8', 2000, NULL, 'Credit', 0)")
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+
+        Dim strText As String
+        Using frm As New Zenbevel.rptReceivableandPayable
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlShop").SelectedValue = intShopID
+            ShopAccountForms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Empty(ShopAccountForms.Messages)
+            strText = TestHelpers.ShownReportText()
+        End Using
+        Assert.Equal(2300D, CDec(ShopAccountData.Row("SELECT Show_Balance FROM tbReceivableandPayable WHERE Insert_Type = 'Vendor' AND Show_Name = '" & strSupplier & "'")(0)))
+        Assert.Equal(0D, CDec(ShopAccountData.Row("SELECT ISNULL(SUM(Show_Balance), 0) FROM tbReceivableandPayable WHERE Insert_Type = 'Customer'")(0)))
+        Dim dblPayable As Double = Math.Round(CDbl(ShopAccountData.Row("SELECT ISNULL(SUM(Show_Balance), 0) FROM tbReceivableandPayable WHERE Insert_Type = 'Vendor'")(0)))
+        Assert.NotEqual(0.0, dblPayable)
+        Dim strTotal As String = strText.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("strTotal,"))
+        Assert.Equal(Math.Abs(dblPayable), Double.Parse(strTotal.Substring(9).Trim(""""c), Globalization.CultureInfo.InvariantCulture))
+    End Sub
+
 End Class
