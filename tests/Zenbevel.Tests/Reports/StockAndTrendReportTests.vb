@@ -5,7 +5,8 @@ Imports System.Windows.Forms
 ' returns as its option says and gives the years ticked, any one alone; the expiry report (G-05) gives the closing stock of the batches that
 ' expire in the range; the order point report (D-06) shows each item's stock against its level;
 ' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
-' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together. Each test
+' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together; the shop inter
+' transfer report (E-21) values the shop's dispatches line by line and opens from the check closed the day before its range. Each test
 ' makes its own shop, items and rows (ShopAccountData, ShopAccountForms) and signs in for that shop.
 Public Class StockAndTrendReportTests
 
@@ -172,6 +173,65 @@ Public Class StockAndTrendReportTests
             TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").GetTotalRow()
             Assert.Empty(ShopAccountForms.Messages)
         End Using
+    End Sub
+
+    ''' <summary>A further item of the line item (its own product, same size and colour) priced dblPrice.</summary>
+    Private Shared Function OtherItem(ByVal intLineItem As Integer, ByVal dblPrice As Double) As Integer
+        Dim intSize As Integer = CInt(ShopAccountData.Scalar("SELECT MIN(size_id) FROM tblDefSizes WHERE line_item_id = " & intLineItem))
+        Dim intColour As Integer = CInt(ShopAccountData.Scalar("SELECT MIN(combinition_id) FROM tblDefCombinitions WHERE line_item_id = " & intLineItem))
+        Dim intProduct As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefProducts (Product_number, item_name, line_item_id, status, sort_order) VALUES (@Code, 'P8 product', " & intLineItem & ", 1, 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Code", Unique("P8"))))
+        Dim intItem As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblProductItem (Product_ID, Size_ID, Combinition_ID, Avg_Cost_Price) VALUES (" & intProduct & ", " & intSize & ", " & intColour & ", 20) SELECT SCOPE_IDENTITY()"))
+        ShopAccountData.Scalar("INSERT INTO tblDefProductPrice (product_item_id, product_price, start_date, Product_ID) VALUES (" & intItem & ", @Price, '2024-01-01', " & intProduct & ")", New SqlParameter("@Price", dblPrice))
+        Return intItem
+    End Function
+
+    ''' <summary>The E-21 shop inter transfer report of the shop for the last three days; its one row.</summary>
+    Private Shared Function InterTransferRow(ByVal intShopID As Integer, ByVal intLineItem As Integer) As DataRow
+        Using frm As New Zenbevel.rptShopInterTransferReport
+            frm.Show()
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(-3)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today
+            Dim grd As Janus.Windows.GridEX.GridEX = Generate(frm, intShopID.ToString, intLineItem)
+            Assert.Empty(ShopAccountForms.Messages)
+            Dim dtResult As DataTable = CType(grd.DataSource, DataTable)
+            Assert.Equal(1, dtResult.Rows.Count)
+            Return dtResult.Rows(0)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub InterTransferReportValuesEachDispatchedLineAtItsPriceWhateverItsStatus()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intToShop As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem1 As Integer = ShopAccountData.NewItem(intLineItem)
+        Dim intItem2 As Integer = OtherItem(intLineItem, 50)
+        Dim intSTR As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblStrs (dispatch_shop_id, dispatch_status, receive_shop_id, dispatch_date, receive_status) VALUES (" & intShopID & ", 'Inventory Adjusted', " & intToShop & ", '" & Format(Date.Today.AddDays(-1), "yyyy-MM-dd") & "', 'Awaited') SELECT SCOPE_IDENTITY()"))
+        For Each kv As KeyValuePair(Of Integer, Integer) In New Dictionary(Of Integer, Integer) From {{intItem1, 3}, {intItem2, 2}}
+            ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & kv.Key & ", 10)")
+            ShopAccountData.Scalar("INSERT INTO tblStrItems (Product_Item_ID, str_id, dispatch_quantity, Dispatch_Shop_ID, Receive_Shop_ID) VALUES (" & kv.Key & ", " & intSTR & ", " & kv.Value & ", " & intShopID & ", " & intToShop & ")")
+        Next
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim drShop As DataRow = InterTransferRow(intShopID, intLineItem)
+        Assert.Equal(5.0, CDbl(drShop("Stock Out - S")))
+        Assert.Equal(400.0, CDbl(drShop("StockOutSAmount")))
+    End Sub
+
+    <Fact>
+    Public Sub InterTransferReportOpensFromTheCheckClosedTheDayBeforeTheRange()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 20)")
+        Dim intCheck As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status) VALUES (" & intShopID & ", '" & Format(Date.Today.AddDays(-4), "yyyy-MM-dd") & "', 'Close') SELECT SCOPE_IDENTITY()"))
+        ShopAccountData.Scalar("INSERT INTO tblPhysicalInventoryItems (shop_id, Product_Item_ID, Physical_Quantity, System_Quantity, pcheck_id) VALUES (" & intShopID & ", " & intItem & ", 7, 8, " & intCheck & ")")
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Assert.Equal(700.0, CDbl(InterTransferRow(intShopID, intLineItem)("OpenAmount")))
+        ' A later check does not change where the range opens from.
+        ShopAccountData.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status) VALUES (" & intShopID & ", '" & Format(Date.Today.AddDays(-1), "yyyy-MM-dd") & "', 'Close')")
+        Assert.Equal(700.0, CDbl(InterTransferRow(intShopID, intLineItem)("OpenAmount")))
     End Sub
 
 End Class
