@@ -2,7 +2,8 @@ Imports System.Windows.Forms
 
 ' The sales reports of the group through their screens: the day wise sales report (the chosen
 ' shop's sales of each day, returns taken off; a from date after the to date refused), the shop
-' sales report (each item the chosen shop sold in the range, with its net sales) and the clock wise
+' sales report (each item the chosen shop sold in the range, with its net sales), the day wise
+' sale position (each day's cash and card sales of the shop) and the clock wise
 ' shop sales report's print (each shop's sales by hour, under the shop's name). The tests
 ' use ShopAccountData and ShopAccountForms for a shop of their own, an item, its sales and the signed-in user.
 Public Class SalesReportScreenTests
@@ -110,6 +111,39 @@ Public Class SalesReportScreenTests
         Dim strShop As String = ShopAccountData.Scalar("SELECT shop_name FROM tblDefShops WHERE shop_id = " & intShopID).ToString
         ' One row a shop and hour: the shop's 300 of sales at 10 o'clock.
         Assert.Contains(strShop & ",10:00:00,300.00,", strText)
+    End Sub
+
+    ''' <summary>
+    ''' The C-32 day wise sale report (rptShopSalePosition) shows a day on which the shop sold by
+    ''' card only: its card sales are not lost for want of a cash sale that day.
+    ''' </summary>
+    <Fact>
+    Public Sub DateWiseSalePositionShowsADayOfCardSalesOnly()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intCard As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefCreditCards (field_name, field_code, sort_order) VALUES ('" & TestHelpers.Unique("C32 card ") & "', 'C', 1) SELECT SCOPE_IDENTITY()"))
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddDays(-1).AddHours(10), 5, 10)
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today.AddHours(10), 2, 300, 0, intCard)
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.rptShopSalePosition
+            frm.Show()
+            Dim lst As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "lstShopInfo")
+            lst.DeSelect()
+            lst.SelectItemsByIDs(intShopID.ToString)
+            ShopAccountForms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Assert.Empty(ShopAccountForms.Messages)
+            Application.OpenForms.OfType(Of Zenbevel.rptViewer)().Last().Dispose()
+        End Using
+        Dim dtRows As DataTable = ShopAccountData.Rows("SELECT SalesDate, TotalValue, CTotal FROM vwShopSalesPosition")
+        Assert.Equal(2, dtRows.Rows.Count)
+        Dim drCard() As DataRow = dtRows.Select("CTotal <> 0")
+        Assert.Single(drCard)
+        Assert.Equal(Date.Today, CDate(drCard(0)("SalesDate")))
+        Assert.Equal(600D, CDec(drCard(0)("CTotal")))
+        Assert.Equal(50D, CDec(dtRows.Compute("SUM(TotalValue)", "")))
     End Sub
 
     ''' <summary>
