@@ -458,6 +458,7 @@ Public Class uiCtrlCustomerCode
             Dim strCardSerial As String
             ' The new member is looked up only within the signed-in user's shop.
             Dim dvCustomer As DataView = GetFilterDataFromDataTable(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.CustomerTable.ToString), "[shop id] = " & gObjUserInfo.ShopInfo.ShopID & " AND [Customer ID] = " & frmMemberCreation.NewCustomerID, "")
+            frmMemberCreation.Dispose()
             If Not IsNothing(dvCustomer) AndAlso dvCustomer.Count > 0 Then
                 ' A 16-character Customer No is reduced to characters 5–10, a dash, then
                 ' characters 15–16. That gives the 9-character "######-##" shape, which Validating
