@@ -106,6 +106,7 @@ Public Class uiCtrlEmployeeCode
             ' A pick acts like Enter typed in the box.
             RaiseEvent KeyDown(txtEmployeeCode, New KeyEventArgs(Keys.Enter))
         End If
+        objfrmEmployeeHelp.Dispose()
     End Sub
 #End Region
 

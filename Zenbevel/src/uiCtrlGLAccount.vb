@@ -83,6 +83,7 @@ Public Class uiCtrlGLAccount
             txtACCode.Text = objRow.Cells(2).Value.ToString()
             txtACName_Validating(txtACCode, New System.ComponentModel.CancelEventArgs)
         End If
+        frm.Dispose()
         frm = Nothing
     End Sub
 #End Region

@@ -116,6 +116,7 @@ Public Class uiCtrlInvoiceCode
                        Val("" & objRow.Cells(frmInvoiceHelp.EnumGridHelp.AjustmentAmount).Value))
             RaiseEvent GetInvoice(Me)
         End If
+        objfrmInvoiceHelp.Dispose()
     End Sub
 
     Private Sub SetInvoice(ByVal intInvoiceID As Integer, ByVal strInvoiceCode As String, ByVal dblInvoiceAmount As Double, ByVal dblAdjustmentAmount As Double)

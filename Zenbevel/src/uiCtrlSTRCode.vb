@@ -54,6 +54,7 @@ Public Class uiCtrlSTRCode
             txtSTRCode.Text = "" & DirectCast(objfrmSTRHelp.Tag, GridEXRow).Cells(frmSTRHelp.EnumGridHelp.STRNo).Value
             SetSTR()
         End If
+        objfrmSTRHelp.Dispose()
     End Sub
 
     ''' <summary>
