@@ -6,8 +6,9 @@ Imports Model
 
 ' The customer screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
 ' for a typed card number, the account closing screen's balance (carried balance + credit sales +
-' payments - receipts), the messaging screen's recipients (the ticked rows only) and the new
-' customer dialog's areas (those of the chosen city).
+' payments - receipts), the messaging screen's recipients (the ticked rows only), the new
+' customer dialog's areas (those of the chosen city) and the customer code box taking the customer
+' its add button has just made.
 Public Class CustomerScreenTests
 
     <Fact>
@@ -116,6 +117,41 @@ Public Class CustomerScreenTests
             TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
             Dim dtRows As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
             Assert.Equal(2000D, CDec(dtRows.Rows(0)("Balance")))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The customer code box's add button (the sale screen's Add New Customer) takes the customer the
+    ''' dialog has saved, whose customer number is 15 characters long (its type's percentage code, as
+    ''' CustomerData makes it, has one digit).
+    ''' </summary>
+    <Fact>
+    Public Sub CodeBoxTakesTheCustomerItsAddButtonMade()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        CustomerData.SignIn(intShopID)
+        Dim objCustomer As Customer = Nothing
+        Using frmHost As New Form
+            Dim ctlCode As New Zenbevel.uiCtrlCustomerCode
+            frmHost.Controls.Add(ctlCode)
+            ctlCode.ShowAddCustomer = True
+            frmHost.Show()
+            ' The dialog is answered as a user saving a customer in it: the customer is saved and the
+            ' dialog closed with its new ID.
+            Dim tmrAnswer As New Timer With {.Interval = 200}
+            AddHandler tmrAnswer.Tick, Sub()
+                                           Dim frmAdd As Zenbevel.frmHelpAddNewCustomer = Application.OpenForms.OfType(Of Zenbevel.frmHelpAddNewCustomer)().FirstOrDefault()
+                                           If frmAdd Is Nothing Then Exit Sub
+                                           tmrAnswer.Stop()
+                                           objCustomer = CustomerData.NewCustomer(intShopID, False)
+                                           GetType(Zenbevel.frmHelpAddNewCustomer).GetField("_NewCustomerID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmAdd, objCustomer.MemberID)
+                                           frmAdd.Close()
+                                       End Sub
+            tmrAnswer.Start()
+            GetType(Zenbevel.uiCtrlCustomerCode).GetMethod("btnAddCustomer_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlCode, New Object() {Nothing, EventArgs.Empty})
+            tmrAnswer.Dispose()
+            Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
+            Assert.Equal(objCustomer.MemberName, ctlCode.CustomerName)
         End Using
     End Sub
 
