@@ -448,7 +448,7 @@ Public Class PurchaseReturnDAL
                     " RetQty.ReturnQty, tblSupplierAccounts.amount AS [Return Amount], tblSuppPurchaseReturn.invoice_id," & _
                     " tblSuppPurchaseReturn.return_batchno AS [Ret. Batch No], " & _
                     " tblSupplierInvoice.invoice_no AS [Invoice No], tblSupplierInvoice.invoice_date AS [Invoice Date], tblSupplierInvoice.batch_no, " & _
-                    " tblSupplierInvoice.invoice_amount + tblSupplierInvoice.adjustment_amount AS [Invoice Amount], tblSuppPurchaseReturn.supplier_id, " & _
+                    " tblSupplierInvoice.invoice_amount + ISNULL(tblSupplierInvoice.adjustment_amount, 0) AS [Invoice Amount], tblSuppPurchaseReturn.supplier_id, " & _
                     " tblSuppPurchaseReturn.comments, tblSuppPurchaseReturn.IsAssembly, tblDefSuppliers.field_name AS SupplierName " & _
                     " FROM         tblDefSuppliers INNER JOIN " & _
                           " tblSuppPurchaseReturn INNER JOIN " & _

@@ -404,7 +404,7 @@ Public Class SupplierPaymentDAL
                      "tblSupplierAccounts.tranaction_date AS [Payment Date], " & _
                      "tblSupplierAccounts.amount AS Amount, " & _
                       " tblSupplierInvoice.invoice_no AS [Invoice No]," & _
-                      " tblSupplierInvoice.invoice_amount + tblSupplierInvoice.adjustment_amount AS [Invoice Amount], " & _
+                      " tblSupplierInvoice.invoice_amount + ISNULL(tblSupplierInvoice.adjustment_amount, 0) AS [Invoice Amount], " & _
                       " tblSuppPaymentType.payment_type," & _
                      " tblSupplierPayments.cheque_no," & _
                       " tblSupplierPayments.bank_name," & _
@@ -437,7 +437,7 @@ Public Class SupplierPaymentDAL
                  "tblSupplierAccounts.tranaction_date AS [Payment Date], " & _
                  "tblSupplierAccounts.amount AS Amount, " & _
                   " tblSupplierInvoice.invoice_no AS [Invoice No]," & _
-                  " tblSupplierInvoice.invoice_amount + tblSupplierInvoice.adjustment_amount AS [Invoice Amount], " & _
+                  " tblSupplierInvoice.invoice_amount + ISNULL(tblSupplierInvoice.adjustment_amount, 0) AS [Invoice Amount], " & _
                   " tblSuppPaymentType.payment_type," & _
                  " tblSupplierPayments.cheque_no," & _
                   " tblSupplierPayments.bank_name," & _

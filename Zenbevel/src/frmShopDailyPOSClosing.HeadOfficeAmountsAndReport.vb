@@ -479,7 +479,7 @@ Partial Public Class frmShopDailyPOSClosing
         Dim dbrPurchase As DataRow
         Dim strQuery As String
 
-        strQuery = " SELECT SUM( isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0) + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0)  * isnull(tblSupplierInvoice.sales_tax, 0) / 100) AS Amount " _
+        strQuery = " SELECT SUM( isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0) + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0)  * isnull(tblSupplierInvoice.sales_tax, 0) / 100) AS Amount " _
                  & " FROM tblSupplierInvoice " _
                  & " Where tblSupplierInvoice.payment_mode = 'Cash' And  invoice_date  <= '" & Format(CDate(grdAllRecords.GetRow().Cells(4).Value), "yyyy-MM-dd HH:mm:ss") & "'" _
                  & " And  invoice_date > '" & Format(GetLastClosing(CInt(grdAllRecords.GetRow().Cells(1).Text), CStr(grdAllRecords.GetRow().Cells(4).Value)), "yyyy-MM-dd HH:mm:ss") & "'" _
@@ -500,7 +500,7 @@ Partial Public Class frmShopDailyPOSClosing
         Dim dbrPurchase As DataRow
         Dim strQuery As String
 
-        strQuery = " SELECT SUM( isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0) + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0)  * isnull(tblSupplierInvoice.sales_tax, 0) / 100) AS Amount  " _
+        strQuery = " SELECT SUM( isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0) + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0)  * isnull(tblSupplierInvoice.sales_tax, 0) / 100) AS Amount  " _
                  & " FROM tblSupplierInvoice  " _
                  & " Where tblSupplierInvoice.payment_mode = 'Credit' And  invoice_date  <= '" & Format(CDate(grdAllRecords.GetRow().Cells(4).Value), "yyyy-MM-dd HH:mm:ss") & "'" _
                  & " And  invoice_date > '" & Format(GetLastClosing(CInt(grdAllRecords.GetRow().Cells(1).Text), CStr(grdAllRecords.GetRow().Cells(4).Value)), "yyyy-MM-dd HH:mm:ss") & "'" _

@@ -669,10 +669,9 @@ Public Class rptSupplierLedger
                 strQuery += "  SELECT     tblSupplierInvoice.supplier_id, tblDefSuppliers.field_code, tblDefSuppliers.field_name, convert(datetime,Convert(varchar(10),tblSupplierInvoice.invoice_date,103),103) AS trans_date,"
                 strQuery += "                       'Purchase' AS transaction_type, tblSupplierInvoice.invoice_no, tblSupplierInvoice.payment_mode, '' AS comments, 0 AS debit_amount,"
                 ' In the opening balance, sales_tax is used as a percentage of invoice plus
-                ' adjustment. Example: (10,000 + 0) + 10,000 * 17 / 100 = 11,700. If either
-                ' invoice_amount or adjustment_amount is NULL, their sum is NULL, so the whole
-                ' base becomes 0.
-                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0) + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
+                ' adjustment. Example: (10,000 + 0) + 10,000 * 17 / 100 = 11,700. A NULL
+                ' adjustment counts as 0; a NULL invoice_amount makes the whole base 0.
+                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0) + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0) , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
                 strQuery += "                       / 100 AS credit_amount, 0 AS balance"
                 strQuery += "  FROM         tblSupplierInvoice INNER JOIN"
                 strQuery += "                       tblDefSuppliers ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id"
@@ -686,7 +685,7 @@ Public Class rptSupplierLedger
                 strQuery += "  Union "
                 strQuery += "  SELECT     tblSupplierInvoice.supplier_id, tblDefSuppliers.field_code, tblDefSuppliers.field_name, convert(datetime,Convert(varchar(10),tblSupplierInvoice.invoice_date,103),103) AS trans_date,"
                 strQuery += "                       'Purchase' AS transaction_type, tblSupplierInvoice.invoice_no, tblSupplierInvoice.payment_mode, '' AS comments, 0 AS debit_amount,"
-                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0) + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
+                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0) + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0) , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
                 strQuery += "                       / 100 AS credit_amount, 0 AS balance"
                 strQuery += "  FROM         tblSupplierInvoice INNER JOIN"
                 strQuery += "                       tblDefSuppliers ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id"
@@ -696,8 +695,8 @@ Public Class rptSupplierLedger
                 strQuery += "  where invoice_no='ClosingInv'  and supplier_id='" & cboSupplier.SelectedValue & "')" & vbCrLf
                 strQuery += "  Union All" & vbCrLf
                 strQuery += "  SELECT     tblSupplierInvoice.supplier_id, tblDefSuppliers.field_code, tblDefSuppliers.field_name, convert(datetime,Convert(varchar(10),tblSupplierInvoice.invoice_date,103),103) AS trans_date,"
-                strQuery += "                      'Payment' AS trans_type, tblSupplierInvoice.invoice_no, 'Cash' AS payment_mode, '' AS comments, isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0)"
-                strQuery += "                      + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount , 0) * isnull(tblSupplierInvoice.sales_tax, 0) / 100 AS debit_amount, 0 AS credit_amount, 0 AS balance"
+                strQuery += "                      'Payment' AS trans_type, tblSupplierInvoice.invoice_no, 'Cash' AS payment_mode, '' AS comments, isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0)"
+                strQuery += "                      + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0) , 0) * isnull(tblSupplierInvoice.sales_tax, 0) / 100 AS debit_amount, 0 AS credit_amount, 0 AS balance"
                 strQuery += "  FROM         tblSupplierInvoice INNER JOIN"
                 strQuery += "                       tblDefSuppliers ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id"
                 strQuery += "  WHERE     (tblSupplierInvoice.supplier_id = '" & cboSupplier.SelectedValue & "') AND (tblSupplierInvoice.payment_mode = 'Cash')"
@@ -744,7 +743,7 @@ Public Class rptSupplierLedger
                 strQuery += " FROM    ( "
                 strQuery += "  SELECT     tblSupplierInvoice.supplier_id, tblDefSuppliers.field_code, tblDefSuppliers.field_name, convert(datetime,Convert(varchar(10),tblSupplierInvoice.invoice_date,103),103) AS trans_date,"
                 strQuery += "                       'Purchase' AS transaction_type, tblSupplierInvoice.invoice_no, tblSupplierInvoice.payment_mode, '' AS comments, 0 AS debit_amount,"
-                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0) + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
+                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0) + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0) , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
                 strQuery += "                       / 100 AS credit_amount, 0 AS balance"
                 strQuery += "  FROM         tblSupplierInvoice INNER JOIN"
                 strQuery += "                       tblDefSuppliers ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id"
@@ -753,7 +752,7 @@ Public Class rptSupplierLedger
                 strQuery += "  Union "
                 strQuery += "  SELECT     tblSupplierInvoice.supplier_id, tblDefSuppliers.field_code, tblDefSuppliers.field_name, convert(datetime,Convert(varchar(10),tblSupplierInvoice.invoice_date,103),103) AS trans_date,"
                 strQuery += "                       'Purchase' AS transaction_type, tblSupplierInvoice.invoice_no, tblSupplierInvoice.payment_mode, '' AS comments, 0 AS debit_amount,"
-                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0) + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
+                strQuery += "                       isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0) + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0) , 0) * isnull(tblSupplierInvoice.sales_tax, 0)"
                 strQuery += "                       / 100 AS credit_amount, 0 AS balance"
                 strQuery += "  FROM         tblSupplierInvoice INNER JOIN"
                 strQuery += "                       tblDefSuppliers ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id"
@@ -763,8 +762,8 @@ Public Class rptSupplierLedger
                 strQuery += "  where invoice_no='ClosingInv'  and supplier_id='" & cboSupplier.SelectedValue & "')" & vbCrLf
                 strQuery += "  Union All" & vbCrLf
                 strQuery += "  SELECT     tblSupplierInvoice.supplier_id, tblDefSuppliers.field_code, tblDefSuppliers.field_name, convert(datetime,Convert(varchar(10),tblSupplierInvoice.invoice_date,103),103) AS trans_date,"
-                strQuery += "                      'Payment' AS trans_type, tblSupplierInvoice.invoice_no, 'Cash' AS payment_mode, '' AS comments, isnull(tblSupplierInvoice.invoice_amount + adjustment_amount, 0)"
-                strQuery += "                      + isnull(tblSupplierInvoice.invoice_amount + adjustment_amount , 0) * isnull(tblSupplierInvoice.sales_tax, 0) / 100 AS debit_amount, 0 AS credit_amount, 0 AS balance"
+                strQuery += "                      'Payment' AS trans_type, tblSupplierInvoice.invoice_no, 'Cash' AS payment_mode, '' AS comments, isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0), 0)"
+                strQuery += "                      + isnull(tblSupplierInvoice.invoice_amount + isnull(adjustment_amount, 0) , 0) * isnull(tblSupplierInvoice.sales_tax, 0) / 100 AS debit_amount, 0 AS credit_amount, 0 AS balance"
                 strQuery += "  FROM         tblSupplierInvoice INNER JOIN"
                 strQuery += "                       tblDefSuppliers ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id"
                 strQuery += "  WHERE     (tblSupplierInvoice.supplier_id = '" & cboSupplier.SelectedValue & "') AND (tblSupplierInvoice.payment_mode = 'Cash')"
