@@ -1047,14 +1047,14 @@ Public Class PhysicalAuditDAL
                                 "ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut " &
                                 "FROM tblStrs " &
                                 "INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id " &
-                                "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, " &
+                                "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, " &
                                                         "tblStrItems.Product_Item_ID, " &
                                                         "SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " &
                                                                 "FROM tblStrItems " &
                                                                 "INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id " &
                                                                 "INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id " &
                                                                 "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " &
-                                                                "GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs " &
+                                                                "GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs " &
                                 "ON tblStrItems.str_id = ChildStrs.ParentStrID " &
                                 "AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " &
                                 "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " &
@@ -1140,14 +1140,14 @@ Public Class PhysicalAuditDAL
                                 "ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut " &
                                 "FROM tblStrs " &
                                 "INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id " &
-                                "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, " &
+                                "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, " &
                                                         "tblStrItems.Product_Item_ID, " &
                                                         "SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " &
                                                                 "FROM tblStrItems " &
                                                                 "INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id " &
                                                                 "INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id " &
                                                                 "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " &
-                                                                "GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs " &
+                                                                "GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs " &
                                 "ON tblStrItems.str_id = ChildStrs.ParentStrID " &
                                 "AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " &
                                 "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " &

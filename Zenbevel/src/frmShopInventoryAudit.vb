@@ -476,7 +476,6 @@ Public Class frmShopInventoryAudit
                 & "FROM          tblStrs INNER JOIN " _
                 & "tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN " _
                 & "(SELECT     tblStrChain.str_id AS ParentStrID, " _
-                & "tblStrs.dispatch_shop_id, " _
                 & "tblStrItems.Product_Item_ID, " _
                 & "SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " _
                 & "FROM          tblStrItems INNER JOIN " _
@@ -485,7 +484,7 @@ Public Class frmShopInventoryAudit
                 & "WHERE      (tblStrs.dispatch_status = 'Dispatched' OR " _
                 & "tblStrs.dispatch_status = 'Inventory Update' OR " _
                 & "tblStrs.dispatch_status = 'Inventory Adjusted') " _
-                & "GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
+                & "GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
                 & "And tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " _
                 & "WHERE      (tblStrs.dispatch_status = 'Dispatched' OR " _
                 & "tblStrs.dispatch_status = 'Inventory Update' OR " _
@@ -575,12 +574,12 @@ Public Class frmShopInventoryAudit
                 & "tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut " _
                 & "FROM tblStrs " _
                 & "INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id " _
-                & "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, " _
+                & "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, " _
                 & "SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " _
                 & "FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id " _
                 & "INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id " _
                 & "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " _
-                & "GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
+                & "GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
                 & "AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " _
                 & "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " _
                 & "AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & Check_Date.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & DAL.CBOCollectionDAL.GetServerDateTime.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " _

@@ -716,10 +716,10 @@ Public Class rptShopInterTransferReport
                   " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) " & _
                   "- ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut FROM tblStrs INNER JOIN " & _
                   "tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN " & _
-                  "(SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " & _
+                  "(SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " & _
                   "FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN " & _
                   "tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id WHERE (tblStrs.dispatch_status = 'Dispatched' OR " & _
-                 "tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, " & _
+                 "tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, " & _
                  "tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID WHERE " & _
                  "(tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND " & _
                  "(tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & dtStart.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtPrev.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " & _
@@ -773,10 +773,10 @@ Public Class rptShopInterTransferReport
                  " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) " & _
                  "- ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut FROM tblStrs INNER JOIN " & _
                  "tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN " & _
-                 "(SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " & _
+                 "(SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " & _
                  "FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN " & _
                  "tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id WHERE (tblStrs.dispatch_status = 'Dispatched' OR " & _
-                "tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, " & _
+                "tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, " & _
                 "tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID WHERE " & _
                 "(tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND " & _
                 "(tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & dtStart.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtPrev.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " & _
@@ -830,10 +830,10 @@ Public Class rptShopInterTransferReport
                         " (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) " & _
                         "- ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut FROM tblStrs INNER JOIN " & _
                         "tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN " & _
-                        "(SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " & _
+                        "(SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " & _
                         "FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN " & _
                         "tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id WHERE (tblStrs.dispatch_status = 'Dispatched' OR " & _
-                        "tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, " & _
+                        "tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, " & _
                         "tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID WHERE " & _
                         "(tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND " & _
                         "(tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & dtStart.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & dtPrev.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " & _
@@ -1218,14 +1218,14 @@ Public Class rptShopInterTransferReport
                                       "INNER JOIN tblDefProductPrice ON tblDefProductPrice.product_item_id = tblProductitem.product_item_id " & _
                                       "INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
                                       "INNER JOIN    tblDefShops ON tblStrs.receive_shop_id = tblDefShops.shop_id " & _
-                                      " LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty" & _
+                                      " LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty" & _
                                       " FROM tblStrItems INNER JOIN" & _
                                       " tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN" & _
                                       " tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id" & _
                                       " WHERE (tblStrs.dispatch_status = 'Dispatched' OR" & _
                                       " tblStrs.dispatch_status = 'Inventory Update' OR" & _
                                       " tblStrs.dispatch_status = 'Inventory Adjusted')" & _
-                                      " GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON" & _
+                                      " GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON" & _
                                       " tblStrItems.str_id = ChildStrs.ParentStrID AND" & _
                                       " tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID" & _
                                      " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_shop_id = " & strShopId & ")  AND " & strWhereCertia & " AND (tblStrs.dispatch_date BETWEEN '" & dtSD.Date.ToString("yyyy-MM-dd") & "' AND '" & dtED.Date.ToString("yyyy-MM-dd") & "') AND (tblDefProductPrice.end_date IS NULL) AND (tblDefShops.shop_group_id =1)  " & _
@@ -1281,14 +1281,14 @@ Public Class rptShopInterTransferReport
                                       "INNER JOIN tblDefShops ON tblStrs.receive_shop_id = tblDefShops.shop_id " & _
                                       "INNER JOIN tblDefProductPrice ON tblDefProductPrice.product_item_id = tblProductitem.product_item_id " & _
                                       "INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
-                                      "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty" & _
+                                      "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty" & _
                                       " FROM tblStrItems INNER JOIN" & _
                                       " tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN" & _
                                       " tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id" & _
                                       " WHERE (tblStrs.dispatch_status = 'Dispatched' OR" & _
                                       " tblStrs.dispatch_status = 'Inventory Update' OR" & _
                                       " tblStrs.dispatch_status = 'Inventory Adjusted')" & _
-                                      " GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON" & _
+                                      " GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON" & _
                                       " tblStrItems.str_id = ChildStrs.ParentStrID AND" & _
                                       " tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID" & _
                                      " WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_shop_id = " & strShopId & ")  AND " & strWhereCertia & " AND (tblStrs.dispatch_date BETWEEN '" & dtSD.Date.ToString("yyyy-MM-dd") & "' AND '" & dtED.Date.ToString("yyyy-MM-dd") & "') AND (tblDefProductPrice.end_date IS NULL) AND (tblDefShops.shop_group_id =2) GROUP BY tblStrs.dispatch_shop_id" & " ORDER BY tblStrs.dispatch_shop_id"
