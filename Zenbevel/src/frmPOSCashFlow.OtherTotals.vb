@@ -304,11 +304,11 @@ Partial Public Class frmPOSCashFlow
         Dim strQuery As String = ""
         Dim dblgetExpenses As Double = 0
         ' Abs is applied after summing, so postings of -200 and +50 give 150, not 250. The upper
-        ' bound is strict and uses cell 4 rather than cell 14, so an expense stamped exactly at
-        ' that time is left out. 'Customer Claims' is skipped even though it is an Expense head.
+        ' bound includes the time in cell 4 (the same SDR_Date as cell 14), so an expense stamped
+        ' exactly at that time counts. 'Customer Claims' is skipped even though it is an Expense head.
         strQuery = "SELECT Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
                   " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id" & _
-                  " WHERE tblAccountTransactions.transaction_time < '" & Format(CDate(grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt").ToString & "' And transaction_time > '" & Format(POSCashFlowManagementDAL.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(grdAllRecords.GetRow.Cells(4).Value, "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & _
+                  " WHERE tblAccountTransactions.transaction_time <= '" & Format(CDate(grdAllRecords.GetRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt").ToString & "' And transaction_time > '" & Format(POSCashFlowManagementDAL.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, Nothing, Format(grdAllRecords.GetRow.Cells(4).Value, "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & _
                   "'  AND tblAccountTransactions.shop_id = " & CInt(UilstShop.SelectedIDs) & " And (tblAccountTransactions.pos_code ='" & SqlText(grdAllRecords.GetRow.Cells(16).Text) & "') AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims' "
 
         Dim Report As New DALReports

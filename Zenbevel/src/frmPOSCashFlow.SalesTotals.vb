@@ -47,13 +47,13 @@ Partial Public Class frmPOSCashFlow
         Dim objView As New POSCashFlowManagementDAL
         objView.SetReport(StrQuery, grdAllRecords.GetRow.Cells(16).Text, UilstShop.SelectedIDs)
 
-        ' Expense window: strictly after the last closing and strictly before the time in
-        ' Cells(4). The sales queries instead use the time in Cells(14) and include that end
-        ' point. Abs turns a negative net sum per head positive, e.g. -120 becomes 120. 'Customer
+        ' Expense window: strictly after the last closing up to and including the time in
+        ' Cells(4), the same closing time (SDR_Date) that the sales queries read from Cells(14).
+        ' Abs turns a negative net sum per head positive, e.g. -120 becomes 120. 'Customer
         ' Claims' is left out of the expense heads.
         StrQuery = " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
         " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
-        " WHERE tblAccountTransactions.transaction_time < '" & Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
+        " WHERE tblAccountTransactions.transaction_time <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
         " AND tblAccountTransactions.shop_id = " & UilstShop.SelectedIDs & " AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims' " & _
         " AND (tblAccountTransactions.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "') GROUP BY tblDefAccountHeads.field_name"
 
