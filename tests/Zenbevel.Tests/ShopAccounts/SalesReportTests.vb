@@ -63,6 +63,37 @@ Public Class SalesReportTests
         Assert.Equal(4D, CDec(drItem(0)("SaleQty")))
     End Sub
 
+    ''' <summary>
+    ''' The day summary's stock out of an STR of 10 that two other shops sent on with 3 each: the 10
+    ''' dispatched count once, 10 - 3 - 3 = 4 at the price of 100.
+    ''' </summary>
+    <Fact>
+    Public Sub DaySummaryCountsAnSTRSentOnFromTwoShopsOnce()
+        ShopAccountData.LoadConfiguration()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 6)")
+        Dim strSTR As String = "INSERT INTO tblStrs (str_number, dispatch_shop_id, dispatch_status, receive_shop_id, dispatch_date) VALUES (@Number, @From, 'Dispatched', @To, @When) SELECT SCOPE_IDENTITY()"
+        Dim intTo As Integer = ShopAccountData.NewShop()
+        Dim intParent As Integer = 0
+        For Each intFrom As Integer In {intShopID, ShopAccountData.NewShop(), ShopAccountData.NewShop()}
+            Dim intSTR As Integer = CInt(ShopAccountData.Scalar(strSTR, New SqlClient.SqlParameter("@Number", TestHelpers.Unique("P8")), New SqlClient.SqlParameter("@From", intFrom), New SqlClient.SqlParameter("@To", intTo), New SqlClient.SqlParameter("@When", Date.Today.AddHours(10))))
+            ShopAccountData.Scalar("INSERT INTO tblStrItems (str_id, Product_Item_ID, dispatch_quantity, cost_price, product_price) VALUES (" & intSTR & ", " & intItem & ", " & If(intParent = 0, 10, 3) & ", 60, 100)")
+            If intParent = 0 Then
+                intParent = intSTR
+            Else
+                ShopAccountData.Scalar("INSERT INTO tblStrChain (str_id, next_str_id) VALUES (" & intParent & ", " & intSTR & ")")
+            End If
+        Next
+
+        Dim dtReport As DataTable = New DaySummaryReportDAL().DisplaySearch(intShopID, Date.Today, Date.Today.AddDays(1))
+        Dim drItem() As DataRow = dtReport.Select("Product_Item_ID = " & intItem)
+        Assert.Single(drItem)
+        Assert.Equal(4D, CDec(drItem(0)("StockOutQty")))
+        Assert.Equal(400D, CDec(drItem(0)("StockOutAmt")))
+    End Sub
+
     <Fact>
     Public Sub PostDatedEntriesAreTheShopsTransactionsAfterTheDay()
         Dim intShopID As Integer = ShopAccountData.NewShop()
