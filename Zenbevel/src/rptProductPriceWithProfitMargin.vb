@@ -213,6 +213,7 @@ Public Class rptProductPriceWithProfitMargin
                 frm.ShowInTaskbar = False
                 ApplyStyleSheet(frm, Me.Name, "Form")
                 frm.ShowDialog()
+                frm.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

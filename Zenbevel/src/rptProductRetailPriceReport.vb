@@ -251,6 +251,7 @@ Public Class rptProductRetailPriceReport
                 objDiscountPrice.ShowInTaskbar = False
                 ApplyStyleSheet(objDiscountPrice, Me.Name, "Form")
                 objDiscountPrice.ShowDialog()
+                objDiscountPrice.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

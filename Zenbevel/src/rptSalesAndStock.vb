@@ -409,6 +409,7 @@ Public Class rptSalesAndStock
                 frmattribuite.ShowInTaskbar = False
                 ApplyStyleSheet(frmattribuite, Me.Name, "Form")
                 frmattribuite.ShowDialog()
+                frmattribuite.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

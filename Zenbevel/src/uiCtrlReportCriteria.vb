@@ -326,6 +326,7 @@ Public Class uiCtrlReportCriteria
             _ProductVar2NotIn = frmSearch.ProductVar2NotIn
             _ProductVar1NotIn = frmSearch.ProductVar1NotIn
             _ProductGroupNotIn = frmSearch.ProductGroupNotIn
+            frmSearch.Dispose()
 
             BuildWhereString()
             Me.Cursor = Cursors.Arrow
