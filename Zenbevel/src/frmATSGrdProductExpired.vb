@@ -390,6 +390,7 @@ Public Class frmATSGrdProductExpired
       End If
     Catch ex As Exception
       EndProgressBar(Me)
+      Me.Cursor = Cursors.Default
       Throw ex
     End Try
   End Sub

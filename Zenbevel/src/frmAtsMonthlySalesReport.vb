@@ -444,6 +444,7 @@ Public Class frmAtsMonthlySalesReport
 
         Catch ex As Exception
             EndProgressBar(Me)
+            Me.Cursor = Cursors.Default
             Throw ex
         End Try
     End Sub
