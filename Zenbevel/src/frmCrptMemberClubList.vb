@@ -81,9 +81,8 @@ Public Class frmCrptMemberClubList
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            ' This steps back one year from the picker's own current value, not from the server
-            ' date used for the To date just below.
-            dtpFromDate.Value = dtpFromDate.Value.AddYears(-1)
+            ' One year back from the server date; the To date is the server date.
+            dtpFromDate.Value = CBOCollectionDAL.GetServerDateTime.Date.AddYears(-1)
             dtpToDate.Value = CBOCollectionDAL.GetServerDateTime.Date
             optName.Focus()
             dtpFromDate.Focus()

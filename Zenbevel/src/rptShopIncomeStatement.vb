@@ -226,9 +226,8 @@ Public Class rptShopIncomeStatement
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            ' This steps back one month from the current value, not from today. Each reset, such
-            ' as Ctrl+N, moves the from-date back one more month.
-            dtpFromDate.Value = dtpFromDate.Value.AddMonths(-1)
+            ' The from-date is one month before the server date.
+            dtpFromDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date.AddMonths(-1)
             ' The to-date comes from the server clock, not from the workstation.
             dtpToDate.Value = DAL.CBOCollectionDAL.GetServerDateTime.Date
             cboShop.Focus()
