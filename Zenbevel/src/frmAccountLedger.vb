@@ -183,7 +183,7 @@ Public Class frmAccountLedger
             ' Taking the first 11 characters drops the time, so dates compare by day. The opening
             ' balance takes only days strictly before the from date, and the range query starts on
             ' it, so no day is counted twice.
-            stBd.AppendLine(" and convert(datetime , left(transaction_date, 11)) < '" & dtpFromDate.Value.Date & "'")
+            stBd.AppendLine(" and convert(datetime , left(transaction_date, 11)) < '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "'")
             stBd.AppendLine(" and shop_id ='" & gObjUserInfo.ShopInfo.ShopID & "'")
             Dim dalReports As New DALReports
             dr = dalReports.ReturnDataRow(stBd.ToString(), Nothing)
@@ -192,7 +192,7 @@ Public Class frmAccountLedger
                 stBd = New System.Text.StringBuilder
                 stBd.AppendLine("select transaction_date as Dated, 'Received' as Action , Amount , Comments, account_record_id  from tblAccountTransactions ")
                 stBd.AppendLine(" where account_id = " & ddlAccount.SelectedValue)
-                stBd.AppendLine(" and convert(datetime , left(transaction_date, 11)) >= '" & dtpFromDate.Value.Date & "' and convert(datetime , left(transaction_date, 11)) <= '" & dtpToDate.Value.Date & "'")
+                stBd.AppendLine(" and convert(datetime , left(transaction_date, 11)) >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "' and convert(datetime , left(transaction_date, 11)) <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "'")
                 ' Received and Paid split on the sign, so each row lands in exactly one half. A
                 ' zero amount shows as Received.
                 stBd.AppendLine(" and amount >=0 ")
@@ -200,7 +200,7 @@ Public Class frmAccountLedger
                 stBd.AppendLine(" UNION ")
                 stBd.AppendLine(" select transaction_date, 'Paid', amount, Comments, account_record_id from tblAccountTransactions ")
                 stBd.AppendLine(" where account_id = " & ddlAccount.SelectedValue)
-                stBd.AppendLine(" and convert(datetime , left(transaction_date, 11)) >= '" & dtpFromDate.Value.Date & "' and convert(datetime , left(transaction_date, 11)) <= '" & dtpToDate.Value.Date & "' ")
+                stBd.AppendLine(" and convert(datetime , left(transaction_date, 11)) >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "' and convert(datetime , left(transaction_date, 11)) <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "' ")
                 stBd.AppendLine(" and amount < 0 ")
                 stBd.AppendLine(" and shop_id ='" & gObjUserInfo.ShopInfo.ShopID & "'")
 

@@ -372,8 +372,8 @@ Public Class frmAtsMonthlySalesReport
                      " dbo.tblDefProducts.product_id = dbo.tblProductItem.Product_ID  INNER JOIN " & _
                      "dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
                      "WHERE     tblSales.shop_id in (" & Me.lstShopInfo.SelectedIDs & ")  " & _
-                     "and ( dbo.tblSales.sale_date >= '" & Me.dtpFromDate.Value.Date.ToString("dd/MMM/yyyy") & " 00:00:00.000') " & _
-                     "AND (  dbo.tblSales.sale_date <= '" & Me.dtpToDate.Value.Date.ToString("dd/MMM/yyyy") & " 23:59:59.000') "
+                     "and ( dbo.tblSales.sale_date >= '" & Me.dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 00:00:00.000') " & _
+                     "AND (  dbo.tblSales.sale_date <= '" & Me.dtpToDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 23:59:59.000') "
 
             ' When the product selection produces no condition, no product filter is added at all.
             If Me.ctrlProductSelection.WhereString.Length > 0 Then

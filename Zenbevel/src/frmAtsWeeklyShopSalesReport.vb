@@ -213,7 +213,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
                     ' In summary mode there is one row per column, with shop name 'Group' and the
                     ' grid total for that column. Zero totals are still inserted.
                     strInsertQry = " INSERT INTO tblSalesReport(shopname, [Month], Sales,StartDate,EndDate) VALUES " & _
-                    "    ('Group','" & dtFromDate & "','" & dblSales & "','" & dtpFromDate.Value.Date & "','" & dtpToDate.Value.Date & "') "
+                    "    ('Group','" & dtFromDate & "','" & dblSales & "','" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "','" & dtpToDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "') "
 
                     DAL.SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strInsertQry, Nothing, 0)
                     dtFromDate = dtFromDate.AddDays(1)
@@ -235,7 +235,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
                                 dblSales = Val(gridRow.Cells(nColIndex).Value)
 
                                 strInsertQry = " INSERT INTO tblSalesReport(shopname, [Month], Sales,StartDate,EndDate) VALUES " & _
-                                "    (@ShopName,'" & dtFromDate & "','" & dblSales & "','" & dtpFromDate.Value.Date & "','" & dtpToDate.Value.Date & "') "
+                                "    (@ShopName,'" & dtFromDate & "','" & dblSales & "','" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "','" & dtpToDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "') "
 
                                 ' The shop name goes in as a parameter. A Nothing name is stored
                                 ' as an empty string.
@@ -347,7 +347,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
                     "dbo.tblProductItem ON dbo.tblSalesLineItems.Product_Item_ID = dbo.tblProductItem.Product_Item_ID " & _
                     "ON  dbo.tblDefProducts.product_id = dbo.tblProductItem.Product_ID  " & _
                     "INNER JOIN dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
-                    "WHERE     tblSales.shop_id in (" & lstShopInfo.SelectedIDs & ")  and ( dbo.tblSales.sale_date >= '" & CType(dtpFromDate.Value, Date).Date.ToString("dd/MMM/yyyy") & " 00:00:00.000') AND (  dbo.tblSales.sale_date <= '" & CType(dtpToDate.Value, Date).Date.ToString("dd/MMM/yyyy") & " 23:59:59.000') "
+                    "WHERE     tblSales.shop_id in (" & lstShopInfo.SelectedIDs & ")  and ( dbo.tblSales.sale_date >= '" & CType(dtpFromDate.Value, Date).Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 00:00:00.000') AND (  dbo.tblSales.sale_date <= '" & CType(dtpToDate.Value, Date).Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 23:59:59.000') "
 
             If ctrlProductSelection.WhereString.Length > 0 Then
                 strSql = strSql & " and " & ctrlProductSelection.WhereString.ToString
