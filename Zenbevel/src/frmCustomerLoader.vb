@@ -501,7 +501,7 @@ Public Class frmCustomerLoader
         strPopupText.AppendLine("7. City             8. Area             9. Phone Residence")
         strPopupText.AppendLine("10.Phone Office     11.Cell Phone       12.Email ")
         strPopupText.AppendLine("13.Occupation ")
-        Help.ShowPopup(Me.btnHelp, strPopupText.ToString(), New System.Drawing.Point(btnHelp.Location.X + 150, 175))
+        Help.ShowPopup(Me.btnHelp, strPopupText.ToString(), btnHelp.PointToScreen(New System.Drawing.Point(0, btnHelp.Height)))
     End Sub
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click

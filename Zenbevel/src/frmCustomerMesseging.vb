@@ -802,7 +802,7 @@ Public Class frmCustomerMesseging
 
         objHelpDescriber.AppendLine("Per row one mobile number or EMail Address.")
 
-        Help.ShowPopup(btnHelp, objHelpDescriber.ToString, New Point(btnHelp.Location.X - 140, 140))
+        Help.ShowPopup(btnHelp, objHelpDescriber.ToString, btnHelp.PointToScreen(New Point(0, btnHelp.Height)))
     End Sub
 #End Region
 

@@ -737,7 +737,7 @@ Public Class frmEmail
         strtxt.AppendLine("At the First row of file, must define header (e.g Mobile # or E Mail).")
         strtxt.AppendLine("From the second row, define mobile numbers or EMail Addresses.")
         strtxt.AppendLine("Per row one mobile number or EMail Address.")
-        Help.ShowPopup(btnHelp, strtxt.ToString, New System.Drawing.Point(btnHelp.Location.X - 140, 140))
+        Help.ShowPopup(btnHelp, strtxt.ToString, btnHelp.PointToScreen(New System.Drawing.Point(0, btnHelp.Height)))
     End Sub
 
     ''' <summary>

@@ -511,7 +511,7 @@ Partial Public Class frmProductLoader
                 msg = "Please change following Value in registory to get all records from excel file" & vbCrLf
                 msg = msg & "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Jet\4.0\Engines\Excel" & vbCrLf
                 msg = msg & "double click on TypeGuessRows and set its value to zero"
-                Help.ShowPopup(Me.cmbLineItem, msg, New Point(Me.cmbLineItem.Location.X + 150, 175))
+                Help.ShowPopup(Me.cmbLineItem, msg, Me.cmbLineItem.PointToScreen(New Point(0, Me.cmbLineItem.Height)))
                 ' If the "With Size color" value cannot be converted, the Catch clears the flag
                 ' and shows the error.
                 blnWithSizeColor = CType(CType(Me.cmbLineItem.SelectedItem, System.Data.DataRowView)("With Size color"), Boolean)
@@ -549,7 +549,7 @@ Partial Public Class frmProductLoader
         ' EnumGridWithSizeColor.
         msg.AppendLine("Note: There should be 1 empty row after columns header")
 
-        Help.ShowPopup(Me.btnHelp, msg.ToString, New Point(Me.btnHelp.Location.X + 150, 175))
+        Help.ShowPopup(Me.btnHelp, msg.ToString, Me.btnHelp.PointToScreen(New Point(0, Me.btnHelp.Height)))
     End Sub
 
 End Class
