@@ -89,4 +89,31 @@ Public Class ScreenTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LedgerShowsTheSameFiguresUnderADayFirstCulture()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Income", intShopID)
+        ShopAccountData.AddEntry(intShopID, objHead.AccountID, 1000, New Date(2025, 3, 4))
+        ShopAccountData.AddEntry(intShopID, objHead.AccountID, 500, New Date(2025, 3, 20, 9, 0, 0))
+        ShopAccountData.AddEntry(intShopID, objHead.AccountID, -200, New Date(2025, 3, 20, 10, 0, 0))
+        ShopAccountForms.SignIn(intShopID)
+        Dim objCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using frm As New Zenbevel.frmAccountLedger
+                frm.Show()
+                TestHelpers.Ctl(Of ComboBox)(frm, "ddlAccount").SelectedValue = objHead.AccountID
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = New Date(2025, 3, 14)
+                TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = New Date(2025, 3, 20)
+                TestHelpers.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
+                Assert.Empty(ShopAccountForms.Messages)
+                Assert.Equal("1000", TestHelpers.Ctl(Of TextBox)(frm, "txtOpening").Text)
+                Assert.Equal(2, TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").RowCount)
+                Assert.Equal("1300", TestHelpers.Ctl(Of TextBox)(frm, "txtClosing").Text)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = objCulture
+        End Try
+    End Sub
+
 End Class
