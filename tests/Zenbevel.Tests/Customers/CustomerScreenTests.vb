@@ -7,7 +7,8 @@ Imports Model
 ' The customer screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
 ' for a typed card number, the account closing screen's balance (carried balance + credit sales +
 ' payments - receipts), the messaging screen's recipients (the ticked rows only), the new
-' customer dialog's areas (those of the chosen city) and the customer code box taking the customer
+' customer dialog's areas (those of the chosen city), the customer ledger's opening balance (the
+' closing balance plus the credit sales after it) and the customer code box taking the customer
 ' its add button has just made.
 Public Class CustomerScreenTests
 
