@@ -196,6 +196,7 @@ Public Class frmAddSupplier
 
     Private Sub frmCalendarSeason_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
 
             SetConfigurationBaseSetting()
             ' Permissions come from the supplier definition screen's security list. If that list

@@ -337,6 +337,7 @@ Public Class frmAutoAssemblyCreation
 
     Private Sub frmAutoAssemblyCreation_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             'Fill Controls Collection
             mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)
             'Set Current Mode

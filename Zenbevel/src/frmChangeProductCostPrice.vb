@@ -555,6 +555,7 @@ Public Class frmChangeProductCostPrice
 
     Private Sub frmChangeProductCostPrice_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' The security list must be loaded before ApplySecurity reads it.
             mobjControlList = GetFormSecurityControls(Me.Name)
 

@@ -323,6 +323,7 @@ Public Class frmCustomerSaleSummary
     End Sub
     Private Sub rptShopSalePosition_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
 
             ' mobjControlList must be loaded before any report runs, because FunAddReportPramaters
             ' reads the print and export rights from it.

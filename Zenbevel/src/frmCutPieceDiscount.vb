@@ -284,6 +284,7 @@ Public Class frmCutPieceDiscount
 
     Private Sub frmCutPieceDiscount_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' The security list must be loaded before ApplySecurity, which reads it.
             Me.mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)
             GetAllRecords()

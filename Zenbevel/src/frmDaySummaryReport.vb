@@ -291,6 +291,7 @@ Public Class frmDaySummaryReport
 
     Private Sub frmDaySummaryReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
+            Me.KeyPreview = True
             ''Get the form security to apply at run time
             mobjControlList = GetFormSecurityControls(EnumProjectForms.DayPlayerReport.ToString)
             ' The list only ever shows the user's own shop, as item 0.

@@ -440,6 +440,7 @@ Public Class frmInventoryAgeingReport_SaleBased
     ''' </summary>
     Private Sub frmInventoryAgeingReport_SaleBased__Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             Me.mobjControlList = GetFormSecurityControls(Me.Name)
             Me.GetAllRecords()
             Me.FillCombos()

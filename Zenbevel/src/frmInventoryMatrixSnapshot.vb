@@ -732,6 +732,7 @@ Public Class frmInventoryMatrixSnapshot
     ''' </summary>
     Private Sub frmShopInventoryMatrix_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = GetFormSecurityControls("frmShopInventoryMatrix")
             ctrlProductSelection.ConfigureControl()
             FillCombos()

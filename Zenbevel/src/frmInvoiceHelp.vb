@@ -108,6 +108,7 @@ Public Class frmInvoiceHelp
     Private Sub frmCustomerHelp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
+            Me.KeyPreview = True
             ' Any failure to set the icon is ignored so the grid still loads.
             SetZenbevelIcon(Me)
         Catch ex As Exception

@@ -418,6 +418,7 @@ Public Class frmMasterSTRViewDetail : Implements Utility.IGeneral
     ''' vSTRMode.
     ''' </summary>
     Private Sub frmMasterSTRViewDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         GetAllRecords()
         MergeSTRProductAndShops()
         FillGrid_DeliveryMedia()

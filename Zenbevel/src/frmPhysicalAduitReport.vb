@@ -298,6 +298,7 @@ Public Class frmPhysicalAduitReport
     End Function
     Private Sub frmPhysicalAduitReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)
             ctrlProductSelection.ConfigureControl()
             FillCombos()

@@ -329,6 +329,7 @@ Public Class frmPhysicalAuditReversal
 
     Private Sub frmPhysicalAuditReversal_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
 
             ' This must be loaded before any ApplySecurity call. ApplySecurity reads it, and a
             ' missing key means the button is not granted.

@@ -314,6 +314,7 @@ Public Class frmPhysicalAuditSearch
     ''' </summary>
     Private Sub frmPhysicalAuditSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = GetFormSecurityControls(EnumProjectForms.PhysicalAIduitSearch.ToString)
             'Now get the data from database and fill into Grid
             GetAllRecords()

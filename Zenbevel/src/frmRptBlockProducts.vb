@@ -247,6 +247,7 @@ Public Class frmRptBlockProducts
 
     Private Sub frmRptBlockProducts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' This must run before ApplySecurity, which reads mobjControlList.
             mobjControlList = GetFormSecurityControls(Me.Name)
             ctrlProductSelection.ConfigureControl()

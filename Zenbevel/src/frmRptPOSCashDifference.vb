@@ -268,6 +268,7 @@ Public Class frmRptPOSCashDifference : Implements IGeneral
 
     Private Sub frmShopSalesReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' This must load before ApplySecurity, which reads it.
             mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)
 

@@ -114,6 +114,7 @@ Public Class frmSTRBeforeGeneration
     Public Sub frmSTRBeforeGeneration_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Try
+            Me.KeyPreview = True
             Dim strBeforeGen As New DAL.strBeforeGeneration()
             mobjControlList = GetFormSecurityControls(Me.Name) 'SaveApplySecurity
             Application.DoEvents()

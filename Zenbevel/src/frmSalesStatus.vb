@@ -32,6 +32,7 @@ Public Class frmSalesStatus
     End Sub
     Private Sub frmSalesStatus_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' The security control list is loaded before the grid is filled. If any step throws,
             ' the steps after it are skipped and only the message is shown.
             mobjControlList = GetFormSecurityControls(Me.Name)

@@ -231,6 +231,7 @@ Public Class frmSearchProduct
 
     Private Sub frmSearchProduct_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = GetFormSecurityControls(Me.Name)
 
             ' If no PublisherName row exists, Rows(0) throws. The rest of Load, including

@@ -165,6 +165,7 @@ Public Class frmSetIdentityValue
 
     Private Sub frmSetIdentityValue_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = GetFormSecurityControls(Me.Name)
 
             SetConfigurationBaseSetting()

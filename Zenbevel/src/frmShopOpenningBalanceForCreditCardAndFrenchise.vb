@@ -297,6 +297,7 @@ Public Class frmShopOpenningBalanceForCreditCardAndFrenchise
 #Region "Form_Load"
     Private Sub frmShopOpenningBalanceForCreditCardAndFrenchise_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' Must be loaded before ApplySecurity, which reads it for the save, export and print
             ' permissions.
             mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)

@@ -219,6 +219,7 @@ Public Class frmShopWastage
 
     Private Sub frmShopWastage_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
 
             ' The security list must be loaded before ApplySecurity, because ApplySecurity reads
             ' it to enable or disable export and print.

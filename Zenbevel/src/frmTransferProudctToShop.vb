@@ -351,6 +351,7 @@ Public Class frmTransferProudctToShop
                                 Handles Me.Load
 
         Try
+            Me.KeyPreview = True
 
             mobjControlList = GetFormSecurityControls(Me.Name)
             Me.ctrlProductSelection.ConfigureControl()

@@ -448,6 +448,7 @@ Public Class rptFranchiseSalesReport_Special
 
     Private Sub frmShopSalesReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = GetFormSecurityControls(Me.Name)
 
             ctrlProductSelection.ConfigureControl()

@@ -390,6 +390,7 @@ Public Class rptMemberReceivable
     ' Purpose:     Event, call each time when this windows load.
     Private Sub rptMemberReceivable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             'get form security rights corresponding to user groups
             mobjControlList = GetFormSecurityControls(Me.Name)
 

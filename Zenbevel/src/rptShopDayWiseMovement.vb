@@ -1221,6 +1221,7 @@ Public Class rptShopDayWiseMovement
 #Region "Form Events"
     Private Sub rptShopDayWiseMovement_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             ' The security list must be loaded before ApplySecurity reads it. The combo must be
             ' filled before SetConfigurationBaseSetting sets its SelectedIndex.
             mobjControlList = GetFormSecurityControls(Me.Name)

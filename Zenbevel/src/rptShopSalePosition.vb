@@ -336,6 +336,7 @@ Public Class rptShopSalePosition
 
     Private Sub rptShopSalePosition_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             'Get secuirty Rights
             mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)
 
