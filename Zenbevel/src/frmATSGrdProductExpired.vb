@@ -200,6 +200,7 @@ Public Class frmATSGrdProductExpired
         objfrmAttributeSelection.ShowInTaskbar = False
         ApplyStyleSheet(objfrmAttributeSelection, Me.Name, "Form")
         objfrmAttributeSelection.ShowDialog()
+        objfrmAttributeSelection.Dispose()
       Else
         gstrSelectedAttribute = ""
       End If
@@ -332,6 +333,7 @@ Public Class frmATSGrdProductExpired
         objfrmAttributeSelection.ShowInTaskbar = False
         ApplyStyleSheet(objfrmAttributeSelection, Me.Name, "Form")
         objfrmAttributeSelection.ShowDialog()
+        objfrmAttributeSelection.Dispose()
       Else
         gstrSelectedAttribute = ""
       End If

@@ -236,6 +236,7 @@ Public Class frmInventoryAgeingReport
 
                 ApplyStyleSheet(frmBilDescriptionList, Me.Name, "Form")
                 frmBilDescriptionList.ShowDialog()
+                frmBilDescriptionList.Dispose()
             Else
                 ' Cleared so grouping from an earlier run does not carry over when the box is
                 ' unchecked.

@@ -224,6 +224,7 @@ Public Class frmInventoryAgeingReport_SaleBased
                 objFrmAttributeSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objFrmAttributeSelection, Me.Name, "Form")
                 objFrmAttributeSelection.ShowDialog()
+                objFrmAttributeSelection.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

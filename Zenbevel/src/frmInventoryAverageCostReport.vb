@@ -216,6 +216,7 @@ Public Class frmInventoryAverageCostReport
                 lfrmAttributeSel.ShowInTaskbar = False
                 ApplyStyleSheet(lfrmAttributeSel, Me.Name, "Form")
                 lfrmAttributeSel.ShowDialog()
+                lfrmAttributeSel.Dispose()
 
             Else
                 ' The value is global. Clearing it here stops a grouping chosen in an earlier run

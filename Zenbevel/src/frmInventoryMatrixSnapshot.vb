@@ -450,6 +450,7 @@ Public Class frmInventoryMatrixSnapshot
                 oSel.ShowInTaskbar = False
                 ApplyStyleSheet(oSel, Me.Name, "Form")
                 oSel.ShowDialog()
+                oSel.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

@@ -169,6 +169,7 @@ Public Class frmPhysicalAduitReport
                 objAttributeSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objAttributeSelection, Me.Name, "Form")
                 objAttributeSelection.ShowDialog()
+                objAttributeSelection.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

@@ -410,7 +410,7 @@ Public Class frmPoIntransit
                     obj.ShowInTaskbar = False
                     ApplyStyleSheet(obj, Me.Name, "Form")
                     obj.ShowDialog()
-                    obj = Nothing
+                    obj.Dispose()
                 Else
                     gstrSelectedAttribute = ""
                 End If

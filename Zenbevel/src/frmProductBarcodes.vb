@@ -411,6 +411,7 @@ Public Class frmProductBarcodes
 
 
             End If
+            frmProductSearchHelp.Dispose()
         Catch ex As Exception
             Me.Cursor = Cursors.Arrow
             ShowErrorMessage(ex.Message)

@@ -1199,6 +1199,7 @@ Public Class frmProductInventoryLevelAndBlock
                 lstProduct.ListItem.DataSource = Dt
 
             End If
+            Frm.Dispose()
             Exit Sub
 
         Catch ex As Exception

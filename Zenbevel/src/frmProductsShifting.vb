@@ -562,6 +562,7 @@ Public Class frmProductsShifting
                     End If
                 End If
             End If
+            objForm.Dispose()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -681,6 +682,7 @@ Public Class frmProductsShifting
                     End If
                 End If
             End If
+            objForm.Dispose()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

@@ -1054,6 +1054,7 @@ Public Class frmSTRByInvLevel
                     lstCodes.ListItem.ValueMember = "product_id"
                     lstCodes.ListItem.DataSource = dtTemp
                 End If
+                objAttributeSelection.Dispose()
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -602,6 +602,7 @@ Public Class frmSTRSeasonEnd
 
                 lstCodes.ListItem.DataSource = dTable
             End If
+            frm.Dispose()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

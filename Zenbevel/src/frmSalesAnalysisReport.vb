@@ -270,6 +270,7 @@ Public Class frmSalesAnalysisReport
                     frmObj.ShowInTaskbar = False
                     ApplyStyleSheet(frmObj, Me.Name, "Form")
                     frmObj.ShowDialog()
+                    frmObj.Dispose()
                 Else
                     gstrSelectedAttribute = ""
                 End If

@@ -338,6 +338,7 @@ Public Class frmShopAuditing
                 mFrmDisplayAttribute.ShowInTaskbar = False
                 ApplyStyleSheet(mFrmDisplayAttribute, Me.Name, "Form")
                 mFrmDisplayAttribute.ShowDialog()
+                mFrmDisplayAttribute.Dispose()
             Else
                 ' MergeProductAttribute and ApplyGridSettings read gstrSelectedAttribute later.
                 ' Clearing it when grouping is off stops an earlier choice from adding columns or

@@ -501,6 +501,7 @@ Public Class frmShopInventoryMatrix
                 newAttributeDialog.ShowInTaskbar = False
                 ModUtlGlobalFunctions.ApplyStyleSheet(newAttributeDialog, Me.Name, "Form")
                 newAttributeDialog.ShowDialog()
+                newAttributeDialog.Dispose()
 
             Else
                 ' Clearing it keeps a previous run's grouping from applying to this result.

@@ -227,6 +227,7 @@ Public Class frmWareHouseStcokTransferReport
                 gAttrSel.ShowInTaskbar = False
                 ApplyStyleSheet(gAttrSel, Me.Name, "Form")
                 gAttrSel.ShowDialog()
+                gAttrSel.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

@@ -363,6 +363,7 @@ Public Class frmrptGMROI
                 f.ShowInTaskbar = False
                 Call ModUtlGlobalFunctions.ApplyStyleSheet(f, Me.Name, "Form")
                 f.ShowDialog()
+                f.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If

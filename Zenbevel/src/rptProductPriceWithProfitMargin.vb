@@ -493,6 +493,7 @@ Public Class rptProductPriceWithProfitMargin
                 End If
 
             End If
+            frm.Dispose()
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

@@ -313,6 +313,7 @@ Public Class rptProductSpecificationsReport
                 UiCtrlGridBar1.txtGridTitle.Text = "Product Specifications Report"
 
             End If
+            objfrmSearchHelp.Dispose()
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
