@@ -200,6 +200,7 @@ Public Class frmATSGrdProductExpired
         objfrmAttributeSelection.ShowInTaskbar = False
         ApplyStyleSheet(objfrmAttributeSelection, Me.Name, "Form")
         objfrmAttributeSelection.ShowDialog()
+        objfrmAttributeSelection.Dispose()
       Else
         gstrSelectedAttribute = ""
       End If
@@ -332,6 +333,7 @@ Public Class frmATSGrdProductExpired
         objfrmAttributeSelection.ShowInTaskbar = False
         ApplyStyleSheet(objfrmAttributeSelection, Me.Name, "Form")
         objfrmAttributeSelection.ShowDialog()
+        objfrmAttributeSelection.Dispose()
       Else
         gstrSelectedAttribute = ""
       End If
@@ -390,6 +392,7 @@ Public Class frmATSGrdProductExpired
       End If
     Catch ex As Exception
       EndProgressBar(Me)
+      Me.Cursor = Cursors.Default
       Throw ex
     End Try
   End Sub

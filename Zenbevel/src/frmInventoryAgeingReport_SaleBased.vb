@@ -224,6 +224,7 @@ Public Class frmInventoryAgeingReport_SaleBased
                 objFrmAttributeSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objFrmAttributeSelection, Me.Name, "Form")
                 objFrmAttributeSelection.ShowDialog()
+                objFrmAttributeSelection.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -440,6 +441,7 @@ Public Class frmInventoryAgeingReport_SaleBased
     ''' </summary>
     Private Sub frmInventoryAgeingReport_SaleBased__Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             Me.mobjControlList = GetFormSecurityControls(Me.Name)
             Me.GetAllRecords()
             Me.FillCombos()

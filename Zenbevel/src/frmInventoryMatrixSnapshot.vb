@@ -450,6 +450,7 @@ Public Class frmInventoryMatrixSnapshot
                 oSel.ShowInTaskbar = False
                 ApplyStyleSheet(oSel, Me.Name, "Form")
                 oSel.ShowDialog()
+                oSel.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -732,6 +733,7 @@ Public Class frmInventoryMatrixSnapshot
     ''' </summary>
     Private Sub frmShopInventoryMatrix_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = GetFormSecurityControls("frmShopInventoryMatrix")
             ctrlProductSelection.ConfigureControl()
             FillCombos()

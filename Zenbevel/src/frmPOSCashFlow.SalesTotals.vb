@@ -47,13 +47,13 @@ Partial Public Class frmPOSCashFlow
         Dim objView As New POSCashFlowManagementDAL
         objView.SetReport(StrQuery, grdAllRecords.GetRow.Cells(16).Text, UilstShop.SelectedIDs)
 
-        ' Expense window: strictly after the last closing and strictly before the time in
-        ' Cells(4). The sales queries instead use the time in Cells(14) and include that end
-        ' point. Abs turns a negative net sum per head positive, e.g. -120 becomes 120. 'Customer
+        ' Expense window: strictly after the last closing up to and including the time in
+        ' Cells(4), the same closing time (SDR_Date) that the sales queries read from Cells(14).
+        ' Abs turns a negative net sum per head positive, e.g. -120 becomes 120. 'Customer
         ' Claims' is left out of the expense heads.
         StrQuery = " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
         " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
-        " WHERE tblAccountTransactions.transaction_time < '" & Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
+        " WHERE tblAccountTransactions.transaction_time <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(4).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "' " & _
         " AND tblAccountTransactions.shop_id = " & UilstShop.SelectedIDs & " AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims' " & _
         " AND (tblAccountTransactions.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "') GROUP BY tblDefAccountHeads.field_name"
 
@@ -296,18 +296,18 @@ Partial Public Class frmPOSCashFlow
         ' (-1) = 5; with adjustments of 1 the result is 4. The subquery must use the same filters
         ' as the outer query, or the adjustments would cover other sales.
         strQuery = " SELECT (SUM(tblSalesLineItems.product_discount_amount * tblSalesLineItems.qty) - " & _
-              " (SELECT sum(tblSales.adjustment_amount) AS adjust " & _
+              " ISNULL((SELECT sum(tblSales.adjustment_amount) AS adjust " & _
               " From tblSales " & _
               " WHERE tblSales.credit_card_id IS NULL " & _
               " And isCreditSale is NULL " & _
-              " AND (tblSales.sale_date <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt") & "' ) and tblSales.sale_date > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "'  AND tblSales.shop_id = " & UilstShop.SelectedIDs & " AND tblSales.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "')) AS CashProductDisc " & _
+              " AND (tblSales.sale_date <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt") & "' ) and tblSales.sale_date > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "'  AND tblSales.shop_id = " & UilstShop.SelectedIDs & " AND tblSales.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "'), 0)) AS CashProductDisc " & _
               " FROM tblSales INNER JOIN  tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id " & _
               " WHERE (tblSales.credit_card_id IS NULL) And isCreditSale is NULL AND  (tblSales.sale_date <= '" & Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt") & "' ) and tblSales.sale_date > '" & Format(objView.funGetLastClosing(UilstShop.SelectedIDs, grdAllRecords.GetRow.Cells(16).Text, , Format(CDate(grdAllRecords.CurrentRow.Cells(14).Value), "yyyy-MM-dd hh:mm:ss tt")), "yyyy-MM-dd hh:mm:ss tt") & "' AND (tblSales.shop_id = " & UilstShop.SelectedIDs & ") " & _
               " AND tblSales.pos_code = '" & QuoteSqlText(grdAllRecords.GetRow.Cells(16).Text) & "' "
 
         DTProductDisc = dalSetProductDisc.ReturnDataRow(strQuery)
 
-        ' If either sum is NULL, the subtraction is NULL and the method returns 0.
+        ' A NULL adjustment sum counts as 0; with no line items the result is NULL and 0 is returned.
         If Not DTProductDisc Is Nothing Then
             If Not IsDBNull(DTProductDisc(0)) Then
                 dblProductDisc = CDbl(DTProductDisc(0))

@@ -169,6 +169,7 @@ Public Class frmPhysicalAduitReport
                 objAttributeSelection.ShowInTaskbar = False
                 ApplyStyleSheet(objAttributeSelection, Me.Name, "Form")
                 objAttributeSelection.ShowDialog()
+                objAttributeSelection.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -298,6 +299,7 @@ Public Class frmPhysicalAduitReport
     End Function
     Private Sub frmPhysicalAduitReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
+            Me.KeyPreview = True
             mobjControlList = ModUtlGlobalFunctions.GetFormSecurityControls(Me.Name)
             ctrlProductSelection.ConfigureControl()
             FillCombos()

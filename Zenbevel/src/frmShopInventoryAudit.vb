@@ -301,8 +301,10 @@ Public Class frmShopInventoryAudit
                         If Me.lstShopInfo.ListItem.SelectedItems.Count = 0 Then
                             Me.lstShopInfo.ListItem.SelectedIndex = 0
                         End If
-                        ' SelectedIDs is a comma-separated list of shop ids. Rows for shops not in
-                        ' the list are left untouched, so values from an earlier run stay in them.
+                        ' SelectedIDs is a comma-separated list of shop ids. Each row is cleared
+                        ' first, so rows for shops not in the list show no values from an earlier run.
+                        r.Item(5) = DBNull.Value
+                        r.Item(6) = DBNull.Value
                         Dim ShopArr() As String = Me.lstShopInfo.SelectedIDs.Split(",")
                         For Each strShopID As String In ShopArr
                             Application.DoEvents()
@@ -474,7 +476,6 @@ Public Class frmShopInventoryAudit
                 & "FROM          tblStrs INNER JOIN " _
                 & "tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN " _
                 & "(SELECT     tblStrChain.str_id AS ParentStrID, " _
-                & "tblStrs.dispatch_shop_id, " _
                 & "tblStrItems.Product_Item_ID, " _
                 & "SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " _
                 & "FROM          tblStrItems INNER JOIN " _
@@ -483,7 +484,7 @@ Public Class frmShopInventoryAudit
                 & "WHERE      (tblStrs.dispatch_status = 'Dispatched' OR " _
                 & "tblStrs.dispatch_status = 'Inventory Update' OR " _
                 & "tblStrs.dispatch_status = 'Inventory Adjusted') " _
-                & "GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
+                & "GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
                 & "And tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " _
                 & "WHERE      (tblStrs.dispatch_status = 'Dispatched' OR " _
                 & "tblStrs.dispatch_status = 'Inventory Update' OR " _
@@ -552,14 +553,15 @@ Public Class frmShopInventoryAudit
                     Exit Function
                 End If
                 ' This branch has no opening balance because closing_inv is not read, so stock is
-                ' built up from zero at the business start date. It joins no product tables and
-                ' has no status filter, so it sums every item row of the shop, whereas
-                ' GetAllRecords counts active products only.
+                ' built up from zero at the business start date. Like GetAllRecords, it counts
+                ' active products only.
                 strSQL = "SELECT SUM(ISNULL(Production.Production, 0) " _
                 & "+ ISNULL(SI.STockIn, 0) - ISNULL(SO.STockOut, 0) " _
                 & " + ISNULL(S_Adjustment.Adjustment, 0)" _
                 & " - ISNULL(S.Sales, 0) + ISNULL(R.SaleReturns, 0)) AS ClosingStock " _
                 & "FROM tblShopProductInventory " _
+                & "INNER JOIN tblProductItem ON tblShopProductInventory.Product_Item_ID = tblProductItem.Product_Item_ID " _
+                & "INNER JOIN tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id " _
                 & "LEFT OUTER JOIN (SELECT tblStrs.receive_shop_id AS ShopID , " _
                 & "tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn " _
                 & "FROM tblStrs " _
@@ -572,12 +574,12 @@ Public Class frmShopInventoryAudit
                 & "tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) AS STockOut " _
                 & "FROM tblStrs " _
                 & "INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id " _
-                & "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, " _
+                & "LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, " _
                 & "SUM(tblStrItems.dispatch_quantity) AS ChildStrQty " _
                 & "FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id " _
                 & "INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id " _
                 & "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " _
-                & "GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
+                & "GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID " _
                 & "AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID " _
                 & "WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') " _
                 & "AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & Check_Date.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & DAL.CBOCollectionDAL.GetServerDateTime.Date.ToString("yyyy-MM-dd") & " 00:00:00' , 102)) " _
@@ -617,7 +619,7 @@ Public Class frmShopInventoryAudit
                 & "HAVING (shop_id = " & ShopID & ")) Production " _
                 & "ON tblShopProductInventory.shop_id = Production.ShopID " _
                 & "AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID " _
-                & "WHERE tblShopProductInventory.shop_id = " & ShopID
+                & "WHERE tblShopProductInventory.shop_id = " & ShopID & " AND tblDefProducts.status = 1"
             End If
 
             Dim objD As New DAL.DALReports

@@ -297,7 +297,7 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResult.AppendLine(" /* AND  tblAccountTransactions.amount < 0*/ " & _
                                                 "and tblAccountTransactions.shop_id = " & dr.Item(EnumGrid.ShopID))
                 copyOfResult.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & _
-                                                                    dtpToDate.Value.Date & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & dtpFromDate.Value.Date & " 00:00:00', 102)")
+                                                                    Format(dtpToDate.Value, strDateFormat) & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & Format(dtpFromDate.Value, strDateFormat) & " 00:00:00', 102)")
                 copyOfResult.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
                 copyOfResult.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
 
@@ -324,8 +324,8 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResult.AppendLine(" tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  ")
                 copyOfResult.AppendLine(" Where  " & ctrlProductSelection.WhereString)
 
-                copyOfResult.AppendLine(" AND  (tblStrs.receive_shop_id = " & dr.Item(EnumGrid.ShopID) & ") AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  '" & dtpFromDate.Value.Date & "' and '" & _
-                      dtpToDate.Value.Date & "' )  AND (tblDefProductPrice.end_date IS NULL) ")
+                copyOfResult.AppendLine(" AND  (tblStrs.receive_shop_id = " & dr.Item(EnumGrid.ShopID) & ") AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  '" & Format(dtpFromDate.Value, strDateFormat) & "' and '" & _
+                      Format(dtpToDate.Value, strDateFormat) & "' )  AND (tblDefProductPrice.end_date IS NULL) ")
                 copyOfResult.AppendLine(" GROUP BY tblStrs.receive_shop_id ORDER BY  tblStrs.receive_shop_id")
                 Application.DoEvents()
                 Application.DoEvents()
@@ -405,13 +405,13 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResultRunningBTime.AppendLine("SELECT Dated as LastClosingDate, Frenchise_Closing_PayableTo_HO as LastClosingValue")
                 copyOfResultRunningBTime.AppendLine(" FROM TblDefShopOpenBalance")
                 copyOfResultRunningBTime.AppendLine(" WHERE Dated = (SELECT MAX(dated) FROM TblDefShopOpenBalance WHERE Shop_id = " & ShopID & " AND")
-                copyOfResultRunningBTime.AppendLine(" DATED < CONVERT(DATETIME, '" & dtDate.Date & " 00:00:00', 102))")
+                copyOfResultRunningBTime.AppendLine(" DATED < CONVERT(DATETIME, '" & Format(dtDate, arg_dateformat) & " 00:00:00', 102))")
                 copyOfResultRunningBTime.AppendLine(" AND shop_id = " & ShopID)
             Else
                 copyOfResultRunningBTime.AppendLine("SELECT transaction_time as LastClosingDate, Frenchise_Closing_PayableTo_HO as LastClosingValue")
                 copyOfResultRunningBTime.AppendLine(" FROM TblDefShopOpenBalance")
                 copyOfResultRunningBTime.AppendLine(" WHERE transaction_time = (SELECT MAX(transaction_time) FROM TblDefShopOpenBalance WHERE Shop_id = " & ShopID & " AND")
-                copyOfResultRunningBTime.AppendLine(" DATED < CONVERT(DATETIME, '" & dtDate.Date & "', 102))")
+                copyOfResultRunningBTime.AppendLine(" DATED < CONVERT(DATETIME, '" & Format(dtDate, arg_dateformat) & "', 102))")
                 copyOfResultRunningBTime.AppendLine(" AND shop_id = " & ShopID)
 
 
@@ -487,7 +487,7 @@ Public Class rptFranchiseMovementANDAccountReport
             copyOfResultRunningBTime.AppendLine("SELECT tblDefAccountHeads.field_name, SUM(tblAccountTransactions.amount) AS ToAmount")
             copyOfResultRunningBTime.AppendLine(" FROM tblDefAccountHeads INNER JOIN tblAccountTransactions ON tblDefAccountHeads.account_id = tblAccountTransactions.account_id")
             copyOfResultRunningBTime.AppendLine(" AND   tblAccountTransactions.shop_id = " & ShopID)
-            copyOfResultRunningBTime.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & dtDate.Date & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & ClosingDate.Date & " 00:00:00', 102)")
+            copyOfResultRunningBTime.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & Format(dtDate, arg_dateformat) & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & Format(ClosingDate, arg_dateformat) & " 00:00:00', 102)")
             copyOfResultRunningBTime.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
             copyOfResultRunningBTime.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
 
@@ -575,7 +575,7 @@ Public Class rptFranchiseMovementANDAccountReport
         copyOfResultQry.AppendLine(" and (product_price_id IN")
         copyOfResultQry.AppendLine("                      ((SELECT     MAX(product_price_id) AS Expr1")
         copyOfResultQry.AppendLine("                          From tblDefProductPrice")
-        copyOfResultQry.AppendLine("                          WHERE     (start_date <= '" & dtSD & "')")
+        copyOfResultQry.AppendLine("                          WHERE     (start_date <= '" & Format(dtSD, dateformat) & "')")
         copyOfResultQry.AppendLine("                          GROUP BY product_item_id)))")
 
         copyOfResultShopLastClosingQuery.AppendLine("Select max(Check_Date) as Check_Date from tblPhysicalInventoryChecks WHERE Shop_ID = " + strShopId + " AND Status = 'Close' AND (check_date < '" + Format(dtSD, dateformat) + "')")
@@ -603,21 +603,21 @@ Public Class rptFranchiseMovementANDAccountReport
                     copyOfResultShopLastClosingQuery.AppendLine(" FROM tblShopProductInventory LEFT OUTER JOIN (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn ,   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, ")
                     copyOfResultShopLastClosingQuery.AppendLine("      SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt")
                     copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & _
-                                 ClosingDate & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & stdt & " 00:00:00' , 102)) AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN ")
+                                 Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN ")
                     copyOfResultShopLastClosingQuery.AppendLine(" (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut,")
                     copyOfResultShopLastClosingQuery.AppendLine("                      (SUM(ISNULL(dbo.tblStrItems.dispatch_quantity, 0)) - SUM(ISNULL(ChildStrs.ChildStrQty, 0)) - SUM(ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0)))")
                     copyOfResultShopLastClosingQuery.AppendLine("      * SUM(DISTINCT ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt, (SUM(ISNULL(dbo.tblStrItems.dispatch_quantity, 0))")
                     copyOfResultShopLastClosingQuery.AppendLine("      - SUM(ISNULL(ChildStrs.ChildStrQty, 0)) - SUM(ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0)))")
                     copyOfResultShopLastClosingQuery.AppendLine("      * SUM(DISTINCT ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt")
-                    copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
-                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
+                    copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
+                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
                     copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & _
-                               ClosingDate & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & stdt & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO")
+                               Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO")
 
                     copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID")
                     copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0) AS Adjustment, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.Product_Price), 0) AS AdjustmentAmt, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.cost_price), 0) AS AdjustmentbAmt")
                     copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID ")
-                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & ClosingDate & " 00:00:00', 102) AND CONVERT(DATETIME, '" & stdt & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
+                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & Format(ClosingDate, dateformat) & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(stdt, dateformat) & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
 
                     copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID")
                     copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID ,")
@@ -625,7 +625,7 @@ Public Class rptFranchiseMovementANDAccountReport
                     copyOfResultShopLastClosingQuery.AppendLine(" HAVING (tblSales.shop_id = " + strShopId + ")) S ON tblShopProductInventory.Product_Item_ID = S.Product_Item_ID AND tblShopProductInventory.shop_id = S.ShopID LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID , tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) * - 1 AS SaleReturns FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN")
                     copyOfResultShopLastClosingQuery.AppendLine(" '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item <> 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID HAVING (tblSales.shop_id = " & strShopId & ")) R ON tblShopProductInventory.Product_Item_ID = R.Product_Item_ID AND tblShopProductInventory.shop_id = R.ShopID LEFT OUTER JOIN (SELECT shop_id AS ShopID , Product_Item_ID , SUM(transfer_quantity) AS Production , SUM(transfer_quantity * price) AS ProductionAmt , SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt FROM")
 
-                    copyOfResultShopLastClosingQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & ClosingDate & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & stdt & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID")
+                    copyOfResultShopLastClosingQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID")
                     copyOfResultShopLastClosingQuery.AppendLine(" WHERE tblShopProductInventory.shop_id = " + strShopId + " Group By tblShopProductInventory.Product_Item_ID")
                 End If
 
@@ -652,7 +652,7 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResultShopLastClosingQuery.AppendLine(" (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn ,   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, ")
                 copyOfResultShopLastClosingQuery.AppendLine("      SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt")
                 copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & _
-                             ClosingDate & "' , 102) AND CONVERT (DATETIME , '" & stdt & " 00:00:00' , 102)) AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN ")
+                             Format(ClosingDate, dateformat & " HH:mm:ss") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN ")
 
 
                 copyOfResultShopLastClosingQuery.AppendLine(" (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut")
@@ -661,16 +661,16 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResultShopLastClosingQuery.AppendLine("      - ISNULL(ChildStrs.ChildStrQty, 0) - ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0))")
                 copyOfResultShopLastClosingQuery.AppendLine("      * ISNULL(dbo.tblStrItems.cost_price, 0))) AS StockOutbAmt")
 
-                copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
+                copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
+                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
 
 
                 copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & _
-                           ClosingDate.ToString("yyyy-MM-dd") & "' , 102) AND CONVERT (DATETIME , '" & stdt & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO")
+                           ClosingDate.ToString("yyyy-MM-dd") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO")
                 copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID")
                 copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0) AS Adjustment, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.Product_Price), 0) AS AdjustmentAmt, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.cost_price), 0) AS AdjustmentbAmt")
                 copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID ")
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & ClosingDate & "', 102) AND CONVERT(DATETIME, '" & stdt & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
+                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & Format(ClosingDate, dateformat & " HH:mm:ss") & "', 102) AND CONVERT(DATETIME, '" & Format(stdt, dateformat) & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
 
                 copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID")
                 copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID ,")
@@ -678,10 +678,10 @@ Public Class rptFranchiseMovementANDAccountReport
                 copyOfResultShopLastClosingQuery.AppendLine(" HAVING (tblSales.shop_id = " + strShopId + ")) S ON tblShopProductInventory.Product_Item_ID = S.Product_Item_ID AND tblShopProductInventory.shop_id = S.ShopID LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID , tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) * - 1 AS SaleReturns FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN")
                 copyOfResultShopLastClosingQuery.AppendLine(" '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item <> 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID HAVING (tblSales.shop_id = " & strShopId & ")) R ON tblShopProductInventory.Product_Item_ID = R.Product_Item_ID AND tblShopProductInventory.shop_id = R.ShopID LEFT OUTER JOIN (SELECT shop_id AS ShopID , Product_Item_ID , SUM(transfer_quantity) AS Production , SUM(transfer_quantity * price) AS ProductionAmt , SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt FROM")
 
-                copyOfResultShopLastClosingQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & ClosingDate & "' , 102) AND CONVERT (DATETIME , '" & stdt & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID  ")
+                copyOfResultShopLastClosingQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & Format(ClosingDate, dateformat & " HH:mm:ss") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID  ")
 
 
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE tblShopProductInventory.shop_id= " & strShopId & " AND (dbo.tblPhysicalInventoryChecks.check_date = '" & ClosingDate.AddDays(-1) & "') AND (dbo.tblPhysicalInventoryChecks.status = 'Close')    Group By tblShopProductInventory.Product_Item_ID ")
+                copyOfResultShopLastClosingQuery.AppendLine(" WHERE tblShopProductInventory.shop_id= " & strShopId & " AND (dbo.tblPhysicalInventoryChecks.check_date = '" & Format(ClosingDate.AddDays(-1), dateformat & " HH:mm:ss") & "') AND (dbo.tblPhysicalInventoryChecks.status = 'Close')    Group By tblShopProductInventory.Product_Item_ID ")
 
             End If
         End If

@@ -95,8 +95,8 @@ Public Class rptMemberListShopWise
                 lstShopInfo.ListItem.Focus()
                 Return False
             End If
-            ' Compares full DateTime values, time of day included, not just the calendar days.
-            If dtpFromDate.Value > dtpToDate.Value Then
+            ' Compares only the calendar days, ignoring the time of day.
+            If dtpFromDate.Value.Date > dtpToDate.Value.Date Then
                 ShowErrorMessage(GetMessageString("gMsgFrmDtMustLesThnToDt"))
                 dtpFromDate.Focus()
                 Return False
@@ -116,10 +116,8 @@ Public Class rptMemberListShopWise
     ''' <remarks></remarks>
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            ' Steps back one year from whatever the from-picker holds now, not from the server
-            ' date, so each call moves it a further year back; only the to-date is taken from the
-            ' server clock.
-            dtpFromDate.Value = dtpFromDate.Value.AddYears(-1)
+            ' One year back from the server date; the to-date is the server date.
+            dtpFromDate.Value = CBOCollectionDAL.GetServerDateTime.Date.AddYears(-1)
             dtpToDate.Value = CBOCollectionDAL.GetServerDateTime.Date
             optName.Focus()
             dtpFromDate.Focus()

@@ -213,6 +213,7 @@ Public Class rptProductPriceWithProfitMargin
                 frm.ShowInTaskbar = False
                 ApplyStyleSheet(frm, Me.Name, "Form")
                 frm.ShowDialog()
+                frm.Dispose()
             Else
                 gstrSelectedAttribute = ""
             End If
@@ -492,6 +493,7 @@ Public Class rptProductPriceWithProfitMargin
                 End If
 
             End If
+            frm.Dispose()
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)

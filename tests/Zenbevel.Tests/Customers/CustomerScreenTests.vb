@@ -6,8 +6,10 @@ Imports Model
 
 ' The customer screens whose jobs run in the screen itself: a receipt taken in the customer receipt screen
 ' for a typed card number, the account closing screen's balance (carried balance + credit sales +
-' payments - receipts), the messaging screen's recipients (the ticked rows only) and the new
-' customer dialog's areas (those of the chosen city).
+' payments - receipts), the messaging screen's recipients (the ticked rows only), the new
+' customer dialog's areas (those of the chosen city), the customer ledger's opening balance (the
+' closing balance plus the credit sales after it) and the customer code box taking the customer
+' its add button has just made.
 Public Class CustomerScreenTests
 
     <Fact>
@@ -92,6 +94,65 @@ Public Class CustomerScreenTests
             TestHelpers.Ctl(Of ComboBox)(frm, "cboCity").SelectedValue = intCityID
             Dim cboArea As ComboBox = TestHelpers.Ctl(Of ComboBox)(frm, "cboArea")
             Assert.Contains(strArea, cboArea.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("Area Name"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LedgerOpeningAddsCreditSalesEqualToTheClosingBalance()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, True, 1000)
+        Dim intNo As Integer = CInt(CustomerData.Scalar("UPDATE tblMemberInfo SET member_no = (SELECT MAX(member_no) + 1 FROM tblMemberInfo) WHERE member_id = " & objCustomer.MemberID & _
+                                                  " SELECT member_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID))
+        ' A credit sale of the closing balance's amount after the closing and before the From date.
+        CustomerData.Scalar("INSERT INTO tblSales (shop_id, member_id, MemberShopid, sale_date, NT_amount, isCreditSale) VALUES (" & intShopID & ", " & objCustomer.MemberID & ", " & intShopID & ", GETDATE(), 1000, 1) SELECT 1")
+        CustomerData.SignIn(intShopID)
+        Using frm As New Zenbevel.rptCustomerLedger
+            frm.Show()
+            Dim ctlCode As Zenbevel.uiCtrlCustomerCode = TestHelpers.Ctl(Of Zenbevel.uiCtrlCustomerCode)(frm, "UiCtrlCustomerCode")
+            Dim txtCode As MaskedTextBox = TestHelpers.Ctl(Of MaskedTextBox)(ctlCode, "txtCustomerCode")
+            txtCode.Text = intNo.ToString("000000") & "-01"
+            ctlCode.txtCustomerCode_Validating(txtCode, New System.ComponentModel.CancelEventArgs)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpToDate").Value = Date.Today.AddDays(1)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpFromDate").Value = Date.Today.AddDays(1)
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateReport").PerformClick()
+            Dim dtRows As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+            Assert.Equal(2000D, CDec(dtRows.Rows(0)("Balance")))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The customer code box's add button (the sale screen's Add New Customer) takes the customer the
+    ''' dialog has saved, whose customer number is 15 characters long (its type's percentage code, as
+    ''' CustomerData makes it, has one digit).
+    ''' </summary>
+    <Fact>
+    Public Sub CodeBoxTakesTheCustomerItsAddButtonMade()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        CustomerData.SignIn(intShopID)
+        Dim objCustomer As Customer = Nothing
+        Using frmHost As New Form
+            Dim ctlCode As New Zenbevel.uiCtrlCustomerCode
+            frmHost.Controls.Add(ctlCode)
+            ctlCode.ShowAddCustomer = True
+            frmHost.Show()
+            ' The dialog is answered as a user saving a customer in it: the customer is saved and the
+            ' dialog closed with its new ID.
+            Dim tmrAnswer As New Timer With {.Interval = 200}
+            AddHandler tmrAnswer.Tick, Sub()
+                                           Dim frmAdd As Zenbevel.frmHelpAddNewCustomer = Application.OpenForms.OfType(Of Zenbevel.frmHelpAddNewCustomer)().FirstOrDefault()
+                                           If frmAdd Is Nothing Then Exit Sub
+                                           tmrAnswer.Stop()
+                                           objCustomer = CustomerData.NewCustomer(intShopID, False)
+                                           GetType(Zenbevel.frmHelpAddNewCustomer).GetField("_NewCustomerID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmAdd, objCustomer.MemberID)
+                                           frmAdd.Close()
+                                       End Sub
+            tmrAnswer.Start()
+            GetType(Zenbevel.uiCtrlCustomerCode).GetMethod("btnAddCustomer_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlCode, New Object() {Nothing, EventArgs.Empty})
+            tmrAnswer.Dispose()
+            Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
+            Assert.Equal(objCustomer.MemberName, ctlCode.CustomerName)
         End Using
     End Sub
 
