@@ -104,7 +104,6 @@ Public Class rptNetInventoryWorth
                 optAvgCost.Checked = True
                 optAvgCost.Focus()
             End If
-            If gObjUserInfo.IsCostUser Then optAvgCost.Checked = True
 
         Catch ex As Exception
             Throw ex
