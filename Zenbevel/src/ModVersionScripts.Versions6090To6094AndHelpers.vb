@@ -19,7 +19,7 @@ Partial Module ModVersionScripts
             ' replication done; every other combination runs them. And does not short-circuit, so
             ' IsPublisher and IsReplicationDone are both always called. The file copying further
             ' down does not depend on this flag.
-            If CBool(frmLogin.IsPublisher(".")) = False And CBool(frmLogin.IsReplicationDone()) = True Then
+            If frmLogin.IsPublisher(".") = False And frmLogin.IsReplicationDone() = True Then
                 blnRegistry = False
             Else
                 blnRegistry = True
@@ -160,7 +160,7 @@ Partial Module ModVersionScripts
             Dim dblVersionNo As Double = 6091
             Dim blnRegistry As Boolean
 
-            If CBool(frmLogin.IsPublisher(".")) = False And CBool(frmLogin.IsReplicationDone()) = True Then
+            If frmLogin.IsPublisher(".") = False And frmLogin.IsReplicationDone() = True Then
                 blnRegistry = False
             Else
                 blnRegistry = True
@@ -208,7 +208,7 @@ Partial Module ModVersionScripts
             Dim blnRegistry As Boolean
 
 
-            If CBool(frmLogin.IsPublisher(".")) = False And CBool(frmLogin.IsReplicationDone()) = True Then
+            If frmLogin.IsPublisher(".") = False And frmLogin.IsReplicationDone() = True Then
                 blnRegistry = False
             Else
                 blnRegistry = True
@@ -251,7 +251,7 @@ Partial Module ModVersionScripts
             Dim dblVersionNo As Double = 6093
             Dim blnRegistry As Boolean
 
-            If CBool(frmLogin.IsPublisher(".")) = False And CBool(frmLogin.IsReplicationDone()) = True Then
+            If frmLogin.IsPublisher(".") = False And frmLogin.IsReplicationDone() = True Then
                 blnRegistry = False
             Else
                 blnRegistry = True
@@ -422,7 +422,7 @@ Partial Module ModVersionScripts
             Dim dblVersionNo As Double = 6094
             Dim blnRegistry As Boolean
 
-            If CBool(frmLogin.IsPublisher(".")) = False And CBool(frmLogin.IsReplicationDone()) = True Then
+            If frmLogin.IsPublisher(".") = False And frmLogin.IsReplicationDone() = True Then
                 blnRegistry = False
             Else
                 blnRegistry = True
