@@ -23,7 +23,7 @@ Public Class TransferInvoices
     Dim ConSrc As String = String.Empty
 #End Region
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
+    Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         GetAllRecords()
     End Sub
 
