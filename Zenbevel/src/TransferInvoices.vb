@@ -100,8 +100,8 @@ Public Class TransferInvoices
                                  Id & " , " & _
                         "'" & ConSource.DataSource.ToString().ToUpper.Replace("'", "''") + "-" + ConSource.Database.ToString().ToUpper.Replace("'", "''") + "', " & _
                         "'" & ConDest.DataSource.ToString().ToUpper.Replace("'", "''") + "-" + ConDest.Database.ToString().ToUpper.Replace("'", "''") + "') "
-                    Dim reprht As New DAL.SaleAndReturnDAL
-                    reprht.AddTransferHistory(sqlHistory, ConSrc)
+                    Dim objSaleAndReturnDAL As New DAL.SaleAndReturnDAL
+                    objSaleAndReturnDAL.AddTransferHistory(sqlHistory, ConSrc)
 
                 Catch ex As Exception
                     rw.Cells("Transfer Status").Value = ex.Message
