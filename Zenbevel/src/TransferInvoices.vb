@@ -369,8 +369,7 @@ Public Class TransferInvoices
             Dim Key As String = ""
             Me.FillModel()
             Dim objSalAndRet As New DAL.SaleAndReturnDAL
-            Dim strCon As String = Me.Con
-            objSalAndRet.Add(Me.mobjModel, Utility.Utility.EnumActions.NewAction, Key, strCon)
+            objSalAndRet.Add(Me.mobjModel, Utility.Utility.EnumActions.NewAction, Key, Me.Con)
 
             Return True
         Catch ex As Exception
