@@ -1128,9 +1128,7 @@ namespace Utility {
 					MemoryStream writeStream = new MemoryStream();
 					image.Save(writeStream, ImageFormat.Jpeg);
 
-					byte[] imageData = writeStream.GetBuffer();
-
-					return imageData;
+					return writeStream.GetBuffer();
 
 				} else {
 					return null;
@@ -1142,8 +1140,7 @@ namespace Utility {
 		}
 
 		public static DataView GetFilterDataFromDataTable(DataTable objDataTable, string RecordFilterCriteria = "", string Sort = "") {
-			DataView objDataView = new DataView(objDataTable, RecordFilterCriteria, Sort, DataViewRowState.CurrentRows);
-			return objDataView;
+			return new DataView(objDataTable, RecordFilterCriteria, Sort, DataViewRowState.CurrentRows);
 		}
 
 		public static string GetSystemConfigurationValue(string Key) {
@@ -1214,8 +1211,7 @@ namespace Utility {
 				throw new Exception("The mail server says that there is no mailbox for one or more emails .");
 
 			} catch (SmtpException ex) {
-				Exception ex2 = ex.GetBaseException();
-				throw new Exception("Could not send message: " + ex2.Message);
+				throw new Exception("Could not send message: " + ex.GetBaseException().Message);
 
 			} catch (InvalidOperationException ex) {
 				throw new Exception("Please provide a correct server name.");
