@@ -402,8 +402,8 @@ Partial Public Class frmArticleMovementReportMultipleShop
             Dim objSortKeys() As GridEXSortKey
             Dim objGroupKeys() As GridEXGroup
             Dim objSortKey As GridEXSortKey
-            Dim num As Integer
-            Dim num1 As Integer
+            Dim sortKeyIndex As Integer
+            Dim rowPosition As Integer
 
             objfrm.ShowDialog()
 
@@ -429,12 +429,12 @@ Partial Public Class frmArticleMovementReportMultipleShop
                     ReDim objSortKeys(Me.grdAllRecords.RootTable.SortKeys.Count - 1)
                     ReDim objGroupKeys(Me.grdAllRecords.RootTable.Groups.Count - 1)
 
-                    For num = 0 To Me.grdAllRecords.RootTable.SortKeys.Count - 1
-                        objSortKeys(num) = Me.grdAllRecords.RootTable.SortKeys(num)
+                    For sortKeyIndex = 0 To Me.grdAllRecords.RootTable.SortKeys.Count - 1
+                        objSortKeys(sortKeyIndex) = Me.grdAllRecords.RootTable.SortKeys(sortKeyIndex)
                     Next
 
-                    For num2 As Integer = 0 To Me.grdAllRecords.RootTable.Groups.Count - 1
-                        objGroupKeys(num2) = Me.grdAllRecords.RootTable.Groups(num2)
+                    For groupIndex As Integer = 0 To Me.grdAllRecords.RootTable.Groups.Count - 1
+                        objGroupKeys(groupIndex) = Me.grdAllRecords.RootTable.Groups(groupIndex)
                     Next
                     ' Groups are removed so that GetRow positions 0 to N-1 follow the temporary
                     ' single-column sort, rather than group headers and group order.
@@ -452,14 +452,14 @@ Partial Public Class frmArticleMovementReportMultipleShop
                     ' Reset so an earlier selection never carries into a new one.
                     Me.RowIndex = ""
                     ' With TopValues_Sorting at 0, the loop does not run and RowIndex stays empty.
-                    For num1 = 0 To Math.Min(Me.TopValues_Sorting, grdAllRecords.RowCount) - 1 Step 1
+                    For rowPosition = 0 To Math.Min(Me.TopValues_Sorting, grdAllRecords.RowCount) - 1 Step 1
                         ' Only record rows contribute, so any other row type within the first N
                         ' positions is skipped. Fewer than N values are then collected.
-                        If grdAllRecords.GetRow(num1).RowType = RowType.Record Then
+                        If grdAllRecords.GetRow(rowPosition).RowType = RowType.Record Then
                             ' Column 0 is colProductItemID in GridCol, so this collects the text
                             ' shown in that column. Each value is prefixed with a comma; for
                             ' example, rows showing 12, 7 and 30 build ",12,7,30".
-                            Me.RowIndex = Me.RowIndex & "," & grdAllRecords.GetRow(num1).Cells(0).Text
+                            Me.RowIndex = Me.RowIndex & "," & grdAllRecords.GetRow(rowPosition).Cells(0).Text
                         End If
                     Next
                     ' Drops the leading comma: ",12,7,30" becomes "12,7,30". An empty string stays
