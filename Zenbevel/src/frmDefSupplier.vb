@@ -358,11 +358,10 @@ Public Class frmDefSupplier
             ' the DAL save check finishes without throwing.
             If Condition = "BackEndDeleteValidation" Then
 
-                Dim flag As Boolean = New SupplierDAL().IsValidateForDelete(mobjModel)
-                Return flag
+                Return New SupplierDAL().IsValidateForDelete(mobjModel)
 
             Else
-                Dim flag As Boolean = New SupplierDAL().IsValidateForSave(mobjModel)
+                Call New SupplierDAL().IsValidateForSave(mobjModel)
                 Return True
             End If
 
