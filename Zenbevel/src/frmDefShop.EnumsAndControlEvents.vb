@@ -214,10 +214,10 @@ Partial Public Class frmDefShop
     End Sub
     Private Sub btnMakeShopNRepl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMakeShopNRepl.Click
         Try
-            Dim list As DialogResult = System.Windows.Forms.DialogResult.Yes
+            Dim result As DialogResult = System.Windows.Forms.DialogResult.Yes
             ' Button2 makes No the default, so pressing Enter does not confirm the change.
-            list = ShowConfirmationMessage(GetMessageString("gstrMsgReplicatedShopStatus"), MessageBoxDefaultButton.Button2)
-            If list = System.Windows.Forms.DialogResult.Yes Then
+            result = ShowConfirmationMessage(GetMessageString("gstrMsgReplicatedShopStatus"), MessageBoxDefaultButton.Button2)
+            If result = System.Windows.Forms.DialogResult.Yes Then
                 ' A fresh model carries only the shop ID and the flag to the update.
                 mobjShopModel = New Model.Shop
                 mobjShopModel.ShopID = Me.mintPkShopId
