@@ -14,7 +14,7 @@ Partial Public Class frmCustomerInfo
             Dim dvCustometType As DataView
             ' Each list is bound to a cached table from gObjMyAppHashTable. The ValueMember and
             ' DisplayMember names must match that table's column names exactly.
-            dvCustometType = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(CType(Utility.EnumHashTableKeyConstants.CUSTOMER_TYPE, EnumHashTableKeyConstants).ToString()), DataTable), "", "")
+            dvCustometType = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(Utility.EnumHashTableKeyConstants.CUSTOMER_TYPE.ToString()), DataTable), "", "")
             cboCustomerType.ValueMember = "Customer Type ID"
             cboCustomerType.DisplayMember = "Customer Type Name"
             cboCustomerType.DataSource = dvCustometType
@@ -24,28 +24,28 @@ Partial Public Class frmCustomerInfo
 
             ''FILL CITY CONTROL
             Dim dvCity As DataView
-            dvCity = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(CType(Utility.EnumHashTableKeyConstants.EnumCITY, EnumHashTableKeyConstants).ToString()), DataTable), "", "")
+            dvCity = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(Utility.EnumHashTableKeyConstants.EnumCITY.ToString()), DataTable), "", "")
             cboCity.ValueMember = "City ID"
             cboCity.DisplayMember = "City Name"
             cboCity.DataSource = dvCity
 
             ''FILL GENDER DROP
             Dim dvGender As DataView
-            dvGender = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(CType(Utility.EnumHashTableKeyConstants.Gender, EnumHashTableKeyConstants).ToString()), DataTable), "", "")
+            dvGender = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(Utility.EnumHashTableKeyConstants.Gender.ToString()), DataTable), "", "")
             cboGender.ValueMember = "Gender ID"
             cboGender.DisplayMember = "Gender Title"
             cboGender.DataSource = dvGender
 
             ''FILL CURRENCY TYPE "CREDIT CARD"
             Dim dvCreditCard As DataView
-            dvCreditCard = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(CType(Utility.EnumHashTableKeyConstants.CREDIT_CARD, EnumHashTableKeyConstants).ToString()), DataTable), "", "")
+            dvCreditCard = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(Utility.EnumHashTableKeyConstants.CREDIT_CARD.ToString()), DataTable), "", "")
             cboCardType.ValueMember = "Credit Card ID"
             cboCardType.DisplayMember = "Credit Card Name"
             cboCardType.DataSource = dvCreditCard
 
             ''FILL MEMBERSHIP GROUP
             Dim dvMemberGroup As DataView
-            dvMemberGroup = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(CType(Utility.EnumHashTableKeyConstants.MemberShip_Group, EnumHashTableKeyConstants).ToString()), DataTable), "", "")
+            dvMemberGroup = Utility.GetFilterDataFromDataTable(CType(Utility.gObjMyAppHashTable(Utility.EnumHashTableKeyConstants.MemberShip_Group.ToString()), DataTable), "", "")
             cboCustomerGroup.ValueMember = "Member Ship Group ID"
             cboCustomerGroup.DisplayMember = "Member Ship Group Name"
             cboCustomerGroup.DataSource = dvMemberGroup
