@@ -105,7 +105,7 @@ Public Class frmCustomerMesseging
             ' the shared table. Rows(0) needs at least one row in the cache.
             Dim TempTable As DataTable = CType(gObjMyAppHashTable(EnumHashTableKeyConstants.CITIES_LIST.ToString), DataTable).Copy()
             If TempTable.Rows(0)("City Name") = gstrComboZeroIndexString Then TempTable.Rows.RemoveAt(0)
-            lstCities.ListItem.DataSource = CType(TempTable, DataTable)
+            lstCities.ListItem.DataSource = TempTable
             lstCities.DeSelect()
 
 
@@ -558,7 +558,7 @@ Public Class frmCustomerMesseging
                         TempTable.Rows.RemoveAt(0)
                     End If
                 End If
-                lstArea.ListItem.DataSource = CType(TempTable, DataTable)
+                lstArea.ListItem.DataSource = TempTable
                 lstArea.DeSelect()
             End If
         Catch ex As Exception
@@ -697,7 +697,7 @@ Public Class frmCustomerMesseging
                 objDtMain.Columns(0).ColumnName = "Mobile"
             End If
 
-            grdHelp.DataSource = CType(objDtMain, DataTable)
+            grdHelp.DataSource = objDtMain
 
             ApplyGridSettings()
 
