@@ -325,11 +325,11 @@ Public Class frmCustomizeformControls
         '*****This Button Click Event handled Here to Reduce Code*****
         Try
             Dim btnTemp As Button = CType(sender, Button)
-            If CType(btnTemp, Button).Name = Me.btnSave.Name Then
+            If btnTemp.Name = Me.btnSave.Name Then
                 Me.Save()
-            ElseIf CType(btnTemp, Button).Name = Me.btnCancel.Name Then
+            ElseIf btnTemp.Name = Me.btnCancel.Name Then
                 Me.RestGrid()
-            ElseIf CType(btnTemp, Button).Name = Me.btnExit.Name Then
+            ElseIf btnTemp.Name = Me.btnExit.Name Then
                 Me.Close()
             End If
         Catch ex As Exception
