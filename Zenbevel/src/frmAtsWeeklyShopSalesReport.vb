@@ -347,7 +347,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
                     "dbo.tblProductItem ON dbo.tblSalesLineItems.Product_Item_ID = dbo.tblProductItem.Product_Item_ID " & _
                     "ON  dbo.tblDefProducts.product_id = dbo.tblProductItem.Product_ID  " & _
                     "INNER JOIN dbo.tblDefProductPrice ON dbo.tblProductItem.Product_Item_ID = dbo.tblDefProductPrice.product_item_id " & _
-                    "WHERE     tblSales.shop_id in (" & lstShopInfo.SelectedIDs & ")  and ( dbo.tblSales.sale_date >= '" & CType(dtpFromDate.Value, Date).Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 00:00:00.000') AND (  dbo.tblSales.sale_date <= '" & CType(dtpToDate.Value, Date).Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 23:59:59.000') "
+                    "WHERE     tblSales.shop_id in (" & lstShopInfo.SelectedIDs & ")  and ( dbo.tblSales.sale_date >= '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 00:00:00.000') AND (  dbo.tblSales.sale_date <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & " 23:59:59.000') "
 
             If ctrlProductSelection.WhereString.Length > 0 Then
                 strSql = strSql & " and " & ctrlProductSelection.WhereString.ToString
@@ -396,7 +396,7 @@ Public Class frmAtsWeeklyShopSalesReport : Implements IGeneral
                     btnRptPrint.Enabled = True
                     Application.DoEvents()
                     ApplyGridSettings()
-                    UiCtrlGridBar1.txtGridTitle.Text = String.Format("Week Day Wise Sales Report Dated ( {0} To {1} )", CType(dtpFromDate.Value, Date).Date.ToString("dd/MMM/yyyy"), CType(dtpToDate.Value, Date).Date.ToString("dd/MMM/yyyy"))
+                    UiCtrlGridBar1.txtGridTitle.Text = String.Format("Week Day Wise Sales Report Dated ( {0} To {1} )", dtpFromDate.Value.Date.ToString("dd/MMM/yyyy"), dtpToDate.Value.Date.ToString("dd/MMM/yyyy"))
                     EndProgressBar(Me)
 
                 Else
