@@ -33,8 +33,8 @@ Partial Public Class frmDefShop
                     ' one keeps only the date part, going through a yyyy-MM-dd string and back to
                     ' Date. IIf evaluates both branches, so the picker value is read even when
                     ' unchecked.
-                    .shopOpeningDate = CType(IIf(Me.dtpShopOpeningDate.Checked = False, Date.MinValue, CType(Me.dtpShopOpeningDate.Value.Date, Date).ToString("yyyy-MM-dd")), Date)
-                    .shopClosingDate = CType(IIf(Me.dtpShopClosingDate.Checked = False, Date.MinValue, CType(Me.dtpShopClosingDate.Value.Date, Date).ToString("yyyy-MM-dd")), Date)
+                    .shopOpeningDate = CType(IIf(Me.dtpShopOpeningDate.Checked = False, Date.MinValue, Me.dtpShopOpeningDate.Value.Date.ToString("yyyy-MM-dd")), Date)
+                    .shopClosingDate = CType(IIf(Me.dtpShopClosingDate.Checked = False, Date.MinValue, Me.dtpShopClosingDate.Value.Date.ToString("yyyy-MM-dd")), Date)
                     .shopEmail = txtShopEmail.Text.Replace("'", "''").Trim()
                     .shopPhone1 = txtShopPhone1.Text.Replace("'", "''").Trim()
                     .shopPhone2 = txtShopPhone2.Text.Replace("'", "''").Trim()
@@ -201,8 +201,8 @@ Partial Public Class frmDefShop
                     .EmployeeName = txtShopEmployeeName.Text.Replace("'", "''").Trim
                     .EmployeeType.EmployeeTypeID = Convert.ToInt32(ddlEmployeeType.SelectedValue)
                     .EmployeeSalary = Convert.ToDouble(IIf(txtEmployeeSalary.Text = "", 0.0, txtEmployeeSalary.Text))
-                    .EmployeeStartDate = CType(IIf(Me.dtpEmployeeStartDate.Checked = False, Date.MinValue, CType(Me.dtpEmployeeStartDate.Value.Date, Date).ToString("yyyy-MM-dd")), Date)
-                    .EmployeeEndDate = CType(IIf(Me.dtpEmployeeEndDate.Checked = False, Date.MinValue, CType(Me.dtpEmployeeEndDate.Value.Date, Date).ToString("yyyy-MM-dd")), Date)
+                    .EmployeeStartDate = CType(IIf(Me.dtpEmployeeStartDate.Checked = False, Date.MinValue, Me.dtpEmployeeStartDate.Value.Date.ToString("yyyy-MM-dd")), Date)
+                    .EmployeeEndDate = CType(IIf(Me.dtpEmployeeEndDate.Checked = False, Date.MinValue, Me.dtpEmployeeEndDate.Value.Date.ToString("yyyy-MM-dd")), Date)
                     .IsSalesPerson = chkSetAsSalesPerson.Checked
                     .AttachedUser = Val((cmbUser.SelectedValue))
                     .ActivityLog.ShopID = -1
