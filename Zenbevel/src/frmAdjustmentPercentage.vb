@@ -89,7 +89,7 @@ Public Class frmAdjustmentPercentage
 
             End Try
             'Default Values For Adjustments
-            Me.txtPercentage.Text = Format((Math.Round(CDbl(Val(Utility.Utility.GetSystemConfigurationValue("AdjustmentLimit"))), 2)), "##0." & New String("0"c, 2))
+            Me.txtPercentage.Text = Format((Math.Round(Val(Utility.Utility.GetSystemConfigurationValue("AdjustmentLimit")), 2)), "##0." & New String("0"c, 2))
 
             Me.txtPercentage.Focus()
 
