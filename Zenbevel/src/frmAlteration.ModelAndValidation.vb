@@ -317,7 +317,7 @@ Partial Public Class frmAlteration
             If txtAdvance.Text = String.Empty Then
                 mobjModel.AdvanceReceived = CDbl(0)
             Else
-                mobjModel.AdvanceReceived = CDbl(Convert.ToDouble(txtAdvance.Text))
+                mobjModel.AdvanceReceived = Convert.ToDouble(txtAdvance.Text)
             End If
             mobjModel.RefType = IIf(optAlteration.Checked = True, "Alteration", "Order")
             mobjModel.Status = StrStatus
