@@ -143,7 +143,7 @@ Partial Public Class frmDefProduct
                         drNew(0) = False
                         ' Val reads the leading number of the text and gives 0 for non-numeric
                         ' text. "12" becomes 12.0, which the Int32 column stores as 12.
-                        drNew(1) = CDbl(Val(drSize.Item("Size ID").ToString))
+                        drNew(1) = Val(drSize.Item("Size ID").ToString)
                         ' Display text is "[code] name". For example, code "S" and name "Small"
                         ' give "[S] Small".
                         drNew(2) = "[" & drSize.Item("Size Code").ToString + "] " + drSize.Item("Size Name").ToString
@@ -182,7 +182,7 @@ Partial Public Class frmDefProduct
 
                         Dim drNew As DataRow = dtComb.NewRow
                         drNew(0) = False
-                        drNew(1) = CDbl(Val(drComb.Item("Combinition ID").ToString))
+                        drNew(1) = Val(drComb.Item("Combinition ID").ToString)
                         drNew(2) = "[" & drComb.Item("Combinition Code").ToString + "] " + drComb.Item("Combinition Name").ToString
 
                         dtComb.Rows.Add(drNew)
@@ -338,7 +338,7 @@ Partial Public Class frmDefProduct
                         Dim drNew As DataRow = dtSize.NewRow
 
                         drNew(0) = False
-                        drNew(1) = CDbl(Val(dr.Item("Size ID").ToString))
+                        drNew(1) = Val(dr.Item("Size ID").ToString)
                         drNew(2) = "[" & dr.Item("Size Code").ToString + "] " + dr.Item("Size Name").ToString
 
                         dtSize.Rows.Add(drNew)
@@ -419,7 +419,7 @@ Partial Public Class frmDefProduct
                         Dim drNew As DataRow = dtComb.NewRow
 
                         drNew(0) = False
-                        drNew(1) = CDbl(Val(dr.Item("Combinition ID").ToString))
+                        drNew(1) = Val(dr.Item("Combinition ID").ToString)
                         drNew(2) = "[" & dr.Item("Combinition Code").ToString + "] " + dr.Item("Combinition Name").ToString
 
                         dtComb.Rows.Add(drNew)
