@@ -297,8 +297,7 @@ Partial Public Class frmAlteration
 
     Private Function GetSaleID(ByVal PKID As Integer, ByVal shopId As Integer) As Integer
         Try
-            Dim intTemp As Integer = New CustomerAlterationDAL().GetSaleID(PKID, shopId)
-            Return intTemp
+            Return New CustomerAlterationDAL().GetSaleID(PKID, shopId)
         Catch ex As Exception
             Throw ex
         End Try
@@ -306,8 +305,7 @@ Partial Public Class frmAlteration
 
     Private Function GetSaleIDString(ByVal PKID As Integer, ByVal shopId As Integer) As String
         Try
-            Dim strTemp As String = New CustomerAlterationDAL().GetSaleIDsString(PKID, shopId)
-            Return strTemp
+            Return New CustomerAlterationDAL().GetSaleIDsString(PKID, shopId)
         Catch ex As Exception
             Throw ex
         End Try
@@ -315,20 +313,16 @@ Partial Public Class frmAlteration
 
     Private Function GetNewRefNo() As Integer
         Try
-            Dim intRefNO As Integer
             Dim RefNODAL As New CustomerAlterationDAL()
-            intRefNO = RefNODAL.GetNextRefNo(gObjUserInfo.ShopInfo.ShopID)
-            Return intRefNO
+            Return RefNODAL.GetNextRefNo(gObjUserInfo.ShopInfo.ShopID)
         Catch ex As Exception
             Throw ex
         End Try
     End Function
     Private Function funGetNewAlterationID() As Integer
         Try
-            Dim intRefNO As Integer
             Dim RefNODAL As New CustomerAlterationDAL()
-            intRefNO = RefNODAL.funGetNewAlterationID(gObjUserInfo.ShopInfo.ShopID)
-            Return intRefNO
+            Return RefNODAL.funGetNewAlterationID(gObjUserInfo.ShopInfo.ShopID)
         Catch ex As Exception
             Throw ex
         End Try
