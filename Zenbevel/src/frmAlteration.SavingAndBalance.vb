@@ -333,7 +333,7 @@ Partial Public Class frmAlteration
             If grdDetailEntry.RowCount > 0 Then
                 ' Sums column 12 and rounds to a whole number. Math.Round rounds halves to even:
                 ' 12.5 gives 12, 13.5 gives 14. A zero or negative sum shows 0.
-                Dim Total As Double = CType(Math.Round(CDbl(Val(grdDetailEntry.GetTotal(grdDetailEntry.RootTable.Columns(12), Janus.Windows.GridEX.AggregateFunction.Sum)))), Double)
+                Dim Total As Double = Math.Round(Val(grdDetailEntry.GetTotal(grdDetailEntry.RootTable.Columns(12), Janus.Windows.GridEX.AggregateFunction.Sum)))
                 If Total > 0 Then
                     txtTotal.Text = Total
                 Else
