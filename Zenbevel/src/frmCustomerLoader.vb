@@ -477,9 +477,7 @@ Public Class frmCustomerLoader
     End Function
 #End Region
     Private Function funFilterReserveText(ByVal Txt As String) As String
-        Dim strTxt As String
-        strTxt = Replace(Txt, "'", "''", , , CompareMethod.Text)
-        Return strTxt
+        Return Replace(Txt, "'", "''", , , CompareMethod.Text)
     End Function
     Private Sub btnLoadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadFile.Click
         Try
