@@ -129,12 +129,10 @@ Partial Public Class frmDiscounts
 
 
     Private Function funFilterReserveText(ByVal Txt As String) As String
-        Dim strTxt As String
         Try
             ' Turns enum-style names into display text, e.g. "Unit_Discount" becomes "Unit
             ' Discount". On error the message is shown and Nothing is returned.
-            strTxt = Replace(Txt, "_", " ", 1, -1, CompareMethod.Text)
-            Return strTxt
+            Return Replace(Txt, "_", " ", 1, -1, CompareMethod.Text)
 
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
