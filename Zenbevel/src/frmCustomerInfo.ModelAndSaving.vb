@@ -421,21 +421,21 @@ Partial Public Class frmCustomerInfo
         End Try
     End Sub
     Public Function Save(Optional ByVal Condition As String = "") As Boolean Implements IGeneral.Save
-        Dim vb As DialogResult
+        Dim result As DialogResult
         Try
             ' The status is forced to Applied before validation so that FillModel copies it into
             ' the model.
             Me.txtStatus.Text = "Applied"
             ' Save always validates and fills the model as a new member.
             If IsValidate(EnumDataMode.IsNew, "") Then
-                vb = DialogResult.Yes
+                result = DialogResult.Yes
                 ' When confirmation messages are turned off, the save goes ahead as if the user
                 ' answered Yes.
                 If gblnShowSaveConfirmationMessages = True Then
-                    vb = ShowConfirmationMessage(GetMessageString("gstrMsgSave"), MessageBoxDefaultButton.Button1)
+                    result = ShowConfirmationMessage(GetMessageString("gstrMsgSave"), MessageBoxDefaultButton.Button1)
                 End If
 
-                If vb = DialogResult.Yes Then
+                If result = DialogResult.Yes Then
                     If New CustomerDAL().Add(mobjModel) = True Then
                         ' The customer is already stored by this point. Failures while refreshing
                         ' the cached collections are shown to the user rather than thrown, and the
