@@ -191,11 +191,11 @@ Partial Public Class frmArticleMovementReportMultipleShop
                     ObjResult.Rows(index).Item("NetSBA") = 0
                 End If
                 Application.DoEvents()
-                ' Despite the Qty in its name, this holds an amount: opening value plus movement
+                ' This holds an amount: opening value plus movement
                 ' amounts, with the signs used for A. The B variant below does the same for the
                 ' cost side.
-                Dim lngOPQty As Double = (ObjResult.Rows(index).Item("OpeningAmt") + ObjResult.Rows(index).Item("SIAmt") - ObjResult.Rows(index).Item("ReturnAmt") + ObjResult.Rows(index).Item("productionAmt") + ObjResult.Rows(index).Item("PhyAmt") - ObjResult.Rows(index).Item("SOAmt") - ObjResult.Rows(index).Item("SalesAmt") - ObjResult.Rows(index).Item("productionOutAmt"))
-                Dim lngBOQty As Double = (ObjResult.Rows(index).Item("OpeningBAmt") + ObjResult.Rows(index).Item("SIbAmt") - ObjResult.Rows(index).Item("ReturnbAmt") + ObjResult.Rows(index).Item("ProductionBAmt") + ObjResult.Rows(index).Item("PhyBAmt") - ObjResult.Rows(index).Item("SObAmrt") - ObjResult.Rows(index).Item("SalesbAmt") - ObjResult.Rows(index).Item("ProductionOutBAmt"))
+                Dim dblOPAmt As Double = (ObjResult.Rows(index).Item("OpeningAmt") + ObjResult.Rows(index).Item("SIAmt") - ObjResult.Rows(index).Item("ReturnAmt") + ObjResult.Rows(index).Item("productionAmt") + ObjResult.Rows(index).Item("PhyAmt") - ObjResult.Rows(index).Item("SOAmt") - ObjResult.Rows(index).Item("SalesAmt") - ObjResult.Rows(index).Item("productionOutAmt"))
+                Dim dblBOAmt As Double = (ObjResult.Rows(index).Item("OpeningBAmt") + ObjResult.Rows(index).Item("SIbAmt") - ObjResult.Rows(index).Item("ReturnbAmt") + ObjResult.Rows(index).Item("ProductionBAmt") + ObjResult.Rows(index).Item("PhyBAmt") - ObjResult.Rows(index).Item("SObAmrt") - ObjResult.Rows(index).Item("SalesbAmt") - ObjResult.Rows(index).Item("ProductionOutBAmt"))
                 If ObjResult.Rows(index).Item("A") <> 0 Then
                     ObjResult.Rows(index).Item("B") = ObjResult.Rows(index).Item("A") * ObjResult.Rows(index).Item("Product_Price")
                     ' Column lookup by name ignores case when there is no exact match. "OpRate"
@@ -208,10 +208,10 @@ Partial Public Class frmArticleMovementReportMultipleShop
                 End If
                 Application.DoEvents()
                 ' ChangePrice is the closing quantity at current price minus the value built from
-                ' movements. Example: A = 7, price 12 gives B = 84; if lngOPQty is 80, ChangePrice
+                ' movements. Example: A = 7, price 12 gives B = 84; if dblOPAmt is 80, ChangePrice
                 ' is 4.
-                ObjResult.Rows(index).Item("ChangePrice") = ObjResult.Rows(index).Item("B") - lngOPQty
-                ObjResult.Rows(index).Item("ChangeCost") = ObjResult.Rows(index).Item("C") - lngBOQty
+                ObjResult.Rows(index).Item("ChangePrice") = ObjResult.Rows(index).Item("B") - dblOPAmt
+                ObjResult.Rows(index).Item("ChangeCost") = ObjResult.Rows(index).Item("C") - dblBOAmt
 
             Next
 
