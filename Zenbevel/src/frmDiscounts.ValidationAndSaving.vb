@@ -661,25 +661,25 @@ Partial Public Class frmDiscounts
     Private Function ISShopSelected() As Boolean
         Dim dtItems As New DataTable
         Dim intTotalCount As Integer
-        Dim blnItemSelected As Integer
+        Dim intSelectedCount As Integer
         Try
             dtItems = grdShops.DataSource
             ' Pending check edits are committed before the rows are read. For shops the check flag
             ' is column 0, not column 1 as for products.
             dtItems.AcceptChanges()
             intTotalCount = dtItems.Rows.Count
-            blnItemSelected = 0
+            intSelectedCount = 0
             For intCount As Integer = 0 To intTotalCount - 1
 
                 If CBool(dtItems.Rows(intCount).Item(0)) Then
 
-                    blnItemSelected = blnItemSelected + 1
+                    intSelectedCount = intSelectedCount + 1
                     Return True
 
                 End If
             Next intCount
 
-            If blnItemSelected > 0 Then
+            If intSelectedCount > 0 Then
                 Return True
             Else
                 Return False
