@@ -422,7 +422,7 @@ Public Class frmAtsInventorySnapshot
                 chkProductDetail_CheckedChanged(chkProductDetail, Nothing)
                 chkProductDetail_CheckedChanged(CheckBox1, Nothing)
                 Application.DoEvents()
-                UiCtrlGridBar1.txtGridTitle.Text = "Inventory Snapshot of '" & CStr(lstShopInfo.ListItem.Text) & "' on " & CStr(dtpFromDate.Text)
+                UiCtrlGridBar1.txtGridTitle.Text = "Inventory Snapshot of '" & lstShopInfo.ListItem.Text & "' on " & dtpFromDate.Text
                 Application.DoEvents()
                 Call EndProgressBar(Me)
                 Exit Sub
@@ -718,7 +718,7 @@ Public Class frmAtsInventorySnapshot
             ' column order: Product Code 0 through Cost Amount 6.
             grdSummary.RetrieveStructure()
             If grdSummary.RecordCount > 0 Then
-                UiCtrlGridBar2.txtGridTitle.Text = "Inventory Snapshot Summary of '" & CStr(lstShopInfo.ListItem.Text) & "' at '" & IIf(optCostPrice.Checked = True, CStr(optCostPrice.Text), CStr(optRetailPrice.Text)) & "' on " & CStr(dtpFromDate.Text)
+                UiCtrlGridBar2.txtGridTitle.Text = "Inventory Snapshot Summary of '" & lstShopInfo.ListItem.Text & "' at '" & IIf(optCostPrice.Checked = True, optCostPrice.Text, optRetailPrice.Text) & "' on " & dtpFromDate.Text
                 Me.TabPgSummary.SelectTab(Me.TabPage1)
                 Me.Cursor = Cursors.Default
                 ' optRetailPrice_CheckedChanged returns early until this flag is set. Until then
