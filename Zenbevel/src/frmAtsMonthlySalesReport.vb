@@ -344,7 +344,7 @@ Public Class frmAtsMonthlySalesReport
             Application.DoEvents()
 
             Dim output As New System.Text.StringBuilder
-            Dim objreeDal As New AtsMonthlySalesReportDal
+            Dim objDal As New AtsMonthlySalesReportDal
             Me.Cursor = Cursors.WaitCursor
             Dim tblSaleReport As DataTable
             Dim strQry As String
@@ -401,7 +401,7 @@ Public Class frmAtsMonthlySalesReport
             Application.DoEvents()
             Application.DoEvents()
 
-            tblSaleReport = objreeDal.GetDataTable(strQry)
+            tblSaleReport = objDal.GetDataTable(strQry)
             strQry = ""
             Application.DoEvents()
             Application.DoEvents()
@@ -410,7 +410,7 @@ Public Class frmAtsMonthlySalesReport
 
             ' The pivot is told whether to use quantity or value, and ApplyGridSettings later
             ' picks its number format from the same option.
-            tblSaleReport = objreeDal.MakeDAteAsColumn(tblSaleReport, Me.dtpFromDate.Value, Me.dtpToDate.Value, IIf(Me.optQty.Checked, "Qty", "Value"))
+            tblSaleReport = objDal.MakeDAteAsColumn(tblSaleReport, Me.dtpFromDate.Value, Me.dtpToDate.Value, IIf(Me.optQty.Checked, "Qty", "Value"))
 
             ' The data source is cleared and the structure retrieved again, because each range can
             ' yield a different set of month columns.
