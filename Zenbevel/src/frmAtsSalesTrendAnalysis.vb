@@ -347,13 +347,13 @@ Public Class frmAtsSalesTrendAnalysis
             Exit Sub
         End If
 
-        Dim obc As New DataTable
+        Dim dtGrid As New DataTable
 
         ' The DataSource is the DataTable set in btnGenerateReport_Click, which is what this cast
         ' expects.
-        obc = CType(grdAllRecords.DataSource, DataTable)
+        dtGrid = CType(grdAllRecords.DataSource, DataTable)
 
-        DAL.AtsSalesTrendAnalysisDAL.GenerateGraphicalReport(obc)
+        DAL.AtsSalesTrendAnalysisDAL.GenerateGraphicalReport(dtGrid)
 
         Dim rHash As New Hashtable
 
