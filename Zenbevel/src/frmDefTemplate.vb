@@ -177,7 +177,7 @@ Public Class frmDefTemplate
                 .Field_Code = txtCode.Text.Trim
                 .SortOrder = txtSortOrder.Text.Trim
                 .ActivityLog.ShopID = -1
-                .ActivityLog.ScreenTitle = (CType(Me.TabPgTemplate, TabPage).Text)
+                .ActivityLog.ScreenTitle = Me.TabPgTemplate.Text
                 .ActivityLog.LogGroup = "Definition"
                 .ActivityLog.UserID = ModUtlVariables.gObjUserInfo.UserID
             End With
