@@ -143,8 +143,8 @@ Public Class frmCrptMemberClubList
             htPramaters.Add("@ShopIDs", lstShopInfo.SelectedIDs)
             ' "yyyy-MMM-dd" gives a shape like yyyy-Jan-05, and the month abbreviation follows the
             ' current culture, so the report side must parse that culture's names.
-            htPramaters.Add("@FromDate", CDate(dtpFromDate.Value).ToString("yyyy-MMM-dd"))
-            htPramaters.Add("@ToDate", CDate(dtpToDate.Value).ToString("yyyy-MMM-dd"))
+            htPramaters.Add("@FromDate", dtpFromDate.Value.ToString("yyyy-MMM-dd"))
+            htPramaters.Add("@ToDate", dtpToDate.Value.ToString("yyyy-MMM-dd"))
 
             '-------------------------------------
             If (Convert.ToBoolean(GetSystemConfigurationValue("Show_Report_Header").ToString())) Then
