@@ -508,7 +508,7 @@ Public Class frmCardStatusReprotAndAction
                     Else
                         Exit Sub
                     End If
-                    i = CInt(i + 1)
+                    i = i + 1
                 Next
             End If
             EndProgressBar(Me)
