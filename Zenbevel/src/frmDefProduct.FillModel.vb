@@ -174,8 +174,7 @@ Partial Public Class frmDefProduct
                     ' "3.5" gives 4 but "2.5" gives 2. Unparsable text stays 0 from TryParse.
                     .NumberOfPieces = Convert.ToInt32(Math.Round(.NumberOfPieces, DiscRound))
                     .BasicDesigned = IIf(optBasic.Checked = True, 1, 2)
-                    Dim nTemp As Double = IIf(txtPurConFactor.Text = String.Empty, 0.0, Math.Round(CDbl(txtPurConFactor.Text), DiscRound))
-                    .PurConFactor = nTemp
+                    .PurConFactor = IIf(txtPurConFactor.Text = String.Empty, 0.0, Math.Round(CDbl(txtPurConFactor.Text), DiscRound))
                     ' Val reads only the leading number: "12abc" gives 12, blank gives 0.
                     .SaleTax = Val(txtSalesTax.Text)
                     .TaxAtRetailPrice = IIf(optSTatRetailPrice.Checked = True, 1, 0)
