@@ -133,7 +133,7 @@ Public Class frmPhysicalAuditSession
 #Region "Private Methods"
     Private Sub frmPhysicalAuditSession_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            mobjControlList = GetFormSecurityControls(CType(EnumProjectForms.PhysicalAuditSession, EnumProjectForms).ToString)
+            mobjControlList = GetFormSecurityControls(EnumProjectForms.PhysicalAuditSession.ToString)
             IsReplicated = frmLogin.IsReplicationDone()
             SetButtonImages()
             grpBoxSessionName.Visible = False
