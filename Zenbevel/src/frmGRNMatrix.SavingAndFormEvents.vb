@@ -103,12 +103,12 @@ Partial Public Class frmGRNMatrix
 
                 If result = Windows.Forms.DialogResult.Yes Then
                     objGRN = New DAL.GRNDAL
-                    If objGRN.Add(DirectCast(mobjModel, Model.SupplierInvoice)) Then
+                    If objGRN.Add(mobjModel) Then
                         GetAllRecords()
                         Dim i As Int16
 
                         For i = 0 To grdAllRecords.RowCount - 1
-                            If grdAllRecords.GetRow(i).Cells(0).Value = CType(mobjModel, Model.SupplierInvoice).invoice_id Then
+                            If grdAllRecords.GetRow(i).Cells(0).Value = mobjModel.invoice_id Then
                                 grdAllRecords.Row = i
                                 Exit For
                             End If
@@ -193,7 +193,7 @@ Partial Public Class frmGRNMatrix
                         GetAllRecords()
                         Dim i As Int16
                         For i = 0 To grdAllRecords.RowCount - 1
-                            If grdAllRecords.GetRow(i).Cells(0).Value = CType(mobjModel, Model.SupplierInvoice).invoice_id Then
+                            If grdAllRecords.GetRow(i).Cells(0).Value = mobjModel.invoice_id Then
                                 grdAllRecords.Row = i
                                 Exit For
                             End If

@@ -258,7 +258,7 @@ Partial Public Class frmGRNMatrix
         Dim ACS_Suppliers As New AutoCompleteStringCollection()
         For i As Int32 = 0 To dt.Rows.Count - 1
             Dim dRow As DataRow
-            dRow = CType(dt.Rows(i), DataRow)
+            dRow = dt.Rows(i)
             If dRow("Supplier ID") <> 0 Then
                 ACS_Suppliers.Add(dRow("Supplier Name"))
             End If
