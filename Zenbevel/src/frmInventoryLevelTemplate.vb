@@ -356,7 +356,7 @@ Public Class frmInventoryLevelTemplate
                             For Temp = 0 To grdAllRecords.RowCount - 1
                                 ' Cell 0 is ShopID, so the first saved shop is reselected after
                                 ' the reset.
-                                If grdAllRecords.GetRow(Temp).Cells(0).Value = CType(mobjModels(0), Model.InventoryLevelTemplate).ShopID Then grdAllRecords.Row = Temp : Exit For
+                                If grdAllRecords.GetRow(Temp).Cells(0).Value = mobjModels(0).ShopID Then grdAllRecords.Row = Temp : Exit For
                             Next
                         End If
                         grdAllRecords_SelectionChanged(Nothing, Nothing)
