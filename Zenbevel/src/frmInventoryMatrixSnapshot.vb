@@ -321,7 +321,7 @@ Public Class frmInventoryMatrixSnapshot
 
             ' ''Product Detail
 
-            If CType(Utility.Utility.GetSystemConfigurationValue("Product_Detail"), String).ToUpper = "TRUE" Then
+            If Utility.Utility.GetSystemConfigurationValue("Product_Detail").ToUpper = "TRUE" Then
                 chkProductDetail.Checked = True
             Else
                 chkProductDetail.Checked = False
