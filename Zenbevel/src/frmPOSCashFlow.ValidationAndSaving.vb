@@ -40,7 +40,7 @@ Partial Public Class frmPOSCashFlow
             If grdAllRecords.GetRow.Cells(16).Text.ToString <> gObjUserInfo.POSCode Then
                 ShowValidationMessage(GetMessageString("gMsgCantDeleteOtherPOS"))
                 Result = False
-            ElseIf CDate(grdAllRecords.GetRow.Cells(4).Value) <= CDate(GetShopLastClosing(CType(UilstShop.SelectedIDs, Integer))) Then
+            ElseIf CDate(grdAllRecords.GetRow.Cells(4).Value) <= GetShopLastClosing(CType(UilstShop.SelectedIDs, Integer)) Then
                 ShowValidationMessage(GetMessageString("gMsgUpDelNotAllowed"))
                 Result = False
             Else
