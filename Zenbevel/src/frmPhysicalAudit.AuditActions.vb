@@ -238,7 +238,7 @@ Partial Public Class frmPhysicalAudit
             Dim dSet As New DataSet
             dTable = CType(grdAllRecords.DataSource, DataTable)
 
-            dSet = New DAL.PhysicalAuditDAL().DisplayPhysicalInvDifference(gObjUserInfo.ShopInfo.ShopID, strProductsToBalance, CType(dTable, System.Data.DataTable))
+            dSet = New DAL.PhysicalAuditDAL().DisplayPhysicalInvDifference(gObjUserInfo.ShopInfo.ShopID, strProductsToBalance, dTable)
             grdInvDifference.DataSource = dSet.Tables("Inv_Difference")
             grdInvDifference.RetrieveStructure()
             Dim dRow As DataRow

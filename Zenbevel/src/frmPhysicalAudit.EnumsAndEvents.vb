@@ -225,10 +225,10 @@ Partial Public Class frmPhysicalAudit
             Dim dv As DataView
             ' The grid may be bound to a DataTable or a DataView. Filtering works on a copy, so
             ' the bound data is untouched.
-            If CType(grdAllRecords.DataSource, Object).GetType().Name = "DataTable" Then
+            If grdAllRecords.DataSource.GetType().Name = "DataTable" Then
                 dt1 = CType(grdAllRecords.DataSource, DataTable).Copy
                 dt1.TableName = "SearchResults"
-            ElseIf CType(grdAllRecords.DataSource, Object).GetType().Name = "DataView" Then
+            ElseIf grdAllRecords.DataSource.GetType().Name = "DataView" Then
                 dt1 = CType(grdAllRecords.DataSource, DataView).Table.Copy
                 dt1.TableName = "SearchResults"
             End If
