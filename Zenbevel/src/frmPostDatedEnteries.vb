@@ -180,7 +180,7 @@ Public Class frmPostDatedEnteries
         Dim strSql As String
         ' The shop IDs go in as the first procedure argument and the date as a quoted string;
         ' "HH:mm:ss" is a 24-hour time in the invariant culture, for example 14:05:00.
-        strSql = "Exec spFutureDateTransactions " & Me.lstShopInfo.SelectedIDs & " , '" & CDate(Me.dtpFromDate.Value).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' "
+        strSql = "Exec spFutureDateTransactions " & Me.lstShopInfo.SelectedIDs & " , '" & Me.dtpFromDate.Value.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' "
         Dim obj As New DAL.DALReports
         obj.ExecuteQuery(strSql, "", Nothing)
     End Sub
