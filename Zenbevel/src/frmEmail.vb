@@ -718,7 +718,7 @@ Public Class frmEmail
                 arrSub = arrTxt(intCol).Split(",")
                 If Not arrSub(0).ToString = "," And Not arrSub(0).ToString = String.Empty Then
                     dr = dtImportData.NewRow()
-                    dr(Condition) = CStr(arrSub(0).ToString) ' First Column
+                    dr(Condition) = arrSub(0).ToString ' First Column
                     dtImportData.Rows.Add(dr)
                 End If
                 Application.DoEvents()
