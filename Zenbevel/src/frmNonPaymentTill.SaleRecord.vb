@@ -120,16 +120,16 @@ Partial Public Class frmNonPaymentTill
                     ' the same order.
                     If (objRow(7).ToString() = "Single" Or Val(objRow(8)) = 0) Then
                         decUnitPrice = CDbl(objRow(9))
-                        decQty = CType(Math.Round(Val(objRow(11).ToString.Replace(",", "")), gintQtyRound), Double)
+                        decQty = Math.Round(Val(objRow(11).ToString.Replace(",", "")), gintQtyRound)
                     Else
                         ' Pack lines are converted to single units and the line total stays the
                         ' same. A rate of 120 per pack with factor 12 and qty 2 gives unit price
                         ' 10 and qty 24, still 240.
                         If Val(objRow(8)) <> 0 Then
-                            decUnitPrice = CType(Math.Round(Val(CDbl(objRow(9).ToString.Replace(",", "")) / CDbl(objRow(8).ToString.Replace(",", ""))), gintAmountRound), Double)
+                            decUnitPrice = Math.Round(Val(CDbl(objRow(9).ToString.Replace(",", "")) / CDbl(objRow(8).ToString.Replace(",", ""))), gintAmountRound)
                         End If
                         If Val(objRow(8)) <> 0 Then
-                            decQty = CType(Math.Round(Val(CDbl(objRow(11).ToString.Replace(",", "")) * CDbl(objRow(8).ToString.Replace(",", ""))), gintQtyRound), Double)
+                            decQty = Math.Round(Val(CDbl(objRow(11).ToString.Replace(",", "")) * CDbl(objRow(8).ToString.Replace(",", ""))), gintQtyRound)
                         End If
                     End If
 
@@ -427,9 +427,9 @@ Partial Public Class frmNonPaymentTill
 
 
         If grdSaleReturn.RowCount > 0 Then
-            decTotalQty = CType(Math.Round(Val(grdSaleReturn.GetTotal(grdSaleReturn.RootTable.Columns(EnumGridSaleItems.Qty), Janus.Windows.GridEX.AggregateFunction.Sum)), gintQtyRound), Double)
-            decTotalAmount = CType(Math.Round(Val(grdSaleReturn.GetTotal(grdSaleReturn.RootTable.Columns(EnumGridSaleItems.Total), Janus.Windows.GridEX.AggregateFunction.Sum)), gintAmountRound), Double)
-            decNetTotal = CType(Math.Round(Val(grdSaleReturn.GetTotal(grdSaleReturn.RootTable.Columns(EnumGridSaleItems.CustomerDiscountedTotal), Janus.Windows.GridEX.AggregateFunction.Sum)), gintAmountRound), Double)
+            decTotalQty = Math.Round(Val(grdSaleReturn.GetTotal(grdSaleReturn.RootTable.Columns(EnumGridSaleItems.Qty), Janus.Windows.GridEX.AggregateFunction.Sum)), gintQtyRound)
+            decTotalAmount = Math.Round(Val(grdSaleReturn.GetTotal(grdSaleReturn.RootTable.Columns(EnumGridSaleItems.Total), Janus.Windows.GridEX.AggregateFunction.Sum)), gintAmountRound)
+            decNetTotal = Math.Round(Val(grdSaleReturn.GetTotal(grdSaleReturn.RootTable.Columns(EnumGridSaleItems.CustomerDiscountedTotal), Janus.Windows.GridEX.AggregateFunction.Sum)), gintAmountRound)
             ' The format follows the rounding setting, so with 2 decimals a total of 1234.5 shows
             ' as "1,234.50".
             grdSaleReturn.GetTotalRow.Cells(EnumGridSaleItems.Qty).Text = Format(Math.Round(decTotalQty, gintQtyRound), IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound)))
