@@ -280,7 +280,7 @@ Partial Public Class frmGRN
     ''' </summary>
     Private Sub GetSupplierLastPaymentMode()
         Try
-            If Mode <> 0 Then Exit Sub
+            If Mode <> EnumDataMode.[New] Then Exit Sub
             If cboSupplier.SelectedIndex <= 0 OrElse Not IsNumeric(cboSupplier.SelectedValue) Then Exit Sub
             Dim objParams() As SqlClient.SqlParameter = {SQLHelper.CreateParameter("@supplier_id", SqlDbType.Int, CInt(cboSupplier.SelectedValue)), _
                                                          SQLHelper.CreateParameter("@shop_id", SqlDbType.Int, gObjUserInfo.ShopInfo.ShopID)}

@@ -20,17 +20,17 @@ Partial Public Class frmGRN
             End If
             mobjModel = New Model.SupplierInvoice
             With mobjModel
-                If Mode = 0 Then
+                If Mode = EnumDataMode.[New] Then
                     .shop_id = ModUtlVariables.gobjuserinfo.ShopInfo.ShopID
                 End If
                 sysdatetime = DAL.CBOCollectionDAL.GetServerDateTime
                 .transaction_time = dtpDate.Value.Date & " " & .transaction_time
                 ' IIf evaluates both arguments, so GetInvoiceID runs in edit mode too and its
                 ' result is discarded.
-                .invoice_id = IIf(Mode = 0, DAL.CommonDAL.GetInvoiceID(gObjUserInfo.ShopInfo.ShopID), intPkId)
+                .invoice_id = IIf(Mode = EnumDataMode.[New], DAL.CommonDAL.GetInvoiceID(gObjUserInfo.ShopInfo.ShopID), intPkId)
                 .Supp_Account_id = txtInvoiceNo.Tag
                 ' Batch_No must be set before FillDetail, which copies it onto every line.
-                .batch_no = IIf(Mode = 0, DAL.CommonDAL.GetNextBatchNo(gobjuserinfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing), Trim(txtBatchNo.Text))
+                .batch_no = IIf(Mode = EnumDataMode.[New], DAL.CommonDAL.GetNextBatchNo(gobjuserinfo.ShopInfo.ShopID, Utility.EnumTransactionType.Purchase, Nothing), Trim(txtBatchNo.Text))
                 .invoice_no = Trim(txtInvoiceNo.Text)
                 ' The chosen day plus the server's 12-hour clock time, e.g. the picked day with
                 ' "03:15:42 PM". FillDetail stamps each line with this value, so it must be set
@@ -38,7 +38,7 @@ Partial Public Class frmGRN
                 .invoice_date = dtpDate.Value.Date & " " & Format(sysdatetime, "hh:mm:ss tt")
                 ' A new invoice starts with its previous date equal to its own date; an edit keeps
                 ' the date it was loaded with.
-                .prev_invoice_date = IIf(Mode = 0, .invoice_date, Me.PrevInvDate)
+                .prev_invoice_date = IIf(Mode = EnumDataMode.[New], .invoice_date, Me.PrevInvDate)
                 .shop_id = gobjuserinfo.ShopInfo.ShopID
                 .supplier_id = cboSupplier.SelectedValue
                 ' Val reads the leading number and gives 0 for blank text; Math.Round rounds to
@@ -62,9 +62,9 @@ Partial Public Class frmGRN
                 .pos_code = ModUtlVariables.gobjuserinfo.POSCode
                 ' Remove(0, 1) drops the first character, and it is guarded because Remove on an
                 ' empty string throws.
-                If Mode = 1 And strDeletedIds <> "" Then .DeletedIDs = strDeletedIds.Remove(0, 1)
+                If Mode = EnumDataMode.Edit And strDeletedIds <> "" Then .DeletedIDs = strDeletedIds.Remove(0, 1)
                 dtSet = grdDtlRecords.DataSource
-                If Mode = 0 Then
+                If Mode = EnumDataMode.[New] Then
                     FillDetail(mobjModel, dtSet, "New")
                 Else
                     If Utility.SymmetricEncryption.Decrypt(Utility.GetSystemConfigurationValue("integrated_with_gl"), "f") = "1" AndAlso Utility.GetSystemConfigurationValue("line_item_wise_integrated") = "True" Then
@@ -213,9 +213,9 @@ Partial Public Class frmGRN
             ApplyGridSettings("")
             ' Mode follows whether the list has rows, not whether a row is selected.
             If grdAllRecords.RowCount = 0 Then
-                Mode = 0
+                Mode = EnumDataMode.[New]
             Else
-                Mode = 1
+                Mode = EnumDataMode.Edit
             End If
             ' Pending deleted line ids are cleared on every refresh.
             strDeletedIds = ""

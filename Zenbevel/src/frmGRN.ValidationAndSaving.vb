@@ -203,7 +203,7 @@ Partial Public Class frmGRN
         Try
             optCash.Checked = False
             rdbBoth.Checked = True
-            Mode = 0
+            Mode = EnumDataMode.[New]
             chkPOHistory.Enabled = True
             strDeletedIds = ""
             grdDtlRecords.DataSource = Nothing
