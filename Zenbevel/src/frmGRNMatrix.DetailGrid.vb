@@ -220,8 +220,8 @@ Partial Public Class frmGRNMatrix
                         col.TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
                         col.FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
                         col.TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
-                        If (Mode = 1) Then
-                            ' In Mode 1, a size column with a zero total stays hidden.
+                        If (Mode = EnumDataMode.Update) Then
+                            ' In Update mode, a size column with a zero total stays hidden.
                             If grdDtlRecords.GetTotal(grdDtlRecords.RootTable.Columns(col.Index), Janus.Windows.GridEX.AggregateFunction.Sum) = 0 Then
                                 grdDtlRecords.RootTable.Columns(col.Index).Visible = False
                             Else
