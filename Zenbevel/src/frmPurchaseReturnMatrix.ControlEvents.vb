@@ -41,7 +41,7 @@ Partial Public Class frmPurchaseReturnMatrix
             uiCtrlProductCode.CombinitionID = 0
             uiCtrlProductCode.ProductItemID = 0
 
-            If Mode = 1 Then
+            If Mode = EnumDataMode.Edit Then
                 strDeletedIds = strDeletedIds + "," & grdDtlRecords.GetValue(1).ToString
             End If
             grdDtlRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.True
@@ -160,7 +160,7 @@ Partial Public Class frmPurchaseReturnMatrix
     Private Sub TabGRN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGRN.Click
         Try
             If TabGRN.SelectedIndex = 1 Then
-                Mode = 1
+                Mode = EnumDataMode.Edit
                 ApplySecurity(Mode, "")
                 Dim dtSupplier As DataTable = CType(gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.Suppliers.ToString), DataTable).Copy
 
@@ -332,7 +332,7 @@ Partial Public Class frmPurchaseReturnMatrix
             If dtCheck IsNot Nothing AndAlso dtCheck.Rows.Count <> 0 Then
                 cboLineItem.SelectedValue = dtCheck.Rows(0)("LineItem")
             End If
-            If Mode = 1 Then
+            If Mode = EnumDataMode.Edit Then
                 cboLineItem.Enabled = False
             End If
 
@@ -403,7 +403,7 @@ Partial Public Class frmPurchaseReturnMatrix
             grdDtlRecords.DataSource = dtSprints
             grdDtlRecords.RetrieveStructure()
 
-            Mode = 1
+            Mode = EnumDataMode.Edit
             ApplyDetailGridSettings("")
 
 

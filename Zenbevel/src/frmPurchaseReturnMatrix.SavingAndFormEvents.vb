@@ -263,11 +263,11 @@ Partial Public Class frmPurchaseReturnMatrix
             grdAllRecords.DataSource = dtbResult
             grdAllRecords.RetrieveStructure()
             ApplyGridSettings("")
-            ' Mode is 0 when the list is empty and 1 otherwise.
+            ' Mode is New when the list is empty and Edit otherwise.
             If grdAllRecords.RowCount = 0 Then
-                Me.Mode = 0
+                Me.Mode = EnumDataMode.[New]
             Else
-                Me.Mode = 1
+                Me.Mode = EnumDataMode.Edit
             End If
             strDeletedIds = ""
 
@@ -362,7 +362,7 @@ Partial Public Class frmPurchaseReturnMatrix
 
     Public Sub ReSetControls(Optional ByVal Condition As String = "") Implements IGeneral.ReSetControls
         Try
-            Me.Mode = 0
+            Me.Mode = EnumDataMode.[New]
             strDeletedIds = ""
             grdDtlRecords.DataSource = Nothing
             cboSupplier.SelectedIndex = 0
