@@ -54,9 +54,9 @@ Public Class frmInventoryAgeingReport
             With grdAllRecords.RootTable
                 Dim Grp As GridEXGroup
 
-                ' Column 0 is Product_ID, used for lookup only.
-                .Columns(0).Visible = False
-                .Columns(0).FormatString = String.Empty
+                ' The product ID column is used for lookup only.
+                .Columns(EnumGrid.ProductID).Visible = False
+                .Columns(EnumGrid.ProductID).FormatString = String.Empty
                 .Columns(EnumGrid.ClosingInv).Visible = False
                 .Columns(EnumGrid.ShopCode).Visible = False
 
