@@ -90,9 +90,9 @@ Public Class frmProductRetailPriceChange
         Try
             Dim objColumn As Janus.Windows.GridEX.GridEXColumn
 
-            ' Column 1 is ProductItemID, which is hidden alongside the price ID.
-            Me.grdAllRecords.RootTable.Columns(1).Visible = False
-            Me.grdAllRecords.RootTable.Columns(1).FormatString = String.Empty
+            ' ProductItemID is hidden alongside the price ID.
+            Me.grdAllRecords.RootTable.Columns(EnumGrid.ProductItemID).Visible = False
+            Me.grdAllRecords.RootTable.Columns(EnumGrid.ProductItemID).FormatString = String.Empty
 
             Me.grdAllRecords.RootTable.Columns(EnumGrid.ProductPriceID).Visible = False
             Me.grdAllRecords.RootTable.Columns(EnumGrid.ProductPriceID).FormatString = String.Empty
@@ -252,9 +252,9 @@ Public Class frmProductRetailPriceChange
                 ShowValidationMessage(GetMessageString("gMsgNoValidRecInGridValidation"))
                 Return False
             End If
-            ' Column 7 is New Price. When the grid's COUNT total over it is zero, validation fails
+            ' When the grid's COUNT total over New Price is zero, validation fails
             ' with no message to the user.
-            If grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(7), AggregateFunction.COUNT) = 0 Then
+            If grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(EnumGrid.NewPrice), AggregateFunction.COUNT) = 0 Then
                 Return False
             End If
             ' FillModel rebuilds mobjModel and strProductItemIDs, and both Save and Update use
