@@ -93,7 +93,7 @@ Public Class frmPhysicalAduitReport
         grdAllRecords.RootTable.Columns(EnumGridPhysical.Datetime).HideWhenGrouped = Janus.Windows.GridEX.InheritableBoolean.True
 
         If GetSystemConfigurationValue("product_code_only").ToUpper = "TRUE" Then
-            grdAllRecords.RootTable.Columns(7).Visible = False
+            grdAllRecords.RootTable.Columns(EnumGridPhysical.Color).Visible = False
         End If
         grdAllRecords.RootTable.Columns(EnumGridPhysical.ShopName).Caption = "Shop"
         grdAllRecords.RootTable.Columns(EnumGridPhysical.Datetime).Caption = "Aduit Date"
@@ -353,8 +353,8 @@ Public Class frmPhysicalAduitReport
         Try
             grdAllRecords.RootTable.Columns(EnumGridPhysical.ProductName).Visible = chkProductDetail.Checked
             If GetSystemConfigurationValue("product_code_only") = "False" Then
-                grdAllRecords.RootTable.Columns(6).Visible = chkProductDetail.Checked
-                grdAllRecords.RootTable.Columns(7).Visible = chkProductDetail.Checked
+                grdAllRecords.RootTable.Columns(EnumGridPhysical.Size).Visible = chkProductDetail.Checked
+                grdAllRecords.RootTable.Columns(EnumGridPhysical.Color).Visible = chkProductDetail.Checked
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
