@@ -62,12 +62,12 @@ Partial Public Class frmGRNMatrix
                 grdDtlRecords.MoveFirst()
             End If
             Dim iCounter As Integer
-            ' The grid cursor reads columns 2 and 6 while the update indexes the DataTable by
-            ' iCounter, so grid row order must match DataTable row order.
+            ' The grid cursor reads the product ID and combination name while the update indexes
+            ' the DataTable by iCounter, so grid row order must match DataTable row order.
             For iCounter = 0 To grdDtlRecords.RecordCount - 1
                 ' A row matches when both the product ID and the combination name agree; the
                 ' scanned size then goes into that row's size column.
-                If ((uiCtrlProductCode.ProductID = CDbl(grdDtlRecords.GetValue(2).ToString)) And (uiCtrlProductCode.CombinitionName = grdDtlRecords.GetValue(6).ToString)) Then
+                If ((uiCtrlProductCode.ProductID = CDbl(grdDtlRecords.GetValue(EnumDtlGrid.ProductID).ToString)) And (uiCtrlProductCode.CombinitionName = grdDtlRecords.GetValue(EnumDtlGrid.CombinationName).ToString)) Then
 
                     Dim dtMatrixGrid As New DataTable
                     dtMatrixGrid = grdDtlRecords.DataSource
@@ -280,7 +280,7 @@ Partial Public Class frmGRNMatrix
                 grdDtlRecords.RootTable.Columns(iCtr).MaxLength = 8 + gintQtyRound
             Next iCtr
 
-            grdDtlRecords.RootTable.Columns(11).MaxLength = 8 + gintAmountRound
+            grdDtlRecords.RootTable.Columns(EnumDtlGrid.Total).MaxLength = 8 + gintAmountRound
             ' Recalculated here because the grid has just been rebuilt.
             CalcInvAmt()
 
@@ -290,30 +290,30 @@ Partial Public Class frmGRNMatrix
 
 
             ' Only a cost user without the QtyToCostMatrix control, with GRN posting on, may
-            ' delete line items; columns 8, 11 and the last column are hidden only for non-cost
+            ' delete line items; the Price, Total and last columns are hidden only for non-cost
             ' users when posting is on.
             If GetSystemConfigurationValue("AllowGRNPosting") = "True" Then
                 If gObjUserInfo.IsCostUser And mobjControlList.Item("QtyToCostMatrix") Is Nothing Then
-                    grdDtlRecords.RootTable.Columns(8).Visible = True
-                    grdDtlRecords.RootTable.Columns(11).Visible = True
+                    grdDtlRecords.RootTable.Columns(EnumDtlGrid.Price).Visible = True
+                    grdDtlRecords.RootTable.Columns(EnumDtlGrid.Total).Visible = True
                     grdDtlRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.True 'For Line Item Delete Button
                     grdDtlRecords.RootTable.Columns(grdDtlRecords.RootTable.Columns.Count - 1).Visible = True
                 ElseIf gObjUserInfo.IsCostUser And Not mobjControlList.Item("QtyToCostMatrix") Is Nothing Then
-                    grdDtlRecords.RootTable.Columns(8).Visible = True
-                    grdDtlRecords.RootTable.Columns(11).Visible = True
+                    grdDtlRecords.RootTable.Columns(EnumDtlGrid.Price).Visible = True
+                    grdDtlRecords.RootTable.Columns(EnumDtlGrid.Total).Visible = True
                     grdDtlRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.False 'For Line Item Delete Button
                     grdDtlRecords.RootTable.Columns(grdDtlRecords.RootTable.Columns.Count - 1).Visible = True
                 Else
-                    grdDtlRecords.RootTable.Columns(8).Visible = False
-                    grdDtlRecords.RootTable.Columns(11).Visible = False
+                    grdDtlRecords.RootTable.Columns(EnumDtlGrid.Price).Visible = False
+                    grdDtlRecords.RootTable.Columns(EnumDtlGrid.Total).Visible = False
                     grdDtlRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.False 'For Line Item Delete Button
                     grdDtlRecords.RootTable.Columns(grdDtlRecords.RootTable.Columns.Count - 1).Visible = False
 
 
                 End If
             Else
-                grdDtlRecords.RootTable.Columns(8).Visible = True
-                grdDtlRecords.RootTable.Columns(11).Visible = True
+                grdDtlRecords.RootTable.Columns(EnumDtlGrid.Price).Visible = True
+                grdDtlRecords.RootTable.Columns(EnumDtlGrid.Total).Visible = True
                 grdDtlRecords.AllowDelete = Janus.Windows.GridEX.InheritableBoolean.False 'For Line Item Delete Button
                 grdDtlRecords.RootTable.Columns(grdDtlRecords.RootTable.Columns.Count - 1).Visible = True
 
