@@ -89,10 +89,10 @@ Public Class frmProductAssemblyCreationDismantling
     Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements Utility.IGeneral.ApplyGridSettings
         Try
             With Me.grdAllRecords
-                ' Column 0 holds ProductItemID and is hidden. It is still read by the stock checks
+                ' The ProductItemID column is hidden. It is still read by the stock checks
                 ' and the detail builders.
-                .RootTable.Columns(0).FormatString = ""
-                .RootTable.Columns(0).Visible = False
+                .RootTable.Columns(EnumGrid.ProductItemID).FormatString = ""
+                .RootTable.Columns(EnumGrid.ProductItemID).Visible = False
                 .AutomaticSort = False
                 ApplyGridCaptions(Me.Name, CType(Me.grdAllRecords.Name, Object), Me.grdAllRecords, "")
 
