@@ -19,7 +19,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
     Private strQry As String = String.Empty
     Private strShopIDs As String = String.Empty
     Dim BlnSpreadSheet As Boolean
-    Dim strProductItemID As Int32
+    Dim intProductItemID As Int32
     ''' <summary>
     ''' Values are column positions in the report query and in the grid after RetrieveStructure. The
     ''' balance loop in ShowResult also uses positions 0, 2, 4 and 8 directly. Reordering the SELECT
@@ -245,10 +245,10 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
                 ' Kept in a field because ShowResult reads it, so IsValidate must run before each
                 ' report.
-                strProductItemID = dtProduct.Rows(0).Item(0).ToString
+                intProductItemID = dtProduct.Rows(0).Item(0).ToString
 
             Else
-                strProductItemID = 0
+                intProductItemID = 0
                 ShowInformationMessage(GetMessageString("gMsgRecordNoFoundValidatin"))
 
                 Return False
@@ -366,7 +366,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
 
     ''' <summary>
-    ''' Builds one UNION ALL query of all movements for strProductItemID at the selected shop. It
+    ''' Builds one UNION ALL query of all movements for intProductItemID at the selected shop. It
     ''' then prepends the opening-stock row and fills the Balance column with the running total.
     ''' </summary>
     Private Sub ShowResult()
@@ -379,12 +379,12 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 Application.DoEvents()
                 Application.DoEvents()
                 Dim strFromDate As String
-                Dim strSDate As Date
+                Dim datSDate As Date
                 Dim strEDate As String
                 If chkApplyDate.Checked Then
                     strFromDate = dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & " 00:00:00"
                     ' One day before the start; used only for the opening-stock snapshot.
-                    strSDate = CType(dtpFromDate.Value.Date.AddDays(-1).ToString("yyyy-MM-dd") & " 00:00:00", Date)
+                    datSDate = CType(dtpFromDate.Value.Date.AddDays(-1).ToString("yyyy-MM-dd") & " 00:00:00", Date)
                     ' BETWEEN is inclusive at both ends, so ending at 23:59:59 takes in the whole
                     ' of the To day.
                     strEDate = dtpToDate.Value.Date.ToString("yyyy-MM-dd") & " 23:59:59"
@@ -394,7 +394,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                     ' to the end of the server's current day. The opening stock then comes from
                     ' the day before business start.
                     strFromDate = CType(GetSystemConfigurationValue("BUSINESS_START_DATE"), Date).ToString("yyyy-MM-dd") & " 00:00:00"
-                    strSDate = CType(GetSystemConfigurationValue("BUSINESS_START_DATE"), Date).AddDays(-1).ToString("yyyy-MM-dd") & " 00:00:00"
+                    datSDate = CType(GetSystemConfigurationValue("BUSINESS_START_DATE"), Date).AddDays(-1).ToString("yyyy-MM-dd") & " 00:00:00"
                     strEDate = DAL.CBOCollectionDAL.GetServerDateTime.ToString("yyyy-MM-dd") & " 23:59:59"
                 End If
                 Application.DoEvents()
@@ -404,7 +404,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 ' Column names come from this first SELECT, and rows are later read by position
                 ' through EnumGridDetail. Later aliases such as RetialVal or Refno rename nothing.
                 Dim strQuery As String = " SELECT     '' as SrNo, transaction_date as T_Date, batch_type AS Activity, Batch_No as RefNo, transfer_quantity as Qty, ISNULL(transfer_quantity, 0) * ISNULL(price, 0) AS RetailVal, ISNULL(transfer_quantity, 0) * ISNULL(Product_Unit_Price, 0) AS CostVal , '1' As Tr_Type, 0.0 as Balance "
-                strQuery = strQuery & "    From tblProductionInventory where tblProductionInventory.product_item_id = " & strProductItemID _
+                strQuery = strQuery & "    From tblProductionInventory where tblProductionInventory.product_item_id = " & intProductItemID _
                 & "    and tblProductionInventory.transaction_date BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) and transfer_quantity > 0 and shop_id = " & lstShopInfo.SelectedIDs & ""
 
                 strQuery = strQuery & vbCrLf & " union all" & vbCrLf
@@ -415,7 +415,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 ' into neither branch.
                 strQuery = strQuery & "    SELECT    '' as SrNo,  transaction_date as T_Date, 'Purchase Return' AS Activity, Batch_No as RefNo, transfer_quantity as Qty, ISNULL(transfer_quantity, 0) * ISNULL(price, 0) AS RetailVal, ISNULL(transfer_quantity, 0) * ISNULL(Product_Unit_Price, 0) AS CostVal , '6' As Tr_Type, 0.0 as Balance "
 
-                strQuery = strQuery & "    From tblProductionInventory where tblProductionInventory.product_item_id = " & strProductItemID _
+                strQuery = strQuery & "    From tblProductionInventory where tblProductionInventory.product_item_id = " & intProductItemID _
                 & "    and tblProductionInventory.transaction_date BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) and transfer_quantity < 0 and (shop_id = " & lstShopInfo.SelectedIDs & ")"
 
                 Application.DoEvents()
@@ -427,7 +427,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 strQuery = strQuery & "              '4' AS Tr_Type, 0.0 as Balance"
                 strQuery = strQuery & "   FROM         tblSales INNER JOIN"
                 strQuery = strQuery & "               tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id"
-                strQuery = strQuery & " Where (tblSalesLineItems.Qty > 0) and  tblSalesLineItems.product_item_id = " & strProductItemID _
+                strQuery = strQuery & " Where (tblSalesLineItems.Qty > 0) and  tblSalesLineItems.product_item_id = " & intProductItemID _
                 & "    and tblSales.sale_date BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) and (tblSalesLineItems.shop_id = " & lstShopInfo.SelectedIDs & ")"
                 Application.DoEvents()
 
@@ -441,7 +441,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 strQuery = strQuery & "              '3' AS Tr_Type, 0.0 as Balance"
                 strQuery = strQuery & "   FROM         tblSales INNER JOIN"
                 strQuery = strQuery & "               tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id"
-                strQuery = strQuery & " Where (tblSalesLineItems.Qty < 0) and  tblSalesLineItems.product_item_id = " & strProductItemID _
+                strQuery = strQuery & " Where (tblSalesLineItems.Qty < 0) and  tblSalesLineItems.product_item_id = " & intProductItemID _
                 & "    and tblSales.sale_date BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102)and (tblSalesLineItems.shop_id = " & lstShopInfo.SelectedIDs & ")"
 
                 Application.DoEvents()
@@ -453,7 +453,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
 
                 ' Only closed checks with a nonzero difference count, so an open check or an exact
                 ' count adds no row.
-                strQuery = strQuery & " WHERE     tblPhysicalInventoryChecks.check_date BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) AND (tblPhysicalInventoryItems.product_item_id = " & strProductItemID & ") AND (dbo.tblPhysicalInventoryChecks.status = 'Close')  and (tblPhysicalInventoryChecks.shop_id = " & lstShopInfo.SelectedIDs & ") and (dbo.tblPhysicalInventoryItems.System_Quantity - dbo.tblPhysicalInventoryItems.Physical_Quantity) <> 0"
+                strQuery = strQuery & " WHERE     tblPhysicalInventoryChecks.check_date BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) AND (tblPhysicalInventoryItems.product_item_id = " & intProductItemID & ") AND (dbo.tblPhysicalInventoryChecks.status = 'Close')  and (tblPhysicalInventoryChecks.shop_id = " & lstShopInfo.SelectedIDs & ") and (dbo.tblPhysicalInventoryItems.System_Quantity - dbo.tblPhysicalInventoryItems.Physical_Quantity) <> 0"
                 strQuery = strQuery & vbCrLf & " union all" & vbCrLf
                 Application.DoEvents()
                 strQuery = strQuery & " SELECT   '' as SrNo,   tblStrs.receive_date AS T_Date, 'STR-IN' AS Activity, tblStrs.str_number AS Refno, ISNULL(tblStrItems.receive_quantity, 0) AS Qty,"
@@ -463,7 +463,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 ' Transfers in are dated by receive_date and counted only once the status is
                 ' 'Received'. Transfers out below are dated by dispatch_date for the dispatching
                 ' shop.
-                strQuery = strQuery & " WHERE     tblStrs.receive_date  BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) AND (tblStrItems.product_item_id = " & strProductItemID & ")   and (tblStrs.receive_shop_id = " & lstShopInfo.SelectedIDs & ") AND (tblStrs.receive_status = 'Received')"
+                strQuery = strQuery & " WHERE     tblStrs.receive_date  BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) AND (tblStrItems.product_item_id = " & intProductItemID & ")   and (tblStrs.receive_shop_id = " & lstShopInfo.SelectedIDs & ") AND (tblStrs.receive_status = 'Received')"
 
                 Application.DoEvents()
                 Application.DoEvents()
@@ -480,7 +480,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 strQuery = strQuery & "                      tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID "
                 ' Only the three listed dispatch statuses count, and lines whose net dispatch
                 ' quantity is zero are left out.
-                strQuery = strQuery & " WHERE  tblStrs.dispatch_date  BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) AND (tblStrItems.product_item_id = " & strProductItemID & ")   and (tblStrs.dispatch_shop_id = " & lstShopInfo.SelectedIDs & ") and(    (tblStrs.dispatch_status = 'Dispatched') OR (tblStrs.dispatch_status = 'Inventory Update') OR (tblStrs.dispatch_status = 'Inventory Adjusted')) and ISNULL(tblStrItems.net_dispatch_qty, 0)<>0 "
+                strQuery = strQuery & " WHERE  tblStrs.dispatch_date  BETWEEN CONVERT(DATETIME, '" & strFromDate & "', 102) AND CONVERT(DATETIME, '" & strEDate & "', 102) AND (tblStrItems.product_item_id = " & intProductItemID & ")   and (tblStrs.dispatch_shop_id = " & lstShopInfo.SelectedIDs & ") and(    (tblStrs.dispatch_status = 'Dispatched') OR (tblStrs.dispatch_status = 'Inventory Update') OR (tblStrs.dispatch_status = 'Inventory Adjusted')) and ISNULL(tblStrItems.net_dispatch_qty, 0)<>0 "
                 ' This ORDER BY applies to the whole union. Tr_Type breaks ties within one T_Date:
                 ' '1' production, '2' STR-IN, '3' sales return, '4' sales, '5' STR-Out, '6'
                 ' purchase return, '7' wastage. On equal dates receipts are listed before issues,
@@ -498,7 +498,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 ' Opening stock is the snapshot at the end of the day before the start date. A
                 ' movement on the start date is therefore counted once, in the rows, and not also
                 ' in the opening figure. The filter keeps the price row with no end date.
-                Dim dt As DataTable = New DAL.AtsInventorySnapshotDal().GetRecords(strSDate & " 11:59:59 PM", lstShopInfo.SelectedIDs, " tblProductItem.Product_Item_ID=" & strProductItemID & "  AND tblDefProductPrice.end_date Is Null ", "Old", False)
+                Dim dt As DataTable = New DAL.AtsInventorySnapshotDal().GetRecords(datSDate & " 11:59:59 PM", lstShopInfo.SelectedIDs, " tblProductItem.Product_Item_ID=" & intProductItemID & "  AND tblDefProductPrice.end_date Is Null ", "Old", False)
                 Dim OpenBal As Double = 0
                 Application.DoEvents()
                 If dt.Rows.Count > 0 Then
@@ -754,7 +754,7 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
                 Exit Sub
             End If
             Panel2.Visible = False
-            ' IsValidate sets strProductItemID, which ShowResult uses, so these two calls must
+            ' IsValidate sets intProductItemID, which ShowResult uses, so these two calls must
             ' stay in this order.
             If IsValidate(EnumDataMode.Edit) Then
                 ShowResult()
@@ -904,16 +904,16 @@ Public Class frmGrdRptBinCard : Implements IGeneral, IReportsInterface
         Try
 
             If lstProduct.SelectedIDs = "" Then Exit Sub
-            Dim strDt As DataTable = Nothing
+            Dim dtCombinations As DataTable = Nothing
             Dim strLineItemID As String = IIf(lstLineItems.SelectedIDs.Trim.Length > 0, lstLineItems.SelectedIDs, 0)
 
             Dim _objReports As New DALReports
-            strDt = _objReports.GetDataTable(" SELECT     combinition_id AS [Combinition ID], line_item_id AS [Line Item ID], field_name AS [Combinition Name], field_code AS [Combinition Code], sort_order AS [Sort Order], comments AS Comments, readonly AS [Read Only] " _
+            dtCombinations = _objReports.GetDataTable(" SELECT     combinition_id AS [Combinition ID], line_item_id AS [Line Item ID], field_name AS [Combinition Name], field_code AS [Combinition Code], sort_order AS [Sort Order], comments AS Comments, readonly AS [Read Only] " _
                              & " FROM tblDefCombinitions  where combinition_id in(select distinct(combinition_id) from tblProductItem where Product_ID IN (" & lstProduct.SelectedIDs & " ) ) ORDER BY Case when (sort_order is null) then 999999999 else sort_order end, [Combinition Name]").Copy
 
-            lstCombination.ListItem.DisplayMember = strDt.Columns(2).ColumnName
-            lstCombination.ListItem.ValueMember = strDt.Columns(0).ColumnName
-            lstCombination.ListItem.DataSource = strDt
+            lstCombination.ListItem.DisplayMember = dtCombinations.Columns(2).ColumnName
+            lstCombination.ListItem.ValueMember = dtCombinations.Columns(0).ColumnName
+            lstCombination.ListItem.DataSource = dtCombinations
         Catch ex As Exception
 
             ShowErrorMessage(ex.Message)
