@@ -373,7 +373,7 @@ Public Class frmMembershipCardPrinting
                 Dim strCondition As String = ""
                 Dim objDTCopy As New DataTable
                 Dim intCtrl As Integer
-                Dim strGuid As Long
+                Dim lngMemberID As Long
                 Dim strName As String
                 Dim shopid As Integer
 
@@ -388,16 +388,16 @@ Public Class frmMembershipCardPrinting
                     ' Rows and intCtrl advance together. The Flag is read through its text, "True"
                     ' or "False", and converted back to Boolean.
                     If CType(objDTCopy.Rows(intCtrl).Item(EnumGridMembershipCardsPrinting.Flag).ToString(), Boolean) Then
-                        strGuid = CType(objDTCopy.Rows(intCtrl).Item(EnumGridMembershipCardsPrinting.MemberId).ToString(), Long)
+                        lngMemberID = CType(objDTCopy.Rows(intCtrl).Item(EnumGridMembershipCardsPrinting.MemberId).ToString(), Long)
                         strName = objDTCopy.Rows(intCtrl).Item(EnumGridMembershipCardsPrinting.MemberNo).ToString()
                         shopid = CType(objDTCopy.Rows(intCtrl).Item(EnumGridMembershipCardsPrinting.ShopID).ToString(), Integer)
                         ' This is used only to tell whether any row was ticked. For example,
                         ' MemberId 152 with MemberNo "1234" gives "1521234".
-                        strCondition = strGuid & strName
+                        strCondition = lngMemberID & strName
 
                         ' Single quotes in the member number are doubled. The id and shop are
                         ' numbers at this point.
-                        StrSQL = "Insert into tblTempSelection values('" & strName.Replace("'", "''") & "'," & strGuid & "," & shopid & ")"
+                        StrSQL = "Insert into tblTempSelection values('" & strName.Replace("'", "''") & "'," & lngMemberID & "," & shopid & ")"
                         objModel.ExecuteQuery(StrSQL, "", Nothing)
                     End If
                     intCtrl = intCtrl + 1
