@@ -362,8 +362,7 @@ Public Class frmHelpAddNewCustomer
     Private Function GetMembershipCardDuplicateNo() As Integer
         Try
             Dim objCustDAL As New CustomerDAL
-            Dim intDuplicateNo As Integer = objCustDAL.GetDuplicateNo(gObjUserInfo.ShopInfo.ShopID, CInt(txtCustomerNo.Text), 0)
-            Return intDuplicateNo
+            Return objCustDAL.GetDuplicateNo(gObjUserInfo.ShopInfo.ShopID, CInt(txtCustomerNo.Text), 0)
         Catch ex As Exception
             Throw ex
         End Try
