@@ -36,14 +36,14 @@ Partial Public Class frmSaleAndReturn
 
         ' Reason: To use different method for different reports with Multiple select options 
         ' Start Code
-        strCriteriaList = CStr(Utility.gObjMyAppHashTable.Item(DirectCast(Utility.EnumHashTableKeyConstants.ReportCriteria, Utility.EnumHashTableKeyConstants)))
-        objHashTableParamter = DirectCast(Utility.gObjMyAppHashTable.Item(DirectCast(Utility.EnumHashTableKeyConstants.ReportParamHashTable, Utility.EnumHashTableKeyConstants)), Hashtable)
-        objReportViewOption = DirectCast(Utility.gObjMyAppHashTable.Item(DirectCast(Utility.EnumHashTableKeyConstants.ReportOptionHashTable, Utility.EnumHashTableKeyConstants)), Hashtable)
+        strCriteriaList = CStr(Utility.gObjMyAppHashTable.Item(Utility.EnumHashTableKeyConstants.ReportCriteria))
+        objHashTableParamter = DirectCast(Utility.gObjMyAppHashTable.Item(Utility.EnumHashTableKeyConstants.ReportParamHashTable), Hashtable)
+        objReportViewOption = DirectCast(Utility.gObjMyAppHashTable.Item(Utility.EnumHashTableKeyConstants.ReportOptionHashTable), Hashtable)
 
         ' These two entries are removed once read, so the next report cannot pick up this
         ' invoice's parameters. The ReportCriteria entry is left in place.
-        gObjMyAppHashTable.Remove(DirectCast(Utility.EnumHashTableKeyConstants.ReportParamHashTable, Utility.EnumHashTableKeyConstants))
-        gObjMyAppHashTable.Remove(DirectCast(Utility.EnumHashTableKeyConstants.ReportOptionHashTable, Utility.EnumHashTableKeyConstants))
+        gObjMyAppHashTable.Remove(Utility.EnumHashTableKeyConstants.ReportParamHashTable)
+        gObjMyAppHashTable.Remove(Utility.EnumHashTableKeyConstants.ReportOptionHashTable)
 
         Dim ObjReportDocument As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim strUsername As String = ConfigurationManager.AppSettings("StrUserName")
