@@ -251,10 +251,10 @@ Partial Public Class frmSaleAndReturn
                 Dim SalePersonName As String = IIf(IsDBNull(dr("Sale Person Name")) = True, "No Sale Person", dr("Sale Person Name"))
                 ' The discount percentage comes from the cached customer table. An unknown
                 ' customer gets 0.
-                Dim objStudent As DataView = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.gDTCustomers.ToString), DataTable), "[Customer ID]='" & Me.txtCustomer.CustomerID & "'", "")
+                Dim dvCustomer As DataView = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable.Item(EnumHashTableKeyConstants.gDTCustomers.ToString), DataTable), "[Customer ID]='" & Me.txtCustomer.CustomerID & "'", "")
 
-                If objStudent.Count > 0 Then
-                    Me.txtCustomer.DiscountPercentage = Math.Round(Val("" & objStudent(0).Item("Discount Percentage")), gintAmountRound)
+                If dvCustomer.Count > 0 Then
+                    Me.txtCustomer.DiscountPercentage = Math.Round(Val("" & dvCustomer(0).Item("Discount Percentage")), gintAmountRound)
                 Else
                     Me.txtCustomer.DiscountPercentage = Math.Round(0, gintAmountRound)
                 End If
