@@ -648,13 +648,13 @@ Public Class frmStrBySales
 
         '/////////Add the Two more cols for Total Order Qty and Indent Bal Qty/////////
         Dim dtcTotalOrderQty As New DataColumn
-        Dim dtcth4 As New DataColumn
+        Dim dtcSrcBalQty As New DataColumn
 
         dtcTotalOrderQty.DataType = GetType(Double)
-        dtcth4.DataType = GetType(Double)
+        dtcSrcBalQty.DataType = GetType(Double)
 
         dtcTotalOrderQty.ColumnName = "Total Order Qty"
-        dtcth4.ColumnName = "Src.Bal Qty"
+        dtcSrcBalQty.ColumnName = "Src.Bal Qty"
 
 
         If Not dtProductHelp.Columns.Contains("Total Order Qty") Then
@@ -662,7 +662,7 @@ Public Class frmStrBySales
         End If
 
         If Not dtProductHelp.Columns.Contains("Src.Bal Qty") Then
-            dtProductHelp.Columns.Add(dtcth4)
+            dtProductHelp.Columns.Add(dtcSrcBalQty)
         End If
 
         '/////////////////////////////////////
