@@ -211,8 +211,8 @@ Partial Public Class frmShopDailyPOSClosing
         Dim ObjDB As New DALReports
         Dim objDataRow As DataRow
         Dim StrSQL As String
-        Dim v1 As Double
-        Dim v2 As Double
+        Dim dblCashSales As Double
+        Dim dblCashDiscount As Double
         ' Line discounts are per unit, so they are multiplied by qty. For example, qty 3 at 100
         ' with 5 membership and 10 product discount gives 300 - (15 + 30) = 255. If every row's
         ' discount column is NULL, that SUM counts as 0.
@@ -228,12 +228,12 @@ Partial Public Class frmShopDailyPOSClosing
         objDataRow = ObjDB.ReturnDataRow(StrSQL)
         If Not objDataRow Is Nothing Then
             If IsDBNull(objDataRow(0)) Then
-                v1 = 0
+                dblCashSales = 0
             Else
-                v1 = CDbl(objDataRow(0))
+                dblCashSales = CDbl(objDataRow(0))
             End If
         Else
-            v1 = 0
+            dblCashSales = 0
         End If
 
         ' Header-level Mark_Discount and adjustment_amount are added to the line total. A NULL
@@ -248,15 +248,15 @@ Partial Public Class frmShopDailyPOSClosing
 
         If Not objDataRow Is Nothing Then
             If IsDBNull(objDataRow(0)) Then
-                v2 = 0
+                dblCashDiscount = 0
             Else
-                v2 = CDbl(objDataRow(0))
+                dblCashDiscount = CDbl(objDataRow(0))
             End If
         Else
-            v2 = 0
+            dblCashDiscount = 0
         End If
 
-        Return v1 + v2
+        Return dblCashSales + dblCashDiscount
 
     End Function
 
