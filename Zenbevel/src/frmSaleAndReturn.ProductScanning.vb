@@ -140,10 +140,10 @@ Partial Public Class frmSaleAndReturn
                 End If
             End If
 
-            ' g1 is the quantity in single units, used for VAT and the discount lookup; it equals
-            ' the row quantity unless pack mode scales it.
-            Dim g1 As Double = 0
-            g1 = Val(drRowToAdd.Item("Qty"))
+            ' dblSingleUnitQty is the quantity in single units, used for VAT and the discount lookup;
+            ' it equals the row quantity unless pack mode scales it.
+            Dim dblSingleUnitQty As Double = 0
+            dblSingleUnitQty = Val(drRowToAdd.Item("Qty"))
             If Val(DefaultSalesUnit.ToString) = 0 Then
                 drRowToAdd.Item("Con_Factor") = 0
             Else
@@ -155,17 +155,17 @@ Partial Public Class frmSaleAndReturn
                     If Val(drRowToAdd.Item(8)) <> 0 Then
                         drRowToAdd.Item("Unit") = "Pack"
                         drRowToAdd.Item("Rate") = Math.Round(drRowToAdd.Item("Rate") * drRowToAdd.Item("Con_Factor"), gintAmountRound)
-                        ' In pack mode the rate and g1 are scaled to single units. Example:
-                        ' Con_Factor 12, rate 10, qty 2 gives rate 120 and g1 24.
-                        g1 = g1 * drRowToAdd.Item("Con_Factor")
+                        ' In pack mode the rate and dblSingleUnitQty are scaled to single units.
+                        ' Example: Con_Factor 12, rate 10, qty 2 gives rate 120 and dblSingleUnitQty 24.
+                        dblSingleUnitQty = dblSingleUnitQty * drRowToAdd.Item("Con_Factor")
                     End If
                 End If
             End If
             ' VAT grows by the per-unit VAT times single units. Example: VAT 5, 2 packs of 12 adds
             ' 120.
-            txtVAT.Text = Format(Math.Round(Val(txtVAT.Text) + (drRowToAdd.Item("VAT") * Val(g1)), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
+            txtVAT.Text = Format(Math.Round(Val(txtVAT.Text) + (drRowToAdd.Item("VAT") * Val(dblSingleUnitQty)), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
             If DiscountExist Then
-                drRowToAdd.Item("Unit Discount") = Math.Round(SaleAndReturnDAL.GetSKUDiscountValue(ModUtlVariables.gObjUserInfo.ShopInfo.ShopID, drRowToAdd.Item("Product Item ID"), CDate(Format(dtSaleDate.Value.Date, "dd/MMM/yyyy") & " " & Format(dtSaleTime.Value, "hh:m tt")), drRowToAdd.Item("Rate"), g1, intDiscountID, chkCPDiscount.Checked), gintAmountRound)
+                drRowToAdd.Item("Unit Discount") = Math.Round(SaleAndReturnDAL.GetSKUDiscountValue(ModUtlVariables.gObjUserInfo.ShopInfo.ShopID, drRowToAdd.Item("Product Item ID"), CDate(Format(dtSaleDate.Value.Date, "dd/MMM/yyyy") & " " & Format(dtSaleTime.Value, "hh:m tt")), drRowToAdd.Item("Rate"), dblSingleUnitQty, intDiscountID, chkCPDiscount.Checked), gintAmountRound)
                 drRowToAdd.Item("Discount Id") = intDiscountID
             Else
                 drRowToAdd.Item("Unit Discount") = 0
