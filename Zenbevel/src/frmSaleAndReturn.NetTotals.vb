@@ -41,7 +41,7 @@ Partial Public Class frmSaleAndReturn
         For Each drp In dgrid.Rows
             ' Column 24 holds line VAT: rounded VatRate times QTY, also times Con_Factor for a
             ' "Pack" with Con_Factor above 0. Example: 1.50 x 2 x 12 = 36.
-            drp.Item(24) = IIf(drp("Unit").ToString.ToString = "Pack", IIf(Val(drp("Con_Factor").ToString) > 0, Math.Round(Val(drp("VatRate").ToString), Utility.gintAmountRound) * Val(drp("QTY").ToString) * Val(drp("Con_Factor").ToString), Math.Round(Val(drp("VatRate").ToString), Utility.gintAmountRound) * Val(drp("QTY").ToString)), Math.Round(Val(drp("VatRate").ToString), Utility.gintAmountRound) * Val(drp("QTY").ToString))
+            drp.Item(24) = IIf(drp("Unit").ToString = "Pack", IIf(Val(drp("Con_Factor").ToString) > 0, Math.Round(Val(drp("VatRate").ToString), Utility.gintAmountRound) * Val(drp("QTY").ToString) * Val(drp("Con_Factor").ToString), Math.Round(Val(drp("VatRate").ToString), Utility.gintAmountRound) * Val(drp("QTY").ToString)), Math.Round(Val(drp("VatRate").ToString), Utility.gintAmountRound) * Val(drp("QTY").ToString))
             ' In VAT-inclusive mode column 26 is net of VAT unless column 11 is "Value". Example:
             ' col9 115, col12 15 gives 100 per unit; times col13 2 is 200; minus col15 10 gives
             ' 190.
