@@ -263,7 +263,7 @@ Partial Public Class frmSaleAndReturn
             If Not isValidAdjustment() Then Exit Sub
             ' Text is normalised to the amount rounding. Example: "1250.5" with gintAmountRound 2
             ' becomes "1,250.50".
-            txtAdjustment.Text = Format(System.Math.Round(Val(CStr(txtAdjustment.Text).Replace(",", "")), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
+            txtAdjustment.Text = Format(System.Math.Round(Val(txtAdjustment.Text.Replace(",", "")), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
