@@ -234,7 +234,7 @@ Public Class frmSupplierPayments
                 .Supplier = New Supplier()
                 .Supplier.SupplierID = CType(cmbSupplierName.SelectedValue, Integer)
                 .Supplier.SupplierName = cmbSupplierName.Text
-                .PaymentDate = CDate(dtpPaymentDate.Value)
+                .PaymentDate = dtpPaymentDate.Value
                 .PaymentAmount = CType(txtPaymentAmount.Text.Trim, Double)
                 .PaymentMode = New Model.SupplierPaymentMode
                 .PaymentMode.ID = CType(cmbPaymentMode.SelectedValue, Integer)
