@@ -244,10 +244,10 @@ Partial Public Class frmSaleAndReturn
         ' The adjustment is spread over rows in proportion to their share of the column 16 grid
         ' total, then divided per unit. Example: sum 200, row Total 50, adjustment 20, Qty 2 gives
         ' (50/200*20)/2 = 2.5. A Qty of zero divides by 1 instead.
-        dtInventory.Columns(21).Expression = "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtAdjustment.Text.ToString.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])"
+        dtInventory.Columns(21).Expression = "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtAdjustment.Text.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])"
         ' Without the marketing checkbox, the column is the constant expression "0" rather than a
         ' proportional share.
-        dtInventory.Columns(22).Expression = IIf(chkMarketDiscount.Checked, "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtMarketingDiscount.Text.ToString.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])", "0")
+        dtInventory.Columns(22).Expression = IIf(chkMarketDiscount.Checked, "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtMarketingDiscount.Text.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])", "0")
 
         ' AcceptChanges marks every DataTable row Unchanged. Any later step that looks at RowState
         ' sees no pending edits.

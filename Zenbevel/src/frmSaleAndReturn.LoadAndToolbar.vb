@@ -85,7 +85,7 @@ Partial Public Class frmSaleAndReturn
 
     Private Sub frmSaleAndReturn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            mobjControlList = GetFormSecurityControls(Me.Name.ToString)
+            mobjControlList = GetFormSecurityControls(Me.Name)
             SetButtonImages()
             ' Must run before the touch-button loop below, which reads TouchType.
             SetConfigurationBaseSetting()

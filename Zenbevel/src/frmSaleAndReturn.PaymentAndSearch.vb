@@ -151,26 +151,26 @@ Partial Public Class frmSaleAndReturn
                 ' Label captions come from the translation table, read from the column named by
                 ' gstrSystemLanguage. When no row matches, the label keeps its current text.
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                       "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
+                       "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
                 If dvTranslated.Count > 0 Then
                    lblCash.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
 
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                               "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblBalance.Name & "'")
+                               "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblBalance.Name & "'")
                 If dvTranslated.Count > 0 Then
                     lblBalance.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
 
             ElseIf btnClick.Name = optCreditCard.Name Then
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                      "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
+                      "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
                 If dvTranslated.Count > 0 Then
                     lblCash.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
 
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                               "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblBalance.Name & "'")
+                               "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblBalance.Name & "'")
                 If dvTranslated.Count > 0 Then
                     lblBalance.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
@@ -185,13 +185,13 @@ Partial Public Class frmSaleAndReturn
                 txtCash.Text = 0
             ElseIf btnClick.Name = optCredit.Name Then
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                       "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
+                       "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
                 If dvTranslated.Count > 0 Then
                     lblCash.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
 
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                               "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblBalance.Name & "'")
+                               "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblBalance.Name & "'")
                 If dvTranslated.Count > 0 Then
                     lblBalance.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
@@ -199,14 +199,14 @@ Partial Public Class frmSaleAndReturn
                 txtCash.Enabled = False
             ElseIf btnClick.Name = optCashCredit.Name Then
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                                    "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
+                                    "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'")
                 If dvTranslated.Count > 0 Then
                     lblCash.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If
                 ' In split mode the balance label takes the lblCreditCard translation, because the
                 ' balance there shows the card's share rather than change due.
                 dvTranslated = GetFilterDataFromDataTable(DirectCast(gObjMyAppHashTable(EnumHashTableKeyConstants.LanguageTranslations.ToString), DataTable), _
-                     "[Form Name] = '" + Me.Name.ToString + "' AND [Control Type] = 'Label' AND [Control Name] = 'lblCreditCard'")
+                     "[Form Name] = '" + Me.Name + "' AND [Control Type] = 'Label' AND [Control Name] = 'lblCreditCard'")
                 If dvTranslated.Count > 0 Then
                     lblBalance.Text = (CStr(dvTranslated.Item(0)(dvTranslated.Table.Columns.Item(gstrSystemLanguage).ColumnName)))
                 End If

@@ -123,7 +123,7 @@ Partial Public Class frmSaleAndReturn
                             Dim objLanguageView As Object
                             'Showing Language Based Payment Mode
                             objLanguageView = GetFilterDataFromDataTable(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.AppControl.ToString()), DataTable), _
-                                                                "[Form Name] = '" & Me.Name.ToString() & "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'", "")
+                                                                "[Form Name] = '" & Me.Name & "' AND [Control Type] = 'Label' AND [Control Name] = '" & lblCash.Name & "'", "")
                             If objLanguageView.Count > 0 Then
                                 Me.lblCash.Text = objLanguageView.Item(0).Item(objLanguageView.Table.Columns(gstrSystemLanguage).ColumnName)
                             End If
@@ -132,7 +132,7 @@ Partial Public Class frmSaleAndReturn
                             ' 'lblCreditCard'. If no row matches, the label keeps its current
                             ' text.
                             objLanguageView = GetFilterDataFromDataTable(CType(gObjMyAppHashTable(EnumHashTableKeyConstants.AppControl.ToString()), DataTable), _
-                                                                "[Form Name] = '" & Me.Name.ToString() & "' AND [Control Type] = 'Label' AND [Control Name] = 'lblCreditCard'", "")
+                                                                "[Form Name] = '" & Me.Name & "' AND [Control Type] = 'Label' AND [Control Name] = 'lblCreditCard'", "")
                             If objLanguageView.Count > 0 Then
                                 Me.lblBalance.Text = objLanguageView.Item(0).Item(objLanguageView.Table.Columns(gstrSystemLanguage).ColumnName)
                             End If

@@ -37,7 +37,7 @@ Partial Public Class frmSaleAndReturn
                                 ' proportion to gross total), plus VAT when prices exclude it. For
                                 ' example, a row of 200 with 10% customer discount and marketing
                                 ' 50 on gross 1000 adds 200 - 20 - 10 = 170.
-                                dblTotalCost = dblTotalCost + Math.Abs(objRow.Cells(EnumGridSaleItems.Total).Value) - (Math.Abs(Val(objRow.Cells(EnumGridSaleItems.Total).Text.Replace(",", ""))) * Val(txtCustomer.DiscountPercentage) / 100) - (Val(txtMarketingDiscount.Text.ToString.Replace(",", "")) / Val(txtGrossTotal.Text.ToString.Replace(",", "")) * Math.Abs(Val(objRow.Cells(EnumGridSaleItems.Total).Text.Replace(",", "")))) + IIf(PriceIncludeVat, 0, Math.Abs(Val(objRow.Cells(EnumGridSaleItems.VAT).Value)))
+                                dblTotalCost = dblTotalCost + Math.Abs(objRow.Cells(EnumGridSaleItems.Total).Value) - (Math.Abs(Val(objRow.Cells(EnumGridSaleItems.Total).Text.Replace(",", ""))) * Val(txtCustomer.DiscountPercentage) / 100) - (Val(txtMarketingDiscount.Text.Replace(",", "")) / Val(txtGrossTotal.Text.Replace(",", "")) * Math.Abs(Val(objRow.Cells(EnumGridSaleItems.Total).Text.Replace(",", "")))) + IIf(PriceIncludeVat, 0, Math.Abs(Val(objRow.Cells(EnumGridSaleItems.VAT).Value)))
                             Else
                                 ' Per-unit check for sold rows: price after the row discount
                                 ' against unit cost. A hard stop when RestrictBelowCost is set,
