@@ -367,12 +367,12 @@ Partial Public Class frmSTRProcess
                             .CurrentUserID = CInt(gObjUserInfo.UserID.ToString)
                             .StrMasterID = grdAllRecords.GetRow.Cells(0).Text
                             .DispatchedDate = dtpDispatchDateShow.Value.Date
-                            .DispatchStatus = lblDispatchStatus.Text.ToString
-                            .DeliveryMode = lblDeliveryModeInput.Text.ToString
+                            .DispatchStatus = lblDispatchStatus.Text
+                            .DeliveryMode = lblDeliveryModeInput.Text
                             .RefNumber = txtDispatchRefNo.Text.Trim
 
                             .ReceiveDate = dtpReceiveDate.Value.Date
-                            .ReceiptStatus = lblRecStatusShow.Text.ToString
+                            .ReceiptStatus = lblRecStatusShow.Text
                             ' The mode follows whichever group box Update left enabled. If neither
                             ' is enabled, UpdateMode stays empty and CurrentShopId stays 0.
                             If grpDispatch.Enabled = True Then
