@@ -466,7 +466,7 @@ Partial Public Class frmSystemConfiguration
             End If
             ' The logical shop name is required only when warehouses are enabled and the Company
             ' tab is the current tab. A box holding only spaces is not treated as empty here.
-            If TabSysConfig.SelectedTab.Name.ToString = TabPgCompany.Name.ToString Then
+            If TabSysConfig.SelectedTab.Name = TabPgCompany.Name Then
                 If chkEnableWarehouse.Checked = True Then
                     If txtLogicalShopName.Text = String.Empty Then
                         ModUtlGlobalFunctions.ShowInformationMessage(ModUtlGlobalFunctions.GetMessageString("gMsgEnterLogicalShop"))
