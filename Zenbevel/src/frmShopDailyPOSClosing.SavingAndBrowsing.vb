@@ -440,7 +440,7 @@ Partial Public Class frmShopDailyPOSClosing
                     Exit Sub
                 End If
             ElseIf btn.Name = Me.btnLast.Name Then
-                Me.grdAllRecords.Row = CInt(Val(Me.grdAllRecords.RowCount - 1))
+                Me.grdAllRecords.Row = Me.grdAllRecords.RowCount - 1
                 Exit Sub
             End If
         Catch ex As Exception
