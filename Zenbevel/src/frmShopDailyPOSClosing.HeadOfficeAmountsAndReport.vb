@@ -223,7 +223,6 @@ Partial Public Class frmShopDailyPOSClosing
         Dim objDALReport As DALReports
         Dim dbrGetPaidToHO As DataRow
         Dim strQuery As String
-        Dim dblPaidHO As Double
         strQuery = " SELECT tblDefAccountHeads.field_name, SUM(tblAccountTransactions.amount) AS ToAmount " _
                    & " FROM tblDefAccountHeads INNER JOIN" _
                    & " tblAccountTransactions ON tblDefAccountHeads.account_id = tblAccountTransactions.account_id " _
@@ -239,8 +238,7 @@ Partial Public Class frmShopDailyPOSClosing
 
         If Not dbrGetPaidToHO Is Nothing Then
             If Not IsDBNull(dbrGetPaidToHO.Item(1)) Then
-                dblPaidHO = CDbl(dbrGetPaidToHO.Item(1))
-                Return dblPaidHO
+                Return CDbl(dbrGetPaidToHO.Item(1))
             Else
                 Return 0
             End If
@@ -254,7 +252,6 @@ Partial Public Class frmShopDailyPOSClosing
         Dim objDALReport As DALReports
         Dim dbrGetCameAmtFromHO As DataRow
         Dim strQuery As String
-        Dim dblCameAmtHO As Double
 
         strQuery = " Select sum(amount) as FromHo " _
                    & " FROM tblAccountTransactions " _
@@ -270,8 +267,7 @@ Partial Public Class frmShopDailyPOSClosing
 
         If Not dbrGetCameAmtFromHO Is Nothing Then
             If Not IsDBNull(dbrGetCameAmtFromHO.Item(0)) Then
-                dblCameAmtHO = CDbl(dbrGetCameAmtFromHO.Item(0))
-                Return dblCameAmtHO
+                Return CDbl(dbrGetCameAmtFromHO.Item(0))
             Else
                 Return 0
             End If
@@ -313,14 +309,12 @@ Partial Public Class frmShopDailyPOSClosing
                                  & " dt "
         Dim dbrGetSharedExpense As DataRow
         Dim objDALReport As DALReports
-        Dim dblSharedExpense As Double
         objDALReport = New DALReports
         dbrGetSharedExpense = objDALReport.ReturnDataRow(strQuery, Nothing)
 
         If Not dbrGetSharedExpense Is Nothing Then
             If Not IsDBNull(dbrGetSharedExpense.Item(0)) Then
-                dblSharedExpense = CDbl(dbrGetSharedExpense.Item(0))
-                Return dblSharedExpense
+                Return CDbl(dbrGetSharedExpense.Item(0))
             Else
                 Return 0
             End If
