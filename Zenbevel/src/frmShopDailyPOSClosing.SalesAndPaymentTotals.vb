@@ -131,7 +131,6 @@ Partial Public Class frmShopDailyPOSClosing
         Dim objDALPOSCashFlow As New POSCashFlowManagementDAL
 
         Dim strSql As String = ""
-        Dim CashSales As Double = 0
         Dim CashSalesAmt As Double = 0
         Dim MixCashSales As Double = 0
         strSql = " SELECT  SUM(NT_amount) AS CashSales " & _
@@ -167,8 +166,7 @@ Partial Public Class frmShopDailyPOSClosing
         Else
             MixCashSales = 0
         End If
-        CashSales = CashSalesAmt + MixCashSales
-        Return CashSales
+        Return CashSalesAmt + MixCashSales
     End Function
 
     ''' <summary>
