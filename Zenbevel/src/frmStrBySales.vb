@@ -527,7 +527,6 @@ Public Class frmStrBySales
     ''' <remarks></remarks>
 
     Private Function Validate_SelectionCriteria() As DataTable
-        Dim dt As DataTable
 
         ' Joining sale lines limits this to items sold in the selected destination shops within
         ' the date range, from the start of the first day to 23:59:59 on the last. Merge_STRQty
@@ -550,8 +549,7 @@ Public Class frmStrBySales
        " and tblSales.sale_date between '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & " 00:00:00' and '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & " 23:59:59' and " & _
        "tblSales.shop_ID in ( " & lstDestinationShops.SelectedIDs & ")"
         Dim objgendal As New DALReports()
-        dt = objgendal.GetDataTable(strSelectString)
-        Return dt
+        Return objgendal.GetDataTable(strSelectString)
 
     End Function
 
