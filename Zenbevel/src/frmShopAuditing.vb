@@ -69,8 +69,8 @@ Public Class frmShopAuditing
     ''' funSetShopAndProducts filters on these two fields, so they must be set before any of them
     ''' runs.
     ''' </summary>
-    Dim sngShopID As Integer
-    Dim lngProductItemID As Integer
+    Dim intShopID As Integer
+    Dim intProductItemID As Integer
 
     Public Sub SetButtonImages() Implements IGeneral.SetButtonImages
         btnPrint.ImageList = gobjMyImageListForOperationBar
@@ -708,7 +708,7 @@ Public Class frmShopAuditing
                                  " tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id "
             ' Both fields are single Integers set from the selected grid row, so each IN list
             ' holds exactly one value.
-            strSQL = strSQL & " WHERE (tblShopProductInventory.Product_Item_ID IN (" & lngProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & sngShopID & "))"
+            strSQL = strSQL & " WHERE (tblShopProductInventory.Product_Item_ID IN (" & intProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & intShopID & "))"
 
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
@@ -821,7 +821,7 @@ Public Class frmShopAuditing
                                  " tblShopProductInventory.Product_Item_ID = StrReceive.Product_Item_ID AND tblShopProductInventory.shop_id = StrReceive.receive_shop_id " & _
                                  " ON  Production.shop_id = tblShopProductInventory.shop_id AND Production.Product_Item_ID = tblShopProductInventory.Product_Item_ID INNER JOIN " & _
                                  " tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id "
-            strSQL = strSQL & " WHERE (tblShopProductInventory.Product_Item_ID IN (" & lngProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & sngShopID & "))"
+            strSQL = strSQL & " WHERE (tblShopProductInventory.Product_Item_ID IN (" & intProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & intShopID & "))"
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
             tran.Commit()
@@ -856,11 +856,11 @@ Public Class frmShopAuditing
                               " tblStrs.dispatch_shop_id, tblStrs.str_master_id AS MasterSTR, tblStrs.str_number, tblStrItemAdjustment.str_Shop_Adj AS AdjustmentMinus into StockOut_AdjustmentMinus  FROM tblStrItemAdjustment INNER JOIN " & _
                              " tblStrItems ON tblStrItemAdjustment.str_item_id = tblStrItems.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND " & _
                              " tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id WHERE tblStrItems.Product_Item_ID = " & _
-                              lngProductItemID
+                              intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
             End If
-            strSQL = strSQL & " AND tblStrs.dispatch_shop_id = " & sngShopID & " AND tblStrItemAdjustment.str_Shop_Adj < 0 AND tblStrs.dispatch_status = 'Inventory Adjusted'"
+            strSQL = strSQL & " AND tblStrs.dispatch_shop_id = " & intShopID & " AND tblStrItemAdjustment.str_Shop_Adj < 0 AND tblStrs.dispatch_status = 'Inventory Adjusted'"
 
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
@@ -895,7 +895,7 @@ Public Class frmShopAuditing
                                      "- (tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity) AS Qty, tblPhysicalInventoryChecks.check_date  into StockOut_WastageMinus" & _
                                     " FROM         tblPhysicalInventoryItems INNER JOIN " & _
                                     " tblPhysicalInventoryChecks ON tblPhysicalInventoryItems.pcheck_id = tblPhysicalInventoryChecks.pcheck_id AND tblPhysicalInventoryItems.shop_id = tblPhysicalInventoryChecks.shop_id " & _
-                                   " WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & lngProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & sngShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND " & _
+                                   " WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & intProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & intShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND " & _
                                                            "   (tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity > 0)"
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (tblPhysicalInventoryChecks.check_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
@@ -933,11 +933,11 @@ Public Class frmShopAuditing
             strSQL = strSQL & " SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, tblSales.sale_date AS Dated, " & _
                               "tblSalesLineItems.sale_id AS InvoiceNo, tblSalesLineItems.qty AS Sale_qty into StockOut_Sales " & _
                               " FROM tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE" & _
-                             " tblSalesLineItems.is_return_item = 0 AND tblSalesLineItems.Product_Item_ID = " & lngProductItemID
+                             " tblSalesLineItems.is_return_item = 0 AND tblSalesLineItems.Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "') "
             End If
-            strSQL = strSQL & " AND tblSalesLineItems.shop_id = " & sngShopID & " ORDER BY tblSales.sale_date"
+            strSQL = strSQL & " AND tblSalesLineItems.shop_id = " & intShopID & " ORDER BY tblSales.sale_date"
 
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
@@ -973,11 +973,11 @@ Public Class frmShopAuditing
                                 " tblStrItems.net_dispatch_qty AS StrDispatchedQty, " & _
                                " tblStrs.str_status, tblStrItems.net_dispatch_qty AS OrigionalDispatchedQty" & _
                                " into StockOut_StrDispatched FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id " & _
-                               "WHERE tblStrItems.Product_Item_ID = " & lngProductItemID
+                               "WHERE tblStrItems.Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "') "
             End If
-            strSQL = strSQL & " AND tblStrs.dispatch_shop_id = " & sngShopID & " AND (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Adjusted' OR tblStrs.dispatch_status = 'Inventory Update') ORDER BY tblStrs.dispatch_date, tblStrs.str_master_id, tblStrs.str_number"
+            strSQL = strSQL & " AND tblStrs.dispatch_shop_id = " & intShopID & " AND (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Adjusted' OR tblStrs.dispatch_status = 'Inventory Update') ORDER BY tblStrs.dispatch_date, tblStrs.str_master_id, tblStrs.str_number"
             'NOTE: Added net_dispatch_qty as StrDispatchedQty in query above to avoid message for StrDispatchedQty not found in stock out report
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
@@ -1090,7 +1090,7 @@ Public Class frmShopAuditing
                                  " ON  Production.shop_id = tblShopProductInventory.shop_id AND Production.Product_Item_ID = tblShopProductInventory.Product_Item_ID INNER JOIN " & _
                                  " tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id "
 
-            strSQL = strSQL & " WHERE (tblShopProductInventory.Product_Item_ID IN (" & lngProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & sngShopID & "))"
+            strSQL = strSQL & " WHERE (tblShopProductInventory.Product_Item_ID IN (" & intProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & intShopID & "))"
 
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
             tran.Commit()
@@ -1126,11 +1126,11 @@ Public Class frmShopAuditing
                               " tblStrs.dispatch_shop_id, tblStrs.str_master_id AS MasterSTR, tblStrs.str_number, tblStrItemAdjustment.str_Shop_Adj AS AdjustmentPlus into StockIn_AdjustmentPlus  FROM tblStrItemAdjustment INNER JOIN " & _
                              " tblStrItems ON tblStrItemAdjustment.str_item_id = tblStrItems.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND " & _
                              " tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id WHERE tblStrItems.Product_Item_ID = " & _
-                              lngProductItemID
+                              intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (tblStrs.receive_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
             End If
-            strSQL = strSQL & " AND tblStrs.dispatch_shop_id = " & sngShopID & " AND tblStrItemAdjustment.str_Shop_Adj > 0 AND tblStrs.dispatch_status = 'Inventory Adjusted'"
+            strSQL = strSQL & " AND tblStrs.dispatch_shop_id = " & intShopID & " AND tblStrItemAdjustment.str_Shop_Adj > 0 AND tblStrs.dispatch_status = 'Inventory Adjusted'"
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
             tran.Commit()
@@ -1164,7 +1164,7 @@ Public Class frmShopAuditing
                                      "- (tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity) AS WastagePlus, tblPhysicalInventoryChecks.check_date  into StockIn_WastagePlus" & _
                                     " FROM         tblPhysicalInventoryItems INNER JOIN " & _
                                     " tblPhysicalInventoryChecks ON tblPhysicalInventoryItems.pcheck_id = tblPhysicalInventoryChecks.pcheck_id AND tblPhysicalInventoryItems.shop_id = tblPhysicalInventoryChecks.shop_id " & _
-                                   " WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & lngProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & sngShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND " & _
+                                   " WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & intProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & intShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND " & _
                                                            "   (tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity < 0)"
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (tblPhysicalInventoryChecks.check_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
@@ -1201,11 +1201,11 @@ Public Class frmShopAuditing
             strSQL = strSQL & " SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, tblSales.sale_date AS Dated, " & _
                               "tblSalesLineItems.sale_id AS InvoiceNo, tblSalesLineItems.qty * -1 AS Return_qty into StockIn_SaleReturn" & _
                               " FROM tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE" & _
-                             " tblSalesLineItems.is_return_item <> 0 AND tblSalesLineItems.Product_Item_ID = " & lngProductItemID
+                             " tblSalesLineItems.is_return_item <> 0 AND tblSalesLineItems.Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
             End If
-            strSQL = strSQL & " AND tblSalesLineItems.shop_id = " & sngShopID & " ORDER BY tblSales.sale_date"
+            strSQL = strSQL & " AND tblSalesLineItems.shop_id = " & intShopID & " ORDER BY tblSales.sale_date"
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
             tran.Commit()
@@ -1240,11 +1240,11 @@ Public Class frmShopAuditing
                                " tblStrItems.receive_quantity AS StrReceivedQty, " & _
                                " tblStrs.str_status into StockIn_StrReceived" & _
                                " FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id " & _
-                              " WHERE tblStrs.receive_status = 'Received' AND tblStrItems.Product_Item_ID = " & lngProductItemID
+                              " WHERE tblStrs.receive_status = 'Received' AND tblStrItems.Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (tblStrs.receive_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
             End If
-            strSQL = strSQL & " AND tblStrs.receive_shop_id = " & sngShopID & " ORDER BY tblStrs.receive_date, tblStrs.str_master_id, tblStrs.str_number"
+            strSQL = strSQL & " AND tblStrs.receive_shop_id = " & intShopID & " ORDER BY tblStrs.receive_date, tblStrs.str_master_id, tblStrs.str_number"
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
             tran.Commit()
@@ -1275,11 +1275,11 @@ Public Class frmShopAuditing
             strSQL = "    if exists(select * from sysobjects where name = 'StockIn_Production' and xtype in ('U')) drop table StockIn_Production"
             strSQL = strSQL & " SELECT Product_Item_ID, shop_id, transaction_date, " & _
                                " Batch_No, transfer_quantity AS Production, comments into StockIn_Production" & _
-                               " FROM tblProductionInventory WHERE Product_Item_ID = " & lngProductItemID
+                               " FROM tblProductionInventory WHERE Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
                 strSQL = strSQL & " AND (transaction_date BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
             End If
-            strSQL = strSQL & " AND shop_id = " & sngShopID & " ORDER BY transaction_date, Batch_No"
+            strSQL = strSQL & " AND shop_id = " & intShopID & " ORDER BY transaction_date, Batch_No"
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
 
             tran.Commit()
@@ -1322,8 +1322,8 @@ Public Class frmShopAuditing
                                            "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id INNER JOIN " & _
                                            "tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN " & _
                                            "tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
-                                           " WHERE tblShopProductInventory.shop_id = " & sngShopID & _
-                                           " AND tblShopProductInventory.Product_Item_ID = " & lngProductItemID & _
+                                           " WHERE tblShopProductInventory.shop_id = " & intShopID & _
+                                           " AND tblShopProductInventory.Product_Item_ID = " & intProductItemID & _
                                            " ORDER BY tblDefProducts.sort_order, tblDefProducts.Product_number, " & _
                                            "tblDefSizes.sort_order, tblDefSizes.field_code, " & _
                                            " tblDefCombinitions.sort_order, tblDefCombinitions.field_code"
@@ -1338,8 +1338,8 @@ Public Class frmShopAuditing
                                          "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id INNER JOIN " & _
                                          "tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN " & _
                                          "tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
-                                         " WHERE tblShopProductInventory.shop_id = " & sngShopID & _
-                                         " AND tblShopProductInventory.Product_Item_ID = " & lngProductItemID & _
+                                         " WHERE tblShopProductInventory.shop_id = " & intShopID & _
+                                         " AND tblShopProductInventory.Product_Item_ID = " & intProductItemID & _
                                          " ORDER BY tblDefProducts.sort_order, tblDefProducts.Product_number, " & _
                                          "tblDefSizes.sort_order, tblDefSizes.field_code, " & _
                                          "tblDefCombinitions.sort_order, tblDefCombinitions.field_code"
@@ -1456,11 +1456,11 @@ Public Class frmShopAuditing
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         ' GetRow is the grid's current row. Its Shop_id and product_item_id cells fix the shop and
         ' item for every detail table below.
-        sngShopID = grdAllRecords.GetRow.Cells(EnumGridDetail.Shop_id).Value
-        lngProductItemID = grdAllRecords.GetRow.Cells(EnumGridDetail.product_item_id).Value
+        intShopID = grdAllRecords.GetRow.Cells(EnumGridDetail.Shop_id).Value
+        intProductItemID = grdAllRecords.GetRow.Cells(EnumGridDetail.product_item_id).Value
 
         ' An item id of 0 stops here, before any table is dropped or rebuilt.
-        If Val(lngProductItemID) = 0 Then
+        If Val(intProductItemID) = 0 Then
             ShowValidationMessage(GetMessageString("gMsgSelectPrdValidation"))
             Exit Sub
         End If
