@@ -283,7 +283,7 @@ Partial Public Class frmSTRProcess
         Dim strProductCode As String = ""
         Dim strCombName As String = ""
         Dim ColVal As String = ""
-        Dim a As Double
+        Dim dblQtyTotal As Double
         ' Relies on the sort by product number and colour. Each run of rows with the same product
         ' number and combination is folded into its first row, and that row's size columns receive
         ' the quantities.
@@ -293,23 +293,23 @@ Partial Public Class frmSTRProcess
                 RowLastPosition = i
                 strProductCode = DTAllProducts.Rows(i).Item("Product_Number").ToString
                 strCombName = DTAllProducts.Rows(i).Item("CombName").ToString
-                a = 0
+                dblQtyTotal = 0
             End If
 
             For intCol = 0 To DTAllProducts.Columns.Count - 1
                 If DTAllProducts.Rows(i).Item("SizeCode").ToString = DTAllProducts.Columns(intCol).ColumnName.ToString Then
                     ' A blank quantity is stored and counted as 0.
                     DTAllProducts.Rows(RowLastPosition).Item(intCol) = IIf(DTAllProducts.Rows(i).Item("dispatch_quantity").ToString = "", 0, DTAllProducts.Rows(i).Item("dispatch_quantity").ToString)
-                    a = a + IIf(DTAllProducts.Rows(i).Item("dispatch_quantity").ToString = "", 0, DTAllProducts.Rows(i).Item("dispatch_quantity").ToString)
+                    dblQtyTotal = dblQtyTotal + IIf(DTAllProducts.Rows(i).Item("dispatch_quantity").ToString = "", 0, DTAllProducts.Rows(i).Item("dispatch_quantity").ToString)
                 End If
             Next
-            DTAllProducts.Rows(Val(RowLastPosition)).Item("QtyTotal") = a
+            DTAllProducts.Rows(Val(RowLastPosition)).Item("QtyTotal") = dblQtyTotal
             ' The rate comes from the run's first row; prices on later rows of the same run are
             ' not used.
             DTAllProducts.Rows(Val(RowLastPosition)).Item("Rate") = DTAllProducts.Rows(Val(RowLastPosition)).Item("Product_Price")
             ' Total is quantity times rate, with a null rate taken as 0. For example, 12 units at
             ' 250 gives 3000.
-            DTAllProducts.Rows(Val(RowLastPosition)).Item("Total") = a * IIf(IsDBNull((DTAllProducts.Rows(Val(RowLastPosition)).Item("Rate"))), 0, (DTAllProducts.Rows(Val(RowLastPosition)).Item("Rate")))
+            DTAllProducts.Rows(Val(RowLastPosition)).Item("Total") = dblQtyTotal * IIf(IsDBNull((DTAllProducts.Rows(Val(RowLastPosition)).Item("Rate"))), 0, (DTAllProducts.Rows(Val(RowLastPosition)).Item("Rate")))
         Next i
 
         ' Nineteen slots, so the sum below can read index 16 within bounds.
@@ -333,7 +333,7 @@ Partial Public Class frmSTRProcess
             Next
 
             ' Recomputes the row total from the copied slots rather than reading QtyTotal.
-            a = Convert.ToDouble(intSizeCount(0)) + Convert.ToDouble(intSizeCount(1)) + Convert.ToDouble(intSizeCount(2)) + Convert.ToDouble(intSizeCount(3)) + Convert.ToDouble(intSizeCount(4)) + Convert.ToDouble(intSizeCount(5)) + Convert.ToDouble(intSizeCount(6)) + Convert.ToDouble(intSizeCount(7)) + Convert.ToDouble(intSizeCount(8)) + Convert.ToDouble(intSizeCount(9)) + Convert.ToDouble(intSizeCount(10)) + Convert.ToDouble(intSizeCount(11)) + Convert.ToDouble(intSizeCount(12)) + Convert.ToDouble(intSizeCount(13)) + Convert.ToDouble(intSizeCount(14)) + Convert.ToDouble(intSizeCount(15)) + Convert.ToDouble(intSizeCount(16))
+            dblQtyTotal = Convert.ToDouble(intSizeCount(0)) + Convert.ToDouble(intSizeCount(1)) + Convert.ToDouble(intSizeCount(2)) + Convert.ToDouble(intSizeCount(3)) + Convert.ToDouble(intSizeCount(4)) + Convert.ToDouble(intSizeCount(5)) + Convert.ToDouble(intSizeCount(6)) + Convert.ToDouble(intSizeCount(7)) + Convert.ToDouble(intSizeCount(8)) + Convert.ToDouble(intSizeCount(9)) + Convert.ToDouble(intSizeCount(10)) + Convert.ToDouble(intSizeCount(11)) + Convert.ToDouble(intSizeCount(12)) + Convert.ToDouble(intSizeCount(13)) + Convert.ToDouble(intSizeCount(14)) + Convert.ToDouble(intSizeCount(15)) + Convert.ToDouble(intSizeCount(16))
 
             strSQLString = " INSERT INTO tblTempSTRInvoice"
             strSQLString = strSQLString + "         (str_Number, Article, Color_Name, s1_Name, S1, S2_Name, S2, S3_Name, S3, S4_Name, S4, S5_Name, S5, S6_Name, S6, S7_Name, S7, S8_Name,"
@@ -345,7 +345,7 @@ Partial Public Class frmSTRProcess
             strSQLString = strSQLString & " '" & Replace(strSizeValue(4), "'", "''") & "'," & intSizeCount(4) & ",'" & Replace(strSizeValue(5), "'", "''") & "'," & intSizeCount(5) & ",'" & Replace(strSizeValue(6), "'", "''") & "'," & intSizeCount(6) & ",'" & Replace(strSizeValue(7), "'", "''") & "'," & intSizeCount(7) & ",'" & Replace(strSizeValue(8), "'", "''") & "'," & intSizeCount(8) & ","
             strSQLString = strSQLString & " '" & Replace(strSizeValue(9), "'", "''") & "'," & intSizeCount(9) & ",'" & Replace(strSizeValue(10), "'", "''") & "'," & intSizeCount(10) & ",'" & Replace(strSizeValue(11), "'", "''") & "'," & intSizeCount(11) & ",'" & Replace(strSizeValue(12), "'", "''") & "'," & intSizeCount(12) & ",'" & Replace(strSizeValue(13), "'", "''") & "'," & intSizeCount(13) & ","
             strSQLString = strSQLString & " '" & Replace(strSizeValue(14), "'", "''") & "'," & intSizeCount(14) & ",'" & Replace(strSizeValue(15), "'", "''") & "'," & intSizeCount(15) & ","
-            strSQLString = strSQLString & " " & a & " , " & Val(DTAllProducts.Rows(i).Item("product_price").ToString) & ", " & Val(DTAllProducts.Rows(i).Item("Discount").ToString) & " )"
+            strSQLString = strSQLString & " " & dblQtyTotal & " , " & Val(DTAllProducts.Rows(i).Item("product_price").ToString) & ", " & Val(DTAllProducts.Rows(i).Item("Discount").ToString) & " )"
             objDAL.ExecuteQuery(strSQLString, "", Nothing)
         Next i
 
