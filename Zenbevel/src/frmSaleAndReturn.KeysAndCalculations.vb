@@ -404,7 +404,7 @@ Partial Public Class frmSaleAndReturn
             If chkShowPicture.Checked = True Then
                 ' The picture path is relative to the startup folder. Any failure, such as a
                 ' missing file or no current row, clears the picture in the Catch.
-                Dim filepath As String = Application.StartupPath & "\" & funGetPicPath(CInt(CType(grdSaleReturn.GetRow.Cells(3).Value, Integer)))
+                Dim filepath As String = Application.StartupPath & "\" & funGetPicPath(CType(grdSaleReturn.GetRow.Cells(3).Value, Integer))
                 Dim ii As Image
                 ' Image.FromFile keeps the file open for as long as the image is in use.
                 ii = Image.FromFile(filepath)
