@@ -69,13 +69,13 @@ Partial Public Class frmShopDailyPOSClosing
 
 
         Dim strFirstOccurenceOfShopClosing As String = ""
-        Dim strShopClosing As Date
-        Dim strPOSClosing As Date
+        Dim datShopClosing As Date
+        Dim datPOSClosing As Date
         Dim strShopId As String
-        strPOSClosing = GetLastClosing(CInt(UilstShop.SelectedIDs), CStr(grdAllRecords.GetRow.Cells(4).Value))
+        datPOSClosing = GetLastClosing(CInt(UilstShop.SelectedIDs), CStr(grdAllRecords.GetRow.Cells(4).Value))
 
         Dim strSQL As String = ""
-        strShopClosing = CDate(grdAllRecords.GetRow.Cells(4).Value)
+        datShopClosing = CDate(grdAllRecords.GetRow.Cells(4).Value)
         strShopId = UilstShop.SelectedIDs
         ' For each POS name this takes only the newest opening-balance row in the window. That
         ' row's Dated becomes the end of that POS's window. BETWEEN includes both ends. The
@@ -83,12 +83,12 @@ Partial Public Class frmShopDailyPOSClosing
         ' empty column that the loop fills.
         strSQL = " Select '' As BeginingDateTime, Dated AS LastShopClosing, Pos_name POSName, PHYSICAL_CASH AS PhysicalCash  " & _
                  "From tblPosOpeningBalance Where Pos_open_balance_id In (SELECT Max(Pos_open_balance_id) FROM tblPosOpeningBalance  WHERE " & _
-                 "(Dated BETWEEN '" & strPOSClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND '" & strShopClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "') " & _
+                 "(Dated BETWEEN '" & datPOSClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND '" & datShopClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "') " & _
                  " AND SHOP_Id = " & strShopId & " GROUP BY Pos_name )"
 
         ' Formatting to a string and back through CDate drops fractional seconds. The shop
         ' closing is passed before the last closing, the same order as getSubmittedCash below.
-        dblGlobal_POSSubmittedCash = funGETPOSSubmitted(strShopId, CDate(strShopClosing.ToString("yyyy-MM-dd hh:mm:ss tt")), CDate(strPOSClosing.ToString("yyyy-MM-dd hh:mm:ss tt")))
+        dblGlobal_POSSubmittedCash = funGETPOSSubmitted(strShopId, CDate(datShopClosing.ToString("yyyy-MM-dd hh:mm:ss tt")), CDate(datPOSClosing.ToString("yyyy-MM-dd hh:mm:ss tt")))
 
         Dim drDifference As DataTable
         Dim objCmd As Object
@@ -96,7 +96,7 @@ Partial Public Class frmShopDailyPOSClosing
         ' and the end included, unlike the BETWEEN above. SUM over no rows returns NULL, which
         ' the loop checks for.
         objCmd = " SELECT Sum(Cash_Difference) CashDifference FROM tblPosOpeningBalance  WHERE " & _
-        "(Dated > '" & strPOSClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND  Dated <= '" & strShopClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "') " & _
+        "(Dated > '" & datPOSClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "' AND  Dated <= '" & datShopClosing.ToString("yyyy-MM-dd hh:mm:ss tt") & "') " & _
            " AND SHOP_Id = " & strShopId & "  "
         Dim objDALDifference As New DALReports
 
@@ -121,12 +121,12 @@ Partial Public Class frmShopDailyPOSClosing
         ' the margins below also come out as zero.
         For count = 0 To dTSet.Rows.Count - 1
             If strFirstOccurenceOfShopClosing = "" Then
-                strFirstOccurenceOfShopClosing = CStr(strPOSClosing)
+                strFirstOccurenceOfShopClosing = CStr(datPOSClosing)
             End If
 
             ' Every POS starts at the same previous shop closing but ends at its own
             ' LastShopClosing. The helper calls below take the end date before the start date.
-            dTSet.Rows(count)("BeginingDateTime") = strPOSClosing
+            dTSet.Rows(count)("BeginingDateTime") = datPOSClosing
 
             dblGlobal_CashSales = dblGlobal_CashSales + proSetCashSales(CStr(dTSet.Rows(count)("POSName")), strShopId, CDate(dTSet.Rows(count)("LastShopClosing")), CDate(dTSet.Rows(count)("BeginingDateTime")))
             dblGlobal_CreditCardSales = dblGlobal_CreditCardSales + gettingCreditCardSales(CStr(dTSet.Rows(count)("POSName")), strShopId, CDate(dTSet.Rows(count)("LastShopClosing")), CDate(dTSet.Rows(count)("BeginingDateTime")))
@@ -186,7 +186,7 @@ Partial Public Class frmShopDailyPOSClosing
             dblGlobal_POSChequeRecivedDeposited = 0
             ' Unlike the other per-POS calls, this one ends at the shop closing date, not at
             ' the POS's own LastShopClosing.
-            gettingOpeningCreditCardBalances(CStr(dTSet.Rows(count)("POSName")), strShopId, strShopClosing, CDate(dTSet.Rows(count)("BeginingDateTime")))
+            gettingOpeningCreditCardBalances(CStr(dTSet.Rows(count)("POSName")), strShopId, datShopClosing, CDate(dTSet.Rows(count)("BeginingDateTime")))
 
             dblGlobal_CreditCardCommission = dblGlobal_CreditCardCommission + dblGlobal_POSCreditCardCommission
             dblGlobal_CurrentCreditCardBalance = dblGlobal_CurrentCreditCardBalance + dblGlobal_POSCurrentCreditCardBalance
@@ -196,21 +196,21 @@ Partial Public Class frmShopDailyPOSClosing
         Next
 
         ' Submitted cash is read once for the whole shop window, not per POS.
-        dblGlobal_CashSubmitted = getSubmittedCash(CInt(strShopId), strShopClosing, strPOSClosing)
+        dblGlobal_CashSubmitted = getSubmittedCash(CInt(strShopId), datShopClosing, datPOSClosing)
         ' Returns and discounts are not subtracted here. Example: cash 1000, credit 200, card
         ' 300 gives 1500.
         dblGlobal_NetCashSales = dblGlobal_CashSales + dblGlobal_CreditSales + dblGlobal_CreditCardSales
-        dblGlobal_GrossSalesShare_HO = funGetDiscount(1, strShopId, strShopClosing)
-        dblGlobal_FranchiseGrossMargin_HO = dblGlobal_NetCashSales * funGetDiscount(1, strShopId, strShopClosing)
+        dblGlobal_GrossSalesShare_HO = funGetDiscount(1, strShopId, datShopClosing)
+        dblGlobal_FranchiseGrossMargin_HO = dblGlobal_NetCashSales * funGetDiscount(1, strShopId, datShopClosing)
         dblGlobal_FranchiseGrossMargin_Franchise = dblGlobal_NetCashSales - dblGlobal_FranchiseGrossMargin_HO
 
         'franchise discount
-        dblGlobal_ProductDiscount_HO = (dblGlobal_CashProductDiscount + dblGlobal_CreditProductDiscount) * funGetDiscount(3, strShopId, strShopClosing)
+        dblGlobal_ProductDiscount_HO = (dblGlobal_CashProductDiscount + dblGlobal_CreditProductDiscount) * funGetDiscount(3, strShopId, datShopClosing)
         ' Product discounts use rate type 3 and membership discounts use type 2. The franchise
         ' gets the remainder, so the two shares always add up to the total discount. Example:
         ' 50 + 30 = 80 at 0.25 gives head office 20 and the franchise 60.
         dblGlobal_ProductDiscount_Franchise = (dblGlobal_CashProductDiscount + dblGlobal_CreditProductDiscount) - dblGlobal_ProductDiscount_HO
-        dblGlobal_MembershipDiscountHO = (dblGlobal_CashMembershipDiscount + dblGlobal_CreditMembershipDiscount) * funGetDiscount(2, strShopId, strShopClosing)
+        dblGlobal_MembershipDiscountHO = (dblGlobal_CashMembershipDiscount + dblGlobal_CreditMembershipDiscount) * funGetDiscount(2, strShopId, datShopClosing)
         dblGlobal_MembershipDiscountFranchise = (dblGlobal_CashMembershipDiscount + dblGlobal_CreditMembershipDiscount) - dblGlobal_MembershipDiscountHO
 
 
