@@ -314,8 +314,8 @@ Partial Public Class frmShopDailyPOSClosing
         strDropView = " Drop VIEW vwPosCash "
         objShopDailyPOSClosing.CreateView(strCreateView, strDropView)
 
-        If Len(dblGlobal_ExpenseString) > 6 Then
-            strQuery = Mid(dblGlobal_ExpenseString, 1, Len(dblGlobal_ExpenseString) - 6)
+        If Len(strGlobal_ExpenseQuery) > 6 Then
+            strQuery = Mid(strGlobal_ExpenseQuery, 1, Len(strGlobal_ExpenseQuery) - 6)
         End If
 
         strCreateView = "Create VIEW vwExpense AS  " & strQuery

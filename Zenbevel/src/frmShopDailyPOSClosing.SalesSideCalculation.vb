@@ -42,7 +42,7 @@ Partial Public Class frmShopDailyPOSClosing
         dblGlobal_ToHOAccount = 0
         dblGlobal_ToBankAccount = 0
         dblGlobal_ToOtherAccount = 0
-        dblGlobal_ExpenseString = ""
+        strGlobal_ExpenseQuery = ""
         dblGlobal_CreditCardCommission = 0
         dblGlobal_CreditCardOpeningBalance = 0
         dblGlobal_CurrentCreditCardBalance = 0
@@ -169,7 +169,7 @@ Partial Public Class frmShopDailyPOSClosing
             ' ends in " UNION ", or is empty when there are no POS rows. Quotes in the POS
             ' name are doubled. The closing time itself is included. The DataRow dates are
             ' turned into text with the same explicit format used above.
-            dblGlobal_ExpenseString = dblGlobal_ExpenseString & " " & _
+            strGlobal_ExpenseQuery = strGlobal_ExpenseQuery & " " & _
                 " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
                 " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
                 " WHERE tblAccountTransactions.transaction_time <= '" & CDate(dTSet.Rows(count)("LastShopClosing")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' And transaction_time > '" & CDate(dTSet.Rows(count)("BeginingDateTime")).ToString("yyyy-MM-dd hh:mm:ss tt") & "' " & _

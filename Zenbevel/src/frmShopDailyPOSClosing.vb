@@ -118,7 +118,7 @@ Partial Public Class frmShopDailyPOSClosing
     ''' This field is a String, so it starts as Nothing rather than 0. Check it before concatenating
     ''' or parsing it.
     ''' </summary>
-    Dim dblGlobal_ExpenseString As String
+    Dim strGlobal_ExpenseQuery As String
     Public dblGlobal_OpeningPayableTOHO As Double
     Public dblGlobal_NetCashSales As Double
     Public dblGlobal_FranchiseGrossMargin_HO As Double
