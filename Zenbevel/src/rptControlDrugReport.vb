@@ -68,7 +68,7 @@ Public Class rptControlDrugReport
 
             Me.SetConfigurationBaseSetting()
 
-            Me.ApplySecurity(CType(2, EnumDataMode))
+            Me.ApplySecurity(EnumDataMode.Disabled)
             Me.lstShopInfo.ConfigureControl()
             Me.lstShopInfo.SelectItemsByIDs(CStr(gObjUserInfo.ShopInfo.ShopID))
 
@@ -99,7 +99,7 @@ Public Class rptControlDrugReport
             Me.btnUpdate.Enabled = False
             Me.btnDelete.Enabled = False
             Me.btnCancel.Enabled = False
-            Me.SetNavigationButtons(CType(2, Utility.EnumDataMode))
+            Me.SetNavigationButtons(Utility.EnumDataMode.Disabled)
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
