@@ -30,8 +30,7 @@ Public Class rptReplicationErrorLog
             SetConfigurationBaseSetting()
             ApplySecurity(Utility.EnumDataMode.View, "")
 
-            Dim objReport As rptReplicationErrorLog = Me
-            ModUtlGlobalFunctions.ApplyStyleSheet(objReport, "rptReplicationErrorLog", "Form")
+            ModUtlGlobalFunctions.ApplyStyleSheet(Me, "rptReplicationErrorLog", "Form")
             SetButtonImages()
 
         Catch ex As Exception
