@@ -240,14 +240,14 @@ Public Class frmToolbarCustomization
             objDAL = New DALReports
             objData = objDAL.GetDataTable(strSQL)
             ' Columns 2 and 3 are colModuleName and colScreenName.
-            grdAllRecords.RootTable.Columns(2).ValueList.PopulateValueList(objData.DefaultView, "Name", "Name")
+            grdAllRecords.RootTable.Columns(EnumGrid.colModuleName).ValueList.PopulateValueList(objData.DefaultView, "Name", "Name")
 
             strSQL = "SELECT  tblSecurityForm.FORM_NAME_New as ID, tblSecurityForm.FORM_LABEL as Name FROM tblSecurityForm WHERE  1=1 and IsInUse = 'True' and Form_Name_New is not null ORDER BY tblSecurityForm.FORM_LABEL"
             objDAL = New DALReports
             objData = objDAL.GetDataTable(strSQL)
             ' The full screen list is loaded so saved screen values display on every row.
             ' grdAllRecords_DropDown narrows it to one module when the list opens.
-            grdAllRecords.RootTable.Columns(3).ValueList.PopulateValueList(objData.DefaultView, "ID", "Name")
+            grdAllRecords.RootTable.Columns(EnumGrid.colScreenName).ValueList.PopulateValueList(objData.DefaultView, "ID", "Name")
 
         Catch ex As Exception
             Throw ex
