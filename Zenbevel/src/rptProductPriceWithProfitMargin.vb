@@ -61,8 +61,8 @@ Public Class rptProductPriceWithProfitMargin
         Try
             Dim grdGroup As Janus.Windows.GridEX.GridEXGroup
 
-            grdAllRecords.RootTable.Columns(6).Visible = False
-            grdAllRecords.RootTable.Columns(6).FormatString = String.Empty
+            grdAllRecords.RootTable.Columns(EnumGrid.ProductID).Visible = False
+            grdAllRecords.RootTable.Columns(EnumGrid.ProductID).FormatString = String.Empty
 
             grdAllRecords.RootTable.Columns(EnumGrid.CostPrice).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
             grdAllRecords.RootTable.Columns(EnumGrid.CostPrice).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
