@@ -520,11 +520,11 @@ Public Class rptProductSpecificationsReport
             hshForm.Add("StrCompanyAddress", GetSystemConfigurationValue("Company_Address"))
             hshForm.Add("@ProductId", Me.grdAllRecords.GetRow.Cells(EnumGrid.ProductID).Value)
             hshForm.Add("@ProdId", Me.grdAllRecords.GetRow.Cells(EnumGrid.ProductID).Value)
-            hshForm.Add("AgeGroup", Me.grdAllRecords.RootTable.Columns(7).Caption)
-            hshForm.Add("LiftType", Me.grdAllRecords.RootTable.Columns(13).Caption)
-            hshForm.Add("PackagingType", Me.grdAllRecords.RootTable.Columns(18).Caption)
-            hshForm.Add("Gender", Me.grdAllRecords.RootTable.Columns(4).Caption)
-            hshForm.Add("ValueAddition", Me.grdAllRecords.RootTable.Columns(19).Caption)
+            hshForm.Add("AgeGroup", Me.grdAllRecords.RootTable.Columns(EnumGrid.AgeGroup).Caption)
+            hshForm.Add("LiftType", Me.grdAllRecords.RootTable.Columns(EnumGrid.LifeType).Caption)
+            hshForm.Add("PackagingType", Me.grdAllRecords.RootTable.Columns(EnumGrid.PackaginCode).Caption)
+            hshForm.Add("Gender", Me.grdAllRecords.RootTable.Columns(EnumGrid.Gender).Caption)
+            hshForm.Add("ValueAddition", Me.grdAllRecords.RootTable.Columns(EnumGrid.ValuAdditionBy).Caption)
             If Me.mobjControlList("btnPrint") Is Nothing Then
                 hshForm.Add("PrintRights", "False")
             Else
