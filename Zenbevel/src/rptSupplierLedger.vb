@@ -483,15 +483,15 @@ Public Class rptSupplierLedger
             ' toggle.
             If grdAllRecords.RootTable Is Nothing = True Then Exit Sub
             ' Child columns 5 to 7 are product name, size and colour.
-            grdAllRecords.RootTable.ChildTables(0).Columns(5).Visible = chkProductDetail.Checked
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Name).Visible = chkProductDetail.Checked
             ' Any value other than the exact string "False" hides size and colour whatever the
             ' checkbox says.
             If GetSystemConfigurationValue("product_code_only") = "False" Then
-                grdAllRecords.RootTable.ChildTables(0).Columns(6).Visible = chkProductDetail.Checked
-                grdAllRecords.RootTable.ChildTables(0).Columns(7).Visible = chkProductDetail.Checked
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.SizeName).Visible = chkProductDetail.Checked
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.ColorName).Visible = chkProductDetail.Checked
             Else
-                grdAllRecords.RootTable.ChildTables(0).Columns(6).Visible = False
-                grdAllRecords.RootTable.ChildTables(0).Columns(7).Visible = False
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.SizeName).Visible = False
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.ColorName).Visible = False
             End If
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
