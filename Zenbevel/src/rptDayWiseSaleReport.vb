@@ -356,7 +356,7 @@ Public Class rptDayWiseSaleReport
                         ApplyGridSettings()
 
                         ' The title uses the "dd/MMM/yyyy" format for both ends of the range.
-                        UiCtrlGridBar1.txtGridTitle.Text = String.Format("Day Wise Sale Report Dated ( {0} To {1} )", CStr(dtpFromDate.Value.ToString("dd/MMM/yyyy")), CStr(dtpToDate.Value.ToString("dd/MMM/yyyy")))
+                        UiCtrlGridBar1.txtGridTitle.Text = String.Format("Day Wise Sale Report Dated ( {0} To {1} )", dtpFromDate.Value.ToString("dd/MMM/yyyy"), dtpToDate.Value.ToString("dd/MMM/yyyy"))
 
                         Call EndProgressBar(Me)
                     Else
