@@ -33,7 +33,7 @@ Public Class rptShopIncomeStatement
         Try
             Dim mCollection As New Hashtable
             mCollection.Add("ReportPath", "\Account Reports\rptRevenueOtherIncome.rpt")
-            mCollection.Add("mShopName", CStr(cboShop.Text))
+            mCollection.Add("mShopName", cboShop.Text)
             mCollection.Add("mFromDate", Format(dtpFromDate.Value, "dd/MM/yyyy"))
             mCollection.Add("mToDate", Format(dtpToDate.Value, "dd/MM/yyyy"))
             mCollection.Add("blnEnablePointInValue", gintAmountRound)
