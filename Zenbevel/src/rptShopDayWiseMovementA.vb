@@ -530,9 +530,9 @@ Public Class rptShopDayWiseMovementA
                         dtbShop.Rows(i).Item("OpBal") = Val(dtStockOpening.Rows(0).Item("Opening") & "")
                         intOpeningQty = Val(dtStockOpening.Rows(0).Item("Opening") & "")
                         dtbShop.Rows(i).Item("OpValue") = Val(dtStockOpening.Rows(0).Item("OpeningAmt") & "")
-                        intOPValue = CType(Val(dtStockOpening.Rows(0).Item("OpeningAmt") & ""), Double)
+                        intOPValue = Val(dtStockOpening.Rows(0).Item("OpeningAmt") & "")
                         dtbShop.Rows(i).Item("OpCost") = Val(dtStockOpening.Rows(0).Item("OpeningbAmt") & "")
-                        intOPCost = CType(Val(dtStockOpening.Rows(0).Item("OpeningbAmt") & ""), Double)
+                        intOPCost = Val(dtStockOpening.Rows(0).Item("OpeningbAmt") & "")
                     Else
                         dtbShop.Rows(i).Item("OpBal") = 0
                         dtbShop.Rows(i).Item("OpValue") = 0
@@ -687,7 +687,7 @@ Public Class rptShopDayWiseMovementA
         strProductPrice += " WHERE     (product_price_id IN"
         strProductPrice += "                      ((SELECT     MAX(product_price_id) AS Expr1"
         strProductPrice += "                          From tblDefProductPrice"
-        strProductPrice += "                          WHERE     (start_date <= '" & Format(CDate(dtFromDate), "yyyy-MM-dd") & "')"
+        strProductPrice += "                          WHERE     (start_date <= '" & Format(dtFromDate, "yyyy-MM-dd") & "')"
         strProductPrice += "                          GROUP BY product_item_id)))"
 
         Dim strRate As String
