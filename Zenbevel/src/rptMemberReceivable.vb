@@ -221,8 +221,8 @@ Public Class rptMemberReceivable
             ' yyyy-MM-dd, the same form used in the query.
             objHash.Add("strStartDate", Format(dtpFromDate.Value, pbDateFormat))
             objHash.Add("strEndDate", Format(dtpToDate.Value, pbDateFormat))
-            objHash.Add("@dtpFromDate", CDate(dtpFromDate.Value).ToString("yyyy-MM-dd"))
-            objHash.Add("@dtpToDate", CDate(dtpToDate.Value).ToString("yyyy-MM-dd"))
+            objHash.Add("@dtpFromDate", dtpFromDate.Value.ToString("yyyy-MM-dd"))
+            objHash.Add("@dtpToDate", dtpToDate.Value.ToString("yyyy-MM-dd"))
             objHash.Add("StrCompanyName", GetSystemConfigurationValue("Invoice_Company_Name"))
             objHash.Add("StrCompanyAddress", GetSystemConfigurationValue("Company_Address"))
             objHash.Add("blnEnablePointInValue", gintAmountRound)
