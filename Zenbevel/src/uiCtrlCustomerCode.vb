@@ -250,12 +250,12 @@ Public Class uiCtrlCustomerCode
                 CustomerName = DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(3).Value
                 ' Val turns empty text into 0; the Double result is rounded when stored in the
                 ' Long.
-                CustomerCreditLimit = Val("" & CStr(DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(5).Value.ToString))
+                CustomerCreditLimit = Val("" & DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(5).Value.ToString)
                 SelectedCustomerShopID = DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(1).Value
-                isCreditAllow = IIf(CStr(DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(6).Value.ToString) = "", False, DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(6).Value.ToString)
+                isCreditAllow = IIf(DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(6).Value.ToString = "", False, DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(6).Value.ToString)
 
-                DiscountPercentage = Val("" & CStr(DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(7).Value.ToString))
-                CustomerTypeID = Val("" & CStr(DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(9).Value.ToString))
+                DiscountPercentage = Val("" & DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(7).Value.ToString)
+                CustomerTypeID = Val("" & DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(9).Value.ToString)
                 HaveEndDate = IIf(IsDBNull(DirectCast(objfrmCustomerHelp.Tag, Janus.Windows.GridEX.GridEXRow).Cells(10).Value), False, True)
                 ' Validating on the cleared box finds no match. That resets every value, including
                 ' Text, and raises GetCustomer with no customer.
