@@ -72,8 +72,7 @@ Public Class rptControlDrugReport
             Me.lstShopInfo.ConfigureControl()
             Me.lstShopInfo.SelectItemsByIDs(CStr(gObjUserInfo.ShopInfo.ShopID))
 
-            Dim rptControlDrugReport As rptControlDrugReport = Me
-            ApplyStyleSheet(rptControlDrugReport, "rptControlDrugReport", "Form")
+            ApplyStyleSheet(Me, "rptControlDrugReport", "Form")
             Me.SetButtonImages()
             Me.dtpFromDate.Focus()
         Catch ex As Exception
