@@ -160,7 +160,7 @@ Public Class rptFranchiseMovementANDAccountReport
 
     Private Sub ShowResult()
         Try
-            Dim copyOfResult As New System.Text.StringBuilder
+            Dim sbQuery As New System.Text.StringBuilder
             Dim strDateFormat As String
             Dim dblSalesQty As Double = 0
             Dim dblSalesAmount As Double = 0
@@ -232,79 +232,79 @@ Public Class rptFranchiseMovementANDAccountReport
                 dr = dtResult.NewRow()
                 dr.Item(EnumGrid.ShopID) = drv("Shop ID")
                 dr.Item(EnumGrid.Shop) = drv("Shop")
-                copyOfResult = New System.Text.StringBuilder
+                sbQuery = New System.Text.StringBuilder
 
                 Application.DoEvents()
                 Application.DoEvents()
 
-                copyOfResult.AppendLine(" SELECT     tblsales.shop_id ,'(' + tblDefShops.shop_code + ')   ' + tblDefShops.Shop_Name as shop_name, SUM(ISNULL(tblSalesLineItems.qty, 0)) AS qty, SUM(ISNULL(tblSalesLineItems.Unit_price * tblSalesLineItems.qty, 0)")
-                copyOfResult.AppendLine("               * isnull(SalesMarge.Discount,1) - (ISNULL(tblSalesLineItems.product_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
-                copyOfResult.AppendLine("               * isnull(PDistMarge.Discount,1) + ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
-                copyOfResult.AppendLine("               * isnull(MemMarge.Discount,1) + ISNULL(tblSalesLineItems.product_mkt_Discount, 0) * isnull(MktMarge.Discount,1))) AS FanNetAmt ")
-                copyOfResult.AppendLine(" FROM         tblDefProducts INNER JOIN")
-                copyOfResult.AppendLine("tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id INNER JOIN")
-                copyOfResult.AppendLine(" tblSales INNER JOIN")
-                copyOfResult.AppendLine(" tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id INNER JOIN")
-                copyOfResult.AppendLine(" tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID ON")
-                copyOfResult.AppendLine(" tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN")
-                copyOfResult.AppendLine(" tblDefShops ON tblSales.shop_id = tblDefShops.shop_id LEFT OUTER JOIN")
-                copyOfResult.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-                copyOfResult.AppendLine(" From tblDefShopCommissionSharing")
-                copyOfResult.AppendLine(" WHERE  ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and   (discount_id = 1)" & _
+                sbQuery.AppendLine(" SELECT     tblsales.shop_id ,'(' + tblDefShops.shop_code + ')   ' + tblDefShops.Shop_Name as shop_name, SUM(ISNULL(tblSalesLineItems.qty, 0)) AS qty, SUM(ISNULL(tblSalesLineItems.Unit_price * tblSalesLineItems.qty, 0)")
+                sbQuery.AppendLine("               * isnull(SalesMarge.Discount,1) - (ISNULL(tblSalesLineItems.product_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
+                sbQuery.AppendLine("               * isnull(PDistMarge.Discount,1) + ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
+                sbQuery.AppendLine("               * isnull(MemMarge.Discount,1) + ISNULL(tblSalesLineItems.product_mkt_Discount, 0) * isnull(MktMarge.Discount,1))) AS FanNetAmt ")
+                sbQuery.AppendLine(" FROM         tblDefProducts INNER JOIN")
+                sbQuery.AppendLine("tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id INNER JOIN")
+                sbQuery.AppendLine(" tblSales INNER JOIN")
+                sbQuery.AppendLine(" tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id INNER JOIN")
+                sbQuery.AppendLine(" tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID ON")
+                sbQuery.AppendLine(" tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN")
+                sbQuery.AppendLine(" tblDefShops ON tblSales.shop_id = tblDefShops.shop_id LEFT OUTER JOIN")
+                sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+                sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+                sbQuery.AppendLine(" WHERE  ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and   (discount_id = 1)" & _
                                        "and  (('" & Format(dtpFromDate.Value, strDateFormat) & "' >= start_date) AND ('" & Format(dtpFromDate.Value, strDateFormat) & "' <= end_date OR  end_date IS NULL))) " & _
                                                                 "SalesMarge ON SalesMarge.shop_id = tblSales.shop_id LEFT OUTER JOIN")
 
-                copyOfResult.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-                copyOfResult.AppendLine(" From tblDefShopCommissionSharing")
-                copyOfResult.AppendLine(" WHERE   ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and   (discount_id = 2)" & _
+                sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+                sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+                sbQuery.AppendLine(" WHERE   ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and   (discount_id = 2)" & _
                        "and  (('" & Format(dtpFromDate.Value, strDateFormat) & "' >= start_date) AND ('" & Format(dtpFromDate.Value, strDateFormat) & "' <= end_date OR  end_date IS NULL))) " & _
                                                             "MemMarge ON MemMarge.shop_id = tblSales.shop_id LEFT OUTER JOIN")
-                copyOfResult.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-                copyOfResult.AppendLine(" From tblDefShopCommissionSharing")
-                copyOfResult.AppendLine(" WHERE  ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and    (discount_id = 3)" & _
+                sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+                sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+                sbQuery.AppendLine(" WHERE  ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and    (discount_id = 3)" & _
                       "and  (('" & Format(dtpFromDate.Value, strDateFormat) & "' >= start_date) AND ('" & Format(dtpFromDate.Value, strDateFormat) & "' <= end_date OR  end_date IS NULL))) " & _
                                                          "PDistMarge ON PDistMarge.shop_id = tblSales.shop_id LEFT OUTER JOIN")
-                copyOfResult.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-                copyOfResult.AppendLine(" From tblDefShopCommissionSharing")
-                copyOfResult.AppendLine(" WHERE     ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and (discount_id = 4) and  (('" & Format(dtpFromDate.Value, strDateFormat) & "' >= start_date " & _
+                sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+                sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+                sbQuery.AppendLine(" WHERE     ( shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")) and (discount_id = 4) and  (('" & Format(dtpFromDate.Value, strDateFormat) & "' >= start_date " & _
                                     "AND ('" & Format(dtpFromDate.Value, strDateFormat) & "' <= end_date OR  end_date IS NULL)))) MktMarge ON MktMarge.shop_id = tblSales.shop_id")
-                copyOfResult.AppendLine("   WHERE   tblDefShops.shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")")
+                sbQuery.AppendLine("   WHERE   tblDefShops.shop_id IN (" & dr.Item(EnumGrid.ShopID) & ")")
                 Application.DoEvents()
 
                 If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, SymmetricEncryption.mconEncryptionKey) <> "1" Then
-                    copyOfResult.AppendLine(" AND tblsales.shop_id IN(" & dr.Item(EnumGrid.ShopID) & ")")
+                    sbQuery.AppendLine(" AND tblsales.shop_id IN(" & dr.Item(EnumGrid.ShopID) & ")")
                 End If
 
-                copyOfResult.AppendLine(" AND " & ctrlProductSelection.WhereString.Replace("AND tblDefProductPrice.end_date Is Null", ""))
-                copyOfResult.AppendLine("  And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) <= '" & Format(dtpToDate.Value, strDateFormat) & _
+                sbQuery.AppendLine(" AND " & ctrlProductSelection.WhereString.Replace("AND tblDefProductPrice.end_date Is Null", ""))
+                sbQuery.AppendLine("  And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) <= '" & Format(dtpToDate.Value, strDateFormat) & _
                                                      "' And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) >= '" & Format(dtpFromDate.Value, strDateFormat) & "'")
-                copyOfResult.AppendLine("   GROUP BY tblsales.shop_id ,'(' + tblDefShops.shop_code + ')   ' + tblDefShops.Shop_Name  ORDER BY shop_name")
+                sbQuery.AppendLine("   GROUP BY tblsales.shop_id ,'(' + tblDefShops.shop_code + ')   ' + tblDefShops.Shop_Name  ORDER BY shop_name")
                 Application.DoEvents()
                 Application.DoEvents()
                 Application.DoEvents()
                 Dim db As New DALReports
-                drQuery = db.ReturnDataRow(copyOfResult.ToString, Nothing)
+                drQuery = db.ReturnDataRow(sbQuery.ToString, Nothing)
                 If drQuery IsNot Nothing Then
                     dr.Item(EnumGrid.SalesQty) = drQuery.Item("qty")
                     dr.Item(EnumGrid.SalesAmount) = drQuery.Item("FanNetAmt")
                 End If
-                copyOfResult = Nothing
+                sbQuery = Nothing
 
-                copyOfResult = New System.Text.StringBuilder
+                sbQuery = New System.Text.StringBuilder
                 Application.DoEvents()
-                copyOfResult.AppendLine("SELECT tblDefAccountHeads.field_name, SUM(tblAccountTransactions.amount) AS ToAmount")
-                copyOfResult.AppendLine(" FROM tblDefAccountHeads INNER JOIN tblAccountTransactions ON tblDefAccountHeads.account_id = tblAccountTransactions.account_id")
-                copyOfResult.AppendLine(" /* AND  tblAccountTransactions.amount < 0*/ " & _
+                sbQuery.AppendLine("SELECT tblDefAccountHeads.field_name, SUM(tblAccountTransactions.amount) AS ToAmount")
+                sbQuery.AppendLine(" FROM tblDefAccountHeads INNER JOIN tblAccountTransactions ON tblDefAccountHeads.account_id = tblAccountTransactions.account_id")
+                sbQuery.AppendLine(" /* AND  tblAccountTransactions.amount < 0*/ " & _
                                                 "and tblAccountTransactions.shop_id = " & dr.Item(EnumGrid.ShopID))
-                copyOfResult.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & _
+                sbQuery.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & _
                                                                     Format(dtpToDate.Value, strDateFormat) & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & Format(dtpFromDate.Value, strDateFormat) & " 00:00:00', 102)")
-                copyOfResult.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
-                copyOfResult.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
+                sbQuery.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
+                sbQuery.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
 
 
                 Application.DoEvents()
                 Dim dbAccount As New DALReports
-                drQuery = dbAccount.ReturnDataRow(copyOfResult.ToString, Nothing)
+                drQuery = dbAccount.ReturnDataRow(sbQuery.ToString, Nothing)
                 If drQuery IsNot Nothing Then
                     dr.Item(EnumGrid.ReceiptAmount) = Math.Abs(Val(drQuery(1).ToString()))
                 End If
@@ -315,22 +315,22 @@ Public Class rptFranchiseMovementANDAccountReport
 
                 Application.DoEvents()
                 Application.DoEvents()
-                copyOfResult = New System.Text.StringBuilder
+                sbQuery = New System.Text.StringBuilder
 
-                copyOfResult.AppendLine("SELECT tblStrs.receive_shop_id, SUM(isnull(tblStrItems.receive_quantity,0)) AS StockInQty, SUM(isnull(tblStrItems.receive_quantity * tblDefProductPrice.product_price,0))")
-                copyOfResult.AppendLine(" AS TotalAmount FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblProductItem ON tblStrItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN")
-                copyOfResult.AppendLine(" tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN")
-                copyOfResult.AppendLine(" tblDefProductPrice ON tblDefProductPrice.product_item_id = tblProductItem.product_item_id INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN")
-                copyOfResult.AppendLine(" tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  ")
-                copyOfResult.AppendLine(" Where  " & ctrlProductSelection.WhereString)
+                sbQuery.AppendLine("SELECT tblStrs.receive_shop_id, SUM(isnull(tblStrItems.receive_quantity,0)) AS StockInQty, SUM(isnull(tblStrItems.receive_quantity * tblDefProductPrice.product_price,0))")
+                sbQuery.AppendLine(" AS TotalAmount FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblProductItem ON tblStrItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN")
+                sbQuery.AppendLine(" tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN")
+                sbQuery.AppendLine(" tblDefProductPrice ON tblDefProductPrice.product_item_id = tblProductItem.product_item_id INNER JOIN tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN")
+                sbQuery.AppendLine(" tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  ")
+                sbQuery.AppendLine(" Where  " & ctrlProductSelection.WhereString)
 
-                copyOfResult.AppendLine(" AND  (tblStrs.receive_shop_id = " & dr.Item(EnumGrid.ShopID) & ") AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  '" & Format(dtpFromDate.Value, strDateFormat) & "' and '" & _
+                sbQuery.AppendLine(" AND  (tblStrs.receive_shop_id = " & dr.Item(EnumGrid.ShopID) & ") AND (tblStrs.receive_status = 'Received') AND (tblStrs.receive_date between  '" & Format(dtpFromDate.Value, strDateFormat) & "' and '" & _
                       Format(dtpToDate.Value, strDateFormat) & "' )  AND (tblDefProductPrice.end_date IS NULL) ")
-                copyOfResult.AppendLine(" GROUP BY tblStrs.receive_shop_id ORDER BY  tblStrs.receive_shop_id")
+                sbQuery.AppendLine(" GROUP BY tblStrs.receive_shop_id ORDER BY  tblStrs.receive_shop_id")
                 Application.DoEvents()
                 Application.DoEvents()
                 Dim dbStockInInv As New DALReports
-                drQuery = dbStockInInv.ReturnDataRow(copyOfResult.ToString, Nothing)
+                drQuery = dbStockInInv.ReturnDataRow(sbQuery.ToString, Nothing)
                 If drQuery IsNot Nothing Then
                     dblSalesQty = Val(drQuery(1).ToString())
                     dblSalesAmount = Val(drQuery(2).ToString())
@@ -399,25 +399,25 @@ Public Class rptFranchiseMovementANDAccountReport
             Dim jstr As String = String.Empty
             Dim arg_dateformat As String = "yyyy-MM-dd"
 
-            Dim copyOfResultRunningBTime As New System.Text.StringBuilder
+            Dim sbQuery As New System.Text.StringBuilder
             If Val(GetSystemConfigurationValue("Shift_Type")) = 2 Then
 
-                copyOfResultRunningBTime.AppendLine("SELECT Dated as LastClosingDate, Frenchise_Closing_PayableTo_HO as LastClosingValue")
-                copyOfResultRunningBTime.AppendLine(" FROM TblDefShopOpenBalance")
-                copyOfResultRunningBTime.AppendLine(" WHERE Dated = (SELECT MAX(dated) FROM TblDefShopOpenBalance WHERE Shop_id = " & ShopID & " AND")
-                copyOfResultRunningBTime.AppendLine(" DATED < CONVERT(DATETIME, '" & Format(dtDate, arg_dateformat) & " 00:00:00', 102))")
-                copyOfResultRunningBTime.AppendLine(" AND shop_id = " & ShopID)
+                sbQuery.AppendLine("SELECT Dated as LastClosingDate, Frenchise_Closing_PayableTo_HO as LastClosingValue")
+                sbQuery.AppendLine(" FROM TblDefShopOpenBalance")
+                sbQuery.AppendLine(" WHERE Dated = (SELECT MAX(dated) FROM TblDefShopOpenBalance WHERE Shop_id = " & ShopID & " AND")
+                sbQuery.AppendLine(" DATED < CONVERT(DATETIME, '" & Format(dtDate, arg_dateformat) & " 00:00:00', 102))")
+                sbQuery.AppendLine(" AND shop_id = " & ShopID)
             Else
-                copyOfResultRunningBTime.AppendLine("SELECT transaction_time as LastClosingDate, Frenchise_Closing_PayableTo_HO as LastClosingValue")
-                copyOfResultRunningBTime.AppendLine(" FROM TblDefShopOpenBalance")
-                copyOfResultRunningBTime.AppendLine(" WHERE transaction_time = (SELECT MAX(transaction_time) FROM TblDefShopOpenBalance WHERE Shop_id = " & ShopID & " AND")
-                copyOfResultRunningBTime.AppendLine(" DATED < CONVERT(DATETIME, '" & Format(dtDate, arg_dateformat) & "', 102))")
-                copyOfResultRunningBTime.AppendLine(" AND shop_id = " & ShopID)
+                sbQuery.AppendLine("SELECT transaction_time as LastClosingDate, Frenchise_Closing_PayableTo_HO as LastClosingValue")
+                sbQuery.AppendLine(" FROM TblDefShopOpenBalance")
+                sbQuery.AppendLine(" WHERE transaction_time = (SELECT MAX(transaction_time) FROM TblDefShopOpenBalance WHERE Shop_id = " & ShopID & " AND")
+                sbQuery.AppendLine(" DATED < CONVERT(DATETIME, '" & Format(dtDate, arg_dateformat) & "', 102))")
+                sbQuery.AppendLine(" AND shop_id = " & ShopID)
 
 
             End If
             Dim dbpBTime As New DALReports
-            dr = dbpBTime.ReturnDataRow(copyOfResultRunningBTime.ToString, Nothing)
+            dr = dbpBTime.ReturnDataRow(sbQuery.ToString, Nothing)
             If dr IsNot Nothing Then
                 ClosingDate = dr("LastClosingDate")
                 InitialBl = Val(dr("LastClosingValue").ToString())
@@ -428,71 +428,71 @@ Public Class rptFranchiseMovementANDAccountReport
 
             ' GETTING SALES
             Dim CumulativeSales As Double
-            copyOfResultRunningBTime = New System.Text.StringBuilder
-            copyOfResultRunningBTime.AppendLine(" SELECT  tblsales.shop_id ,  SUM(ISNULL(tblSalesLineItems.Unit_price * tblSalesLineItems.qty, 0)")
-            copyOfResultRunningBTime.AppendLine(" * isnull(SalesMarge.Discount,1) - (ISNULL(tblSalesLineItems.product_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
-            copyOfResultRunningBTime.AppendLine(" * isnull(PDistMarge.Discount,1) + ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
-            copyOfResultRunningBTime.AppendLine(" * isnull(MemMarge.Discount,1) + ISNULL(tblSalesLineItems.product_mkt_Discount, 0) * isnull(MktMarge.Discount,1))) AS FanNetAmt ")
-            copyOfResultRunningBTime.AppendLine(" FROM         tblDefProducts INNER JOIN")
-            copyOfResultRunningBTime.AppendLine(" tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id INNER JOIN")
-            copyOfResultRunningBTime.AppendLine(" tblSales INNER JOIN")
-            copyOfResultRunningBTime.AppendLine(" tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id INNER JOIN")
-            copyOfResultRunningBTime.AppendLine(" tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID ON")
-            copyOfResultRunningBTime.AppendLine(" tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN")
-            copyOfResultRunningBTime.AppendLine(" tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id INNER JOIN")
-            copyOfResultRunningBTime.AppendLine(" tblDefShops ON tblSales.shop_id = tblDefShops.shop_id LEFT OUTER JOIN")
-            copyOfResultRunningBTime.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-            copyOfResultRunningBTime.AppendLine(" From tblDefShopCommissionSharing")
+            sbQuery = New System.Text.StringBuilder
+            sbQuery.AppendLine(" SELECT  tblsales.shop_id ,  SUM(ISNULL(tblSalesLineItems.Unit_price * tblSalesLineItems.qty, 0)")
+            sbQuery.AppendLine(" * isnull(SalesMarge.Discount,1) - (ISNULL(tblSalesLineItems.product_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
+            sbQuery.AppendLine(" * isnull(PDistMarge.Discount,1) + ISNULL(tblSalesLineItems.mem_discount_amount, 0) * ISNULL(tblSalesLineItems.qty, 0)")
+            sbQuery.AppendLine(" * isnull(MemMarge.Discount,1) + ISNULL(tblSalesLineItems.product_mkt_Discount, 0) * isnull(MktMarge.Discount,1))) AS FanNetAmt ")
+            sbQuery.AppendLine(" FROM         tblDefProducts INNER JOIN")
+            sbQuery.AppendLine(" tblDefLineItems ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id INNER JOIN")
+            sbQuery.AppendLine(" tblSales INNER JOIN")
+            sbQuery.AppendLine(" tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id INNER JOIN")
+            sbQuery.AppendLine(" tblProductItem ON tblSalesLineItems.Product_Item_ID = tblProductItem.Product_Item_ID ON")
+            sbQuery.AppendLine(" tblDefProducts.product_id = tblProductItem.Product_ID INNER JOIN")
+            sbQuery.AppendLine(" tblDefProductPrice ON tblProductItem.Product_Item_ID = tblDefProductPrice.product_item_id INNER JOIN")
+            sbQuery.AppendLine(" tblDefShops ON tblSales.shop_id = tblDefShops.shop_id LEFT OUTER JOIN")
+            sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+            sbQuery.AppendLine(" From tblDefShopCommissionSharing")
 
-            copyOfResultRunningBTime.AppendLine(" WHERE      (discount_id = 1)" & _
+            sbQuery.AppendLine(" WHERE      (discount_id = 1)" & _
                                              "and (( '" & Format(ClosingDate, arg_dateformat) & "' >=start_date ) AND ('" & Format(ClosingDate, arg_dateformat) & "' <= end_date  OR end_date IS NULL))) " & _
                                                                 "SalesMarge ON SalesMarge.shop_id = tblSales.shop_id LEFT OUTER JOIN")
 
-            copyOfResultRunningBTime.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-            copyOfResultRunningBTime.AppendLine(" From tblDefShopCommissionSharing")
-            copyOfResultRunningBTime.AppendLine(" WHERE      (discount_id = 2)" & _
+            sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+            sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+            sbQuery.AppendLine(" WHERE      (discount_id = 2)" & _
                                                         "and (('" & Format(ClosingDate, arg_dateformat) & "' >=start_date) AND ('" & Format(ClosingDate, arg_dateformat) & "' <= end_date OR end_date IS NULL))) " & _
                                                                 "MemMarge ON MemMarge.shop_id = tblSales.shop_id LEFT OUTER JOIN")
-            copyOfResultRunningBTime.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-            copyOfResultRunningBTime.AppendLine(" From tblDefShopCommissionSharing")
-            copyOfResultRunningBTime.AppendLine(" WHERE      (discount_id = 3)" & _
+            sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+            sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+            sbQuery.AppendLine(" WHERE      (discount_id = 3)" & _
                                                       "and (('" & Format(ClosingDate, arg_dateformat) & "' >=start_date) AND ('" & Format(ClosingDate, arg_dateformat) & "' <= end_date OR end_date IS NULL))) " & _
                                                                 "PDistMarge ON PDistMarge.shop_id = tblSales.shop_id LEFT OUTER JOIN")
-            copyOfResultRunningBTime.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
-            copyOfResultRunningBTime.AppendLine(" From tblDefShopCommissionSharing")
-            copyOfResultRunningBTime.AppendLine(" WHERE      (discount_id = 4) and (('" & Format(ClosingDate, arg_dateformat) & "' >=start_date) AND ('" & Format(ClosingDate, arg_dateformat) & "' <= end_date OR end_date IS NULL)) " & _
+            sbQuery.AppendLine(" (SELECT     (100- discount_percentage) / 100 AS Discount, shop_id")
+            sbQuery.AppendLine(" From tblDefShopCommissionSharing")
+            sbQuery.AppendLine(" WHERE      (discount_id = 4) and (('" & Format(ClosingDate, arg_dateformat) & "' >=start_date) AND ('" & Format(ClosingDate, arg_dateformat) & "' <= end_date OR end_date IS NULL)) " & _
                                                        ") MktMarge ON MktMarge.shop_id = tblSales.shop_id ")
 
-            copyOfResultRunningBTime.AppendLine(" WHERE   tblsales.shop_id IN (" & ShopID & ")")
+            sbQuery.AppendLine(" WHERE   tblsales.shop_id IN (" & ShopID & ")")
 
             If SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version").ToString.Trim, SymmetricEncryption.mconEncryptionKey) <> "1" Then
-                copyOfResultRunningBTime.AppendLine(" AND tblsales.shop_id IN(" & ShopID & ")")
+                sbQuery.AppendLine(" AND tblsales.shop_id IN(" & ShopID & ")")
             End If
-            copyOfResultRunningBTime.AppendLine(" AND " & ctrlProductSelection.WhereString)
-            copyOfResultRunningBTime.AppendLine(" And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) <= '" & Format(dtpToDate.Value, arg_dateformat) & _
+            sbQuery.AppendLine(" AND " & ctrlProductSelection.WhereString)
+            sbQuery.AppendLine(" And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) <= '" & Format(dtpToDate.Value, arg_dateformat) & _
                                                  "' And Left(CONVERT(VarChar, tblSales.Sale_date, 120), 10) >= '" & Format(ClosingDate, arg_dateformat) & "'")
 
-            copyOfResultRunningBTime.AppendLine(" GROUP BY tblsales.shop_id   ")
+            sbQuery.AppendLine(" GROUP BY tblsales.shop_id   ")
 
             dbpBTime = New DALReports
-            dr = dbpBTime.ReturnDataRow(copyOfResultRunningBTime.ToString, Nothing)
+            dr = dbpBTime.ReturnDataRow(sbQuery.ToString, Nothing)
             If dr IsNot Nothing Then
                 CumulativeSales = dr.Item(1)
             End If
 
             ' GETTING PAYMENTS
             Dim dblReceivableAmount As Double
-            copyOfResultRunningBTime = New System.Text.StringBuilder
+            sbQuery = New System.Text.StringBuilder
 
-            copyOfResultRunningBTime.AppendLine("SELECT tblDefAccountHeads.field_name, SUM(tblAccountTransactions.amount) AS ToAmount")
-            copyOfResultRunningBTime.AppendLine(" FROM tblDefAccountHeads INNER JOIN tblAccountTransactions ON tblDefAccountHeads.account_id = tblAccountTransactions.account_id")
-            copyOfResultRunningBTime.AppendLine(" AND   tblAccountTransactions.shop_id = " & ShopID)
-            copyOfResultRunningBTime.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & Format(dtDate, arg_dateformat) & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & Format(ClosingDate, arg_dateformat) & " 00:00:00', 102)")
-            copyOfResultRunningBTime.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
-            copyOfResultRunningBTime.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
+            sbQuery.AppendLine("SELECT tblDefAccountHeads.field_name, SUM(tblAccountTransactions.amount) AS ToAmount")
+            sbQuery.AppendLine(" FROM tblDefAccountHeads INNER JOIN tblAccountTransactions ON tblDefAccountHeads.account_id = tblAccountTransactions.account_id")
+            sbQuery.AppendLine(" AND   tblAccountTransactions.shop_id = " & ShopID)
+            sbQuery.AppendLine(" AND tblAccountTransactions.transaction_date <= CONVERT (DATETIME, '" & Format(dtDate, arg_dateformat) & " 00:00:00', 102) AND tblAccountTransactions.transaction_date >= CONVERT (DATETIME, '" & Format(ClosingDate, arg_dateformat) & " 00:00:00', 102)")
+            sbQuery.AppendLine(" GROUP BY tblDefAccountHeads.field_name")
+            sbQuery.AppendLine(" HAVING tblDefAccountHeads.field_name = 'Head Office'")
 
             Dim dbpBTimes As New DALReports
-            dr = dbpBTimes.ReturnDataRow(copyOfResultRunningBTime.ToString, Nothing)
+            dr = dbpBTimes.ReturnDataRow(sbQuery.ToString, Nothing)
             Dim PaymentReceived As Double = 0
             If dr IsNot Nothing Then
                 PaymentReceived = Val(dr(1).ToString())
@@ -557,7 +557,7 @@ Public Class rptFranchiseMovementANDAccountReport
     End Function
     Private Function GetStockClosing(ByVal strShopId As String, ByVal dtSD As Date, ByVal dtED As Date) As String
         Dim istr As String
-        Dim copyOfResultShopLastClosingQuery As New System.Text.StringBuilder
+        Dim sbQuery As New System.Text.StringBuilder
         Dim dr As DataRow
         Dim ClosingDate As Date
         Dim Product_price_change As Boolean = True
@@ -566,126 +566,126 @@ Public Class rptFranchiseMovementANDAccountReport
         Dim strQuery As String
         Dim RunningBusinessTime As String = String.Empty
 
-        Dim copyOfResultQry As New System.Text.StringBuilder
+        Dim sbPriceQuery As New System.Text.StringBuilder
         Dim stdt As Date = dtSD
 
-        copyOfResultQry.AppendLine(" SELECT     product_price, tblDefProductPrice.product_item_id")
-        copyOfResultQry.AppendLine("    From dbo.tblDefProductPrice INNER JOIN    tblProductItem ON tblDefProductPrice.product_item_id = tblProductItem.Product_Item_ID INNER JOIN        tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id ")
-        copyOfResultQry.AppendLine(" Where  " & ctrlProductSelection.WhereString.Replace("AND tblDefProductPrice.end_date Is Null", ""))
-        copyOfResultQry.AppendLine(" and (product_price_id IN")
-        copyOfResultQry.AppendLine("                      ((SELECT     MAX(product_price_id) AS Expr1")
-        copyOfResultQry.AppendLine("                          From tblDefProductPrice")
-        copyOfResultQry.AppendLine("                          WHERE     (start_date <= '" & Format(dtSD, dateformat) & "')")
-        copyOfResultQry.AppendLine("                          GROUP BY product_item_id)))")
+        sbPriceQuery.AppendLine(" SELECT     product_price, tblDefProductPrice.product_item_id")
+        sbPriceQuery.AppendLine("    From dbo.tblDefProductPrice INNER JOIN    tblProductItem ON tblDefProductPrice.product_item_id = tblProductItem.Product_Item_ID INNER JOIN        tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id ")
+        sbPriceQuery.AppendLine(" Where  " & ctrlProductSelection.WhereString.Replace("AND tblDefProductPrice.end_date Is Null", ""))
+        sbPriceQuery.AppendLine(" and (product_price_id IN")
+        sbPriceQuery.AppendLine("                      ((SELECT     MAX(product_price_id) AS Expr1")
+        sbPriceQuery.AppendLine("                          From tblDefProductPrice")
+        sbPriceQuery.AppendLine("                          WHERE     (start_date <= '" & Format(dtSD, dateformat) & "')")
+        sbPriceQuery.AppendLine("                          GROUP BY product_item_id)))")
 
-        copyOfResultShopLastClosingQuery.AppendLine("Select max(Check_Date) as Check_Date from tblPhysicalInventoryChecks WHERE Shop_ID = " + strShopId + " AND Status = 'Close' AND (check_date < '" + Format(dtSD, dateformat) + "')")
+        sbQuery.AppendLine("Select max(Check_Date) as Check_Date from tblPhysicalInventoryChecks WHERE Shop_ID = " + strShopId + " AND Status = 'Close' AND (check_date < '" + Format(dtSD, dateformat) + "')")
         Dim dbpstock As New DALReports
-        dr = dbpstock.ReturnDataRow(copyOfResultShopLastClosingQuery.ToString, Nothing)
+        dr = dbpstock.ReturnDataRow(sbQuery.ToString, Nothing)
         If dr IsNot Nothing Then
             If dr(0) Is DBNull.Value Then
-                copyOfResultShopLastClosingQuery = New System.Text.StringBuilder
-                copyOfResultShopLastClosingQuery.AppendLine("SELECT config_value From tblRCMSConfiguration WHERE (config_name = 'BUSINESS_START_DATE')")
+                sbQuery = New System.Text.StringBuilder
+                sbQuery.AppendLine("SELECT config_value From tblRCMSConfiguration WHERE (config_name = 'BUSINESS_START_DATE')")
 
                 dbpstock = New DALReports
-                dr = dbpstock.ReturnDataRow(copyOfResultShopLastClosingQuery.ToString, Nothing)
+                dr = dbpstock.ReturnDataRow(sbQuery.ToString, Nothing)
                 RunningBusinessTime = GetSystemConfigurationValue("BUSINESS_START_DATE")
                 If RunningBusinessTime <> "0" Then
                     ClosingDate = RunningBusinessTime
-                    copyOfResultShopLastClosingQuery = New System.Text.StringBuilder
-                    copyOfResultShopLastClosingQuery.AppendLine("SELECT tblShopProductInventory.Product_Item_ID,  ")
-                    copyOfResultShopLastClosingQuery.AppendLine("  SUM(ISNULL(Production.Production, 0) + ISNULL(SI.STockIn, 0) - ISNULL(SO.STockOut, 0)  - ISNULL(S.Sales, 0) + ISNULL(R.SaleReturns, 0)) AS ClosingStock,")
-                    copyOfResultShopLastClosingQuery.AppendLine("              SUM(DISTINCT ISNULL(Production.ProductionAmt, 0)) + SUM(DISTINCT ISNULL(SI.StockInAmt, 0)) - SUM(DISTINCT ISNULL(SO.StockOutAmt, 0))")
-                    copyOfResultShopLastClosingQuery.AppendLine("             - SUM(DISTINCT ISNULL(S.SalesAmt, 0)) ")
-                    copyOfResultShopLastClosingQuery.AppendLine("            AS OpeningAmt,")
-                    copyOfResultShopLastClosingQuery.AppendLine("              SUM(DISTINCT ISNULL(Production.ProductionbAmt, 0)) + SUM(DISTINCT ISNULL(SI.StockInbAmt, 0)) - SUM(DISTINCT ISNULL(SO.StockOutbAmt, 0))")
-                    copyOfResultShopLastClosingQuery.AppendLine("             - SUM(DISTINCT ISNULL(S.SalesbAmt, 0)) ")
-                    copyOfResultShopLastClosingQuery.AppendLine("            AS OpeningbAmt")
-                    copyOfResultShopLastClosingQuery.AppendLine(" FROM tblShopProductInventory LEFT OUTER JOIN (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn ,   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, ")
-                    copyOfResultShopLastClosingQuery.AppendLine("      SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt")
-                    copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & _
+                    sbQuery = New System.Text.StringBuilder
+                    sbQuery.AppendLine("SELECT tblShopProductInventory.Product_Item_ID,  ")
+                    sbQuery.AppendLine("  SUM(ISNULL(Production.Production, 0) + ISNULL(SI.STockIn, 0) - ISNULL(SO.STockOut, 0)  - ISNULL(S.Sales, 0) + ISNULL(R.SaleReturns, 0)) AS ClosingStock,")
+                    sbQuery.AppendLine("              SUM(DISTINCT ISNULL(Production.ProductionAmt, 0)) + SUM(DISTINCT ISNULL(SI.StockInAmt, 0)) - SUM(DISTINCT ISNULL(SO.StockOutAmt, 0))")
+                    sbQuery.AppendLine("             - SUM(DISTINCT ISNULL(S.SalesAmt, 0)) ")
+                    sbQuery.AppendLine("            AS OpeningAmt,")
+                    sbQuery.AppendLine("              SUM(DISTINCT ISNULL(Production.ProductionbAmt, 0)) + SUM(DISTINCT ISNULL(SI.StockInbAmt, 0)) - SUM(DISTINCT ISNULL(SO.StockOutbAmt, 0))")
+                    sbQuery.AppendLine("             - SUM(DISTINCT ISNULL(S.SalesbAmt, 0)) ")
+                    sbQuery.AppendLine("            AS OpeningbAmt")
+                    sbQuery.AppendLine(" FROM tblShopProductInventory LEFT OUTER JOIN (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn ,   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, ")
+                    sbQuery.AppendLine("      SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt")
+                    sbQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & _
                                  Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN ")
-                    copyOfResultShopLastClosingQuery.AppendLine(" (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut,")
-                    copyOfResultShopLastClosingQuery.AppendLine("                      (SUM(ISNULL(dbo.tblStrItems.dispatch_quantity, 0)) - SUM(ISNULL(ChildStrs.ChildStrQty, 0)) - SUM(ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0)))")
-                    copyOfResultShopLastClosingQuery.AppendLine("      * SUM(DISTINCT ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt, (SUM(ISNULL(dbo.tblStrItems.dispatch_quantity, 0))")
-                    copyOfResultShopLastClosingQuery.AppendLine("      - SUM(ISNULL(ChildStrs.ChildStrQty, 0)) - SUM(ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0)))")
-                    copyOfResultShopLastClosingQuery.AppendLine("      * SUM(DISTINCT ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt")
-                    copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
-                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
-                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & _
+                    sbQuery.AppendLine(" (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut,")
+                    sbQuery.AppendLine("                      (SUM(ISNULL(dbo.tblStrItems.dispatch_quantity, 0)) - SUM(ISNULL(ChildStrs.ChildStrQty, 0)) - SUM(ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0)))")
+                    sbQuery.AppendLine("      * SUM(DISTINCT ISNULL(dbo.tblStrItems.product_price, 0)) AS StockOutAmt, (SUM(ISNULL(dbo.tblStrItems.dispatch_quantity, 0))")
+                    sbQuery.AppendLine("      - SUM(ISNULL(ChildStrs.ChildStrQty, 0)) - SUM(ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0)))")
+                    sbQuery.AppendLine("      * SUM(DISTINCT ISNULL(dbo.tblStrItems.cost_price, 0)) AS StockOutbAmt")
+                    sbQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
+                    sbQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
+                    sbQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & _
                                Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO")
 
-                    copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID")
-                    copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0) AS Adjustment, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.Product_Price), 0) AS AdjustmentAmt, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.cost_price), 0) AS AdjustmentbAmt")
-                    copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID ")
-                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & Format(ClosingDate, dateformat) & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(stdt, dateformat) & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
+                    sbQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID")
+                    sbQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0) AS Adjustment, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.Product_Price), 0) AS AdjustmentAmt, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.cost_price), 0) AS AdjustmentbAmt")
+                    sbQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID ")
+                    sbQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & Format(ClosingDate, dateformat) & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(stdt, dateformat) & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
 
-                    copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID")
-                    copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID ,")
-                    copyOfResultShopLastClosingQuery.AppendLine(" tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) AS Sales ,SUM(tblSalesLineItems.qty * tblsaleslineitems.unit_price) AS SalesAmt ,SUM(tblSalesLineItems.qty * tblsaleslineitems.avg_Cost) AS SalesbAmt FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item = 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID")
-                    copyOfResultShopLastClosingQuery.AppendLine(" HAVING (tblSales.shop_id = " + strShopId + ")) S ON tblShopProductInventory.Product_Item_ID = S.Product_Item_ID AND tblShopProductInventory.shop_id = S.ShopID LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID , tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) * - 1 AS SaleReturns FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN")
-                    copyOfResultShopLastClosingQuery.AppendLine(" '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item <> 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID HAVING (tblSales.shop_id = " & strShopId & ")) R ON tblShopProductInventory.Product_Item_ID = R.Product_Item_ID AND tblShopProductInventory.shop_id = R.ShopID LEFT OUTER JOIN (SELECT shop_id AS ShopID , Product_Item_ID , SUM(transfer_quantity) AS Production , SUM(transfer_quantity * price) AS ProductionAmt , SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt FROM")
+                    sbQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID")
+                    sbQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID ,")
+                    sbQuery.AppendLine(" tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) AS Sales ,SUM(tblSalesLineItems.qty * tblsaleslineitems.unit_price) AS SalesAmt ,SUM(tblSalesLineItems.qty * tblsaleslineitems.avg_Cost) AS SalesbAmt FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item = 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID")
+                    sbQuery.AppendLine(" HAVING (tblSales.shop_id = " + strShopId + ")) S ON tblShopProductInventory.Product_Item_ID = S.Product_Item_ID AND tblShopProductInventory.shop_id = S.ShopID LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID , tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) * - 1 AS SaleReturns FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN")
+                    sbQuery.AppendLine(" '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item <> 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID HAVING (tblSales.shop_id = " & strShopId & ")) R ON tblShopProductInventory.Product_Item_ID = R.Product_Item_ID AND tblShopProductInventory.shop_id = R.ShopID LEFT OUTER JOIN (SELECT shop_id AS ShopID , Product_Item_ID , SUM(transfer_quantity) AS Production , SUM(transfer_quantity * price) AS ProductionAmt , SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt FROM")
 
-                    copyOfResultShopLastClosingQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID")
-                    copyOfResultShopLastClosingQuery.AppendLine(" WHERE tblShopProductInventory.shop_id = " + strShopId + " Group By tblShopProductInventory.Product_Item_ID")
+                    sbQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & Format(ClosingDate, dateformat) & " 00:00:00' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID")
+                    sbQuery.AppendLine(" WHERE tblShopProductInventory.shop_id = " + strShopId + " Group By tblShopProductInventory.Product_Item_ID")
                 End If
 
             Else
                 ClosingDate = CDate(dr(0)).AddDays(1)
 
 
-                copyOfResultShopLastClosingQuery = New System.Text.StringBuilder
-                copyOfResultShopLastClosingQuery.AppendLine("SELECT tblShopProductInventory.Product_Item_ID, SUM(ISNULL(dbo.tblPhysicalInventoryItems.Physical_Quantity, 0))")
-                copyOfResultShopLastClosingQuery.AppendLine("   + SUM(DISTINCT ISNULL(Production.Production, 0)) + SUM(DISTINCT ISNULL(SI.STockIn, 0)) - SUM( DISTINCT ISNULL(SO.STockOut, 0)) ")
-                copyOfResultShopLastClosingQuery.AppendLine("   - SUM(DISTINCT ISNULL(S.Sales, 0)) AS ClosingStock, ")
-                copyOfResultShopLastClosingQuery.AppendLine("               SUM(ISNULL(dbo.tblPhysicalInventoryItems.Physical_Quantity, 0) * ISNULL(dbo.tblPhysicalInventoryItems.Product_price, 0)) + SUM(DISTINCT ISNULL(Production.ProductionAmt, 0)) + SUM(DISTINCT ISNULL(SI.StockInAmt, 0)) - SUM(DISTINCT ISNULL(SO.StockOutAmt, 0))")
-                copyOfResultShopLastClosingQuery.AppendLine("             - SUM(DISTINCT ISNULL(S.SalesAmt, 0))")
-                copyOfResultShopLastClosingQuery.AppendLine("            AS OpeningAmt")
-                copyOfResultShopLastClosingQuery.AppendLine(" FROM         tblShopProductInventory ")
-                copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN                       tblPhysicalInventoryChecks ON tblShopProductInventory.shop_id = tblPhysicalInventoryChecks.shop_id LEFT OUTER JOIN")
-                copyOfResultShopLastClosingQuery.AppendLine("   tblPhysicalInventoryItems ON tblShopProductInventory.shop_id = tblPhysicalInventoryItems.shop_id AND")
-                copyOfResultShopLastClosingQuery.AppendLine("   tblPhysicalInventoryChecks.pcheck_id = tblPhysicalInventoryItems.pcheck_id AND")
-                copyOfResultShopLastClosingQuery.AppendLine("   tblPhysicalInventoryChecks.shop_id = tblPhysicalInventoryItems.shop_id AND")
-                copyOfResultShopLastClosingQuery.AppendLine("   tblShopProductInventory.product_item_id = tblPhysicalInventoryItems.product_item_id  ")
-                copyOfResultShopLastClosingQuery.AppendLine("                    LEFT OUTER JOIN ")
+                sbQuery = New System.Text.StringBuilder
+                sbQuery.AppendLine("SELECT tblShopProductInventory.Product_Item_ID, SUM(ISNULL(dbo.tblPhysicalInventoryItems.Physical_Quantity, 0))")
+                sbQuery.AppendLine("   + SUM(DISTINCT ISNULL(Production.Production, 0)) + SUM(DISTINCT ISNULL(SI.STockIn, 0)) - SUM( DISTINCT ISNULL(SO.STockOut, 0)) ")
+                sbQuery.AppendLine("   - SUM(DISTINCT ISNULL(S.Sales, 0)) AS ClosingStock, ")
+                sbQuery.AppendLine("               SUM(ISNULL(dbo.tblPhysicalInventoryItems.Physical_Quantity, 0) * ISNULL(dbo.tblPhysicalInventoryItems.Product_price, 0)) + SUM(DISTINCT ISNULL(Production.ProductionAmt, 0)) + SUM(DISTINCT ISNULL(SI.StockInAmt, 0)) - SUM(DISTINCT ISNULL(SO.StockOutAmt, 0))")
+                sbQuery.AppendLine("             - SUM(DISTINCT ISNULL(S.SalesAmt, 0))")
+                sbQuery.AppendLine("            AS OpeningAmt")
+                sbQuery.AppendLine(" FROM         tblShopProductInventory ")
+                sbQuery.AppendLine(" LEFT OUTER JOIN                       tblPhysicalInventoryChecks ON tblShopProductInventory.shop_id = tblPhysicalInventoryChecks.shop_id LEFT OUTER JOIN")
+                sbQuery.AppendLine("   tblPhysicalInventoryItems ON tblShopProductInventory.shop_id = tblPhysicalInventoryItems.shop_id AND")
+                sbQuery.AppendLine("   tblPhysicalInventoryChecks.pcheck_id = tblPhysicalInventoryItems.pcheck_id AND")
+                sbQuery.AppendLine("   tblPhysicalInventoryChecks.shop_id = tblPhysicalInventoryItems.shop_id AND")
+                sbQuery.AppendLine("   tblShopProductInventory.product_item_id = tblPhysicalInventoryItems.product_item_id  ")
+                sbQuery.AppendLine("                    LEFT OUTER JOIN ")
 
 
-                copyOfResultShopLastClosingQuery.AppendLine(" (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn ,   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, ")
-                copyOfResultShopLastClosingQuery.AppendLine("      SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt")
-                copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & _
+                sbQuery.AppendLine(" (SELECT tblStrs.receive_shop_id AS ShopID , tblStrItems.Product_Item_ID , SUM(tblStrItems.receive_quantity) AS STockIn ,   SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.product_price, 0)) AS STockInAmt, ")
+                sbQuery.AppendLine("      SUM(ISNULL(dbo.tblStrItems.receive_quantity * dbo.tblStrItems.cost_price, 0)) As STockInbAmt")
+                sbQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id WHERE (tblStrs.receive_date BETWEEN CONVERT (DATETIME , '" & _
                              Format(ClosingDate, dateformat & " HH:mm:ss") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) AND (tblStrs.receive_status = 'Received') GROUP BY tblStrs.receive_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.receive_shop_id = " & strShopId & ")) SI ON tblShopProductInventory.shop_id = SI.ShopID AND tblShopProductInventory.Product_Item_ID = SI.Product_Item_ID LEFT OUTER JOIN ")
 
 
-                copyOfResultShopLastClosingQuery.AppendLine(" (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut")
-                copyOfResultShopLastClosingQuery.AppendLine("                    ,  (SUM((ISNULL(dbo.tblStrItems.dispatch_quantity, 0) - ISNULL(ChildStrs.ChildStrQty, 0) - ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0))")
-                copyOfResultShopLastClosingQuery.AppendLine("      *  ISNULL(dbo.tblStrItems.product_price, 0))) AS StockOutAmt, (SUM((ISNULL(dbo.tblStrItems.dispatch_quantity, 0)")
-                copyOfResultShopLastClosingQuery.AppendLine("      - ISNULL(ChildStrs.ChildStrQty, 0) - ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0))")
-                copyOfResultShopLastClosingQuery.AppendLine("      * ISNULL(dbo.tblStrItems.cost_price, 0))) AS StockOutbAmt")
+                sbQuery.AppendLine(" (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItems.dispatch_quantity), 0) - ISNULL(SUM(ChildStrs.ChildStrQty), 0) - ISNULL(SUM(dbo.tblStrItemAdjustment.str_Shop_Adj), 0) AS STockOut")
+                sbQuery.AppendLine("                    ,  (SUM((ISNULL(dbo.tblStrItems.dispatch_quantity, 0) - ISNULL(ChildStrs.ChildStrQty, 0) - ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0))")
+                sbQuery.AppendLine("      *  ISNULL(dbo.tblStrItems.product_price, 0))) AS StockOutAmt, (SUM((ISNULL(dbo.tblStrItems.dispatch_quantity, 0)")
+                sbQuery.AppendLine("      - ISNULL(ChildStrs.ChildStrQty, 0) - ISNULL(dbo.tblStrItemAdjustment.str_Shop_Adj, 0))")
+                sbQuery.AppendLine("      * ISNULL(dbo.tblStrItems.cost_price, 0))) AS StockOutbAmt")
 
-                copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
+                sbQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id LEFT OUTER JOIN     dbo.tblStrItemAdjustment ON dbo.tblStrItems.str_item_id = dbo.tblStrItemAdjustment.str_item_id AND  dbo.tblStrItems.Receive_Shop_ID = dbo.tblStrItemAdjustment.Receive_Shop_ID LEFT OUTER JOIN (SELECT tblStrChain.str_id AS ParentStrID, tblStrItems.Product_Item_ID, SUM(tblStrItems.dispatch_quantity) AS ChildStrQty FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id INNER JOIN tblStrChain ON tblStrs.str_id = tblStrChain.next_str_id")
+                sbQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') GROUP BY tblStrChain.str_id, tblStrItems.Product_Item_ID) ChildStrs ON tblStrItems.str_id = ChildStrs.ParentStrID AND tblStrItems.Product_Item_ID = ChildStrs.Product_Item_ID")
 
 
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & _
+                sbQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Update' OR tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT (DATETIME , '" & _
                            ClosingDate.ToString("yyyy-MM-dd") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY tblStrs.dispatch_shop_id , tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) SO")
-                copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID")
-                copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0) AS Adjustment, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.Product_Price), 0) AS AdjustmentAmt, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.cost_price), 0) AS AdjustmentbAmt")
-                copyOfResultShopLastClosingQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID ")
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & Format(ClosingDate, dateformat & " HH:mm:ss") & "', 102) AND CONVERT(DATETIME, '" & Format(stdt, dateformat) & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
+                sbQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = SO.Product_Item_ID AND tblShopProductInventory.shop_id = SO.ShopID")
+                sbQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblStrs.dispatch_shop_id AS ShopID, tblStrItems.Product_Item_ID, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj), 0) AS Adjustment, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.Product_Price), 0) AS AdjustmentAmt, ISNULL(SUM(tblStrItemAdjustment.str_Shop_Adj * dbo.tblStrItems.cost_price), 0) AS AdjustmentbAmt")
+                sbQuery.AppendLine(" FROM tblStrs INNER JOIN tblStrItems ON tblStrs.str_id = tblStrItems.str_id INNER JOIN tblStrItemAdjustment ON tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID ")
+                sbQuery.AppendLine(" WHERE (tblStrs.dispatch_status = 'Inventory Adjusted') AND (tblStrs.dispatch_date BETWEEN CONVERT(DATETIME, '" & Format(ClosingDate, dateformat & " HH:mm:ss") & "', 102) AND CONVERT(DATETIME, '" & Format(stdt, dateformat) & " 00:00:00', 102)) GROUP BY tblStrs.dispatch_shop_id, tblStrItems.Product_Item_ID HAVING (tblStrs.dispatch_shop_id = " & strShopId & ")) S_Adjustment")
 
-                copyOfResultShopLastClosingQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID")
-                copyOfResultShopLastClosingQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID ,")
-                copyOfResultShopLastClosingQuery.AppendLine(" tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) AS Sales ,SUM(tblSalesLineItems.qty * tblsaleslineitems.unit_price) AS SalesAmt ,SUM(tblSalesLineItems.qty * tblsaleslineitems.avg_Cost) AS SalesbAmt FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' )  GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID")
-                copyOfResultShopLastClosingQuery.AppendLine(" HAVING (tblSales.shop_id = " + strShopId + ")) S ON tblShopProductInventory.Product_Item_ID = S.Product_Item_ID AND tblShopProductInventory.shop_id = S.ShopID LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID , tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) * - 1 AS SaleReturns FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN")
-                copyOfResultShopLastClosingQuery.AppendLine(" '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item <> 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID HAVING (tblSales.shop_id = " & strShopId & ")) R ON tblShopProductInventory.Product_Item_ID = R.Product_Item_ID AND tblShopProductInventory.shop_id = R.ShopID LEFT OUTER JOIN (SELECT shop_id AS ShopID , Product_Item_ID , SUM(transfer_quantity) AS Production , SUM(transfer_quantity * price) AS ProductionAmt , SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt FROM")
+                sbQuery.AppendLine(" ON tblShopProductInventory.Product_Item_ID = S_Adjustment.Product_Item_ID AND tblShopProductInventory.shop_id = S_Adjustment.ShopID")
+                sbQuery.AppendLine(" LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID ,")
+                sbQuery.AppendLine(" tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) AS Sales ,SUM(tblSalesLineItems.qty * tblsaleslineitems.unit_price) AS SalesAmt ,SUM(tblSalesLineItems.qty * tblsaleslineitems.avg_Cost) AS SalesbAmt FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' )  GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID")
+                sbQuery.AppendLine(" HAVING (tblSales.shop_id = " + strShopId + ")) S ON tblShopProductInventory.Product_Item_ID = S.Product_Item_ID AND tblShopProductInventory.shop_id = S.ShopID LEFT OUTER JOIN (SELECT tblSales.shop_id AS ShopID , tblSalesLineItems.Product_Item_ID , SUM(tblSalesLineItems.qty) * - 1 AS SaleReturns FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id WHERE (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN")
+                sbQuery.AppendLine(" '" & Format(ClosingDate, dateformat) & "'  AND '" & Format(stdt, dateformat) & "' ) AND (tblSalesLineItems.is_return_item <> 0) GROUP BY tblSales.shop_id , tblSalesLineItems.Product_Item_ID HAVING (tblSales.shop_id = " & strShopId & ")) R ON tblShopProductInventory.Product_Item_ID = R.Product_Item_ID AND tblShopProductInventory.shop_id = R.ShopID LEFT OUTER JOIN (SELECT shop_id AS ShopID , Product_Item_ID , SUM(transfer_quantity) AS Production , SUM(transfer_quantity * price) AS ProductionAmt , SUM(transfer_quantity * Product_unit_price) AS ProductionbAmt FROM")
 
-                copyOfResultShopLastClosingQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & Format(ClosingDate, dateformat & " HH:mm:ss") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID  ")
+                sbQuery.AppendLine(" tblProductionInventory WHERE (transaction_date BETWEEN CONVERT (DATETIME , '" & Format(ClosingDate, dateformat & " HH:mm:ss") & "' , 102) AND CONVERT (DATETIME , '" & Format(stdt, dateformat) & " 00:00:00' , 102)) GROUP BY shop_id , Product_Item_ID HAVING (shop_id = " & strShopId & ")) Production ON tblShopProductInventory.shop_id = Production.ShopID AND tblShopProductInventory.Product_Item_ID = Production.Product_Item_ID  ")
 
 
-                copyOfResultShopLastClosingQuery.AppendLine(" WHERE tblShopProductInventory.shop_id= " & strShopId & " AND (dbo.tblPhysicalInventoryChecks.check_date = '" & Format(ClosingDate.AddDays(-1), dateformat & " HH:mm:ss") & "') AND (dbo.tblPhysicalInventoryChecks.status = 'Close')    Group By tblShopProductInventory.Product_Item_ID ")
+                sbQuery.AppendLine(" WHERE tblShopProductInventory.shop_id= " & strShopId & " AND (dbo.tblPhysicalInventoryChecks.check_date = '" & Format(ClosingDate.AddDays(-1), dateformat & " HH:mm:ss") & "') AND (dbo.tblPhysicalInventoryChecks.status = 'Close')    Group By tblShopProductInventory.Product_Item_ID ")
 
             End If
         End If
-        strQuery = "select  " + strShopId + " as Shop_id, SUM(b.ClosingStock) as Opening,SUM(b.OpeningAmt) as OpeningAmt From ( select A.Product_Item_ID ,A.ClosingStock ,A.ClosingStock * PriceActicle.product_price As OpeningAmt From ( " + copyOfResultShopLastClosingQuery.ToString + ") A INNER JOIN    ( " + copyOfResultQry.ToString + ") PriceActicle ON A.Product_Item_ID = PriceActicle.product_item_id )b  "
+        strQuery = "select  " + strShopId + " as Shop_id, SUM(b.ClosingStock) as Opening,SUM(b.OpeningAmt) as OpeningAmt From ( select A.Product_Item_ID ,A.ClosingStock ,A.ClosingStock * PriceActicle.product_price As OpeningAmt From ( " + sbQuery.ToString + ") A INNER JOIN    ( " + sbPriceQuery.ToString + ") PriceActicle ON A.Product_Item_ID = PriceActicle.product_item_id )b  "
         istr = strQuery
 
         Return istr
@@ -693,13 +693,13 @@ Public Class rptFranchiseMovementANDAccountReport
 
     Private Function GetDiscount(ByVal arg_shop_Id As Int64) As Double
 
-        Dim copyOfShopDiscount As String
+        Dim strQuery As String
         Try
-            copyOfShopDiscount = "SELECT     discount_percentage FROM  tblDefShopCommissionSharing   WHERE     (shop_id = " & arg_shop_Id & ") AND (start_date =    (SELECT     MAX(start_date) " & _
+            strQuery = "SELECT     discount_percentage FROM  tblDefShopCommissionSharing   WHERE     (shop_id = " & arg_shop_Id & ") AND (start_date =    (SELECT     MAX(start_date) " & _
                             " FROM     tblDefShopCommissionSharing    WHERE      (start_date <= '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & "') AND (discount_id = 1) AND (shop_id = " & arg_shop_Id & "))) AND (discount_id = 1)"
             Dim myDb As New DALReports
 
-            Dim dr As DataRow = myDb.ReturnDataRow(copyOfShopDiscount, Nothing)
+            Dim dr As DataRow = myDb.ReturnDataRow(strQuery, Nothing)
             If dr IsNot Nothing Then
                 Return (100 - Val(dr(0).ToString())) / 100
             End If
