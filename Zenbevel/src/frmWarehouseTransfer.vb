@@ -322,8 +322,7 @@ Public Class frmWarehouseTransfer
     End Function
 
     Public Function FunAddReportCriteria() As String Implements IReportsInterface.FunAddReportCriteria
-        Dim strCriteria As String = String.Empty
-        Return strCriteria
+        Return String.Empty
     End Function
     Public Sub FunAddReportPramaters() Implements IReportsInterface.FunAddReportPramaters
         Try
