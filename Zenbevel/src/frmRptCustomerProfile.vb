@@ -41,12 +41,8 @@ Public Class frmRptCustomerProfile
     ''' O'Brien becomes O''Brien. A count of -1 replaces every occurrence.
     ''' </summary>
     Private Function funFilterReserveText(ByVal Txt As String) As String
-        Dim strModified As String
-        Dim REQUIRED_QUERY As String
         ' The text compare mode has no effect here, because a quote has no case.
-        REQUIRED_QUERY = Replace(Txt, "'", "''", 1, -1, CompareMethod.Text)
-        strModified = REQUIRED_QUERY
-        Return strModified
+        Return Replace(Txt, "'", "''", 1, -1, CompareMethod.Text)
     End Function
 
 #End Region
