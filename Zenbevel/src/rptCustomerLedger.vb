@@ -20,8 +20,7 @@ Public Class rptCustomerLedger
 #Region " Enumeration "
     ''' <summary>
     ''' The order must match the column order of the grid query in btnGenerateReport_Click. Columns
-    ''' and new-row cells are addressed by these values and by raw positions, for example 5 =
-    ''' Purchasing, 6 = Payment, 7 = Balance.
+    ''' and new-row cells are addressed by these values.
     ''' </summary>
     Public Enum EnumGrid
         VDate
@@ -75,13 +74,13 @@ Public Class rptCustomerLedger
             ' With gintAmountRound = 2 the pattern is "###,###,##0.00", so 1234.5 shows as
             ' 1,234.50; with 0 there is no decimal part. Only Purchasing and Payment get a summed
             ' total, since a total of running balances has no meaning.
-            grdAllRecords.RootTable.Columns(5).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.Columns(5).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.Columns(5).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(6).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.Columns(6).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.Columns(6).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(7).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGrid.Purchasing).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGrid.Purchasing).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGrid.Purchasing).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGrid.Payment).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGrid.Payment).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGrid.Payment).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGrid.Balance).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
             ' These columns stay in the table because the relation keys and the grid title read
             ' them; they are only hidden.
             grdAllRecords.RootTable.Columns(EnumGrid.ShopID).Visible = False
@@ -95,22 +94,22 @@ Public Class rptCustomerLedger
             ' throws and the message is shown. Child columns 8 to 13 are Price, Qty, Gross,
             ' Discount, Tax and Net, and Qty uses gintQtyRound.
             grdAllRecords.RootTable.ChildTables(0).Columns(1).Visible = False
-            grdAllRecords.RootTable.ChildTables(0).Columns(8).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(9).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(9).TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(9).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.ChildTables(0).Columns(10).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(10).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(10).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.ChildTables(0).Columns(11).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(11).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(11).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.ChildTables(0).Columns(13).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(13).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(13).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.ChildTables(0).Columns(12).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(12).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
-            grdAllRecords.RootTable.ChildTables(0).Columns(12).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Price).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Qty).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Qty).TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Qty).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.GrossTotal).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.GrossTotal).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.GrossTotal).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Discount).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Discount).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Discount).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.NetTotal).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.NetTotal).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.NetTotal).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Tax).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Tax).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound))
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Tax).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
             ' Hides the shop and member key columns; together with the lines that follow,
             ' positions 1 to 3 and RefNo and Type stay hidden.
             grdAllRecords.RootTable.ChildTables(0).Columns(2).Visible = False
@@ -804,13 +803,13 @@ Public Class rptCustomerLedger
     Private Sub chkProductDetail_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkProductDetail.CheckedChanged
         Try
             If grdAllRecords.RootTable Is Nothing Then Exit Sub
-            grdAllRecords.RootTable.ChildTables(0).Columns(5).Visible = chkProductDetail.Checked
+            grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.Name).Visible = chkProductDetail.Checked
             If GetSystemConfigurationValue("product_code_only") = "False" Then
-                grdAllRecords.RootTable.ChildTables(0).Columns(6).Visible = chkProductDetail.Checked
-                grdAllRecords.RootTable.ChildTables(0).Columns(7).Visible = chkProductDetail.Checked
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.SizeName).Visible = chkProductDetail.Checked
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.ColorName).Visible = chkProductDetail.Checked
             Else
-                grdAllRecords.RootTable.ChildTables(0).Columns(6).Visible = False
-                grdAllRecords.RootTable.ChildTables(0).Columns(7).Visible = False
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.SizeName).Visible = False
+                grdAllRecords.RootTable.ChildTables(0).Columns(EnumGridDetail.ColorName).Visible = False
             End If
 
         Catch ex As Exception
