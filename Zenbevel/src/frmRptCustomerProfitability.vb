@@ -67,7 +67,7 @@ Public Class frmRptCustomerProfitability
 
     ''' <summary>
     ''' Positions in the product-detail child table of the customer report, after Product Item ID is
-    ''' removed. ApplyGridSettings uses the same positions as bare numbers.
+    ''' removed.
     ''' </summary>
     Public Enum EnumGridItems As Integer
         ShopID
@@ -233,64 +233,62 @@ Public Class frmRptCustomerProfitability
                     ' percentages over different costs do not add.
                     .Columns(EnumGridCust.Share).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
                 End With
-                ' The child table is the product detail reached through the relation. Numbers
-                ' follow EnumGridItems: 0 to 2 are the shop, member and product number keys, and 7
-                ' to 10 are Qty, Sale, Cost and Margin.
+                ' The child table is the product detail reached through the relation.
                 With grdAllRecords.RootTable.ChildTables(0)
-                    .Columns(0).FormatString = ""
-                    .Columns(0).Visible = False
-                    .Columns(1).FormatString = ""
-                    .Columns(1).Visible = False
-                    .Columns(2).FormatString = ""
-                    .Columns(2).Visible = False
-                    .Columns(3).Width = 100
-                    .Columns(4).Width = 250
-                    .Columns(5).Width = 60
-                    .Columns(6).Width = 60
-                    .Columns(7).FormatString = CStr(IIf(gintQtyRound = 0, _
+                    .Columns(EnumGridItems.ShopID).FormatString = ""
+                    .Columns(EnumGridItems.ShopID).Visible = False
+                    .Columns(EnumGridItems.MemberID).FormatString = ""
+                    .Columns(EnumGridItems.MemberID).Visible = False
+                    .Columns(EnumGridItems.ProductNo).FormatString = ""
+                    .Columns(EnumGridItems.ProductNo).Visible = False
+                    .Columns(EnumGridItems.ProductCode).Width = 100
+                    .Columns(EnumGridItems.ProductName).Width = 250
+                    .Columns(EnumGridItems.Color).Width = 60
+                    .Columns(EnumGridItems.Size).Width = 60
+                    .Columns(EnumGridItems.Qty).FormatString = CStr(IIf(gintQtyRound = 0, _
                                                               "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound)))
-                    .Columns(7).TotalFormatString = CStr(IIf(gintQtyRound = 0, _
+                    .Columns(EnumGridItems.Qty).TotalFormatString = CStr(IIf(gintQtyRound = 0, _
                                                             "###,###,##0", "###,###,##0." & New String("0"c, gintQtyRound)))
-                    .Columns(7).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(7).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(7).Width = 60
-                    .Columns(8).FormatString = CStr(IIf(gintAmountRound = 0, _
+                    .Columns(EnumGridItems.Qty).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Qty).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Qty).Width = 60
+                    .Columns(EnumGridItems.Sale).FormatString = CStr(IIf(gintAmountRound = 0, _
                                                            "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound)))
-                    .Columns(8).TotalFormatString = CStr(IIf(gintAmountRound = 0, _
+                    .Columns(EnumGridItems.Sale).TotalFormatString = CStr(IIf(gintAmountRound = 0, _
                                                             "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound)))
-                    .Columns(8).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(8).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(8).Width = 80
-                    .Columns(9).FormatString = CStr(IIf(gintAmountRound = 0, _
+                    .Columns(EnumGridItems.Sale).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Sale).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Sale).Width = 80
+                    .Columns(EnumGridItems.Cost).FormatString = CStr(IIf(gintAmountRound = 0, _
                                                            "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound)))
-                    .Columns(9).TotalFormatString = CStr(IIf(gintAmountRound = 0, _
+                    .Columns(EnumGridItems.Cost).TotalFormatString = CStr(IIf(gintAmountRound = 0, _
                                                             "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound)))
-                    .Columns(9).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(9).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(9).Width = 80
+                    .Columns(EnumGridItems.Cost).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Cost).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Cost).Width = 80
                     If gObjUserInfo.IsCostUser = False Then
-                        .Columns(9).Visible = False
+                        .Columns(EnumGridItems.Cost).Visible = False
                     Else
-                        .Columns(9).Visible = True
+                        .Columns(EnumGridItems.Cost).Visible = True
                     End If
-                    .Columns(10).FormatString = CStr(IIf(gintAmountRound = 0, _
+                    .Columns(EnumGridItems.Margin).FormatString = CStr(IIf(gintAmountRound = 0, _
                                                            "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound)))
-                    .Columns(10).TotalFormatString = CStr(IIf(gintAmountRound = 0, _
+                    .Columns(EnumGridItems.Margin).TotalFormatString = CStr(IIf(gintAmountRound = 0, _
                                                             "###,###,##0", "###,###,##0." & New String("0"c, gintAmountRound)))
-                    .Columns(10).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(10).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
-                    .Columns(10).Width = 80
-                    .Columns(7).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-                    .Columns(9).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-                    .Columns(8).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-                    .Columns(10).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-                    .Columns(4).Visible = chkProductDetail.Checked
+                    .Columns(EnumGridItems.Margin).HeaderAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Margin).TextAlignment = Janus.Windows.GridEX.TextAlignment.Far
+                    .Columns(EnumGridItems.Margin).Width = 80
+                    .Columns(EnumGridItems.Qty).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+                    .Columns(EnumGridItems.Cost).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+                    .Columns(EnumGridItems.Sale).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+                    .Columns(EnumGridItems.Margin).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+                    .Columns(EnumGridItems.ProductName).Visible = chkProductDetail.Checked
                     If GetSystemConfigurationValue("product_code_only") = "False" Then
-                        .Columns(6).Visible = chkProductDetail.Checked
-                        .Columns(5).Visible = chkProductDetail.Checked
+                        .Columns(EnumGridItems.Size).Visible = chkProductDetail.Checked
+                        .Columns(EnumGridItems.Color).Visible = chkProductDetail.Checked
                     Else
-                        .Columns(6).Visible = False
-                        .Columns(5).Visible = False
+                        .Columns(EnumGridItems.Size).Visible = False
+                        .Columns(EnumGridItems.Color).Visible = False
                     End If
                 End With
                 'Group show of Attribute
