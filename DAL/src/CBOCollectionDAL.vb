@@ -23,7 +23,7 @@ Public Class CBOCollectionDAL
 
                 dr.Read()
 
-                GetServerDateTime = CDate(dr.GetDateTime(0))
+                GetServerDateTime = dr.GetDateTime(0)
 
             End Using
 
@@ -55,7 +55,7 @@ Public Class CBOCollectionDAL
             ' The DataTable is named with the enum member's text, for example
             ' "MemberShipGroupsList". The other list methods follow the same pattern with their
             ' own key.
-            Dim dtMemberShipGroups As New DataTable(CType(EnumHashTableKeyConstants.MemberShipGroupsList, EnumHashTableKeyConstants).ToString)
+            Dim dtMemberShipGroups As New DataTable(EnumHashTableKeyConstants.MemberShipGroupsList.ToString)
 
             da.Fill(dtMemberShipGroups)
 
@@ -86,7 +86,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtDesigns As New DataTable(CType(EnumHashTableKeyConstants.DesignList, EnumHashTableKeyConstants).ToString)
+            Dim dtDesigns As New DataTable(EnumHashTableKeyConstants.DesignList.ToString)
 
             da.Fill(dtDesigns)
 
@@ -117,7 +117,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtCostTypes As New DataTable(CType(EnumHashTableKeyConstants.CostTypesList, EnumHashTableKeyConstants).ToString)
+            Dim dtCostTypes As New DataTable(EnumHashTableKeyConstants.CostTypesList.ToString)
 
             da.Fill(dtCostTypes)
 
@@ -148,7 +148,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtPOStatus As New DataTable(CType(EnumHashTableKeyConstants.POStatusList, EnumHashTableKeyConstants).ToString)
+            Dim dtPOStatus As New DataTable(EnumHashTableKeyConstants.POStatusList.ToString)
 
             da.Fill(dtPOStatus)
 
@@ -180,7 +180,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtDiscType As New DataTable(CType(EnumHashTableKeyConstants.DiscountTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtDiscType As New DataTable(EnumHashTableKeyConstants.DiscountTypeList.ToString)
 
             da.Fill(dtDiscType)
 
@@ -212,7 +212,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtDiscType As New DataTable(CType(EnumHashTableKeyConstants.DiscountChargeTo, EnumHashTableKeyConstants).ToString)
+            Dim dtDiscType As New DataTable(EnumHashTableKeyConstants.DiscountChargeTo.ToString)
 
             da.Fill(dtDiscType)
 
@@ -245,7 +245,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtDiscType As New DataTable(CType(EnumHashTableKeyConstants.AddOrderStatusList, EnumHashTableKeyConstants).ToString)
+            Dim dtDiscType As New DataTable(EnumHashTableKeyConstants.AddOrderStatusList.ToString)
 
             da.Fill(dtDiscType)
 
@@ -277,7 +277,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtDiscShareList As New DataTable(CType(EnumHashTableKeyConstants.DiscountSharingList, EnumHashTableKeyConstants).ToString)
+            Dim dtDiscShareList As New DataTable(EnumHashTableKeyConstants.DiscountSharingList.ToString)
 
             da.Fill(dtDiscShareList)
 
@@ -308,7 +308,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtSecurityGroupTypeList As New DataTable(CType(EnumHashTableKeyConstants.SecurityGroupTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtSecurityGroupTypeList As New DataTable(EnumHashTableKeyConstants.SecurityGroupTypeList.ToString)
 
             da.Fill(dtSecurityGroupTypeList)
 
@@ -337,7 +337,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtGenderList As New DataTable(CType(EnumHashTableKeyConstants.GenderList, EnumHashTableKeyConstants).ToString)
+            Dim dtGenderList As New DataTable(EnumHashTableKeyConstants.GenderList.ToString)
 
             da.Fill(dtGenderList)
 
@@ -373,7 +373,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtComputerList As New DataTable(CType(EnumHashTableKeyConstants.ComputerList, EnumHashTableKeyConstants).ToString)
+            Dim dtComputerList As New DataTable(EnumHashTableKeyConstants.ComputerList.ToString)
 
             da.Fill(dtComputerList)
 
@@ -402,7 +402,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtStrPrintOptionsList As New DataTable(CType(EnumHashTableKeyConstants.StrPrintOptionsList, EnumHashTableKeyConstants).ToString)
+            Dim dtStrPrintOptionsList As New DataTable(EnumHashTableKeyConstants.StrPrintOptionsList.ToString)
 
             da.Fill(dtStrPrintOptionsList)
 
@@ -431,7 +431,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtProductHelpScreenList As New DataTable(CType(EnumHashTableKeyConstants.ProductHelpScreenList, EnumHashTableKeyConstants).ToString)
+            Dim dtProductHelpScreenList As New DataTable(EnumHashTableKeyConstants.ProductHelpScreenList.ToString)
 
             da.Fill(dtProductHelpScreenList)
 
@@ -460,7 +460,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtEntrySequenceList As New DataTable(CType(EnumHashTableKeyConstants.EntrySequenceList, EnumHashTableKeyConstants).ToString)
+            Dim dtEntrySequenceList As New DataTable(EnumHashTableKeyConstants.EntrySequenceList.ToString)
 
             da.Fill(dtEntrySequenceList)
 
@@ -489,7 +489,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtShopAccountTypeList As New DataTable(CType(EnumHashTableKeyConstants.ShopAccountTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtShopAccountTypeList As New DataTable(EnumHashTableKeyConstants.ShopAccountTypeList.ToString)
 
             da.Fill(dtShopAccountTypeList)
 
@@ -518,7 +518,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtProductCodeDataTypeList As New DataTable(CType(EnumHashTableKeyConstants.ProductCodeDataTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtProductCodeDataTypeList As New DataTable(EnumHashTableKeyConstants.ProductCodeDataTypeList.ToString)
 
             da.Fill(dtProductCodeDataTypeList)
 
@@ -557,7 +557,7 @@ Public Class CBOCollectionDAL
                                     " ORDER BY [Mushroom Common ID] DESC"
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtMushroomCommonList As New DataTable(CType(EnumHashTableKeyConstants.MushroomCommonlist, EnumHashTableKeyConstants).ToString)
+            Dim dtMushroomCommonList As New DataTable(EnumHashTableKeyConstants.MushroomCommonlist.ToString)
 
             da.Fill(dtMushroomCommonList)
 
@@ -589,7 +589,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtGLLocationList As New DataTable(CType(EnumHashTableKeyConstants.GLLocationsList, EnumHashTableKeyConstants).ToString)
+            Dim dtGLLocationList As New DataTable(EnumHashTableKeyConstants.GLLocationsList.ToString)
 
             da.Fill(dtGLLocationList)
 
@@ -620,7 +620,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtPaymentTypeList As New DataTable(CType(EnumHashTableKeyConstants.PaymentTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtPaymentTypeList As New DataTable(EnumHashTableKeyConstants.PaymentTypeList.ToString)
 
             da.Fill(dtPaymentTypeList)
 
@@ -649,7 +649,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtChargeToList As New DataTable(CType(EnumHashTableKeyConstants.AddChargeToList, EnumHashTableKeyConstants).ToString)
+            Dim dtChargeToList As New DataTable(EnumHashTableKeyConstants.AddChargeToList.ToString)
 
             da.Fill(dtChargeToList)
 
@@ -679,7 +679,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtAddDiscountTypeList As New DataTable(CType(EnumHashTableKeyConstants.DiscountTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtAddDiscountTypeList As New DataTable(EnumHashTableKeyConstants.DiscountTypeList.ToString)
 
             da.Fill(dtAddDiscountTypeList)
 
@@ -708,7 +708,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtProductPriceActions As New DataTable(CType(EnumHashTableKeyConstants.ProdPriceActionList, EnumHashTableKeyConstants).ToString)
+            Dim dtProductPriceActions As New DataTable(EnumHashTableKeyConstants.ProdPriceActionList.ToString)
 
             da.Fill(dtProductPriceActions)
 
@@ -741,7 +741,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtPaymentTypeList As New DataTable(CType(EnumHashTableKeyConstants.SupplierPaymentType, EnumHashTableKeyConstants).ToString)
+            Dim dtPaymentTypeList As New DataTable(EnumHashTableKeyConstants.SupplierPaymentType.ToString)
 
             da.Fill(dtPaymentTypeList)
 
@@ -1047,7 +1047,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtProductCodeDataTypeList As New DataTable(CType(EnumHashTableKeyConstants.ProductCodeDataTypeList, EnumHashTableKeyConstants).ToString)
+            Dim dtProductCodeDataTypeList As New DataTable(EnumHashTableKeyConstants.ProductCodeDataTypeList.ToString)
 
             da.Fill(dtProductCodeDataTypeList)
 
@@ -1073,7 +1073,7 @@ Public Class CBOCollectionDAL
 
             da = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
 
-            Dim dtScanningModes As New DataTable(CType(EnumHashTableKeyConstants.ScanningMode, EnumHashTableKeyConstants).ToString)
+            Dim dtScanningModes As New DataTable(EnumHashTableKeyConstants.ScanningMode.ToString)
 
             da.Fill(dtScanningModes)
 
