@@ -152,7 +152,7 @@ Public Class AccountHeadDAL
                     " sort_order = '" & objAccountHead.SortOrder & "',  " & _
                     " comments = N'" & objAccountHead.Comments.Trim().Replace("'", "''") & "'" & _
                     " WHERE account_id = " & objAccountHead.AccountID
-            nRecordEffected = CType(SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL), Int32)
+            nRecordEffected = SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
 
             With objAccountHead.ActivityLog
                 .SQLType = "UPDATE"
@@ -202,11 +202,11 @@ Public Class AccountHeadDAL
             If objAccountHead.ShopID <> -1 Then
                 strSQL = strSQL & " AND shop_id = " & objAccountHead.ShopID
             End If
-            nRecordEffected = CType(SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL), Int32)
+            nRecordEffected = SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
 
             strSQL = "DELETE FROM tblDefAccountHeads " & _
                " WHERE account_id = " & objAccountHead.AccountID
-            nRecordEffected = CType(SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL), Int32)
+            nRecordEffected = SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
 
 
             ' strSQL now holds the head-row DELETE, so only that statement reaches the SQL log.

@@ -141,7 +141,7 @@ Public Class AreaDAL
                       " comments = N'" & objArea.Comments.Trim().Replace("'", "''") & "',  " & _
                       " readonly = '" & IIf(objArea.IsReadOnly = True, "ReadOnly", "") & "' " & _
                       " WHERE City_Area_id = " & objArea.CityAreaID
-            nRecordEffected = CType(SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL), Int32)
+            nRecordEffected = SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
 
             With objArea.ActivityLog
                 .SQLType = "UPDATE"
@@ -185,7 +185,7 @@ Public Class AreaDAL
         Try
             strSQL = "DELETE FROM TblDefCityAreas " & _
                       " WHERE City_Area_id = " & objArea.CityAreaID
-            nRecordEffected = CType(SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL), Int32)
+            nRecordEffected = SqlHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
 
             With objArea.ActivityLog
                 .SQLType = "DELETE"

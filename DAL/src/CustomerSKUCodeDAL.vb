@@ -29,7 +29,7 @@ Public Class CustomerSKUCodeDAL
                          " CustomerSKUCode = @CustomerSKUCode " & _
                          "WHERE product_item_id = " & skuCode.ProductItemID
                 Dim arrParams() As SqlClient.SqlParameter = {New SqlClient.SqlParameter("@CustomerSKUCode", If(skuCode.CustomerSKUCode, String.Empty))}
-                intValue = CInt(SQLHelper.ExecuteNonQuery(objTransaction, CommandType.Text, strCmd, arrParams, 0))
+                intValue = SQLHelper.ExecuteNonQuery(objTransaction, CommandType.Text, strCmd, arrParams, 0)
             Next
             objTransaction.Commit()
             UpdateCustomerSKUCode = True
