@@ -171,7 +171,7 @@ Public Class CustomerPaymentDAL
                     strSql = "update tblAccountTransactions set " & _
                                     " transaction_date= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                                     " transaction_Time= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
-                                    " amount= " & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & ", " & _
+                                    " amount= " & Math.Round(ObjCustomerPayment.Amount, digits) & ", " & _
                                     " comments = '" & funSqlText(Transaction_comments) & "' ,account_id='" & Accountid & "'" & _
                                     " where entity_id=" & ObjCustomerPayment.CustomerPaymentID & " and " & _
                                      "  credit_for = 'Customer Sales' " & _
@@ -181,7 +181,7 @@ Public Class CustomerPaymentDAL
                     strSql = "update tblAccountTransactions set " & _
                                     " transaction_date= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                                     " transaction_Time= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
-                                    " amount= " & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & ", " & _
+                                    " amount= " & Math.Round(ObjCustomerPayment.Amount, digits) & ", " & _
                                     " comments = '" & funSqlText(Transaction_comments) & "', account_id='" & Accountid & "' " & _
                                     " where entity_id=" & ObjCustomerPayment.CustomerPaymentID & " and " & _
                                      "  credit_for = 'Vendor Cash Purchase'" & _
@@ -205,7 +205,7 @@ Public Class CustomerPaymentDAL
                                 "(shop_id, account_id, transaction_date, amount, " & _
                                 "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                                 "values (" & ObjCustomerPayment.Shop.ShopID & _
-                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                                 ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Customer Sales','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "') select ident_current('tblAccountTransactions')"
 
                 Else
@@ -213,7 +213,7 @@ Public Class CustomerPaymentDAL
                               "(shop_id, account_id, transaction_date, amount, " & _
                               "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                               "values (" & ObjCustomerPayment.Shop.ShopID & _
-                              "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                              "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                               ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Vendor Cash Purchase','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "') select ident_current('tblAccountTransactions')"
 
                 End If
@@ -224,7 +224,7 @@ Public Class CustomerPaymentDAL
                                 "(account_record_id , shop_id, account_id, transaction_date, amount, " & _
                                 "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                                 "values (" & lnghead & " , " & ObjCustomerPayment.Shop.ShopID & _
-                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                                 ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Customer Sales','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "')"
 
                 Else
@@ -232,7 +232,7 @@ Public Class CustomerPaymentDAL
                              "(account_record_id , shop_id, account_id, transaction_date, amount, " & _
                              "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                              "values (" & lnghead & " , " & ObjCustomerPayment.Shop.ShopID & _
-                             "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                             "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                              ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Vendor Cash Purchase','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "')"
 
                 End If
