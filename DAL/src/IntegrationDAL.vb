@@ -245,7 +245,7 @@ Public Class IntegrationDAL
     ''' year or shop code cannot be resolved or a database call fails.
     ''' </summary>
     Public Function funSaveVoucherMaster(ByVal trans As SqlTransaction) As Boolean
-        Dim strNull As String = CStr("NULL")
+        Dim strNull As String = "NULL"
         Dim strSQL As String = ""
         Dim actLog As New ActivityLog
         Try
@@ -451,7 +451,7 @@ Public Class IntegrationDAL
     ''' that account in the voucher receives the same amounts.
     ''' </summary>
     Public Function funSaveVoucherDetail(ByVal trans As SqlTransaction) As Boolean
-        Dim strNull As String = CStr("NULL")
+        Dim strNull As String = "NULL"
         Dim strSQL As String = ""
         Dim actLog As New ActivityLog
         Try
