@@ -53,7 +53,7 @@ Partial Public Class NonPaymentTillDAL
                                 & " Mark_discount =" & objSaleAndReturn.MarketingDiscount & ", " _
                                 & " NT_amount =" & objSaleAndReturn.NetTotal & ", " _
                                 & " Adjustment_comments =N'" & objSaleAndReturn.Comments.Trim.Replace("'", "''") & "', " _
-                                & " pos_Code ='" & Replace(CStr(objSaleAndReturn.UserInfo.POSCode), "'", "''") & "', " _
+                                & " pos_Code ='" & Replace(objSaleAndReturn.UserInfo.POSCode, "'", "''") & "', " _
                                 & " sale_ref_no =Null, " _
                                 & " employee_id =" & IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & " , " _
                                 & " cust_cash =" & objSaleAndReturn.CashAmount & ", " _
@@ -83,7 +83,7 @@ Partial Public Class NonPaymentTillDAL
                                 & " values (" & GetNewSaleID(objSaleAndReturn.Shop.ShopID, trn) & ",'" & objSaleAndReturn.Shop.ShopID & "'," _
                                 & IIf(objSaleAndReturn.Customer.MemberID = 0, "Null", objSaleAndReturn.Customer.MemberID) & ", '" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:m:ss tt") & "' ," _
                                 & IIf(objSaleAndReturn.CreditCard.CreditCardID = 0, "Null", objSaleAndReturn.CreditCard.CreditCardID) & ", " & " " & objSaleAndReturn.UserInfo.UserID & "," & objSaleAndReturn.AdjustmentAmount & ", " & objSaleAndReturn.GrossTotal & ", " & objSaleAndReturn.MarketingDiscount & ", " & objSaleAndReturn.NetTotal & ", N'" & objSaleAndReturn.Comments.Trim.Replace("'", "''") & "', " _
-                                & " '" & Replace(CStr(objSaleAndReturn.UserInfo.POSCode), "'", "''") & "', Null, " _
+                                & " '" & Replace(objSaleAndReturn.UserInfo.POSCode, "'", "''") & "', Null, " _
                                 & IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & "," & objSaleAndReturn.CashAmount & "," & objSaleAndReturn.BalanceAmount & ", " & " " _
                                 & IIf(isCreditSale, 1, "NULL") & " , " _
                                 & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & IIf(isMixSale, 1, "NULL") & "," & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit, objSaleAndReturn.CashAmount, 0)) & "," & objSaleAndReturn.CreditCardAmount & "," & objSaleAndReturn.VATAmount & ",'" & objSaleAndReturn.CustomerShopID & "','" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString() & "') " _
@@ -138,14 +138,14 @@ Partial Public Class NonPaymentTillDAL
                                             & " product_adj_Discount = " & p.AdjustmentOnProduct & "," _
                                             & " product_mkt_Discount = " & p.MarketingDiscountOnProduct & ", " _
                                             & " pro_vat = " & p.VATValue & "," _
-                                            & " product_batch_no = '" & Replace(CStr(p.ProductBatchNo), "'", "''") & "'," _
+                                            & " product_batch_no = '" & Replace(p.ProductBatchNo, "'", "''") & "'," _
                                             & " pro_weight = " & p.Con_Factor _
                                             & " WHERE sale_line_Item_ID = '" & p.SaleDetailID & "'" _
                                             & " AND Shop_ID = '" & objSaleAndReturn.Shop.ShopID & "'"
                             SQLHelper.ExecuteNonQuery(trn, CommandType.Text, strSQL, Nothing)
                         Else
                             strSQL = "insert into tblSalesLineItemsNPTill(shop_id, sale_id, product_item_id, unit_price, discount_id, product_discount_amount, mem_discount_amount, qty, is_return_item, avg_cost, product_adj_Discount, product_mkt_Discount, pro_vat,product_batch_no,pro_weight ) " _
-                                            & " values ('" & objSaleAndReturn.Shop.ShopID & "','" & objSaleAndReturn.SaleID & "','" & p.ProductItemID & "','" & p.RetailPrice & "'," & IIf(p.ProductDiscountID = Nothing, "NULL", p.ProductDiscountID) & ",'" & p.ProductUnitDiscount & "','" & p.CustomerDiscountPerUnit & "','" & p.Qty & "','" & IIf(p.Qty < 0, 1, 0) & "'," & dblProductCostPrice & "," & p.AdjustmentOnProduct & "," & p.MarketingDiscountOnProduct & "," & p.VATValue & ",'" & Replace(CStr(p.ProductBatchNo), "'", "''") & "'," & p.Con_Factor & ")"
+                                            & " values ('" & objSaleAndReturn.Shop.ShopID & "','" & objSaleAndReturn.SaleID & "','" & p.ProductItemID & "','" & p.RetailPrice & "'," & IIf(p.ProductDiscountID = Nothing, "NULL", p.ProductDiscountID) & ",'" & p.ProductUnitDiscount & "','" & p.CustomerDiscountPerUnit & "','" & p.Qty & "','" & IIf(p.Qty < 0, 1, 0) & "'," & dblProductCostPrice & "," & p.AdjustmentOnProduct & "," & p.MarketingDiscountOnProduct & "," & p.VATValue & ",'" & Replace(p.ProductBatchNo, "'", "''") & "'," & p.Con_Factor & ")"
                             SQLHelper.ExecuteNonQuery(trn, CommandType.Text, strSQL, Nothing)
                         End If
                     Next
