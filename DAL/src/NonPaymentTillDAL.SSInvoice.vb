@@ -72,7 +72,7 @@ Partial Public Class NonPaymentTillDAL
                         Throw New Exception("The sale has more than nine distinct sizes, which the invoice cannot show.")
                     Else
                         For intCounter = 0 To dtSize.Rows.Count - 1
-                            arrSizes(intCounter) = CStr(CType(dtSize.Rows(intCounter).Item(0), String))
+                            arrSizes(intCounter) = CType(dtSize.Rows(intCounter).Item(0), String)
                         Next
                     End If
                 End If
