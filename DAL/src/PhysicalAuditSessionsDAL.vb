@@ -265,12 +265,12 @@ Public Class PhysicalAuditSessionsDAL
                 Dim objNewRow As DataRow = dtTemp.NewRow()
                 ' The exact catalogue code is tried first. The customer SKU is only used as a
                 ' fallback.
-                objproductRow = dtAllProductDetails.Rows.Find(CStr(arrProductInfo(0)))
+                objproductRow = dtAllProductDetails.Rows.Find(arrProductInfo(0))
                 If objproductRow Is Nothing Then
                     Dim arrrows() As DataRow
                     ' Single quotes are doubled so that a scanned code containing a quote stays
                     ' inside the filter literal.
-                    arrrows = dtAllProductDetailsWithoutKeys.Select("CustomerSKUCode='" & CStr(arrProductInfo(0)).Replace("'", "''") & "'")
+                    arrrows = dtAllProductDetailsWithoutKeys.Select("CustomerSKUCode='" & arrProductInfo(0).Replace("'", "''") & "'")
                     If arrrows.Length <> 0 Then
                         objproductRow = arrrows(0)
                     End If
