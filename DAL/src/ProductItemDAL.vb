@@ -254,7 +254,7 @@ Public Class ProductItemDAL
             strSQL = "SELECT     MAX(ISNULL(Product_Unit_Price, 0)) AS Product_Unit_Price  " & _
                      " FROM         tblProductionInventory" & _
                      " WHERE     (Product_Item_ID = " & product_item_id & ") AND (batch_type IN ('Purchase', 'Return')) GROUP BY production_inventory_id ORDER BY production_inventory_id DESC"
-            Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, CStr(strSQL), Nothing)
+            Return SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strSQL, Nothing)
 
         Catch ex As Exception
             Throw ex
