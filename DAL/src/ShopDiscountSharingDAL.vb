@@ -78,7 +78,7 @@ Public Class ShopDiscountSharingDAL
 
                 If objShopDiscountSharing1.ShopDiscountSharingID > 0 Then
 
-                    strSQL = "Update tblDefShopCommissionSharing Set  discount_percentage  = '" & objShopDiscountSharing1.ShopShare & "', " & " Comments = '" & objShopDiscountSharing1.Comments.Trim.Replace("'", "''") & "', " & " start_date  = " & IIf(objShopDiscountSharing1.StartDate = Nothing, "NULL", "'" & CDate(objShopDiscountSharing1.StartDate).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'") & " " & " WHERE shop_commision_id ='" & objShopDiscountSharing1.ShopDiscountSharingID & "'"
+                    strSQL = "Update tblDefShopCommissionSharing Set  discount_percentage  = '" & objShopDiscountSharing1.ShopShare & "', " & " Comments = '" & objShopDiscountSharing1.Comments.Trim.Replace("'", "''") & "', " & " start_date  = " & IIf(objShopDiscountSharing1.StartDate = Nothing, "NULL", "'" & objShopDiscountSharing1.StartDate.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'") & " " & " WHERE shop_commision_id ='" & objShopDiscountSharing1.ShopDiscountSharingID & "'"
                     SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
                     objShopDiscountSharing.ActivityLog.SQLType = "UPDATE"
@@ -88,7 +88,7 @@ Public Class ShopDiscountSharingDAL
 
                 Else
 
-                    strSQL = "INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, comments, discount_percentage, start_date )  " & "VALUES ('" & objShopDiscountSharing1.Shop.ShopID & "','" & objShopDiscountSharing1.DiscountID & "','" & objShopDiscountSharing1.Comments.Trim.Replace("'", "''") & "','" & objShopDiscountSharing1.ShopShare & "'," & IIf(objShopDiscountSharing1.StartDate = Nothing, "NULL", "'" & CDate(objShopDiscountSharing1.StartDate).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'") & ") "
+                    strSQL = "INSERT INTO tblDefShopCommissionSharing (shop_id, discount_id, comments, discount_percentage, start_date )  " & "VALUES ('" & objShopDiscountSharing1.Shop.ShopID & "','" & objShopDiscountSharing1.DiscountID & "','" & objShopDiscountSharing1.Comments.Trim.Replace("'", "''") & "','" & objShopDiscountSharing1.ShopShare & "'," & IIf(objShopDiscountSharing1.StartDate = Nothing, "NULL", "'" & objShopDiscountSharing1.StartDate.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'") & ") "
                     SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
                     objShopDiscountSharing.ActivityLog.SQLType = "INSERT"
