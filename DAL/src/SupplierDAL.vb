@@ -176,8 +176,8 @@ Public Class SupplierDAL
             BuildSQLLog(objSupplier.ActivityLog, trans)
             strSQL = "SELECT  closing_date From tblSupplierClosingBalance " & _
            "WHERE (supplier_id = '" & objSupplier.SupplierID & "')"
-            If CType(New DALReports, DALReports).GetDataTable(strSQL, trans, CommandType.Text).Rows.Count = 1 Then
-                Call CType(New SupplierAccountClosingDAL, SupplierAccountClosingDAL).SaveDummyInvoice(OpeningDate, gintFirstWareHouseShopID, objSupplier.SupplierID, objSupplier.OpeningBalance, objSupplier.ActivityLog, trans)
+            If (New DALReports).GetDataTable(strSQL, trans, CommandType.Text).Rows.Count = 1 Then
+                Call (New SupplierAccountClosingDAL).SaveDummyInvoice(OpeningDate, gintFirstWareHouseShopID, objSupplier.SupplierID, objSupplier.OpeningBalance, objSupplier.ActivityLog, trans)
             End If
 
             If CDbl(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f")) = 1 AndAlso CBool(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("integrated_with_gl"), "f")) Then
