@@ -74,7 +74,7 @@ Partial Public Class SaleAndReturnDAL
                 tempString = "Pos: " + .Rows(0)("pos_code").ToString
                 ' MOP is right-aligned to column 40. If "Pos: " plus the code is longer than 40,
                 ' PadLeft gets a negative width, throws, and the method returns empty.
-                tempString += ("MOP : " + .Rows(0)("MOP").ToString).ToString.PadLeft(40 - tempString.Length, Space(1))
+                tempString += ("MOP : " + .Rows(0)("MOP").ToString).PadLeft(40 - tempString.Length, Space(1))
                 strBuild.AppendLine(tempString)
 
                 'Insert the Invoice Number!
@@ -90,14 +90,14 @@ Partial Public Class SaleAndReturnDAL
                 strBuild.AppendLine(tempString)
 
                 'First Line
-                tempString = String.Empty.ToString.PadLeft(40, "-")
+                tempString = String.Empty.PadLeft(40, "-")
                 strBuild.AppendLine(tempString)
 
                 tempString = "Sr. Products"
-                tempString += "Amount".ToString.PadLeft((40 - tempString.Length), Space(1))
+                tempString += "Amount".PadLeft((40 - tempString.Length), Space(1))
                 strBuild.AppendLine(tempString)
 
-                tempString = String.Empty.ToString.PadLeft(40, "-")
+                tempString = String.Empty.PadLeft(40, "-")
                 strBuild.AppendLine(tempString)
 
                 ' Amounts are Doubles printed with the current culture and no fixed decimal
@@ -150,7 +150,7 @@ Partial Public Class SaleAndReturnDAL
 
                 Next
 
-                tempString = String.Empty.ToString.PadLeft(40, "-")
+                tempString = String.Empty.PadLeft(40, "-")
                 strBuild.AppendLine(tempString)
 
                 ' Gross Total and its rule print only when some discount, adjustment or VAT is
@@ -161,7 +161,7 @@ Partial Public Class SaleAndReturnDAL
                     tempString += dblGrossAmout.ToString.PadLeft((40 - tempString.Length), Space(1))
                     strBuild.AppendLine(tempString)
 
-                    tempString = String.Empty.ToString.PadLeft(40, "-")
+                    tempString = String.Empty.PadLeft(40, "-")
                     strBuild.AppendLine(tempString)
 
                 End If
@@ -213,7 +213,7 @@ Partial Public Class SaleAndReturnDAL
                 strBuild.AppendLine(tempString)
 
                 'Closing Line
-                tempString = String.Empty.ToString.PadLeft(40, "-")
+                tempString = String.Empty.PadLeft(40, "-")
                 strBuild.AppendLine(tempString)
 
                 strBuild.AppendLine("Sales Person: " + .Rows(0)("saleperson").ToString)
