@@ -44,7 +44,7 @@ Partial Public Class NonPaymentTillDAL
                     If MyAction = EnumActions.Update Then
                         strSQL = "UPDATE tblSalesNPTill SET  " _
                                 & "member_id = " & IIf(objSaleAndReturn.Customer.MemberID = 0, "Null", objSaleAndReturn.Customer.MemberID) & ", " _
-                                & " Cust_name ='" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString() & "', " _
+                                & " Cust_name ='" & objSaleAndReturn.Customer.MemberName.Replace("'", "''") & "', " _
                                 & " sale_date ='" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:m:ss tt") & "', " _
                                 & " credit_card_id =" & IIf(objSaleAndReturn.CreditCard.CreditCardID = 0, "Null", objSaleAndReturn.CreditCard.CreditCardID) & ", " _
                                 & " User_id =" & objSaleAndReturn.UserInfo.UserID & ", " _
@@ -86,7 +86,7 @@ Partial Public Class NonPaymentTillDAL
                                 & " '" & Replace(objSaleAndReturn.UserInfo.POSCode, "'", "''") & "', Null, " _
                                 & IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & "," & objSaleAndReturn.CashAmount & "," & objSaleAndReturn.BalanceAmount & ", " & " " _
                                 & IIf(isCreditSale, 1, "NULL") & " , " _
-                                & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & IIf(isMixSale, 1, "NULL") & "," & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit, objSaleAndReturn.CashAmount, 0)) & "," & objSaleAndReturn.CreditCardAmount & "," & objSaleAndReturn.VATAmount & ",'" & objSaleAndReturn.CustomerShopID & "','" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString() & "') " _
+                                & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & IIf(isMixSale, 1, "NULL") & "," & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit, objSaleAndReturn.CashAmount, 0)) & "," & objSaleAndReturn.CreditCardAmount & "," & objSaleAndReturn.VATAmount & ",'" & objSaleAndReturn.CustomerShopID & "','" & objSaleAndReturn.Customer.MemberName.Replace("'", "''") & "') " _
                                 & " Select max(sale_id) as NewSaleID from tblSalesNPTill WHERE Shop_id = " & objSaleAndReturn.Shop.ShopID & " AND left(left('000000000',9-len(sale_id)) + convert(varchar(9),sale_id),2) = '" & currentYear & "' "
                     objSaleAndReturn.SaleID = SQLHelper.ExecuteScaler(trn, CommandType.Text, strSQL, Nothing)
                     objSaleAndReturn.ActivityLog.SQLType = "INSERT"

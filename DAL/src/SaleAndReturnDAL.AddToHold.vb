@@ -47,7 +47,7 @@ Partial Public Class SaleAndReturnDAL
                             " invoice_type =" & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & _
                             " vat = " & objSaleAndReturn.VATAmount & "," & _
                             " MemberShopID = " & IIf(objSaleAndReturn.CustomerShopID = 0, "NULL", objSaleAndReturn.CustomerShopID) & " , " & _
-                            " Cust_name = '" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString & "' " & _
+                            " Cust_name = '" & objSaleAndReturn.Customer.MemberName.Replace("'", "''") & "' " & _
                             " WHERE shop_id = '" & QuoteLiteral(objSaleAndReturn.Shop.ShopID) & "' AND Sale_ID = '" & objSaleAndReturn.HoldingSaleID & "' "
 
                     Dim rowsAffected As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, 0))
@@ -77,7 +77,7 @@ Partial Public Class SaleAndReturnDAL
                                                        " '" & QuoteLiteral(objSaleAndReturn.UserInfo.POSCode) & "', Null, " & _
                                                        IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & ", " & _
                                                        " " & IIf(IsCredit, 1, 0) & " , " & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & " , " & objSaleAndReturn.VATAmount & " , " & _
-                                                       "" & IIf(objSaleAndReturn.CustomerShopID = 0, "NULL", objSaleAndReturn.CustomerShopID) & "   , '" & objSaleAndReturn.Customer.MemberName.Replace("'", "''").ToString & "')  " & _
+                                                       "" & IIf(objSaleAndReturn.CustomerShopID = 0, "NULL", objSaleAndReturn.CustomerShopID) & "   , '" & objSaleAndReturn.Customer.MemberName.Replace("'", "''") & "')  " & _
                                                         " Select SCOPE_IDENTITY()"
 
 
