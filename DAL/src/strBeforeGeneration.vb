@@ -206,7 +206,7 @@ Public Class strBeforeGeneration
         If IsDBNull(objSTRGen.STR_Products.Compute("SUM( [" & objSTRGen.STR_Products.Columns(i).ToString & "]) ", "")) Then
           sourceQuantity = 0
         Else
-          sourceQuantity = CInt(CInt(objSTRGen.STR_Products.Compute("SUM( [" & objSTRGen.STR_Products.Columns(i).ToString & "]) ", "")).ToString())
+          sourceQuantity = CInt(objSTRGen.STR_Products.Compute("SUM( [" & objSTRGen.STR_Products.Columns(i).ToString & "]) ", ""))
         End If
 
         If sourceQuantity <> 0 Then
