@@ -117,7 +117,7 @@ Public Class AdvanceOrderingDAL
         Dim trans As SqlTransaction = dbConnection.BeginTransaction
         Try
             Dim strSQL As String = "UPDATE tblAdvanceOrder Set order_date='" + Format(objOrder.OrderDate, "yyyy/MM/dd hh:mm:ss tt") + "',member_id=" + CType(objOrder.MemberID, String) + ",order_ref_no=N'" + objOrder.RefNo.Trim.Replace("'", "''") + "',due_date='" + Format(objOrder.DueDate, "yyyy/MM/dd hh:mm:ss tt") + "',order_status=" & IIf(objOrder.Status, 1, 0) & ",order_Comment=N'" & objOrder.Comments.Trim.Replace("'", "''") & "' Where order_id=" & objOrder.OrderID & " And shop_id=" & objOrder.ShopID
-            Dim id As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL))
+            Dim id As Integer = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
             UpdateDetail(objOrder, trans)
             objOrder.ActivityLog.SQLType = "UPDATE"
             objOrder.ActivityLog.TableName = "tblAdvanceOrder"

@@ -10,7 +10,7 @@ Public Class AtsMonthlySalesReportDal
         _conn.Open()
         Dim trans As SqlTransaction = _conn.BeginTransaction
         Try
-            Dim i As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql, Nothing, 0))
+            Dim i As Integer = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql, Nothing, 0)
             trans.Commit()
             Return True
         Catch ex As SqlException

@@ -14,7 +14,7 @@ Public Class AtsWeeklyShopSalesReportDal
         Try
             Dim intCount As Integer
             Dim iAffectedRows As Long = 0
-            intCount = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSql, Nothing, iAffectedRows))
+            intCount = SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSql, Nothing, iAffectedRows)
             Trans.Commit()
             Return True
 

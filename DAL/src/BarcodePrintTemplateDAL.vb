@@ -109,7 +109,7 @@ Public Class BarcodePrintTemplateDAL
                     "WHERE bpID = " & objBPT.TemplateID
 
             Dim objTemplateParams() As SqlParameter = {TextParameter("@TemplateName", objBPT.TemplateName), TextParameter("@PrinterPort", objBPT.PrinterPort)}
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSQL, objTemplateParams, 0))
+            SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSQL, objTemplateParams, 0)
             objBPT.ActivityLog.SQLType = "UPDATE"
             objBPT.ActivityLog.TableName = "tblBarcodePrinterTemplate"
             objBPT.ActivityLog.SQL = strSQL

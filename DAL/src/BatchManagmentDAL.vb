@@ -73,7 +73,7 @@ Public Class BatchManagmentDAL
             arParams(6) = New SqlParameter("@Remarks", ParamValue(objBatchIntro.Remarks))
             arParams(7) = New SqlParameter("@BatchId", ParamValue(objBatchIntro.BatchId))
 
-            Dim RowID As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams))
+            Dim RowID As Integer = SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams)
 
             Trans.Commit()
             Return True
@@ -102,7 +102,7 @@ Public Class BatchManagmentDAL
             Dim sql As String = "DELETE FROM tblBatchIntro  WHERE Batch_id = @BatchId"
             Dim arParams(0) As SqlParameter
             arParams(0) = New SqlParameter("@BatchId", ParamValue(objBatchIntro.BatchId))
-            Dim RowID As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams))
+            Dim RowID As Integer = SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams)
             Trans.Commit()
             ' Assigning to the function name sets the return value that End Function hands back.
             Deleted = True

@@ -114,7 +114,7 @@ Public Class BlockProductsDAL
                 If str <> "" Then
                     strSQL = "update tblDefProducts set status= @Status where product_id = @ProductID"
                     Dim aryParams() As SqlParameter = {New SqlParameter("@Status", objSetProductStatus.Status), New SqlParameter("@ProductID", str)}
-                    intEffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, aryParams))
+                    intEffectedRows = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, aryParams)
 
                     objSetProductStatus.ActivityLog.SQLType = "UPDATE"
                     objSetProductStatus.ActivityLog.TableName = "TblDefProducts"

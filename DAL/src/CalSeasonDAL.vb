@@ -107,7 +107,7 @@ Public Class CalSeasonDAL
             " readonly = '" & IIf(objCalSeason.IsReadOnly = True, "ReadOnly", "") & "' " & _
             " WHERE calendar_season_id = " & objCalSeason.CalSeasonID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing)
             'VB-26
             objCalSeason.ActivityLog.SQLType = "UPDATE"
             objCalSeason.ActivityLog.TableName = "tblDefCalendarSeasons"
@@ -142,7 +142,7 @@ Public Class CalSeasonDAL
         Dim tran As SqlTransaction = conn.BeginTransaction()
         Try
             strSQL = "DELETE FROM tblDefCalendarSeasons  WHERE calendar_season_id = " & objCalSeason.CalSeasonID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing)
             'VB-26
             objCalSeason.ActivityLog.SQLType = "DELETE"
             objCalSeason.ActivityLog.TableName = "tblDefCalendarSeasons"

@@ -69,7 +69,7 @@ Public Class CardDispatchCategory
                          " Name = '" & Replace(objMbrcardDispatch.Name, "'", "''") & "', " & _
                         " Remarks = N'" & Replace(objMbrcardDispatch.Remarks, "'", "''") & "'  WHERE id = '" & CStr(objMbrcardDispatch.CardDispatchID) & "'"
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing)
 
             tran.Commit()
             Return True
@@ -93,7 +93,7 @@ Public Class CardDispatchCategory
         Dim tran As SqlTransaction = conn.BeginTransaction()
         Try
             strSQL = "DELETE FROM tblCardDispatchCategory  WHERE id = '" & CStr(objMbrcardDispatch.CardDispatchID) & "'"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing)
 
             tran.Commit()
             Return True

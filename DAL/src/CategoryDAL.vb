@@ -114,7 +114,7 @@ Public Class CategoryDAL
                                " comments = N'" & objCategory.Comments.Trim.Replace("'", "''") & "',  " & _
                                " readonly = '" & IIf(objCategory.IsReadOnly = True, "ReadOnly", "") & "' " & _
                              " WHERE category_id = " & objCategory.CategoryID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(ttrans, CommandType.Text, strSQL))
+            SQLHelper.ExecuteNonQuery(ttrans, CommandType.Text, strSQL)
             objCategory.ActivityLog.SQLType = "UPDATE"
             objCategory.ActivityLog.TableName = "tblDefCategory"
             objCategory.ActivityLog.SQL = strSQL
@@ -147,7 +147,7 @@ Public Class CategoryDAL
             Dim strSQL As String
             strSQL = "DELETE FROM tblDefCategory " & _
                             " WHERE category_id = " & objCategory.CategoryID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tmpTrans, CommandType.Text, strSQL))
+            SQLHelper.ExecuteNonQuery(tmpTrans, CommandType.Text, strSQL)
             objCategory.ActivityLog.SQLType = "DELETE"
             objCategory.ActivityLog.TableName = "tblDefCategory"
             objCategory.ActivityLog.SQL = strSQL

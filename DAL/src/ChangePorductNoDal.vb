@@ -88,7 +88,7 @@ Public Class ChangePorductNoDal
                 ' Values are placed straight into the SQL text, so Quote doubles any apostrophes.
                 Dim Sql As String = "Update tblDefProducts set  product_Number='" & Quote(objChangeProductNo.NewProductIdFrom) & "' , Product_code='" & Quote(objChangeProductNo.NewProductIdFrom) & "' where product_number='" & Quote(objChangeProductNo.OldProductIdFrom) & "'"
 
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, Sql, Nothing, 0))
+                SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, Sql, Nothing, 0)
                 objChangeProductNo.ActivityLog.SQLType = "UPDATE"
                 objChangeProductNo.ActivityLog.TableName = "TblDefProducts"
                 objChangeProductNo.ActivityLog.SQL = Sql
@@ -106,7 +106,7 @@ Public Class ChangePorductNoDal
                 ' 0007→0102.
                 While Val(StartStr) <= Val(objChangeProductNo.OldProductIdTo)
                     Dim Sql As String = "Update tblDefProducts set  product_Number='" & Quote(EndStr.PadLeft(objChangeProductNo.CodeLength, "0")) & "' , Product_code='" & Quote(EndStr.PadLeft(objChangeProductNo.CodeLength, "0")) & "' where product_number='" & Quote(StartStr.PadLeft(objChangeProductNo.CodeLength, "0")) & "'"
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, Sql, Nothing, 0))
+                    SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, Sql, Nothing, 0)
                     objChangeProductNo.ActivityLog.SQLType = "UPDATE"
                     objChangeProductNo.ActivityLog.TableName = "TblDefProducts"
                     objChangeProductNo.ActivityLog.SQL = Sql

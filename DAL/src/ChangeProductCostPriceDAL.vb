@@ -59,7 +59,7 @@ Public Class ChangeProductCostPriceDAL
         Try
             For Each objProductItem As Model.ProductItem In lstProductItems
                 strSQL = "UPDATE tblProductItem SET Avg_Cost_Price = " & objProductItem.AvgCostPrice & " WHERE Product_Item_ID = " & objProductItem.ProductItemID
-                Call Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+                Call SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
                 objProductItem.ActivityLog.SQLType = "UPDATE"
                 objProductItem.ActivityLog.TableName = "tblProductItem"
                 objProductItem.ActivityLog.SQL = strSQL
@@ -110,7 +110,7 @@ Public Class ChangeProductCostPriceDAL
         Try
             Dim strSQL As String = "" & objArea.CityAreaID.ToString()
 
-            Call Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+            Call SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
             objArea.ActivityLog.SQLType = "DELETE"
             objArea.ActivityLog.TableName = "TblDefCityAreas"
             objArea.ActivityLog.SQL = strSQL

@@ -228,9 +228,9 @@ Public Class CombinationDAL
                      "',  " & " readonly = '" & IIf(objCombinations.IsReadOnly, "ReadOnly", "") & "' " & _
                      " WHERE combinition_id = " & objCombinations.CombinationID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tr, _
+            SQLHelper.ExecuteNonQuery(tr, _
             CommandType.Text, _
-           strSQL, Nothing))
+           strSQL, Nothing)
 
 
             'Activity Log / Detail Log
@@ -275,9 +275,9 @@ Public Class CombinationDAL
              " WHERE combinition_id = " & objCombinations.CombinationID
 
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tr, _
+            SQLHelper.ExecuteNonQuery(tr, _
             CommandType.Text, _
-            strSQL, Nothing))
+            strSQL, Nothing)
 
             'Activity Log / Detail Log
             objCombinations.ActivityLog.SQLType = "DELETE"

@@ -128,7 +128,7 @@ Public Class CreditCardDAL
                                     " readonly = '" & IIf(objCreditCard.ISReadonly IsNot Nothing, "ReadOnly", "") & "' " & _
                                     " WHERE credit_card_id = " & objCreditCard.CreditCardID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL))
+            SQLHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL)
             objCreditCard.ActivityLog.SQLType = "UPDATE"
             objCreditCard.ActivityLog.TableName = "TblDefCreditCards"
             objCreditCard.ActivityLog.SQL = strSQL
@@ -163,7 +163,7 @@ Public Class CreditCardDAL
             Dim strSQL As String = "DELETE FROM TblDefCreditCards " & _
                                     " WHERE credit_card_id = " & objCreditCard.CreditCardID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL))
+            SQLHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL)
             objCreditCard.ActivityLog.SQLType = "DELETE"
             objCreditCard.ActivityLog.TableName = "TblDefCreditCards"
             objCreditCard.ActivityLog.SQL = strSQL

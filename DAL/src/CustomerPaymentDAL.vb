@@ -474,7 +474,7 @@ Public Class CustomerPaymentDAL
             UtilityDAL.BuildSQLLog(objCustomerPayment.ActivityLog, objTrans)
 
             Dim RowsEffected As Long
-            Dim I As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strsql, Nothing, RowsEffected))
+            Dim I As Integer = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strsql, Nothing, RowsEffected)
             If objCustomerPayment.PaymentTypeID = Utility.Utility.PaymentType.CreditCard Then
 
                 If funSaveCustomerAndVendorAccounts(objCustomerPayment, dtTrans, objTrans, "Customer Payment By Credit Card; Payment No is " & objCustomerPayment.PaymentNO & "", 2, "Credit Card", 2) Then

@@ -422,7 +422,7 @@ Public Class CustomerReceiptDAL
             objCustomerReceipt.ActivityLog.SQL = sql
             UtilityDAL.BuildSQLLog(objCustomerReceipt.ActivityLog, myTrans)
             Dim Result As Integer
-            Result = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, sql))
+            Result = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, sql)
             If objCustomerReceipt.PaymentTypeID = 2 Then
                 If funSaveCustomerAndVendorAccounts(objCustomerReceipt, dtServerDate, myTrans, "Customer Receipt By Credit Card; Receipt No is " & objCustomerReceipt.ReceiptNO & "", 2, _
                                                     "Credit Card", 2) = False Then

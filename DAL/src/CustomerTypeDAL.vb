@@ -233,7 +233,7 @@ Public Class CustomerTypeDAL
                             " IsActive = '" & IIf(objCustomerType.IsActive = True, 1, 0) & "',  " & _
                             " TypeCategoryID = '" & objCustomerType.TypeCategoryID & "'" & _
                             " WHERE member_type_id = " & objCustomerType.customer_type_id
-                Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+                Dim intResult As Integer = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
 
                 ' Given rows are appended to the type's existing campaign members; rows already
                 ' stored are not removed first.
@@ -269,7 +269,7 @@ Public Class CustomerTypeDAL
                             " default_type = '" & objCustomerType.default_type & "',  " & _
                             " EarningPointsPercentage = '" & objCustomerType.EarningPointsPercentage & "'" & _
                             " WHERE member_type_id = " & objCustomerType.customer_type_id
-                Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+                Dim intResult As Integer = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
             End If
 
 
@@ -323,14 +323,14 @@ Public Class CustomerTypeDAL
 
             If Retval = True Then
                 strSQL = "DELETE FROM tblDefMemberTypes  WHERE member_type_id = " & objCustomerType.customer_type_id
-                Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+                Dim intResult As Integer = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
 
                 Dim strCampaignSQL As String = "DELETE From tblCampaignMembers WHERE member_type_id = " & objCustomerType.customer_type_id
-                intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strCampaignSQL, Nothing, 0))
+                intResult = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strCampaignSQL, Nothing, 0)
 
             Else
                 strSQL = "DELETE FROM tblDefMemberTypes  WHERE member_type_id = " & objCustomerType.customer_type_id
-                Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+                Dim intResult As Integer = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
 
             End If
 
@@ -509,7 +509,7 @@ Public Class CustomerTypeDAL
         Try
             Dim strSQL As String
             strSQL = "UPDATE tblDefMemberTypes SET comments = N'' where comments is not Null or comments <> '' "
-            Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0))
+            Dim intResult As Integer = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, strSQL, Nothing, 0)
 
             myTrans.Commit()
             Return True

@@ -22,7 +22,7 @@ Public Class DALReports
         objConn.Open()
         Dim trans As SqlTransaction = objConn.BeginTransaction()
         Try
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql, commandParameters, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql, commandParameters, 0)
             trans.Commit()
             Return True
         Catch objException As SqlException

@@ -52,7 +52,7 @@ Public Class DashboardConfigurationDAL
                 End If
 
                 Dim affectedRows As Long = 0
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, sqlstatement, sqlParams, affectedRows))
+                SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, sqlstatement, sqlParams, affectedRows)
 
             Next
             myTrans.Commit()

@@ -235,7 +235,7 @@ Public Class DispatchAdvanceOrderDAL
         Try
             With objDispatch
                 strSql = "UPDATE tblDispatchOrder Set dispatch_date='" & Format(.DispatchDate, "yyyy-MM-dd hh:mm:ss tt") & "',member_id=" & .MemberID & ",dispatch_ref_no=N'" & .RefNo.Trim.Replace("'", "''") & "',dispatch_comment=N'" & .Comments.Trim.Replace("'", "''") & "',dispatch_status=" & IIf(.Status = True, 1, 0) & " Where dispatch_id=" & .DispatchID & " And shop_id=" & .ShopID
-                Dim intStatus As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql))
+                Dim intStatus As Integer = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
                 UpdateDetail(objDispatch, trans)
                 objDispatch.ActivityLog.SQLType = "UPDATE"
                 objDispatch.ActivityLog.TableName = "tblDispatchOrder"

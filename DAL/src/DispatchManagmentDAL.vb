@@ -119,7 +119,7 @@ Public Class DispatchManagmentDAL
             arParams(4) = New SqlParameter("@DispatchDate", ParamValue(objMbrDispatchMang.DispatchDate))
             arParams(5) = New SqlParameter("@TransType", ParamValue(objMbrDispatchMang.TransType))
             arParams(6) = New SqlParameter("@DispatchID", ParamValue(objMbrDispatchMang.DispatchID))
-            Dim RowID As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams))
+            Dim RowID As Integer = SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams)
             Trans.Commit()
             Return True
         Catch ex As SqlClient.SqlException
@@ -147,7 +147,7 @@ Public Class DispatchManagmentDAL
             Dim sql As String = "DELETE FROM tblDispatchManagment  WHERE Dispatch_id = @DispatchID"
             Dim arParams(0) As SqlParameter
             arParams(0) = New SqlParameter("@DispatchID", ParamValue(objMbrDispatchMang.DispatchID))
-            Dim RowID As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams))
+            Dim RowID As Integer = SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, sql, arParams)
             Trans.Commit()
             Deleted = True
         Catch ex As SqlClient.SqlException

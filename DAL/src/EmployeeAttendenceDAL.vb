@@ -166,7 +166,7 @@ Public Class EmployeeAttendenceDAL
         Dim sqltrans As SqlTransaction = sqlConnection1.BeginTransaction
         Try
             Dim strSQL As String = "DELETE FROM [tblEmployeeAttendance]  WHERE Employee_Attendance_ID = " & objModel.ID
-            Dim NoOfRowsEffected As Integer = Convert.ToInt32(ExecuteNonQuery(sqltrans, CommandType.Text, strSQL))
+            Dim NoOfRowsEffected As Integer = ExecuteNonQuery(sqltrans, CommandType.Text, strSQL)
 
             objModel.ActivityLog.SQLType = "DELETE"
             objModel.ActivityLog.TableName = "tblEmployeeAttendance"

@@ -129,7 +129,7 @@ Public Class EmployeeTypeDAL
                 " readonly = '" & IIf(objEmployeeType.Isreadonly, "ReadOnly", "") & "' " & _
                 " WHERE employee_type_id = " & objEmployeeType.EmployeeTypeID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0)
 
             'logs
             objEmployeeType.ActivityLog.SQLType = "UPDATE"
@@ -166,7 +166,7 @@ Public Class EmployeeTypeDAL
             Dim strSql As String = "DELETE FROM tblDefEmployeeType " & _
                 " WHERE employee_type_id = " & objEmployeeType.EmployeeTypeID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0)
 
             'logs
             objEmployeeType.ActivityLog.SQLType = "DELETE"

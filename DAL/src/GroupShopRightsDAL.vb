@@ -27,7 +27,7 @@ Public Class GroupShopRightsDAL
                 ' insert.
                 aryParam(1) = SQLHelper.CreateParameter("@ShopID", SqlDbType.BigInt, Nothing)
 
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strDeleteSQL, aryParam, 0))
+                SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strDeleteSQL, aryParam, 0)
                 objGroupShopRight.ActivityLog.SQLType = "DELETE"
                 objGroupShopRight.ActivityLog.TableName = "tblSecurityGroupShops"
                 objGroupShopRight.ActivityLog.SQL = strDeleteSQL
@@ -37,7 +37,7 @@ Public Class GroupShopRightsDAL
 
                 For Each objShop As Shop In objGroupShopRight.Shops
                     aryParam(1).Value = objShop.ShopID
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strInsertSQL, aryParam, 0))
+                    SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strInsertSQL, aryParam, 0)
                     objShop.ActivityLog.SQLType = "INSERT"
                     objShop.ActivityLog.TableName = "tblSecurityGroupShops"
                     objShop.ActivityLog.SQL = strInsertSQL
@@ -48,7 +48,7 @@ Public Class GroupShopRightsDAL
                 Dim aryUpdateParam(1) As SqlParameter
                 aryUpdateParam(0) = SQLHelper.CreateParameter("@IsSelectedShop", SqlDbType.TinyInt, Convert.ToByte(objGroupShopRight.GroupInfo.IsSelectedShop))
                 aryUpdateParam(1) = SQLHelper.CreateParameter("@GroupID", SqlDbType.BigInt, objGroupShopRight.GroupInfo.GroupID)
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strUpdate, aryUpdateParam, 0))
+                SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strUpdate, aryUpdateParam, 0)
                 objGroupShopRight.ActivityLog.SQLType = "UPDATE"
                 objGroupShopRight.ActivityLog.TableName = "tblSecurityGroup"
                 objGroupShopRight.ActivityLog.SQL = strUpdate

@@ -54,7 +54,7 @@ Public Class InventoryLevelTemplateDAL
                 SQL = "Delete from tblDefProdInvTemplateDetails where template_name=@template_name"
                 ' A null name is sent as an empty string.
                 Dim deleteParams As SqlParameter() = {New SqlParameter("@template_name", If(Template_Name, ""))}
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(SQLTransaction, CommandType.Text, SQL, deleteParams, 0))
+                SQLHelper.ExecuteNonQuery(SQLTransaction, CommandType.Text, SQL, deleteParams, 0)
             End If
             i = 0
             For Each objproduct As InventoryLevelTemplate In objLists
@@ -70,7 +70,7 @@ Public Class InventoryLevelTemplateDAL
                                                       New SqlParameter("@opt_level", objproduct.Opt), _
                                                       New SqlParameter("@max_level", objproduct.Max), _
                                                       New SqlParameter("@reorder_level", objproduct.Reorder)}
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(SQLTransaction, CommandType.Text, SQL, insertParams, 0))
+                SQLHelper.ExecuteNonQuery(SQLTransaction, CommandType.Text, SQL, insertParams, 0)
                 objproduct.ActivityLog.SQLType = "Save"
                 objproduct.ActivityLog.TableName = "tblDefProdInvTemplateDetails"
                 objproduct.ActivityLog.SQL = SQL
@@ -109,7 +109,7 @@ Public Class InventoryLevelTemplateDAL
             ' both log writes commit together or not at all.
             SQL = "Delete from tblDefProdInvTemplateDetails where template_name=@template_name"
             Dim deleteParams As SqlParameter() = {New SqlParameter("@template_name", If(objmodel.TemplateName, ""))}
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(SQLTransaction, CommandType.Text, SQL, deleteParams, 0))
+            SQLHelper.ExecuteNonQuery(SQLTransaction, CommandType.Text, SQL, deleteParams, 0)
             objmodel.ActivityLog.SQLType = "DELETE"
             objmodel.ActivityLog.TableName = "tblDefProdInvTemplateDetails"
             objmodel.ActivityLog.SQL = SQL

@@ -22,7 +22,7 @@ Public Class InvoicePageSettingsDal
         Dim sqltrans As SqlTransaction = sqlConnection1.BeginTransaction
         Try
 
-            Dim NoOfRowsEffected As Integer = Convert.ToInt32(ExecuteNonQuery(sqltrans, CommandType.Text, strSql))
+            Dim NoOfRowsEffected As Integer = ExecuteNonQuery(sqltrans, CommandType.Text, strSql)
             sqltrans.Commit()
             Return True
         Catch ex As SqlException

@@ -236,7 +236,7 @@ Public Class LineItemDAL
                 strLoginSQL = "UPDATE TblDefLineItems SET  comments = N'" & objLineItem.Comments.Trim.Replace("'", "''") & "' " & _
                               "  Where line_item_id = " & objLineItem.LineItemID & " "
 
-                intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strLoginSQL, Nothing, 0))
+                intAffectedRows = SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strLoginSQL, Nothing, 0)
             End If
 
             ' ActivityLog is one object reused for every log call. SQLType, TableName and SQL
@@ -354,7 +354,7 @@ Public Class LineItemDAL
             ' The WHERE clause must come last, after the optional GL column.
             strSQL &= " WHERE line_item_id = " & objLineItem.LineItemID
 
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0)
 
             objLineItem.ActivityLog.SQLType = "UPDATE"
             objLineItem.ActivityLog.TableName = "TblDefLineItems"
@@ -400,7 +400,7 @@ Public Class LineItemDAL
 
             strSQL = "DELETE FROM TblDefSizes " & _
                      " WHERE line_item_id = " & objLineItem.LineItemID
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0)
 
             objLineItem.ActivityLog.SQLType = "DELETE"
             objLineItem.ActivityLog.TableName = "TblDefSizes"
@@ -409,7 +409,7 @@ Public Class LineItemDAL
 
             strSQL = "DELETE FROM TblDefCombinitions " & _
                      " WHERE line_item_id = " & objLineItem.LineItemID
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0)
 
             objLineItem.ActivityLog.SQLType = "DELETE"
             objLineItem.ActivityLog.TableName = "TblDefCombinitions"
@@ -418,7 +418,7 @@ Public Class LineItemDAL
 
             strSQL = "DELETE FROM TblDefLineItems " & _
                      " WHERE line_item_id = " & objLineItem.LineItemID
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0)
 
             objLineItem.ActivityLog.SQLType = "DELETE"
             objLineItem.ActivityLog.TableName = "TblDefLineItems"
@@ -663,7 +663,7 @@ Public Class LineItemDAL
             Dim intAffectedRows As Integer
 
             strSQL = "UPDATE tblDefLineItems SET comments = N'' where comments is not Null or comments <> '' "
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0)
 
             sqlTrans.Commit()
             Return True

@@ -153,7 +153,7 @@ Public Class MembershipPolicyDal
 
             ' If no row matches policyID, nothing changes and the method still commits and returns
             ' True.
-            Dim rowCount As Int32 = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Tr, CommandType.Text, strSQL, params))
+            Dim rowCount As Int32 = SQLHelper.ExecuteNonQuery(Tr, CommandType.Text, strSQL, params)
             Tr.Commit()
             Return True
         Catch ex As SqlException
@@ -175,7 +175,7 @@ Public Class MembershipPolicyDal
             Dim strSQL As String = "DELETE FROM tblDefGroupPolicy  WHERE Group_policyID = @Group_policyID"
             ' Only policyID is read from the model; its other fields are ignored.
             Dim params As SqlParameter() = {New SqlParameter("@Group_policyID", CStr(objMbrshpPolicy.policyID))}
-            Dim rowCount As Int32 = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Transaction, CommandType.Text, strSQL, params))
+            Dim rowCount As Int32 = SQLHelper.ExecuteNonQuery(Transaction, CommandType.Text, strSQL, params)
             Transaction.Commit()
             Return True
         Catch ex As SqlException

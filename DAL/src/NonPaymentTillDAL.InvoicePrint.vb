@@ -303,7 +303,7 @@ Partial Public Class NonPaymentTillDAL
                         & " where Shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.SaleID & "'"
                     ' The affected row count is not checked, so a sale with no line items still
                     ' has its header deleted.
-                    Dim intEffectedRow As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSQL, Nothing))
+                    Dim intEffectedRow As Integer = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSQL, Nothing)
                     objSaleAndReturn.ActivityLog.SQLType = "DELETE"
                     objSaleAndReturn.ActivityLog.TableName = "tblSalesLineItem"
                     objSaleAndReturn.ActivityLog.SQL = strSQL
@@ -316,7 +316,7 @@ Partial Public Class NonPaymentTillDAL
                 If MyAction = EnumActions.Delete Then
                     strSQL = "delete from tblSalesNPTill " _
                                         & " where Shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.SaleID & "'"
-                    Dim intEffectedRow As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSQL, Nothing))
+                    Dim intEffectedRow As Integer = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSQL, Nothing)
                 End If
 
             Next

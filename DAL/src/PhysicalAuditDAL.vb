@@ -607,7 +607,7 @@ Public Class PhysicalAuditDAL
             Dim strSql As String
 
             strSql = "" & objSize.SizeID
-            Dim intRowsAffected As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql))
+            Dim intRowsAffected As Integer = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql)
 
             objSize.ActivityLog.SQLType = "UPDATE"
             objSize.ActivityLog.TableName = ""

@@ -72,7 +72,7 @@ Partial Public Class ProductDAL
             "WHERE product_item_id IN " & _
             "(SELECT product_item_id FROM tblProductItem " & _
              "WHERE product_id = " & objProduct.ProductID & ")"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             ' ActivityLog is one object reused for every step. Each step overwrites SQLType,
             ' TableName and SQL, so BuildSQLLog must be called before the next step changes them.
@@ -87,7 +87,7 @@ Partial Public Class ProductDAL
             "WHERE product_item_id IN " & _
             "(SELECT product_item_id FROM tblProductItem " & _
              "WHERE product_id = " & objProduct.ProductID & ")"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objProduct.ActivityLog.SQLType = "DELETE"
             objProduct.ActivityLog.TableName = "tblDefProductInvLevelNBlock"
@@ -101,19 +101,19 @@ Partial Public Class ProductDAL
             " WHERE product_item_id IN " & _
             " (SELECT product_item_id FROM tblProductItem " & _
             " WHERE product_id = " & objProduct.ProductID & "))"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             'Delete from ConflictPrevention (tblProductItem)
             strSQL = "DELETE FROM tblConflictPrevention " & _
             " WHERE product_item_id IN (SELECT product_item_id FROM tblProductItem" & _
              " WHERE product_id = " & objProduct.ProductID & ")"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             'Delete record from tblDefProductPrice
             strSQL = "DELETE FROM tblDefProductPrice " & _
             " WHERE product_item_id IN (SELECT product_item_id FROM tblProductItem" & _
              " WHERE product_id = " & objProduct.ProductID & ")"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objProduct.ActivityLog.SQLType = "DELETE"
             objProduct.ActivityLog.TableName = "tblDefProductPrice"
@@ -123,7 +123,7 @@ Partial Public Class ProductDAL
             'Delete record from tblProductItem
             strSQL = "DELETE FROM TblProductItem " & _
              " WHERE product_id = " & objProduct.ProductID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objProduct.ActivityLog.SQLType = "DELETE"
             objProduct.ActivityLog.TableName = "TblProductItem"
@@ -133,7 +133,7 @@ Partial Public Class ProductDAL
             'Delete Product Item from Product
             strSQL = "DELETE FROM TblDefProducts " & _
              " WHERE product_id = " & objProduct.ProductID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objProduct.ActivityLog.SQLType = "DELETE"
             objProduct.ActivityLog.TableName = "TblDefProducts"

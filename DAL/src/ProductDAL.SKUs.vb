@@ -197,7 +197,7 @@ Partial Public Class ProductDAL
                              " product_price = " & Convert.ToString(objPrice.ProductPrice, System.Globalization.CultureInfo.InvariantCulture) & ", " & _
                              " start_date = '" & Format(objPrice.StartDate, "yyyy-MM-dd") & "' " & _
                              "WHERE product_price_id = " & intPriceId & " AND end_date IS NULL"
-                        Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, sql, Nothing, 0))
+                        SQLHelper.ExecuteNonQuery(trans, CommandType.Text, sql, Nothing, 0)
 
                         objPrice.ActivityLog.SQLType = "UPDATE"
                         objPrice.ActivityLog.TableName = "TblDefProductPrice"

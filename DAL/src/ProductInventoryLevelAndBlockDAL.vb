@@ -142,7 +142,7 @@ Public Class ProductInventoryLevelAndBlockDAL
                 strSql &= " where  product_item_id in (select product_item_id from tblProductItem where Product_ID in(" & objProductInvLevelNBlock.strProducts & ") and Size_ID in (" & objProductInvLevelNBlock.strSizes & ") and Combinition_id in (" & objProductInvLevelNBlock.strCombinations & "))"
                 strSql &= " and  shop_id in(" & objProductInvLevelNBlock.ShopID & ")"
 
-                intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0))
+                intResult = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0)
 
                 objProductInvLevelNBlock.ActivityLog.SQLType = "UPDATE"
                 objProductInvLevelNBlock.ActivityLog.TableName = "tblDefProductInvLevelNBlock"
@@ -158,7 +158,7 @@ Public Class ProductInventoryLevelAndBlockDAL
                          " and  tblDefProductInvLevelNBlock.shop_id = tbldefshops.shop_id)" & _
                          " and Product_ID in(" & objProductInvLevelNBlock.strProducts & ") and Size_ID in (" & objProductInvLevelNBlock.strSizes & ") and Combinition_id in (" & objProductInvLevelNBlock.strCombinations & ") and tbldefshops.shop_id in (" & objProductInvLevelNBlock.ShopID & ") "
 
-                intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0))
+                intResult = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0)
 
                 objProductInvLevelNBlock.ActivityLog.SQLType = "INSERT"
                 objProductInvLevelNBlock.ActivityLog.TableName = "tblDefProductInvLevelNBlock"
@@ -206,7 +206,7 @@ Public Class ProductInventoryLevelAndBlockDAL
                 strSql = " update tblDefProductInvLevelNBlock set min_level=" & Val(objProductInvLevelNBlock.Min) & ", opt_level=" & Val(objProductInvLevelNBlock.Opt) & ", max_level=" & Val(objProductInvLevelNBlock.Max) & " , Reorder_point = " & Val(objProductInvLevelNBlock.Reorderpoint) & ""
                 strSql &= " where  product_inventory_id = '" & objProductInvLevelNBlock.ProductInventoryId & "'"
 
-                intResult = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0))
+                intResult = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0)
 
                 objProductInvLevelNBlock.ActivityLog.SQLType = "Update"
                 objProductInvLevelNBlock.ActivityLog.TableName = "tblDefProductInvLevelNBlock"

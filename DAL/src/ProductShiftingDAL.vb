@@ -19,7 +19,7 @@ Public Class ProductShiftingDAL
             strSql = "update tblDefProducts Set line_item_Id=" & TARGET_LINEITEM & ",  " & _
                 "Category_Id=Null, subcategory_Id=Null,  Product_group_id=Null, Age_groups_id =Null,  " & _
                 "Packaging_code_id = Null Where product_id in (" & SELECTEDLINEITEMS & ") and  Line_item_id = " & SOURCE_LINEITEM & ""
-            Dim NoOfRowsEffected As Integer = Convert.ToInt32(ExecuteNonQuery(sqltrans, CommandType.Text, strSql))
+            Dim NoOfRowsEffected As Integer = ExecuteNonQuery(sqltrans, CommandType.Text, strSql)
             objProdItem.ActivityLog.SQLType = "UPDATE"
             objProdItem.ActivityLog.TableName = "tblDefProducts"
             objProdItem.ActivityLog.SQL = strSql
@@ -29,7 +29,7 @@ Public Class ProductShiftingDAL
             '**Sizes Shifting***************************
             strSql = "update tblProductItem set size_id=(Select Size_Id from tblDefSizes where line_item_id=" & TARGET_LINEITEM & ")  " & _
                   " where product_id in ( " & SELECTEDLINEITEMS & " )"
-            NoOfRowsEffected = Convert.ToInt32(ExecuteNonQuery(sqltrans, CommandType.Text, strSql))
+            NoOfRowsEffected = ExecuteNonQuery(sqltrans, CommandType.Text, strSql)
             objProdItem.ActivityLog.SQLType = "UPDATE"
             objProdItem.ActivityLog.TableName = "tblProductItem"
             objProdItem.ActivityLog.SQL = strSql
@@ -39,7 +39,7 @@ Public Class ProductShiftingDAL
             '**Combinitions Shifting***************************
             strSql = "update tblProductItem set combinition_id=(Select combinition_Id from  tblDefCombinitions where line_item_id= " & TARGET_LINEITEM & ") " & _
                 " where product_id in (" & SELECTEDLINEITEMS & ")"
-            NoOfRowsEffected = Convert.ToInt32(ExecuteNonQuery(sqltrans, CommandType.Text, strSql))
+            NoOfRowsEffected = ExecuteNonQuery(sqltrans, CommandType.Text, strSql)
             objProdItem.ActivityLog.SQLType = "UPDATE"
             objProdItem.ActivityLog.TableName = "tblProductItem"
             objProdItem.ActivityLog.SQL = strSql

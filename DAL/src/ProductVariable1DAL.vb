@@ -164,14 +164,14 @@ Public Class ProductVariable1DAL
                                     & " comments = N'" & objProductVariable1.Comments.Trim().Replace("'", "''") & "',  " _
                                     & " readonly = '" & IIf(objProductVariable1.IsReadOnly, "ReadOnly", "") & "' " _
                                     & " WHERE Age_Group_Id = " & objProductVariable1.ProductVariable1ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, New SqlParameter() { _
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, New SqlParameter() { _
                                     New SqlParameter("@LineItemID", objProductVariable1.LineItemID), _
                                     New SqlParameter("@FieldName", objProductVariable1.ProductVariable1Name.Trim()), _
                                     New SqlParameter("@FieldCode", objProductVariable1.ProductVariable1Code.Trim()), _
                                     New SqlParameter("@SortOrder", objProductVariable1.SortOrder), _
                                     New SqlParameter("@Comments", objProductVariable1.Comments.Trim()), _
                                     New SqlParameter("@ReadOnly", If(objProductVariable1.IsReadOnly, "ReadOnly", "")), _
-                                    New SqlParameter("@ID", objProductVariable1.ProductVariable1ID)}, 0L))
+                                    New SqlParameter("@ID", objProductVariable1.ProductVariable1ID)}, 0L)
 
             objProductVariable1.ActivityLog.SQLType = "UPDATE"
             objProductVariable1.ActivityLog.TableName = "TblDefAgeGroups"
@@ -208,7 +208,7 @@ Public Class ProductVariable1DAL
             ' The numeric ID is written inline, and the same string is both executed and stored as
             ' the SQL log.
             Dim strSQL As String = "DELETE FROM TblDefAgeGroups  WHERE Age_Group_Id = " & objProductVariable1.ProductVariable1ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing, 0L))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing, 0L)
 
             objProductVariable1.ActivityLog.SQLType = "DELETE"
             objProductVariable1.ActivityLog.TableName = "TblDefAgeGroups"

@@ -159,14 +159,14 @@ Public Class ProductVariable2DAL
                                     & " comments = N'" & objProductVariable2.Comments.Trim().Replace("'", "''") & "',  " _
                                     & " readonly = '" & IIf(objProductVariable2.IsReadOnly, "ReadOnly", "") & "' " _
                                     & " WHERE Packaging_Code_Id = " & objProductVariable2.ProductVariable2ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, New SqlParameter() { _
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, New SqlParameter() { _
                                     New SqlParameter("@LineItemID", objProductVariable2.LineItemID), _
                                     New SqlParameter("@FieldName", objProductVariable2.ProductVariable2Name.Trim()), _
                                     New SqlParameter("@FieldCode", objProductVariable2.ProductVariable2Code.Trim()), _
                                     New SqlParameter("@SortOrder", objProductVariable2.SortOrder), _
                                     New SqlParameter("@Comments", objProductVariable2.Comments.Trim()), _
                                     New SqlParameter("@ReadOnly", If(objProductVariable2.IsReadOnly, "ReadOnly", "")), _
-                                    New SqlParameter("@ID", objProductVariable2.ProductVariable2ID)}, 0L))
+                                    New SqlParameter("@ID", objProductVariable2.ProductVariable2ID)}, 0L)
 
             objProductVariable2.ActivityLog.SQLType = "UPDATE"
             objProductVariable2.ActivityLog.TableName = "tblDefPackagingCodes"
@@ -203,7 +203,7 @@ Public Class ProductVariable2DAL
             ' The numeric ID is written inline, and the same string is both executed and stored as
             ' the SQL log.
             Dim strSQL As String = "DELETE FROM tblDefPackagingCodes  WHERE Packaging_Code_Id = " & objProductVariable2.ProductVariable2ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing, 0L))
+            SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL, Nothing, 0L)
 
             objProductVariable2.ActivityLog.SQLType = "DELETE"
             objProductVariable2.ActivityLog.TableName = "tblDefPackagingCodes"

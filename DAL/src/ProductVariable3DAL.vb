@@ -172,7 +172,7 @@ Public Class ProductVariable3DAL
                             " comments = N'" & objProductVar3.Comments.Trim.Replace("'", "''") & "',  " & _
                             " readonly = '" & IIf(objProductVar3.IsReadOnly, "ReadOnly", "") & "' " & _
                             " WHERE Product_Life_Type_ID = " & objProductVar3.Product_Life_Type_ID
-            Dim numRowUpdated As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(transProduct3, CommandType.Text, strSQL))
+            Dim numRowUpdated As Integer = SQLHelper.ExecuteNonQuery(transProduct3, CommandType.Text, strSQL)
             ' Build SQLLog
             objProductVar3.ActivityLog.SQLType = "UPDATE"
             objProductVar3.ActivityLog.TableName = "cboProductLifeType"
@@ -206,7 +206,7 @@ Public Class ProductVariable3DAL
         Try
             Dim strSQL As String
             strSQL = "DELETE FROM cboProductLifeType  WHERE Product_Life_Type_ID = " & objProductVar3.Product_Life_Type_ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(transProduct3, CommandType.Text, strSQL))
+            SQLHelper.ExecuteNonQuery(transProduct3, CommandType.Text, strSQL)
             ' Build SQLLog
             objProductVar3.ActivityLog.SQLType = "DELETE"
             objProductVar3.ActivityLog.TableName = "cboProductLifeType"

@@ -109,7 +109,7 @@ Public Class ProductVariable4DAL
                             " comments = N'" & objProductVariable4.Comments.Trim.Replace("'", "''") & "',  " & _
                             " readonly = '" & IIf(objProductVariable4.IsReadOnly, "ReadOnly", "") & "' " & _
                             " WHERE Product_Gender_Id = " & objProductVariable4.Product_Gender_ID
-            Dim numRowUpdated As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(transGender, CommandType.Text, strSQL))
+            Dim numRowUpdated As Integer = SQLHelper.ExecuteNonQuery(transGender, CommandType.Text, strSQL)
             ' Build SQLLog
             objProductVariable4.ActivityLog.SQLType = "UPDATE"
             objProductVariable4.ActivityLog.TableName = "cboProductGender"
@@ -143,7 +143,7 @@ Public Class ProductVariable4DAL
         Try
             Dim strSQL As String
             strSQL = "DELETE FROM cboProductGender  WHERE Product_Gender_id = " & objProductVariable4.Product_Gender_ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(transGender, CommandType.Text, strSQL))
+            SQLHelper.ExecuteNonQuery(transGender, CommandType.Text, strSQL)
             ' Build SQLLog
             objProductVariable4.ActivityLog.SQLType = "DELETE"
             objProductVariable4.ActivityLog.TableName = "cboProductGender"

@@ -100,7 +100,7 @@ Public Class ProductVariable5DAL
                         " comments = N'" & objProductVariable5.Comments.Trim.Replace("'", "''") & "',  " & _
                         " readonly = '" & IIf(objProductVariable5.IsReadOnly = True, "ReadOnly", "") & "' " & _
                     " WHERE Value_Addition_by_id = " & objProductVariable5.Value_Addition_By_ID
-            Convert.ToInt32(ExecuteNonQuery(trn, CommandType.Text, strSQL, Nothing))
+            ExecuteNonQuery(trn, CommandType.Text, strSQL, Nothing)
             objProductVariable5.ActivityLog.SQLType = "UPDATE"
             objProductVariable5.ActivityLog.TableName = "tblDefProductValueAdditionBy"
             objProductVariable5.ActivityLog.SQL = strSQL
@@ -131,7 +131,7 @@ Public Class ProductVariable5DAL
         Try
             strSQL = "DELETE FROM tblDefProductValueAdditionBy  " & _
                         "WHERE Value_Addition_by_id = " & objProductVariable5.Value_Addition_By_ID
-            Convert.ToInt32(ExecuteNonQuery(trn, CommandType.Text, strSQL, Nothing))
+            ExecuteNonQuery(trn, CommandType.Text, strSQL, Nothing)
             objProductVariable5.ActivityLog.SQLType = "DELETE"
             objProductVariable5.ActivityLog.TableName = "tblDefProductValueAdditionBy"
             objProductVariable5.ActivityLog.SQL = strSQL

@@ -79,7 +79,7 @@ Public Class ReportAlertsDal
                                          "', Monthly='" & SqlText(objReportAlerts.Monthly) & "', user_list='" & SqlText(objReportAlerts.UserList) & "', report_template_list='" & SqlText(objReportAlerts.Report_Template_List) & _
                                          "', alert_type='" & SqlText(objReportAlerts.AlertType) & "' where alert_id=" & objReportAlerts.LineItemID & " "
             Dim lngRowsAffected As Long = 0
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLUpdate, Nothing, lngRowsAffected))
+            SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLUpdate, Nothing, lngRowsAffected)
             'Insert into Log Table
             objReportAlerts.ActivityLog.SQLType = "UPDATE"
             objReportAlerts.ActivityLog.TableName = "tblAlertsMaster"
@@ -113,7 +113,7 @@ Public Class ReportAlertsDal
             ' transaction.
             Dim strSQLDelete As String = "DELETE FROM tblAlertsMaster  WHERE alert_id = " & objReportAlerts.LineItemID
             Dim lngRowsAffected As Long = 0
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLDelete, Nothing, lngRowsAffected))
+            SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLDelete, Nothing, lngRowsAffected)
 
             'Insert into Log Table
             objReportAlerts.ActivityLog.SQLType = "DELETE"
@@ -148,7 +148,7 @@ Public Class ReportAlertsDal
             strSQLDelete = " delete from   tblAlertMessages where Message_Log_Id in( " & SqlTextList(strDelteIDs) & ")"
 
             Dim lngRowsAffected As Long = 0
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLDelete, Nothing, lngRowsAffected))
+            SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQLDelete, Nothing, lngRowsAffected)
 
             Trans.Commit()
             Return True

@@ -34,7 +34,7 @@ Public Class STROneToOneDAL
                 prdId = prd
                 If prdId <> "" Then
                     sql = "update tblDefProducts set status= " & CLng(objSetProductStatus.Status) & " where product_id = " & CLng(prdId)
-                    Dim retvalue As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, sql, Nothing, 0L))
+                    Dim retvalue As Integer = SQLHelper.ExecuteNonQuery(myTrans, CommandType.Text, sql, Nothing, 0L)
                     objSetProductStatus.ActivityLog.SQLType = "UPDATE"
                     objSetProductStatus.ActivityLog.TableName = "TblDefProducts"
                     objSetProductStatus.ActivityLog.SQL = sql

@@ -56,7 +56,7 @@ Partial Public Class SaleAndReturnDAL
 
                         SQLstring = "" & "UPDATE tblSales SET  member_id = " & IIf(objSaleAndReturn.Customer.MemberID = 0, "Null", objSaleAndReturn.Customer.MemberID) & ", " & " Cust_name ='" & objSaleAndReturn.Customer.MemberName.Replace("'", "''") & "', " & " sale_date ='" & Format(objSaleAndReturn.SaleDateTime, "yyyy/MM/dd hh:m:ss tt") & "', " & " credit_card_id =" & IIf(objSaleAndReturn.CreditCard.CreditCardID = 0, "Null", objSaleAndReturn.CreditCard.CreditCardID) & ", " & " User_id =" & objSaleAndReturn.UserInfo.UserID & ", " & " adjustment_amount =" & objSaleAndReturn.AdjustmentAmount & ", " & " GT_amount =" & objSaleAndReturn.GrossTotal & ", " & " Mark_discount =" & objSaleAndReturn.MarketingDiscount & ", " & " NT_amount =" & objSaleAndReturn.NetTotal & ", " & " Adjustment_comments =N'" & objSaleAndReturn.Comments.Trim().Replace("'", "''") & "', " & " pos_Code ='" & objSaleAndReturn.UserInfo.POSCode & "', " & " sale_ref_no =Null, " & " employee_id =" & IIf(objSaleAndReturn.Employee.ShopEmployeeID = 0, "Null", objSaleAndReturn.Employee.ShopEmployeeID) & " , " & " cust_cash =" & objSaleAndReturn.CashAmount & ", " & " cust_bal =" & objSaleAndReturn.BalanceAmount & ", " & " isCreditSale =" & IIf(IsCreditSale, 1, "NULL") & ", " & " invoice_type =" & IIf(objSaleAndReturn.AllowCutPieceDiscount, "'True'", "NULL") & ", " & " isMixSale =" & IIf(IsMixSale, 1, "NULL") & ", " & " Cash_amt =" & IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.Cash, objSaleAndReturn.NetTotal, IIf(objSaleAndReturn.TransactionType = EnumSaleTransactionType.CashCredit, objSaleAndReturn.CashAmount, 0)) & ", " & " Card_amt =" & objSaleAndReturn.CreditCardAmount & ", " & " vat = " & objSaleAndReturn.VATAmount & ", " & " MemberShopID = " & objSaleAndReturn.CustomerShopID & "" & " WHERE shop_id = '" & objSaleAndReturn.Shop.ShopID & "' AND Sale_ID = '" & objSaleAndReturn.SaleID & "' "
 
-                        Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                        SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
 
                         objSaleAndReturn.ActivityLog.SQLType = "UPDATE"
                         objSaleAndReturn.ActivityLog.TableName = "tblSales"
@@ -91,7 +91,7 @@ Partial Public Class SaleAndReturnDAL
                 If MyAction = EnumActions.Delete Then
                     SQLstring = "delete from tblSalesLineItems " & _
                      " where Shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.SaleID & "'"
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                    SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
 
                     objSaleAndReturn.ActivityLog.SQLType = "DELETE"
                     objSaleAndReturn.ActivityLog.TableName = "tblSalesLineItem"
@@ -108,7 +108,7 @@ Partial Public Class SaleAndReturnDAL
                     Next
                     SQLstring = "delete from tblSalesLineItems " & _
                                             " where Shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.SaleID & "'" & " and sale_line_Item_ID Not IN (" & DetailIDs & ")"
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                    SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
                     objSaleAndReturn.ActivityLog.SQLType = "DELETE"
                     objSaleAndReturn.ActivityLog.TableName = "tblSalesLineItem"
                     objSaleAndReturn.ActivityLog.SQL = SQLstring
@@ -121,7 +121,7 @@ Partial Public Class SaleAndReturnDAL
                             SQLstring = "" & "Update tblSalesLineItems Set " & "  product_item_id = '" & objSaleItem.ProductItemID & "', " & " unit_price = '" & objSaleItem.RetailPrice & "', " & " Taged_price = '" & objSaleItem.TaggedPrice & "', " & " discount_id = " & IIf(objSaleItem.ProductDiscountID = 0, "NULL", objSaleItem.ProductDiscountID) & ", " & " product_discount_amount = '" & objSaleItem.ProductUnitDiscount & "', " & " mem_discount_amount = '" & objSaleItem.CustomerDiscountPerUnit & "', " & " qty = '" & objSaleItem.Qty & "', " & " is_return_item = '" & IIf(objSaleItem.Qty < 0, 1, 0) & "', " & " avg_cost = " & objSaleItem.AvgCost & " , " & " product_adj_Discount = " & objSaleItem.AdjustmentOnProduct & "," & " product_mkt_Discount = " & objSaleItem.MarketingDiscountOnProduct & ", " & " pro_vat = " & objSaleItem.VATValue & ", " & " product_batch_no=N'" & objSaleItem.ProductBatchNo.Trim().Replace("'", "''") & "', " & " pro_weight=" & objSaleItem.Con_Factor & "" & " WHERE sale_line_Item_ID = '" & objSaleItem.SaleDetailID & "'" & " AND Shop_ID = '" & objSaleAndReturn.Shop.ShopID & "'"
 
 
-                            Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                            SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
 
                             objSaleAndReturn.ActivityLog.SQLType = "UPDATE"
                             objSaleAndReturn.ActivityLog.TableName = "tblSalesLineItems"
@@ -155,7 +155,7 @@ Partial Public Class SaleAndReturnDAL
                 If MyAction = EnumActions.Delete Then
                     SQLstring = "delete from tblSales " & _
                      " where Shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.SaleID & "'"
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                    SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
 
                     objSaleAndReturn.ActivityLog.SQLType = "DELETE"
                     objSaleAndReturn.ActivityLog.TableName = "tblSales"
@@ -170,10 +170,10 @@ Partial Public Class SaleAndReturnDAL
 
                     SQLstring = "delete from tblSalesLineItemsHolding " & _
                                                         " where Shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.HoldingSaleID & "'"
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                    SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
 
                     SQLstring = "Delete From tblSalesHolding " & " where shop_id ='" & objSaleAndReturn.Shop.ShopID & "' and sale_id ='" & objSaleAndReturn.HoldingSaleID & "'"
-                    Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0))
+                    SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, SQLstring, Nothing, 0)
 
                 End If
 

@@ -50,7 +50,7 @@ Partial Public Class SaleAndReturnDAL
                             " Cust_name = '" & objSaleAndReturn.Customer.MemberName.Replace("'", "''") & "' " & _
                             " WHERE shop_id = '" & QuoteLiteral(objSaleAndReturn.Shop.ShopID) & "' AND Sale_ID = '" & objSaleAndReturn.HoldingSaleID & "' "
 
-                    Dim rowsAffected As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, 0))
+                    Dim rowsAffected As Integer = SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, 0)
 
                     objSaleAndReturn.ActivityLog.SQLType = "UPDATE"
                     objSaleAndReturn.ActivityLog.TableName = "tblSalesHolding"
@@ -92,7 +92,7 @@ Partial Public Class SaleAndReturnDAL
             SQL = "delete from tblSalesLineItemsHolding " & _
                     " where Shop_id ='" & QuoteLiteral(objSaleAndReturn.Shop.ShopID) & "' and sale_id ='" & objSaleAndReturn.HoldingSaleID & "'"
             Rows = 0
-            Dim RAffected As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, Rows))
+            Dim RAffected As Integer = SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, Rows)
             Rows = 0
             objSaleAndReturn.ActivityLog.SQLType = "DELETE"
             objSaleAndReturn.ActivityLog.TableName = "tblSalesLineItemsHolding"
@@ -115,13 +115,13 @@ Partial Public Class SaleAndReturnDAL
                             E.ProductBatchNo.Trim.Replace("'", "''") & "'," & _
                             E.Con_Factor & ")"
 
-                    Dim RowEffected As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, 0))
+                    Dim RowEffected As Integer = SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, 0)
                 Next
             ElseIf MyAction = EnumActions.Refresh = True Then
 
                 SQL = "delete from tblSalesHolding " & _
                                         " where Shop_id ='" & QuoteLiteral(objSaleAndReturn.Shop.ShopID) & "' and sale_id ='" & objSaleAndReturn.HoldingSaleID & "'"
-                Dim RowEffected As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, Rows))
+                Dim RowEffected As Integer = SQLHelper.ExecuteNonQuery(MyTransaction, CommandType.Text, SQL, Nothing, Rows)
                 Rows = 0
             End If
 

@@ -65,7 +65,7 @@ Public Class SearchProductDAL
             Dim strSQL As String = ""
             Dim iRowAffected As Integer
 
-            iRowAffected = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objSQLTran, CommandType.Text, strSQL, Nothing, 0))
+            iRowAffected = SQLHelper.ExecuteNonQuery(objSQLTran, CommandType.Text, strSQL, Nothing, 0)
 
             'Save Activity and SQL log
             objArea.ActivityLog.SQLType = "UPDATE"
@@ -98,7 +98,7 @@ Public Class SearchProductDAL
             Dim strSQL As String = ""
             Dim iRowAffected As Integer
 
-            iRowAffected = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objSQLTran, CommandType.Text, strSQL, Nothing, 0))
+            iRowAffected = SQLHelper.ExecuteNonQuery(objSQLTran, CommandType.Text, strSQL, Nothing, 0)
 
             'Save Activity and SQL log
             objArea.ActivityLog.SQLType = "DELETE"

@@ -157,7 +157,7 @@ Public Class SecurityUserDAL
                 objPara(16) = SQLHelper.CreateParameter("@RestrictPOSProductEntry", SqlDbType.Bit, Convert.ToByte(objUser.RestrictPOSProductEntry))
                 objPara(17) = SQLHelper.CreateParameter("@AllowPOSDiscountEditing", SqlDbType.Bit, Convert.ToByte(objUser.AllowPOSDiscountEditing))
                 objPara(18) = SQLHelper.CreateParameter("@AllowPOSPriceEditing", SqlDbType.Bit, Convert.ToByte(objUser.AllowPOSPriceEditing))
-                Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, sSQL, objPara))
+                SQLHelper.ExecuteNonQuery(tran, CommandType.Text, sSQL, objPara)
 
                 sSQL = "UPDATE [TblSecurityUser] SET  " & _
                             "[GROUP_ID] = " & objPara(0).Value & "," & _
@@ -537,7 +537,7 @@ Public Class SecurityUserDAL
         Dim sSQL As String
         Try
             sSQL = "UPDATE tblSecurityUser SET user_log_password = N'" & Utility.SymmetricEncryption.Encrypt(objUser.LoginPassword.Trim(), "f") & "' WHERE user_log_id=N'" & Replace(objUser.LoginID, "'", "''") & "'"
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, sSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, sSQL, Nothing, 0)
 
             objUser.ActivityLog.SQLType = "UPDATE"
             objUser.ActivityLog.TableName = "TblSecurityUser"

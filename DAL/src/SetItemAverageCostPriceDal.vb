@@ -46,7 +46,7 @@ Public Class SetItemAverageCostPriceDal
                                     " ) As tblAvgRate " & _
                                     " WHERE tblProductItem.Product_Item_ID = tblAvgRate.Product_Item_ID and tblProductItem.Avg_Cost_Price <> tblAvgRate.Rate  "
 
-            Dim intAffectedRows As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, strSQL, Nothing, 0))
+            Dim intAffectedRows As Integer = SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, strSQL, Nothing, 0)
             objSetItemAverageCostPrice.ActivityLog.SQLType = "UPDATE"
             objSetItemAverageCostPrice.ActivityLog.TableName = "tblProductItem"
             objSetItemAverageCostPrice.ActivityLog.SQL = strSQL

@@ -97,7 +97,7 @@ Public Class SetProduceRetailPriceDAL
                     "(SELECT MAX(product_price_id) FROM tblDefProductPrice " & _
                     " WHERE product_item_id = " & objProPrice.ProductItemID & " AND end_date IS NOT NULL) "
 
-                    Dim Condition As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL))
+                    Dim Condition As Integer = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
                     objProPrice.ActivityLog.SQLType = "UPDATE"
                     objProPrice.ActivityLog.TableName = "TblDefProductPrice"
                     objProPrice.ActivityLog.SQL = strSQL
@@ -107,7 +107,7 @@ Public Class SetProduceRetailPriceDAL
                     " product_price  = '" & objProPrice.Price & "' WHERE product_price_id = " & _
                     "" & objProPrice.PriceID & " AND end_date IS NULL"
 
-                    Dim Condition2 As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL))
+                    Dim Condition2 As Integer = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL)
                     objProPrice.ActivityLog.SQLType = "UPDATE"
                     objProPrice.ActivityLog.TableName = "TblDefProductPrice"
                     objProPrice.ActivityLog.SQL = strSQL

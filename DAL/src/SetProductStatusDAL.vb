@@ -55,7 +55,7 @@ Public Class SetProductStatusDal
             For Each Strproduct As String In objSetProductStatus.ProductList.Split(","c)
                 If Strproduct <> "" Then
                     Dim strSql As String = "update tblDefProducts set status= " & objSetProductStatus.Status & " where product_id = " & Strproduct
-                    Dim intResult As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0))
+                    Dim intResult As Integer = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strSql, Nothing, 0)
                     objSetProductStatus.ActivityLog.SQLType = "UPDATE"
                     objSetProductStatus.ActivityLog.TableName = "TblDefProducts"
                     objSetProductStatus.ActivityLog.SQL = strSql

@@ -96,7 +96,7 @@ Public Class ShopAccountClosingDAL
 
             ' The row count is discarded, so when there is no closing to delete the logs are still
             ' written and committed.
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(tnx, CommandType.Text, SQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(tnx, CommandType.Text, SQL, Nothing, 0)
 
             objShopOpeningBalance.ActivityLog.SQLType = "DELETE"
             objShopOpeningBalance.ActivityLog.TableName = "TblDefShopOpenBalance"

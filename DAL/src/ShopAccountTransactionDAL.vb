@@ -120,7 +120,7 @@ Public Class ShopAccountTransactionDAL
 
             ' The affected row count is discarded. If no row matches, the method still commits the
             ' logs and returns True.
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(objSqlTransaction, CommandType.Text, strSQL, Nothing, 0L))
+            SQLHelper.ExecuteNonQuery(objSqlTransaction, CommandType.Text, strSQL, Nothing, 0L)
             'build activity log
             objShopAccountTransaction.ActivityLog.SQLType = "UPDATE"
             objShopAccountTransaction.ActivityLog.TableName = "TblAccountTransactions"
@@ -156,7 +156,7 @@ Public Class ShopAccountTransactionDAL
             ' The delete matches the record id alone. IsValidForDeletion is not called here, so a
             ' caller that needs that check makes it first.
             strSQL = "DELETE FROM TblAccountTransactions  WHERE Account_Record_Id = " & objShopAccountTransaction.AccountRecordID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0L))
+            SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0L)
 
 
             'build activity log

@@ -308,7 +308,7 @@ Public Class ShopDAL
 
             'Delete Shop Configuration Info
             strSQL = "DELETE FROM tblShopConfiguration  WHERE Shop_id = " & objShop.ShopID
-            Dim intAffectedRows As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            Dim intAffectedRows As Integer = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             ''Insert Activity Log for Child Class
             objShop.ActivityLog.SQLType = "DELETE"
@@ -318,7 +318,7 @@ Public Class ShopDAL
 
             ''Delete Shop Account Info
             strSQL = "DELETE FROM tblAccountShopBAB  WHERE shop_id = '" & objShop.ShopID & "'"
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
             ''Insert Activity Log for Child Class
             objShop.ActivityLog.SQLType = "DELETE"
             objShop.ActivityLog.TableName = "tblAccountShopBAB"
@@ -328,7 +328,7 @@ Public Class ShopDAL
 
             'Delete records from Parent table.
             strSQL = "DELETE FROM TblDefShops  WHERE Shop_id = " & objShop.ShopID
-            intAffectedRows = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            intAffectedRows = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             'Insert Activity Log for Child Class
             objShop.ActivityLog.SQLType = "DELETE"

@@ -70,7 +70,7 @@ Public Class ShopDeviceConfigDAL
             Dim cmd As New SqlCommand(strSQL, con, trans)
             cmd.Parameters.AddWithValue("@PortInfo", If(objRegisterNewClient.PortInfo, String.Empty))
             cmd.Parameters.AddWithValue("@ComputerID", objRegisterNewClient.ComputerID)
-            Dim temp = Convert.ToInt32(cmd.ExecuteNonQuery())
+            Dim temp = cmd.ExecuteNonQuery()
             Dim portInfo() As String = If(objRegisterNewClient.PortInfo, String.Empty).Split(",")
             For i As Integer = 0 To portInfo.Length - 1
                 Select Case portInfo(i).Split("/")(0).Split("-")(0)
@@ -109,7 +109,7 @@ Public Class ShopDeviceConfigDAL
             Dim cmd As New SqlCommand(strSQL, trans.Connection, trans)
             cmd.Parameters.AddWithValue("@ConfigValue", If(strValue, String.Empty))
             cmd.Parameters.AddWithValue("@ConfigName", If(strKey, String.Empty))
-            Dim temp = Convert.ToInt32(cmd.ExecuteNonQuery())
+            Dim temp = cmd.ExecuteNonQuery()
             Dim objLog As New ActivityLog
             objLog.SQLType = "UPDATE"
             objLog.TableName = "tblRCMSConfiguration"

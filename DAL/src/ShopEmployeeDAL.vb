@@ -108,7 +108,7 @@ Public Class ShopEmployeeDAL
                     " WHERE shop_employee_id = " & objShopEmployee.ShopEmployeeID
 
 
-            intRowsAffected = Convert.ToInt32(SqlHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL, Nothing))
+            intRowsAffected = SqlHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL, Nothing)
 
             objShopEmployee.ActivityLog.SQLType = "UPDATE"
             objShopEmployee.ActivityLog.TableName = "tblDefShopEmployees"
@@ -147,7 +147,7 @@ Public Class ShopEmployeeDAL
         Try
             strSQL = "DELETE FROM tblDefShopEmployees " & _
                      " WHERE shop_employee_id = " & objShopEmployee.ShopEmployeeID
-            intRowsAffected = Convert.ToInt32(SqlHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL, Nothing))
+            intRowsAffected = SqlHelper.ExecuteNonQuery(sqlTran, CommandType.Text, strSQL, Nothing)
 
 
             objShopEmployee.ActivityLog.SQLType = "DELETE"

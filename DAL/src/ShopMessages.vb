@@ -112,7 +112,7 @@ Public Class ShopMessages
         Dim transaction As SqlTransaction = connection.BeginTransaction()
         Try
             Dim strSQL As String = "DELETE FROM tblshopmessages  WHERE Message_id = " & objShopMessage.MessageID
-            Dim intAffectedRows As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, strSQL, Nothing, 0))
+            Dim intAffectedRows As Integer = SQLHelper.ExecuteNonQuery(transaction, CommandType.Text, strSQL, Nothing, 0)
             objShopMessage.ActivityLog.SQLType = "DELETE"
             objShopMessage.ActivityLog.TableName = "tblshopmessages"
             objShopMessage.ActivityLog.SQL = strSQL

@@ -36,7 +36,7 @@ Public Class ShopPriorityTemplateDAL
             Dim intShopPriorityTemplateID As Integer
             Dim objShopPriorityTemplate As ShopPriorityTemplate
             Dim strSQL As String = "DELETE FROM tblDefShopPriorityTemplate  WHERE template_name = N'" & Replace(OldTemplateName, "'", "''") & "'"
-            intShopPriorityTemplateID = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, strSQL))
+            intShopPriorityTemplateID = SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, strSQL)
 
             For Each objShopPriorityTemplate In lstPriority
                 strSQL = "INSERT INTO tblDefShopPriorityTemplate (template_name, shop_id, shop_priority) " & _
@@ -120,7 +120,7 @@ Public Class ShopPriorityTemplateDAL
         Try
             Dim intShopPriorityTemplateID As Integer = 0
             Dim strSQL As String = "DELETE FROM tblDefShopPriorityTemplate  WHERE template_name = N'" & Replace(objShopPriorityTemplate.TemplateName, "'", "''") & "'"
-            intShopPriorityTemplateID = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, strSQL))
+            intShopPriorityTemplateID = SQLHelper.ExecuteNonQuery(objTran, CommandType.Text, strSQL)
 
             'updating log table
             objShopPriorityTemplate.ActivityLog.SQLType = "DELETE"

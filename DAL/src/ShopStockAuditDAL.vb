@@ -311,7 +311,7 @@ Public Class ShopStockAuditDAL
             strSql = "Update tblShopStockAudit Set shop_stock_audit_date='" & objSSA.ShopStockAuditDate.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',comments=N'" & objSSA.Comments.Trim.Replace("'", "''") & "',pos_code='" & Replace(objSSA.POSCode, "'", "''") & _
                      "' Where shop_stock_audit_id=" & objSSA.ShopStockAuditID & " And shop_id=" & objSSA.ShopID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
             UpdateDetail(objSSA, trans)
             'Activity Log
             objSSA.ActivityLog.SQLType = "UPDATE"

@@ -72,7 +72,7 @@ Public Class SupplierAccountClosingDAL
                 & "'," & ClosingBalance & ",'Credit','" & Format(ClosingDate, "yyyy-MM-dd") & " " & Format(ClosingDate, "hh:mm tt") & "','DummBill','" _
                 & Format(ClosingDate, "yyyy-MM-dd") & " " & Format(ClosingDate, "hh:mm tt") & "','" & strBatchNo & "','0') Select Ident_Current('tblSupplierInvoice')"
 
-            intInvoiceNo = Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, InvSQL))
+            intInvoiceNo = SQLHelper.ExecuteNonQuery(trans, CommandType.Text, InvSQL)
 
             Log.SQLType = "INSERT"
             Log.TableName = "tblSupplierInvoice"

@@ -239,7 +239,7 @@ Public Class SupplierDAL
 
             strSQL = strSQL & _
                     " WHERE Supplier_ID = " & objSupplier.SupplierID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objSupplier.ActivityLog.SQLType = "UPDATE"
             objSupplier.ActivityLog.TableName = "tblDefSuppliers"
@@ -312,7 +312,7 @@ Public Class SupplierDAL
                         "tblDefSuppliers " & _
                         " WHERE " & _
                         "Supplier_ID = " & objSupplier.SupplierID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objSupplier.ActivityLog.SQLType = "DELETE"
             objSupplier.ActivityLog.TableName = "tblDefSuppliers"
@@ -526,7 +526,7 @@ Public Class SupplierDAL
 
         Try
             strSQL = "Delete from tblGlCOAMainSubSubDetail where coa_detail_id = " & ObjSupplier.SupplierGLAccount.ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQL, Nothing, 0)
             ObjSupplier.ActivityLog.SQLType = "DELETE"
             ObjSupplier.ActivityLog.SQL = strSQL
             ObjSupplier.ActivityLog.TableName = "tblGlCOAMainSubSubDetail"

@@ -130,7 +130,7 @@ Public Class TemplateDAL
 
             ' The affected-row count is not checked, so an ID that matches no row still writes
             ' both logs and returns True.
-            Dim i As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL))
+            Dim i As Integer = SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL)
             ' Build Activity Log
             objTemplate.ActivityLog.SQLType = "UPDATE"
             objTemplate.ActivityLog.TableName = "TblDefTemplate"
@@ -168,7 +168,7 @@ Public Class TemplateDAL
              " WHERE Template_Id = " & objTemplate.Template_ID
 
             ' As in Update, deleting zero rows still commits and logs.
-            Dim i As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL))
+            Dim i As Integer = SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL)
             ' Build Activity Log
             objTemplate.ActivityLog.SQLType = "DELETE"
             objTemplate.ActivityLog.TableName = "TblDefTemplate"

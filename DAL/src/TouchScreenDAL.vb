@@ -135,7 +135,7 @@ Public Class TouchScreenDAL
                       " WHERE [Touch_Group_ID] = " & objTouchScreen.TouchGroupID & ""
 
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
 
 
             'Build Log for SQLs
@@ -173,7 +173,7 @@ Public Class TouchScreenDAL
             strSql = "DELETE FROM tblDefTouchGroups " & _
                      " WHERE Touch_Group_ID = " & objTouchScreen.TouchGroupID
 
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSql)
 
             'Build Log for SQLs
             objTouchScreen.ActivityLog.SQLType = "DELETE"

@@ -151,7 +151,7 @@ Public Class UnitDAL
 
             ' The row count is not checked, so an unmatched UnitID still commits, logs and
             ' returns True.
-            Dim i As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL))
+            Dim i As Integer = SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL)
             ' Build Activity Log
             objUnit.ActivityLog.SQLType = "UPDATE"
             objUnit.ActivityLog.TableName = "cboDiscountTypes"
@@ -190,7 +190,7 @@ Public Class UnitDAL
             strSQL = "DELETE FROM cboDiscountTypes " & _
              " WHERE Discount_Type_id = " & objUnit.UnitID
 
-            Dim i As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL))
+            Dim i As Integer = SQLHelper.ExecuteNonQuery(Tran, CommandType.Text, strSQL)
             ' Build Activity Log
             objUnit.ActivityLog.SQLType = "DELETE"
             objUnit.ActivityLog.TableName = "cboDiscountTypes"

@@ -204,7 +204,7 @@ Public Class WarehouseTransferDAL
             Dim strsql As String
 
             strsql = "UPDATE tblWarehouseTransfer Set warehouse_transfer_date='" & Format(objWT.WarehouseTransferDate, "yyyy/MM/dd hh:mm:ss tt") & "',comments=N'" & objWT.Comments.Trim.Replace("'", "''") & "' Where warehouse_transfer_id=" & objWT.WarehouseTransferID & " And shop_id=" & objWT.ShopID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strsql))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strsql)
 
             UpdateDetail(objWT, trans)
 

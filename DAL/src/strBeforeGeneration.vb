@@ -452,7 +452,7 @@ Public Class strBeforeGeneration
         If x <> "" Then
           strSql = "update tblDefProducts set status= " & CStr(objSetProductStatus.Status) & " where product_id = " & CLng(x)
 
-          Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0))
+          SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0)
 
           objSetProductStatus.ActivityLog.SQLType = "UPDATE"
           objSetProductStatus.ActivityLog.TableName = "TblDefProducts"
