@@ -177,7 +177,7 @@ Partial Public Class GRNDAL
             If objSI.payment_mode = Utility.EnumSaleTransactionType.Credit.ToString Then
 
                 Dim Vendor_Account_id As Double
-                sqlText = "select max(supp_account_id)as ID from tblSupplierAccounts where transaction_type = '" & Convert.ToString(objSI.batch_type).Replace("'", "''") & "'"
+                sqlText = "select max(supp_account_id)as ID from tblSupplierAccounts where transaction_type = '" & objSI.batch_type.Replace("'", "''") & "'"
                 Vendor_Account_id = CDbl(SQLHelper.ExecuteScaler(trans, CommandType.Text, sqlText, Nothing))
                 If Not SaveVendorAccounts(objSI, trans, CInt(Vendor_Account_id)) Then
                     Throw New Exception("Transaction Failed")
