@@ -237,7 +237,7 @@ Public Class GRNPostingDAL
                             ' Returns purchases strictly after this line's transaction date and
                             ' strictly before the posting date. These are subtracted so that only
                             ' stock existing before this invoice is weighted.
-                            TransactionAmount = GetGRNQtySum(dtPrevStock.Rows(Sup_Loop)("Shop_ID").ToString(), Convert.ToDateTime(dtDetail.Rows(Lin_Loop)("transaction_date")), Convert.ToDateTime(mobjModel.Posting_Date).ToString("dd-MMM-yyyy"), dtDetail.Rows(Lin_Loop)("Product Name"), trans)
+                            TransactionAmount = GetGRNQtySum(dtPrevStock.Rows(Sup_Loop)("Shop_ID").ToString(), Convert.ToDateTime(dtDetail.Rows(Lin_Loop)("transaction_date")), mobjModel.Posting_Date.ToString("dd-MMM-yyyy"), dtDetail.Rows(Lin_Loop)("Product Name"), trans)
 
                             'Get last average cost
                             strSQL = "Select Avg_Cost_Price from tblProductITem  WHERE (Product_Item_ID = " & dtDetail.Rows(Lin_Loop)("Product_Item_ID") & ") "
