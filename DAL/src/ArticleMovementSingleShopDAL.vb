@@ -77,7 +77,6 @@ Public Class ArticleMovementSingleShopDAL
                                          ByVal dtEndDate As Date) As String
 
         Dim StrSql As String
-        Dim StrPhysical As String
 
         'Physical Inventory
         StrSql = " SELECT dbo.tblShopProductInventory.Product_Item_ID, SUM(ISNULL(Phy.PhysicalQty, 0)) AS Phy, " & _
@@ -138,8 +137,7 @@ Public Class ArticleMovementSingleShopDAL
                          "AND tblShopProductInventory.Product_Item_ID = ProductionOut.Product_Item_ID " & _
                          " WHERE tblShopProductInventory.shop_id In (" & strShopId & ")  Group By tblShopProductInventory.Product_Item_ID "
 
-        StrPhysical = StrSql
-        Return StrPhysical
+        Return StrSql
 
 
     End Function
