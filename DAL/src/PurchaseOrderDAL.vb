@@ -1046,9 +1046,7 @@ Public Class PurchaseOrderDAL
                   "  " & DB_OWNER & "tblStrItems ON " & DB_OWNER & "tblStrs.str_id = " & DB_OWNER & "tblStrItems.str_id " & _
                   " WHERE     (" & DB_OWNER & "tblStrs.dispatch_status = 'Dispatched') AND (" & DB_OWNER & "tblStrs.receive_status = 'Awaited') Group by tblStrItems.product_item_id "
 
-            Dim dt As DataTable
-            dt = (New DALReports).GetDataTable(str)
-            Return dt
+            Return (New DALReports).GetDataTable(str)
         Catch ex As Exception
             Throw ex
         End Try
@@ -1060,9 +1058,7 @@ Public Class PurchaseOrderDAL
                     & " FROM " & DB_OWNER & "tblDefProductInvLevelNBlock " _
                     & " WHERE  (shop_id = " & Shopid & ") Group by product_item_id "
 
-            Dim dt As DataTable
-            dt = (New DALReports).GetDataTable(str)
-            Return dt
+            Return (New DALReports).GetDataTable(str)
         Catch ex As Exception
             Throw ex
         End Try
@@ -1083,9 +1079,7 @@ Public Class PurchaseOrderDAL
                   " Group by " & DB_OWNER & "tblDefProductPrice.product_item_id "
 
 
-            Dim dt As DataTable
-            dt = (New DALReports).GetDataTable(str)
-            Return dt
+            Return (New DALReports).GetDataTable(str)
         Catch ex As Exception
             Throw ex
         End Try
@@ -1131,9 +1125,7 @@ Public Class PurchaseOrderDAL
                                         " where " & DB_OWNER & "tblpurchaseorders.shop_id = " & ShopId & ") POD on " & DB_OWNER & "tblproductItem.product_item_id = POD.product_item_id " & _
                                         " inner Join " & DB_OWNER & "tbldefproducts on " & DB_OWNER & "tbldefproducts.Product_ID = " & DB_OWNER & "tblProductItem.Product_ID "
 
-            Dim dt As DataTable
-            dt = (New DALReports).GetDataTable(str)
-            Return dt
+            Return (New DALReports).GetDataTable(str)
         Catch ex As Exception
             Throw ex
         End Try
@@ -1163,9 +1155,7 @@ Public Class PurchaseOrderDAL
                   "  WHERE      (" & DB_OWNER & "tblPurchaseOrders.status = '1') And  " & DB_OWNER & "tblPurchaseOrders.Shop_id = " & Shopid & " ))))))     " & _
                   "  Group by " & DB_OWNER & "tblProductionInventory.Product_Item_ID  ) b on a.Product_Item_ID = b.Product_Item_ID "
 
-            Dim dt As DataTable
-            dt = (New DALReports).GetDataTable(str)
-            Return dt
+            Return (New DALReports).GetDataTable(str)
         Catch ex As Exception
             Throw ex
         End Try
