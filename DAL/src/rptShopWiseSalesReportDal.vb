@@ -36,8 +36,7 @@ Public Class rptShopWiseSalesReportDal
                 sb.AppendLine(" )Sales Group by shopname order by shopname ")
             End If
             Dim db As New ShopSalesReportDAL
-            Dim table As DataTable = db.GetRecords(sb.ToString)
-            Return table
+            Return db.GetRecords(sb.ToString)
         Catch ex As Exception
             Throw ex
         End Try
