@@ -1772,8 +1772,7 @@ Public Class PhysicalAuditDAL
     Function GetClosingStockByDate_SP_Stock(ByVal intShopId As Integer, ByVal dtStockDate As DateTime) As DataTable
         Try
             Dim objAtsSnapshot As New AtsInventorySnapshotDal
-            Dim OpeningStockDt As DataTable = objAtsSnapshot.GetRecords(dtStockDate.Date & " 11:59:59 PM", intShopId, " tblDefProductPrice.end_date Is Null", "PhyAudit", False)
-            Return OpeningStockDt
+            Return objAtsSnapshot.GetRecords(dtStockDate.Date & " 11:59:59 PM", intShopId, " tblDefProductPrice.end_date Is Null", "PhyAudit", False)
         Catch ex As Exception
         End Try
     End Function
