@@ -21,7 +21,7 @@ Partial Public Class GRNDAL
         Dim GLLoadingExpAccID As Integer
         Dim GLFreightExpAccID As Integer
         Dim GLOtherExpAccID As Integer
-        Dim flag As Boolean
+        Dim blnResult As Boolean
         Dim currentLineItemID As Integer = 0
         Dim ProductItemList As String = String.Empty
         Dim DebitUnbalanced As Double = 0.0
@@ -66,8 +66,8 @@ Partial Public Class GRNDAL
             ' must add up to.
             CreditUnbalanced += objIntegration.cr_Amount
 
-            flag = objIntegration.funSaveVoucherDetail(trans)
-            If flag = False Then
+            blnResult = objIntegration.funSaveVoucherDetail(trans)
+            If blnResult = False Then
                 funDetailInsertion = False
                 Exit Function
             End If
@@ -125,9 +125,9 @@ Partial Public Class GRNDAL
                 End If
                 objIntegration.Mode = "Save"
                 DebitUnbalanced += objIntegration.dr_Amount
-                flag = objIntegration.funSaveVoucherDetail(trans)
+                blnResult = objIntegration.funSaveVoucherDetail(trans)
 
-                If flag = True Then
+                If blnResult = True Then
                     ' After the single stock debit, this jumps past the per-line-item section to
                     ' the tax and expense lines, which both paths share.
                     GoTo GoToLabel
@@ -228,9 +228,9 @@ Partial Public Class GRNDAL
                 ' Only one voucher line is saved per distinct line item, after all of its product
                 ' rows are summed. The fields set inside the loop above are overwritten on every
                 ' pass.
-                flag = objIntegration.funSaveVoucherDetail(trans)
+                blnResult = objIntegration.funSaveVoucherDetail(trans)
 
-                If flag = False Then
+                If blnResult = False Then
                     funDetailInsertion = False
                     Exit Function
                 End If
@@ -260,8 +260,8 @@ GoToLabel:
                 End If
                 objIntegration.Mode = "Save"
                 DebitUnbalanced += objIntegration.dr_Amount
-                flag = objIntegration.funSaveVoucherDetail(trans)
-                If flag = False Then
+                blnResult = objIntegration.funSaveVoucherDetail(trans)
+                If blnResult = False Then
                     funDetailInsertion = False
                     Exit Function
                 End If
@@ -287,8 +287,8 @@ GoToLabel:
                 objIntegration.Mode = "Save"
 
                 DebitUnbalanced += objIntegration.dr_Amount
-                flag = objIntegration.funSaveVoucherDetail(trans)
-                If flag = False Then
+                blnResult = objIntegration.funSaveVoucherDetail(trans)
+                If blnResult = False Then
                     funDetailInsertion = False
                     Exit Function
                 End If
@@ -314,8 +314,8 @@ GoToLabel:
                 objIntegration.Mode = "Save"
 
                 DebitUnbalanced += objIntegration.dr_Amount
-                flag = objIntegration.funSaveVoucherDetail(trans)
-                If flag = False Then
+                blnResult = objIntegration.funSaveVoucherDetail(trans)
+                If blnResult = False Then
                     funDetailInsertion = False
                     Exit Function
                 End If
@@ -340,8 +340,8 @@ GoToLabel:
                 End If
                 objIntegration.Mode = "Save"
                 DebitUnbalanced += objIntegration.dr_Amount
-                flag = objIntegration.funSaveVoucherDetail(trans)
-                If flag = False Then
+                blnResult = objIntegration.funSaveVoucherDetail(trans)
+                If blnResult = False Then
                     funDetailInsertion = False
                     Exit Function
                 End If
