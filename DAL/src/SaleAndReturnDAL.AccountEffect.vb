@@ -20,7 +20,7 @@ Partial Public Class SaleAndReturnDAL
     ''' shop's last closing. It returns True after posting. The early exits return without setting a value, so
     ''' the result is Nothing there.
     ''' </summary>
-    Public Function SaveSnRAcEffect(ByRef Trans As SqlTransaction, ByVal objSaleAndReturn As Model.SaleAndReturn, Optional ByVal MyAction As EnumActions = 1)
+    Public Function SaveSnRAcEffect(ByRef Trans As SqlTransaction, ByVal objSaleAndReturn As Model.SaleAndReturn, Optional ByVal MyAction As EnumActions = EnumActions.Save)
 
         Dim CashSalesAccountID As Long
         Dim CustomerAccountID As Long
