@@ -95,7 +95,7 @@ Partial Public Class GRNDAL
                     Dim objMCommon As New CommonDAL()
                     objMCommon.SaveCustomerAndVendorAccounts(obj, trans, False)
                 Else
-                    obj.Action = 3
+                    obj.Action = EnumAction.Delete
                     Dim objMCommon As New CommonDAL()
                     objMCommon.SaveCustomerAndVendorAccounts(obj, trans, False)
                 End If
