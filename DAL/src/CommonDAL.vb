@@ -147,9 +147,9 @@ Public Class CommonDAL
             Dim strSQL As String = String.Empty
             ' Balance maintenance runs before the row changes for action 2, and for action 3 it
             ' runs with IsEntityDeleting set.
-            If objModel.Action = 2 Then
+            If objModel.Action = Utility.DatabaseAction.Update Then
                 MaintainShopAccountBalanceForEntityAccounts(objModel, trans)
-            ElseIf objModel.Action = 3 Then ''"if entity transaction is deleting "
+            ElseIf objModel.Action = Utility.DatabaseAction.Delete Then ''"if entity transaction is deleting "
                 objModel.IsEntityDeleting = True
                 MaintainShopAccountBalanceForEntityAccounts(objModel, trans)
             End If
