@@ -1019,7 +1019,7 @@ Public Class STRProcessDAL
     Private Sub CheckAlowingOfTransactionConcernsToPhysicalAuditDate(ByVal ShopID As Integer, ByVal CheckDate As Date, ByVal trans As SqlClient.SqlTransaction)
         Try
             Dim blnAllowConfig As Boolean
-            Dim dtCheckPhysicalCheck As Boolean = False
+            Dim blnPhysicalCheckFound As Boolean = False
             Dim dttCheckPhysicalCheckdate As Date
             blnChargeWastage = False
             blnAllowSaving = True
@@ -1031,14 +1031,14 @@ Public Class STRProcessDAL
             Dim r As DataRow = objreports.ReturnDataRow(SQL, trans)
             If Not (r Is Nothing) Then
                 If IsDBNull(r.Item("Check_Date")) Then
-                    dtCheckPhysicalCheck = False
+                    blnPhysicalCheckFound = False
                 Else
                     dttCheckPhysicalCheckdate = CDate(r.Item("Check_Date"))
-                    dtCheckPhysicalCheck = True
+                    blnPhysicalCheckFound = True
                 End If
             End If
 
-            If dtCheckPhysicalCheck = True Then
+            If blnPhysicalCheckFound = True Then
                 If CheckDate <= dttCheckPhysicalCheckdate Then
                     SQL = "SELECT config_value From tblRCMSConfiguration WHERE (config_name = 'AllowTransBeforePhysical')"
                     objreports = New DAL.DALReports()
