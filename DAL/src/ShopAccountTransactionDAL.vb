@@ -335,7 +335,7 @@ Public Class ShopAccountTransactionDAL
 
     Public Function GetDailyQuantity(ByVal dated As Date, ByVal intShopID As Integer) As Integer
         Dim sqlDailyQty As String
-        Dim dblDailyQty As Integer
+        Dim intDailyQty As Integer
         Try
 
 
@@ -353,8 +353,8 @@ Public Class ShopAccountTransactionDAL
 
             ' With no sales that day the scalar is Nothing, and Convert.ToInt16 turns that into 0.
             ' A daily total above 32767 throws OverflowException.
-            dblDailyQty = Convert.ToInt16(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, sqlDailyQty, Nothing))
-            Return dblDailyQty
+            intDailyQty = Convert.ToInt16(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, sqlDailyQty, Nothing))
+            Return intDailyQty
         Catch ex As Exception
             Throw ex
         End Try
