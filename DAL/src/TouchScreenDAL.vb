@@ -245,9 +245,9 @@ Public Class TouchScreenDAL
         Try
             Dim selectSQL As String
             selectSQL = "SELECT  Product_code as [Product Code],item_name As [Product Name], '' as [Touch Product Name], '' as [Touch Product Order] FROM tblDefProducts Where Product_code = @ProductCode"
-            Dim dt As New SqlDataAdapter(selectSQL, SQLHelper.CON_STR)
-            dt.SelectCommand.Parameters.AddWithValue("@ProductCode", If(Product_Code, ""))
-            dt.Fill(Dtcheckin2)
+            Dim da As New SqlDataAdapter(selectSQL, SQLHelper.CON_STR)
+            da.SelectCommand.Parameters.AddWithValue("@ProductCode", If(Product_Code, ""))
+            da.Fill(Dtcheckin2)
             Return Dtcheckin2
         Catch ex As Exception
             Throw ex
@@ -275,8 +275,8 @@ Public Class TouchScreenDAL
             If GroupId <> 0 Then
                 selectSQL = selectSQL + " Where tblDefTouchGroupProduct.touch_group_id= " & GroupId
             End If
-            Dim dt As New SqlDataAdapter(selectSQL, SQLHelper.CON_STR)
-            dt.Fill(Dtcheckin2)
+            Dim da As New SqlDataAdapter(selectSQL, SQLHelper.CON_STR)
+            da.Fill(Dtcheckin2)
             Return Dtcheckin2
         Catch ex As Exception
             Throw ex
@@ -295,8 +295,8 @@ Public Class TouchScreenDAL
                 " WHERE     (dbo.tblDefTouchGroupProduct.Touch_Group_ID = " & GroupId & ")"
 
 
-        Dim dt As New SqlDataAdapter(selectSQL, SQLHelper.CON_STR)
-        dt.Fill(Dtcheckin2)
+        Dim da As New SqlDataAdapter(selectSQL, SQLHelper.CON_STR)
+        da.Fill(Dtcheckin2)
         Return Dtcheckin2
     End Function
     Public Function DeleteProducts(ByVal GroupId As Integer)
