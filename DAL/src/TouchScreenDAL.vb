@@ -301,17 +301,17 @@ Public Class TouchScreenDAL
     End Function
     Public Function DeleteProducts(ByVal GroupId As Integer)
         Dim Dtcheckin As New DataTable
-        Dim strSql As SqlCommand
-        strSql = New SqlCommand
-        strSql.CommandText = "Delete from tblDefTouchGroupProduct Where Touch_Group_ID='" & GroupId & "'"
+        Dim cmdDelete As SqlCommand
+        cmdDelete = New SqlCommand
+        cmdDelete.CommandText = "Delete from tblDefTouchGroupProduct Where Touch_Group_ID='" & GroupId & "'"
 
-        strSql.CommandType = CommandType.Text
-        strSql.Connection = New SqlConnection(SQLHelper.CON_STR)
-        strSql.Connection.Open()
+        cmdDelete.CommandType = CommandType.Text
+        cmdDelete.Connection = New SqlConnection(SQLHelper.CON_STR)
+        cmdDelete.Connection.Open()
         Try
-            strSql.ExecuteNonQuery()
+            cmdDelete.ExecuteNonQuery()
         Finally
-            strSql.Connection.Close()
+            cmdDelete.Connection.Close()
         End Try
     End Function
 End Class
