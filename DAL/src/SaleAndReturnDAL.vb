@@ -129,14 +129,14 @@ Partial Public Class SaleAndReturnDAL
 
     Private Function GetCustomerCreditLimit(ByVal pvCustomerID As Integer) As Long
         Try
-            Dim _dblCreditLimit As Integer
+            Dim intCreditLimit As Integer
             Dim strSQL As String = "SELECT credit_limit From tblMemberInfo " & _
                                    "Where (member_id = " & pvCustomerID & ")"
             Dim dr As SqlDataReader = SQLHelper.ExecuteReader(SQLHelper.CON_STR, CommandType.Text, strSQL, Nothing)
             Using (dr)
                 If (dr.Read()) Then
-                    _dblCreditLimit = Convert.ToInt32(dr(0))
-                    Return _dblCreditLimit
+                    intCreditLimit = Convert.ToInt32(dr(0))
+                    Return intCreditLimit
                 End If
                 Return -1
             End Using
