@@ -314,7 +314,7 @@ next1:
         Dim i As Integer
         Dim blnEmpty As Boolean
         Dim Cnt As Integer
-        Dim boolColumn, j, intSumOn As Integer
+        Dim intColumn, j, intSumOn As Integer
         Dim dtTemp1 As New DataTable
         dtTemp1 = objDt.Clone()
 
@@ -336,8 +336,8 @@ next1:
 
             If blnClosing = True Then
                 If intShow = 0 Then ' delete empty rows
-                    For boolColumn = intSumOn To Cnt
-                        If Val(objDt.Rows(i)(boolColumn) & "") = 0 Then
+                    For intColumn = intSumOn To Cnt
+                        If Val(objDt.Rows(i)(intColumn) & "") = 0 Then
                             blnEmpty = False
                         Else
                             blnEmpty = True
@@ -367,8 +367,8 @@ next1:
                 End If
             Else
                 If intShow = 0 Then ' delete empty rows
-                    For boolColumn = intSumOn To Cnt
-                        If Val(objDt.Rows(i)(boolColumn) & "") = 0 Then
+                    For intColumn = intSumOn To Cnt
+                        If Val(objDt.Rows(i)(intColumn) & "") = 0 Then
                             blnEmpty = False
                         Else
                             blnEmpty = True
