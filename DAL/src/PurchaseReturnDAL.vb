@@ -844,15 +844,15 @@ Public Class PurchaseReturnDAL
                 strOriginalLI = Microsoft.VisualBasic.Right(strOriginalLI, Len(strOriginalLI) - 1)
                 Dim arrSplit() As String = Split(strOriginalLI, ",")
                 Dim strAdded As New ArrayList
-                For strSplit As Integer = 0 To arrSplit.Length - 1
-                    If strAdded.Contains(arrSplit(strSplit).Trim) = False Then
-                        strAdded.Add(arrSplit(strSplit).Trim)
+                For intIndex As Integer = 0 To arrSplit.Length - 1
+                    If strAdded.Contains(arrSplit(intIndex).Trim) = False Then
+                        strAdded.Add(arrSplit(intIndex).Trim)
                     End If
                 Next
                 Dim arr(strAdded.Count - 1) As String
                 strAdded.CopyTo(arr)
-                For strSplit As Integer = 0 To arr.Length - 1
-                    intGLLineItem = CInt(arr(strSplit))
+                For intIndex As Integer = 0 To arr.Length - 1
+                    intGLLineItem = CInt(arr(intIndex))
                     dblDetailAmount = 0
                     For Each objProInve As Model.ProductionInventory In objPR.lstProInventory
                         ProducLineItemtID = GetLineItem(trans, objProInve.Product_Item_ID)
@@ -989,15 +989,15 @@ Public Class PurchaseReturnDAL
                 strOriginalLI = Microsoft.VisualBasic.Right(strOriginalLI, Len(strOriginalLI) - 1)
                 Dim arrSplit() As String = Split(strOriginalLI, ",")
                 Dim strAdded As New ArrayList
-                For strSplit As Integer = 0 To arrSplit.Length - 1
-                    If strAdded.Contains(arrSplit(strSplit).Trim) = False Then
-                        strAdded.Add(arrSplit(strSplit).Trim)
+                For intIndex As Integer = 0 To arrSplit.Length - 1
+                    If strAdded.Contains(arrSplit(intIndex).Trim) = False Then
+                        strAdded.Add(arrSplit(intIndex).Trim)
                     End If
                 Next
                 Dim arr(strAdded.Count - 1) As String
                 strAdded.CopyTo(arr)
-                For strSplit As Integer = 0 To arr.Length - 1
-                    intGLLineItem = CInt(arr(strSplit))
+                For intIndex As Integer = 0 To arr.Length - 1
+                    intGLLineItem = CInt(arr(intIndex))
                     dblDetailAmount = 0
                     For Each objProInve As Model.ProductionInventory In objPR.lstProInventory
                         ProducLineItemtID = GetLineItem(trans, objProInve.Product_Item_ID)
