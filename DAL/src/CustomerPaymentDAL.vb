@@ -132,7 +132,7 @@ Public Class CustomerPaymentDAL
 
     End Function
 
-    Private Function funSaveCustomerAndVendorAccounts(ByRef ObjCustomerPayment As Model.CustomerPayment, ByVal Transdate As Date, ByVal Trans As SqlClient.SqlTransaction, Optional ByVal Transaction_comments As String = "", Optional ByVal Action As Integer = 1, Optional ByVal strTransactionEntity As String = "", Optional ByVal strTransactionMode As Integer = 1) As Boolean
+    Private Function funSaveCustomerAndVendorAccounts(ByRef ObjCustomerPayment As Model.CustomerPayment, ByVal Transdate As Date, ByVal Trans As SqlClient.SqlTransaction, Optional ByVal Transaction_comments As String = "", Optional ByVal Action As Integer = 1, Optional ByVal strTransactionEntity As String = "", Optional ByVal intTransactionMode As Integer = 1) As Boolean
         Try
             ''''Action: Delete=3, Edit=2, Add=1
             'strTransactionEntity: Credit Card=Credit Card,Bank Cheque=Bank Cheque,Customer=Customer
@@ -167,7 +167,7 @@ Public Class CustomerPaymentDAL
             End Using
 
             If Action = 2 Then
-                If strTransactionMode = TransactionMode.Accural Then
+                If intTransactionMode = TransactionMode.Accural Then
                     strSql = "update tblAccountTransactions set " & _
                                     " transaction_date= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                                     " transaction_Time= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
@@ -200,7 +200,7 @@ Public Class CustomerPaymentDAL
                 Dim lnghead As Long
 
 
-                If strTransactionMode = TransactionMode.Accural Then
+                If intTransactionMode = TransactionMode.Accural Then
                     strSql = "insert into tblAccountTransactions " & _
                                 "(shop_id, account_id, transaction_date, amount, " & _
                                 "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
@@ -219,7 +219,7 @@ Public Class CustomerPaymentDAL
                 End If
 
                 lnghead = Convert.ToInt64((SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSql)))
-                If strTransactionMode = TransactionMode.Accural Then
+                If intTransactionMode = TransactionMode.Accural Then
                     strSql = "insert into tblAccountTransactions " & _
                                 "(account_record_id , shop_id, account_id, transaction_date, amount, " & _
                                 "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _

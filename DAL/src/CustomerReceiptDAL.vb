@@ -135,7 +135,7 @@ Public Class CustomerReceiptDAL
 #Region "FunSaveCustomerAccounts() "
     Private Function funSaveCustomerAndVendorAccounts(ByRef ObjCustomerReceipt As CustomerReceipt, ByVal Transdate As Date, ByVal Trans As SqlClient.SqlTransaction, _
                                                       Optional ByVal Transaction_comments As String = "", Optional ByVal Action As Integer = 1, Optional ByVal strTransactionEntity As String = "" _
-             , Optional strTransactionMode As Integer = 1) As Boolean
+             , Optional intTransactionMode As Integer = 1) As Boolean
 
         Try
             Dim Ac_id As Long
@@ -162,7 +162,7 @@ Public Class CustomerReceiptDAL
                 End While
             End Using
             If Action = 2 Then
-                If strTransactionMode = Utility.TransactionMode.Accural Then
+                If intTransactionMode = Utility.TransactionMode.Accural Then
                     strSql = "update tblAccountTransactions set " & _
                               " transaction_date= '" & Format(ObjCustomerReceipt.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                               " amount= " & Math.Round(ObjCustomerReceipt.Amount, round_off) & ", " & _
@@ -190,7 +190,7 @@ Public Class CustomerReceiptDAL
             End If
             If Action = 1 Then
                 'insert new record 
-                If strTransactionMode = Utility.TransactionMode.Accural Then
+                If intTransactionMode = Utility.TransactionMode.Accural Then
                     strSql = "insert into tblAccountTransactions (shop_id, account_id, transaction_date, amount, Transaction_Entity," & _
                              " Entity_id, Comments,credit_for,transaction_time,pos_code) values (" & ObjCustomerReceipt.Shop.ShopID & _
                               "," & Ac_id & ", '" & Format(ObjCustomerReceipt.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "',"
