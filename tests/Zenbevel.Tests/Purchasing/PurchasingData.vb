@@ -54,10 +54,9 @@ Friend Module PurchasingData
 
     ''' <summary>The product item (its only size and colour) of a product made by ProductData.</summary>
     Friend Function ProductItemID(ByVal objProduct As Product) As Integer
-        Dim objValue As Object = SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
+        Return CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, _
             "SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = @product_id", _
-            New SqlClient.SqlParameter() {SQLHelper.CreateParameter("@product_id", SqlDbType.Int, objProduct.ProductID)})
-        Return CInt(objValue)
+            New SqlClient.SqlParameter() {SQLHelper.CreateParameter("@product_id", SqlDbType.Int, objProduct.ProductID)}))
     End Function
 
     ''' <summary>An open order of dblQty of one item at dblRate, as frmPurchaseOrder's FillNewModel builds it.</summary>
