@@ -63,7 +63,7 @@ Friend NotInheritable Class CustomerData
             .PaymentMode = intPaymentMode
             .ActivityLog.ShopID = intShopID
             .ActivityLog.UserID = 1
-            .ActivityLog.ScreenTitle = "P6 tests"
+            .ActivityLog.ScreenTitle = "Customer tests"
             .ActivityLog.LogGroup = "Customer Club"
         End With
         Assert.True(New CustomerDAL().Add(objCustomer))
@@ -117,7 +117,7 @@ Friend NotInheritable Class CustomerData
             .PostCode = "POS1"
             .ActivityLog.ShopID = objCustomer.Shop.ShopID
             .ActivityLog.UserID = 1
-            .ActivityLog.ScreenTitle = "P6 tests"
+            .ActivityLog.ScreenTitle = "Customer tests"
             .ActivityLog.LogGroup = "Shop Activities"
         End With
         Return objReceipt

@@ -63,7 +63,7 @@ Friend NotInheritable Class PointOfSaleData
         objHead.Comments = ""
         objHead.ActivityLog.ShopID = -1
         objHead.ActivityLog.UserID = 1
-        objHead.ActivityLog.ScreenTitle = "P5 tests"
+        objHead.ActivityLog.ScreenTitle = "Point of sale tests"
         objHead.ActivityLog.LogGroup = "Definition"
         Assert.True(New AccountHeadDAL().Add(objHead))
     End Sub

@@ -12,7 +12,7 @@ Friend NotInheritable Class ProductData
 
     Friend Shared Function Logged(Of T)(ByVal objModel As T, ByVal objLog As ActivityLog) As T
         objLog.ShopID = -1
-        objLog.ScreenTitle = "P2 tests"
+        objLog.ScreenTitle = "Product tests"
         objLog.LogGroup = "Definition"
         objLog.UserID = 1
         Return objModel

@@ -45,7 +45,7 @@ Friend Module PurchasingData
             .Comments = ""
             .SupplierGLAccount = New GLAccount
             .ActivityLog.ShopID = -1
-            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ScreenTitle = "Purchasing tests"
             .ActivityLog.LogGroup = "Configuration -> Misc"
             .ActivityLog.UserID = 1
         End With
@@ -77,7 +77,7 @@ Friend Module PurchasingData
             .comments = ""
             .shop_id = ShopID
             .ActivityLog.ShopID = ShopID
-            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ScreenTitle = "Purchasing tests"
             .ActivityLog.LogGroup = "Purchase"
             .ActivityLog.UserID = 1
             .PODetail = New PurchaseOrderDetail
@@ -122,7 +122,7 @@ Friend Module PurchasingData
             .GRN_Comment = ""
             .pos_code = ""
             .ActivityLog.ShopID = ShopID
-            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ScreenTitle = "Purchasing tests"
             .ActivityLog.LogGroup = "Purchase"
             .ActivityLog.UserID = 1
             .ProInv = New ProductionInventory

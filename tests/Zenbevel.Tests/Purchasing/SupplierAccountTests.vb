@@ -65,7 +65,7 @@ Public Class SupplierAccountTests
             .ActivityLog = New ActivityLog
             .ActivityLog.LogGroup = "Purchase"
             .ActivityLog.UserID = 1
-            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ScreenTitle = "Purchasing tests"
             .ActivityLog.ShopID = -1
             .SupplierLedger = New SupplierLedger
             .SupplierLedger.Shop = .Shop
@@ -110,7 +110,7 @@ Public Class SupplierAccountTests
             .batch_type = Utility.EnumTransactionType.Return.ToString
             .comments = ""
             .ActivityLog.ShopID = PurchasingData.ShopID
-            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ScreenTitle = "Purchasing tests"
             .ActivityLog.LogGroup = "Purchase"
             .ActivityLog.UserID = 1
             .ProInv = New ProductionInventory
@@ -151,7 +151,7 @@ Public Class SupplierAccountTests
             .User = objUser
             .ActivityLog = New ActivityLog
             .ActivityLog.ShopID = -1
-            .ActivityLog.ScreenTitle = "P3 tests"
+            .ActivityLog.ScreenTitle = "Purchasing tests"
             .ActivityLog.LogGroup = "Purchase"
             .ActivityLog.UserID = 1
         End With

@@ -44,7 +44,7 @@ Friend NotInheritable Class ShopAccountData
     Friend Shared Sub Logged(ByVal objLog As ActivityLog, ByVal intShopID As Integer)
         objLog.ShopID = intShopID
         objLog.UserID = 1
-        objLog.ScreenTitle = "P8 tests"
+        objLog.ScreenTitle = "Shop account tests"
         objLog.LogGroup = "Shop Activities"
     End Sub
 

@@ -11,7 +11,7 @@ Public Class ShopStockAuditTests
         With objAudit
             .ShopStockAuditNo = CInt(ShopStockAuditDAL.GetStockAuditNo())
             .ShopStockAuditDate = Date.Now
-            .Comments = "P7 tests"
+            .Comments = "Stock audit tests"
             .ShopID = intShopID
             .POSCode = "P7"
             .ActivityLog.ShopID = intShopID

@@ -14,7 +14,7 @@ Public Class STRTemplateTests
             .Comments = ""
             .LineItemID = objLineItem.LineItemID
             .ActivityLog.ShopID = -1
-            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.ScreenTitle = "Stock transfer tests"
             .ActivityLog.UserID = 1
             Dim objDetail As New Model.STRTemplateDetail
             objDetail.ShopID = StockTransferData.Shop

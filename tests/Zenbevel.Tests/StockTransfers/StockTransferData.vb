@@ -54,7 +54,7 @@ Friend NotInheritable Class StockTransferData
             .STR_Mode = "OneToMany"
             .RefNo = ""
             .ActivityLog.ShopID = -1
-            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.ScreenTitle = "Stock transfer tests"
             .ActivityLog.LogGroup = "Inventory Mgmt -> Build STR"
             .ActivityLog.UserID = 1
         End With

@@ -30,7 +30,7 @@ Public Class WarehouseTransferTests
             .Comments = ""
             .ShopID = intShop
             .ActivityLog.ShopID = intShop
-            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.ScreenTitle = "Stock transfer tests"
             .ActivityLog.LogGroup = "Shop Activities"
             .ActivityLog.UserID = 1
             Dim objDetail As New WarehouseTransferDetail
@@ -59,7 +59,7 @@ Public Class WarehouseTransferTests
             .Comments = ""
             .ShopID = intShop
             .ActivityLog.ShopID = intShop
-            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.ScreenTitle = "Stock transfer tests"
             .ActivityLog.LogGroup = "Shop Activities"
             .ActivityLog.UserID = 1
             Dim objDetail As New WarehouseTransferDetail
