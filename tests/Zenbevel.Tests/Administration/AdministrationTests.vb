@@ -68,11 +68,11 @@ Public Class AdministrationTests
         AdministrationEnv.SignIn()
         ' A row written with its own identity value leaves the table's counter behind it.
         Dim intHigh As Integer = CInt(AdministrationEnv.Scalar("SELECT ISNULL(MAX(Message_Log_ID), 0) + 50 FROM tblAlertMessages"))
-        AdministrationEnv.Scalar("SET IDENTITY_INSERT tblAlertMessages ON INSERT INTO tblAlertMessages (Message_Log_ID, Message_Title) VALUES (@ID, 'P10 identity') SET IDENTITY_INSERT tblAlertMessages OFF", New SqlParameter("@ID", intHigh))
+        AdministrationEnv.Scalar("SET IDENTITY_INSERT tblAlertMessages ON INSERT INTO tblAlertMessages (Message_Log_ID, Message_Title) VALUES (@ID, 'Test identity') SET IDENTITY_INSERT tblAlertMessages OFF", New SqlParameter("@ID", intHigh))
         SetIdentity("tblAlertMessages")
         Assert.Equal({"Identity column reseed completed successfully."}, AdministrationEnv.Messages.ToArray())
         ' The counter is set to the highest value, so the next row comes right after it.
-        Dim intNext As Integer = CInt(AdministrationEnv.Scalar("INSERT INTO tblAlertMessages (Message_Title) VALUES ('P10 identity') SELECT SCOPE_IDENTITY()"))
+        Dim intNext As Integer = CInt(AdministrationEnv.Scalar("INSERT INTO tblAlertMessages (Message_Title) VALUES ('Test identity') SELECT SCOPE_IDENTITY()"))
         Assert.Equal(intHigh + 1, intNext)
     End Sub
 
@@ -123,7 +123,7 @@ Public Class AdministrationTests
     <Fact>
     Public Sub WebstoreDeploymentRunsItsScriptsInOrder()
         AdministrationEnv.SignIn()
-        Dim strMark As String = TestHelpers.Unique("P10 webstore ")
+        Dim strMark As String = TestHelpers.Unique("Test webstore ")
         Dim colScripts As New Dictionary(Of String, String)
         colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
         colScripts("2_log.sql") = "UPDATE tblSSB_ErrorLog SET MessageBody = MessageBody + '2' WHERE ErrMsg = '" & strMark & "'"
@@ -136,7 +136,7 @@ Public Class AdministrationTests
     <Fact>
     Public Sub WebstoreDeploymentRunsNothingWhenAScriptIsMissing()
         AdministrationEnv.SignIn()
-        Dim strMark As String = TestHelpers.Unique("P10 webstore ")
+        Dim strMark As String = TestHelpers.Unique("Test webstore ")
         Dim colScripts As New Dictionary(Of String, String)
         colScripts("1_log.sql") = "INSERT INTO tblSSB_ErrorLog (ErrMsg, MessageBody) VALUES ('" & strMark & "', '1')"
         Dim dtList As DataTable = Deploy({"1_log.sql", "2_missing.sql"}, colScripts)

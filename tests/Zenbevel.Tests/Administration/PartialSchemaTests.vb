@@ -29,7 +29,7 @@ Public Class PartialSchemaTests
             AdministrationEnv.Scalar("INSERT INTO tblPurchaseOrders (shop_id, po_date, po_no) VALUES (@Shop, '2031-05-11', 1)", New SqlParameter("@Shop", ShopID))
             For intLog As Integer = 1 To 4
                 AdministrationEnv.Scalar("INSERT INTO tblSQLLog (time_stamp, sql_type, table_name, sql_statement, shop_id, user_id) VALUES (GETDATE(), 'INSERT', 'tblP10', @Sql, @Shop, 1)", _
-                              New SqlParameter("@Sql", TestHelpers.Unique("P10 log ")), New SqlParameter("@Shop", ShopID))
+                              New SqlParameter("@Sql", TestHelpers.Unique("Test log ")), New SqlParameter("@Shop", ShopID))
             Next
             For Each strTable As String In New String() {"tblDefShops", "tblSecurityForm", "tblRCMSConfiguration", "tblPurchaseOrders"}
                 Counts(strTable) = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM " & strTable))
@@ -148,7 +148,7 @@ Public Class PartialSchemaTests
     <Fact>
     Public Sub ConfigurationTransferCopiesFromTheOtherDatabase()
         Dim strSource As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
-        Dim strOnlyHere As String = TestHelpers.Unique("P10 gender ")
+        Dim strOnlyHere As String = TestHelpers.Unique("Test gender ")
         AdministrationEnv.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'P10', 99)")
         Dim intGenders As Integer = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM cboProductGender"))
         Dim strConStr As String = SQLHelper.CON_STR

@@ -126,7 +126,7 @@ Public Class ReplicationTests
     <Fact>
     Public Sub DataTransferReportShowsEachAgentsLatestSession()
         AdministrationEnv.SignIn()
-        Dim strPublication As String = TestHelpers.Unique("P10 publication ")
+        Dim strPublication As String = TestHelpers.Unique("Test publication ")
         Dim strDistribution As String = AdministrationEnv.ConnectionTo("distribution")
         Dim intAgent As Integer = CInt(SQLHelper.ExecuteScaler(strDistribution, CommandType.Text, "INSERT INTO MSmerge_agents (name, publication) VALUES (@Pub, @Pub) SELECT SCOPE_IDENTITY()", New SqlParameter() {New SqlParameter("@Pub", strPublication)}))
         For intInserts As Integer = 1 To 2
@@ -151,7 +151,7 @@ Public Class ReplicationReportTests
     <Fact>
     Public Sub ErrorLogListsTheLoggedErrors()
         AdministrationEnv.SignIn()
-        Dim strError As String = TestHelpers.Unique("P10 broker error ")
+        Dim strError As String = TestHelpers.Unique("Test broker error ")
         AdministrationEnv.Scalar("INSERT INTO tblSSB_ErrorLog (ErrMsg, TimeStamp, MessageBody, ConversationHandler) VALUES (@Msg, GETDATE(), 'body', 'handler')", New SqlParameter("@Msg", strError))
         Using frm As New Zenbevel.rptReplicationErrorLog
             frm.Show()

@@ -28,13 +28,13 @@ Friend NotInheritable Class CustomerData
         Dim strCode As String = CStr(CInt(Scalar("SELECT ISNULL(MAX(shop_id), 0) FROM tblDefShops")) + 100)
         Return CInt(Scalar("INSERT INTO tblDefShops (shop_code, shop_name, shop_group_id, sort_order, ownership, shop_type, city_id, opening_date, ShopMembershipCode, last_membership_no) " & _
                            "VALUES (@Code, @Name, 2, 99, 1, 1, 1, '2024-01-01', @Code, 1) SELECT SCOPE_IDENTITY()", _
-                           New SqlParameter("@Code", strCode), New SqlParameter("@Name", Unique("P6 shop "))))
+                           New SqlParameter("@Code", strCode), New SqlParameter("@Name", Unique("Test shop "))))
     End Function
 
     Friend Shared Function NewType(ByVal dblDiscount As Double) As Integer
         Return CInt(Scalar("INSERT INTO tblDefMemberTypes (field_name, field_code, discount_percentage, percentage_code, comments, sort_order, default_type, EarningPointsPercentage) " & _
                            "VALUES (@Name, @Name, @Discount, '1', '', 1, 0, 0) SELECT SCOPE_IDENTITY()", _
-                           New SqlParameter("@Name", Unique("P6 type ")), New SqlParameter("@Discount", dblDiscount)))
+                           New SqlParameter("@Name", Unique("Test type ")), New SqlParameter("@Discount", dblDiscount)))
     End Function
 
     ''' <summary>A customer saved through CustomerDAL.Add as the customer screen fills it (credit ones with their opening balance, dated the day before; the fee paid as intPaymentMode says).</summary>
@@ -46,7 +46,7 @@ Friend NotInheritable Class CustomerData
             .MemberTypeID = NewType(5)
             .StartDate = Date.Now
             .ExpiryDate = Date.Today.AddYears(1)
-            .MemberName = Unique("P6 customer ")
+            .MemberName = Unique("Test customer ")
             .country = "Pakistan"
             .PhoneMobile = "03001234567"
             .status = "Applied"
@@ -113,7 +113,7 @@ Friend NotInheritable Class CustomerData
             .PaymentTypeID = Utility.Utility.PaymentType.Cash
             .BankName = ""
             .ChequeNo = ""
-            .Comments = "P6 receipt"
+            .Comments = "Test receipt"
             .PostCode = "POS1"
             .ActivityLog.ShopID = objCustomer.Shop.ShopID
             .ActivityLog.UserID = 1

@@ -21,7 +21,7 @@ Public Class AlterationTests
             .OrderNo = intRefNo
             .OrderDate = Date.Today
             .DeliveryDate = Date.Today.AddDays(7)
-            .CustomerName = "P5 customer"
+            .CustomerName = "Test customer"
             .CustomerAddress = ""
             .CustomerContactNo = ""
             .TotalAmount = 900
@@ -60,7 +60,7 @@ Public Class AlterationTests
         StockAuditData.SignIn("shop", StockAuditData.NewShop())
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
-        Dim strName As String = TestHelpers.Unique("P5 ")
+        Dim strName As String = TestHelpers.Unique("Test ")
         Using frm As New Zenbevel.frmAlteration
             frm.Show()
             Dim btnSave As Button = Ctl(Of Button)(frm, "btnSave")

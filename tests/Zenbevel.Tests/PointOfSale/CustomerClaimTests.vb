@@ -20,7 +20,7 @@ Public Class CustomerClaimTests
         With objClaim
             .ERFNO = CStr(intERF)
             .IssueDate = Date.Today
-            .Comments = "P5 claim"
+            .Comments = "Test claim"
             .ProductInfo.Add(objClaimed)
             .ActivityLog.UserID = 1
         End With

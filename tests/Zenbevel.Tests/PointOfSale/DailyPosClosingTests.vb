@@ -17,7 +17,7 @@ Public Class DailyPosClosingTests
             .SDRDate = dtClosing
             .UpdatedOn = dtClosing
             .TransactionDate = dtClosing
-            .Message = "P5 closing " & Guid.NewGuid().ToString("N").Substring(0, 6)
+            .Message = "Test closing " & Guid.NewGuid().ToString("N").Substring(0, 6)
             .ShiftName = "00001"
             .ActivityLog.UserID = 1
             ' As frmPOSCashFlow.Save fills it: 10 the opening balance, Other the counted cash, 100
@@ -54,7 +54,7 @@ Public Class DailyPosClosingTests
                 .SDRDate = Date.Now.AddHours(-intHour)
                 .UpdatedOn = .SDRDate
                 .TransactionDate = .SDRDate
-                .Message = TestHelpers.Unique("P5 closing ")
+                .Message = TestHelpers.Unique("Test closing ")
                 .ShiftName = "00001"
                 .ActivityLog.UserID = 1
             End With

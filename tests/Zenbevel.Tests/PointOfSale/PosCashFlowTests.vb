@@ -11,7 +11,7 @@ Public Class PosCashFlowTests
         Dim objModel As New ModelDailyCashFlow
         With objModel
             .Shop.ShopID = PointOfSaleData.ShopID()
-            .PosMsg = "P5 test"
+            .PosMsg = "Test"
             .PhysicalCash1000 = int1000
             .PhysicalCash100 = int100
             .PhysicalCashOther = dblOther

@@ -68,7 +68,7 @@ Public Class InventorySnapshotTests
         End Using
         Dim strCode As String = ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts INNER JOIN tblProductItem ON tblProductItem.Product_ID = tblDefProducts.Product_ID WHERE Product_Item_ID = " & intItem).ToString
         Assert.Contains("] 1 rows", strText)
-        Assert.Contains(strCode & "-M-RD,P8 product,Medium,Red,-3.00,100.00,-300", strText)
+        Assert.Contains(strCode & "-M-RD,Test product,Medium,Red,-3.00,100.00,-300", strText)
     End Sub
 
 End Class

@@ -34,7 +34,7 @@ Public Class ProductSpecificationsReportTests
         End Try
 
         Assert.Contains("[Table Product] 1 rows", strText)
-        Assert.Contains("," & ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intChosen).ToString & ",P8 product,", strText)
+        Assert.Contains("," & ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intChosen).ToString & ",Test product,", strText)
         Assert.DoesNotContain(ShopAccountData.Scalar("SELECT Product_number FROM tblDefProducts WHERE Product_ID = " & intOther).ToString, strText)
     End Sub
 

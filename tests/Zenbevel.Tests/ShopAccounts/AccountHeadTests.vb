@@ -8,7 +8,7 @@ Public Class AccountHeadTests
     <Fact>
     Public Sub HeadIsSavedAndListedWithItsType()
         ShopAccountData.LoadConfiguration()
-        Dim objHead As AccountHead = ShopAccountData.HeadModel(TestHelpers.Unique("P8 head "), "Expense")
+        Dim objHead As AccountHead = ShopAccountData.HeadModel(TestHelpers.Unique("Test head "), "Expense")
         Assert.True(New AccountHeadDAL().IsValidateForSave(objHead))
         Assert.True(New AccountHeadDAL().Add(objHead))
 
@@ -26,7 +26,7 @@ Public Class AccountHeadTests
         objSameName.AccountCode = TestHelpers.Unique("C")
         Assert.Equal(Utility.Utility.gstrMsgDuplicateName, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameName)).Message)
 
-        Dim objSameCode As AccountHead = ShopAccountData.HeadModel(TestHelpers.Unique("P8 head "), "Income")
+        Dim objSameCode As AccountHead = ShopAccountData.HeadModel(TestHelpers.Unique("Test head "), "Income")
         objSameCode.AccountCode = objHead.AccountCode
         Assert.Equal(Utility.Utility.gstrMsgDuplicateCode, Assert.Throws(Of Exception)(Function() New AccountHeadDAL().IsValidateForSave(objSameCode)).Message)
 

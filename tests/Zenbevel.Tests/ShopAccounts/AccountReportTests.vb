@@ -29,7 +29,7 @@ Public Class AccountReportTests
     <Fact>
     Public Sub CreditCardBankReportSumsTheShopsCardSalesByCard()
         Dim intShopID As Integer = ShopAccountData.NewShop()
-        Dim strCard As String = TestHelpers.Unique("P8 card ")
+        Dim strCard As String = TestHelpers.Unique("Test card ")
         Dim intCard As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefCreditCards (field_name, field_code, sort_order) VALUES ('" & strCard & "', 'C', 1) SELECT SCOPE_IDENTITY()"))
         Dim intLineItem As Integer
         Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)

@@ -6,11 +6,11 @@ Imports Model
 Public Class GLAccountsConfigTests
 
     Private Function NewSupplier() As Integer
-        Return CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & TestHelpers.Unique("P8 supplier ") & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
+        Return CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & TestHelpers.Unique("Test supplier ") & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
     End Function
 
     Private Function NewGLAccount(ByVal strCode As String) As Integer
-        Return CInt(ShopAccountData.Scalar("INSERT INTO tblGlCOAMainSubSubDetail (detail_code, detail_title, main_sub_sub_id) VALUES ('" & strCode & "', 'P8 GL account', 1) SELECT SCOPE_IDENTITY()"))
+        Return CInt(ShopAccountData.Scalar("INSERT INTO tblGlCOAMainSubSubDetail (detail_code, detail_title, main_sub_sub_id) VALUES ('" & strCode & "', 'Test GL account', 1) SELECT SCOPE_IDENTITY()"))
     End Function
 
     ''' <summary>The supplier grid's changed row as FillModel collects it.</summary>

@@ -8,12 +8,12 @@ Public Class ReceivablePayableTests
     <Fact>
     Public Sub BalancesSinceTheLastClosingsAreWritten()
         Dim intShopID As Integer = ShopAccountData.NewShop()
-        Dim strCustomer As String = TestHelpers.Unique("P8 customer ")
+        Dim strCustomer As String = TestHelpers.Unique("Test customer ")
         Dim intMember As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblMemberInfo (member_no, shop_id, member_name, allow_credit) VALUES (1, " & intShopID & ", '" & strCustomer & "', 1) SELECT SCOPE_IDENTITY()"))
         ShopAccountData.Scalar("INSERT INTO tblMemberClosing (member_id, closing_date, closing_balance, shop_id) VALUES (" & intMember & ", '" & Format(Date.Today.AddDays(-10), "yyyy-MM-dd") & "', 1000, " & intShopID & ")")
         ShopAccountData.Scalar("INSERT INTO tblSales (shop_id, sale_id, sale_date, member_id, isCreditSale, pos_code, NT_amount) VALUES (" & intShopID & ", 1, '" & Format(Date.Today.AddDays(-2), "yyyy-MM-dd") & "', " & intMember & ", 1, 'POS1', 500)")
         ShopAccountData.Scalar("INSERT INTO tblMemberReceipts (transaction_type, shop_id, member_id, amount, transaction_date) VALUES ('CustReceipt', " & intShopID & ", " & intMember & ", 300, '" & Format(Date.Today.AddDays(-1), "yyyy-MM-dd") & "')")
-        Dim strSupplier As String = TestHelpers.Unique("P8 supplier ")
+        Dim strSupplier As String = TestHelpers.Unique("Test supplier ")
         Dim intSupplier As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & strSupplier & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
         ShopAccountData.Scalar("INSERT INTO tblSupplierClosingBalance (supplier_id, closing_date, closing_balance) VALUES (" & intSupplier & ", '" & Format(Date.Today.AddDays(-10), "yyyy-MM-dd") & "', 300)")
         Dim intInvoice As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'P8', 2000, 0, 'Credit', 0) SELECT SCOPE_IDENTITY()"))
@@ -42,7 +42,7 @@ Public Class ReceivablePayableTests
     <Fact>
     Public Sub CreditInvoiceWithoutAdjustmentCountsAndTheNetIsThePayableAlone()
         Dim intShopID As Integer = ShopAccountData.NewShop()
-        Dim strSupplier As String = TestHelpers.Unique("P8 supplier ")
+        Dim strSupplier As String = TestHelpers.Unique("Test supplier ")
         Dim intSupplier As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & strSupplier & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
         ShopAccountData.Scalar("INSERT INTO tblSupplierClosingBalance (supplier_id, closing_date, closing_balance) VALUES (" & intSupplier & ", '" & Format(Date.Today.AddDays(-10), "yyyy-MM-dd") & "', 300)")
         ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'P8', 2000, NULL, 'Credit', 0)")

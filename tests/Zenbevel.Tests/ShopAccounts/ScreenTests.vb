@@ -17,7 +17,7 @@ Public Class ScreenTests
             frm.Show()
             TestHelpers.Ctl(Of ComboBox)(frm, "cboChargeToAccount").SelectedValue = objExpense.AccountID
             TestHelpers.Ctl(Of TextBox)(frm, "txtAmount").Text = "250"
-            TestHelpers.Ctl(Of TextBox)(frm, "txtComments").Text = "P8 screen"
+            TestHelpers.Ctl(Of TextBox)(frm, "txtComments").Text = "Test screen"
             frm.Save()
         End Using
         Assert.Empty(ShopAccountForms.Messages)
@@ -43,7 +43,7 @@ Public Class ScreenTests
     Public Sub HeadSavedFromTheScreenAndSystemHeadsReadOnly()
         Dim intShopID As Integer = ShopAccountData.NewShop()
         ShopAccountForms.SignIn(intShopID)
-        Dim strName As String = TestHelpers.Unique("P8 screen head ")
+        Dim strName As String = TestHelpers.Unique("Test screen head ")
         Using frm As New Zenbevel.frmDefAccountHeads
             frm.Show()
             frm.ReSetControls()

@@ -15,7 +15,7 @@ Public Class ShopAccountClosingTests
             .TransactionTime = dtWhen
             .ClosingBalance = dblBalance
             .CashDifference = dblDifference
-            .Comments = "P8 closing"
+            .Comments = "Test closing"
             .FranchiseClosingPayableToHO = New ShopAccountClosingDAL().OpeningPayableToHO
         End With
         ShopAccountData.Logged(objClosing.ActivityLog, intShopID)

@@ -10,7 +10,7 @@ Public Class ShopAccountTransactionTests
     Public Sub EntryIsListedInTheShopsCashDetails()
         Dim intShopID As Integer = ShopAccountData.NewShop()
         Dim objHead As AccountHead = ShopAccountData.NewHead("Income", intShopID)
-        Dim objEntry As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, 275, Date.Now, "P8 entry")
+        Dim objEntry As ShopAccountTransaction = ShopAccountData.AddEntry(intShopID, objHead.AccountID, 275, Date.Now, "Test entry")
 
         Dim dtDetails As DataTable = New ShopAccountTransactionDAL().GetCashTransDetails(Date.Now, intShopID, False, "POS1")
         Dim drEntry() As DataRow = dtDetails.Select("account_record_id = " & objEntry.AccountRecordID)

@@ -24,7 +24,7 @@ Public Class AuditSessionTests
         Dim objShop As New StockAuditShop
         objShop.SaveCount(0, 0)
         Dim intPCheckID As Integer = CInt(New PhysicalAuditDAL().GetExistingPhysicalInventory(objShop.ShopID, Date.Today).Rows(0)("pcheck_id"))
-        Dim strFolder As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "\PhysicalSession")
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("Audit") & "\PhysicalSession")
         Directory.CreateDirectory(strFolder)
         Dim strPrefix As String = strFolder & "\" & intPCheckID & "_" & objShop.ShopID & "_001_"
         Dim objDAL As New PhysicalAuditSessionsDAL
@@ -54,7 +54,7 @@ Public Class AuditSessionTests
         objShop.SaveCount(10, 5)
         Dim intPCheckID As Integer = CInt(New PhysicalAuditDAL().GetExistingPhysicalInventory(objShop.ShopID, Date.Today).Rows(0)("pcheck_id"))
         objShop.Implement()
-        Dim strFolder As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "\PhysicalSession")
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("Audit") & "\PhysicalSession")
         Directory.CreateDirectory(strFolder)
         Dim strFile As String = strFolder & "\" & intPCheckID & "_" & objShop.ShopID & "_001_A_O.rtf"
         Assert.True(New PhysicalAuditSessionsDAL().SaveSession(SessionTable("P1", "Shirt", 3.0), strFile))
@@ -64,7 +64,7 @@ Public Class AuditSessionTests
     <Fact>
     Public Sub StockedProductsOutsideTheOpenCountAreLoadedAsASession()
         Dim objShop As New StockAuditShop
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "_Not_In_Physical_Audit_O.rtf")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("Audit") & "_Not_In_Physical_Audit_O.rtf")
         Dim objDAL As New PhysicalAuditSessionsDAL
         Dim dtBefore As DataTable = objDAL.GetProductsNotIncludedInPhyAudit(objShop.ShopID, strFile)
         Assert.Equal(1, dtBefore.Select("Product_Item_ID = " & objShop.ItemA).Length)
@@ -79,7 +79,7 @@ Public Class AuditSessionTests
     Public Sub ProductsStockedOnlyInAnotherShopAreNotLoaded()
         Dim objShop As New StockAuditShop
         Dim objOther As New StockAuditShop
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("P7") & "_Not_In_Physical_Audit_O.rtf")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), TestHelpers.Unique("Audit") & "_Not_In_Physical_Audit_O.rtf")
         Dim dtRows As DataTable = New PhysicalAuditSessionsDAL().GetProductsNotIncludedInPhyAudit(objShop.ShopID, strFile)
         Assert.Equal(1, dtRows.Select("Product_Item_ID = " & objShop.ItemA).Length)
         Assert.Equal(0, dtRows.Select("Product_Item_ID = " & objOther.ItemA).Length)

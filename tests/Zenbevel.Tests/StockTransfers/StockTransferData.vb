@@ -45,7 +45,7 @@ Friend NotInheritable Class StockTransferData
         Dim objSTR As New Model.strBeforeGeneration
         With objSTR
             .Inc_SourceQty = "False"
-            .STR_RefNo = TestHelpers.Unique("P4 ")
+            .STR_RefNo = TestHelpers.Unique("Test ")
             .STRDate = Date.Today
             .STR_Products = dtProducts
             .Destination_Shop = dtShops
