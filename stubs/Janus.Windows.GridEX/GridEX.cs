@@ -896,7 +896,7 @@ namespace Janus.Windows.GridEX
 
         static object ConvertForProperty(object value, Type t)
         {
-            if (value == null || value == DBNull.Value) return Nullable.GetUnderlyingType(t) != null || !t.IsValueType ? (object)DBNull.Value : DBNull.Value;
+            if (value == null || value == DBNull.Value) return DBNull.Value;
             Type u = Nullable.GetUnderlyingType(t) ?? t;
             if (u.IsInstanceOfType(value) || u == typeof(object)) return value;
             object conv = ConvertTo(value, u);
