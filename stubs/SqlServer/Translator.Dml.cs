@@ -70,7 +70,7 @@ public sealed partial class Translator
                 case "sum": case "avg": case "max": case "min": case "stdev": case "stdevp": case "var": case "varp":
                 {
                     var x = A(0);
-                    string arg = x.Type != null && x.Type.IsString && name is "sum" or "avg" ? $"tsql_num({x.Sql})" : x.Type?.Name == "bit" && name is "max" or "min" ? x.Sql : x.Sql;
+                    string arg = x.Type != null && x.Type.IsString && name is "sum" or "avg" ? $"tsql_num({x.Sql})" : x.Sql;
                     string pgName = name switch { "stdev" => "stddev_samp", "stdevp" => "stddev_pop", "var" => "var_samp", "varp" => "var_pop", _ => name };
                     var t = name is "stdev" or "stdevp" or "var" or "varp" ? SqlType.Float : AggType(name, x.Type);
                     if (name == "avg" && x.Type != null && (x.Type.IsInteger || x.Type.Name == "bit")) return new Ex($"trunc(avg({distinct}{arg}){over})::int", SqlType.Int);
