@@ -157,8 +157,6 @@ public sealed partial class Translator
 
     // ---------------- coercion ----------------
 
-    static string Num(string sql, SqlType t) => t == null ? sql : sql;
-
     /// <summary>Converts an expression to a type the way SQL Server does implicitly.</summary>
     public string Coerce(Ex e, SqlType target, int style = -1)
     {
