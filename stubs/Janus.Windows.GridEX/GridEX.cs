@@ -1328,7 +1328,7 @@ namespace Janus.Windows.GridEX
             {
                 if (it is DataRowView drv) drv.Delete();
                 else if (list != null && !list.IsReadOnly && !list.IsFixedSize) list.Remove(it);
-                states.Remove(it is DataRowView d2 ? (object)d2.Row : it);
+                states.Remove(it is DataRowView d2 ? d2.Row : it);
             }
             orderDirty = true;
             EnsureOrder();
