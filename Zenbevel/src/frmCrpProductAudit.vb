@@ -315,11 +315,11 @@ Public Class frmCrpProductAudit
     Dim strSQL As String
     Dim strShopIDs As String = String.Empty
     ''' <summary>
-    ''' sngShopID and lngProductItemID are concatenated into the helper queries as bare numbers.
+    ''' intShopID and intProductItemID are concatenated into the helper queries as bare numbers.
     ''' Both must hold the wanted shop and item before a helper is called.
     ''' </summary>
-    Dim sngShopID As Integer
-    Dim lngProductItemID As Integer
+    Dim intShopID As Integer
+    Dim intProductItemID As Integer
     ''' <summary>
     ''' The .NET pattern gives four-digit year, month and day joined by dashes. Where the code wraps
     ''' the result in quotes, SQL Server reads it as a date literal at midnight.
@@ -697,7 +697,7 @@ Public Class frmCrpProductAudit
                 "ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id "
 
         ' Single ids are placed inside IN lists, so each call covers one item and one shop.
-        StrQuery += " WHERE (tblShopProductInventory.Product_Item_ID IN (" & lngProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & sngShopID & "))"
+        StrQuery += " WHERE (tblShopProductInventory.Product_Item_ID IN (" & intProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & intShopID & "))"
 
         Dim obj As New DAL.DALReports
         rsStockBal = obj.GetDataTable(StrQuery)
@@ -833,7 +833,7 @@ Public Class frmCrpProductAudit
         " Production.shop_id = tblShopProductInventory.shop_id AND Production.Product_Item_ID = tblShopProductInventory.Product_Item_ID INNER JOIN tblDefLineItems " & _
                 "ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id "
 
-        strSQL += " WHERE (tblShopProductInventory.Product_Item_ID IN (" & lngProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & sngShopID & "))"
+        strSQL += " WHERE (tblShopProductInventory.Product_Item_ID IN (" & intProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & intShopID & "))"
 
         Dim obj As New DAL.DALReports
         rsStockOut = obj.GetDataTable(strSQL)
@@ -855,13 +855,13 @@ Public Class frmCrpProductAudit
         " FROM tblStrItemAdjustment INNER JOIN tblStrItems ON tblStrItemAdjustment.str_item_id " & _
         "= tblStrItems.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID " & _
         "INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id WHERE " & _
-        "tblStrItems.Product_Item_ID = " & lngProductItemID
+        "tblStrItems.Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (tblStrs.dispatch_date BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ")"
         End If
 
-        strSQL += " AND tblStrs.dispatch_shop_id = " & sngShopID & _
+        strSQL += " AND tblStrs.dispatch_shop_id = " & intShopID & _
         " AND tblStrItemAdjustment.str_Shop_Adj < 0 AND tblStrs.dispatch_status = 'Inventory Adjusted'"
 
 
@@ -888,7 +888,7 @@ Public Class frmCrpProductAudit
                  "tblPhysicalInventoryChecks.check_date  " & _
                  "FROM         tblPhysicalInventoryItems INNER JOIN  tblPhysicalInventoryChecks ON " & _
                  "tblPhysicalInventoryItems.pcheck_id = tblPhysicalInventoryChecks.pcheck_id AND tblPhysicalInventoryItems.shop_id = tblPhysicalInventoryChecks.shop_id  " & _
-                 "WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & lngProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & sngShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND  " & _
+                 "WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & intProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & intShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND  " & _
                  "     (tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity > 0)"
 
 
@@ -916,13 +916,13 @@ Public Class frmCrpProductAudit
         strSQL = "SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, tblSales.sale_date AS Dated, " & _
         "tblSalesLineItems.sale_id AS InvoiceNo, tblSalesLineItems.qty AS Sale_qty" & _
         " FROM tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND " & _
-        "tblSalesLineItems.shop_id = tblSales.shop_id WHERE tblSalesLineItems.is_return_item = 0 AND tblSalesLineItems.Product_Item_ID = " & lngProductItemID
+        "tblSalesLineItems.shop_id = tblSales.shop_id WHERE tblSalesLineItems.is_return_item = 0 AND tblSalesLineItems.Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ") "
         End If
 
-        strSQL += " AND tblSalesLineItems.shop_id = " & sngShopID & " ORDER BY tblSales.sale_date"
+        strSQL += " AND tblSalesLineItems.shop_id = " & intShopID & " ORDER BY tblSales.sale_date"
 
 
         Dim obj As New DAL.DALReports
@@ -944,13 +944,13 @@ Public Class frmCrpProductAudit
         "tblStrs.str_master_id AS MasterStr, tblStrs.str_number, tblStrItems.net_dispatch_qty  AS StrDispatchedQty, " & _
         "tblStrs.str_status, tblStrItems.dispatch_quantity AS OrigionalDispatchedQty" & _
         " FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id WHERE" & _
-        " tblStrItems.Product_Item_ID = " & lngProductItemID
+        " tblStrItems.Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (tblStrs.dispatch_date BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ") "
         End If
 
-        strSQL += " AND tblStrs.dispatch_shop_id = " & sngShopID & _
+        strSQL += " AND tblStrs.dispatch_shop_id = " & intShopID & _
         " AND (tblStrs.dispatch_status = 'Dispatched' OR tblStrs.dispatch_status = 'Inventory Adjusted' OR tblStrs.dispatch_status = 'Inventory Update') ORDER BY tblStrs.dispatch_date, tblStrs.str_master_id, tblStrs.str_number"
 
         Dim obj As New DAL.DALReports
@@ -1087,7 +1087,7 @@ Public Class frmCrpProductAudit
         " Production.shop_id = tblShopProductInventory.shop_id AND Production.Product_Item_ID = tblShopProductInventory.Product_Item_ID INNER JOIN tblDefLineItems " & _
                 "ON tblDefProducts.line_item_id = tblDefLineItems.line_item_id "
 
-        StrQuery += " WHERE (tblShopProductInventory.Product_Item_ID IN (" & lngProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & sngShopID & "))"
+        StrQuery += " WHERE (tblShopProductInventory.Product_Item_ID IN (" & intProductItemID & ")) AND (tblShopProductInventory.shop_id In (" & intShopID & "))"
 
         Dim obj As New DAL.DALReports
         rsStockIn = obj.GetDataTable(StrQuery)
@@ -1109,13 +1109,13 @@ Public Class frmCrpProductAudit
         " FROM tblStrItemAdjustment INNER JOIN tblStrItems ON tblStrItemAdjustment.str_item_id " & _
         "= tblStrItems.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID " & _
         "INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id WHERE " & _
-        "tblStrItems.Product_Item_ID = " & lngProductItemID
+        "tblStrItems.Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (tblStrs.receive_date BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ")"
         End If
 
-        strSQL += " AND tblStrs.dispatch_shop_id = " & sngShopID & _
+        strSQL += " AND tblStrs.dispatch_shop_id = " & intShopID & _
         " AND tblStrItemAdjustment.str_Shop_Adj > 0 AND tblStrs.dispatch_status = 'Inventory Adjusted'"
 
 
@@ -1141,7 +1141,7 @@ Public Class frmCrpProductAudit
                  "tblPhysicalInventoryChecks.check_date  " & _
                  "FROM         tblPhysicalInventoryItems INNER JOIN  tblPhysicalInventoryChecks ON " & _
                  "tblPhysicalInventoryItems.pcheck_id = tblPhysicalInventoryChecks.pcheck_id AND tblPhysicalInventoryItems.shop_id = tblPhysicalInventoryChecks.shop_id  " & _
-                 "WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & lngProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & sngShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND  " & _
+                 "WHERE     (tblPhysicalInventoryItems.Product_Item_ID = " & intProductItemID & ") AND (tblPhysicalInventoryChecks.shop_id =  " & intShopID & ") AND (tblPhysicalInventoryChecks.status = 'Close') AND  " & _
                  "     (tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity < 0)"
 
 
@@ -1168,13 +1168,13 @@ Public Class frmCrpProductAudit
         strSQL = "SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, tblSales.sale_date AS Dated, " & _
         "tblSalesLineItems.sale_id AS InvoiceNo, tblSalesLineItems.qty * - 1 AS Return_qty" & _
         " FROM tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND " & _
-        "tblSalesLineItems.shop_id = tblSales.shop_id WHERE tblSalesLineItems.is_return_item <> 0 AND tblSalesLineItems.Product_Item_ID = " & lngProductItemID
+        "tblSalesLineItems.shop_id = tblSales.shop_id WHERE tblSalesLineItems.is_return_item <> 0 AND tblSalesLineItems.Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ")"
         End If
 
-        strSQL += " AND tblSalesLineItems.shop_id = " & sngShopID & " ORDER BY tblSales.sale_date"
+        strSQL += " AND tblSalesLineItems.shop_id = " & intShopID & " ORDER BY tblSales.sale_date"
 
 
         Dim obj As New DAL.DALReports
@@ -1195,13 +1195,13 @@ Public Class frmCrpProductAudit
         "tblStrs.str_master_id AS MasterStr, tblStrs.str_number, tblStrItems.receive_quantity AS StrReceivedQty, " & _
         "tblStrs.str_status" & _
         " FROM tblStrItems INNER JOIN tblStrs ON tblStrItems.str_id = tblStrs.str_id" & _
-        " WHERE tblStrs.receive_status = 'Received' AND tblStrItems.Product_Item_ID = " & lngProductItemID
+        " WHERE tblStrs.receive_status = 'Received' AND tblStrItems.Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (tblStrs.receive_date BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ")"
         End If
 
-        strSQL += " AND tblStrs.receive_shop_id = " & sngShopID & " ORDER BY tblStrs.receive_date, tblStrs.str_master_id, tblStrs.str_number"
+        strSQL += " AND tblStrs.receive_shop_id = " & intShopID & " ORDER BY tblStrs.receive_date, tblStrs.str_master_id, tblStrs.str_number"
 
 
         Dim obj As New DAL.DALReports
@@ -1219,13 +1219,13 @@ Public Class frmCrpProductAudit
         ToDate = dtpToDate.Value.Date
 
         strSQL = "SELECT Product_Item_ID, shop_id, transaction_date, Batch_No, transfer_quantity AS Production, " & _
-        "comments FROM tblProductionInventory WHERE Product_Item_ID = " & lngProductItemID
+        "comments FROM tblProductionInventory WHERE Product_Item_ID = " & intProductItemID
 
         If chkApplyDate.Checked Then
             strSQL += " AND (transaction_date BETWEEN " & Format(FromDate, pbDateFormat) & " AND " & Format(ToDate, pbDateFormat) & ")"
         End If
 
-        strSQL += " AND shop_id = " & sngShopID & " ORDER BY transaction_date, Batch_No"
+        strSQL += " AND shop_id = " & intShopID & " ORDER BY transaction_date, Batch_No"
 
         Dim obj As New DAL.DALReports
         rsShopAndProducts = obj.GetDataTable(strSQL)
@@ -1261,8 +1261,8 @@ Public Class frmCrpProductAudit
                          "INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
                          "INNER JOIN tblDefCombinitions ON " & _
                          "tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id  " & _
-                         "WHERE tblShopProductInventory.shop_id = " & sngShopID & _
-                         " AND tblShopProductInventory.Product_Item_ID = " & lngProductItemID & _
+                         "WHERE tblShopProductInventory.shop_id = " & intShopID & _
+                         " AND tblShopProductInventory.Product_Item_ID = " & intProductItemID & _
                          " ORDER BY tblDefProducts.sort_order, tblDefProducts.Product_number, tblDefSizes.sort_order, tblDefSizes.field_code, tblDefCombinitions.sort_order, tblDefCombinitions.field_code"
 
 
@@ -1281,8 +1281,8 @@ Public Class frmCrpProductAudit
                          "INNER JOIN tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
                          "INNER JOIN tblDefCombinitions ON " & _
                          "tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id  " & _
-                         "WHERE tblShopProductInventory.shop_id = " & sngShopID & _
-                         " AND tblShopProductInventory.Product_Item_ID = " & lngProductItemID & _
+                         "WHERE tblShopProductInventory.shop_id = " & intShopID & _
+                         " AND tblShopProductInventory.Product_Item_ID = " & intProductItemID & _
                          " ORDER BY tblDefProducts.sort_order, tblDefProducts.Product_number, tblDefSizes.sort_order, tblDefSizes.field_code, tblDefCombinitions.sort_order, tblDefCombinitions.field_code"
 
 
@@ -1293,7 +1293,7 @@ Public Class frmCrpProductAudit
     End Function
 
     ''' <summary>
-    ''' Rebuilds the eight work tables that hold detail rows for the item in lngProductItemID and
+    ''' Rebuilds the eight work tables that hold detail rows for the item in intProductItemID and
     ''' sets the matching totals. Everything runs in one transaction on one connection: if any step
     ''' fails, the transaction is rolled back and none of the tables is replaced. The tables are
     ''' left in place after commit.
@@ -1352,7 +1352,7 @@ Public Class frmCrpProductAudit
                        " tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id LEFT  OUTER JOIN  tblSupplierInvoice   " & _
                        " On tblSupplierInvoice.batch_no = tblProductionInventory.Batch_No And tblSupplierInvoice.shop_id = tblProductionInventory.shop_id Left OUTER JOIN   tblDefSuppliers  " & _
                       " ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id  " & _
-                        "WHERE (tblProductItem.Product_Item_ID = " & lngProductItemID & ") "
+                        "WHERE (tblProductItem.Product_Item_ID = " & intProductItemID & ") "
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblProductionInventory.transaction_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "') "
@@ -1372,7 +1372,7 @@ Public Class frmCrpProductAudit
                        " tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id LEFT  OUTER JOIN  tblSupplierInvoice   " & _
                        " On tblSupplierInvoice.batch_no = tblProductionInventory.Batch_No And tblSupplierInvoice.shop_id = tblProductionInventory.shop_id Left OUTER JOIN   tblDefSuppliers  " & _
                       " ON tblSupplierInvoice.supplier_id = tblDefSuppliers.supplier_id  " & _
-                        "WHERE (tblProductItem.Product_Item_ID = " & lngProductItemID & ") "
+                        "WHERE (tblProductItem.Product_Item_ID = " & intProductItemID & ") "
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblProductionInventory.transaction_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "') "
@@ -1427,7 +1427,7 @@ Public Class frmCrpProductAudit
                "tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN " & _
                "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  LEFT OUTER JOIN tblStrItemAdjustment ON " & _
                "tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID  " & _
-               "WHERE (tblProductItem.Product_Item_ID = " & lngProductItemID & ") "
+               "WHERE (tblProductItem.Product_Item_ID = " & intProductItemID & ") "
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1455,7 +1455,7 @@ Public Class frmCrpProductAudit
                "tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN " & _
                "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id  LEFT OUTER JOIN tblStrItemAdjustment ON " & _
                "tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID  " & _
-               "WHERE (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+               "WHERE (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1511,7 +1511,7 @@ Public Class frmCrpProductAudit
  "tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN" & _
  " tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id" & _
 "  WHERE (tblDefShopGroups.field_name = 'Packing Shop') AND " & _
-        "(tblStrs.receive_status = 'Received') AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+        "(tblStrs.receive_status = 'Received') AND (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
                 ' Receipts into packing rooms with receive_status 'Received'. The date filter
                 ' applies to receive_date.
                 If chkApplyDate.Checked Then
@@ -1540,7 +1540,7 @@ Public Class frmCrpProductAudit
  "tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN" & _
  " tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id" & _
 "  WHERE (tblDefShopGroups.field_name = 'Packing Shop') AND " & _
-        "(tblStrs.receive_status = 'Received') AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+        "(tblStrs.receive_status = 'Received') AND (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.receive_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "') "
                 End If
@@ -1587,7 +1587,7 @@ Public Class frmCrpProductAudit
                "  tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN  " & _
                "  tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
                " " & _
-               " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ") AND ((" & _
+               " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ") AND ((" & _
                 " tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity ) <> 0) and tblPhysicalInventoryChecks.status='Close'"
 
                 If chkApplyDate.Checked Then
@@ -1609,7 +1609,7 @@ Public Class frmCrpProductAudit
                "  tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN  " & _
                "  tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
                " " & _
-               " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ") AND ((" & _
+               " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ") AND ((" & _
                 " tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity ) <> 0)and tblPhysicalInventoryChecks.status='Close'"
 
                 If chkApplyDate.Checked Then
@@ -1657,7 +1657,7 @@ Public Class frmCrpProductAudit
                "tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID " & _
                "WHERE (tblDefShopGroups.field_name = 'Sales Shop') AND " & _
                "(tblStrs.dispatch_status <> 'Awaited') AND (tblStrs.dispatch_status <> 'In Process') AND " & _
-               "(tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+               "(tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1685,7 +1685,7 @@ Public Class frmCrpProductAudit
      "tblStrItems.str_item_id = tblStrItemAdjustment.str_item_id AND tblStrItems.Dispatch_Shop_ID = tblStrItemAdjustment.Dispatch_Shop_ID AND tblStrItems.Receive_Shop_ID = tblStrItemAdjustment.Receive_Shop_ID " & _
      "WHERE (tblDefShopGroups.field_name = 'Sales Shop') AND " & _
      "(tblStrs.dispatch_status <> 'Awaited') AND (tblStrs.dispatch_status <> 'In Process') AND " & _
-     "(tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+     "(tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1740,7 +1740,7 @@ Public Class frmCrpProductAudit
        " tblDefCombinitions ON  tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN " & _
        " tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN" & _
        " tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id" & _
-       "  WHERE tblDefShopGroups.field_name = 'Sales Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+       "  WHERE tblDefShopGroups.field_name = 'Sales Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.receive_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
                 End If
@@ -1765,7 +1765,7 @@ Public Class frmCrpProductAudit
 " tblDefCombinitions ON  tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id INNER JOIN " & _
 " tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN" & _
 " tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id" & _
-"  WHERE tblDefShopGroups.field_name = 'Sales Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+"  WHERE tblDefShopGroups.field_name = 'Sales Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.receive_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
                 End If
@@ -1815,7 +1815,7 @@ Public Class frmCrpProductAudit
         "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id LEFT OUTER JOIN " & _
         "tblMemberInfo ON tblSales.member_id = tblMemberInfo.member_id AND " & _
         "tblSales.member_no = tblMemberInfo.member_no " & _
-                " WHERE (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+                " WHERE (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1837,7 +1837,7 @@ Public Class frmCrpProductAudit
 "tblDefProducts ON tblProductItem.Product_ID = tblDefProducts.product_id LEFT OUTER JOIN " & _
 "tblMemberInfo ON tblSales.member_id = tblMemberInfo.member_id AND " & _
 "tblSales.member_no = tblMemberInfo.member_no " & _
-        " WHERE (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+        " WHERE (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1882,7 +1882,7 @@ Public Class frmCrpProductAudit
                "  tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN  " & _
                "  tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
                " " & _
-               " WHERE tblDefShopGroups.field_name <> 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ") AND ((" & _
+               " WHERE tblDefShopGroups.field_name <> 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ") AND ((" & _
                 " tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity ) <> 0) and tblPhysicalInventoryChecks.status='Close'"
 
                 If chkApplyDate.Checked Then
@@ -1904,7 +1904,7 @@ Public Class frmCrpProductAudit
                "  tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN  " & _
                "  tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
                " " & _
-               " WHERE tblDefShopGroups.field_name <> 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ") AND ((" & _
+               " WHERE tblDefShopGroups.field_name <> 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ") AND ((" & _
                 " tblPhysicalInventoryItems.System_Quantity - tblPhysicalInventoryItems.Physical_Quantity ) <> 0)and tblPhysicalInventoryChecks.status='Close'"
 
                 If chkApplyDate.Checked Then
@@ -1938,7 +1938,7 @@ Public Class frmCrpProductAudit
                 "tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN " & _
                 "tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
                 "WHERE tblStrs.receive_status = 'Awaited' AND tblStrs.dispatch_status = 'Dispatched' AND " & _
-                "(tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+                "(tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
@@ -1954,7 +1954,7 @@ Public Class frmCrpProductAudit
                 "tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id INNER JOIN " & _
                 "tblDefCombinitions ON tblProductItem.Combinition_ID = tblDefCombinitions.combinition_id " & _
                 "WHERE tblStrs.receive_status = 'Awaited' AND tblStrs.dispatch_status = 'Dispatched' AND " & _
-                "(tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+                "(tblProductItem.Product_Item_ID = " & intProductItemID & ")"
                 If chkApplyDate.Checked Then
                     strSQL = strSQL & " AND (tblStrs.dispatch_date BETWEEN '" & Format(FromDate, pbDateFormat) & "' AND '" & Format(ToDate, pbDateFormat) & "')"
                 End If
@@ -1997,7 +1997,7 @@ Public Class frmCrpProductAudit
              "  tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN  " & _
              "  tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
              " " & _
-             " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+             " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
 
                 If chkApplyDate.Checked Then
@@ -2023,7 +2023,7 @@ Public Class frmCrpProductAudit
              "  tblPhysicalInventoryItems.Product_Item_ID = tblProductItem.Product_Item_ID INNER JOIN  " & _
              "  tblDefSizes ON tblProductItem.Size_ID = tblDefSizes.size_id " & _
              " " & _
-             " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & lngProductItemID & ")"
+             " WHERE tblDefShopGroups.field_name = 'Packing Shop' AND (tblProductItem.Product_Item_ID = " & intProductItemID & ")"
 
 
                 If chkApplyDate.Checked Then
@@ -2185,10 +2185,10 @@ Public Class frmCrpProductAudit
         End If
 
         ' The id comes from the hidden column 0.
-        lngProductItemID = grdAllRecords.GetRow.Cells(EnumGridDetail.product_item_id).Value
+        intProductItemID = grdAllRecords.GetRow.Cells(EnumGridDetail.product_item_id).Value
 
         ' An id of 0 is treated as no item selected.
-        If Val(lngProductItemID) = 0 Then
+        If Val(intProductItemID) = 0 Then
             ShowValidationMessage(GetMessageString("gMsgSelectPrdValidation"))
             Exit Sub
         End If
