@@ -94,7 +94,7 @@ Public Class frmProductAssemblyCreationDismantling
                 .RootTable.Columns(EnumGrid.ProductItemID).FormatString = ""
                 .RootTable.Columns(EnumGrid.ProductItemID).Visible = False
                 .AutomaticSort = False
-                ApplyGridCaptions(Me.Name, CType(Me.grdAllRecords.Name, Object), Me.grdAllRecords, "")
+                ApplyGridCaptions(Me.Name, Me.grdAllRecords.Name, Me.grdAllRecords, "")
 
                 ''''Qty
                 .RootTable.Columns(EnumGrid.Qty).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
@@ -491,7 +491,7 @@ Public Class frmProductAssemblyCreationDismantling
             ' The security list must be loaded before ReSetControls, because ApplySecurity reads
             ' mobjControlList. FillCombos must run first so that index 0 exists when ReSetControls
             ' selects it.
-            mobjControlList = GetFormSecurityControls(CType(Me.Name, Object))
+            mobjControlList = GetFormSecurityControls(Me.Name)
             Me.FillCombos()
             ReSetControls()
         Catch ex As Exception
