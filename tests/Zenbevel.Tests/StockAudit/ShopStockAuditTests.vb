@@ -13,7 +13,7 @@ Public Class ShopStockAuditTests
             .ShopStockAuditDate = Date.Now
             .Comments = "Stock audit tests"
             .ShopID = intShopID
-            .POSCode = "P7"
+            .POSCode = "AU"
             .ActivityLog.ShopID = intShopID
             .ActivityLog.ScreenTitle = "Shop Stock Audit"
             .ActivityLog.LogGroup = "Shop Activities"
@@ -65,7 +65,7 @@ Public Class ShopStockAuditTests
         objAudit.ShopStockAuditDate = Date.Today.AddDays(-1).AddHours(10)
         Assert.True(New ShopStockAuditDAL().Add(objAudit))
         ' The till closes that day after the audit.
-        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblPosOpeningBalance (Dated, Pos_name, shop_id, transaction_time) VALUES (@Closed, 'P7', @ShopID, @Closed)", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Closed", Date.Today.AddDays(-1).AddHours(20)), New SqlClient.SqlParameter("@ShopID", objShop.ShopID)})
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblPosOpeningBalance (Dated, Pos_name, shop_id, transaction_time) VALUES (@Closed, 'AU', @ShopID, @Closed)", New SqlClient.SqlParameter() {New SqlClient.SqlParameter("@Closed", Date.Today.AddDays(-1).AddHours(20)), New SqlClient.SqlParameter("@ShopID", objShop.ShopID)})
 
         objAudit.ShopStockAuditDate = Date.Now
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New ShopStockAuditDAL().IsValidateForUpdate(objAudit))
