@@ -28,7 +28,7 @@ Public Class PartialSchemaTests
             SaleOther = AddSale(OtherShopID, New Date(2031, 5, 11, 10, 0, 0))
             AdministrationEnv.Scalar("INSERT INTO tblPurchaseOrders (shop_id, po_date, po_no) VALUES (@Shop, '2031-05-11', 1)", New SqlParameter("@Shop", ShopID))
             For intLog As Integer = 1 To 4
-                AdministrationEnv.Scalar("INSERT INTO tblSQLLog (time_stamp, sql_type, table_name, sql_statement, shop_id, user_id) VALUES (GETDATE(), 'INSERT', 'tblP10', @Sql, @Shop, 1)", _
+                AdministrationEnv.Scalar("INSERT INTO tblSQLLog (time_stamp, sql_type, table_name, sql_statement, shop_id, user_id) VALUES (GETDATE(), 'INSERT', 'tblAD', @Sql, @Shop, 1)", _
                               New SqlParameter("@Sql", TestHelpers.Unique("Test log ")), New SqlParameter("@Shop", ShopID))
             Next
             For Each strTable As String In New String() {"tblDefShops", "tblSecurityForm", "tblRCMSConfiguration", "tblPurchaseOrders"}
@@ -61,7 +61,7 @@ Public Class PartialSchemaTests
 
         Private Shared Function AddSale(ByVal intShopID As Integer, ByVal dtWhen As Date) As Integer
             Dim intSaleID As Integer = CInt(AdministrationEnv.Scalar("SELECT ISNULL(MAX(sale_id), 0) + 1 FROM tblSales WHERE shop_id = @Shop", New SqlParameter("@Shop", intShopID)))
-            AdministrationEnv.Scalar("INSERT INTO tblSales (shop_id, sale_id, sale_date, pos_code, NT_amount) VALUES (@Shop, @Sale, @When, 'P10', 100)", _
+            AdministrationEnv.Scalar("INSERT INTO tblSales (shop_id, sale_id, sale_date, pos_code, NT_amount) VALUES (@Shop, @Sale, @When, 'AD', 100)", _
                           New SqlParameter("@Shop", intShopID), New SqlParameter("@Sale", intSaleID), New SqlParameter("@When", dtWhen))
             AdministrationEnv.Scalar("INSERT INTO tblSalesLineItems (qty, shop_id, Product_Item_ID, sale_id, Unit_price) VALUES (1, @Shop, 1, @Sale, 100)", _
                           New SqlParameter("@Shop", intShopID), New SqlParameter("@Sale", intSaleID))
@@ -149,7 +149,7 @@ Public Class PartialSchemaTests
     Public Sub ConfigurationTransferCopiesFromTheOtherDatabase()
         Dim strSource As String = New SqlConnectionStringBuilder(SQLHelper.CON_STR).InitialCatalog
         Dim strOnlyHere As String = TestHelpers.Unique("Test gender ")
-        AdministrationEnv.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'P10', 99)")
+        AdministrationEnv.ScalarIn(mobjSnapshot.DatabaseName, "INSERT INTO cboProductGender (field_name, field_code, sort_order) VALUES ('" & strOnlyHere & "', 'AD', 99)")
         Dim intGenders As Integer = CInt(AdministrationEnv.Scalar("SELECT COUNT(*) FROM cboProductGender"))
         Dim strConStr As String = SQLHelper.CON_STR
         SQLHelper.CON_STR = AdministrationEnv.ConnectionTo(mobjSnapshot.DatabaseName)
