@@ -9,7 +9,7 @@ Imports DAL
 Public Class ReportTemplateTests
 
     Private Function HostForm(ByRef bar As Zenbevel.uiCtrlReportTemplate, ByRef dtpFrom As DateTimePicker, ByRef dtpTo As DateTimePicker) As Form
-        Dim frm As New Form With {.Name = TestHelpers.Unique("P9Report")}
+        Dim frm As New Form With {.Name = TestHelpers.Unique("RPReport")}
         dtpFrom = New DateTimePicker
         dtpTo = New DateTimePicker
         bar = New Zenbevel.uiCtrlReportTemplate
@@ -59,7 +59,7 @@ Public Class ReportTemplateTests
     <Fact>
     Public Sub DefaultTemplateSetsTheDatesCountedFromToday()
         ShopAccountForms.SignIn(ShopAccountData.NewShop())
-        Dim strName As String = TestHelpers.Unique("P9Report")
+        Dim strName As String = TestHelpers.Unique("RPReport")
         Dim objTemplate As New Model.ReportTemplate With {.ReportReference = strName, .TemplateName = "Last week", .DefaultFlag = 1, _
             .DateTypeRangeFlagFrom = 1, .RelativeDaysFrom = -7, .DateTypeRangeFlagTo = 1, .RelativeDaysTo = 0, .HashTable = New Hashtable}
         Assert.True(New ReportTemplateDAL().Add(objTemplate))
@@ -83,7 +83,7 @@ Public Class ReportTemplateTests
     ''' <summary>A template with dates is saved and changed the same under a culture whose month names are not English.</summary>
     <Fact>
     Public Sub TemplateDatesAreSavedUnderAFrenchCulture()
-        Dim objTemplate As New Model.ReportTemplate With {.ReportReference = TestHelpers.Unique("P9Report"), .TemplateName = "December", _
+        Dim objTemplate As New Model.ReportTemplate With {.ReportReference = TestHelpers.Unique("RPReport"), .TemplateName = "December", _
             .FromDate = New Date(2025, 12, 1), .ToDate = New Date(2025, 12, 31), .HashTable = New Hashtable}
         Dim objCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")

@@ -148,7 +148,7 @@ Public Class StockAndTrendReportTests
     <Fact>
     Public Sub SalePersonListHoldsTheChosenShopsSalePersons()
         Dim intShopID As Integer = ShopAccountData.NewShop()
-        Dim intType As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefEmployeeType (field_name, field_code, sort_order) VALUES (@Name, 'P9', 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Name", Unique("Test type "))))
+        Dim intType As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefEmployeeType (field_name, field_code, sort_order) VALUES (@Name, 'RP', 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Name", Unique("Test type "))))
         Dim objEmployee As New Model.ShopEmployee
         With objEmployee
             .EmployeeName = Unique("Test seller ")
@@ -179,7 +179,7 @@ Public Class StockAndTrendReportTests
     Private Shared Function OtherItem(ByVal intLineItem As Integer, ByVal dblPrice As Double) As Integer
         Dim intSize As Integer = CInt(ShopAccountData.Scalar("SELECT MIN(size_id) FROM tblDefSizes WHERE line_item_id = " & intLineItem))
         Dim intColour As Integer = CInt(ShopAccountData.Scalar("SELECT MIN(combinition_id) FROM tblDefCombinitions WHERE line_item_id = " & intLineItem))
-        Dim intProduct As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefProducts (Product_number, item_name, line_item_id, status, sort_order) VALUES (@Code, 'Test product', " & intLineItem & ", 1, 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Code", Unique("P8"))))
+        Dim intProduct As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefProducts (Product_number, item_name, line_item_id, status, sort_order) VALUES (@Code, 'Test product', " & intLineItem & ", 1, 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Code", Unique("RP"))))
         Dim intItem As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblProductItem (Product_ID, Size_ID, Combinition_ID, Avg_Cost_Price) VALUES (" & intProduct & ", " & intSize & ", " & intColour & ", 20) SELECT SCOPE_IDENTITY()"))
         ShopAccountData.Scalar("INSERT INTO tblDefProductPrice (product_item_id, product_price, start_date, Product_ID) VALUES (" & intItem & ", @Price, '2024-01-01', " & intProduct & ")", New SqlParameter("@Price", dblPrice))
         Return intItem
