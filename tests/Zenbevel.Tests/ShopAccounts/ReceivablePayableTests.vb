@@ -16,7 +16,7 @@ Public Class ReceivablePayableTests
         Dim strSupplier As String = TestHelpers.Unique("Test supplier ")
         Dim intSupplier As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & strSupplier & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
         ShopAccountData.Scalar("INSERT INTO tblSupplierClosingBalance (supplier_id, closing_date, closing_balance) VALUES (" & intSupplier & ", '" & Format(Date.Today.AddDays(-10), "yyyy-MM-dd") & "', 300)")
-        Dim intInvoice As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'P8', 2000, 0, 'Credit', 0) SELECT SCOPE_IDENTITY()"))
+        Dim intInvoice As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'SA', 2000, 0, 'Credit', 0) SELECT SCOPE_IDENTITY()"))
         For Each strEntry As String In New String() {"'Purchase', " & intInvoice & ", 2000", "'Payment', 0, 500", "'Return', 0, -100"}
             ShopAccountData.Scalar("INSERT INTO tblSupplierAccounts (transaction_type, transaction_id, amount, tranaction_date, supplier_id, shop_id) VALUES (" & strEntry & ", '" & Format(Date.Today.AddDays(-3), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ")")
         Next
@@ -45,7 +45,7 @@ Public Class ReceivablePayableTests
         Dim strSupplier As String = TestHelpers.Unique("Test supplier ")
         Dim intSupplier As Integer = CInt(ShopAccountData.Scalar("INSERT INTO tblDefSuppliers (field_name, field_code, sort_order) VALUES ('" & strSupplier & "', '" & TestHelpers.Unique("S") & "', 1) SELECT SCOPE_IDENTITY()"))
         ShopAccountData.Scalar("INSERT INTO tblSupplierClosingBalance (supplier_id, closing_date, closing_balance) VALUES (" & intSupplier & ", '" & Format(Date.Today.AddDays(-10), "yyyy-MM-dd") & "', 300)")
-        ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'P8', 2000, NULL, 'Credit', 0)")
+        ShopAccountData.Scalar("INSERT INTO tblSupplierInvoice (invoice_date, supplier_id, shop_id, invoice_no, invoice_amount, adjustment_amount, payment_mode, sales_tax) VALUES ('" & Format(Date.Today.AddDays(-5), "yyyy-MM-dd") & "', " & intSupplier & ", " & intShopID & ", 'SA', 2000, NULL, 'Credit', 0)")
         ShopAccountForms.SignIn(intShopID)
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
 

@@ -78,7 +78,7 @@ Public Class SalesReportTests
         Dim intTo As Integer = ShopAccountData.NewShop()
         Dim intParent As Integer = 0
         For Each intFrom As Integer In {intShopID, ShopAccountData.NewShop(), ShopAccountData.NewShop()}
-            Dim intSTR As Integer = CInt(ShopAccountData.Scalar(strSTR, New SqlClient.SqlParameter("@Number", TestHelpers.Unique("P8")), New SqlClient.SqlParameter("@From", intFrom), New SqlClient.SqlParameter("@To", intTo), New SqlClient.SqlParameter("@When", Date.Today.AddHours(10))))
+            Dim intSTR As Integer = CInt(ShopAccountData.Scalar(strSTR, New SqlClient.SqlParameter("@Number", TestHelpers.Unique("SA")), New SqlClient.SqlParameter("@From", intFrom), New SqlClient.SqlParameter("@To", intTo), New SqlClient.SqlParameter("@When", Date.Today.AddHours(10))))
             ShopAccountData.Scalar("INSERT INTO tblStrItems (str_id, Product_Item_ID, dispatch_quantity, cost_price, product_price) VALUES (" & intSTR & ", " & intItem & ", " & If(intParent = 0, 10, 3) & ", 60, 100)")
             If intParent = 0 Then
                 intParent = intSTR

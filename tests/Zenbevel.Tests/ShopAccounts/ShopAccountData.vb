@@ -33,7 +33,7 @@ Friend NotInheritable Class ShopAccountData
     Friend Shared Function NewShop(Optional ByVal intOwnership As Integer = 2) As Integer
         Return CInt(Scalar("INSERT INTO tblDefShops (shop_code, shop_name, shop_group_id, sort_order, ownership, shop_type, city_id, opening_date) " & _
                            "VALUES (@Code, @Name, 2, 99, @Ownership, 1, 1, '2024-01-01') SELECT SCOPE_IDENTITY()", _
-                           New SqlParameter("@Code", Unique("P8")), New SqlParameter("@Name", Unique("Test shop ")), New SqlParameter("@Ownership", intOwnership)))
+                           New SqlParameter("@Code", Unique("SA")), New SqlParameter("@Name", Unique("Test shop ")), New SqlParameter("@Ownership", intOwnership)))
     End Function
 
     Friend Shared Sub Link(ByVal intShopID As Integer, ByVal intAccountID As Integer)
@@ -97,7 +97,7 @@ Friend NotInheritable Class ShopAccountData
         intLineItemID = CInt(Scalar("INSERT INTO tblDefLineItems (product_code, sort_order, field_name, field_code, comments) VALUES ('P', 99, @Name, @Name, '') SELECT SCOPE_IDENTITY()", New SqlParameter("@Name", Unique("Test line "))))
         Dim intSize As Integer = CInt(Scalar("INSERT INTO tblDefSizes (field_code, field_name, sort_order, line_item_id) VALUES ('M', 'Medium', 1, " & intLineItemID & ") SELECT SCOPE_IDENTITY()"))
         Dim intColour As Integer = CInt(Scalar("INSERT INTO tblDefCombinitions (field_code, field_name, sort_order, line_item_id) VALUES ('RD', 'Red', 1, " & intLineItemID & ") SELECT SCOPE_IDENTITY()"))
-        Dim intProduct As Integer = CInt(Scalar("INSERT INTO tblDefProducts (Product_number, item_name, line_item_id, status, sort_order) VALUES (@Code, 'Test product', " & intLineItemID & ", 1, 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Code", Unique("P8"))))
+        Dim intProduct As Integer = CInt(Scalar("INSERT INTO tblDefProducts (Product_number, item_name, line_item_id, status, sort_order) VALUES (@Code, 'Test product', " & intLineItemID & ", 1, 1) SELECT SCOPE_IDENTITY()", New SqlParameter("@Code", Unique("SA"))))
         Dim intItem As Integer = CInt(Scalar("INSERT INTO tblProductItem (Product_ID, Size_ID, Combinition_ID, Avg_Cost_Price) VALUES (" & intProduct & ", " & intSize & ", " & intColour & ", 50) SELECT SCOPE_IDENTITY()"))
         Scalar("INSERT INTO tblDefProductPrice (product_item_id, product_price, start_date, Product_ID) VALUES (" & intItem & ", 100, '2024-01-01', " & intProduct & ")")
         Return intItem
