@@ -156,7 +156,7 @@ Public Class STRDispatchTests
 
     ''' <summary>A dispatched STR of today from the shop with one line of the item; its id.</summary>
     Private Shared Function DispatchedSTR(ByVal intFromShop As Integer, ByVal intItem As Integer, ByVal dblQty As Double) As Integer
-        Dim intSTR As Integer = CInt(StockTransferData.Scalar("INSERT INTO tblStrs (str_number, dispatch_shop_id, dispatch_status, receive_shop_id, dispatch_date) VALUES ('" & TestHelpers.Unique("P4") & "', " & intFromShop & ", 'Dispatched', " & StockTransferData.Shop & ", '" & Date.Today.ToString("yyyy-MM-dd") & "') SELECT SCOPE_IDENTITY()"))
+        Dim intSTR As Integer = CInt(StockTransferData.Scalar("INSERT INTO tblStrs (str_number, dispatch_shop_id, dispatch_status, receive_shop_id, dispatch_date) VALUES ('" & TestHelpers.Unique("ST") & "', " & intFromShop & ", 'Dispatched', " & StockTransferData.Shop & ", '" & Date.Today.ToString("yyyy-MM-dd") & "') SELECT SCOPE_IDENTITY()"))
         StockTransferData.Scalar("INSERT INTO tblStrItems (str_id, Product_Item_ID, dispatch_quantity, cost_price, product_price) VALUES (" & intSTR & ", " & intItem & ", " & dblQty & ", 60, 100)")
         Return intSTR
     End Function
