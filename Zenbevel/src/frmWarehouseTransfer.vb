@@ -13,20 +13,20 @@ Public Class frmWarehouseTransfer
             With grdAllRecord.RootTable
                 ' Columns 0 and 2 are the shop and transfer IDs and are hidden; column 3 shows the
                 ' date with its time.
-                .Columns(0).Visible = False
-                .Columns(0).FormatString = ""
-                .Columns(2).Visible = False
-                .Columns(2).FormatString = ""
-                .Columns(1).Width = 160
-                .Columns(3).Width = 160
-                .Columns(3).FormatString = Utility.gstrDisplayDateFormat & " hh:mm:ss tt"
-                .Columns(4).Width = 80
-                .Columns(4).FormatString = ""
-                .Columns(5).Width = 80
-                .Columns(5).FormatString = ""
-                .Columns(6).Width = 100
-                .Columns(6).FormatString = ""
-                .Columns(7).Width = 200
+                .Columns(EnumGridAll.ShopID).Visible = False
+                .Columns(EnumGridAll.ShopID).FormatString = ""
+                .Columns(EnumGridAll.TransferID).Visible = False
+                .Columns(EnumGridAll.TransferID).FormatString = ""
+                .Columns(EnumGridAll.Shop).Width = 160
+                .Columns(EnumGridAll.TransferDate).Width = 160
+                .Columns(EnumGridAll.TransferDate).FormatString = Utility.gstrDisplayDateFormat & " hh:mm:ss tt"
+                .Columns(EnumGridAll.TransferNo).Width = 80
+                .Columns(EnumGridAll.TransferNo).FormatString = ""
+                .Columns(EnumGridAll.Qty).Width = 80
+                .Columns(EnumGridAll.Qty).FormatString = ""
+                .Columns(EnumGridAll.Value).Width = 100
+                .Columns(EnumGridAll.Value).FormatString = ""
+                .Columns(EnumGridAll.Comments).Width = 200
                 .TotalRow = InheritableBoolean.True
                 .TotalRowFormatStyle.BackColor = gobjRequiredFieldtBKColor
             End With
@@ -993,11 +993,11 @@ Public Class frmWarehouseTransfer
             ' above. When product_code_only is not exactly "False" they stay hidden; when it is,
             ' they are shown whatever the check box says.
             If (GetSystemConfigurationValue("product_code_only") = "False") Then
-                Me.grdDtlRecord.RootTable.Columns(4).Visible = True
-                Me.grdDtlRecord.RootTable.Columns(5).Visible = True
+                Me.grdDtlRecord.RootTable.Columns(EnumDtlGrid.Size).Visible = True
+                Me.grdDtlRecord.RootTable.Columns(EnumDtlGrid.Color).Visible = True
             Else
-                Me.grdDtlRecord.RootTable.Columns(4).Visible = False
-                Me.grdDtlRecord.RootTable.Columns(5).Visible = False
+                Me.grdDtlRecord.RootTable.Columns(EnumDtlGrid.Size).Visible = False
+                Me.grdDtlRecord.RootTable.Columns(EnumDtlGrid.Color).Visible = False
             End If
             'Apply grid caption as per Companies Dictionary
             ApplyGridCaptions(Me.Name, Me.grdDtlRecord.Name, grdDtlRecord, "")
@@ -1005,7 +1005,7 @@ Public Class frmWarehouseTransfer
             shopname = (GetSystemConfigurationValue("LogicalShopName"))
             ' Column 8 is Shop Qty. Its caption is set after ApplyGridCaptions so the configured
             ' shop name is not overwritten.
-            Me.grdDtlRecord.RootTable.Columns(8).Caption = shopname & " Qty "
+            Me.grdDtlRecord.RootTable.Columns(EnumDtlGrid.ShopQty).Caption = shopname & " Qty "
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
