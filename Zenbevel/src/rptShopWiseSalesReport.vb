@@ -85,38 +85,38 @@ Public Class rptShopWiseSalesReport
             grdAllRecords.RootTable.Columns("Product Discount").TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
             grdAllRecords.RootTable.Columns("Member Discount").FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
             grdAllRecords.RootTable.Columns("Member Discount").TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(7).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(7).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.MarketDiscount).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.MarketDiscount).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
             grdAllRecords.RootTable.Columns("Adj Discount").FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
             grdAllRecords.RootTable.Columns("Adj Discount").TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(9).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(9).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(10).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(10).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(11).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(11).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(9).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(9).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(12).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(12).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(13).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(13).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.TotalDiscount).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.TotalDiscount).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetValue).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetValue).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.TotalDiscount).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.TotalDiscount).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.SaleTax).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.SaleTax).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.TotalNetValue).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.TotalNetValue).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
             ' The expressions need the DataTable behind the grid, so this must run after
             ' DataSource is set.
             With CType(grdAllRecords.DataSource, DataTable)
                 ' Total Discount = product + member + invoice discount - adjustment. For example
                 ' 50 + 20 + 10 - 5 = 75.
-                .Columns(9).Expression = "isnull([" & .Columns(5).ColumnName & "],0) + isnull([" & .Columns(6).ColumnName & "],0) + isnull([" & .Columns(7).ColumnName & "],0) - isnull([" & .Columns(8).ColumnName & "],0)"
+                .Columns(EnumGridDetail.TotalDiscount).Expression = "isnull([" & .Columns(EnumGridDetail.ProductDiscount).ColumnName & "],0) + isnull([" & .Columns(EnumGridDetail.MemberDiscount).ColumnName & "],0) + isnull([" & .Columns(EnumGridDetail.MarketDiscount).ColumnName & "],0) - isnull([" & .Columns(EnumGridDetail.Adjustment).ColumnName & "],0)"
                 ' Return Qty is negative, so this sum is sold minus returned. For example 40 +
                 ' (-6) = 34.
-                .Columns(10).Expression = "isnull([" & .Columns(1).ColumnName & "],0) + isnull([" & .Columns(3).ColumnName & "],0)"
+                .Columns(EnumGridDetail.NetSales).Expression = "isnull([" & .Columns(EnumGridDetail.SalesQty).ColumnName & "],0) + isnull([" & .Columns(EnumGridDetail.ReturnQty).ColumnName & "],0)"
                 ' Net Value = sales value + (negative) return value - total discount. For example
                 ' 1000 - 200 - 75 = 725.
-                .Columns(11).Expression = "isnull([" & .Columns(2).ColumnName & "],0) + isnull([" & .Columns(4).ColumnName & "],0)  - isnull([" & .Columns(9).ColumnName & "],0)"
+                .Columns(EnumGridDetail.NetValue).Expression = "isnull([" & .Columns(EnumGridDetail.SaleValue).ColumnName & "],0) + isnull([" & .Columns(EnumGridDetail.ReturnValue).ColumnName & "],0)  - isnull([" & .Columns(EnumGridDetail.TotalDiscount).ColumnName & "],0)"
                 ' Total Amount adds sale tax to the net value. For example 725 + 60 = 785. Columns
                 ' 9 to 13 arrive from the query as zero, and these expressions replace their
                 ' contents.
-                .Columns(13).Expression = "isnull([" & .Columns(2).ColumnName & "],0) + isnull([" & .Columns(4).ColumnName & "],0) + isnull([" & .Columns(12).ColumnName & "],0)  - isnull([" & .Columns(9).ColumnName & "],0)"
+                .Columns(EnumGridDetail.TotalNetValue).Expression = "isnull([" & .Columns(EnumGridDetail.SaleValue).ColumnName & "],0) + isnull([" & .Columns(EnumGridDetail.ReturnValue).ColumnName & "],0) + isnull([" & .Columns(EnumGridDetail.SaleTax).ColumnName & "],0)  - isnull([" & .Columns(EnumGridDetail.TotalDiscount).ColumnName & "],0)"
 
 
             End With
@@ -124,9 +124,9 @@ Public Class rptShopWiseSalesReport
             ' These total cells are rewritten with FormatNumber: gintAmountRound decimals, no
             ' leading zero, minus sign instead of parentheses, and grouped digits. For example
             ' 1234.5 gives "1,234.50" and 0.5 gives ".50".
-            grdAllRecords.GetTotalRow().Cells(11).Text = FormatNumber(grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(11), AggregateFunction.Sum), gintAmountRound, TriState.False, TriState.False, TriState.True)
-            grdAllRecords.GetTotalRow().Cells(10).Text = FormatNumber(grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(10), AggregateFunction.Sum), gintAmountRound, TriState.False, TriState.False, TriState.True)
-            grdAllRecords.GetTotalRow().Cells(9).Text = FormatNumber(grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(9), AggregateFunction.Sum), gintAmountRound, TriState.False, TriState.False, TriState.True)
+            grdAllRecords.GetTotalRow().Cells(EnumGridDetail.NetValue).Text = FormatNumber(grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(EnumGridDetail.NetValue), AggregateFunction.Sum), gintAmountRound, TriState.False, TriState.False, TriState.True)
+            grdAllRecords.GetTotalRow().Cells(EnumGridDetail.NetSales).Text = FormatNumber(grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales), AggregateFunction.Sum), gintAmountRound, TriState.False, TriState.False, TriState.True)
+            grdAllRecords.GetTotalRow().Cells(EnumGridDetail.TotalDiscount).Text = FormatNumber(grdAllRecords.GetTotal(grdAllRecords.RootTable.Columns(EnumGridDetail.TotalDiscount), AggregateFunction.Sum), gintAmountRound, TriState.False, TriState.False, TriState.True)
             ApplyGridCaptions(Name, grdAllRecords.Name, grdAllRecords, "")
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
