@@ -76,35 +76,35 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
 
             ' Column 8 is Quantity and uses gintQtyRound decimals. A value of 2 gives
             ' "###,###,##0.00"; 0 gives no decimal part.
-            grdAllRecords.RootTable.Columns(8).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(8).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
-            grdAllRecords.RootTable.Columns(8).TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Quantity).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Quantity).FormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Quantity).TotalFormatString = IIf(gintQtyRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintQtyRound))
 
             ' Columns 9 to 14 are the retail and after-margin amounts, formatted with
             ' gintAmountRound decimals and summed in the total row.
-            grdAllRecords.RootTable.Columns(9).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(9).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(9).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Sales).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Sales).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Sales).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
 
-            grdAllRecords.RootTable.Columns(12).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(12).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(12).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Sales1).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Sales1).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Sales1).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
 
-            grdAllRecords.RootTable.Columns(10).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(10).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(10).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Discount).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Discount).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Discount).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
 
-            grdAllRecords.RootTable.Columns(13).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(13).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(13).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Discount1).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Discount1).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.Discount1).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
 
-            grdAllRecords.RootTable.Columns(11).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(11).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(11).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
 
-            grdAllRecords.RootTable.Columns(14).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
-            grdAllRecords.RootTable.Columns(14).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
-            grdAllRecords.RootTable.Columns(14).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales1).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales1).FormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
+            grdAllRecords.RootTable.Columns(EnumGridDetail.NetSales1).TotalFormatString = IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound))
 
 
             Dim grdG1 As Janus.Windows.GridEX.GridEXGroup
@@ -112,11 +112,11 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
 
 
             If cboSortOn.SelectedIndex = 1 And chkSubTotal.Checked Then
-                grdG1 = New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(0))
+                grdG1 = New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(EnumGridDetail.Category))
                 grdAllRecords.RootTable.Groups.Add(grdG1)
                 grdAllRecords.GroupTotals = Janus.Windows.GridEX.GroupTotals.Always
             ElseIf cboSortOn.SelectedIndex = 2 And chkSubTotal.Checked Then
-                grdG2 = New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(1))
+                grdG2 = New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(EnumGridDetail.ProdGroup))
                 grdAllRecords.RootTable.Groups.Add(grdG2)
                 grdAllRecords.GroupTotals = Janus.Windows.GridEX.GroupTotals.Always
             End If
@@ -681,12 +681,12 @@ Public Class rptFranchiseSalesReport : Implements IGeneral
         Try
             grdAllRecords.RootTable.Groups.Clear()
             If cboGroup.SelectedIndex = 1 Then
-                Dim grdG As New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(0))
+                Dim grdG As New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(EnumGridDetail.Category))
                 grdAllRecords.RootTable.Groups.Add(grdG)
                 grdAllRecords.GroupTotals = Janus.Windows.GridEX.GroupTotals.Always
                 grdG.Collapse()
             ElseIf cboGroup.SelectedIndex = 2 Then
-                Dim grdG As New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(1))
+                Dim grdG As New Janus.Windows.GridEX.GridEXGroup(grdAllRecords.RootTable.Columns(EnumGridDetail.ProdGroup))
                 grdAllRecords.RootTable.Groups.Add(grdG)
                 grdAllRecords.GroupTotals = Janus.Windows.GridEX.GroupTotals.Always
                 grdG.Collapse()
