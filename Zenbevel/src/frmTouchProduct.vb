@@ -150,8 +150,8 @@ Public Class frmTouchProduct
         Try
 
             ' Column 0 is Touch_Group_ID, which is kept for row lookup but hidden.
-            grdAllRecords.RootTable.Columns(0).Visible = False
-            grdAllRecords.RootTable.Columns(2).FormatString = ""
+            grdAllRecords.RootTable.Columns(EnumGridTouchScreen.Touch_Group_ID).Visible = False
+            grdAllRecords.RootTable.Columns(EnumGridTouchScreen.Touch_Group_Order).FormatString = ""
 
 
             grdAllRecords.TotalRowFormatStyle.BackColor = gobjRequiredFieldtBKColor
@@ -171,14 +171,14 @@ Public Class frmTouchProduct
         Try
 
 
-            GridProductDefinition.RootTable.Columns(0).Visible = False
-            GridProductDefinition.RootTable.Columns(4).FormatString = String.Empty
-            GridProductDefinition.RootTable.Columns(2).EditType = Janus.Windows.GridEX.EditType.NoEdit
-            GridProductDefinition.RootTable.Columns(1).EditType = Janus.Windows.GridEX.EditType.NoEdit
-            GridProductDefinition.RootTable.Columns(5).Visible = True ' GridHeader Delete
-            GridProductDefinition.RootTable.Columns(5).Selectable = True
-            GridProductDefinition.RootTable.Columns(5).ButtonStyle = Janus.Windows.GridEX.ButtonStyle.ImageAndButtonIfActive
-            GridProductDefinition.RootTable.Columns(5).ButtonDisplayMode = Janus.Windows.GridEX.CellButtonDisplayMode.MouseOver
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Product_ItemId).Visible = False
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Touch_Product_Order).FormatString = String.Empty
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Product_Name).EditType = Janus.Windows.GridEX.EditType.NoEdit
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Product_Code).EditType = Janus.Windows.GridEX.EditType.NoEdit
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Delete).Visible = True ' GridHeader Delete
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Delete).Selectable = True
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Delete).ButtonStyle = Janus.Windows.GridEX.ButtonStyle.ImageAndButtonIfActive
+            GridProductDefinition.RootTable.Columns(EnumDtlGrid.Delete).ButtonDisplayMode = Janus.Windows.GridEX.CellButtonDisplayMode.MouseOver
 
             ModUtlGlobalFunctions.ApplyGridCaptions(Me.Name, GridProductDefinition.Name, GridProductDefinition, "")
 
