@@ -132,7 +132,7 @@ Public Class CustomerPaymentDAL
 
     End Function
 
-    Private Function funSaveCustomerAndVendorAccounts(ByRef ObjCustomerPayment As Model.CustomerPayment, ByVal Transdate As Date, ByVal Trans As SqlClient.SqlTransaction, Optional ByVal Transaction_comments As String = "", Optional ByVal Action As Integer = 1, Optional ByVal strTransactionEntity As String = "", Optional ByVal strTransactionMode As Integer = 1) As Boolean
+    Private Function funSaveCustomerAndVendorAccounts(ByRef ObjCustomerPayment As Model.CustomerPayment, ByVal Transdate As Date, ByVal Trans As SqlClient.SqlTransaction, Optional ByVal Transaction_comments As String = "", Optional ByVal Action As Integer = 1, Optional ByVal strTransactionEntity As String = "", Optional ByVal intTransactionMode As Integer = 1) As Boolean
         Try
             ''''Action: Delete=3, Edit=2, Add=1
             'strTransactionEntity: Credit Card=Credit Card,Bank Cheque=Bank Cheque,Customer=Customer
@@ -167,11 +167,11 @@ Public Class CustomerPaymentDAL
             End Using
 
             If Action = 2 Then
-                If strTransactionMode = TransactionMode.Accural Then
+                If intTransactionMode = TransactionMode.Accural Then
                     strSql = "update tblAccountTransactions set " & _
                                     " transaction_date= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                                     " transaction_Time= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
-                                    " amount= " & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & ", " & _
+                                    " amount= " & Math.Round(ObjCustomerPayment.Amount, digits) & ", " & _
                                     " comments = '" & funSqlText(Transaction_comments) & "' ,account_id='" & Accountid & "'" & _
                                     " where entity_id=" & ObjCustomerPayment.CustomerPaymentID & " and " & _
                                      "  credit_for = 'Customer Sales' " & _
@@ -181,7 +181,7 @@ Public Class CustomerPaymentDAL
                     strSql = "update tblAccountTransactions set " & _
                                     " transaction_date= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                                     " transaction_Time= '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
-                                    " amount= " & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & ", " & _
+                                    " amount= " & Math.Round(ObjCustomerPayment.Amount, digits) & ", " & _
                                     " comments = '" & funSqlText(Transaction_comments) & "', account_id='" & Accountid & "' " & _
                                     " where entity_id=" & ObjCustomerPayment.CustomerPaymentID & " and " & _
                                      "  credit_for = 'Vendor Cash Purchase'" & _
@@ -200,12 +200,12 @@ Public Class CustomerPaymentDAL
                 Dim lnghead As Long
 
 
-                If strTransactionMode = TransactionMode.Accural Then
+                If intTransactionMode = TransactionMode.Accural Then
                     strSql = "insert into tblAccountTransactions " & _
                                 "(shop_id, account_id, transaction_date, amount, " & _
                                 "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                                 "values (" & ObjCustomerPayment.Shop.ShopID & _
-                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                                 ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Customer Sales','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "') select ident_current('tblAccountTransactions')"
 
                 Else
@@ -213,18 +213,18 @@ Public Class CustomerPaymentDAL
                               "(shop_id, account_id, transaction_date, amount, " & _
                               "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                               "values (" & ObjCustomerPayment.Shop.ShopID & _
-                              "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                              "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                               ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Vendor Cash Purchase','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "') select ident_current('tblAccountTransactions')"
 
                 End If
 
                 lnghead = Convert.ToInt64((SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSql)))
-                If strTransactionMode = TransactionMode.Accural Then
+                If intTransactionMode = TransactionMode.Accural Then
                     strSql = "insert into tblAccountTransactions " & _
                                 "(account_record_id , shop_id, account_id, transaction_date, amount, " & _
                                 "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                                 "values (" & lnghead & " , " & ObjCustomerPayment.Shop.ShopID & _
-                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                                "," & Accountid & ", '" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                                 ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Customer Sales','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "')"
 
                 Else
@@ -232,7 +232,7 @@ Public Class CustomerPaymentDAL
                              "(account_record_id , shop_id, account_id, transaction_date, amount, " & _
                              "Transaction_Entity, Entity_id, Comments,credit_for,transaction_time,pos_code) " & _
                              "values (" & lnghead & " , " & ObjCustomerPayment.Shop.ShopID & _
-                             "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(CDbl(ObjCustomerPayment.Amount), digits) & _
+                             "," & Accountid & ", '" & Format(Transdate, "dd/MMM/yyyy hh:mm:ss tt") & "'," & Math.Round(ObjCustomerPayment.Amount, digits) & _
                              ",'" & strTransactionEntity & "'," & ObjCustomerPayment.CustomerPaymentID & ",'" & funSqlText(Transaction_comments) & "','Vendor Cash Purchase','" & Format(ObjCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "' ,'" & funSqlText(ObjCustomerPayment.PostCode) & "')"
 
                 End If
@@ -474,7 +474,7 @@ Public Class CustomerPaymentDAL
             UtilityDAL.BuildSQLLog(objCustomerPayment.ActivityLog, objTrans)
 
             Dim RowsEffected As Long
-            Dim I As Integer = Convert.ToInt32(SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strsql, Nothing, RowsEffected))
+            Dim I As Integer = SQLHelper.ExecuteNonQuery(objTrans, CommandType.Text, strsql, Nothing, RowsEffected)
             If objCustomerPayment.PaymentTypeID = Utility.Utility.PaymentType.CreditCard Then
 
                 If funSaveCustomerAndVendorAccounts(objCustomerPayment, dtTrans, objTrans, "Customer Payment By Credit Card; Payment No is " & objCustomerPayment.PaymentNO & "", 2, "Credit Card", 2) Then

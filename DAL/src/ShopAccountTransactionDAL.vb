@@ -120,7 +120,7 @@ Public Class ShopAccountTransactionDAL
 
             ' The affected row count is discarded. If no row matches, the method still commits the
             ' logs and returns True.
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(objSqlTransaction, CommandType.Text, strSQL, Nothing, 0L))
+            SQLHelper.ExecuteNonQuery(objSqlTransaction, CommandType.Text, strSQL, Nothing, 0L)
             'build activity log
             objShopAccountTransaction.ActivityLog.SQLType = "UPDATE"
             objShopAccountTransaction.ActivityLog.TableName = "TblAccountTransactions"
@@ -156,7 +156,7 @@ Public Class ShopAccountTransactionDAL
             ' The delete matches the record id alone. IsValidForDeletion is not called here, so a
             ' caller that needs that check makes it first.
             strSQL = "DELETE FROM TblAccountTransactions  WHERE Account_Record_Id = " & objShopAccountTransaction.AccountRecordID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0L))
+            SQLHelper.ExecuteNonQuery(sqlTrans, CommandType.Text, strSQL, Nothing, 0L)
 
 
             'build activity log
@@ -335,7 +335,7 @@ Public Class ShopAccountTransactionDAL
 
     Public Function GetDailyQuantity(ByVal dated As Date, ByVal intShopID As Integer) As Integer
         Dim sqlDailyQty As String
-        Dim dblDailyQty As Integer
+        Dim intDailyQty As Integer
         Try
 
 
@@ -353,8 +353,8 @@ Public Class ShopAccountTransactionDAL
 
             ' With no sales that day the scalar is Nothing, and Convert.ToInt16 turns that into 0.
             ' A daily total above 32767 throws OverflowException.
-            dblDailyQty = Convert.ToInt16(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, sqlDailyQty, Nothing))
-            Return dblDailyQty
+            intDailyQty = Convert.ToInt16(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, sqlDailyQty, Nothing))
+            Return intDailyQty
         Catch ex As Exception
             Throw ex
         End Try

@@ -176,8 +176,8 @@ Public Class SupplierDAL
             BuildSQLLog(objSupplier.ActivityLog, trans)
             strSQL = "SELECT  closing_date From tblSupplierClosingBalance " & _
            "WHERE (supplier_id = '" & objSupplier.SupplierID & "')"
-            If CType(New DALReports, DALReports).GetDataTable(strSQL, trans, CommandType.Text).Rows.Count = 1 Then
-                Call CType(New SupplierAccountClosingDAL, SupplierAccountClosingDAL).SaveDummyInvoice(OpeningDate, gintFirstWareHouseShopID, objSupplier.SupplierID, objSupplier.OpeningBalance, objSupplier.ActivityLog, trans)
+            If (New DALReports).GetDataTable(strSQL, trans, CommandType.Text).Rows.Count = 1 Then
+                Call (New SupplierAccountClosingDAL).SaveDummyInvoice(OpeningDate, gintFirstWareHouseShopID, objSupplier.SupplierID, objSupplier.OpeningBalance, objSupplier.ActivityLog, trans)
             End If
 
             If CDbl(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("Version"), "f")) = 1 AndAlso CBool(SymmetricEncryption.Decrypt(GetSystemConfigurationValue("integrated_with_gl"), "f")) Then
@@ -239,7 +239,7 @@ Public Class SupplierDAL
 
             strSQL = strSQL & _
                     " WHERE Supplier_ID = " & objSupplier.SupplierID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objSupplier.ActivityLog.SQLType = "UPDATE"
             objSupplier.ActivityLog.TableName = "tblDefSuppliers"
@@ -312,7 +312,7 @@ Public Class SupplierDAL
                         "tblDefSuppliers " & _
                         " WHERE " & _
                         "Supplier_ID = " & objSupplier.SupplierID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(trans, CommandType.Text, strSQL, Nothing, 0)
 
             objSupplier.ActivityLog.SQLType = "DELETE"
             objSupplier.ActivityLog.TableName = "tblDefSuppliers"
@@ -526,7 +526,7 @@ Public Class SupplierDAL
 
         Try
             strSQL = "Delete from tblGlCOAMainSubSubDetail where coa_detail_id = " & ObjSupplier.SupplierGLAccount.ID
-            Convert.ToInt32(SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQL, Nothing, 0))
+            SQLHelper.ExecuteNonQuery(Trans, CommandType.Text, strSQL, Nothing, 0)
             ObjSupplier.ActivityLog.SQLType = "DELETE"
             ObjSupplier.ActivityLog.SQL = strSQL
             ObjSupplier.ActivityLog.TableName = "tblGlCOAMainSubSubDetail"

@@ -206,7 +206,7 @@ Public Class strBeforeGeneration
         If IsDBNull(objSTRGen.STR_Products.Compute("SUM( [" & objSTRGen.STR_Products.Columns(i).ToString & "]) ", "")) Then
           sourceQuantity = 0
         Else
-          sourceQuantity = CInt(CInt(objSTRGen.STR_Products.Compute("SUM( [" & objSTRGen.STR_Products.Columns(i).ToString & "]) ", "")).ToString())
+          sourceQuantity = CInt(objSTRGen.STR_Products.Compute("SUM( [" & objSTRGen.STR_Products.Columns(i).ToString & "]) ", ""))
         End If
 
         If sourceQuantity <> 0 Then
@@ -452,7 +452,7 @@ Public Class strBeforeGeneration
         If x <> "" Then
           strSql = "update tblDefProducts set status= " & CStr(objSetProductStatus.Status) & " where product_id = " & CLng(x)
 
-          Convert.ToInt32(SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0))
+          SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSql, Nothing, 0)
 
           objSetProductStatus.ActivityLog.SQLType = "UPDATE"
           objSetProductStatus.ActivityLog.TableName = "TblDefProducts"

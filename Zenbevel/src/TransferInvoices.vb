@@ -23,7 +23,7 @@ Public Class TransferInvoices
     Dim ConSrc As String = String.Empty
 #End Region
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
+    Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         GetAllRecords()
     End Sub
 
@@ -100,8 +100,8 @@ Public Class TransferInvoices
                                  Id & " , " & _
                         "'" & ConSource.DataSource.ToString().ToUpper.Replace("'", "''") + "-" + ConSource.Database.ToString().ToUpper.Replace("'", "''") + "', " & _
                         "'" & ConDest.DataSource.ToString().ToUpper.Replace("'", "''") + "-" + ConDest.Database.ToString().ToUpper.Replace("'", "''") + "') "
-                    Dim reprht As New DAL.SaleAndReturnDAL
-                    reprht.AddTransferHistory(sqlHistory, ConSrc)
+                    Dim objSaleAndReturnDAL As New DAL.SaleAndReturnDAL
+                    objSaleAndReturnDAL.AddTransferHistory(sqlHistory, ConSrc)
 
                 Catch ex As Exception
                     rw.Cells("Transfer Status").Value = ex.Message
@@ -369,8 +369,7 @@ Public Class TransferInvoices
             Dim Key As String = ""
             Me.FillModel()
             Dim objSalAndRet As New DAL.SaleAndReturnDAL
-            Dim strCon As String = Me.Con
-            objSalAndRet.Add(Me.mobjModel, Utility.Utility.EnumActions.NewAction, Key, strCon)
+            objSalAndRet.Add(Me.mobjModel, Utility.Utility.EnumActions.NewAction, Key, Me.Con)
 
             Return True
         Catch ex As Exception

@@ -89,12 +89,12 @@ Public Class frmProductAssemblyCreationDismantling
     Public Sub ApplyGridSettings(Optional ByVal Condition As String = "") Implements Utility.IGeneral.ApplyGridSettings
         Try
             With Me.grdAllRecords
-                ' Column 0 holds ProductItemID and is hidden. It is still read by the stock checks
+                ' The ProductItemID column is hidden. It is still read by the stock checks
                 ' and the detail builders.
-                .RootTable.Columns(0).FormatString = ""
-                .RootTable.Columns(0).Visible = False
+                .RootTable.Columns(EnumGrid.ProductItemID).FormatString = ""
+                .RootTable.Columns(EnumGrid.ProductItemID).Visible = False
                 .AutomaticSort = False
-                ApplyGridCaptions(Me.Name, CType(Me.grdAllRecords.Name, Object), Me.grdAllRecords, "")
+                ApplyGridCaptions(Me.Name, Me.grdAllRecords.Name, Me.grdAllRecords, "")
 
                 ''''Qty
                 .RootTable.Columns(EnumGrid.Qty).AggregateFunction = Janus.Windows.GridEX.AggregateFunction.Sum
@@ -491,7 +491,7 @@ Public Class frmProductAssemblyCreationDismantling
             ' The security list must be loaded before ReSetControls, because ApplySecurity reads
             ' mobjControlList. FillCombos must run first so that index 0 exists when ReSetControls
             ' selects it.
-            mobjControlList = GetFormSecurityControls(CType(Me.Name, Object))
+            mobjControlList = GetFormSecurityControls(Me.Name)
             Me.FillCombos()
             ReSetControls()
         Catch ex As Exception

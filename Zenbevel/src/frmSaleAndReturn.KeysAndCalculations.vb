@@ -244,10 +244,10 @@ Partial Public Class frmSaleAndReturn
         ' The adjustment is spread over rows in proportion to their share of the column 16 grid
         ' total, then divided per unit. Example: sum 200, row Total 50, adjustment 20, Qty 2 gives
         ' (50/200*20)/2 = 2.5. A Qty of zero divides by 1 instead.
-        dtInventory.Columns(21).Expression = "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtAdjustment.Text.ToString.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])"
+        dtInventory.Columns(21).Expression = "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtAdjustment.Text.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])"
         ' Without the marketing checkbox, the column is the constant expression "0" rather than a
         ' proportional share.
-        dtInventory.Columns(22).Expression = IIf(chkMarketDiscount.Checked, "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtMarketingDiscount.Text.ToString.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])", "0")
+        dtInventory.Columns(22).Expression = IIf(chkMarketDiscount.Checked, "(([Total]/" & dblTotalSelectedSales & ")*" & Val(txtMarketingDiscount.Text.Replace(",", "")) & ")/iif([Qty]=0,1,[Qty])", "0")
 
         ' AcceptChanges marks every DataTable row Unchanged. Any later step that looks at RowState
         ' sees no pending edits.
@@ -263,7 +263,7 @@ Partial Public Class frmSaleAndReturn
             If Not isValidAdjustment() Then Exit Sub
             ' Text is normalised to the amount rounding. Example: "1250.5" with gintAmountRound 2
             ' becomes "1,250.50".
-            txtAdjustment.Text = Format(System.Math.Round(Val(CStr(txtAdjustment.Text).Replace(",", "")), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
+            txtAdjustment.Text = Format(System.Math.Round(Val(txtAdjustment.Text.Replace(",", "")), gintAmountRound), IIf(gintAmountRound = 0, "###,###,##0", "###,###,##0." & New String("0", gintAmountRound)))
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try
@@ -404,7 +404,7 @@ Partial Public Class frmSaleAndReturn
             If chkShowPicture.Checked = True Then
                 ' The picture path is relative to the startup folder. Any failure, such as a
                 ' missing file or no current row, clears the picture in the Catch.
-                Dim filepath As String = Application.StartupPath & "\" & funGetPicPath(CInt(CType(grdSaleReturn.GetRow.Cells(3).Value, Integer)))
+                Dim filepath As String = Application.StartupPath & "\" & funGetPicPath(CType(grdSaleReturn.GetRow.Cells(3).Value, Integer))
                 Dim ii As Image
                 ' Image.FromFile keeps the file open for as long as the image is in use.
                 ii = Image.FromFile(filepath)

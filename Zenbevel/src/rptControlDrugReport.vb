@@ -68,12 +68,11 @@ Public Class rptControlDrugReport
 
             Me.SetConfigurationBaseSetting()
 
-            Me.ApplySecurity(CType(2, EnumDataMode))
+            Me.ApplySecurity(EnumDataMode.Disabled)
             Me.lstShopInfo.ConfigureControl()
             Me.lstShopInfo.SelectItemsByIDs(CStr(gObjUserInfo.ShopInfo.ShopID))
 
-            Dim rptControlDrugReport As rptControlDrugReport = Me
-            ApplyStyleSheet(rptControlDrugReport, "rptControlDrugReport", "Form")
+            ApplyStyleSheet(Me, "rptControlDrugReport", "Form")
             Me.SetButtonImages()
             Me.dtpFromDate.Focus()
         Catch ex As Exception
@@ -99,7 +98,7 @@ Public Class rptControlDrugReport
             Me.btnUpdate.Enabled = False
             Me.btnDelete.Enabled = False
             Me.btnCancel.Enabled = False
-            Me.SetNavigationButtons(CType(2, Utility.EnumDataMode))
+            Me.SetNavigationButtons(Utility.EnumDataMode.Disabled)
         Catch ex As Exception
             ShowErrorMessage(ex.Message)
         End Try

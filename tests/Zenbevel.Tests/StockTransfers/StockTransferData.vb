@@ -45,7 +45,7 @@ Friend NotInheritable Class StockTransferData
         Dim objSTR As New Model.strBeforeGeneration
         With objSTR
             .Inc_SourceQty = "False"
-            .STR_RefNo = TestHelpers.Unique("P4 ")
+            .STR_RefNo = TestHelpers.Unique("Test ")
             .STRDate = Date.Today
             .STR_Products = dtProducts
             .Destination_Shop = dtShops
@@ -54,7 +54,7 @@ Friend NotInheritable Class StockTransferData
             .STR_Mode = "OneToMany"
             .RefNo = ""
             .ActivityLog.ShopID = -1
-            .ActivityLog.ScreenTitle = "P4 tests"
+            .ActivityLog.ScreenTitle = "Stock transfer tests"
             .ActivityLog.LogGroup = "Inventory Mgmt -> Build STR"
             .ActivityLog.UserID = 1
         End With
