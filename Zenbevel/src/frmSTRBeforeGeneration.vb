@@ -591,13 +591,7 @@ Public Class frmSTRBeforeGeneration
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim dtScript As DataTable = Create_Language_Script(Me, Me.Name)
-        Dim strwriter As StreamWriter
-        If Not File.Exists(Application.StartupPath & "\" & Me.Name & ".txt") Then
-            strwriter = New StreamWriter(Application.StartupPath & "\" & Me.Name & ".txt")
-        Else
-            strwriter = New StreamWriter(Application.StartupPath & "\" & Me.Name & ".txt", False)
-            strwriter.Write("")
-        End If
+        Dim strwriter As New StreamWriter(Application.StartupPath & "\" & Me.Name & ".txt")
         strwriter.Write(CType(strLangSQL, System.Text.StringBuilder).ToString())
         strwriter.AutoFlush = True
         strwriter.Close()
