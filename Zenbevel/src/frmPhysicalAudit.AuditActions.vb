@@ -110,7 +110,7 @@ Partial Public Class frmPhysicalAudit
                 grdAllRecords.SetValue(7, Format(System.Math.Round(0D, gintQtyRound), "###,###,##0." & New String("0"c, gintQtyRound)))
             End If
             '(2)Calculate new total cost price
-            decInvDiff = CDbl(grdAllRecords.GetValue(7)) * Val(grdAllRecords.GetValue(9))
+            decInvDiff = System.Math.Round(decInvQty, gintQtyRound) * Val(grdAllRecords.GetValue(9))
 
             grdAllRecords.SetValue(10, Format(System.Math.Round(decInvDiff, gintAmountRound), "###,###,##0." & New String("0"c, gintAmountRound)))
 
