@@ -9,7 +9,6 @@ Public Class frmShopAccountingTransaction
 
     Dim mobjModelShopAcctTransaction As Model.ShopAccountTransaction
     Dim mobjControlList As Collections.Specialized.NameValueCollection
-    Dim mobjOpeningBalanceDate As Object = Nothing
 
     ''' <summary>
     ''' Columns are addressed by position. These ordinals must match the column order of the table
@@ -275,15 +274,15 @@ Public Class frmShopAccountingTransaction
         Dim dtShopAcctTrans As DataTable
         Try
             Dim objShopOpeningBalance As New Model.ShopOpeningBalance
+            Dim objOpeningBalanceDate As Object = Nothing
             If Condition = "Search" Then
                 ' A search loads the date picked in dtSearchDate. Otherwise the server's current
                 ' date is loaded. Index 0 of the POS combo sends an empty POS code.
                 dtShopAcctTrans = (New DAL.ShopAccountTransactionDAL).GetCashTransDetails(dtSearchDate.Value, gObjUserInfo.ShopInfo.ShopID, True, IIf(cboPOSCode.SelectedIndex = 0, "", cboPOSCode.Text))
-                mobjOpeningBalanceDate = dtSearchDate.Value
+                objOpeningBalanceDate = dtSearchDate.Value
 
             Else
                 dtShopAcctTrans = (New DAL.ShopAccountTransactionDAL).GetCashTransDetails(DAL.CBOCollectionDAL.GetServerDateTime, gObjUserInfo.ShopInfo.ShopID, False, IIf(cboPOSCode.SelectedIndex = 0, "", cboPOSCode.Text))
-                mobjOpeningBalanceDate = Nothing
             End If
 
             grdAllRecords.DataSource = dtShopAcctTrans
@@ -292,7 +291,7 @@ Public Class frmShopAccountingTransaction
             ' formats.
             grdAllRecords.RetrieveStructure()
             ApplyGridSettings()
-            GetTotals()
+            GetTotals(objOpeningBalanceDate)
         Catch ex As Exception
             EndProgressBar(Me)
             ShowErrorMessage(ex.Message)
@@ -524,7 +523,7 @@ Public Class frmShopAccountingTransaction
 
 #Region "Private Methods"
 
-    Private Sub GetTotals()
+    Private Sub GetTotals(ByVal objOpeningBalanceDate As Object)
         Try
             Dim dCreditCardValue As Double = 0
             ' Card takings are found by the displayed account name "Credit Card", not by account
@@ -535,7 +534,7 @@ Public Class frmShopAccountingTransaction
                 End If
             Next
             Dim objShopOpeningBalance As New Model.ShopOpeningBalance
-            objShopOpeningBalance = (New DAL.ShopAccountTransactionDAL).GetLastClosingBalance(gObjUserInfo.ShopInfo.ShopID, mobjOpeningBalanceDate)
+            objShopOpeningBalance = (New DAL.ShopAccountTransactionDAL).GetLastClosingBalance(gObjUserInfo.ShopInfo.ShopID, objOpeningBalanceDate)
             txtOpeningBalance.Text = CStr(objShopOpeningBalance.OpeningBalance)
 
             ' The shown total is the sum of every grid amount plus the last closing balance.
