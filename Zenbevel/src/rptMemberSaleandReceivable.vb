@@ -339,13 +339,15 @@ Public Class rptMemberSaleandReceivable
                                             ' A row is written only when one of the figures
                                             ' written below (either rounded balance or the
                                             ' sales) is not zero.
-                                            If Math.Round(Val(dblOpeningBalance + dblNetSalesReturn + dblNetPayment - dblNetReceipt), pbAccountRoundLength) <> 0 OrElse Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength) <> 0 OrElse dblNetSales <> 0 Then
+                                            Dim dblCurrentBalance As Double = Math.Round(Val(dblOpeningBalance + dblNetSalesReturn + dblNetPayment - dblNetReceipt), pbAccountRoundLength)
+                                            Dim dblDateBalance As Double = Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength)
+                                            If dblCurrentBalance <> 0 OrElse dblDateBalance <> 0 OrElse dblNetSales <> 0 Then
                                                 strQry = "  INSERT INTO tblCustomerReceiveable "
                                                 strQry = strQry & " (Insert_Type, Current_Balance, Date_Balance, total_sale,Customer_id,shop_id)"
                                                 ' Current_Balance = opening + NetSales + payments -
                                                 ' receipts, rounded to pbAccountRoundLength places.
                                                 ' For example, 100 + 40 + 10 - 30 gives 120.
-                                                strQry = strQry & " VALUES ('Customer'," & Math.Round(Val(dblOpeningBalance + dblNetSalesReturn + dblNetPayment - dblNetReceipt), pbAccountRoundLength).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Math.Round(Val(dblOpeningBalance + dblReceipt + dblSales - dblPayment), pbAccountRoundLength).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dblNetSales.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & .Item("member_id") & "'," & strShopIDs & ")"
+                                                strQry = strQry & " VALUES ('Customer'," & dblCurrentBalance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dblDateBalance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dblNetSales.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & .Item("member_id") & "'," & strShopIDs & ")"
                                                 lObjDALReports.ExecuteQuery(strQry)
                                             End If
                                         End If
