@@ -53,8 +53,8 @@ Public Class frmReplication
                     End If
                     FrameReplication.Enabled = True
                     SetMsg("Done")
+                    cmdConnect.Text = "Disconnect"
                 End If
-                If bConnected Then cmdConnect.Text = "Disconnect"
                 cmdConnect.Enabled = True
                 Me.Cursor = Cursors.Default
             ElseIf cmdConnect.Text = "Disconnect" Then

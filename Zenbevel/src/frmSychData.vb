@@ -60,10 +60,10 @@ Public Class frmSychData
 
                     FrameReplication.Enabled = True
                     SetMsg("Done")
+                    cmdConnect.Text = "Disconnect"
 
                 End If
 
-                If bConnected Then cmdConnect.Text = "Disconnect"
                 cmdConnect.Enabled = True
 
                 Me.Cursor = Cursors.Default
