@@ -407,9 +407,7 @@ Public Class frmSTRSeasonEnd
                     If Rslt >= minLevel Then
                         dtProductHelp.Rows(Row).Item(col) = Rslt - minLevel
                     Else
-                        If Rslt < minLevel Then
-                            Rslt = 0
-                        End If
+                        Rslt = 0
                         dtProductHelp.Rows(Row).Item(col) = Rslt
                     End If
 
