@@ -428,7 +428,7 @@ Partial Public Class frmSaleAndReturn
             ' Rounds to gintQtyRound decimals and drops thousands separators. Example:
             ' gintQtyRound 2 turns "1,234.5" into "1234.50".
             Dim strQty As String = txtProductQty.Text.Replace(",", "")
-            txtProductQty.Text = Format(Math.Round(Val(txtProductQty.Text.Replace(",", "")), gintQtyRound), IIf(gintQtyRound = 0, "", "########0." & New String("0", gintQtyRound)))
+            txtProductQty.Text = Format(Math.Round(Val(strQty), gintQtyRound), IIf(gintQtyRound = 0, "", "########0." & New String("0", gintQtyRound)))
             ' Non-numeric input keeps focus in the box and resets it to 1.
             If strQty.Trim <> "" AndAlso Not IsNumeric(strQty) Then
                 e.Cancel = True
