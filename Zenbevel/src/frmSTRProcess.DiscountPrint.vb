@@ -31,7 +31,7 @@ Partial Public Class frmSTRProcess
             Exit Sub
         Catch ex As Exception
             ' On failure the viewer does not open and the error message is shown.
-            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ShowErrorMessage(ex.Message)
             Exit Sub
         End Try
 
