@@ -257,10 +257,6 @@ Partial Public Class frmPOSCashFlow
                 Dim dvSearchResults As DataView = GetFilterDataFromDataTable(dtTemp, "[Shop ID] = " & gObjUserInfo.ShopInfo.ShopID, "")
                 Me.UilstShop.ListItem.DisplayMember = "Shop"
                 Me.UilstShop.ListItem.ValueMember = "Shop ID"
-                dtTemp = CType(gObjMyAppHashTable(EnumHashTableKeyConstants.ShopInfo.ToString), DataTable).Copy
-                If dtTemp.Rows(0)("Shop") = gstrComboZeroIndexString Then
-                    dtTemp.Rows.RemoveAt(0)
-                End If
                 Me.UilstShop.ListItem.DataSource = dvSearchResults
                 Me.UilstShop.ListItem.SelectedIndex = 0
 
