@@ -1460,7 +1460,7 @@ Public Class frmShopAuditing
         intProductItemID = grdAllRecords.GetRow.Cells(EnumGridDetail.product_item_id).Value
 
         ' An item id of 0 stops here, before any table is dropped or rebuilt.
-        If Val(intProductItemID) = 0 Then
+        If intProductItemID = 0 Then
             ShowValidationMessage(GetMessageString("gMsgSelectPrdValidation"))
             Exit Sub
         End If
