@@ -92,6 +92,10 @@ Public Class ProductTests
     <Fact>
     Public Sub DeletedPriceGivesEachItemItsFormerPrice()
         Dim objLineItem As LineItem = ProductData.NewLineItem()
+        ' Its product keeps two items, which the definition screen cannot show (GetProductPrice
+        ' takes a product of one item). The line item is listed after the other tests' line
+        ' items, so a definition screen opening on the first line item never meets it.
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefLineItems SET sort_order = 2 WHERE line_item_id = " & objLineItem.LineItemID)
         Dim objProduct As Product = ProductData.NewProduct(objLineItem, 100)
         Dim objSize As New Size
         With objSize
