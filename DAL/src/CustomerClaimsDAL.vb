@@ -56,6 +56,7 @@ Public Class CustomerClaimsDAL
             If ObjCustomerClaims.CCFStatus = "Selected" Then
                 If ObjCustomerClaims.SelectedCCF <> "" Then
                     SearchStr_2 = Split(ObjCustomerClaims.SelectedCCF, ",")
+                    Dim intStagesFrom As Integer = Len(strWhereClause)
                     For i = 0 To SearchStr_2.Length - 1
                         If SearchStr_2(i) = "To be dispatched at HO" Then
                             strWhereClause &= " (tblExchangeRequestItems.disp_to_ho_date is null) OR "
@@ -92,8 +93,8 @@ Public Class CustomerClaimsDAL
                     Next
 
                     If strWhereClause <> "" Then
-                        If Right(strWhereClause, 2) = "OR" Then
-                            strWhereClause = Left(strWhereClause, Len(strWhereClause) - 2)
+                        If Right(strWhereClause, 3) = "OR " Then
+                            strWhereClause = Left(strWhereClause, Len(strWhereClause) - 3).Insert(intStagesFrom, " AND (") & ")"
                         End If
                     End If
 

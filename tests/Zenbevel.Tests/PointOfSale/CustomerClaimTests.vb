@@ -37,4 +37,37 @@ Public Class CustomerClaimTests
         Assert.Equal(Date.Today, CDate(dtStatus.Rows(0)("disp_to_ho_date")).Date)
     End Sub
 
+    ' The claims search with the Selected status and a stage ticked finds the shop's claims still at
+    ' that stage.
+    <Fact>
+    Public Sub SelectedStageSearchFindsTheClaimAtThatStage()
+        PointOfSaleData.LoadConfiguration()
+        Dim objDAL As New CustomerClaimsDAL
+        Dim objClaim As New CustomerClaimsModel
+        objClaim.ShopIDs = CStr(PointOfSaleData.ShopID())
+        Dim intERF As Integer = CInt(objDAL.GetLatestERFNo(objClaim).Rows(0)("NewERF"))
+
+        Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
+        Dim objClaimed As New Product
+        objClaimed.ProductID = CInt(PointOfSaleData.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        objClaimed.Comments = "Button missing"
+        With objClaim
+            .ERFNO = CStr(intERF)
+            .IssueDate = Date.Today
+            .Comments = "Test claim"
+            .ProductInfo.Add(objClaimed)
+            .ActivityLog.UserID = 1
+        End With
+        Assert.True(objDAL.AddRcords(objClaim))
+
+        Dim objSearch As New CustomerClaimsModel
+        With objSearch
+            .ShopIDs = objClaim.ShopIDs
+            .CCFStatus = "Selected"
+            .SelectedCCF = "To be dispatched at HO,To be received at HO"
+        End With
+        Dim dtFound As DataTable = objDAL.SearchRecords(objSearch)
+        Assert.Equal(1, dtFound.Select("erf_no = '" & objClaim.ERFNO & "'").Length)
+    End Sub
+
 End Class
