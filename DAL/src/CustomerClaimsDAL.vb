@@ -169,7 +169,7 @@ Public Class CustomerClaimsDAL
 
         Try
             Dim strSQL As String
-            strSQL = " Insert into tblExchangeRequests (shop_id, member_id, Sale_ID, erf_no, issue_date, Comments, Machine, Hand, Dry_Clean, Bleached, Rubbed, Tumbler, Sun, Shade, Dryer) VALUES (" & CInt(objCustomerClaims.ShopIDs) & "," & objCustomerClaims.Member.MemberID & ", NULL, N'" & Replace(objCustomerClaims.ERFNO, "'", "''") & "','" & Format(objCustomerClaims.IssueDate, "yyyy-MM-dd") & "', N'" & Replace(objCustomerClaims.Comments, "'", "''") & "', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL) Select Ident_Current('tblExchangeRequests') "
+            strSQL = " Insert into tblExchangeRequests (shop_id, member_id, Sale_ID, erf_no, issue_date, Comments, Machine, Hand, Dry_Clean, Bleached, Rubbed, Tumbler, Sun, Shade, Dryer) VALUES (" & CInt(objCustomerClaims.ShopIDs) & "," & objCustomerClaims.Member.MemberID & ", NULL, N'" & Replace(objCustomerClaims.ERFNO, "'", "''") & "','" & Format(objCustomerClaims.IssueDate, "yyyy-MM-dd") & "', N'" & Replace(objCustomerClaims.Comments, "'", "''") & "', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL) Select SCOPE_IDENTITY() "
             Dim ERF_ID As Integer
             ERF_ID = CInt(SQLHelper.ExecuteScaler(Tran, CommandType.Text, strSQL, Nothing))
 

@@ -80,7 +80,7 @@ Public Class CustomerDAL
                          " house_address, block_address, street_address, City_Area_ID, City_ID, country, email, phone_Res, phone_Off, " & _
                          "  phone_Mobile, status, mailing_status, group_id, card_duplicate_no, comments, member_dob, member_anni, nic_no, gender, end_date,Member_Security_Code,allow_credit,credit_limit,gl_acc_member,cust_Address,family_code,alternate_card_no) " & _
                          " values(" & objCustomer.Shop.ShopID & "," & objCustomer.MemberNo & "," & objCustomer.MemberRefNo & "," & objCustomer.FeeExemption & "," & objCustomer.MemberTypeID & ",'" & Format(objCustomer.StartDate, "yyyy-MM-dd hh:mm:ss tt") & "','" & Format(objCustomer.ExpiryDate, "yyyy-MM-dd hh:mm:ss tt") & "',N'" & SqlText(objCustomer.MemberName) & "',N'" & SqlText(objCustomer.MemberOccupation) & "',N'" & SqlText(objCustomer.SpouseName) & "',N'" & SqlText(objCustomer.SpouseOccupation) & "','',N'" & SqlText(objCustomer.BlockAddress) & "',''," & IIf(objCustomer.CityArea.CityAreaID <= 0, "NULL", objCustomer.CityArea.CityAreaID) & ", " & IIf(objCustomer.CityArea.CityID <= 0, "NULL", objCustomer.CityArea.CityID) & ",N'" & SqlText(objCustomer.country) & "', '" & SqlText(objCustomer.Email) & "', '" & SqlText(objCustomer.PhoneRes) & "','" & SqlText(objCustomer.PhoneOff) & "','" & SqlText(objCustomer.PhoneMobile) & "','" & SqlText(objCustomer.status) & "','" & objCustomer.MailingStatus & "', " & objCustomer.GroupID & ", " & objCustomer.CardDuplicateNO & ",N'" & SqlText(objCustomer.Comments) & "'," & IIf(objCustomer.MemberDOB = #12:00:00 AM#, "NULL", "'" & Format(objCustomer.MemberDOB, "yyyy-MM-dd hh:mm:ss tt") & "'") & "," & IIf(objCustomer.MemberAnni = #12:00:00 AM#, "Null", "'" & Format(objCustomer.MemberAnni, "yyyy-MM-dd hh:mm:ss tt") & "'") & ",'" & SqlText(objCustomer.NICNo) & "','" & SqlText(objCustomer.Gender) & "'," & IIf(objCustomer.EndDate = #12:00:00 AM#, "Null", "'" & Format(objCustomer.EndDate, "yyyy-MM-dd hh:mm:ss tt") & "'") & ",'" & SqlText(objCustomer.MemberSecurityCode) & "'," & IIf(objCustomer.AllowCredit = False, 0, 1) & "," & objCustomer.CreditLimit & "," & objCustomer.GlAccNumber & ",N'" & SqlText(objCustomer.CustAddress) & "', '" & SqlText(objCustomer.FamilyCode) & "', '" & SqlText(objCustomer.AlternateCardNo) & "') " & _
-                             "  SELECT Ident_Current('tblMemberInfo') "
+                             "  SELECT SCOPE_IDENTITY() "
 
                 objCustomer.MemberID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
 
@@ -101,7 +101,7 @@ Public Class CustomerDAL
                          " house_address, block_address, street_address, City_Area_ID, City_ID, country, email, phone_Res, phone_Off, " & _
                          "  phone_Mobile, status, mailing_status, group_id, card_duplicate_no, comments, member_dob, member_anni, nic_no, gender, end_date,Member_Security_Code,allow_credit,credit_limit,gl_acc_member,cust_Address) " & _
                          " values(" & objCustomer.Shop.ShopID & "," & objCustomer.MemberNo & "," & objCustomer.MemberRefNo & "," & objCustomer.FeeExemption & "," & objCustomer.MemberTypeID & ",'" & Format(objCustomer.StartDate, "yyyy-MM-dd hh:mm:ss tt") & "','" & Format(objCustomer.ExpiryDate, "yyyy-MM-dd hh:mm:ss tt") & "',N'" & SqlText(objCustomer.MemberName) & "',N'" & SqlText(objCustomer.MemberOccupation) & "',N'" & SqlText(objCustomer.SpouseName) & "',N'" & SqlText(objCustomer.SpouseOccupation) & "','',N'" & SqlText(objCustomer.BlockAddress) & "',''," & IIf(objCustomer.CityArea.CityAreaID <= 0, "NULL", objCustomer.CityArea.CityAreaID) & ", " & IIf(objCustomer.CityArea.CityID <= 0, "NULL", objCustomer.CityArea.CityID) & ",N'" & SqlText(objCustomer.country) & "', '" & SqlText(objCustomer.Email) & "', '" & SqlText(objCustomer.PhoneRes) & "','" & SqlText(objCustomer.PhoneOff) & "','" & SqlText(objCustomer.PhoneMobile) & "','" & SqlText(objCustomer.status) & "','" & objCustomer.MailingStatus & "', " & objCustomer.GroupID & ", " & objCustomer.CardDuplicateNO & ",N'" & SqlText(objCustomer.Comments) & "'," & IIf(objCustomer.MemberDOB = #12:00:00 AM#, "NULL", "'" & Format(objCustomer.MemberDOB, "yyyy-MM-dd hh:mm:ss tt") & "'") & "," & IIf(objCustomer.MemberAnni = #12:00:00 AM#, "Null", "'" & Format(objCustomer.MemberAnni, "yyyy-MM-dd hh:mm:ss tt") & "'") & ",'" & SqlText(objCustomer.NICNo) & "','" & SqlText(objCustomer.Gender) & "'," & IIf(objCustomer.EndDate = #12:00:00 AM#, "Null", "'" & Format(objCustomer.EndDate, "yyyy-MM-dd hh:mm:ss tt") & "'") & ",'" & SqlText(objCustomer.MemberSecurityCode) & "'," & IIf(objCustomer.AllowCredit = False, 0, 1) & "," & objCustomer.CreditLimit & "," & objCustomer.GlAccNumber & ",N'" & SqlText(objCustomer.CustAddress) & "') " &
-                              "  SELECT Ident_Current('tblMemberInfo') "
+                              "  SELECT SCOPE_IDENTITY() "
 
                 objCustomer.MemberID = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
 
@@ -131,7 +131,7 @@ Public Class CustomerDAL
             If objCustomer.AllowCredit Then
                 If DatalogEntery = False Then
                     strSQL = "insert into tblMemberClosing (member_id, shop_id , closing_date, closing_balance,transcation_time) " & _
-                             "values (" & objCustomer.MemberID & "," & objCustomer.Shop.ShopID & ",'" & Format(logDate, "yyyy-MM-dd hh:mm:ss tt") & "'," & objCustomer.OpeningBalance & ", '" & Format(logDate, "yyyy-MM-dd hh:mm:ss tt") & "') Select Ident_Current('tblMemberClosing')"
+                             "values (" & objCustomer.MemberID & "," & objCustomer.Shop.ShopID & ",'" & Format(logDate, "yyyy-MM-dd hh:mm:ss tt") & "'," & objCustomer.OpeningBalance & ", '" & Format(logDate, "yyyy-MM-dd hh:mm:ss tt") & "') Select SCOPE_IDENTITY()"
                     intAccountRecordId = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
                 Else
                     Dim rep As New DALReports
@@ -1177,7 +1177,7 @@ Public Class CustomerDAL
                 If DatalogEntery = False Then
                     strSQL = "insert into tblaccounttransactions (shop_id,account_id,transaction_Date,amount, comments,credit_for,cc_commission,transaction_time,pos_code) " & _
                     " values(" & ObjCustomer.Shop.ShopID & "," & MemberAccountID & ",'" & Format(ObjCustomer.StartDate, "yyyy-MM-dd hh:mm:ss tt") & "'," & IIf(IsDBNull(ObjCustomer.TotalPayable), 0, ObjCustomer.TotalPayable) & ",'" & SqlText(strComment) & "','" & SqlText(strCreditComment) & "'," & CommissionPercentage & ",'" & Format(ObjCustomer.StartDate, "yyyy-MM-dd hh:mm:ss tt") & "' , '" & SqlText(ObjCustomer.PosCode) & "')" & _
-                 " Select Ident_current('tblaccounttransactions')"
+                 " Select SCOPE_IDENTITY()"
 
                     AccountRecordId = Convert.ToInt64(SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQL, Nothing))
                 Else
@@ -1323,7 +1323,7 @@ Public Class CustomerDAL
             AccountCode = strMainSubSubCode + "-" + AccountCode
             MainSubSubId = GetSystemConfigurationValue("CustomerSubSubAccHead")
             strSQL = " Insert into tblGlCOAMainSubSubDetail (main_sub_sub_id, detail_code, detail_title,end_date) Values(" & MainSubSubId & ", '" & SqlText(AccountCode) & "','" & SqlText(ObjCustomer.MemberName) & "',NULL)" & _
-                          "  Select Ident_Current('tblGlCOAMainSubSubDetail')"
+                          "  Select SCOPE_IDENTITY()"
             ObjCustomer.GlAccNumber = Convert.ToInt32(SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQL, Nothing))
             ObjCustomer.ActivityLog.SQLType = "INSERT"
             ObjCustomer.ActivityLog.TableName = "tblGlCOAMainSubSubDetail"

@@ -179,7 +179,7 @@ Public Class frmCustomerLoader
                                     End If
                                 Loop
                                 sqlstr = "Insert Into tblDefMemberTypes ([Field_Name],[field_code],[discount_percentage],[Percentage_code],[readonly],[Sort_order],[default_type], [EarningPointsPercentage])"
-                                sqlstr += " Values  ('Ordinary','Ordenary', 0, '" & intPercentageCode & "','False', Null, 1, Null) select ident_current('tblDefMemberTypes')"
+                                sqlstr += " Values  ('Ordinary','Ordenary', 0, '" & intPercentageCode & "','False', Null, 1, Null) select SCOPE_IDENTITY()"
                                 .MemberTypeID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                             Else
                                 .MemberTypeID = Convert.ToInt32(ObjDataRow(0))
@@ -209,7 +209,7 @@ Public Class frmCustomerLoader
                                 Loop
 
                                 sqlstr = "Insert Into tblDefMemberTypes ([Field_Name],[field_code],[discount_percentage],[Percentage_code],[readonly],[Sort_order],[default_type], [EarningPointsPercentage])"
-                                sqlstr += " Values  ('" & funFilterReserveText(strCustomerType) & "','" & funFilterReserveText(strCustomerType) & "' , 0," & strPercentageCode & ",'False', Null, 1, Null) select ident_current('tblDefMemberTypes')"
+                                sqlstr += " Values  ('" & funFilterReserveText(strCustomerType) & "','" & funFilterReserveText(strCustomerType) & "' , 0," & strPercentageCode & ",'False', Null, 1, Null) select SCOPE_IDENTITY()"
                                 .MemberTypeID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                             Else
                                 .MemberTypeID = Convert.ToInt32(ObjDataRow(0))
@@ -267,7 +267,7 @@ Public Class frmCustomerLoader
                             Dim ObjDataRow As DataRow = ReturnDataRow(sqlstr, SqlTrans)
                             If ObjDataRow Is Nothing Then
                                 sqlstr = "Insert Into tblDefCities (field_name, field_code,City_Preference, sort_order, comments, [readonly]) "
-                                sqlstr += "Values ('" & funFilterReserveText(strCity) & "',Null,NULL,0,Null,NULL) select ident_current('tblDefCities')"
+                                sqlstr += "Values ('" & funFilterReserveText(strCity) & "',Null,NULL,0,Null,NULL) select SCOPE_IDENTITY()"
                                 .CityArea.CityID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                             Else
                                 .CityArea.CityID = Convert.ToInt32(ObjDataRow(0))
@@ -285,7 +285,7 @@ Public Class frmCustomerLoader
                             Dim ObjDataRow As DataRow = ReturnDataRow(sqlstr, SqlTrans)
                             If ObjDataRow Is Nothing Then
                                 sqlstr = "Insert Into tblDefCityAreas (City_id, field_name, field_code, sort_order, comments, [readonly])"
-                                sqlstr += "Values (" & .CityArea.CityID & ",'" & funFilterReserveText(strCityArea) & "', Null,0 ,Null,Null) select ident_current('tblDefCityAreas')"
+                                sqlstr += "Values (" & .CityArea.CityID & ",'" & funFilterReserveText(strCityArea) & "', Null,0 ,Null,Null) select SCOPE_IDENTITY()"
                                 .CityArea.CityAreaID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
                             Else
 
@@ -335,7 +335,7 @@ Public Class frmCustomerLoader
                         .Shop.ShopID = gObjUserInfo.ShopInfo.ShopID
                         'Saving Member Info data
                         sqlstr = "INSERT INTO tblMemberInfo (Shop_id, member_no, member_ref_no, fee_exemption, member_type_id, [start_date], [expiry_date], member_name, member_occupation, Spouse_name, Spouse_Occupation, house_address, block_address, Street_address, City_id, City_Area_id, Country, email, Phone_Res,Phone_Off, Phone_mobile, [status], mailing_status, group_id, card_duplicate_no, Comments, Member_dob, Member_anni, nic_no, gender, End_date, Member_security_Code, Credit_limit, Allow_Credit, Cust_Address, Member_redemption_shop_id, gl_acc_Member)"
-                        sqlstr = sqlstr & " Values (" & mobjModel.Shop.ShopID & "," & mobjModel.MemberNo & ", Null , Null, " & mobjModel.MemberTypeID & ",NULL,'" & Format(mobjModel.ExpiryDate, "dd-MMM-yyyy") & "' , '" & mobjModel.MemberName & "','" & funFilterReserveText(mobjModel.MemberOccupation) & "', Null, Null ,'" & mobjModel.HouseAddress & "', NULL, Null," & mobjModel.CityArea.CityID & ", " & mobjModel.CityArea.CityAreaID & ", 'Pakistan' , '" & funFilterReserveText(mobjModel.Email) & "', '" & mobjModel.PhoneRes & "', '" & mobjModel.PhoneOff & "','" & mobjModel.PhoneMobile & "', '" & mobjModel.status & "',1," & mobjModel.GroupID & ",1 ,Null,Null,Null,Null, '" & mobjModel.Gender & "',Null,Null,'" & mobjModel.CreditLimit & "','" & mobjModel.AllowCredit & "', Null,Null,Null) Select Ident_Current('tblMemberInfo')"
+                        sqlstr = sqlstr & " Values (" & mobjModel.Shop.ShopID & "," & mobjModel.MemberNo & ", Null , Null, " & mobjModel.MemberTypeID & ",NULL,'" & Format(mobjModel.ExpiryDate, "dd-MMM-yyyy") & "' , '" & mobjModel.MemberName & "','" & funFilterReserveText(mobjModel.MemberOccupation) & "', Null, Null ,'" & mobjModel.HouseAddress & "', NULL, Null," & mobjModel.CityArea.CityID & ", " & mobjModel.CityArea.CityAreaID & ", 'Pakistan' , '" & funFilterReserveText(mobjModel.Email) & "', '" & mobjModel.PhoneRes & "', '" & mobjModel.PhoneOff & "','" & mobjModel.PhoneMobile & "', '" & mobjModel.status & "',1," & mobjModel.GroupID & ",1 ,Null,Null,Null,Null, '" & mobjModel.Gender & "',Null,Null,'" & mobjModel.CreditLimit & "','" & mobjModel.AllowCredit & "', Null,Null,Null) Select SCOPE_IDENTITY()"
                         .MemberID = CType(DAL.SQLHelper.ExecuteScaler(SqlTrans, CommandType.Text, sqlstr, Nothing), Integer)
 
                         'Save Customer's Opening Balance
