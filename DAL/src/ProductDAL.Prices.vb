@@ -113,7 +113,8 @@ Partial Public Class ProductDAL
                             " product_price = " & objProductPrice.ProductPrice & _
                             " WHERE start_date = (SELECT max(start_date) FROM tblDefProductPrice WHERE product_item_id = " & CInt(drPProducutItem(0)) & ") " & _
                             " AND end_date IS NULL " & _
-                            " AND start_date = '" & objProductPrice.StartDate & "'"
+                            " AND start_date = '" & objProductPrice.StartDate & "'" & _
+                            " AND product_item_id = " & CInt(drPProducutItem(0))
                         Dim updatedRow As Integer = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, sql, Nothing)
                         objProductPrice.ActivityLog = New ActivityLog
                         objProductPrice.ActivityLog.SQLType = "UPDATE"

@@ -140,6 +140,34 @@ Public Class ProductTests
     End Sub
 
     ''' <summary>
+    ''' SavePrice on a date its current price already starts on changes that price in place, and the
+    ''' current price of another product starting the same day stays as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedPriceOnItsStartDateLeavesOtherProductsAlone()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 100)
+        Dim objOther As Product = ProductData.NewProduct(objLineItem, 200)
+        Dim dtStart As New Date(2001, 2, 3)
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblDefProductPrice SET start_date = '2001-02-03' WHERE product_item_id IN (SELECT product_item_id FROM tblProductItem WHERE product_id IN (" & objProduct.ProductID & ", " & objOther.ProductID & "))")
+
+        Dim objPrice As New ProductPrice
+        With objPrice
+            .ProductID = objProduct.ProductID
+            .ProductPrice = 150
+            .StartDate = dtStart
+            .ProductItems = New List(Of ProductItem) From {New ProductItem With {.ProductID = objProduct.ProductID, .SizeID = objProduct.Sizes(0).SizeID, .CombinitionID = objProduct.Combinations(0).CombinationID}}
+        End With
+        ProductData.Logged(objPrice, objPrice.ActivityLog)
+        Assert.True(New ProductDAL().SavePrice(objPrice))
+
+        Assert.Equal(150.0, CDbl(New ProductDAL().GetProductPrices(objProduct.ProductID, False).Rows(0)("Product Price")))
+        Dim dtOther As DataTable = New ProductDAL().GetProductPrices(objOther.ProductID, False)
+        Assert.Equal(1, dtOther.Rows.Count)
+        Assert.Equal(200.0, CDbl(dtOther.Rows(0)("Product Price")))
+    End Sub
+
+    ''' <summary>
     ''' A product saved as an assembly (the definition screen's Assembly option stores design 2) stays in
     ''' the list the screen shows for its line item.
     ''' </summary>
