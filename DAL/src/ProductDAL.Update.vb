@@ -192,7 +192,7 @@ Partial Public Class ProductDAL
 
                     strPriceSQL = "UPDATE tblDefProductPrice " & _
                         "SET  product_price = " & objProduct.Price & _
-                        "  WHERE product_item_id = " & objProduct.ProductItemId
+                        "  WHERE product_item_id = " & objProduct.ProductItemId & " AND end_date IS NULL"
 
                     SQLHelper.ExecuteNonQuery(mySQLTrans, CommandType.Text, strPriceSQL, Nothing, 0)
 

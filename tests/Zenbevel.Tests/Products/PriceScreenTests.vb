@@ -150,6 +150,30 @@ Public Class PriceScreenTests
     End Sub
 
     ''' <summary>
+    ''' A product renamed in the product information grid keeps its former price: the grid's retail
+    ''' price goes to the current price only.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductUpdatedFromTheGridKeepsItsFormerPrice()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objProduct As Product = ProductData.NewProduct(objLineItem, 60)
+        Dim intItem As Integer = PurchasingData.ProductItemID(objProduct)
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblDefProductPrice (product_item_id, product_price, start_date, end_date, readonly) VALUES (" & intItem & ", 45, '2001-01-01', '2001-12-31', '')")
+        ProductForms.SignInWithLists()
+        Using frm As New Zenbevel.frmUpdateProductInformation
+            frm.Show()
+            TestHelpers.Ctl(Of ComboBox)(frm, "ddlLineItem").SelectedValue = objLineItem.LineItemID
+            Application.DoEvents()
+            Dim dtProducts As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "GrdAllRecords").DataSource, DataTable)
+            dtProducts.Rows(0)("Product Name") = TestHelpers.Unique("Renamed ")
+            frm.Update()
+        End Using
+        Dim dtFormer As DataTable = New ProductDAL().GetProductPrices(objProduct.ProductID, True)
+        Assert.Equal(1, dtFormer.Rows.Count)
+        Assert.Equal(45.0, CDbl(dtFormer.Rows(0)("Product Price")))
+    End Sub
+
+    ''' <summary>
     ''' A product name typed with two periods is kept as typed; only the amount columns refuse a
     ''' second period.
     ''' </summary>
