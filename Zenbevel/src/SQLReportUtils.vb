@@ -213,7 +213,8 @@ Public Class SQLReportUtils
             Dim dt As New DataTable
             ' The CON_STR connection string replaces the one the adapter was generated with.
             ta.Connection.ConnectionString = InvoiceConSTr
-            ta.Fill(ds.spSalesInvoiceNew, ShopId, InvoiceNo, InvoiceNo)
+            ta.Fill(ds.spSalesInvoiceNew, If(UCase(Utility.Utility.GetSystemConfigurationValue("product_code_only")) = "TRUE", 0, 1), CStr(InvoiceNo), CStr(ShopId))
+            report.DataSources.Add(New ReportDataSource("ZenbevelEVNELIADataSet_spSalesInvoiceNew", ds.spSalesInvoiceNew))
             report.Refresh()
             Print(report)
 

@@ -262,6 +262,34 @@ Public Class SaleTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An invoice printed through report services (SQLReportUtils.PrintInvoice), here the till's
+    ''' second, goes to the printer with the lines of its sale.
+    ''' </summary>
+    <Fact>
+    Public Sub InvoicePrintedThroughReportServicesCarriesItsSaleLines()
+        PointOfSaleData.LoadConfiguration()
+        PointOfSaleData.EnsureAccountHead("Cash Sales", "Income")
+        MessageBoxes.Start()
+        Dim objProduct As Product = ProductData.NewProduct(ProductData.NewLineItem(), 320)
+        Dim intItem As Integer = PurchasingData.ProductItemID(objProduct)
+        Assert.True(New SaleAndReturnDAL().Add(CashInvoice("POS1", intItem, 1, 320), Utility.Utility.EnumActions.Save, ""))
+        Dim objSale As SaleAndReturn = CashInvoice("POS1", intItem, 3, 320)
+        Assert.True(New SaleAndReturnDAL().Add(objSale, Utility.Utility.EnumActions.Save, ""))
+        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), TestHelpers.Unique("invoice"))
+        Dim strPrintDir As String = Environment.GetEnvironmentVariable("ZENBEVEL_PRINT_DIR")
+        Environment.SetEnvironmentVariable("ZENBEVEL_PRINT_DIR", strFolder)
+        Try
+            Using objReportUtils As New Zenbevel.SQLReportUtils
+                objReportUtils.PrintInvoice(objSale.Shop.ShopID, objSale.SaleID)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("ZENBEVEL_PRINT_DIR", strPrintDir)
+        End Try
+        Assert.Empty(MessageBoxes.Seen)
+        Assert.Contains(objProduct.ItemName, IO.File.ReadAllText(IO.Directory.GetFiles(strFolder).Single()))
+    End Sub
+
     ''' <summary>Saves a credit sale of a new product to the customer at the test shop's till.</summary>
     Private Shared Function SaveCreditSale(ByVal strPOS As String, ByVal objCustomer As Customer, ByVal dblQty As Double, ByVal dblRate As Double) As SaleAndReturn
         Dim objSale As SaleAndReturn = CashInvoice(strPOS, PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), dblRate)), dblQty, dblRate)
