@@ -19,8 +19,7 @@ Partial Public Class NonPaymentTillDAL
         Dim objDAPurc As SqlDataAdapter = Nothing
         Try
             Dim strSql As String = ""
-            ' ShopID limits only the line-item subquery. Invoices in the range from other shops
-            ' still return, with empty line totals.
+            ' Only invoices of ShopID are returned, and ShopID limits the line-item subquery too.
             strSql = "Select * from ( " _
             & "SELECT   " _
             & " tblSalesNPTill.sale_id AS [Invoice #], " _
@@ -63,7 +62,7 @@ Partial Public Class NonPaymentTillDAL
             & "product_mkt_Discount * qty AS MarketingDiscount, pro_vat * qty AS VAT FROM tblSalesLineItemsNPTill AS tblSalesLineItemsNPTill_1 WHERE      (shop_id = '" & ShopID & "')) AS tblSalesLineItemsNPTill  " _
             & " ON tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND  tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id LEFT OUTER JOIN " _
             & "tblDefCreditCards ON tblSalesNPTill.credit_card_id = tblDefCreditCards.credit_card_id " _
-            & " WHERE    sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & Format(ToDate.Date.AddDays(1), "yyyyMMdd") & "'   " _
+            & " WHERE    tblSalesNPTill.shop_id = @ShopID and sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & Format(ToDate.Date.AddDays(1), "yyyyMMdd") & "'   " _
             & IIf(POSCode.Trim = "", "", _
             " and pos_code = '" & Replace(POSCode, "'", "''") & "'") _
             & IIf(SaleID.Trim = "", "", " and tblSalesNPTill.Sale_ID = '" & Replace(SaleID, "'", "''") & "'") _
@@ -79,8 +78,9 @@ Partial Public Class NonPaymentTillDAL
             & " ORDER BY [Invoice #] desc"
 
             Dim ds As New DataTable("SaleSearchInfo")
-            Dim objDALReports As New DALReports
-            ds = objDALReports.GetDataTable(strSql.ToString, , CommandType.Text)
+            objDAPurc = New SqlDataAdapter(strSql, SQLHelper.CON_STR)
+            objDAPurc.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@ShopID", SqlDbType.Int, ShopID))
+            objDAPurc.Fill(ds)
             Return ds
         Catch exp As SqlException
             Throw exp
@@ -144,7 +144,7 @@ Partial Public Class NonPaymentTillDAL
             & "product_mkt_Discount * qty AS MarketingDiscount, pro_vat * qty AS VAT FROM tblSalesLineItemsNPTill AS tblSalesLineItemsNPTill_1 WHERE      (shop_id = '" & ShopID & "')) AS tblSalesLineItemsNPTill  " _
             & " ON tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND  tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id LEFT OUTER JOIN " _
             & "tblDefCreditCards ON tblSalesNPTill.credit_card_id = tblDefCreditCards.credit_card_id " _
-            & " WHERE    sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & Format(ToDate.Date.AddDays(1), "yyyyMMdd") & "'   " _
+            & " WHERE    tblSalesNPTill.shop_id = @ShopID and sale_date >= '" & Format(FromDate.Date, "yyyyMMdd") & "' and sale_date < '" & Format(ToDate.Date.AddDays(1), "yyyyMMdd") & "'   " _
             & IIf(POSCode.Trim = "", "", _
             " and pos_code = '" & Replace(POSCode, "'", "''") & "'") _
             & IIf(SaleID.Trim = "", "", " and tblSalesNPTill.Sale_ID = '" & Replace(SaleID, "'", "''") & "'") _
@@ -161,8 +161,9 @@ Partial Public Class NonPaymentTillDAL
             & " ORDER BY [Invoice #] desc"
 
             Dim ds As New DataTable("SaleSearchInfo")
-            Dim objDALReports As New DALReports
-            ds = objDALReports.GetDataTable(strSql.ToString, , CommandType.Text)
+            objDAPurc = New SqlDataAdapter(strSql, SQLHelper.CON_STR)
+            objDAPurc.SelectCommand.Parameters.Add(SQLHelper.CreateParameter("@ShopID", SqlDbType.Int, ShopID))
+            objDAPurc.Fill(ds)
             Return ds
         Catch exp As SqlException
             Throw exp

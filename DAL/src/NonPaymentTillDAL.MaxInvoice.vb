@@ -50,7 +50,7 @@ Partial Public Class NonPaymentTillDAL
                                                "ON tblSalesNPTill.employee_id = tblDefShopEmployees.shop_employee_id LEFT OUTER JOIN " & _
                                                 " " & vbTab & "(SELECT     sale_id, shop_id, mem_discount_amount * qty AS CustomerDiscount, qty, product_adj_Discount AS Adjustment,  product_mkt_Discount * qty AS MarketingDiscount, pro_vat * qty AS VAT FROM tblSalesLineItemsNPTill AS tblSalesLineItemsNPTill_1 WHERE      (shop_id = '" & ShopID & "')) AS tblSalesLineItemsNPTill  " & _
                                                 " ON tblSalesNPTill.sale_id = tblSalesLineItemsNPTill.sale_id AND  tblSalesNPTill.shop_id = tblSalesLineItemsNPTill.shop_id LEFT OUTER JOIN tblDefCreditCards ON tblSalesNPTill.credit_card_id = tblDefCreditCards.credit_card_id " & _
-                                                " WHERE  1 = 1 " & IIf(POSCode.Trim = "", "", " and pos_code = @POSCode") & IIf(SaleID.Trim = "", "", " and tblSalesNPTill.Sale_ID = @SaleID") & _
+                                                " WHERE  tblSalesNPTill.shop_id = @ShopID " & IIf(POSCode.Trim = "", "", " and pos_code = @POSCode") & IIf(SaleID.Trim = "", "", " and tblSalesNPTill.Sale_ID = @SaleID") & _
                                                 " Group BY tblSalesNPTill.sale_id, tblSalesNPTill.shop_id, tblMemberInfo.member_id, tblMemberInfo.member_no, " & _
                                                 "tblMemberInfo.member_name, tblDefShopEmployees.shop_employee_id " & _
                                                 ", tblDefShopEmployees.field_Code " & _
@@ -81,6 +81,7 @@ Partial Public Class NonPaymentTillDAL
             Sql = Sql & " ORDER BY [Invoice #] desc"
 
             da = New SqlDataAdapter(Sql, SQLHelper.CON_STR)
+            da.SelectCommand.Parameters.AddWithValue("@ShopID", ShopID)
             ' These two tests must stay in step with the IIf calls that add the WHERE clauses. A
             ' placeholder with no matching parameter makes the query fail. A blank or
             ' whitespace-only value means no filter.

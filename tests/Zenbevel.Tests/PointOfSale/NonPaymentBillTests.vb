@@ -99,6 +99,25 @@ Public Class NonPaymentBillTests
     End Sub
 
     ''' <summary>
+    ''' A bill is found at its own shop only: another shop's bill, numbered by that shop, is not
+    ''' what this shop's sale till scans (SearchInvoices), nor the last bill of this shop's till of
+    ''' the same code (Ctrl+L, Maxinvoice), nor listed among this shop's bills
+    ''' (GetNonPaymentTillinvoices).
+    ''' </summary>
+    <Fact>
+    Public Sub AnotherShopsBillIsNotFoundAtThisShop()
+        PointOfSaleData.LoadConfiguration()
+        Dim intShop As Integer = PointOfSaleData.ShopID()
+        Dim objBill As SaleAndReturn = SaleTests.CashInvoice(PointOfSaleData.NewPOSCode(), PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 90)), 1, 90)
+        objBill.Shop.ShopID = CustomerData.NewShop()
+        Assert.True(New NonPaymentTillDAL().Add(objBill, Utility.Utility.EnumActions.Save, ""))
+
+        Assert.Empty(NonPaymentTillDAL.SearchInvoices(intShop, "", CStr(objBill.SaleID), New DateTime(1900, 1, 1), Date.Today.AddDays(1)).Select("shop_id <> " & intShop))
+        Assert.Empty(NonPaymentTillDAL.Maxinvoice(intShop, objBill.UserInfo.POSCode, "").Rows)
+        Assert.Empty(NonPaymentTillDAL.GetNonPaymentTillinvoices(intShop, "", "", Date.Today, Date.Today).Select("shop_id <> " & intShop))
+    End Sub
+
+    ''' <summary>
     ''' On a till whose computer is a Terminal the non-payment till opens read-only.
     ''' </summary>
     <Fact>
