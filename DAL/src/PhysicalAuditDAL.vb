@@ -566,6 +566,7 @@ Public Class PhysicalAuditDAL
             End If
 
             If objPhysicalInventoryChecks.ImplementPhysicalAudit Then
+                If AddNewRecord = True Then objPhysicalInventoryChecks.PCheckID = CurrentPhysicalAuditID
                 ImplementPhysicalAudit(objPhysicalInventoryChecks, tran, objPhysicalInventoryChecks.CheckDate)
             End If
 

@@ -36,6 +36,22 @@ Public Class PhysicalAuditTests
         Assert.Equal(2.0, CDbl(dtWastage.Rows(0)("Qty")))
     End Sub
 
+    ' Implement Audit on a count that was never saved: Add inserts the count and implements it in
+    ' the same call.
+    <Fact>
+    Public Sub CountImplementedWithoutASaveBeforeAdjustsTheStock()
+        Dim objShop As New StockAuditShop
+        Dim objCounted As New Dictionary(Of Integer, Double)
+        objCounted(objShop.ItemA) = 8
+        objCounted(objShop.ItemB) = 5
+        Dim objModel As PhysicalInventoryChecks = StockAuditData.Count(objShop.ShopID, objShop.LineItem, Date.Today, objCounted, True)
+        Assert.True(New PhysicalAuditDAL().IsValidForImplementation(objModel))
+        Assert.True(New PhysicalAuditDAL().Add(objModel))
+        Assert.Equal("Close", objShop.Statuses())
+        Assert.Equal(8.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal(5.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemB))
+    End Sub
+
     ' The screen as the head office staff (ho, the group type that takes audits in this edition)
     ' use it: the line item's stock loaded (Load Inv), the counts typed into the grid, Save, then
     ' Implement Audit.
