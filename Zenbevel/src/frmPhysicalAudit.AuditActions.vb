@@ -312,9 +312,9 @@ Partial Public Class frmPhysicalAudit
 
     Private Sub btnReIndex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReIndex.Click
         Try
-            ' An exact, case-sensitive match is required. On a mismatch the panel stays open with
-            ' the typed text kept.
-            If txtPassword.Text <> "<reindex-password>" Then
+            ' An exact, case-sensitive match with the ReindexPassword setting is required. On a
+            ' mismatch the panel stays open with the typed text kept.
+            If Not String.Equals(txtPassword.Text, System.Configuration.ConfigurationManager.AppSettings("ReindexPassword")) Then
                 ShowErrorMessage(GetMessageString("gMsgInvalidPasswordTryAgain"))
                 Exit Sub
             End If

@@ -89,6 +89,36 @@ Public Class PhysicalAuditTests
         End Using
     End Sub
 
+    ' Reindex Shop with the password the ReindexPassword setting holds, changed from the shipped
+    ' one: the shop's stock is set back to the system quantities of the loaded count. Mono's
+    ' ConfigurationManager reloads no section (RefreshSection does nothing), so the value is changed
+    ' in the configuration it has loaded.
+    <Fact>
+    Public Sub ReindexTakesThePasswordOfItsSetting()
+        Dim objShop As New StockAuditShop
+        StockAuditData.SignIn("ho", objShop.ShopID)
+        Dim objSystem As Object = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim objSettings As System.Configuration.KeyValueConfigurationCollection = CType(objSystem.GetType().GetProperty("Configuration", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(objSystem), System.Configuration.Configuration).AppSettings.Settings
+        Dim strShipped As String = objSettings("ReindexPassword").Value
+        objSettings("ReindexPassword").Value = "Changed#1"
+        Try
+            Using frm As New Zenbevel.frmPhysicalAudit
+                frm.Show()
+                For Each grdRow As GridEXRow In Ctl(Of GridEX)(frm, "grdLineItems").GetRows()
+                    grdRow.IsChecked = (CInt(grdRow.Cells(1).Value) = objShop.LineItem.LineItemID)
+                Next
+                Ctl(Of Button)(frm, "btnFillAllProducts").PerformClick()
+                SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblShopProductInventory SET quantity = 3 WHERE shop_id = " & objShop.ShopID & " AND product_item_id = " & objShop.ItemA)
+                Ctl(Of GroupBox)(frm, "grpBoxReIndex").Visible = True
+                Ctl(Of TextBox)(frm, "txtPassword").Text = "Changed#1"
+                Ctl(Of Button)(frm, "btnReIndex").PerformClick()
+                Assert.Equal(10.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+            End Using
+        Finally
+            objSettings("ReindexPassword").Value = strShipped
+        End Try
+    End Sub
+
     ' RevertLastPhysicalAudit updates tblShopProductInventory FROM an aliased reference to itself
     ' (UPDATE tblShopProductInventory ... FROM tblShopProductInventory shop_inv, ...), which SQL
     ' Server takes as the same rows; the SQL Server stand-in joins the table to itself instead and
