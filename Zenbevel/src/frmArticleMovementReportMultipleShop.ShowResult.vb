@@ -122,8 +122,9 @@ Partial Public Class frmArticleMovementReportMultipleShop
 
                 Application.DoEvents()
                 ' Example: opening 10, SI 5, Retn 2, Production 0, Phy 1, SO 3, Sales 4,
-                ' ProductionOut 0 gives A = 10 + 5 - 2 + 0 + 1 - 3 - 4 - 0 = 7.
-                ObjResult.Rows(index).Item("A") = ObjResult.Rows(index).Item("ClosingStock") + ObjResult.Rows(index).Item("SI") - ObjResult.Rows(index).Item("Retn") + ObjResult.Rows(index).Item("Production") + ObjResult.Rows(index).Item("Phy") - ObjResult.Rows(index).Item("SO") - ObjResult.Rows(index).Item("Sales") - ObjResult.Rows(index).Item("ProductionOut")
+                ' ProductionOut 0 gives A = 10 + 5 + 2 + 0 - 1 - 3 - 4 + 0 = 9. Phy is the shortage
+                ' (system less physical) and ProductionOut is negative.
+                ObjResult.Rows(index).Item("A") = ObjResult.Rows(index).Item("ClosingStock") + ObjResult.Rows(index).Item("SI") + ObjResult.Rows(index).Item("Retn") + ObjResult.Rows(index).Item("Production") - ObjResult.Rows(index).Item("Phy") - ObjResult.Rows(index).Item("SO") - ObjResult.Rows(index).Item("Sales") + ObjResult.Rows(index).Item("ProductionOut")
 
                 If IsDBNull(ObjResult.Rows(index).Item("OpeningAmt")) Then
                     ObjResult.Rows(index).Item("OpeningAmt") = 0
@@ -158,7 +159,7 @@ Partial Public Class frmArticleMovementReportMultipleShop
 
 
                 Application.DoEvents()
-                ObjResult.Rows(index).Item("A") = ObjResult.Rows(index).Item("ClosingStock") + ObjResult.Rows(index).Item("SI") - ObjResult.Rows(index).Item("Retn") + ObjResult.Rows(index).Item("Production") + ObjResult.Rows(index).Item("Phy") - ObjResult.Rows(index).Item("SO") - ObjResult.Rows(index).Item("Sales") - ObjResult.Rows(index).Item("ProductionOut")
+                ObjResult.Rows(index).Item("A") = ObjResult.Rows(index).Item("ClosingStock") + ObjResult.Rows(index).Item("SI") + ObjResult.Rows(index).Item("Retn") + ObjResult.Rows(index).Item("Production") - ObjResult.Rows(index).Item("Phy") - ObjResult.Rows(index).Item("SO") - ObjResult.Rows(index).Item("Sales") + ObjResult.Rows(index).Item("ProductionOut")
 
 
                 If IsDBNull(ObjResult.Rows(index).Item("OpeningBAmt")) Then
@@ -194,8 +195,8 @@ Partial Public Class frmArticleMovementReportMultipleShop
                 ' This holds an amount: opening value plus movement
                 ' amounts, with the signs used for A. The B variant below does the same for the
                 ' cost side.
-                Dim dblOPAmt As Double = (ObjResult.Rows(index).Item("OpeningAmt") + ObjResult.Rows(index).Item("SIAmt") - ObjResult.Rows(index).Item("ReturnAmt") + ObjResult.Rows(index).Item("productionAmt") + ObjResult.Rows(index).Item("PhyAmt") - ObjResult.Rows(index).Item("SOAmt") - ObjResult.Rows(index).Item("SalesAmt") - ObjResult.Rows(index).Item("productionOutAmt"))
-                Dim dblBOAmt As Double = (ObjResult.Rows(index).Item("OpeningBAmt") + ObjResult.Rows(index).Item("SIbAmt") - ObjResult.Rows(index).Item("ReturnbAmt") + ObjResult.Rows(index).Item("ProductionBAmt") + ObjResult.Rows(index).Item("PhyBAmt") - ObjResult.Rows(index).Item("SObAmrt") - ObjResult.Rows(index).Item("SalesbAmt") - ObjResult.Rows(index).Item("ProductionOutBAmt"))
+                Dim dblOPAmt As Double = (ObjResult.Rows(index).Item("OpeningAmt") + ObjResult.Rows(index).Item("SIAmt") + ObjResult.Rows(index).Item("ReturnAmt") + ObjResult.Rows(index).Item("productionAmt") - ObjResult.Rows(index).Item("PhyAmt") - ObjResult.Rows(index).Item("SOAmt") - ObjResult.Rows(index).Item("SalesAmt") + ObjResult.Rows(index).Item("productionOutAmt"))
+                Dim dblBOAmt As Double = (ObjResult.Rows(index).Item("OpeningBAmt") + ObjResult.Rows(index).Item("SIbAmt") + ObjResult.Rows(index).Item("ReturnbAmt") + ObjResult.Rows(index).Item("ProductionBAmt") - ObjResult.Rows(index).Item("PhyBAmt") - ObjResult.Rows(index).Item("SObAmrt") - ObjResult.Rows(index).Item("SalesbAmt") + ObjResult.Rows(index).Item("ProductionOutBAmt"))
                 If ObjResult.Rows(index).Item("A") <> 0 Then
                     ObjResult.Rows(index).Item("B") = ObjResult.Rows(index).Item("A") * ObjResult.Rows(index).Item("Product_Price")
                     ' Column lookup by name ignores case when there is no exact match. "OpRate"

@@ -6,7 +6,8 @@ Imports System.Windows.Forms
 ' expire in the range; the order point report (D-06) shows each item's stock against its level;
 ' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
 ' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together; the shop inter
-' transfer report (E-21) values the shop's dispatches line by line and opens from the check closed the day before its range. Each test
+' transfer report (E-21) values the shop's dispatches line by line and opens from the check closed the day before its range; the article
+' movement report of several shops closes with the sales returns added to the opening stock. Each test
 ' makes its own shop, items and rows (ShopAccountData, ShopAccountForms) and signs in for that shop.
 Public Class StockAndTrendReportTests
 
@@ -232,6 +233,37 @@ Public Class StockAndTrendReportTests
         ' A later check does not change where the range opens from.
         ShopAccountData.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status) VALUES (" & intShopID & ", '" & Format(Date.Today.AddDays(-1), "yyyy-MM-dd") & "', 'Close')")
         Assert.Equal(700.0, CDbl(InterTransferRow(intShopID, intLineItem)("OpenAmount")))
+    End Sub
+
+    <Fact>
+    Public Sub ArticleMovementOfShopsAddsTheSalesReturnsToTheClosingStock()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 12)")
+        ShopAccountData.Scalar("INSERT INTO tblProductionInventory (shop_id, Product_Item_ID, transfer_quantity, transaction_date, batch_type, batch_no) VALUES (@Shop, @Item, 10, @When, N'Purchase', 7)", _
+                               New SqlParameter("@Shop", intShopID), New SqlParameter("@Item", intItem), New SqlParameter("@When", Date.Today.AddDays(-30)))
+        ShopAccountData.AddSale(intShopID, intItem, Date.Today, -2, 100)
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.frmArticleMovementReportMultipleShop
+            frm.Show()
+            Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "uiReportCriteria")
+            Dim lstLines As Zenbevel.uiListControl = CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl)
+            lstLines.DeSelect()
+            lstLines.SelectItemsByIDs(intLineItem.ToString)
+            Dim lstShops As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "UilstShop")
+            lstShops.DeSelect()
+            lstShops.SelectItemsByIDs(intShopID.ToString)
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtFromDate").Value = Date.Today
+            TestHelpers.Ctl(Of DateTimePicker)(frm, "dtToDate").Value = Date.Today
+            ShopAccountForms.Messages.Clear()
+            TestHelpers.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
+            Assert.Empty(ShopAccountForms.Messages)
+            Dim drItem As DataRow = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable).Rows(0)
+            Assert.Equal(10.0, CDbl(drItem("ClosingStock")))
+            Assert.Equal(12.0, CDbl(drItem("A")))
+        End Using
     End Sub
 
 End Class
