@@ -316,7 +316,7 @@ Public Class CustomerPaymentDAL
                      funSqlText(objCustomerPayment.PaymentNO) & "','" & _
                      Format(objCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                      objCustomerPayment.Amount & ",N'" & funSqlText(objCustomerPayment.BankName) & "',N'" & funSqlText(objCustomerPayment.ChequeNo) & "', " & objCustomerPayment.PaymentTypeID & ",'" & strPaymentType & "',N'" & funSqlText(objCustomerPayment.Comments) & "','" & Format(objCustomerPayment.TransactionDate, "dd/MMM/yyyy hh:mm:ss tt") & "',N'" & funSqlText(objCustomerPayment.PostCode) & "'," & objCustomerPayment.MemberShopID & "," & IIf(objCustomerPayment.CreditCard.CreditCardID = 0, "NULL", objCustomerPayment.CreditCard.CreditCardID) & ") " & _
-                     "  Select ident_current('tblMemberReceipts')"
+                     "  Select SCOPE_IDENTITY()"
 
             objCustomerPayment.CustomerPaymentID = Convert.ToInt32(SQLHelper.ExecuteScaler(objTrans, CommandType.Text, strsql))
 

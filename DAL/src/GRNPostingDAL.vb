@@ -42,7 +42,7 @@ Public Class GRNPostingDAL
                 trans.Rollback()
                 Return False
             End If
-            mSQL = "INSERT INTO tblGRNPosting (Posting_Timestamp, UserName,Posting_Date) Values ( '" & mobjModel.Posting_TimeStamp & "', '" & Replace(mobjModel.UserName, "'", "''") & "', '" & mobjModel.Posting_Date & " ')  Select Ident_Current('tblGRNPosting')"
+            mSQL = "INSERT INTO tblGRNPosting (Posting_Timestamp, UserName,Posting_Date) Values ( '" & mobjModel.Posting_TimeStamp & "', '" & Replace(mobjModel.UserName, "'", "''") & "', '" & mobjModel.Posting_Date & " ')  Select SCOPE_IDENTITY()"
             'Save Update PostingHeader Table Record
 
             Last_GRN_CostPosting_ID = Convert.ToInt32(ExecuteScaler(trans, CommandType.Text, mSQL))

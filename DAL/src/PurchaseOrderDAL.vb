@@ -159,7 +159,7 @@ Public Class PurchaseOrderDAL
                 str = "Insert into " & DB_OWNER & "tblPurchaseOrders    (po_no, po_date,po_inv_level, supplier_id, status, po_type, comments, Delivery_Date , Destination_address,Payment_Terms, po_ref_no, shop_id) " _
                   & "Values(" & objPO.po_no & ", '" & Format(objPO.po_date, "yyyy/MM/dd hh:mm:ss tt") & "', '" & Replace(objPO.po_inv_level, "'", "''") & "', " & objPO.supplier_id & ", N'" & objPO.status & "', N'" & Replace(objPO.po_type, "'", "''") & "', N'" & objPO.comments.Trim.Replace("'", "''") & "', '" & Format(objPO.Delivery_Date, "yyyy/MM/dd hh:mm:ss tt") & "', " _
                   & "N'" & objPO.Destination_address.Trim.Replace("'", "''") & "', N'" & Replace(objPO.Payment_Terms, "'", "''") & "', N'" & objPO.po_ref_no.Trim.Replace("'", "''") & "', '" & objPO.shop_id & "') " _
-                  & "Select Ident_Current('" & DB_OWNER & "tblPurchaseOrders')"
+                  & "Select SCOPE_IDENTITY()"
 
                 objPO.po_id = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, str, Nothing))
             Else
@@ -200,7 +200,7 @@ Public Class PurchaseOrderDAL
                 If DatalogEntery = False Then
                     str = "insert into " & DB_OWNER & "tblpurchaseorderdetail " _
                     & "(po_id,product_item_id,po_qty,Product_Unit_Price,Purchase_Unit, Purchase_factor,SaleTax,Net_Unit_Rate,Product_Retail_Price,Supplier_Article_code,shop_id, comments)  values(" & objPO.po_id & "," & objPoDetail.product_item_id & ", " & objPoDetail.po_qty & " , " & objPoDetail.Product_Unit_Price & ",N'" & Replace(objPoDetail.Purchase_Unit, "'", "''") & "'," & objPoDetail.Purchase_factor & ", " & objPoDetail.SaleTax & "  , " & objPoDetail.Net_Unit_Rate & ", " & objPoDetail.Product_Retail_Price & ", N'" & Replace(objPoDetail.Supplier_Article_code, "'", "''") & "'," & objPoDetail.shop_id & ", N'" & objPoDetail.Comments.Trim.Replace("'", "''") & "' ) " _
-                    & "Select Ident_Current('" & DB_OWNER & "tblpurchaseorderdetail')"
+                    & "Select SCOPE_IDENTITY()"
 
                     objPoDetail.po_detail_id = Convert.ToInt64(SQLHelper.ExecuteScaler(trans, CommandType.Text, str))
                 Else
@@ -298,7 +298,7 @@ Public Class PurchaseOrderDAL
                     If DatalogEntery = False Then
                         str = "insert into " & DB_OWNER & "tblpurchaseorderdetail " _
                         & "(po_id,product_item_id,po_qty,Product_Unit_Price,Purchase_Unit, Purchase_factor,SaleTax,Net_Unit_Rate,Product_Retail_Price,Supplier_Article_code,shop_id, comments)  values(" & objPO.po_id & "," & objPoDetail.product_item_id & ", " & objPoDetail.po_qty & " , " & objPoDetail.Product_Unit_Price & ",N'" & Replace(objPoDetail.Purchase_Unit, "'", "''") & "'," & objPoDetail.Purchase_factor & ", " & objPoDetail.SaleTax & "  , " & objPoDetail.Net_Unit_Rate & ", " & objPoDetail.Product_Retail_Price & ", N'" & Replace(objPoDetail.Supplier_Article_code, "'", "''") & "'," & objPoDetail.shop_id & ", N'" & objPoDetail.Comments.Trim.Replace("'", "''") & "' ) " _
-                        & "Select Ident_Current('" & DB_OWNER & "tblpurchaseorderdetail') "
+                        & "Select SCOPE_IDENTITY() "
 
                         lngID = SQLHelper.ExecuteScaler(trans, CommandType.Text, str)
                         objPO.ActivityLog.SQLType = "INSERT"

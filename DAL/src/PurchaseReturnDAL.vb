@@ -126,7 +126,7 @@ Public Class PurchaseReturnDAL
             Dim strSql As String
             If Not DatalogEntery Then
                 strSql = "insert into tblSuppPurchaseReturn (shop_id, return_no, return_date,  supplier_id, invoice_id, return_batchno, comments, IsAssembly) " _
-            & " values ('" & objPR.shop_id & "',N'" & objPR.return_no.Trim.Replace("'", "''") & "','" & Format(objPR.return_date, "yyyy/MM/dd hh:m:ss tt") & "','" & objPR.supplier_id & "'," & objPR.invoice_id & ",'" & objPR.return_batchno & "',N'" & objPR.comments.Trim.Replace("'", "''") & "', " & Convert.ToByte(objPR.IsAssembly) & ") Select Ident_Current('" & "tblSuppPurchaseReturn" & "')"
+            & " values ('" & objPR.shop_id & "',N'" & objPR.return_no.Trim.Replace("'", "''") & "','" & Format(objPR.return_date, "yyyy/MM/dd hh:m:ss tt") & "','" & objPR.supplier_id & "'," & objPR.invoice_id & ",'" & objPR.return_batchno & "',N'" & objPR.comments.Trim.Replace("'", "''") & "', " & Convert.ToByte(objPR.IsAssembly) & ") Select SCOPE_IDENTITY()"
                 objPR.return_id = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql, Nothing))
             Else
                 objPR.return_id = New DAL.DALReports().GetMaxID("tblSuppPurchaseReturn", "return_id", objPR.shop_id, trans)

@@ -104,7 +104,7 @@ Public Class ShopDAL
 
             For Each drvMenuItems As DataRowView In dtAccounts
                 ''Insert Expense
-                strSQLExpense = "insert into tblAccountShopBAB( shop_id, Account_id, budget) values (" & objShop.ShopID & "," & drvMenuItems("Account ID") & ",0) Select Ident_Current('tblAccountShopBAB')"
+                strSQLExpense = "insert into tblAccountShopBAB( shop_id, Account_id, budget) values (" & objShop.ShopID & "," & drvMenuItems("Account ID") & ",0) Select SCOPE_IDENTITY()"
                 intAccountShopBABid = Convert.ToInt32(SQLHelper.ExecuteScaler(Trans, CommandType.Text, strSQLExpense, Nothing))
                 strSQLExpense = "insert into tblAccountShopBAB( account_shop_BAB_id,shop_id, Account_id, budget) values (" & intAccountShopBABid & "," & objShop.ShopID & "," & drvMenuItems("Account ID") & ",0)"
 
