@@ -156,8 +156,8 @@ Partial Public Class GRNDAL
                         ' cost.
                         objProItem.WeightedAvgCost = objProItem.Gross_Unit_Price
                     End If
-                    ' When False, the table generates the key and IDENT_CURRENT reads back the
-                    ' last identity value issued for the table. Otherwise the key comes from
+                    ' When False, the table generates the key and SCOPE_IDENTITY reads back the
+                    ' identity value this insert issued. Otherwise the key comes from
                     ' GetMaxID for this shop and is inserted explicitly.
                     If DatalogEntery = False Then
                         strSQL = "insert into tblProductionInventory " & _
@@ -208,7 +208,7 @@ Partial Public Class GRNDAL
                  "" & objProItem.pro_Weight & "," & _
                  "" & System.Math.Round(objProItem.Product_Unit_Price, gintAmountRound) & " , " & _
                  "" & objProItem.WeightedAvgCost & "  " & _
-                ") Select Ident_Current('tblProductionInventory')"
+                ") Select SCOPE_IDENTITY()"
                         _lngSerialNo = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
                     Else
                         Dim iSSID As Int64 = (New DALReports).GetMaxID("tblProductionInventory", "production_inventory_id", objSI.shop_id, trans)

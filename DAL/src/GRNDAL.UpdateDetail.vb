@@ -276,7 +276,7 @@ Partial Public Class GRNDAL
                                      & "               '" & Format(objPI.transaction_date, "yyyy/MM/dd hh:m:ss tt") & "','" & objSI.shop_id & "','" _
                                      & objPI.Product_Item_ID & "','" & objPI.transfer_quantity & "',N'" & objPI.comments.Trim.Replace("'", "''") & "','" & objPI.Batch_No & "',N'" & objPI.batch_type & "'," & Math.Round(objPI.Gross_Unit_Price, Utility.Utility.gintAmountRound) & ",N'" & Replace(objPI.product_ref_no, "'", "''") & "'," & strExpiryDate & "," & objPI.Product_distcount & "," & objPI.Product_Sampling & "," & objPI.Product_scheme & ",N'" & Replace(objPI.product_batch_no, "'", "''") & "','" & objPI.Purchase_qty & "','" & Replace(objPI.Purchase_Unit, "'", "''") & "','" & _
                                      objPI.Purchase_factor & "'," & objPI.Sale_Tax & "," & Math.Round(objPI.Product_Discount_amount, Utility.Utility.gintAmountRound) & "," & Math.Round(objPI.Sale_Tax_Amount, Utility.Utility.gintAmountRound) & " ,'" & objPI.Tax_At_Retail_Price & "'," & objPI.price & "," & objPI.pro_Weight & "," & Math.Round(objPI.Product_Unit_Price, Utility.Utility.gintAmountRound) & ", " & objPI.WeightedAvgCost & " )" _
-                                     & " Select Ident_Current('tblProductionInventory')"
+                                     & " Select SCOPE_IDENTITY()"
                                 Else
                                     Dim intPkID As Long = (New DALReports).GetMaxID("tblProductionInventory", "production_inventory_id", objPI.shop_id, trans)
                                     strSQL = "insert into tblProductionInventory (production_inventory_id, transaction_date, " _

@@ -199,7 +199,7 @@ Public Class PhysicalAuditDAL
                                 & "'" & Format(objPhysicalInventoryChecks.CheckDate, "yyyy-MM-dd hh:mm:ss tt") & "', " _
                                 & "'" & "Open" & "', " _
                                 & objPhysicalInventoryChecks.UserID & ") " _
-                               & "SELECT Ident_Current ('tblPhysicalInventoryChecks')"
+                               & "SELECT SCOPE_IDENTITY()"
                     CurrentPhysicalAuditID = Convert.ToInt32(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSql))
                 Else
                     CurrentPhysicalAuditID = New DALReports().GetMaxID("tblPhysicalInventoryChecks", "pcheck_id", objPhysicalInventoryChecks.ShopID, tran)
@@ -466,7 +466,7 @@ Public Class PhysicalAuditDAL
                                          & ", " & objPhysicalInvItem.PhysicalQuantity _
                                          & ", '" & Replace(objPhysicalInvItem.ChargedTo, "'", "''") & "', '" & objPhysicalInvItem.Comments.Replace("'", "''") & "', 1, " _
                                          & objPhysicalInvItem.ProductPrice & ", " & objPhysicalInvItem.CostPrice & ")  " _
-                                         & "Select Ident_Current('tblPhysicalInventoryItems')"
+                                         & "Select SCOPE_IDENTITY()"
 
 
                                     Dim NewPhysicalItemID As Int64 = Convert.ToInt64(SQLHelper.ExecuteScaler(tran, CommandType.Text, strSql))
@@ -1527,7 +1527,7 @@ Public Class PhysicalAuditDAL
             If dt.Rows.Count > 0 Then
                 wastageId = dt.Rows(0)(0)
             Else
-                strSql = "INSERT INTO tblDefWastages (Field_Code, Field_Name) values ('123', 'PhyInv Wastage') Select Ident_Current('tblDefWastages') select ident_current('tblDefWastages')"
+                strSql = "INSERT INTO tblDefWastages (Field_Code, Field_Name) values ('123', 'PhyInv Wastage') Select SCOPE_IDENTITY() select SCOPE_IDENTITY()"
                 Dim varWastageID As Object = SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql)
                 wastageId = Convert.ToInt32(varWastageID)
 
