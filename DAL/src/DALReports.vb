@@ -545,10 +545,10 @@ Public Class DALReports
                     objDT.Rows(CInt(Val(RowId & ""))).Item("Total Qty") = Size_Qty
                 End If
                 If Show_Stock Then
-                    If OptStkQty Then
+                    If OptStkValue Then
                         objDT.Rows(CInt(Val(RowId & ""))).Item("Total Stock Value") = ST_Val
                     End If
-                    If OptStkValue Then
+                    If OptStkQty Then
                         objDT.Rows(CInt(Val(RowId & ""))).Item("Total Stock Qty") = ST_Qty
                     End If
                 End If
