@@ -92,6 +92,7 @@ Public Class Form1
         strXMl.AppendLine("    <add key=" & Chr(34) & "StrDBServerName" & Chr(34) & " value=" & Chr(34) & txtServerName.Text & Chr(34) & "/>")
         strXMl.AppendLine("    <add key=" & Chr(34) & "StrDBName" & Chr(34) & " value=" & Chr(34) & txtDBName.Text & Chr(34) & "/>")
         strXMl.AppendLine("    <add key=" & Chr(34) & "ReportPath" & Chr(34) & " value=" & Chr(34) & "\Zenbevel New\Zenbevel New\Zenbevel\Reports" & Chr(34) & "/>")
+        strXMl.AppendLine("    <add key=" & Chr(34) & "ReindexPassword" & Chr(34) & " value=" & Chr(34) & "&lt;reindex-password&gt;" & Chr(34) & "/>")
         strXMl.AppendLine("")
         strXMl.AppendLine("  </appSettings>" & Chr(9))
         strXMl.AppendLine("    <system.diagnostics>")

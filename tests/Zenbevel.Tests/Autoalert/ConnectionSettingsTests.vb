@@ -59,6 +59,8 @@ Public Class ConnectionSettingsTests
         End Using
         Assert.Equal("127.0.0.1,1433", objConfig.AppSettings.Settings("StrDBServerName").Value)
         Assert.Equal("Zenbevel#2026", Utility.Utility.SymmetricEncryption.Decrypt(objConfig.AppSettings.Settings("StrPassword").Value, "f"))
+        ' Reindex Shop reads its password from the same file.
+        Assert.Equal(ConfigurationManager.AppSettings("ReindexPassword"), objConfig.AppSettings.Settings("ReindexPassword").Value)
         File.Delete(strFile)
     End Sub
 
