@@ -56,6 +56,7 @@ Public Class CustomerClaimsDAL
             If ObjCustomerClaims.CCFStatus = "Selected" Then
                 If ObjCustomerClaims.SelectedCCF <> "" Then
                     SearchStr_2 = Split(ObjCustomerClaims.SelectedCCF, ",")
+                    Dim intStagesFrom As Integer = Len(strWhereClause)
                     For i = 0 To SearchStr_2.Length - 1
                         If SearchStr_2(i) = "To be dispatched at HO" Then
                             strWhereClause &= " (tblExchangeRequestItems.disp_to_ho_date is null) OR "
@@ -92,8 +93,8 @@ Public Class CustomerClaimsDAL
                     Next
 
                     If strWhereClause <> "" Then
-                        If Right(strWhereClause, 2) = "OR" Then
-                            strWhereClause = Left(strWhereClause, Len(strWhereClause) - 2)
+                        If Right(strWhereClause, 3) = "OR " Then
+                            strWhereClause = Left(strWhereClause, Len(strWhereClause) - 3).Insert(intStagesFrom, " AND (") & ")"
                         End If
                     End If
 
@@ -168,7 +169,7 @@ Public Class CustomerClaimsDAL
 
         Try
             Dim strSQL As String
-            strSQL = " Insert into tblExchangeRequests (shop_id, member_id, Sale_ID, erf_no, issue_date, Comments, Machine, Hand, Dry_Clean, Bleached, Rubbed, Tumbler, Sun, Shade, Dryer) VALUES (" & CInt(objCustomerClaims.ShopIDs) & "," & objCustomerClaims.Member.MemberID & ", NULL, N'" & Replace(objCustomerClaims.ERFNO, "'", "''") & "','" & Format(objCustomerClaims.IssueDate, "yyyy-MM-dd") & "', N'" & Replace(objCustomerClaims.Comments, "'", "''") & "', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL) Select Ident_Current('tblExchangeRequests') "
+            strSQL = " Insert into tblExchangeRequests (shop_id, member_id, Sale_ID, erf_no, issue_date, Comments, Machine, Hand, Dry_Clean, Bleached, Rubbed, Tumbler, Sun, Shade, Dryer) VALUES (" & CInt(objCustomerClaims.ShopIDs) & "," & objCustomerClaims.Member.MemberID & ", NULL, N'" & Replace(objCustomerClaims.ERFNO, "'", "''") & "','" & Format(objCustomerClaims.IssueDate, "yyyy-MM-dd") & "', N'" & Replace(objCustomerClaims.Comments, "'", "''") & "', NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL) Select SCOPE_IDENTITY() "
             Dim ERF_ID As Integer
             ERF_ID = CInt(SQLHelper.ExecuteScaler(Tran, CommandType.Text, strSQL, Nothing))
 

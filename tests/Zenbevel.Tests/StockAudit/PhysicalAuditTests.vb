@@ -36,6 +36,22 @@ Public Class PhysicalAuditTests
         Assert.Equal(2.0, CDbl(dtWastage.Rows(0)("Qty")))
     End Sub
 
+    ' Implement Audit on a count that was never saved: Add inserts the count and implements it in
+    ' the same call.
+    <Fact>
+    Public Sub CountImplementedWithoutASaveBeforeAdjustsTheStock()
+        Dim objShop As New StockAuditShop
+        Dim objCounted As New Dictionary(Of Integer, Double)
+        objCounted(objShop.ItemA) = 8
+        objCounted(objShop.ItemB) = 5
+        Dim objModel As PhysicalInventoryChecks = StockAuditData.Count(objShop.ShopID, objShop.LineItem, Date.Today, objCounted, True)
+        Assert.True(New PhysicalAuditDAL().IsValidForImplementation(objModel))
+        Assert.True(New PhysicalAuditDAL().Add(objModel))
+        Assert.Equal("Close", objShop.Statuses())
+        Assert.Equal(8.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.Equal(5.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemB))
+    End Sub
+
     ' The screen as the head office staff (ho, the group type that takes audits in this edition)
     ' use it: the line item's stock loaded (Load Inv), the counts typed into the grid, Save, then
     ' Implement Audit.
@@ -71,6 +87,36 @@ Public Class PhysicalAuditTests
             Assert.Equal(8.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
             Assert.Equal(5.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemB))
         End Using
+    End Sub
+
+    ' Reindex Shop with the password the ReindexPassword setting holds, changed from the shipped
+    ' one: the shop's stock is set back to the system quantities of the loaded count. Mono's
+    ' ConfigurationManager reloads no section (RefreshSection does nothing), so the value is changed
+    ' in the configuration it has loaded.
+    <Fact>
+    Public Sub ReindexTakesThePasswordOfItsSetting()
+        Dim objShop As New StockAuditShop
+        StockAuditData.SignIn("ho", objShop.ShopID)
+        Dim objSystem As Object = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim objSettings As System.Configuration.KeyValueConfigurationCollection = CType(objSystem.GetType().GetProperty("Configuration", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(objSystem), System.Configuration.Configuration).AppSettings.Settings
+        Dim strShipped As String = objSettings("ReindexPassword").Value
+        objSettings("ReindexPassword").Value = "Changed#1"
+        Try
+            Using frm As New Zenbevel.frmPhysicalAudit
+                frm.Show()
+                For Each grdRow As GridEXRow In Ctl(Of GridEX)(frm, "grdLineItems").GetRows()
+                    grdRow.IsChecked = (CInt(grdRow.Cells(1).Value) = objShop.LineItem.LineItemID)
+                Next
+                Ctl(Of Button)(frm, "btnFillAllProducts").PerformClick()
+                SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "UPDATE tblShopProductInventory SET quantity = 3 WHERE shop_id = " & objShop.ShopID & " AND product_item_id = " & objShop.ItemA)
+                Ctl(Of GroupBox)(frm, "grpBoxReIndex").Visible = True
+                Ctl(Of TextBox)(frm, "txtPassword").Text = "Changed#1"
+                Ctl(Of Button)(frm, "btnReIndex").PerformClick()
+                Assert.Equal(10.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+            End Using
+        Finally
+            objSettings("ReindexPassword").Value = strShipped
+        End Try
     End Sub
 
     ' RevertLastPhysicalAudit updates tblShopProductInventory FROM an aliased reference to itself
