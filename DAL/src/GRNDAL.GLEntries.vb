@@ -433,8 +433,12 @@ Partial Public Class GRNDAL
                 bln = objIntegration.funSaveVoucherMaster(trans)
                 If bln = False Then : Return False : End If
 
-                ' In "Save" mode this is the new CPV id.
+                ' In "Save" mode this is the new CPV id. The invoice, credit until now, is given it,
+                ' as its later updates and its delete take the CPV from the invoice.
                 m_Voucher_id2 = objIntegration.voucher_id
+                If strPreviousMode = "Credit" Then
+                    SQLHelper.ExecuteNonQuery(trans, CommandType.Text, "Update tblSupplierInvoice Set voucher_id2 = @voucher_id2 where invoice_id = @invoice_id and shop_id = @shop_id", New SqlParameter() {New SqlParameter("@voucher_id2", objIntegration.voucher_id), New SqlParameter("@invoice_id", objSI.invoice_id), New SqlParameter("@shop_id", objSI.shop_id)})
+                End If
 
                 'Insertion in tblglvoucherdetail
                 objIntegration.dtlCode = ShopCashInHandCode
