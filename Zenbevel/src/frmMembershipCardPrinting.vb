@@ -377,10 +377,9 @@ Public Class frmMembershipCardPrinting
                 Dim strName As String
                 Dim shopid As Integer
 
-                objDTCopy = grdAllRecords.DataSource
-                ' This marks every row of the table Unchanged, so GetChanges(Modified) on it
-                ' returns Nothing afterwards. Ticks made before printing are then no longer seen
-                ' by Update.
+                objDTCopy = grdAllRecords.DataSource.Copy()
+                ' This marks every row of the copy Unchanged. The grid's own table keeps its ticks
+                ' as changes, so Update still logs the printed cards.
                 objDTCopy.AcceptChanges()
                 intCtrl = 0
 

@@ -68,4 +68,29 @@ Public Class MembershipCardTests
         Assert.Equal(intType, CInt(CustomerData.Row("SELECT member_type_id FROM tblMemberInfo WHERE shop_id = " & intShopID)("member_type_id")))
     End Sub
 
+    ' Membership card printing (frmMembershipCardPrinting): a member ticked and printed is then
+    ' logged as printed by Update (its status becomes Active).
+    <Fact>
+    Public Sub TickedCardsPrintedAndThenUpdatedAreLoggedAsPrinted()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, False)
+        CustomerData.SignIn(intShopID)
+        Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
+        Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
+        Try
+            Using frm As New Zenbevel.frmMembershipCardPrinting
+                frm.Show()
+                Dim dtCards As DataTable = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable)
+                dtCards.Select("[Member Id] = " & objCustomer.MemberID)(0)("Print Card") = True
+                TestHelpers.Ctl(Of Button)(frm, "btnPrint").PerformClick()
+                Assert.Contains(objCustomer.MemberName, TestHelpers.ShownReportText())
+                frm.Update()
+            End Using
+        Finally
+            Utility.ModUtlVariables.gstrReportPath = strReportPath
+        End Try
+        Assert.Equal("Active", CustomerData.Scalar("SELECT status FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID))
+    End Sub
+
 End Class
