@@ -268,7 +268,7 @@ Partial Public Class frmDefShop
             ' Val turns non-numeric text such as "READONLY" into 0; if setting the value throws,
             ' the first entry is selected instead.
             Try
-                cmbUser.SelectedValue = Val(grdShopEmployees.GetRow.Cells(10).Value.ToString)
+                cmbUser.SelectedValue = CInt(Val(grdShopEmployees.GetRow.Cells(10).Value.ToString))
             Catch ex As Exception
                 cmbUser.SelectedIndex = 0
             End Try

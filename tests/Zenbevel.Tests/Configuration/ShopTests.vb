@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports DAL
 Imports Model
 
@@ -54,6 +55,40 @@ Public Class ShopTests
         Dim drRow As DataRow = New ShopDAL().GetAll().Select("[Shop ID] = " & objShop.ShopID)(0)
         Assert.Equal(objShop.ShopName, drRow("Shop Name").ToString())
         Assert.Equal("042-111", drRow(11).ToString())
+    End Sub
+
+    ' The employees tab of the shop screen (frmDefShop): an employee picked in its grid shows the user
+    ' it is tied to, and an update keeps that user.
+    <Fact>
+    Public Sub EmployeeKeepsItsUserWhenUpdated()
+        Dim objShop As Shop = NewShop()
+        Assert.True(New ShopDAL().Add(objShop))
+        Dim objDAL As New DALReports
+        Dim intType As Integer = CInt(objDAL.GetDataTable("INSERT INTO tblDefEmployeeType (field_name, field_code, sort_order) VALUES ('Cashier', 'C', 1) SELECT SCOPE_IDENTITY()").Rows(0)(0))
+        Dim intUser As Integer = CInt(objDAL.GetDataTable("INSERT INTO TblSecurityUser (User_name, user_log_id, Shop_id) VALUES ('" & Unique("Till ") & "', 'till', " & objShop.ShopID & ") SELECT SCOPE_IDENTITY()").Rows(0)(0))
+        objDAL.GetDataTable("INSERT INTO tblDefShopEmployees (field_name, field_Code, shop_id, employee_type_id, readonly, salary, IsSalesperson, sort_order) VALUES ('Ali', 'E1', " & objShop.ShopID & ", " & intType & ", '" & intUser & "', 1000, 1, 1)")
+        ConfigurationScreenTests.SignIn()
+        Dim frmShop As New Zenbevel.frmDefShop
+        Try
+            frmShop.Show()
+            Application.DoEvents()
+            Dim grdShops As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmShop, "GrdAllRecords")
+            For i As Integer = 0 To grdShops.RowCount - 1
+                If CInt(grdShops.GetRow(i).Cells(0).Value) = objShop.ShopID Then grdShops.Row = i
+            Next
+            ConfigurationScreenTests.Click(frmShop, "grdAllRecords_SelectionChanged")
+            Ctl(Of TabControl)(frmShop, "TabShop").SelectedIndex = 1
+            Application.DoEvents()
+            Dim grdEmployees As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmShop, "grdShopEmployees")
+            grdEmployees.Row = 0
+            ConfigurationScreenTests.Click(frmShop, "grdShopEmployees_SelectionChanged")
+            Assert.Equal(intUser, CInt(Ctl(Of ComboBox)(frmShop, "cmbUser").SelectedValue))
+            frmShop.Update()
+        Finally
+            frmShop.Dispose()
+            objDAL.GetDataTable("DELETE FROM TblSecurityUser WHERE User_id = " & intUser)
+        End Try
+        Assert.Equal(CStr(intUser), objDAL.GetDataTable("SELECT readonly FROM tblDefShopEmployees WHERE shop_id = " & objShop.ShopID).Rows(0)(0).ToString())
     End Sub
 
 End Class
