@@ -41,8 +41,9 @@ Public Class frmShopAuditing
     Dim strQry As String = String.Empty
     Dim strShopIDs As String = String.Empty
     ''' <summary>
-    ''' The detail-table procedures use this format, which writes the month as a three-letter name.
-    ''' ShowResult uses "yyyy-MM-dd" instead.
+    ''' The detail-table procedures bound their date columns with this format, which writes the
+    ''' month as a three-letter name. The sale date is compared as yyyy-mm-dd text, so its bounds are
+    ''' written "yyyy-MM-dd", the format ShowResult uses for all of its bounds.
     ''' </summary>
     Dim pbDateFormat As String = "yyyy-MMM-dd"
     Dim rsShopAndProducts As DataTable = New DataTable
@@ -643,7 +644,7 @@ Public Class frmShopAuditing
                            " FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id" & _
                            " WHERE (tblSalesLineItems.is_return_item = 0) "
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "') "
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "') "
             End If
             strSQL = strSQL & " GROUP BY tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id) TotSales " & _
                               " ON tblShopProductInventory.shop_id = TotSales.shop_id AND " & _
@@ -693,7 +694,7 @@ Public Class frmShopAuditing
                               " (SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, SUM(tblSalesLineItems.qty) AS TotReturns FROM tblSalesLineItems INNER JOIN" & _
                               " tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE (tblSalesLineItems.is_return_item <> 0) "
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "')"
             End If
             strSQL = strSQL & " GROUP BY tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id) TotReturns "
             strSQL = strSQL & " ON tblShopProductInventory.Product_Item_ID = TotReturns.Product_Item_ID AND tblShopProductInventory.shop_id = TotReturns.shop_id LEFT OUTER JOIN "
@@ -768,7 +769,7 @@ Public Class frmShopAuditing
                            " FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id" & _
                            " WHERE (tblSalesLineItems.is_return_item = 0) "
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "') "
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "') "
             End If
             strSQL = strSQL & " GROUP BY tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id) TotSales " & _
                               " ON tblShopProductInventory.shop_id = TotSales.shop_id AND " & _
@@ -807,7 +808,7 @@ Public Class frmShopAuditing
                               " (SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, SUM(tblSalesLineItems.qty) AS TotReturns FROM tblSalesLineItems INNER JOIN" & _
                               " tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE (tblSalesLineItems.is_return_item <> 0) "
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "')"
             End If
 
             strSQL = strSQL & " GROUP BY tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id) TotReturns "
@@ -935,7 +936,7 @@ Public Class frmShopAuditing
                               " FROM tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE" & _
                              " tblSalesLineItems.is_return_item = 0 AND tblSalesLineItems.Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "') "
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "') "
             End If
             strSQL = strSQL & " AND tblSalesLineItems.shop_id = " & intShopID & " ORDER BY tblSales.sale_date"
 
@@ -1037,7 +1038,7 @@ Public Class frmShopAuditing
                            " FROM tblSales INNER JOIN tblSalesLineItems ON tblSales.sale_id = tblSalesLineItems.sale_id AND tblSales.shop_id = tblSalesLineItems.shop_id" & _
                            " WHERE (tblSalesLineItems.is_return_item = 0) "
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "') "
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "') "
             End If
             strSQL = strSQL & " GROUP BY tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id) TotSales " & _
                               " ON tblShopProductInventory.shop_id = TotSales.shop_id AND " & _
@@ -1075,7 +1076,7 @@ Public Class frmShopAuditing
                               " (SELECT tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id, SUM(tblSalesLineItems.qty) AS TotReturns FROM tblSalesLineItems INNER JOIN" & _
                               " tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE (tblSalesLineItems.is_return_item <> 0) "
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "')"
             End If
 
             strSQL = strSQL & " GROUP BY tblSalesLineItems.Product_Item_ID, tblSalesLineItems.shop_id) TotReturns "
@@ -1203,7 +1204,7 @@ Public Class frmShopAuditing
                               " FROM tblSalesLineItems INNER JOIN tblSales ON tblSalesLineItems.sale_id = tblSales.sale_id AND tblSalesLineItems.shop_id = tblSales.shop_id WHERE" & _
                              " tblSalesLineItems.is_return_item <> 0 AND tblSalesLineItems.Product_Item_ID = " & intProductItemID
             If chkApplyDate.Checked = True Then
-                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, pbDateFormat) & "' AND '" & Format(dtTo, pbDateFormat) & "')"
+                strSQL = strSQL & " AND (LEFT(CONVERT(varchar, tblSales.sale_date, 120), 10) BETWEEN '" & Format(dtFrom, "yyyy-MM-dd") & "' AND '" & Format(dtTo, "yyyy-MM-dd") & "')"
             End If
             strSQL = strSQL & " AND tblSalesLineItems.shop_id = " & intShopID & " ORDER BY tblSales.sale_date"
             count = SQLHelper.ExecuteNonQuery(tran, CommandType.Text, strSQL)
