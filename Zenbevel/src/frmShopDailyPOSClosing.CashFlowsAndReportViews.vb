@@ -314,8 +314,13 @@ Partial Public Class frmShopDailyPOSClosing
         strDropView = " Drop VIEW vwPosCash "
         objShopDailyPOSClosing.CreateView(strCreateView, strDropView)
 
-        If Len(strGlobal_ExpenseQuery) > 6 Then
-            strQuery = Mid(strGlobal_ExpenseQuery, 1, Len(strGlobal_ExpenseQuery) - 6)
+        If Len(strGlobal_ExpenseQuery) > 10 Then
+            strQuery = Mid(strGlobal_ExpenseQuery, 1, Len(strGlobal_ExpenseQuery) - 10)
+        Else
+            ' No till closed in the window: the view lists no expense.
+            strQuery = " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
+                       " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
+                       " WHERE 1 = 0 GROUP BY tblDefAccountHeads.field_name "
         End If
 
         strCreateView = "Create VIEW vwExpense AS  " & strQuery
