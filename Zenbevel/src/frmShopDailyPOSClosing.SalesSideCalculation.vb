@@ -165,10 +165,11 @@ Partial Public Class frmShopDailyPOSClosing
             dblGlobal_CustomerSales = dblGlobal_CustomerSales + getCustomerSales(CStr(dTSet.Rows(count)("POSName")), strShopId, CDate(dTSet.Rows(count)("LastShopClosing")), CDate(dTSet.Rows(count)("BeginingDateTime")))
             dblGlobal_Income = dblGlobal_Income + funGetMiscIncome(CStr(dTSet.Rows(count)("POSName")), strShopId, CDate(dTSet.Rows(count)("LastShopClosing")), CDate(dTSet.Rows(count)("BeginingDateTime")))
             Call gettingOtherCashFlows(CStr(dTSet.Rows(count)("POSName")), strShopId, CDate(dTSet.Rows(count)("LastShopClosing")), CDate(dTSet.Rows(count)("BeginingDateTime")))
-            ' Each POS appends one SELECT followed by " UNION ". After the loop the string
-            ' ends in " UNION ", or is empty when there are no POS rows. Quotes in the POS
-            ' name are doubled. The closing time itself is included. The DataRow dates are
-            ' turned into text with the same explicit format used above.
+            ' Each POS appends one SELECT followed by " UNION ALL ", so two tills with the same
+            ' head and amount both stay. After the loop the string ends in " UNION ALL ", or is
+            ' empty when there are no POS rows. Quotes in the POS name are doubled. The closing
+            ' time itself is included. The DataRow dates are turned into text with the same
+            ' explicit format used above.
             strGlobal_ExpenseQuery = strGlobal_ExpenseQuery & " " & _
                 " SELECT tblDefAccountHeads.field_name, Abs(SUM(tblAccountTransactions.amount)) AS TotAmount " & _
                 " FROM tblAccountTransactions INNER JOIN tblDefAccountHeads ON tblAccountTransactions.account_id = tblDefAccountHeads.account_id " & _
@@ -176,7 +177,7 @@ Partial Public Class frmShopDailyPOSClosing
                 " AND tblAccountTransactions.shop_id = " & strShopId & " AND (tblDefAccountHeads.account_type = 'Expense') AND  tblDefAccountHeads.field_name <> 'Customer Claims' " & _
                 " And (tblAccountTransactions.pos_code = '" & Replace(CStr(dTSet.Rows(count)("POSName")), "'", "''") & "')" & _
                 " GROUP BY tblDefAccountHeads.field_name " & _
-                " UNION "
+                " UNION ALL "
 
             ' These per-POS outputs are zeroed before each call. A POS that the call leaves
             ' untouched then adds zero, not the previous POS's figures.

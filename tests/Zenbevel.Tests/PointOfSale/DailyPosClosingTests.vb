@@ -72,4 +72,74 @@ Public Class DailyPosClosingTests
         End Using
     End Sub
 
+    ' The closing report (Report) lists the expenses booked at the shop's tills since the closing
+    ' before: none for a closing with no till shift in its window, and each till's own for a
+    ' closing after two tills paid the same expense head the same amount.
+    <Fact>
+    Public Sub ClosingReportListsTheExpensesOfEachTill()
+        Dim intShop As Integer = ShopAccountData.NewShop()
+        Dim objHead As AccountHead = ShopAccountData.NewHead("Expense", intShop)
+        PointOfSaleData.EnsureAccountHead("Head Office", "Liability")
+        Dim dtNow As Date = Date.Now
+        Dim strFirst As String = Closing(intShop, dtNow.AddHours(-5))
+        For Each strPOS As String In New String() {"POS1", "POS2"}
+            Dim objEntry As ShopAccountTransaction = ShopAccountData.AddEntry(intShop, objHead.AccountID, -50, dtNow.AddHours(-4))
+            ShopAccountData.Scalar("UPDATE tblAccountTransactions SET pos_code = '" & strPOS & "' WHERE account_record_id = " & objEntry.AccountRecordID)
+            Dim objShift As New ModelDailyCashFlow
+            With objShift
+                .Shop.ShopID = intShop
+                .PosMsg = "Test"
+                .SDRDate = dtNow.AddHours(-3)
+                .UpdatedOn = .SDRDate
+                .TransactionDate = .SDRDate
+                .POSCode = strPOS
+                .SDRID = "1"
+                .ShiftName = "1_" & strPOS
+                .UserName = "admin"
+                .ActivityLog.UserID = 1
+            End With
+            Assert.True(New POSCashFlowManagementDAL().InsertData(objShift))
+        Next
+        Dim strSecond As String = Closing(intShop, dtNow.AddHours(-2))
+
+        StockAuditData.SignIn("admin", intShop)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.frmShopDailyPOSClosing
+            frm.Show()
+            Ctl(Of Zenbevel.uiListControl)(frm, "UilstShop").SelectItemsByIDs(CStr(intShop))
+            Dim grdClosings As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            ' The first closing (newest first, so the second row).
+            grdClosings.Row = 1
+            Assert.Equal(strFirst, Ctl(Of TextBox)(frm, "txtMessage").Text)
+            Ctl(Of Button)(frm, "btnReport").PerformClick()
+            Application.OpenForms.OfType(Of Zenbevel.rptViewer)().Last().Dispose()
+            Assert.Equal(0, PointOfSaleData.Rows("SELECT field_name, TotAmount FROM vwExpense").Rows.Count)
+
+            grdClosings.Row = 0
+            Assert.Equal(strSecond, Ctl(Of TextBox)(frm, "txtMessage").Text)
+            Ctl(Of Button)(frm, "btnReport").PerformClick()
+            Application.OpenForms.OfType(Of Zenbevel.rptViewer)().Last().Dispose()
+            Dim dtExpenses As DataTable = PointOfSaleData.Rows("SELECT field_name, TotAmount FROM vwExpense")
+            Assert.Equal(2, dtExpenses.Rows.Count)
+            Assert.All(dtExpenses.Rows.Cast(Of DataRow), Sub(dr) Assert.Equal(objHead.AccountName, dr("field_name")))
+            Assert.Equal(100.0, dtExpenses.Rows.Cast(Of DataRow).Sum(Function(dr) CDbl(dr("TotAmount"))))
+        End Using
+    End Sub
+
+    ''' <summary>A closing of the shop at dtClosing, as InsertData saves it; returns its message.</summary>
+    Private Function Closing(ByVal intShop As Integer, ByVal dtClosing As Date) As String
+        Dim objClosing As New ModelPOSClosing
+        With objClosing
+            .Shop.ShopID = intShop
+            .SDRDate = dtClosing
+            .UpdatedOn = dtClosing
+            .TransactionDate = dtClosing
+            .Message = TestHelpers.Unique("Test closing ")
+            .ShiftName = "00001"
+            .ActivityLog.UserID = 1
+        End With
+        Call New ShopDailyPOSClosing().InsertData(objClosing)
+        Return objClosing.Message
+    End Function
+
 End Class
