@@ -529,8 +529,9 @@ Public Class frmStrBySales
     Private Function Validate_SelectionCriteria() As DataTable
 
         ' Joining sale lines limits this to items sold in the selected destination shops within
-        ' the date range, from the start of the first day to 23:59:59 on the last. Merge_STRQty
-        ' and FillSourceShop read the columns by position, so their order matters.
+        ' the date range, from the start of the first day to 23:59:59 on the last; the GROUP BY
+        ' keeps one row per item however many sale lines it has. Merge_STRQty and FillSourceShop
+        ' read the columns by position, so their order matters.
         Dim strSelectString As String = "SELECT ROW_NUMBER() OVER (ORDER BY tblProductItem.Product_Item_ID ASC) as [Sr No], " & _
        "tblDefProducts.Product_Pic, tblDefProducts.Product_number PrdCode, tblDefProducts.Item_Name as PrdName, tblProductItem.Product_Item_ID as PrdItemID, " & _
        "tblProductItem.Combinition_ID as ColorID, tblDefSizes.field_code AS SizeCode, " & _
@@ -547,7 +548,10 @@ Public Class frmStrBySales
        "WHERE 1=1 and   " & _
        ctrlProductSelection.WhereString & _
        " and tblSales.sale_date between '" & dtpFromDate.Value.Date.ToString("yyyy-MM-dd") & " 00:00:00' and '" & dtpToDate.Value.Date.ToString("yyyy-MM-dd") & " 23:59:59' and " & _
-       "tblSales.shop_ID in ( " & lstDestinationShops.SelectedIDs & ")"
+       "tblSales.shop_ID in ( " & lstDestinationShops.SelectedIDs & ") " & _
+       "GROUP BY tblDefProducts.Product_Pic, tblDefProducts.Product_number, tblDefProducts.Item_Name, tblProductItem.Product_Item_ID, " & _
+       "tblProductItem.Combinition_ID, tblDefSizes.field_code, tblDefSizes.field_name, tblDefCombinitions.field_code, " & _
+       "tblDefCombinitions.field_name, tblProductItem.Size_ID"
         Dim objgendal As New DALReports()
         Return objgendal.GetDataTable(strSelectString)
 
