@@ -725,7 +725,7 @@ Public Class frmStrBySales
                                 If (drwSrcShop("Source qty") - Val(drwSrcShop("InvLevelQty") & "")) >= (Val(drwDestShop("Sales Qty") & "")) Then
                                     dblRecQty = Val(drwDestShop("Sales Qty") & "")
                                 ElseIf (drwSrcShop("Source qty") - Val(drwSrcShop("InvLevelQty") & "")) <= (drwDestShop("Sales Qty")) Then
-                                    dblRecQty = drwSrcShop("Source qty")
+                                    dblRecQty = drwSrcShop("Source qty") - Val(drwSrcShop("InvLevelQty") & "")
                                 End If
                                 dtProductHelp.Rows(intCnt)(intCol) = Val(dtProductHelp.Rows(intCnt)(intCol) & "") + dblRecQty
                                 drwSrcShop("Source qty") = drwSrcShop("Source qty") - dblRecQty

@@ -95,4 +95,18 @@ Public Class STRSourceTests
         Assert.Equal(7.0, CDbl(drItem(0)(StockTransferData.ShopCode)))
     End Sub
 
+    ''' <summary>
+    ''' Keeping the warehouse's minimum level (25 of its 30) back, the shop that sold 7 gets the 5
+    ''' above the level.
+    ''' </summary>
+    <Fact>
+    Public Sub STRBySalesKeepsTheSourcesLevelBack()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = SoldItem(intLineItem, 7)
+        StockTransferData.Scalar("INSERT INTO tblDefProductInvLevelNBlock (shop_id, Product_Item_ID, min_level, max_level, opt_level) VALUES (" & StockTransferData.Warehouse & ", " & intItem & ", 25, 28, 26)")
+        Dim drItem() As DataRow = STRBySales(intLineItem, "Keep Min").Select("PrdItemID = " & intItem)
+        Assert.Equal(1, drItem.Length)
+        Assert.Equal(5.0, CDbl(drItem(0)(StockTransferData.ShopCode)))
+    End Sub
+
 End Class
