@@ -298,8 +298,9 @@ Partial Public Class frmSTRProcess
 
             For intCol = 0 To DTAllProducts.Columns.Count - 1
                 If DTAllProducts.Rows(i).Item("SizeCode").ToString = DTAllProducts.Columns(intCol).ColumnName.ToString Then
-                    ' A blank quantity is stored and counted as 0.
-                    DTAllProducts.Rows(RowLastPosition).Item(intCol) = IIf(DTAllProducts.Rows(i).Item("dispatch_quantity").ToString = "", 0, DTAllProducts.Rows(i).Item("dispatch_quantity").ToString)
+                    ' A blank quantity is stored and counted as 0. Two lines of the same item
+                    ' add up in its size column.
+                    DTAllProducts.Rows(RowLastPosition).Item(intCol) = Val(DTAllProducts.Rows(RowLastPosition).Item(intCol).ToString) + IIf(DTAllProducts.Rows(i).Item("dispatch_quantity").ToString = "", 0, DTAllProducts.Rows(i).Item("dispatch_quantity").ToString)
                     dblQtyTotal = dblQtyTotal + IIf(DTAllProducts.Rows(i).Item("dispatch_quantity").ToString = "", 0, DTAllProducts.Rows(i).Item("dispatch_quantity").ToString)
                 End If
             Next

@@ -130,6 +130,39 @@ Public Class STRDispatchTests
     End Sub
 
     ''' <summary>
+    ''' The STR print with discounts of an STR with two like item lines of 10 (same product and
+    ''' size) shows the product once with the 20 of both lines.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscountPrintAddsUpTwoLikeItemLines()
+        Dim intItem As Integer
+        Dim intSTR As Integer = NewSTR(intItem)
+        Dim strNumber As String = StockTransferData.Scalar("SELECT str_number FROM tblStrs WHERE str_id = " & intSTR).ToString
+        Dim strColumns As String = "Product_Item_ID, str_id, dispatch_quantity, receive_quantity, Receive_Shop_ID, Dispatch_Shop_ID, str_quantity, product_price, net_dispatch_qty, carton_no, cost_price"
+        SQLHelper.ExecuteNonQuery(SQLHelper.CON_STR, CommandType.Text, "INSERT INTO tblStrItems (" & strColumns & ") SELECT " & strColumns & " FROM tblStrItems WHERE str_id = " & intSTR)
+        StockAuditData.SignIn("wh", StockTransferData.Warehouse)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Dim strReportPath As String = Utility.ModUtlVariables.gstrReportPath
+        Utility.ModUtlVariables.gstrReportPath = AppDomain.CurrentDomain.BaseDirectory & "\Reports"
+
+        Dim strText As String
+        Try
+            Using frm As New Zenbevel.frmSTRProcess
+                frm.Show()
+                Dim grdSTRs As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+                grdSTRs.MoveTo(grdSTRs.GetRows().First(Function(row) CInt(row.Cells(0).Value) = intSTR))
+                TestHelpers.Ctl(Of System.Windows.Forms.Button)(frm, "btnSTRDiscount").PerformClick()
+                strText = TestHelpers.ShownReportText()
+            End Using
+        Finally
+            Utility.ModUtlVariables.gstrReportPath = strReportPath
+        End Try
+
+        Assert.Contains("[Table STR Invoice] 1 rows", strText)
+        Assert.Matches("(?m)^" & strNumber & ",[^,]*,[^,]*,[^,]*,20,(,0,){15}20,", strText)
+    End Sub
+
+    ''' <summary>
     ''' The STR print (btnPrintSTR) of an STR with two like item lines (same product, carton and
     ''' quantities) shows both lines.
     ''' </summary>
