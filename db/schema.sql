@@ -1125,7 +1125,7 @@ CREATE TABLE [dbo].[tblGlVoucher] (
     [shop_id] int NULL,
     [voucher_code] nvarchar(100) NULL,
     [voucher_type_id] int NULL,
-    [voucher_month] int NULL,
+    [voucher_month] nvarchar(10) NULL,
     [paid_to] nvarchar(250) NULL,
     [coa_detail_id] int NULL,
     [due_date] datetime NULL,
