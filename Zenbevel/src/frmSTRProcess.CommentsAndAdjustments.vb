@@ -334,9 +334,10 @@ Partial Public Class frmSTRProcess
     Private Sub btnSetShop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSetShop.Click
         Dim objDAL As New DAL.STRProcessDAL
         Dim blnAdjustmentnofurthernewatshop As Boolean = objDAL.CheckNewSTRsAllowedInAdjustment(CInt(grdAllRecords.GetRow().Cells(0).Value))
-        ' A false result only shows a message; the line is still added.
+        ' A false result shows a message and adds no line.
         If blnAdjustmentnofurthernewatshop = False Then
             ShowInformationMessage(GetMessageString("gMsgSTRFurtherNotAllowed"))
+            Exit Sub
         End If
 
         ' The quantity must be positive and fit within dispatched minus received minus what is

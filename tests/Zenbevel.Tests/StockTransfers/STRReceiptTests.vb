@@ -5,6 +5,7 @@ Imports DAL
 ' STR help of the sale screen's STR loader (frmSTRHelp, the STRs a shop received) and the pending
 ' STR list (frmPendingSTRs) that the physical audit shows when PhysicalAuditDAL.IsValidForImplementation
 ' finds STRs the shop dispatched that are still open.
+' Head office's adjustment tab of an STR received short queues its new STR lines (Set Shop).
 Public Class STRReceiptTests
 
     ''' <summary>A new STR of 10 from the warehouse to the shop, dispatched at 8; its str_id.</summary>
@@ -82,6 +83,39 @@ Public Class STRReceiptTests
         End Try
         Assert.Equal("Received", StockTransferData.Scalar("SELECT receive_status FROM tblStrs WHERE str_id = " & intSecond).ToString)
         Assert.Equal(16.0, CDbl(StockTransferData.Scalar("SELECT qty FROM tblShopWastage WHERE shop_id = " & StockTransferData.Shop & " AND product_item_id = " & intItem)))
+    End Sub
+
+    ''' <summary>
+    ''' Head office's Set Shop on the adjustment tab of an STR received short that itself came
+    ''' from an adjustment (a tblStrChain row names it next), with AllowNewSTRInAdjustment off as
+    ''' shipped: the screen says no further STR is allowed and queues no new STR line.
+    ''' </summary>
+    <Fact>
+    Public Sub SetShopOnAnSTRFromAnAdjustmentQueuesNoNewSTR()
+        Dim intItem As Integer
+        Dim intParent As Integer = DispatchedSTR(intItem)
+        Dim intSTR As Integer = DispatchedSTR(intItem)
+        Call New STRProcessDAL().DispatchUpdate(Rows(intSTR, "Received", 6), "Receive", StockTransferData.Shop, Date.Today)
+        StockTransferData.Scalar("INSERT INTO tblStrChain (str_id, next_str_id) VALUES (" & intParent & ", " & intSTR & ")")
+        StockAuditData.SignIn("admin", StockTransferData.Warehouse)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+
+        Using frm As New Zenbevel.frmSTRProcess
+            frm.Show()
+            Dim ddlStatus As ComboBox = Ctl(Of ComboBox)(frm, "ddlSTRStatusFilter")
+            ddlStatus.SelectedIndex = ddlStatus.FindStringExact("Adjustment")
+            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Dim grdSTRs As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+            grdSTRs.MoveTo(grdSTRs.GetRows().First(Function(row) CInt(row.Cells(0).Value) = intSTR))
+            Ctl(Of Button)(frm, "btnUpdate").PerformClick()
+            ' The 2 not received go to the shop as a new STR.
+            Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdSTRAdjustment").GetRow().Cells(10).Value = 2
+            Ctl(Of ListBox)(frm, "lstReceivingShops").SelectedIndex = 0
+            Ctl(Of Button)(frm, "btnSetShop").PerformClick()
+
+            Assert.Contains(Zenbevel.ModUtlGlobalFunctions.GetMessageString("gMsgSTRFurtherNotAllowed"), MessageBoxes.Seen)
+            Assert.Equal(0, Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdNewSTR").RowCount)
+        End Using
     End Sub
 
     <Fact>
