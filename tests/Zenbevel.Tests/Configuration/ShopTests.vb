@@ -91,4 +91,41 @@ Public Class ShopTests
         Assert.Equal(CStr(intUser), objDAL.GetDataTable("SELECT readonly FROM tblDefShopEmployees WHERE shop_id = " & objShop.ShopID).Rows(0)(0).ToString())
     End Sub
 
+    ' The price-includes-VAT list of the shop screen: a shop updated with the list as it comes keeps
+    ' the system's VAT option ("0", what the sale screen reads as such), and a choice made in the list
+    ' is stored and shown again when the shop is selected.
+    <Fact>
+    Public Sub PriceIncludesVATChoiceIsStoredAndShown()
+        Dim objShop As Shop = NewShop()
+        Assert.True(New ShopDAL().Add(objShop))
+        ConfigurationScreenTests.SignIn()
+        Dim frmShop As New Zenbevel.frmDefShop
+        Try
+            frmShop.Show()
+            Application.DoEvents()
+            Dim ddlVAT As ComboBox = Ctl(Of ComboBox)(frmShop, "ddlPriceIncludesVAT")
+            SelectShop(frmShop, objShop.ShopID)
+            Assert.Equal("System Setting", ddlVAT.Text)
+            frmShop.Update()
+            Assert.Equal("0", ShopDAL.GetShopConfigurationValue(objShop.ShopID, "PriceIncludesVAT"))
+
+            SelectShop(frmShop, objShop.ShopID)
+            ddlVAT.SelectedIndex = 1
+            frmShop.Update()
+            Assert.Equal("1", ShopDAL.GetShopConfigurationValue(objShop.ShopID, "PriceIncludesVAT"))
+            SelectShop(frmShop, objShop.ShopID)
+            Assert.Equal("Price Includes VAT", ddlVAT.Text)
+        Finally
+            frmShop.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Sub SelectShop(ByVal frmShop As Zenbevel.frmDefShop, ByVal intShopID As Integer)
+        Dim grdShops As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmShop, "GrdAllRecords")
+        For i As Integer = 0 To grdShops.RowCount - 1
+            If CInt(grdShops.GetRow(i).Cells(0).Value) = intShopID Then grdShops.Row = i
+        Next
+        ConfigurationScreenTests.Click(frmShop, "grdAllRecords_SelectionChanged")
+    End Sub
+
 End Class
