@@ -72,11 +72,7 @@ Public Class ShopTests
         Try
             frmShop.Show()
             Application.DoEvents()
-            Dim grdShops As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmShop, "GrdAllRecords")
-            For i As Integer = 0 To grdShops.RowCount - 1
-                If CInt(grdShops.GetRow(i).Cells(0).Value) = objShop.ShopID Then grdShops.Row = i
-            Next
-            ConfigurationScreenTests.Click(frmShop, "grdAllRecords_SelectionChanged")
+            SelectShop(frmShop, objShop.ShopID)
             Ctl(Of TabControl)(frmShop, "TabShop").SelectedIndex = 1
             Application.DoEvents()
             Dim grdEmployees As Janus.Windows.GridEX.GridEX = Ctl(Of Janus.Windows.GridEX.GridEX)(frmShop, "grdShopEmployees")
