@@ -183,6 +183,7 @@ Public Class CategoryDAL
                                 " comments AS Comments, " & _
                                 "readonly AS [Read Only] " & _
                     " FROM         tblDefCategory  " & _
+                    If(String.IsNullOrEmpty(strCondition), "", " WHERE " & strCondition & " ") & _
                     " ORDER BY [Sort Order], [Category Name]"
             objDA = New SqlDataAdapter(strSQL, SQLHelper.CON_STR)
             objDT = New DataTable(EnumHashTableKeyConstants.ModelHashTable.ToString())

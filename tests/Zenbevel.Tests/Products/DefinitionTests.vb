@@ -52,6 +52,18 @@ Public Class DefinitionTests
         Assert.Equal(objCategory.CategoryName, drRows(0)("Category Name").ToString())
     End Sub
 
+    ' GetAll given a condition lists only the categories it names.
+    <Fact>
+    Public Sub CategoryListTakesTheConditionGiven()
+        Dim objLineItem As LineItem = ProductData.NewLineItem()
+        Dim objCategory As Category = NewCategory(objLineItem.LineItemID, TestHelpers.Unique("Cat "))
+        Assert.True(New CategoryDAL().Add(objCategory))
+        Assert.True(New CategoryDAL().Add(NewCategory(ProductData.NewLineItem().LineItemID, TestHelpers.Unique("Cat "))))
+        Dim dtCategories As DataTable = New CategoryDAL().GetAll("line_item_id = " & objLineItem.LineItemID)
+        Assert.Single(dtCategories.Select("[Category ID] = " & objCategory.CategoryID))
+        Assert.Empty(dtCategories.Select("[Line Item ID] <> " & objLineItem.LineItemID))
+    End Sub
+
     <Fact>
     Public Sub CategoryNameIsUniqueWithinItsLineItemOnly()
         Dim objLineItem As LineItem = ProductData.NewLineItem()
