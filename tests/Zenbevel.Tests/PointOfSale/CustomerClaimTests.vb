@@ -1,4 +1,6 @@
+Imports System.Windows.Forms
 Imports DAL
+Imports Janus.Windows.GridEX
 Imports Model
 
 ' Customer claims (frmCustomerClaims): a claim saved under the shop's next claim number through
@@ -68,6 +70,45 @@ Public Class CustomerClaimTests
         End With
         Dim dtFound As DataTable = objDAL.SearchRecords(objSearch)
         Assert.Equal(1, dtFound.Select("erf_no = '" & objClaim.ERFNO & "'").Length)
+    End Sub
+
+    ' The claims search on the screen, at head office: the claim found by its number is the
+    ' selected result row, and the products grid lists its product.
+    <Fact>
+    Public Sub ClaimFoundOnTheScreenListsItsProducts()
+        PointOfSaleData.LoadConfiguration()
+        Dim objDAL As New CustomerClaimsDAL
+        Dim objClaim As New CustomerClaimsModel
+        objClaim.ShopIDs = CStr(PointOfSaleData.ShopID())
+        Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
+        Dim objClaimed As New Product
+        objClaimed.ProductID = CInt(PointOfSaleData.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
+        objClaimed.Comments = "Zip broken"
+        With objClaim
+            .ERFNO = TestHelpers.Unique("INV")
+            .IssueDate = Date.Today
+            .Comments = "Test claim"
+            .ProductInfo.Add(objClaimed)
+            .ActivityLog.UserID = 1
+        End With
+        Assert.True(objDAL.AddRcords(objClaim))
+
+        StockAuditData.SignIn("admin", CInt(objClaim.ShopIDs))
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
+        Using frm As New Zenbevel.frmCustomerClaims
+            frm.Show()
+            Ctl(Of TextBox)(frm, "Ui_txtERFNoSarchFrom").Text = objClaim.ERFNO
+            Ctl(Of TextBox)(frm, "Ui_txtERFNoSearchTo").Text = objClaim.ERFNO
+            Ctl(Of CheckBox)(frm, "Ui_chkAllSearch").Checked = True
+            Ctl(Of RadioButton)(frm, "Ui_optSelectedCCF").Checked = True
+            Ctl(Of Zenbevel.uiListControl)(frm, "ui_lstShops").SelectItemsByIDs(objClaim.ShopIDs)
+            Ctl(Of Button)(frm, "Ui_cmdDetailSearch").PerformClick()
+            Assert.Equal(1, Ctl(Of GridEX)(frm, "Ui_grdERF").RowCount)
+            Dim grdProducts As GridEX = Ctl(Of GridEX)(frm, "Ui_grdErfProducts")
+            Assert.Equal(1, grdProducts.RowCount)
+            Assert.Equal("Zip broken", grdProducts.GetRow(0).Cells("Customer_comm").Text)
+        End Using
     End Sub
 
 End Class
