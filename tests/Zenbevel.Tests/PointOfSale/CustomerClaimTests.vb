@@ -76,14 +76,24 @@ Public Class CustomerClaimTests
     ' selected result row, and the products grid lists its product.
     <Fact>
     Public Sub ClaimFoundOnTheScreenListsItsProducts()
+        Dim objClaim As CustomerClaimsModel = NewClaimOfOneProduct("Zip broken")
+        Using frm As Zenbevel.frmCustomerClaims = SearchedOnTheScreen(objClaim)
+            Assert.Equal(1, Ctl(Of GridEX)(frm, "Ui_grdERF").RowCount)
+            Dim grdProducts As GridEX = Ctl(Of GridEX)(frm, "Ui_grdErfProducts")
+            Assert.Equal(1, grdProducts.RowCount)
+            Assert.Equal("Zip broken", grdProducts.GetRow(0).Cells("Customer_comm").Text)
+        End Using
+    End Sub
+
+    ''' <summary>A claim of the seeded shop, under a number of its own, for one product.</summary>
+    Private Function NewClaimOfOneProduct(ByVal strComments As String) As CustomerClaimsModel
         PointOfSaleData.LoadConfiguration()
-        Dim objDAL As New CustomerClaimsDAL
         Dim objClaim As New CustomerClaimsModel
         objClaim.ShopIDs = CStr(PointOfSaleData.ShopID())
         Dim objItem As Product = ProductData.NewProduct(ProductData.NewLineItem(), 80)
         Dim objClaimed As New Product
         objClaimed.ProductID = CInt(PointOfSaleData.Row("SELECT MIN(Product_Item_ID) FROM tblProductItem WHERE Product_ID = " & objItem.ProductID)(0))
-        objClaimed.Comments = "Zip broken"
+        objClaimed.Comments = strComments
         With objClaim
             .ERFNO = TestHelpers.Unique("INV")
             .IssueDate = Date.Today
@@ -91,24 +101,27 @@ Public Class CustomerClaimTests
             .ProductInfo.Add(objClaimed)
             .ActivityLog.UserID = 1
         End With
-        Assert.True(objDAL.AddRcords(objClaim))
+        Assert.True(New CustomerClaimsDAL().AddRcords(objClaim))
+        Return objClaim
+    End Function
 
+    ''' <summary>
+    ''' The screen opened at head office and searched for the claim by its number, at any date and
+    ''' stage, in its shop.
+    ''' </summary>
+    Private Function SearchedOnTheScreen(ByVal objClaim As CustomerClaimsModel) As Zenbevel.frmCustomerClaims
         StockAuditData.SignIn("admin", CInt(objClaim.ShopIDs))
         Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
         Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
-        Using frm As New Zenbevel.frmCustomerClaims
-            frm.Show()
-            Ctl(Of TextBox)(frm, "Ui_txtERFNoSarchFrom").Text = objClaim.ERFNO
-            Ctl(Of TextBox)(frm, "Ui_txtERFNoSearchTo").Text = objClaim.ERFNO
-            Ctl(Of CheckBox)(frm, "Ui_chkAllSearch").Checked = True
-            Ctl(Of RadioButton)(frm, "Ui_optSelectedCCF").Checked = True
-            Ctl(Of Zenbevel.uiListControl)(frm, "ui_lstShops").SelectItemsByIDs(objClaim.ShopIDs)
-            Ctl(Of Button)(frm, "Ui_cmdDetailSearch").PerformClick()
-            Assert.Equal(1, Ctl(Of GridEX)(frm, "Ui_grdERF").RowCount)
-            Dim grdProducts As GridEX = Ctl(Of GridEX)(frm, "Ui_grdErfProducts")
-            Assert.Equal(1, grdProducts.RowCount)
-            Assert.Equal("Zip broken", grdProducts.GetRow(0).Cells("Customer_comm").Text)
-        End Using
-    End Sub
+        Dim frm As New Zenbevel.frmCustomerClaims
+        frm.Show()
+        Ctl(Of TextBox)(frm, "Ui_txtERFNoSarchFrom").Text = objClaim.ERFNO
+        Ctl(Of TextBox)(frm, "Ui_txtERFNoSearchTo").Text = objClaim.ERFNO
+        Ctl(Of CheckBox)(frm, "Ui_chkAllSearch").Checked = True
+        Ctl(Of RadioButton)(frm, "Ui_optSelectedCCF").Checked = True
+        Ctl(Of Zenbevel.uiListControl)(frm, "ui_lstShops").SelectItemsByIDs(objClaim.ShopIDs)
+        Ctl(Of Button)(frm, "Ui_cmdDetailSearch").PerformClick()
+        Return frm
+    End Function
 
 End Class
