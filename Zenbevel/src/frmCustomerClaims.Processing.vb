@@ -459,7 +459,7 @@ Partial Public Class frmCustomerClaims
         End With
         ' The date box is reset to the server's time, not the client clock, and comments are
         ' cleared for the next action.
-        Ui_txtDate.Text = CBOCollectionDAL.GetServerDateTime
+        Ui_txtDate.Value = CBOCollectionDAL.GetServerDateTime
         Ui_txtComments.Text = ""
     End Sub
 

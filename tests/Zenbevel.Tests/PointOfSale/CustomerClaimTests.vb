@@ -85,6 +85,19 @@ Public Class CustomerClaimTests
         End Using
     End Sub
 
+    ' The found claim's product opens on the processing page with the claim's number and the
+    ' customer's comments.
+    <Fact>
+    Public Sub FoundClaimOpensOnTheProcessingPage()
+        Dim objClaim As CustomerClaimsModel = NewClaimOfOneProduct("Sole loose")
+        Using frm As Zenbevel.frmCustomerClaims = SearchedOnTheScreen(objClaim)
+            frm.ProcessTabPage()
+            Assert.Equal(objClaim.ERFNO, Ctl(Of TextBox)(frm, "Ui_lblErfNo").Text)
+            Assert.Equal("Sole loose", Ctl(Of TextBox)(frm, "Ui_txtCustomerComm").Text)
+            Assert.Equal("Received from Customer", Ctl(Of TextBox)(frm, "Ui_lblStatus").Text)
+        End Using
+    End Sub
+
     ''' <summary>A claim of the seeded shop, under a number of its own, for one product.</summary>
     Private Function NewClaimOfOneProduct(ByVal strComments As String) As CustomerClaimsModel
         PointOfSaleData.LoadConfiguration()
