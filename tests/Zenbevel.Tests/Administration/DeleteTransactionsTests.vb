@@ -6,11 +6,12 @@ Imports System.Windows.Forms
 ' audit on or before the till date.
 Public Class DeleteTransactionsTests
 
-    ''' <summary>Get Transactions for the shop, non-replicated, till the end of 2000; the shop's row.</summary>
-    Private Shared Function Preview(ByVal intShop As Integer, ByRef blnDeleteEnabled As Boolean) As DataRow
+    ''' <summary>Get Transactions for the shop, non-replicated, till the end of 2000 (with the sale count when blnSale); the shop's row.</summary>
+    Private Shared Function Preview(ByVal intShop As Integer, ByRef blnDeleteEnabled As Boolean, Optional ByVal blnSale As Boolean = False) As DataRow
         Using frm As New Zenbevel.frmDeleteTransactions
             frm.Show()
             TestHelpers.Ctl(Of RadioButton)(frm, "OptNonReplicated").Checked = True
+            TestHelpers.Ctl(Of CheckBox)(frm, "chkDeleteSale").Checked = blnSale
             TestHelpers.Ctl(Of RadioButton)(frm, "optSelectedShops").Checked = True
             TestHelpers.Ctl(Of ComboBox)(frm, "cboShops").SelectedValue = intShop
             TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpDeleteUpTo").Value = New Date(2000, 12, 31)
@@ -52,6 +53,28 @@ Public Class DeleteTransactionsTests
             Assert.True(blnDeleteEnabled)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = objCulture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GetTransactionsWithTheSaleCountGivesBackEachConnection()
+        AdministrationEnv.SignIn()
+        Dim intShop As Integer = CInt(AdministrationEnv.Scalar("SELECT MIN(shop_id) FROM tblDefShops WHERE shop_id > 0"))
+        AdministrationEnv.Scalar("INSERT INTO tblPhysicalInventoryChecks (shop_id, check_date, status, user_id) VALUES (@Shop, '2000-06-15', 'Close', 1)", New SqlParameter("@Shop", intShop))
+        ' A pool of one connection: a reader left open keeps it, and the next query waits for it
+        ' until the timeout.
+        Dim strConStr As String = DAL.SQLHelper.CON_STR
+        Dim objBuilder As New SqlConnectionStringBuilder(strConStr)
+        objBuilder.MaxPoolSize = 1
+        objBuilder.ConnectTimeout = 5
+        DAL.SQLHelper.CON_STR = objBuilder.ToString
+        Try
+            Dim blnDeleteEnabled As Boolean
+            Dim objRow As DataRow = Preview(intShop, blnDeleteEnabled, True)
+            Assert.Equal(0.0, CDbl(objRow("Sale")))
+            Assert.True(blnDeleteEnabled)
+        Finally
+            DAL.SQLHelper.CON_STR = strConStr
         End Try
     End Sub
 
