@@ -80,4 +80,23 @@ Public Class VersionScriptTests
         Assert.Contains(AdministrationEnv.Message("gMsgErrVerUpdate"), AdministrationEnv.Messages)
     End Sub
 
+    <Fact>
+    Public Sub GLEncryptionChangeThatCommitsReportsSuccess()
+        AdministrationEnv.SignIn()
+        ' GL IDs not set up (empty) and not yet marked as changed, as the login screen finds them.
+        AdministrationEnv.Scalar("DELETE FROM tblGlConfiguration WHERE config_name = 'IsEncryptionUpdated'")
+        For Each strName As String In New String() {"GL_ID", "GL_ID1", "GL_ID2"}
+            AdministrationEnv.Scalar("INSERT INTO tblGlConfiguration (config_no, config_name, config_value) VALUES (2, @Name, '')", New Data.SqlClient.SqlParameter("@Name", strName))
+        Next
+        Try
+            Dim objArgs() As Object = {""}
+            Assert.True(CBool(Run("ChangeGLEncryption", objArgs)))
+            Assert.Contains("Password encrytpion changed successfully", CStr(objArgs(0)))
+            Assert.Equal("True", CStr(AdministrationEnv.Scalar("SELECT config_value FROM tblGlConfiguration WHERE config_name = 'IsEncryptionUpdated'")))
+        Finally
+            AdministrationEnv.Scalar("DELETE FROM tblGlConfiguration WHERE config_name IN ('GL_ID', 'GL_ID1', 'GL_ID2', 'IsEncryptionUpdated')")
+            AdministrationEnv.Scalar("INSERT INTO tblGlConfiguration (config_no, config_name, config_value) VALUES (1, 'IsEncryptionUpdated', 'True')")
+        End Try
+    End Sub
+
 End Class
