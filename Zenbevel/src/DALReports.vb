@@ -82,6 +82,7 @@ Public Class DALReports
             cmd.Connection = con
             cmd.CommandType = CommandType.Text
             cmd.CommandText = strSql
+            cmd.Transaction = trans
             da.SelectCommand = cmd
             da.Fill(ds)
             If ds.Tables(0).Rows.Count > 0 Then
