@@ -95,10 +95,12 @@ Public Class DALReports
             Throw exp
         Finally
             da = Nothing
-            If con.State = ConnectionState.Open Then
-                con.Close()
+            If trans Is Nothing Then
+                If con.State = ConnectionState.Open Then
+                    con.Close()
+                End If
+                con.Dispose()
             End If
-            con.Dispose()
         End Try
     End Function
     'functiion makes size as columnwise instead  of row
