@@ -522,7 +522,7 @@ Public Class frmArticleMovementReportSingleShop
         grdAllRecords.RootTable.Columns(GridCol.colPhysical).Visible = False
         grdAllRecords.RootTable.Columns(GridCol.colClosingBalance).Visible = False
 
-        If optCost.Checked = True Then
+        If optRetail.Checked = True Then
             grdAllRecords.RootTable.Columns(GridCol.colOpeningAmount).Visible = True
             grdAllRecords.RootTable.Columns(GridCol.colStockInAmount).Visible = True
             grdAllRecords.RootTable.Columns(GridCol.colStockoutAmount).Visible = True
@@ -548,7 +548,7 @@ Public Class frmArticleMovementReportSingleShop
             grdAllRecords.RootTable.Columns(GridCol.colRateChange).Visible = False
         End If
 
-        If optRetail.Checked = True Then
+        If optCost.Checked = True Then
             grdAllRecords.RootTable.Columns(GridCol.colOpeningbAmount).Visible = True
             grdAllRecords.RootTable.Columns(GridCol.colStockInbAmount).Visible = True
             grdAllRecords.RootTable.Columns(GridCol.colStockoutbAmount).Visible = True

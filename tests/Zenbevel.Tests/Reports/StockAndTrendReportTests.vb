@@ -7,7 +7,8 @@ Imports System.Windows.Forms
 ' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
 ' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together; the shop inter
 ' transfer report (E-21) values the shop's dispatches line by line and opens from the check closed the day before its range; the article
-' movement report of several shops closes with the sales returns added to the opening stock. Each test
+' movement report of several shops closes with the sales returns added to the opening stock, that of one shop in amounts at cost
+' shows the amounts at cost. Each test
 ' makes its own shop, items and rows (ShopAccountData, ShopAccountForms) and signs in for that shop.
 Public Class StockAndTrendReportTests
 
@@ -263,6 +264,46 @@ Public Class StockAndTrendReportTests
             Dim drItem As DataRow = CType(TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords").DataSource, DataTable).Rows(0)
             Assert.Equal(10.0, CDbl(drItem("ClosingStock")))
             Assert.Equal(12.0, CDbl(drItem("A")))
+        End Using
+    End Sub
+
+    Private Shared Function SingleShopMovement(ByVal frm As Zenbevel.frmArticleMovementReportSingleShop, ByVal intShopID As Integer, ByVal intLineItem As Integer) As Janus.Windows.GridEX.GridEX
+        frm.Show()
+        Dim ctlCriteria As Zenbevel.uiCtrlReportCriteria = TestHelpers.Ctl(Of Zenbevel.uiCtrlReportCriteria)(frm, "uiReportCriteria")
+        Dim lstLines As Zenbevel.uiListControl = CType(ctlCriteria.GetType().GetProperty("lstLineItems", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(ctlCriteria, Nothing), Zenbevel.uiListControl)
+        lstLines.DeSelect()
+        lstLines.SelectItemsByIDs(intLineItem.ToString)
+        Dim lstShops As Zenbevel.uiListControl = TestHelpers.Ctl(Of Zenbevel.uiListControl)(frm, "UilstShop")
+        lstShops.DeSelect()
+        lstShops.SelectItemsByIDs(intShopID.ToString)
+        TestHelpers.Ctl(Of DateTimePicker)(frm, "dtFromDate").Value = Date.Today
+        TestHelpers.Ctl(Of DateTimePicker)(frm, "dtToDate").Value = Date.Today
+        ShopAccountForms.Messages.Clear()
+        TestHelpers.Ctl(Of Button)(frm, "btnGenerateButton").PerformClick()
+        Assert.Empty(ShopAccountForms.Messages)
+        Dim grd As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+        Assert.Equal(1, grd.RowCount)
+        Return grd
+    End Function
+
+    <Fact>
+    Public Sub ArticleMovementOfOneShopInAmountsAtCostShowsTheCostAmounts()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 10)")
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.frmArticleMovementReportSingleShop
+            Dim grd As Janus.Windows.GridEX.GridEX = SingleShopMovement(frm, intShopID, intLineItem)
+            TestHelpers.Ctl(Of RadioButton)(frm, "optAmount").Checked = True
+            TestHelpers.Ctl(Of RadioButton)(frm, "optCost").Checked = True
+            ' OpeningbAmt and the other ...bAmt columns are valued at cost, OpeningAmt and the others at the retail price.
+            Assert.True(grd.RootTable.Columns("OpeningbAmt").Visible)
+            Assert.True(grd.RootTable.Columns("SalesbAmt").Visible)
+            Assert.False(grd.RootTable.Columns("OpeningAmt").Visible)
+            Assert.False(grd.RootTable.Columns("SalesAmt").Visible)
+            Assert.False(grd.RootTable.Columns("ClosingStock").Visible)
         End Using
     End Sub
 
