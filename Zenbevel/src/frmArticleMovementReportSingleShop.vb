@@ -472,7 +472,7 @@ Public Class frmArticleMovementReportSingleShop
 
 
 #Region "Radio Button Changes"
-    Private Sub optQuantity_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optQuantity.CheckedChanged, optRetail.CheckedChanged
+    Private Sub optQuantity_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optQuantity.CheckedChanged
         grdAllRecords.RootTable.Columns(GridCol.colOpeningBalance).Visible = True
         grdAllRecords.RootTable.Columns(GridCol.colStockIn).Visible = True
         grdAllRecords.RootTable.Columns(GridCol.ColStockOut).Visible = True
@@ -510,7 +510,8 @@ Public Class frmArticleMovementReportSingleShop
 
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optCost.CheckedChanged, optAmount.CheckedChanged
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optCost.CheckedChanged, optAmount.CheckedChanged, optRetail.CheckedChanged, optBothView.CheckedChanged
+        If Not optAmount.Checked Then Exit Sub
         grdAllRecords.RootTable.Columns(GridCol.colOpeningBalance).Visible = False
         grdAllRecords.RootTable.Columns(GridCol.colStockIn).Visible = False
         grdAllRecords.RootTable.Columns(GridCol.ColStockOut).Visible = False
@@ -600,8 +601,8 @@ Public Class frmArticleMovementReportSingleShop
             grdAllRecords.RootTable.Columns(GridCol.colRateChange).Visible = True
         End If
     End Sub
-    Private Sub optBoth_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBoth.CheckedChanged, optBothView.CheckedChanged
-        If grdAllRecords.RecordCount <= 0 Then Exit Sub
+    Private Sub optBoth_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBoth.CheckedChanged, optBothView.CheckedChanged, optRetail.CheckedChanged, optCost.CheckedChanged
+        If grdAllRecords.RecordCount <= 0 Or Not optBoth.Checked Then Exit Sub
         grdAllRecords.RootTable.Columns(GridCol.colOpeningBalance).Visible = True
         grdAllRecords.RootTable.Columns(GridCol.colStockIn).Visible = True
         grdAllRecords.RootTable.Columns(GridCol.ColStockOut).Visible = True

@@ -7,8 +7,8 @@ Imports System.Windows.Forms
 ' the sale person report (C-12) lists the chosen shop's sale persons and totals its rows; the sales and stock (C-22) and
 ' sales analysis (C-41) reports with Show Stock give the closing stock of each shop and of the shops together; the shop inter
 ' transfer report (E-21) values the shop's dispatches line by line and opens from the check closed the day before its range; the article
-' movement report of several shops closes with the sales returns added to the opening stock, that of one shop in amounts at cost
-' shows the amounts at cost. Each test
+' movement report of several shops closes with the sales returns added to the opening stock, that of one shop shows the amounts
+' at cost or at retail as its view option says, with or without the quantities as its report detail says. Each test
 ' makes its own shop, items and rows (ShopAccountData, ShopAccountForms) and signs in for that shop.
 Public Class StockAndTrendReportTests
 
@@ -304,6 +304,34 @@ Public Class StockAndTrendReportTests
             Assert.False(grd.RootTable.Columns("OpeningAmt").Visible)
             Assert.False(grd.RootTable.Columns("SalesAmt").Visible)
             Assert.False(grd.RootTable.Columns("ClosingStock").Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArticleMovementOfOneShopKeepsItsReportDetailWhenTheViewOptionChanges()
+        Dim intShopID As Integer = ShopAccountData.NewShop()
+        Dim intLineItem As Integer
+        Dim intItem As Integer = ShopAccountData.NewItem(intLineItem)
+        ShopAccountData.Scalar("INSERT INTO tblShopProductInventory (shop_id, Product_Item_ID, quantity) VALUES (" & intShopID & ", " & intItem & ", 10)")
+        ShopAccountForms.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Using frm As New Zenbevel.frmArticleMovementReportSingleShop
+            Dim grd As Janus.Windows.GridEX.GridEX = SingleShopMovement(frm, intShopID, intLineItem)
+            TestHelpers.Ctl(Of RadioButton)(frm, "optAmount").Checked = True
+            TestHelpers.Ctl(Of RadioButton)(frm, "optRetail").Checked = True
+            Assert.True(grd.RootTable.Columns("OpeningAmt").Visible)
+            Assert.False(grd.RootTable.Columns("OpeningbAmt").Visible)
+            Assert.False(grd.RootTable.Columns("ClosingStock").Visible)
+            TestHelpers.Ctl(Of RadioButton)(frm, "optBoth").Checked = True
+            TestHelpers.Ctl(Of RadioButton)(frm, "optCost").Checked = True
+            Assert.True(grd.RootTable.Columns("ClosingStock").Visible)
+            Assert.True(grd.RootTable.Columns("OpeningbAmt").Visible)
+            Assert.False(grd.RootTable.Columns("OpeningAmt").Visible)
+            TestHelpers.Ctl(Of RadioButton)(frm, "optQuantity").Checked = True
+            TestHelpers.Ctl(Of RadioButton)(frm, "optBothView").Checked = True
+            Assert.True(grd.RootTable.Columns("ClosingStock").Visible)
+            Assert.False(grd.RootTable.Columns("OpeningAmt").Visible)
+            Assert.False(grd.RootTable.Columns("OpeningbAmt").Visible)
         End Using
     End Sub
 
