@@ -92,7 +92,7 @@ Public Class CustomerDAL
 
                 If objCustomer.ReNewCard Then
                     strSQL = "INSERT INTO tblDefMemberCardRenewal (Customer_id,shop_id,Prev_card_status_id,PrevCard_id,Renewal_Date,Remarks,Creation_date,Modification_date)" & _
-                             "VALUES (" & objCustomer.MemberID & "," & objCustomer.Shop.ShopID & "," & objCustomer.CardRenewReason & ", Null, " & IIf(objCustomer.RenewDate = #12:00:00 AM#, Date.Now, " convert(datetime,'" & Format(objCustomer.RenewDate, "dd-MMM-yyyy hh:m tt") & "',108)  ") & ",'" & SqlText(objCustomer.RenewRemarks) & "', '" & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',' " & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' )"
+                             "VALUES (" & objCustomer.MemberID & "," & objCustomer.Shop.ShopID & "," & objCustomer.CardRenewReason & ", Null, " & IIf(objCustomer.RenewDate = #12:00:00 AM#, "'" & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'", " convert(datetime,'" & Format(objCustomer.RenewDate, "dd-MMM-yyyy hh:m tt") & "',108)  ") & ",'" & SqlText(objCustomer.RenewRemarks) & "', '" & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',' " & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' )"
                     SQLHelper.ExecuteScaler(trans, CommandType.Text, strSQL, Nothing)
                 End If
             Else
@@ -663,7 +663,7 @@ Public Class CustomerDAL
                              "shop_id = " & objCustomer.Shop.ShopID & "," & _
                              "Prev_card_status_id = " & objCustomer.CardRenewReason & "," & _
                              "PrevCard_id = Null ," & _
-                             "Renewal_Date = " & IIf(objCustomer.RenewDate = #12:00:00 AM#, Date.Now, "'" & Format(objCustomer.RenewDate, "dd/MMM/yyyy hh:mm:ss tt") & "'") & ", " & _
+                             "Renewal_Date = " & IIf(objCustomer.RenewDate = #12:00:00 AM#, "'" & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'", "'" & Format(objCustomer.RenewDate, "dd/MMM/yyyy hh:mm:ss tt") & "'") & ", " & _
                               " Remarks = '" & SqlText(objCustomer.RenewRemarks) & "'," & _
                              "Creation_date = '" & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'," & _
                              "Modification_date = '" & Date.Now.ToString("yyyy-MM-dd\THH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"

@@ -15,6 +15,18 @@ Friend NotInheritable Class CustomerData
         Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString) = New SystemConfigurationDAL().GetAll()
     End Sub
 
+    ''' <summary>Gives a setting the value the DAL and the screens read, until LoadConfiguration reads the stored ones again.</summary>
+    Friend Shared Sub SetSetting(ByVal strName As String, ByVal strValue As String)
+        Dim dtConfig As DataTable = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString), DataTable)
+        Dim drSetting() As DataRow = dtConfig.Select("[Configuration Name] = '" & strName & "'")
+        If drSetting.Length = 0 Then
+            dtConfig.Rows.Add(dtConfig.NewRow())
+            drSetting = New DataRow() {dtConfig.Rows(dtConfig.Rows.Count - 1)}
+            drSetting(0)("Configuration Name") = strName
+        End If
+        drSetting(0)("Configuration Value") = strValue
+    End Sub
+
     Friend Shared Function Row(ByVal strSql As String) As DataRow
         Return New DALReports().ReturnDataRow(strSql, Nothing)
     End Function
@@ -37,8 +49,8 @@ Friend NotInheritable Class CustomerData
                            New SqlParameter("@Name", Unique("Test type ")), New SqlParameter("@Discount", dblDiscount)))
     End Function
 
-    ''' <summary>A customer saved through CustomerDAL.Add as the customer screen fills it (credit ones with their opening balance, dated the day before; the fee paid as intPaymentMode says).</summary>
-    Friend Shared Function NewCustomer(ByVal intShopID As Integer, ByVal blnCredit As Boolean, Optional ByVal dblOpening As Double = 0, Optional ByVal intPaymentMode As Integer = 0) As Customer
+    ''' <summary>A customer saved through CustomerDAL.Add as the customer screen fills it (credit ones with their opening balance, dated the day before; the fee paid as intPaymentMode says; with blnRenewCard a renewed card, given no renewal date as the screen gives none).</summary>
+    Friend Shared Function NewCustomer(ByVal intShopID As Integer, ByVal blnCredit As Boolean, Optional ByVal dblOpening As Double = 0, Optional ByVal intPaymentMode As Integer = 0, Optional ByVal blnRenewCard As Boolean = False) As Customer
         Dim objCustomer As New Customer
         With objCustomer
             .Shop.ShopID = intShopID
@@ -61,6 +73,7 @@ Friend NotInheritable Class CustomerData
             .OpeningBalance = dblOpening
             .OpeningDate = Date.Today.AddDays(-1).AddHours(23).AddMinutes(59)
             .PaymentMode = intPaymentMode
+            .ReNewCard = blnRenewCard
             .ActivityLog.ShopID = intShopID
             .ActivityLog.UserID = 1
             .ActivityLog.ScreenTitle = "Customer tests"

@@ -4,7 +4,8 @@ Imports Model
 ' Customers (frmCustomerInfo, CustomerDAL): a credit customer is saved with the opening balance as
 ' its first closing and the shop's next number taken; the card number the customer lists carry is
 ' the one a typed code is looked up by; per line item discounts of a customer type are read from its
-' comments; a new customer's membership fee is booked to the account of its payment.
+' comments; a new customer's membership fee is booked to the account of its payment; a card renewed
+' with no renewal date given is renewed as of now.
 Public Class CustomerTests
 
     <Fact>
@@ -77,6 +78,29 @@ Public Class CustomerTests
         Dim intShopID As Integer = CustomerData.NewShop()
         CustomerData.NewCustomer(intShopID, False, 0, enmPayment)
         Assert.Equal(strAccount, CustomerData.Row("SELECT h.field_name FROM tblAccountTransactions t INNER JOIN tblDefAccountHeads h ON t.account_id = h.account_id WHERE t.shop_id = " & intShopID)(0))
+    End Sub
+
+    ''' <summary>
+    ''' With the loyalty club on, a card renewed with no renewal date given (the customer screen gives
+    ''' none) is renewed as of now, when a new customer is saved and when a customer is updated.
+    ''' </summary>
+    <Fact>
+    Public Sub CardRenewedWithNoDateGivenIsRenewedNow()
+        CustomerData.LoadConfiguration()
+        CustomerData.SetSetting("MemberClubPointSystemAvailable", "True")
+        Try
+            Dim intShopID As Integer = CustomerData.NewShop()
+            Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, False, 0, 0, True)
+            Assert.Equal(Date.Today, CDate(CustomerData.Row("SELECT Renewal_Date FROM tblDefMemberCardRenewal WHERE Customer_id = " & objCustomer.MemberID)(0)).Date)
+
+            ' The update renews the card in the renewal row kept under the customer's member_id.
+            CustomerData.Scalar("INSERT INTO tblDefMemberCardRenewal (member_id, shop_id) VALUES (" & objCustomer.MemberID & ", " & intShopID & ") SELECT 1")
+            Assert.True(New CustomerDAL().Update(objCustomer))
+            Assert.Equal(Date.Today, CDate(CustomerData.Row("SELECT Renewal_Date FROM tblDefMemberCardRenewal WHERE member_id = " & objCustomer.MemberID)(0)).Date)
+            Assert.Equal(1, CInt(CustomerData.Row("SELECT card_duplicate_no FROM tblMemberInfo WHERE member_id = " & objCustomer.MemberID)(0)))
+        Finally
+            CustomerData.LoadConfiguration()
+        End Try
     End Sub
 
 End Class
