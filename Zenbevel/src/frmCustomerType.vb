@@ -1048,18 +1048,21 @@ Public Class frmCustomerType
     Private Sub AppenedInGrid(Optional ByVal myData As DataTable = Nothing)
         Dim GridData As DataTable = grdLoadCustomers.DataSource
         Dim newrow As DataRow
-        For i As Integer = 0 To Me.dt.Rows.Count - 1
+        Me.dt = myData.Clone
+        Me.dt.PrimaryKey = New DataColumn() {Me.dt.Columns(0)}
+        For i As Integer = 0 To myData.Rows.Count - 1
             newrow = Me.dt.Rows.Find(myData.Rows(i).Item(0).ToString)
             If newrow Is Nothing Then
                 newrow = Me.dt.NewRow
-                newrow.Item(0) = dt.Rows(i).Item(0).ToString
-                newrow.Item(1) = dt.Rows(i).Item(1).ToString
-                newrow.Item(2) = dt.Rows(i).Item(2).ToString
-                newrow.Item(3) = dt.Rows(i).Item(3).ToString
-                newrow.Item(4) = dt.Rows(i).Item(4).ToString
+                newrow.Item(0) = myData.Rows(i).Item(0).ToString
+                newrow.Item(1) = myData.Rows(i).Item(1).ToString
+                newrow.Item(2) = myData.Rows(i).Item(2).ToString
+                newrow.Item(3) = myData.Rows(i).Item(3).ToString
+                newrow.Item(4) = myData.Rows(i).Item(4).ToString
 
-                newrow.Item(5) = dt.Rows(i).Item(5).ToString
-                newrow.Item(6) = dt.Rows(i).Item(6).ToString
+                newrow.Item(5) = myData.Rows(i).Item(5).ToString
+                newrow.Item(6) = myData.Rows(i).Item(6).ToString
+                Me.dt.Rows.Add(newrow)
             End If
         Next
         Me.grdLoadCustomers.Refetch()

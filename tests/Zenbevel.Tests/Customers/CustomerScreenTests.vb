@@ -8,8 +8,8 @@ Imports Model
 ' for a typed card number, the account closing screen's balance (carried balance + credit sales +
 ' payments - receipts), the messaging screen's recipients (the ticked rows only), the new
 ' customer dialog's areas (those of the chosen city), the customer ledger's opening balance (the
-' closing balance plus the credit sales after it) and the customer code box taking the customer
-' its add button has just made.
+' closing balance plus the credit sales after it), the customer code box taking the customer
+' its add button has just made and the customer type screen's loaded customers joining the type.
 Public Class CustomerScreenTests
 
     <Fact>
@@ -154,6 +154,55 @@ Public Class CustomerScreenTests
             Assert.Equal(objCustomer.MemberID, ctlCode.CustomerID)
             Assert.Equal(objCustomer.MemberName, ctlCode.CustomerName)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' With the loyalty club on, the customers loaded into the customer type screen for a chosen type
+    ''' (a sheet of seven columns, as the screen copies them: customer and shop first) join that type's
+    ''' campaign when the type is updated.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomersLoadedForATypeJoinItWhenItIsUpdated()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        CustomerData.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
+        CustomerData.SetSetting("MemberClubPointSystemAvailable", "True")
+        Try
+            Dim objFirst As Customer = CustomerData.NewCustomer(intShopID, False)
+            Dim objSecond As Customer = CustomerData.NewCustomer(intShopID, False)
+            Dim intTypeID As Integer = CustomerData.NewType(0)
+            Using frm As New Zenbevel.frmCustomerType
+                frm.Show()
+                Dim grdTypes As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdAllRecords")
+                ' The list opens on its first row with the form emptied for a new type, so the type's
+                ' row is chosen after another one.
+                For intRow As Integer = 0 To grdTypes.RowCount - 1
+                    If CInt(grdTypes.GetRow(intRow).Cells(0).Value) = intTypeID Then
+                        grdTypes.Row = If(intRow = 0, 1, 0)
+                        grdTypes.Row = intRow
+                    End If
+                Next
+                Assert.Equal(CustomerData.Row("SELECT field_name FROM tblDefMemberTypes WHERE member_type_id = " & intTypeID)(0), TestHelpers.Ctl(Of TextBox)(frm, "txtName").Text)
+                ' Each type's percentage code is its own (the customer data's types all have 1).
+                TestHelpers.Ctl(Of TextBox)(frm, "txtPercentageCode").Text = TestHelpers.Unique("P")
+                Dim dtSheet As New DataTable("LoadCustomers")
+                For Each strColumn As String In {"Member ID", "Shop ID", "Name", "Start Date", "Expiry Date", "Mobile", "Email"}
+                    dtSheet.Columns.Add(strColumn, If(strColumn.EndsWith("ID"), GetType(Double), If(strColumn.EndsWith("Date"), GetType(Date), GetType(String))))
+                Next
+                For Each objCustomer As Customer In {objFirst, objSecond}
+                    dtSheet.Rows.Add(objCustomer.MemberID, intShopID, objCustomer.MemberName, Date.Today, Date.Today.AddYears(1), "03001234567", "")
+                Next
+                Dim grdLoad As Janus.Windows.GridEX.GridEX = TestHelpers.Ctl(Of Janus.Windows.GridEX.GridEX)(frm, "grdLoadCustomers")
+                grdLoad.DataSource = dtSheet
+                grdLoad.RetrieveStructure()
+                frm.Update("")
+            End Using
+            Dim dtMembers As DataTable = New DALReports().GetDataTable("SELECT member_id, shop_id FROM tblCampaignMembers WHERE member_type_id = " & intTypeID & " ORDER BY member_id")
+            Assert.Equal(New Integer() {objFirst.MemberID, objSecond.MemberID}, dtMembers.Rows.Cast(Of DataRow)().Select(Function(dr) CInt(dr("member_id"))).ToArray())
+            Assert.All(dtMembers.Rows.Cast(Of DataRow)(), Sub(dr) Assert.Equal(intShopID, CInt(dr("shop_id"))))
+        Finally
+            CustomerData.LoadConfiguration()
+        End Try
     End Sub
 
 End Class
