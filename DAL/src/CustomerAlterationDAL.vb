@@ -487,6 +487,9 @@ Public Class CustomerAlterationDAL
             Using (ReaderExistingTransaction)
                 If ReaderExistingTransaction.HasRows AndAlso Not ObjAlteration.BlnUpdatingBalance Then
                     If ObjAlteration.CreditCardIDForAdvance < 0 Then
+                        If ACTION = EnumACTION.SAVE.ToString Then
+                            MaintainShopAccountBalanceForCustomerOrders(ObjAlteration, Trans, ObjAlteration.ShopID, "Customer Order", ObjAlteration.AdvanceReceived, ObjAlteration.OrderAltrationID, False, 0, False, ObjAlteration.OrderDate)
+                        End If
                         SQL = "update tblAccountTransactions set  shop_id = '" & ObjAlteration.ShopID & "' , account_id='" & AccountID & "' , " & _
                         " transaction_date='" & Format((ObjAlteration.OrderDate), "dd/MMM/yyyy hh:mm:ss tt") & "',  transaction_time='" & Format((ObjAlteration.OrderDate), "dd/MMM/yyyy hh:mm:ss tt") & "', " & _
                         " credit_for = '" & transaction_for & "',  amount= '" & ObjAlteration.AdvanceReceived & "',  comments = '" & ReasonToCreditCustomerOrder & "' " & _
@@ -496,9 +499,6 @@ Public Class CustomerAlterationDAL
                         ObjAlteration.ActivityLog.TableName = "tblAccountTransactions"
                         ObjAlteration.ActivityLog.SQL = SQL
                         UtilityDAL.BuildSQLLog(ObjAlteration.ActivityLog, Trans)
-                        If ACTION = EnumACTION.SAVE.ToString Then
-                            MaintainShopAccountBalanceForCustomerOrders(ObjAlteration, Trans, ObjAlteration.ShopID, "Customer Order", ObjAlteration.AdvanceReceived, ObjAlteration.OrderAltrationID, False, 0, False, ObjAlteration.OrderDate)
-                        End If
                     ElseIf ObjAlteration.CreditCardIDForAdvance < 0 Then
                     ElseIf ObjAlteration.CreditCardIDForAdvance >= 0 Then
                         SQL = "update tblAccountTransactions set  shop_id = '" & ObjAlteration.ShopID & "' , account_id= '" & AccountID & "', " & _
