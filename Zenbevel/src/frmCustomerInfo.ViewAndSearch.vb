@@ -298,7 +298,7 @@ Partial Public Class frmCustomerInfo
                 grpCustomerInvoice.Enabled = True
                 grpMembershipFeePayment.Enabled = True
                 txtCustomerNo.Text = mobjModel.MemberNo
-                dtpStartDate.Text = CBOCollectionDAL.GetServerDateTime.Date
+                dtpStartDate.Value = CBOCollectionDAL.GetServerDateTime.Date
                 Dim mObjSmsdal As New CustomerDAL
                 ' The end date and fee are replaced only when GetMemberFeeInfo returns True.
                 ' Otherwise the fee already in the box feeds the total below.

@@ -9,7 +9,8 @@ Imports Model
 ' payments - receipts), the messaging screen's recipients (the ticked rows only), the new
 ' customer dialog's areas (those of the chosen city), the customer ledger's opening balance (the
 ' closing balance plus the credit sales after it), the customer code box taking the customer
-' its add button has just made and the customer type screen's loaded customers joining the type.
+' its add button has just made, the customer type screen's loaded customers joining the type and
+' the customer screen's Renew Card applying for a loaded customer's card from the day.
 Public Class CustomerScreenTests
 
     <Fact>
@@ -203,6 +204,35 @@ Public Class CustomerScreenTests
         Finally
             CustomerData.LoadConfiguration()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Renew Card ticked on a customer loaded into the customer screen applies for the card anew: the
+    ''' start date becomes the server's date and the status Applied.
+    ''' </summary>
+    <Fact>
+    Public Sub RenewCardTickedOnALoadedCustomerAppliesFromToday()
+        CustomerData.LoadConfiguration()
+        Dim intShopID As Integer = CustomerData.NewShop()
+        Dim objCustomer As Customer = CustomerData.NewCustomer(intShopID, False)
+        ' An active card started on a 25th, so its start date is told from the day's in any month.
+        CustomerData.Scalar("UPDATE tblMemberInfo SET status = 'Active', start_date = '2024-01-25' WHERE member_id = " & objCustomer.MemberID & " SELECT 1")
+        CustomerData.SignIn(intShopID)
+        Zenbevel.ModUtlGlobalFunctions.FillApplicationHashTable()
+        Zenbevel.ModUtlGlobalFunctions.SetActiveLanguage(Utility.Utility.EnumLanguagConstants.ENGL_US)
+        Using frm As New Zenbevel.frmCustomerInfo
+            frm.Show()
+            frm.GetAllRecords(" where tblMemberInfo.member_id=" & objCustomer.MemberID)
+            GetType(Zenbevel.frmCustomerInfo).GetMethod("grdAllRecords_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {Nothing, EventArgs.Empty})
+            Dim txtStatus As TextBox = TestHelpers.Ctl(Of TextBox)(frm, "txtStatus")
+            Dim dtpStart As DateTimePicker = TestHelpers.Ctl(Of DateTimePicker)(frm, "dtpStartDate")
+            Assert.Equal("Active", txtStatus.Text)
+            Assert.Equal(New Date(2024, 1, 25), dtpStart.Value.Date)
+            TestHelpers.Ctl(Of RadioButton)(frm, "optRenewCard").Checked = True
+            Assert.Empty(MessageBoxes.Seen)
+            Assert.Equal(CBOCollectionDAL.GetServerDateTime.Date, dtpStart.Value.Date)
+            Assert.Equal("Applied", txtStatus.Text)
+        End Using
     End Sub
 
 End Class
