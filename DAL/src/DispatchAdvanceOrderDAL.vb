@@ -7,6 +7,7 @@ Public Class DispatchAdvanceOrderDAL
     Private Function Add(ByVal objDispatch As Model.DispatchAdvanceOrder, ByVal trans As SqlClient.SqlTransaction) As Boolean
         Try
             With objDispatch
+                .DispatchNo = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, "Select (ISNULL(Max(dispatch_no), 0) + 1) As NextNo from tblDispatchOrder WITH (UPDLOCK, HOLDLOCK)"))
                 Dim strSql As String = "INSERT INTO tblDispatchOrder (dispatch_no,dispatch_date,shop_id,member_id,order_id,dispatch_ref_no,dispatch_Comment,dispatch_status) Values (" & .DispatchNo & ",'" & Format(.DispatchDate, "yyyy-MM-dd hh:mm:ss tt") & "'," & .ShopID & "," & .MemberID & "," & .orderID & ",N'" & .RefNo.Trim.Replace("'", "''") & "',N'" & .Comments.Trim.Replace("'", "''") & "'," & IIf(.Status = True, 1, 0) & ") Select SCOPE_IDENTITY()"
 
                 objDispatch.DispatchID = Convert.ToInt32(SQLHelper.ExecuteScaler(trans, CommandType.Text, strSql))
