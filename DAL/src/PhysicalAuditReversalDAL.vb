@@ -187,10 +187,10 @@ Public Class PhysicalAuditReversalDAL
             objLog.LogRef = intPhyInvId
             objLog.RefType = "PCheck ID"
             UtilityDAL.BuildActivityLog(objLog, trans)
-            ' Commits before the flags are checked, so a False result still leaves every change in
-            ' place.
-            trans.Commit()
+            ' Commits only when the flags all hold. A False result leaves without committing, so
+            ' closing the connection rolls every change back.
             If bolProdInvExpected And bolUpdatePhyInvExpected And bolUpdateProdInvExpected And bolUpdateInvExpected Then
+                trans.Commit()
                 Return True
             Else
                 Return False

@@ -141,6 +141,22 @@ Public Class PhysicalAuditTests
         Assert.Equal(0, New DALReports().GetDataTable("SELECT * FROM tblShopWastageDetails WHERE Shop_ID = " & objShop.ShopID, Nothing, CommandType.Text).Rows.Count)
     End Sub
 
+    ' A reversal whose stock restore changes no rows (the date given is not that of the shop's
+    ' implemented count) reports failure and changes nothing: the count stays closed.
+    <Fact>
+    Public Sub ReversalThatRestoresNoStockLeavesTheCountClosed()
+        Dim objShop As New StockAuditShop
+        objShop.SaveCount(8, 5)
+        objShop.Implement()
+
+        Dim dtAudits As DataTable = New PhysicalAuditReversalDAL().FillPhysicalAudits(objShop.ShopID)
+        Assert.False(New PhysicalAuditReversalDAL().RevertLastPhysicalAudit(objShop.ShopID, CDate(dtAudits.Rows(0)(0)).AddDays(-1)))
+
+        Assert.Equal("Close", objShop.Statuses())
+        Assert.Equal(8.0, StockAuditData.Stock(objShop.ShopID, objShop.ItemA))
+        Assert.True(New PhysicalAuditReversalDAL().IsValidForReversal(objShop.ShopID))
+    End Sub
+
     <Fact>
     Public Sub NoCountOnOrBeforeTheLastImplementedOne()
         Dim objShop As New StockAuditShop
