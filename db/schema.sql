@@ -148,7 +148,7 @@ CREATE TABLE [dbo].[tblAdvanceOrder] (
     [member_id] int NULL,
     [order_date] datetime NULL,
     [order_ref_no] nvarchar(100) NULL,
-    [order_no] nvarchar(100) NULL,
+    [order_no] int NULL,
     [due_date] datetime NULL,
     [order_Comment] nvarchar(max) NULL,
     [transaction_time] datetime NULL
@@ -989,7 +989,7 @@ CREATE TABLE [dbo].[tblDispatchOrder] (
     [order_id] int NULL,
     [dispatch_ref_no] nvarchar(100) NULL,
     [dispatch_status] int NULL,
-    [dispatch_no] nvarchar(100) NULL,
+    [dispatch_no] int NULL,
     [member_id] int NULL,
     [dispatch_Comment] nvarchar(max) NULL
 )
@@ -1839,7 +1839,7 @@ CREATE TABLE [dbo].[tblShopStockAudit] (
     [shop_id] int NULL,
     [shop_stock_audit_date] datetime NULL,
     [comments] nvarchar(max) NULL,
-    [shop_stock_audit_no] nvarchar(100) NULL,
+    [shop_stock_audit_no] int NULL,
     [pos_code] nvarchar(100) NULL
 )
 GO
@@ -2453,7 +2453,7 @@ CREATE TABLE [dbo].[tblWarehouseTransfer] (
     [shop_id] int NULL,
     [warehouse_transfer_date] datetime NULL,
     [comments] nvarchar(max) NULL,
-    [warehouse_transfer_no] nvarchar(100) NULL
+    [warehouse_transfer_no] int NULL
 )
 GO
 

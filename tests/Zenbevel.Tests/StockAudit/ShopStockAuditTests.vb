@@ -100,4 +100,17 @@ Public Class ShopStockAuditTests
         Assert.Equal(objNewer.ShopStockAuditNo, CInt(dtList.Rows(0)("Audit No")))
     End Sub
 
+    ' Audits saved until one is numbered 10 or more: the next audit number is the one after it
+    ' (11 after 10), as audit numbers are whole numbers, not text in which 9 is the highest.
+    <Fact>
+    Public Sub AuditAfterTheTenthTakesTheNextNumber()
+        Dim objShop As New StockAuditShop
+        Dim objLast As ShopStockAudit
+        Do
+            objLast = NewAudit(objShop.ShopID, objShop.ItemA, 100, 7)
+            Assert.True(New ShopStockAuditDAL().Add(objLast))
+        Loop While objLast.ShopStockAuditNo < 10
+        Assert.Equal(objLast.ShopStockAuditNo + 1, CInt(ShopStockAuditDAL.GetStockAuditNo()))
+    End Sub
+
 End Class

@@ -51,4 +51,20 @@ Public Class DispatchAdvanceOrderTests
         Assert.NotEqual(dtNumbers.Rows(0)(0).ToString, dtNumbers.Rows(1)(0).ToString)
     End Sub
 
+    ' Dispatches saved until one is numbered 10 or more: the next one takes the number after it
+    ' (11 after 10), as dispatch numbers are whole numbers, not text in which 9 is the highest.
+    <Fact>
+    Public Sub DispatchAfterTheTenthTakesTheNextNumber()
+        Dim intMember As Integer = CustomerData.NewCustomer(intShop, False).MemberID
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        Dim objLast As DispatchAdvanceOrder
+        Do
+            objLast = NewDispatch(intMember, intItem, 1)
+            Assert.True(New DispatchAdvanceOrderDAL().Add(objLast))
+        Loop While objLast.DispatchNo < 10
+        Dim objNext As DispatchAdvanceOrder = NewDispatch(intMember, intItem, 1)
+        Assert.True(New DispatchAdvanceOrderDAL().Add(objNext))
+        Assert.Equal(objLast.DispatchNo + 1, objNext.DispatchNo)
+    End Sub
+
 End Class

@@ -99,4 +99,18 @@ Public Class WarehouseTransferTests
         Assert.Equal(1, CInt(SQLHelper.ExecuteScaler(SQLHelper.CON_STR, CommandType.Text, strCount & intShown)))
     End Sub
 
+    ' Transfers saved until one is numbered 10 or more: the next transfer number is the one after it
+    ' (11 after 10), as transfer numbers are whole numbers, not text in which 9 is the highest.
+    <Fact>
+    Public Sub TransferAfterTheTenthTakesTheNextNumber()
+        Dim intItem As Integer = PurchasingData.ProductItemID(ProductData.NewProduct(ProductData.NewLineItem(), 100))
+        StockAuditData.Receive(intShop, intItem, 40, 20, 100, Date.Today.AddDays(-1))
+        Dim dblLast As Double
+        Do
+            dblLast = WarehouseTransferDAL.GetTransferNo
+            NewTransfer(intItem, 1)
+        Loop While dblLast < 10
+        Assert.Equal(dblLast + 1, WarehouseTransferDAL.GetTransferNo)
+    End Sub
+
 End Class
