@@ -89,4 +89,35 @@ Public Class AlterationTests
         Assert.Equal(2, PointOfSaleData.Rows("SELECT item_name FROM tblShopOrderDetail WHERE order_altration_id = " & drOrder("order_altration_id")).Rows.Count)
     End Sub
 
+    ' Orders saved until one has reference number 10 or more: the next reference number is the one
+    ' after it (11 after 10), as reference numbers are whole numbers, not text in which 9 is the highest.
+    <Fact>
+    Public Sub OrderAfterTheTenthTakesTheNextReference()
+        PointOfSaleData.LoadConfiguration()
+        Dim objDAL As New CustomerAlterationDAL
+        Dim intShop As Integer = StockAuditData.NewShop()
+        Dim intRefNo As Integer
+        Do
+            intRefNo = objDAL.GetNextRefNo(intShop)
+            Dim objOrder As New CustomerAlteration
+            With objOrder
+                .ShopID = intShop
+                .RefNo = intRefNo
+                .OrderDate = Date.Today
+                .DeliveryDate = Date.Today.AddDays(7)
+                .CustomerName = "Test customer"
+                .RefType = "Alteration"
+                .Status = "Pending"
+                .PaymentModeforAdvance = "Cash"
+                .CreditCardIDForAdvance = -1
+                .ActivityLog.ShopID = intShop
+                .ActivityLog.UserID = 1
+                .ActivityLog.ScreenTitle = "Customer Order & Alteration"
+                .ActivityLog.LogGroup = "Shop Activities"
+            End With
+            Assert.True(objDAL.Add(objOrder))
+        Loop While intRefNo < 10
+        Assert.Equal(intRefNo + 1, objDAL.GetNextRefNo(intShop))
+    End Sub
+
 End Class
