@@ -146,6 +146,10 @@ Public Class CustomerScreenTests
                                            If frmAdd Is Nothing Then Exit Sub
                                            tmrAnswer.Stop()
                                            objCustomer = CustomerData.NewCustomer(intShopID, False)
+                                           ' Its card serial (number and copy) is made the only one of its kind: the code box looks
+                                           ' the serial up among every shop's customers and takes the last row read, which the
+                                           ' database returns in no set order.
+                                           CustomerData.Scalar("UPDATE tblMemberInfo SET member_no = " & (900000 + objCustomer.MemberID) & " WHERE member_id = " & objCustomer.MemberID & " SELECT 1")
                                            GetType(Zenbevel.frmHelpAddNewCustomer).GetField("_NewCustomerID", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmAdd, objCustomer.MemberID)
                                            frmAdd.Close()
                                        End Sub
