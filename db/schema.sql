@@ -148,7 +148,7 @@ CREATE TABLE [dbo].[tblAdvanceOrder] (
     [member_id] int NULL,
     [order_date] datetime NULL,
     [order_ref_no] nvarchar(100) NULL,
-    [order_no] nvarchar(100) NULL,
+    [order_no] int NULL,
     [due_date] datetime NULL,
     [order_Comment] nvarchar(max) NULL,
     [transaction_time] datetime NULL
@@ -989,7 +989,7 @@ CREATE TABLE [dbo].[tblDispatchOrder] (
     [order_id] int NULL,
     [dispatch_ref_no] nvarchar(100) NULL,
     [dispatch_status] int NULL,
-    [dispatch_no] nvarchar(100) NULL,
+    [dispatch_no] int NULL,
     [member_id] int NULL,
     [dispatch_Comment] nvarchar(max) NULL
 )
@@ -1779,7 +1779,7 @@ CREATE TABLE [dbo].[tblShopOrderAlteration] (
     [Credit_Card_id_forBalance] int NULL,
     [advance_received] decimal(18,2) NULL,
     [order_date] datetime NULL,
-    [order_no] nvarchar(100) NULL,
+    [order_no] int NULL,
     [delivery_date] datetime NULL,
     [customer_name] nvarchar(250) NULL,
     [customer_address] nvarchar(max) NULL,
@@ -1787,7 +1787,7 @@ CREATE TABLE [dbo].[tblShopOrderAlteration] (
     [total_amount] decimal(18,2) NULL,
     [ref_type] nvarchar(50) NULL,
     [comments] nvarchar(max) NULL,
-    [ref_no] nvarchar(100) NULL,
+    [ref_no] int NULL,
     [status] nvarchar(250) NULL,
     [balance_amount] decimal(18,2) NULL,
     [PaymentMode_forBalance] nvarchar(50) NULL,
@@ -1839,7 +1839,7 @@ CREATE TABLE [dbo].[tblShopStockAudit] (
     [shop_id] int NULL,
     [shop_stock_audit_date] datetime NULL,
     [comments] nvarchar(max) NULL,
-    [shop_stock_audit_no] nvarchar(100) NULL,
+    [shop_stock_audit_no] int NULL,
     [pos_code] nvarchar(100) NULL
 )
 GO
@@ -2453,7 +2453,7 @@ CREATE TABLE [dbo].[tblWarehouseTransfer] (
     [shop_id] int NULL,
     [warehouse_transfer_date] datetime NULL,
     [comments] nvarchar(max) NULL,
-    [warehouse_transfer_no] nvarchar(100) NULL
+    [warehouse_transfer_no] int NULL
 )
 GO
 
