@@ -44,14 +44,7 @@ Public Class CustomerTests
     <Fact>
     Public Sub LineItemDiscountsKeptInTheTypesCommentsAreSplitPerLineItem()
         CustomerData.LoadConfiguration()
-        Dim dtConfig As DataTable = CType(Utility.Utility.gObjMyAppHashTable(Utility.Utility.EnumHashTableKeyConstants.GetSystemConfigurationList.ToString), DataTable)
-        Dim drSetting() As DataRow = dtConfig.Select("[Configuration Name] = 'Multiple_Customer_Disc'")
-        If drSetting.Length = 0 Then
-            dtConfig.Rows.Add(dtConfig.NewRow())
-            drSetting = New DataRow() {dtConfig.Rows(dtConfig.Rows.Count - 1)}
-            drSetting(0)("Configuration Name") = "Multiple_Customer_Disc"
-        End If
-        drSetting(0)("Configuration Value") = "True"
+        CustomerData.SetSetting("Multiple_Customer_Disc", "True")
         Try
             Dim intTypeID As Integer = CustomerData.NewType(0)
             CustomerData.Scalar("UPDATE tblDefMemberTypes SET comments = '3,10|7,5.5' WHERE member_type_id = " & intTypeID & " SELECT 1")

@@ -7,13 +7,8 @@ Imports Model
 ' CustomerAlterationDAL.Add under the shop's next reference number, read back with its lines.
 Public Class AlterationTests
 
-    <Fact>
-    Public Sub OrderTakesTheNextReferenceAndKeepsItsLines()
-        PointOfSaleData.LoadConfiguration()
-        Dim objDAL As New CustomerAlterationDAL
-        Dim intShop As Integer = PointOfSaleData.ShopID()
-        Dim intRefNo As Integer = objDAL.GetNextRefNo(intShop)
-
+    ''' <summary>An order of the shop under the reference number, with no lines and no advance, as the screen's Save fills it.</summary>
+    Private Shared Function NewOrder(ByVal intShop As Integer, ByVal intRefNo As Integer) As CustomerAlteration
         Dim objOrder As New CustomerAlteration
         With objOrder
             .ShopID = intShop
@@ -24,7 +19,6 @@ Public Class AlterationTests
             .CustomerName = "Test customer"
             .CustomerAddress = ""
             .CustomerContactNo = ""
-            .TotalAmount = 900
             .AdvanceReceived = 0
             .RefType = "Alteration"
             .Status = "Pending"
@@ -35,6 +29,20 @@ Public Class AlterationTests
             .ActivityLog.UserID = 1
             .ActivityLog.ScreenTitle = "Customer Order & Alteration"
             .ActivityLog.LogGroup = "Shop Activities"
+        End With
+        Return objOrder
+    End Function
+
+    <Fact>
+    Public Sub OrderTakesTheNextReferenceAndKeepsItsLines()
+        PointOfSaleData.LoadConfiguration()
+        Dim objDAL As New CustomerAlterationDAL
+        Dim intShop As Integer = PointOfSaleData.ShopID()
+        Dim intRefNo As Integer = objDAL.GetNextRefNo(intShop)
+
+        Dim objOrder As CustomerAlteration = NewOrder(intShop, intRefNo)
+        With objOrder
+            .TotalAmount = 900
             Dim objLine As New CustomerAlterationDtlItems
             objLine.ShopID = intShop
             objLine.ItemName = "Trouser hem"
@@ -99,23 +107,7 @@ Public Class AlterationTests
         Dim intRefNo As Integer
         Do
             intRefNo = objDAL.GetNextRefNo(intShop)
-            Dim objOrder As New CustomerAlteration
-            With objOrder
-                .ShopID = intShop
-                .RefNo = intRefNo
-                .OrderDate = Date.Today
-                .DeliveryDate = Date.Today.AddDays(7)
-                .CustomerName = "Test customer"
-                .RefType = "Alteration"
-                .Status = "Pending"
-                .PaymentModeforAdvance = "Cash"
-                .CreditCardIDForAdvance = -1
-                .ActivityLog.ShopID = intShop
-                .ActivityLog.UserID = 1
-                .ActivityLog.ScreenTitle = "Customer Order & Alteration"
-                .ActivityLog.LogGroup = "Shop Activities"
-            End With
-            Assert.True(objDAL.Add(objOrder))
+            Assert.True(objDAL.Add(NewOrder(intShop, intRefNo)))
         Loop While intRefNo < 10
         Assert.Equal(intRefNo + 1, objDAL.GetNextRefNo(intShop))
     End Sub
